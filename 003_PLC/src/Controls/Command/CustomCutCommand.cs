@@ -1,0 +1,58 @@
+using Nevron.Diagram;
+using Nevron.Diagram.WinForm;
+using Nevron.Diagram.WinForm.Commands;
+using System;
+
+namespace PLC.Controls.Command
+{
+    /// <summary>
+    /// Command to move all selected elements into clipboard.
+    /// </summary>
+    internal class CustomCutCommand : NCutCommand, Controls.IRemoveDelegates
+    {
+        /// <summary>
+        /// A null delegate leaves the enabled state entirely to the base command.
+        /// </summary>
+        internal Func<bool> MethodForEnabled { get; set; }
+
+        /// <summary>
+        /// Initializes a new instance of the <see cref="CustomCutCommand"/> class.
+        /// </summary>
+        /// <param name="_methodForEnabled">Method to set enabled state of this command.</param>
+        public CustomCutCommand(Func<bool> _methodForEnabled)
+        {
+            // The delegate can only narrow enablement; the base cut rules still apply.
+            this.MethodForEnabled = _methodForEnabled;
+        }
+
+        /// <summary>
+        /// Removes the reference to the method.
+        /// </summary>
+        public void ResetDelegates()
+        {
+            this.MethodForEnabled = null;
+        }
+
+        /// <summary>
+        /// Gets a value indicating whether this <see cref="CustomCutCommand"/> is enabled.
+        /// </summary>
+        /// <value>
+        ///   <c>true</c> if enabled; otherwise, <c>false</c>.
+        /// </value>
+        public override bool Enabled
+        {
+            get
+            {
+                bool test = true;
+                if (MethodForEnabled != null)
+                {
+                    test = MethodForEnabled();
+                }
+
+                // Both the delegate and the base check must pass. For example, delegate true and
+                // base false gives false.
+                return test ? base.Enabled : test;
+            }
+        }
+    }
+}

@@ -1,0 +1,3 @@
+Partial Module Params
+
+End Module

@@ -1,0 +1,56 @@
+Partial Class frmConfigCANopen
+    Inherits HwParameters.BasicForm
+
+    Public WithEvents _fraSupervisionOpt_1 As System.Windows.Forms.GroupBox
+    Public WithEvents _txtCanOpenConfig_2 As System.Windows.Forms.TextBox
+    Public WithEvents lblPartnerNodeNo As System.Windows.Forms.Label
+    Public WithEvents fraNodeNo As System.Windows.Forms.GroupBox
+    Public WithEvents _txtCanOpenConfig_3 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCanOpenConfig_6 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCanOpenConfig_5 As System.Windows.Forms.TextBox
+    Public WithEvents _txtCanOpenConfig_4 As System.Windows.Forms.TextBox
+    Public WithEvents _lblNodeID_1 As System.Windows.Forms.Label
+    Public WithEvents lblID_HBeatProdUnit As System.Windows.Forms.Label
+    Public WithEvents lblID_HBeatConsUnit As System.Windows.Forms.Label
+    Public WithEvents lblHBeatConsTimeUnit As System.Windows.Forms.Label
+    Public WithEvents lblHBeatConsTime As System.Windows.Forms.Label
+    Public WithEvents lblID_HBeatProd As System.Windows.Forms.Label
+    Public WithEvents lblID_HBeatCons As System.Windows.Forms.Label
+    Public WithEvents lblHBeatProdTimeUnit As System.Windows.Forms.Label
+    Public WithEvents lblHBeatProdTime As System.Windows.Forms.Label
+    Public WithEvents _fraSupervisionOpt_0 As System.Windows.Forms.GroupBox
+    Public WithEvents chkSupervisionOn As System.Windows.Forms.CheckBox
+    Public WithEvents _lblNodeID_2 As System.Windows.Forms.Label
+    Public WithEvents _lblID_EMCYProdUnit_0 As System.Windows.Forms.Label
+    Public WithEvents lblID_EMCYProd As System.Windows.Forms.Label
+    Public WithEvents _fraConfigGeneral_1 As System.Windows.Forms.GroupBox
+    Public WithEvents _fraTab_0 As System.Windows.Forms.Panel
+    Public WithEvents cmdBitColl As System.Windows.Forms.Button
+    Public WithEvents _txtTPDOHyst_2 As System.Windows.Forms.TextBox
+    Public WithEvents _txtTPDOHyst_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtTPDOHyst_0 As System.Windows.Forms.TextBox
+    Public WithEvents _txtTPDOHyst_3 As System.Windows.Forms.TextBox
+    Public WithEvents _lblTPDOHystUnit_2 As System.Windows.Forms.Label
+    Public WithEvents _lblTPDOHystUnit_1 As System.Windows.Forms.Label
+    Public WithEvents _lblTPDOHystUnit_0 As System.Windows.Forms.Label
+    Public WithEvents _lblTPDOHystUnit_3 As System.Windows.Forms.Label
+    Public WithEvents fraTPDOHyst As System.Windows.Forms.GroupBox
+    Public WithEvents _txtTPDOAssign_3 As System.Windows.Forms.TextBox
+    Public WithEvents _txtTPDOAssign_0 As System.Windows.Forms.TextBox
+    Public WithEvents _txtTPDOAssign_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtTPDOAssign_2 As System.Windows.Forms.TextBox
+    Public WithEvents _lblTPDOAssign_3 As System.Windows.Forms.Label
+    Public WithEvents _lblTPDOAssign_0 As System.Windows.Forms.Label
+    Public WithEvents _lblTPDOAssign_1 As System.Windows.Forms.Label
+    Public WithEvents _lblTPDOAssign_2 As System.Windows.Forms.Label
+    Public WithEvents fraTPDOAssign As System.Windows.Forms.GroupBox
+    Public WithEvents cmbTPDOTxType As System.Windows.Forms.ComboBox
+    Public WithEvents txtTPDOTxType As System.Windows.Forms.TextBox
+    Public WithEvents _lblTPDOTxType_0 As System.Windows.Forms.Label
+    Public WithEvents _lblTPDOTxType_1 As System.Windows.Forms.Label
+    Public WithEvents _lblTPDOTxType_2 As System.Windows.Forms.Label
+    Public WithEvents fraTPDOTel As System.Windows.Forms.GroupBox
+    Public WithEvents _fraTab_2 As System.Windows.Forms.Panel
+    Public WithEvents _fraTab_3 As System.Windows.Forms.Panel
+    Public WithEvents cmdClose As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,40 @@
+Partial Class frmDBViewer
+    Inherits System.Windows.Forms.Form
+    Public WithEvents imgList As System.Windows.Forms.ImageList
+    Friend WithEvents cmParams As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuHighLight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowAllCurves As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHideAllCurves As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtComment As System.Windows.Forms.TextBox
+    Public WithEvents lblRecordingTime As System.Windows.Forms.Label
+    Public WithEvents lblCurveCount As System.Windows.Forms.Label
+    Private WithEvents flxParams As C1.Win.C1FlexGrid.C1FlexGrid
+    Public WithEvents txtDisplayStart As System.Windows.Forms.TextBox
+    Public WithEvents lblDSUnit As System.Windows.Forms.Label
+    Public WithEvents lblDisplayStart As System.Windows.Forms.Label
+    Public WithEvents lblTBUnit As System.Windows.Forms.Label
+    Public WithEvents txtTimeBase As System.Windows.Forms.TextBox
+    Public WithEvents lblTimeBase As System.Windows.Forms.Label
+    Friend WithEvents cmbTimeBaseUnit As System.Windows.Forms.ComboBox
+    Public WithEvents lblUnit As System.Windows.Forms.Label
+    Public WithEvents lblDuration As System.Windows.Forms.Label
+    Public WithEvents lblComment As System.Windows.Forms.Label
+    Friend WithEvents tmrInit As System.Windows.Forms.Timer
+    Friend WithEvents mnuShowFilterRow As ToolStripMenuItem
+    Friend WithEvents cmChartMain As ContextMenuStrip
+    Friend WithEvents mnuCopyToClipboard As ToolStripMenuItem
+    Friend WithEvents mnuExportData As ToolStripMenuItem
+    Friend WithEvents mnuMinMaxOrMinRange As ToolStripMenuItem
+    Friend WithEvents mnuSaveSection As ToolStripMenuItem
+    Friend WithEvents mnuRealDateOrTimeStamp As ToolStripMenuItem
+    Friend WithEvents mnuXAxis As ToolStripMenuItem
+    Friend WithEvents mnuPrintCurve As ToolStripMenuItem
+    Friend WithEvents mnuUnlock As ToolStripMenuItem
+    Friend WithEvents mnuScaleAllToFit As ToolStripMenuItem
+    Friend WithEvents dtDockingTab As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents dtabRecording As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents dtabInfo As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents flxInfo As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents cmGridInfo As ContextMenuStrip
+    Friend WithEvents mnuLoadChart As ToolStripMenuItem
+End Class

@@ -1,0 +1,62 @@
+Partial Friend Class frmGraphOptions
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents lblColor As FenneVik.LabelArray
+    Friend WithEvents lblCurveColor As FenneVik.LabelArray
+    Friend WithEvents lblCurvePrintColor As FenneVik.LabelArray
+    Friend WithEvents lblPrintColor As FenneVik.LabelArray
+    Friend WithEvents lblScanRateUnit As FenneVik.LabelArray
+    Friend WithEvents optCrosshair As FenneVik.RadioButtonArray
+    Friend WithEvents optHintergrund As FenneVik.RadioButtonArray
+    Friend WithEvents optParamRange As FenneVik.RadioButtonArray
+    Friend WithEvents optCurvePaint As FenneVik.RadioButtonArray
+    Friend WithEvents fraGraphOptions As FenneVik.GroupBoxArray
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents tabGraphOptions As C1.Win.C1Command.C1DockingTab
+    Friend WithEvents tpRecorder As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents Panel3 As FenneVik.UserPanel
+    Public WithEvents fraOptions As System.Windows.Forms.GroupBox
+    Public WithEvents fraFile As System.Windows.Forms.GroupBox
+    Public WithEvents cmdRecBrowse As System.Windows.Forms.Button
+    Public WithEvents txtRecFileName As System.Windows.Forms.TextBox
+    Public WithEvents cmdSaveCurrentData As System.Windows.Forms.Button
+    Public WithEvents cmdGetFileInfo As System.Windows.Forms.Button
+    Public WithEvents lblCurves As System.Windows.Forms.Label
+    Public WithEvents lblRecFileName As System.Windows.Forms.Label
+    Public WithEvents lblNoOfCurves As System.Windows.Forms.Label
+    Public WithEvents fraRecInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents udSelectCurve As System.Windows.Forms.NumericUpDown
+    Public WithEvents cmdDelete As System.Windows.Forms.Button
+    Public WithEvents fraRecInfo2 As System.Windows.Forms.GroupBox
+    Public WithEvents txtDescription As System.Windows.Forms.TextBox
+    Public WithEvents lblRecDate As System.Windows.Forms.Label
+    Public WithEvents lblRecDateInfo As System.Windows.Forms.Label
+    Public WithEvents lblRecTime As System.Windows.Forms.Label
+    Public WithEvents lblRecordingTime As System.Windows.Forms.Label
+    Public WithEvents lblComment As System.Windows.Forms.Label
+    Public WithEvents fraLoadRecord As System.Windows.Forms.GroupBox
+    Friend WithEvents udRealTimeFactor As System.Windows.Forms.NumericUpDown
+    Public WithEvents chkRecAnimation As System.Windows.Forms.CheckBox
+    Public WithEvents cmdRecLoadData As System.Windows.Forms.Button
+    Public WithEvents txtLoadScanRate As System.Windows.Forms.TextBox
+    Public WithEvents lvwRecords As System.Windows.Forms.ListView
+    Public WithEvents _lvwRecords_ColumnHeader_1 As System.Windows.Forms.ColumnHeader
+    Public WithEvents _lvwRecords_ColumnHeader_2 As System.Windows.Forms.ColumnHeader
+    Public WithEvents _lvwRecords_ColumnHeader_3 As System.Windows.Forms.ColumnHeader
+    Public WithEvents _lvwRecords_ColumnHeader_4 As System.Windows.Forms.ColumnHeader
+    Public WithEvents _lvwRecords_ColumnHeader_5 As System.Windows.Forms.ColumnHeader
+    Public WithEvents lblRealTime As System.Windows.Forms.Label
+    Public WithEvents _lblScanRateUnit_0 As System.Windows.Forms.Label
+    Public WithEvents lblLoadScanRate As System.Windows.Forms.Label
+    Public WithEvents lblSelect As System.Windows.Forms.Label
+    Friend WithEvents tpKurven As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents tpAllgemeines As C1.Win.C1Command.C1DockingTabPage
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Public WithEvents fraRingBuffer As System.Windows.Forms.GroupBox
+    Public WithEvents cmbBufferUnit As System.Windows.Forms.ComboBox
+    Public WithEvents chkRingRec As System.Windows.Forms.CheckBox
+    Public WithEvents txtRecTimeBuffer As System.Windows.Forms.TextBox
+    Public WithEvents lblMaxRecTime As System.Windows.Forms.Label
+#End Region 
+End Class

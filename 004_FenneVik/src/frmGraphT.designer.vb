@@ -1,0 +1,51 @@
+Partial Class frmGraphT
+    Inherits HwParameters.BasicForm
+
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents ContextMenuCurve As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MnuCurveBlank As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuCurveColor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuShowAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAutoScal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PopUpGraph As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents Copy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHideAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmGrid As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents MenuItemCut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemPaste As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemDel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents C1ToolTip As C1.Win.C1SuperTooltip.C1SuperTooltip
+    Friend WithEvents SaveRec As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCurveHighLight As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Public WithEvents picScalaY As System.Windows.Forms.PictureBox
+    Public WithEvents lblAktRealTime As System.Windows.Forms.Label
+    Friend WithEvents picHorizontalHair As System.Windows.Forms.PictureBox
+    Friend WithEvents picVerticalHair As System.Windows.Forms.PictureBox
+    Friend WithEvents picHorizontalClick As System.Windows.Forms.PictureBox
+    Public WithEvents picScalaX As System.Windows.Forms.PictureBox
+    Public WithEvents picHScrollGraph As System.Windows.Forms.Panel
+    Friend WithEvents fraEvents As System.Windows.Forms.Panel
+    Friend WithEvents picEvents As BufferedDraw
+    Friend WithEvents HScrollGraph As C1.Win.C1ScrollBar.C1HScrollBar
+    Public WithEvents lblAktTime As System.Windows.Forms.Label
+    Friend WithEvents fraNextEventButtons As System.Windows.Forms.Panel
+    Friend WithEvents cmdEventsLeft As System.Windows.Forms.PictureBox
+    Friend WithEvents cmdEventsRight As System.Windows.Forms.PictureBox
+    Friend WithEvents picZoom As BufferedDraw
+    Public WithEvents picButtons As System.Windows.Forms.Panel
+    Public WithEvents cmdClose As System.Windows.Forms.Button
+    Public WithEvents cmdLock As System.Windows.Forms.Button
+    Public WithEvents cmdStart As System.Windows.Forms.Button
+    Public WithEvents cmdClear As System.Windows.Forms.Button
+    Public WithEvents cmdRecorder As System.Windows.Forms.Button
+    Public WithEvents fraGraph As System.Windows.Forms.GroupBox
+    Public WithEvents lblScanRate As System.Windows.Forms.TextBox
+    Public WithEvents txtTimeBase As System.Windows.Forms.TextBox
+    Public WithEvents lblScan As System.Windows.Forms.Label
+    Public WithEvents lblTimeBase As System.Windows.Forms.Label
+End Class

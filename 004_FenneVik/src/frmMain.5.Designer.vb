@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuItemXIOSConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemCommonOutputConfig As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemMVC01_3G_Config As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnScanNetwork As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuItemEcuTest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents tmrEcuTest As System.Windows.Forms.Timer
+    Friend WithEvents MenuItemSaveParamAddress As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemLangEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemConfigEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemChangePin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents txtParaValue As System.Windows.Forms.TextBox
+    Friend WithEvents txtParaName As System.Windows.Forms.TextBox
+    Friend WithEvents txtParaNummer As System.Windows.Forms.TextBox
+    Friend WithEvents txtParaUnit As System.Windows.Forms.TextBox
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents MenuItemReglerEmpty9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemClearPin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemReglerEmpty10 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemDataLogger As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemCheckForUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnDataLogger As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuItemAutoKnockAdjust As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnAutoKnockAdjust As System.Windows.Forms.ToolStripButton
+    Friend WithEvents MenuItemDC10_4Q_Config As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnComm As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents btnSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuSeriell As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUdp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemSaveConfigData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnBackToStart As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemSensorMonitoring As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemReglerEmpty11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemAccess As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemOmdSensor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemPLCEditor As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemStG_EC_Config As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRemote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItemeBike_Config As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemConvertFileFormat As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemCSSDataloggerConverter As ToolStripMenuItem
+    Friend WithEvents MenuItemNews As ToolStripMenuItem
+    Friend WithEvents MenuItemPickupOscilloscope As ToolStripMenuItem
+    Friend WithEvents MenuItemIgnitionCoils As ToolStripMenuItem
+    Friend WithEvents MenuItemRecToDataBaseConverter As ToolStripMenuItem
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmMap
+    Inherits HwParameters.BasicForm
+
+    Public WithEvents picOptions As System.Windows.Forms.Panel
+    Public WithEvents frameBorders As System.Windows.Forms.GroupBox
+    Public WithEvents lblZPar As System.Windows.Forms.Label
+    Public WithEvents lblYPar As System.Windows.Forms.Label
+    Public WithEvents lblXPar As System.Windows.Forms.Label
+    Public WithEvents _txtMax_2 As System.Windows.Forms.TextBox
+    Public WithEvents _txtMax_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtMin_2 As System.Windows.Forms.TextBox
+    Public WithEvents _txtMin_1 As System.Windows.Forms.TextBox
+    Public WithEvents _txtMax_0 As System.Windows.Forms.TextBox
+    Public WithEvents _txtMin_0 As System.Windows.Forms.TextBox
+    Public WithEvents lblAktY As System.Windows.Forms.Label
+    Public WithEvents lblAktX As System.Windows.Forms.Label
+    Public WithEvents lblAktZ As System.Windows.Forms.Label
+    Public WithEvents lblXUnit As System.Windows.Forms.Label
+    Public WithEvents lblYUnit As System.Windows.Forms.Label
+    Public WithEvents lblZUnit As System.Windows.Forms.Label
+    Public WithEvents cmdSaveData As Button
+    Public WithEvents cmdDelete As Button
+    Public WithEvents cmdInsert As Button
+    Public WithEvents cmdSendData As Button
+    Public WithEvents cmdReload As Button
+    Public WithEvents cmdEditValues As Button
+    Public WithEvents cmdStartStop As Button
+    Public WithEvents cmdRotate As Button
+    Public WithEvents cmdPrint As Button
+    Public WithEvents cmdClose As Button
+    Public WithEvents cmbMap As System.Windows.Forms.ComboBox
+    Public WithEvents frameOptions As System.Windows.Forms.GroupBox
+    Public WithEvents chkActivateMap As System.Windows.Forms.CheckBox
+    Public WithEvents chkDirectToGovernor As System.Windows.Forms.CheckBox
+    Public WithEvents chkInterpol As System.Windows.Forms.CheckBox
+    Public WithEvents chkGridMode As System.Windows.Forms.CheckBox
+    Public WithEvents chkCornerPoints As System.Windows.Forms.CheckBox
+    Public WithEvents picMapEdit As System.Windows.Forms.Panel
+    Public WithEvents fraInstrument As System.Windows.Forms.Panel
+    Public WithEvents fraCompareParam As System.Windows.Forms.GroupBox
+    Public WithEvents _optMeasureParamNo_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _optMeasureParamNo_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optMeasureParamNo_2 As System.Windows.Forms.RadioButton
+    Public WithEvents fraMeasure As System.Windows.Forms.GroupBox
+    Public WithEvents _cmdParam_1 As System.Windows.Forms.Button
+    Public WithEvents _picDisplay_1 As System.Windows.Forms.PictureBox
+    Public WithEvents _picDisplay_0 As System.Windows.Forms.PictureBox
+    Public WithEvents _cmdParam_0 As System.Windows.Forms.Button
+    Public WithEvents _lblColor_1 As System.Windows.Forms.Label
+    Public WithEvents _lblColor_0 As System.Windows.Forms.Label
+    Public WithEvents fraEditMap As System.Windows.Forms.GroupBox
+    Public WithEvents cmdDefaultMap As System.Windows.Forms.Button
+    Private WithEvents Chrt3D As C1.Win.C1Chart3D.C1Chart3D
+    Private WithEvents Chrt3DPrint As C1.Win.C1Chart3D.C1Chart3D
+End Class
