@@ -53,7 +53,16 @@ namespace HwParameters
 		{
             NotReadonly,
 			LightReadonly,
-			Readonly
+			Readonly,
+			// names the dashboard (002) and the program (004) use: checkVersions' three results, and the states they set themselves
+			Ok = NotReadonly,
+			Warning = LightReadonly,
+			Error = Readonly,
+			OpenReadonly,
+			Invalid,
+			Developer,
+			DeviceManufacturer,
+			DataOwner
 		}
 		#endregion
 

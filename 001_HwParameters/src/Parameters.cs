@@ -55,6 +55,88 @@ namespace HwParameters
 		}
 		#endregion
 
+		#region Host links (set by the host program, called by the dashboard)
+		public delegate object GetRegistryDelegate(string sKeyName, string sValueName, ref object vDefault);
+		public delegate void LockUnlockWindowDelegate(System.Windows.Forms.Form oForm, out long hClient, string sSection);
+		public delegate void GlobalKeyHandlerDelegate(System.Windows.Forms.KeyEventArgs e, out System.Windows.Forms.Form oForm);
+		public delegate void ResetControlUnitDelegate(bool bAutoReset = false, string sMsgText1 = "", string sMsgText2 = "");
+		public delegate double RestoreValueFromOriginDelegate(double fValue, int lParameterNumber, Parameter oParam = null);
+		public delegate int SearchNextNumberDelegate(int lNumber, bool bForward, out bool bSearchBack, short wSearchMask);
+		public delegate void FileDropDelegate(ref System.Windows.Forms.DragEventArgs e);
+
+		public GetRegistryDelegate GetRegistry;
+		public LockUnlockWindowDelegate LockUnlockWindow;
+		public GlobalKeyHandlerDelegate GlobalKeyHandler;
+		public Action<System.Windows.Forms.Form> ShowModalWindow;
+		public Action<List<string>, List<string>> LoadFrmT;
+		public ResetControlUnitDelegate ResetControlUnit;
+		public Action<string, string> LoadCurveOrMap;
+		public Action FillMenuForDB;
+		public Action RenameMenu;
+		public Action<bool> UpdateVersion;
+		public Action ActiveParametersToHost;
+		public OnParameterSet ParameterToHost;
+		public OnParameterSet ParameterToDashboard;
+		public Func<int, double, bool, string> GetParamFormat;
+		public Func<int, bool> IsErrorNumber;
+		public RestoreValueFromOriginDelegate RestoreValueFromOrigin;
+		public Func<int, System.Windows.Forms.KeyEventArgs, double> ParamValueStepChange;
+		public SearchNextNumberDelegate SearchNextNumber;
+		public Func<bool, string[]> IsChangableUnits;
+		public FileDropDelegate FileDrop;
+
+		public bool UnitAngloAmerican;
+		public int wLanguageIndex;
+		public string sHelpFile;
+
+		// parameters of the connected control unit
+		public IEnumerable<Parameter> ParameterCollection = new List<Parameter>();
+
+		// parameters each dashboard page shows, by page id
+		public System.Collections.Concurrent.ConcurrentDictionary<string, System.Collections.ObjectModel.Collection<ParameterLight>> ActivePageParameters =
+			new System.Collections.Concurrent.ConcurrentDictionary<string, System.Collections.ObjectModel.Collection<ParameterLight>>();
+		#endregion
+
+		#region Instance functions
+		public Parameter Get(int lNumber)
+		{
+			foreach (Parameter p in ParameterCollection)
+				if (p.lNumber == lNumber)
+					return p;
+			return null;
+		}
+
+		public bool NumberExist(int lNumber)
+		{
+			return Get(lNumber) != null;
+		}
+
+		// a page's list holds each parameter number once
+		public void ActivePageParametersAdd(string sPageId, ParameterLight oParam)
+		{
+			var list = ActivePageParameters.GetOrAdd(sPageId, k => new System.Collections.ObjectModel.Collection<ParameterLight>());
+			lock (list)
+			{
+				foreach (ParameterLight p in list)
+					if (p.lNumber == oParam.lNumber)
+						return;
+				list.Add(oParam);
+			}
+		}
+
+		// a value the dashboard writes goes to the host
+		public void UpdateToHost(Parameter oParam, string sValue = null)
+		{
+			ParameterToHost?.Invoke(oParam, sValue);
+		}
+
+		// a value the host read goes to the dashboard
+		public void UpdateToDashboard(Parameter oParam)
+		{
+			ParameterToDashboard?.Invoke(oParam);
+		}
+		#endregion
+
 		#region Static functions
 		// puts a value outside [fMin, fMax] back: below to oDefLow (else fMin), above to oDefHigh (else oDefLow, else fMax)
 		public static void ValueRangeChecking(ref double fValue, double fMin, double fMax, object oDefLow = null, object oDefHigh = null)

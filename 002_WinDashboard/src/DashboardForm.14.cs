@@ -31,7 +31,7 @@ namespace WinDashboard
                         {
                             // Every control needs a non-null Tag. If one is null, the exception
                             // ends the loop for all remaining controls.
-                            DashObjects dashObject = Functions.GetDashObjectbyId(ctrl.Tag.ToString(), page);
+                            DashObject dashObject = Functions.GetDashObjectbyId(ctrl.Tag.ToString(), page);
                             if (dashObject.Parameter != null)
                             {
                                 ToolTip toolTip = new ToolTip();

@@ -184,7 +184,7 @@ namespace WinDashboard
             this.c1FlexGrid1.BeginInit();
             this.toolStrip1.SuspendLayout();
             this.c1CommandHolder1.BeginInit();
-            this.errorProvider1.BeginInit();
+            ((ISupportInitialize)this.errorProvider1).BeginInit();
             this.c1Ribbon1.BeginInit();
             this.c1StatusBar1.BeginInit();
             this.c1CommandDock3.BeginInit();
@@ -1046,7 +1046,7 @@ namespace WinDashboard
             this.toolStrip1.ResumeLayout(false);
             this.toolStrip1.PerformLayout();
             this.c1CommandHolder1.EndInit();
-            this.errorProvider1.EndInit();
+            ((ISupportInitialize)this.errorProvider1).EndInit();
             this.c1Ribbon1.EndInit();
             this.c1StatusBar1.EndInit();
             this.c1CommandDock3.EndInit();

@@ -10,6 +10,7 @@ using WinDashboard.Dashboard;
 using WinDashboard.SetControls;
 using C1.Win.C1FlexGrid;
 using C1.Win.C1Command;
+using Enums = WinDashboard.Dashboard.Enums;
 
 namespace WinDashboard
 {
@@ -281,7 +282,7 @@ namespace WinDashboard
             // Dashboard page also becomes the global active page.
             p.CreateNew(tmpMain, 1);
 
-            if(pagetype == Enums.PageType.Dashboard) {
+            if(pagetype == Enums.PageType.Standard) {
                 Global.ActivePage = p;
             }
 

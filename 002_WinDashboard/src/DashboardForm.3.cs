@@ -27,6 +27,8 @@ using MessageBox = System.Windows.Forms.MessageBox;
 using static WinDashboard.Dashboard.Global;
 using C1.Win.C1Gauge;
 using Point = System.Drawing.Point;
+using LNLcontainer = WinDashboard.UserControls.LNLcontainer;
+using LTLcontainer = WinDashboard.UserControls.LTLcontainer;
 
 namespace WinDashboard
 {
@@ -300,7 +302,7 @@ namespace WinDashboard
                             {
                                 // Labels that display a parameter value keep their current text;
                                 // only plain labels receive a caption.
-                                if (l.ParameterDisplay == ParameterOutputCategory.None)
+                                if (l.ParameterDisplay == Dashboard.Enums.ParameterDisplay.Freetext)
                                 {
                                     label.TextUC = Translation.GetCaption(l, 0);
                                 }
@@ -415,7 +417,7 @@ namespace WinDashboard
 
                             if (label != null)
                             {
-                                if (l.ParameterDisplay == ParameterOutputCategory.None)
+                                if (l.ParameterDisplay == Dashboard.Enums.ParameterDisplay.Freetext)
                                 {
                                     label.TextUC = Translation.GetCaption(l, 0);
                                 }

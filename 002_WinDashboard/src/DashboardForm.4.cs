@@ -12,11 +12,16 @@ using C1.Win.C1FlexGrid;
 using C1.Win.C1FlexGrid.Util;
 using WinDashboard.Controls;
 using WinDashboard.Dashboard;
-using WinDashboard.Dashboard.Conditions;
 using WinDashboard.Dashboard.Enums;
 using WinDashboard.InsertForms;
 using WinDashboard.SetControls;
 using HwParameters;
+using Gauge2 = WinDashboard.SetControls.Gauge2;
+using Gauge3 = WinDashboard.SetControls.Gauge3;
+using Gauge4 = WinDashboard.SetControls.Gauge4;
+using Gauge5 = WinDashboard.SetControls.Gauge5;
+using Gauge7 = WinDashboard.SetControls.Gauge7;
+using Gauge9 = WinDashboard.SetControls.Gauge9;
 
 namespace WinDashboard
 {

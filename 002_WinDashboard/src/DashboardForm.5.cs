@@ -14,6 +14,9 @@ using WinDashboard.PropertyForms;
 using WinDashboard.SetControls;
 using WinDashboard.UserControls;
 using ConfigPackager = HwParameters.ConfigPackager;
+using Enums = WinDashboard.Dashboard.Enums;
+using BulbImage = WinDashboard.UserControls.BulbImage;
+using LTLcontainer = WinDashboard.UserControls.LTLcontainer;
 
 namespace WinDashboard
 {
@@ -226,8 +229,8 @@ namespace WinDashboard
                     }
                 }
 
-                userPropertyGrid.TagPG.Update();
-                userPropertyGrid.TagPG.Invalidate();
+                ((Control)userPropertyGrid.TagPG).Update();
+                ((Control)userPropertyGrid.TagPG).Invalidate();
             }
             catch (Exception ex)
             {

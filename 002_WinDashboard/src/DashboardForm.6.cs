@@ -6,8 +6,26 @@ using System.Collections.Generic;
 using System.Linq;
 using System.Windows.Forms;
 using WinDashboard.Dashboard;
-using WinDashboard.Dashboard.Global;
+using static WinDashboard.Dashboard.Global;
 using WinDashboard.SetControls;
+using Bulb = WinDashboard.Dashboard.Bulb;
+using BulbImage = WinDashboard.Dashboard.BulbImage;
+using Checkbox = WinDashboard.Dashboard.Checkbox;
+using Combobox = WinDashboard.Dashboard.Combobox;
+using Gauge1 = WinDashboard.Dashboard.Gauge1;
+using Gauge10 = WinDashboard.Dashboard.Gauge10;
+using Gauge2 = WinDashboard.Dashboard.Gauge2;
+using Gauge3 = WinDashboard.Dashboard.Gauge3;
+using Gauge4 = WinDashboard.Dashboard.Gauge4;
+using Gauge5 = WinDashboard.Dashboard.Gauge5;
+using Gauge6 = WinDashboard.Dashboard.Gauge6;
+using Gauge7 = WinDashboard.Dashboard.Gauge7;
+using Gauge9 = WinDashboard.Dashboard.Gauge9;
+using LNLcontainer = WinDashboard.Dashboard.LNLcontainer;
+using LTLcontainer = WinDashboard.Dashboard.LTLcontainer;
+using Listbox = WinDashboard.Dashboard.Listbox;
+using OnOff = WinDashboard.Dashboard.OnOff;
+using Textbox = WinDashboard.Dashboard.Textbox;
 
 
 namespace WinDashboard

@@ -2,6 +2,7 @@ using C1.Win.C1Command;
 using C1.Win.C1FlexGrid;
 using C1.Win.C1Input;
 using HwParameters;
+using Listbox = WinDashboard.Dashboard.Listbox;
 using System;
 using System.Collections.Generic;
 using System.Linq;

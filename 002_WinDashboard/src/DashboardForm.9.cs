@@ -13,6 +13,7 @@ using WinDashboard.Dashboard;
 using WinDashboard.PropertyForms;
 using DashboardEnums = WinDashboard.Dashboard.Enums;
 using WinDashboard.UserControls;
+using Rectangle = System.Drawing.Rectangle;
 
 namespace WinDashboard
 {

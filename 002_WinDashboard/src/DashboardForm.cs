@@ -41,8 +41,23 @@ namespace WinDashboard
 
         Stopwatch stopWatch = new System.Diagnostics.Stopwatch();
 
-        [DllImport("user32.dll")]
-        static extern int LockWindowUpdate(int hwndLock);
+        // user32's LockWindowUpdate, done managed (Mono has no user32): the window's layout is
+        // suspended until it is called with 0.
+        static Control lockedWindow;
+        static int LockWindowUpdate(int hwndLock)
+        {
+            if (hwndLock != 0)
+            {
+                lockedWindow = Control.FromHandle(new IntPtr(hwndLock));
+                lockedWindow?.SuspendLayout();
+            }
+            else if (lockedWindow != null)
+            {
+                lockedWindow.ResumeLayout(true);
+                lockedWindow = null;
+            }
+            return 1;
+        }
 
         [NonSerialized()]
         private WinDashboard.Dashboard.UndoRedo UnDoObject;
@@ -318,7 +333,7 @@ namespace WinDashboard
 
                         // Any status other than ok goes through the dialog. The user's choice, or
                         // Cancel, becomes OpenActions.
-                        if (VersionStatus == HwParameters.ConfigPackager.VersionStatus.ok)
+                        if (VersionStatus == HwParameters.ConfigPackager.VersionStatus.Ok)
                             OpenActions = WinDashboard.HelperControls.Enums.OpenAction.Show;
                         else
                             ShowBeforeOpenFile(false, fileName);

@@ -24,6 +24,15 @@ namespace PLC
 		}
 
 		/// <summary>
+		/// True for a parameter-based block (parameter or constant) that uses the given parameter slot;
+		/// used to find the other blocks bound to the same parameter.
+		/// </summary>
+		internal static bool IsOperatorForSameParameter(this PLC.Models.Operator op, int paramIndex)
+		{
+			return op.Type.IsBasedOnParameter() && op.ParamIndex == paramIndex;
+		}
+
+		/// <summary>
 		/// The two service operators have no properties menu.
 		/// </summary>
 		public static bool IsMenuPropertiesEnabled(this OperatorType typeOperator)

@@ -1,5 +1,3 @@
-using PLC.Controllers.Algorithm;
-using PLC.Helpers;
 using PLC.Models;
 using System;
 using System.Collections.Generic;
@@ -68,7 +66,7 @@ namespace PLC
             None,
             Recource,
             Parameters,
-
+            NotSupported,
         }
         #endregion
         #region UnitPLCconfiguration
@@ -104,6 +102,13 @@ namespace PLC
         [Serializable]
         public abstract class CommonInfo : ICloneable
         {
+            /// <summary>
+            /// ParamIndex values of constants: -1 a plain constant, -2 a timer delay (see ConfigureConstants).
+            /// </summary>
+            public enum ParameterConstType
+            {
+                Time = -2,
+            }
             public bool CanBeConfigured
             {
                 get
@@ -309,7 +314,7 @@ namespace PLC
                 counter = startIndex + CurrConfig.iCodeSize;
             }
 
-            public virtual string PrepareDataForSaveInFile(bool norrolixOrPlcFile)
+            public virtual string PrepareDataForSaveInFile(bool norrolixOrPlcFile = true)
             {
                 // Every common field is written as four uppercase hex digits, mirroring the
                 // reader. A value above 0xFFFF would print more digits and shift every following
@@ -448,7 +453,8 @@ namespace PLC
                             minSupportedVersion = Math.Max(minSupportedVersion, opcode.MinVersionForUse);
                             switch (type)
                             {
-                                case OperatorType.Timer:
+                                case OperatorType.TimerOnDelay:
+                                case OperatorType.TimerOffDelay:
                                     // Each array marks which slots the code uses, so the counts
                                     // below count distinct indices rather than occurrences. An
                                     // operand beyond the MaxConfig range throws, and the catch

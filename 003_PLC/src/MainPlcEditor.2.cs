@@ -6,7 +6,7 @@ using C1.Win.C1FlexGrid;
 using PLC.Models;
 using PLC.Controls.Command;
 using PLC.Utils;
-using static Global;
+using static PLC.Global;
 
 namespace PLC
 {
@@ -142,7 +142,7 @@ namespace PLC
                 vers = GetSystemInfo(VersionsFromFile[1], VersionsFromFile[0]);
 
             flxVersions.SetData(0, 1, string.IsNullOrEmpty(vers[0]) ? sLanguage(270) : vers[0]);
-            flxVersions.SetData(1, 1, string.IsNullOrEmpty(vers[0]) ? sLanguage(270) : vers[1]);
+            flxVersions.SetData(1, 1, string.IsNullOrEmpty(vers[1]) ? sLanguage(270) : vers[1]);
         }
 
         /// <summary>

@@ -553,7 +553,7 @@ namespace PLC
                 {
                     // When other operators share the old parameter, the user is asked whether to
                     // retarget all of them or only this one.
-                    if (functionScheme.GetAllOperators().Where(op => op.Type.IsOperatorForSameParameter(cm.previousParamIndex)).Count() > 1)
+                    if (functionScheme.GetAllOperators().Where(op => op.IsOperatorForSameParameter(cm.previousParamIndex)).Count() > 1)
                     {
                         if (MessageService.NORROLIXMsgBox(Global.sLanguage(2339).Replace("xxx", oldParameterNumberInLocalDevice.ToString()).Replace("yyy", shapeParameterNumberInLocalDevice.ToString()), MessageService.MsgBoxStyle.YesNo | MessageService.MsgBoxStyle.Question, Global.sLanguage(1924).Replace("zzz", Global.sLanguage(2330)).ToString()) == (int)DialogResult.Yes)
                         {
@@ -564,7 +564,7 @@ namespace PLC
 
                             // ToList snapshots the matches first, because ApplyUpdateForElement
                             // changes the types that the filter tests.
-                            foreach (Operator ddc in functionScheme.GetAllOperators().Where(op => op.Type.IsOperatorForSameParameter(cm.previousParamIndex)).ToList())
+                            foreach (Operator ddc in functionScheme.GetAllOperators().Where(op => op.IsOperatorForSameParameter(cm.previousParamIndex)).ToList())
                             {
                                 ApplyUpdateForElement(ddc.ShapeiD, updatedInfo);
                                 var conected = (PlcCompositeShape)Shapes.GetConnectedElementByOtherInput((PlcCompositeShape)drwgView.Document.ActiveLayer.GetChildFromUniqueId(ddc.ShapeiD));

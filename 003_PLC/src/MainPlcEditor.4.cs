@@ -5,8 +5,7 @@ using System.Globalization;
 using System.Linq;
 using System.Runtime.Versioning;
 using System.Windows.Forms;
-using PLC.GUI;
-using static Global;
+using static PLC.Global;
 using Nevron.Collections;
 using Nevron.Diagram;
 using Nevron.Diagram.Decorators;
@@ -646,7 +645,7 @@ namespace PLC
                     var plcStatus = DevicePLCInfo.CheckPLCCompatibility(newInfo, true);
                     // An incompatible code stops loading when the device can be configured. Here
                     // too the cursor stays as it is.
-                    if (plcStatus != PLCStatus.NoError)
+                    if (plcStatus != CauseInCompatibility.None)
                         return;
                 }
 

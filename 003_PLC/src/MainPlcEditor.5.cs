@@ -10,7 +10,6 @@ using Nevron.Dom;
 using Nevron.GraphicsCore;
 using Nevron.UI.WinForm.Controls;
 using C1.Win.C1FlexGrid;
-using FileHandling;
 using static PLC.Controls.ControlStyling;
 using PLC.Controls;
 using static PLC.Models.FunctionsScheme;
@@ -39,7 +38,7 @@ namespace PLC
 
             foreach (MainMenuItems item in Enum.GetValues(typeof(MainMenuItems)))
             {
-                if (item != MainMenuItems.Test && item != MainMenuItems.Default && item != MainMenuItems.File)
+                if (item != MainMenuItems.Test && item != MainMenuItems.None && item != MainMenuItems.File)
                     dgmCommBarsManager.Toolbars["Main Menu"].Commands[(int)item].Enabled = enableState;
             }
 
@@ -240,9 +239,9 @@ namespace PLC
             List<int> parsWithPossibleDuplicateNumbers = new List<int>();
             foreach (Guid guid in functionScheme.GetIdsAllOperators())
             {
-                if (GetOperatorByGuid(guid).ParamIndex == -1 && GetOperatorByGuid(guid).IsOutput)
-                    lst.Add(new IssuesItem(Issues.UnconfiguredInput, guid, GetOperatorByGuid(guid).Type.ToString()));
                 if (GetOperatorByGuid(guid).ParamIndex == -1 && GetOperatorByGuid(guid).IsInput)
+                    lst.Add(new IssuesItem(Issues.UnconfiguredInput, guid, GetOperatorByGuid(guid).Type.ToString()));
+                if (GetOperatorByGuid(guid).ParamIndex == -1 && GetOperatorByGuid(guid).IsOutput)
                     lst.Add(new IssuesItem(Issues.UnconfiguredOutput, guid, GetOperatorByGuid(guid).Type.ToString()));
                 if (GetOperatorByGuid(guid).Type.IsBasedOnParameter())
                 {
@@ -396,18 +395,18 @@ namespace PLC
         private void chkPlcEnabled_CheckStateChanged(object sender, EventArgs e)
         {
             double state = chkPlcEnabled.Checked ? 1 : 0;
-            int parameterNo = EditorPLCInfo.commonParamsNumber[(int)(Global.CommonInfo.ParameterCommonType.PlcEnabled)];
+            int parameterNo = EditorPLCInfo.commonParamsNumber[(int)(Global.PlcCommonParams.enabledPlcCode)];
             SetParamValue(parameterNo, state);
         }
         protected void SetStatusEnabledPlcCode()
         {
-            int parameterNo = EditorPLCInfo.commonParamsNumber[(int)(Global.CommonInfo.ParameterCommonType.PlcEnabled)];
+            int parameterNo = EditorPLCInfo.commonParamsNumber[(int)(Global.PlcCommonParams.enabledPlcCode)];
             double devicePlcEnabled = Global.PlcParameters[parameterNo].fValue;
             chkPlcEnabled.Checked = devicePlcEnabled > 0 ? true : false;
         }
         protected bool GetStatusCodeInDevice()
         {
-            int parameterNo = EditorPLCInfo.commonParamsNumber[(int)(Global.CommonInfo.ParameterCommonType.Code)];
+            int parameterNo = EditorPLCInfo.commonParamsNumber[(int)(Global.PlcCommonParams.plcCodeRunning)];
             double devicePlcCode = Global.PlcParameters[parameterNo].fValue;
             MeasurementParamChanged(parameterNo, devicePlcCode);
             return devicePlcCode > 0 ? true : false;

@@ -1,16 +1,11 @@
 using System;
-using C1.Win.Command;
-using C1.Win.Input;
-using C1.Win.FlexGrid;
 using System.Drawing.Drawing2D;
 using System.Windows.Forms;
 using System.Collections.Generic;
 using System.Data;
-using Global;
+using static PLC.Global;
 using System.Linq;
 using PLC.Models;
-using PLC.Gui;
-using PLC.CustomControls;
 using Nevron.Diagram;
 using Nevron.Diagram.Shapes;
 using Nevron.Diagram.WinForm;

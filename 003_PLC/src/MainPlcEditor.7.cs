@@ -12,18 +12,13 @@ using Nevron.Data;
 using Nevron.Collections;
 using Nevron.Diagram.Extensions;
 using PLC.Models;
-using PLC.Props;
 using Nevron.DataProvider;
-using LogManagerNLog.Interface;
-using PLC.Methods;
 using PLC.Utils;
 using C1.Win.C1FlexGrid;
 using Nevron.UI.WinForm.Docking;
-using System.Windows.Forms.Integration;
 using System.Drawing.Printing;
 using System.Diagnostics.CodeAnalysis;
 using PLC.Controls;
-using PLC.Methods.Compilation;
 using Nevron.Diagram.WinForm.Dashboards;
 
 namespace PLC
@@ -72,10 +67,6 @@ namespace PLC
 		#endregion
 
 		#region -- Delegates
-		/// <summary>
-		/// Signature for callbacks that pass a parameter number and its new value.
-		/// </summary>
-		delegate void callEventHandler(int paramNumber, double value);
 		#endregion
 	}
 }

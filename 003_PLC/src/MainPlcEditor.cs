@@ -1,5 +1,5 @@
 using C1.Win.C1FlexGrid;
-using Global;
+using static PLC.Global;
 using Nevron.Diagram;
 using Nevron.Diagram.WinForm;
 using Nevron.Diagram.WinForm.Commands;
@@ -9,10 +9,7 @@ using PLC.Controls;
 using PLC.Controls.Command;
 using PLC.Models;
 using PLC.Properties;
-using PLC.Support;
 using PLC.Utils;
-using PLC.Utils.Devices;
-using SharedData;
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -135,7 +132,7 @@ namespace PLC
         /// </summary>
         private int CompareDeviceAndFormsPlcCode()
         {
-            if (GlobalData.IsOnlineMode() == false)
+            if (Global.IsOnlineMode() == false)
             {
                 return -1;
             }
@@ -172,14 +169,14 @@ namespace PLC
                         {
                             // A used slot whose device parameter number is not in the global table
                             // makes the codes differ.
-                            if (GlobalData.PlcParameters.TryGetValue(DevicePLCInfo.ParameterNumbers[i], out IPlcParameter outPar) == false)
+                            if (Global.PlcParameters.TryGetValue(DevicePLCInfo.ParameterNumbers[i], out IPlcParameter outPar) == false)
                             {
                                 return 0;
                             }
 
                             // Numbers are compared only when the editor's number is in the table.
                             // An editor number absent from it does not cause a mismatch.
-                            if (GlobalData.PlcParameters.TryGetValue(EditorPLCInfo.ParameterNumbers[i], out outPar) == true)
+                            if (Global.PlcParameters.TryGetValue(EditorPLCInfo.ParameterNumbers[i], out outPar) == true)
                             {
                                 if (DevicePLCInfo.ParameterNumbers[i] != EditorPLCInfo.ParameterNumbers[i])
                                 {
@@ -254,7 +251,7 @@ namespace PLC
         public virtual void SetLanguageText()
         {
             Form form = this;
-            M_Lib.SetFormFont(ref form, string.Empty);
+            Global.SetFormFont(out form, string.Empty);
             // Changing captions and fonts would otherwise mark the document as modified. The flag
             // is saved here and restored at the end, so relabelling alone leaves it as it was.
             documentModeState = drwgView.Document.IsModified;
@@ -265,18 +262,18 @@ namespace PLC
             CommandLocalization.SetLanguage(dgmCommBarsManager);
             LibraryGroups.SetLanguage(libBrowser);
             flxErrors.SetLanguage();
-            fraParam.Text = M_Lib.sLanguage(782);
-            fraVersions.Text = M_Lib.sLanguage(2407);
-            fraDashboard.Text = M_Lib.sLanguage(1561);
+            fraParam.Text = Global.sLanguage(782);
+            fraVersions.Text = Global.sLanguage(2407);
+            fraDashboard.Text = Global.sLanguage(1561);
 
-            chkPlcEnabled.Text = M_Lib.sLanguage(2353);
-            fraPlcStatus.Text = M_Lib.sLanguage(2330) + " " + M_Lib.sLanguage(1213);
+            chkPlcEnabled.Text = Global.sLanguage(2353);
+            fraPlcStatus.Text = Global.sLanguage(2330) + " " + Global.sLanguage(1213);
             GetStatusCodeInDevice();
             UpdateAllShapeCaptionsByLanguage();
             if (lblCodeInDevice.Visible)
             {
                 // Tag must hold a boxed int whenever the label is visible, or this cast throws.
-                lblCodeInDevice.Text = (int)lblCodeInDevice.Tag > 0 ? M_Lib.sLanguage(2404) : M_Lib.sLanguage(2405);
+                lblCodeInDevice.Text = (int)lblCodeInDevice.Tag > 0 ? Global.sLanguage(2404) : Global.sLanguage(2405);
             }
 
             drwgView.Document.IsModified = documentModeState;
@@ -314,7 +311,7 @@ namespace PLC
         /// </summary>
         protected void UpdateTitelForm()
         {
-            this.Text = M_Lib.sLanguage(1924).Replace("zzz", M_Lib.sLanguage(2330)) + " " + (string.IsNullOrEmpty(DefaultFileName) ? string.Empty : " - " + DefaultFileName);
+            this.Text = Global.sLanguage(1924).Replace("zzz", Global.sLanguage(2330)) + " " + (string.IsNullOrEmpty(DefaultFileName) ? string.Empty : " - " + DefaultFileName);
         }
 
         protected virtual string ChoosePlcFileName()
@@ -413,7 +410,7 @@ namespace PLC
         /// </summary>
         private bool IsDisplayModeTestReadyToStart()
         {
-            return GlobalData.IsOnlineMode() && GlobalData.IsPlcParserSupported() && isProgramSynchronized == true
+            return Global.IsOnlineMode() && Global.IsPlcParserSupported() && isProgramSynchronized == true
                 && DebugModeTest.IsExecuted == false && GetStatusCodeInDevice();
         }
 
@@ -474,9 +471,9 @@ namespace PLC
 
         private List<NDiagramCommand> GenerateNewCommand()
         {
-            ICommandSettings settings = new CommandSettings(enabledButtonType: PlcDiagramCommand.None, visibleButtonType: PlcDiagramCommand.None);
+            ICommandSettings settings = new CommandSettings(null, PlcDiagramCommand.None, PlcDiagramCommand.None);
             newContextMenuCmd = new NewContextMenuPropCommand(ContextMenuForm, FillListWithParams, settings);
-            settings = new CommandSettings(enabledButtonType: PlcDiagramCommand.SaveDrawing, visibleButtonType: PlcDiagramCommand.Hidden);
+            settings = new CommandSettings(null, PlcDiagramCommand.SaveDrawing, PlcDiagramCommand.Hidden);
             newSaveCmd = new SaveCommand(SaveToPlcFile, GetPlcFileName, settings);
             settings = new CommandSettings(null, PlcDiagramCommand.None, PlcDiagramCommand.None, Resources.Display_Test.ToBitmap());
             newDisplayModeCmd = new DisplayModeCommand(StartOrStopDisplayMode, () => IsDisplayModeTestReadyToStart(), IsDisplayModeTestStarted, settings);
@@ -489,19 +486,19 @@ namespace PLC
             newExportToDeviceCmd.EnabledChanged += IsSchemaReadyToSend;
             newExportToDeviceCmd.AfterDataSendEvent += newExportToDeviceCmd_AfterDataSend;
 
-            settings = new CommandSettings(visibleButtonType: PlcDiagramCommand.Hidden);
+            settings = new CommandSettings(null, PlcDiagramCommand.None, PlcDiagramCommand.Hidden);
             var recentFilesCommandList = new List<RecentFileCommand>();
             // One command per ring slot, with ids consecutive from SubmenuRecentFile1.
             for (int rFile = PLC.Controls.Command.Extensions.RecentFilesCount(PlcDiagramCommand.NewDrawing), number = 0; number < rFile; number++)
             {
-                settings = new CommandSettings(visibleButtonType: PlcDiagramCommand.Hidden);
+                settings = new CommandSettings(null, PlcDiagramCommand.None, PlcDiagramCommand.Hidden);
                 var recentFileCommand = new RecentFileCommand(CheckSumCodeFromFile, CommonLoadPlcInfo, dgmCommBarsManager, ShowSaveConfirmationDialog, settings,
                 PlcDiagramCommand.SubmenuRecentFile1.ConvertToDiagramCommand() + number, "Recent file " + (number + 1), "Recent file " + (number + 1));
 
                 recentFilesCommandList.Add(recentFileCommand);
             }
 
-            settings = new CommandSettings(enabledButtonType: PlcDiagramCommand.Exit, visibleButtonType: PlcDiagramCommand.Hidden);
+            settings = new CommandSettings(null, PlcDiagramCommand.Exit, PlcDiagramCommand.Hidden);
             // The lambda reads the ring each time it is evaluated, so the submenu follows later
             // additions.
             subMenuRecentFilesCmd = new SubMenuRecentFilesCommand(() => colRecentFiles.IsEmpty(), settings);
@@ -607,8 +604,8 @@ namespace PLC
         private int ShowSaveConfirmationDialog()
         {
             MessageService.MsgBoxStyle optionType = disableCancelOnClose ? MessageService.MsgBoxStyle.YesNo : MessageService.MsgBoxStyle.YesNoCancel;
-            MessageService.MsgBoxResult answer = (MessageService.MsgBoxResult)MessageService.NORROLIXMsgBox(M_Lib.sLanguage(1953), optionType | MessageService.MsgBoxStyle.Question,
-                M_Lib.sLanguage(1924).Replace("zzz", M_Lib.sLanguage(2330)), -1);
+            MessageService.MsgBoxResult answer = (MessageService.MsgBoxResult)MessageService.NORROLIXMsgBox(Global.sLanguage(1953), optionType | MessageService.MsgBoxStyle.Question,
+                Global.sLanguage(1924).Replace("zzz", Global.sLanguage(2330)), -1);
 
             if (answer == MessageService.MsgBoxResult.Cancel) return -1;
             if (answer == MessageService.MsgBoxResult.Yes)
@@ -709,7 +706,7 @@ namespace PLC
             // unset value of zero.
             if (paramNumber > 0 && paramNumber == EditorPLCInfo.commonParamsNumber[1])
             {
-                lblPlcCodeStatus.Text = paramValue > 0 && GlobalData.IsOnlineMode() ? M_Lib.sLanguage(2350) : M_Lib.sLanguage(2351);
+                lblPlcCodeStatus.Text = paramValue > 0 && Global.IsOnlineMode() ? Global.sLanguage(2350) : Global.sLanguage(2351);
                 // A value of 0 while display mode runs toggles display mode off.
                 if (isTestInDisplayMode && paramValue == 0)
                 {

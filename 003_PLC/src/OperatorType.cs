@@ -32,7 +32,8 @@ namespace PLC
         /// <summary>
         /// Set to 100 explicitly, apart from the contiguous operator values from 0.
         /// </summary>
-        ServiceText = 100
+        ServiceText = 100,
+        ServiceEmpty
     }
     #endregion
 }

@@ -277,14 +277,89 @@ Module Definitionen
     '---------------------------------------
     'kernel32.dll Functions Read/Write to ini-File
     '---------------------------------------
-    Public Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" _
-           (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-            ByVal lpDefault As String, ByVal lpReturnedString As String, _
+    ' Managed stand-ins for the Windows API calls the program makes (Mono has no kernel32/user32/
+    ' hhctrl.ocx): same names and parameters, the work done with .NET and WinForms. A window handle
+    ' (hwnd) is a control's Handle.ToInt32, as the callers pass it.
+    Public Function GetPrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String,
+            ByVal lpDefault As String, ByRef lpReturnedString As String,
             ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+        ' Reads "key=value" from "[section]" of the INI file (names without regard to case); a missing
+        ' file, section or key gives lpDefault. Returns the number of characters copied.
+        Dim sValue As String = lpDefault
+        Dim sSection As String = ""
+        If IO.File.Exists(lpFileName) Then
+            For Each sLine As String In IO.File.ReadAllLines(lpFileName, Text.Encoding.Default)
+                sLine = sLine.Trim
+                If sLine.StartsWith("[") And sLine.EndsWith("]") Then
+                    sSection = sLine.Substring(1, sLine.Length - 2).Trim
+                ElseIf sLine.Contains("=") And String.Compare(sSection, lpApplicationName, True) = 0 Then
+                    If String.Compare(sLine.Substring(0, sLine.IndexOf("=")).Trim, lpKeyName, True) = 0 Then
+                        sValue = sLine.Substring(sLine.IndexOf("=") + 1).Trim
+                        If sValue.Length >= 2 And sValue.StartsWith("""") And sValue.EndsWith("""") Then sValue = sValue.Substring(1, sValue.Length - 2)
+                        Exit For
+                    End If
+                End If
+            Next
+        End If
+        If sValue Is Nothing Then sValue = ""
+        If sValue.Length > nSize - 1 Then sValue = sValue.Substring(0, Math.Max(nSize - 1, 0))
+        lpReturnedString = sValue & New String(Chr(0), Math.Max(nSize - sValue.Length, 0))
+        Return sValue.Length
+    End Function
 
-    Public Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" _
-           (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
+    Public Function WritePrivateProfileString(ByVal lpApplicationName As String, ByVal lpKeyName As String,
             ByVal lpString As String, ByVal lpFileName As String) As Integer
+        ' Sets "key=value" in "[section]" of the INI file, adding section and key where missing. A key
+        ' of Nothing removes the section, a value of Nothing removes the key. Returns 0 on failure.
+        Try
+            Dim colLines As New List(Of String)
+            Dim sSection As String = ""
+            Dim lSectionEnd As Integer = -1
+            Dim bDone As Boolean = False
+            If IO.File.Exists(lpFileName) Then colLines.AddRange(IO.File.ReadAllLines(lpFileName, Text.Encoding.Default))
+            Dim i As Integer = 0
+            While i < colLines.Count
+                Dim sLine As String = colLines(i).Trim
+                If sLine.StartsWith("[") And sLine.EndsWith("]") Then
+                    sSection = sLine.Substring(1, sLine.Length - 2).Trim
+                    If String.Compare(sSection, lpApplicationName, True) = 0 Then
+                        If lpKeyName Is Nothing Then
+                            colLines.RemoveAt(i)
+                            While i < colLines.Count AndAlso Not colLines(i).Trim.StartsWith("[")
+                                colLines.RemoveAt(i)
+                            End While
+                            bDone = True
+                            Continue While
+                        End If
+                        lSectionEnd = i + 1
+                    End If
+                ElseIf String.Compare(sSection, lpApplicationName, True) = 0 And lpKeyName IsNot Nothing Then
+                    If sLine.Contains("=") AndAlso String.Compare(sLine.Substring(0, sLine.IndexOf("=")).Trim, lpKeyName, True) = 0 Then
+                        If lpString Is Nothing Then
+                            colLines.RemoveAt(i)
+                            bDone = True
+                            Continue While
+                        End If
+                        colLines(i) = lpKeyName & "=" & lpString
+                        bDone = True
+                    End If
+                    If sLine <> "" Then lSectionEnd = i + 1
+                End If
+                i += 1
+            End While
+            If Not bDone And lpKeyName IsNot Nothing And lpString IsNot Nothing Then
+                If lSectionEnd < 0 Then
+                    colLines.Add("[" & lpApplicationName & "]")
+                    lSectionEnd = colLines.Count
+                End If
+                colLines.Insert(lSectionEnd, lpKeyName & "=" & lpString)
+            End If
+            IO.File.WriteAllLines(lpFileName, colLines.ToArray, Text.Encoding.Default)
+            Return 1
+        Catch ex As Exception
+            Return 0
+        End Try
+    End Function
     '---------------------------------------
     ' GetUserDefaultUILanguage
     '---------------------------------------
@@ -292,67 +367,299 @@ Module Definitionen
     '---------------------------------------
     ' user32.dll window functions
     '---------------------------------------
-    Public Declare Function SendMessage Lib "User32" Alias "SendMessageA" _
-           (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Object) As Integer
-    Public Declare Function PostMessage Lib "User32" Alias "PostMessageA" _
-           (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As IntPtr) As IntPtr
+    Public Function SendMessage(ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Object) As Integer
+        ' The program sends only WM_PAINT (15): the window paints what is invalid at once.
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        If oControl IsNot Nothing And wMsg = 15 Then oControl.Update()
+        Return 0
+    End Function
+    Public Function PostMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As IntPtr) As IntPtr
+        ' The program posts only WM_KEYDOWN (&H100) with a key code: the window handles the key as if
+        ' pressed on it, once the current message is done.
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hWnd.ToInt32)
+        If oControl Is Nothing Or wMsg <> &H100 Then Return IntPtr.Zero
+        oControl.BeginInvoke(New Action(Sub()
+                                            Dim oArgs As New System.Windows.Forms.KeyEventArgs(CType(wParam, System.Windows.Forms.Keys) Or System.Windows.Forms.Control.ModifierKeys)
+                                            GetType(System.Windows.Forms.Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oControl, New Object() {oArgs})
+                                        End Sub))
+        Return New IntPtr(1)
+    End Function
     Public Declare Function SetParent Lib "User32" Alias "SetParent" _
            (ByVal hWndChild As Integer, ByVal hWndNewParent As Integer) As Integer
-    Public Declare Function SetWindowLong Lib "User32" Alias "SetWindowLongA" _
-           (ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
+    Public Function SetWindowLong(ByVal hwnd As Integer, ByVal nIndex As Integer, ByVal dwNewLong As Integer) As Integer
+        ' GWL_STYLE: WS_DISABLED and WS_VISIBLE switch Enabled and Visible; WS_CHILD follows from the
+        ' parent a caller sets next (MdiParent). Returns the previous style.
+        Dim lOld As Integer = GetWindowLong(hwnd, nIndex)
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        If oControl IsNot Nothing And nIndex = GWL_STYLE Then
+            oControl.Enabled = (dwNewLong And &H8000000) = 0
+            oControl.Visible = (dwNewLong And &H10000000) <> 0
+        End If
+        Return lOld
+    End Function
     Public Declare Function SetWindowLong Lib "User32.DLL" Alias "SetWindowLongA" _
            (ByVal hwnd As Integer, ByRef attr As Integer, ByVal lVal As WindowProcListViewDelegate) As Integer
-    Public Declare Function GetWindowLong Lib "User32" Alias "GetWindowLongA" _
-           (ByVal hwnd As Integer, ByVal wIndx As Integer) As Integer
+    Public Function GetWindowLong(ByVal hwnd As Integer, ByVal wIndx As Integer) As Integer
+        ' GWL_STYLE only: WS_CHILD, WS_VISIBLE, WS_DISABLED and, for a form with a title bar, WS_CAPTION.
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        Dim lStyle As Integer = 0
+        If oControl Is Nothing Or wIndx <> GWL_STYLE Then Return 0
+        If oControl.Parent IsNot Nothing Then lStyle = lStyle Or &H40000000
+        If oControl.Visible Then lStyle = lStyle Or &H10000000
+        If Not oControl.Enabled Then lStyle = lStyle Or &H8000000
+        If TypeOf oControl Is System.Windows.Forms.Form AndAlso CType(oControl, System.Windows.Forms.Form).FormBorderStyle <> System.Windows.Forms.FormBorderStyle.None Then
+            lStyle = lStyle Or WS_CAPTION
+        End If
+        Return lStyle
+    End Function
     Public Declare Function CallWindowProc Lib "User32" Alias "CallWindowProcA" _
            (ByVal lpPrevWndFunc As Integer, ByVal hwnd As Integer, ByVal msg As Integer, _
             ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Public Declare Function ShowWindow Lib "User32" Alias "ShowWindow" _
            (ByVal hwnd As Integer, ByVal nCmdShow As Integer) As Integer
-    Public Declare Function GetWindowPlacement Lib "User32" Alias "GetWindowPlacement" _
-           (ByVal hwnd As Integer, ByRef lpwndpl As WINDOWPLACEMENT) As Integer
+    Public Function GetWindowPlacement(ByVal hwnd As Integer, ByRef lpwndpl As WINDOWPLACEMENT) As Integer
+        ' The form's state (1 normal, 2 minimized, 3 maximized) and its bounds when restored.
+        Dim oForm As System.Windows.Forms.Form = TryCast(WindowFromHandle(hwnd), System.Windows.Forms.Form)
+        If oForm Is Nothing Then Return 0
+        Dim rBounds As Rectangle = If(oForm.WindowState = System.Windows.Forms.FormWindowState.Normal, oForm.Bounds, oForm.RestoreBounds)
+        lpwndpl.showCmd = If(oForm.WindowState = System.Windows.Forms.FormWindowState.Minimized, 2, If(oForm.WindowState = System.Windows.Forms.FormWindowState.Maximized, 3, 1))
+        lpwndpl.rcNormalPosition.Left_Renamed = rBounds.Left
+        lpwndpl.rcNormalPosition.Top = rBounds.Top
+        lpwndpl.rcNormalPosition.Right_Renamed = rBounds.Right
+        lpwndpl.rcNormalPosition.Bottom = rBounds.Bottom
+        Return 1
+    End Function
     Public Declare Function SetWindowPlacement Lib "User32" Alias "SetWindowPlacement" _
            (ByVal hwnd As Integer, ByRef lpwndpl As WINDOWPLACEMENT) As Integer
-    Public Declare Function WindowFromPoint Lib "User32" Alias "WindowFromPoint" _
-           (ByVal xPoint As Integer, ByVal yPoint As Integer) As Integer
-    Public Declare Function GetParent Lib "User32" Alias "GetParent" (ByVal hwnd As Integer) As Integer
-    Public Declare Function SetWindowPos Lib "User32" Alias "SetWindowPos" _
-           (ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, _
+    Public Function WindowFromPoint(ByVal xPoint As Integer, ByVal yPoint As Integer) As Integer
+        ' The innermost visible control of this program's forms under the screen point, 0 if none.
+        Dim pPoint As New Point(xPoint, yPoint)
+        For Each oForm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+            If oForm.Visible And oForm.MdiParent Is Nothing AndAlso oForm.Bounds.Contains(pPoint) Then
+                Dim oControl As System.Windows.Forms.Control = oForm
+                Dim oChild As System.Windows.Forms.Control = oControl.GetChildAtPoint(oControl.PointToClient(pPoint))
+                While oChild IsNot Nothing AndAlso oChild.Visible
+                    oControl = oChild
+                    oChild = oControl.GetChildAtPoint(oControl.PointToClient(pPoint))
+                End While
+                Return oControl.Handle.ToInt32
+            End If
+        Next
+        Return 0
+    End Function
+    Public Function GetParent(ByVal hwnd As Integer) As Integer
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        If oControl Is Nothing OrElse oControl.Parent Is Nothing Then Return 0
+        Return oControl.Parent.Handle.ToInt32
+    End Function
+    Public Function SetWindowPos(ByVal hwnd As Integer, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer,
             ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
-    Public Declare Function GetWindowRect Lib "User32" Alias "GetWindowRect" _
-           (ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
-    Public Declare Function GetClientRect Lib "User32" Alias "GetClientRect" _
-           (ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
-    Public Declare Function LockWindowUpdate Lib "User32" Alias "LockWindowUpdate" (ByVal hwndLock As Integer) As Integer
-    Public Declare Function GetForegroundWindow Lib "User32" Alias "GetForegroundWindow" () As Integer
-    Public Declare Function GetWindowText Lib "User32" Alias "GetWindowTextA" _
-           (ByVal hwnd As Integer, ByVal lpString As String, ByVal cch As Integer) As Integer
-    Public Declare Function GetKeyState Lib "User32" Alias "GetKeyState" (ByVal nVirtKey As Integer) As Short
-    Public Declare Function GetSystemMetrics Lib "User32" Alias "GetSystemMetrics" (ByVal nIndex As Integer) As Integer
+        ' Flags: 1 keep size, 2 keep position, 4 keep z-order. hWndInsertAfter: 0 top, 1 bottom,
+        ' -1 top-most, -2 not top-most.
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        If oControl Is Nothing Then Return 0
+        If (wFlags And 1) = 0 Then oControl.Size = New Size(cx, cy)
+        If (wFlags And 2) = 0 Then oControl.Location = New Point(X, Y)
+        If (wFlags And 4) = 0 Then
+            If TypeOf oControl Is System.Windows.Forms.Form And (hWndInsertAfter = -1 Or hWndInsertAfter = -2) Then
+                CType(oControl, System.Windows.Forms.Form).TopMost = (hWndInsertAfter = -1)
+            ElseIf hWndInsertAfter = 1 Then
+                oControl.SendToBack()
+            Else
+                oControl.BringToFront()
+            End If
+        End If
+        Return 1
+    End Function
+    Public Function GetWindowRect(ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
+        ' The window's outer rectangle in screen coordinates.
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        If oControl Is Nothing Then Return 0
+        Dim rBounds As Rectangle = If(oControl.Parent Is Nothing, oControl.Bounds, oControl.Parent.RectangleToScreen(oControl.Bounds))
+        lpRect.Left_Renamed = rBounds.Left
+        lpRect.Top = rBounds.Top
+        lpRect.Right_Renamed = rBounds.Right
+        lpRect.Bottom = rBounds.Bottom
+        Return 1
+    End Function
+    Public Function GetClientRect(ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        If oControl Is Nothing Then Return 0
+        lpRect.Left_Renamed = 0
+        lpRect.Top = 0
+        lpRect.Right_Renamed = oControl.ClientSize.Width
+        lpRect.Bottom = oControl.ClientSize.Height
+        Return 1
+    End Function
+    Private oLockedWindow As System.Windows.Forms.Control
+    Public Function LockWindowUpdate(ByVal hwndLock As Integer) As Integer
+        ' One window at a time holds its layout and drawing until LockWindowUpdate(0), then draws
+        ' again in full.
+        If oLockedWindow IsNot Nothing Then
+            oLockedWindow.ResumeLayout(True)
+            oLockedWindow.Invalidate(True)
+            oLockedWindow = Nothing
+        End If
+        If hwndLock <> 0 Then
+            oLockedWindow = WindowFromHandle(hwndLock)
+            If oLockedWindow Is Nothing Then Return 0
+            oLockedWindow.SuspendLayout()
+        End If
+        Return 1
+    End Function
+    Public Function GetForegroundWindow() As Integer
+        Dim oForm As System.Windows.Forms.Form = System.Windows.Forms.Form.ActiveForm
+        Return If(oForm Is Nothing, 0, oForm.Handle.ToInt32)
+    End Function
+    Public Function GetWindowText(ByVal hwnd As Integer, ByRef lpString As String, ByVal cch As Integer) As Integer
+        ' Copies at most cch - 1 characters of the window's text; returns how many.
+        Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        Dim sText As String = If(oControl Is Nothing, "", oControl.Text)
+        If sText.Length > cch - 1 Then sText = sText.Substring(0, Math.Max(cch - 1, 0))
+        lpString = sText & Mid(lpString, sText.Length + 1)
+        Return sText.Length
+    End Function
+    Public Function GetKeyState(ByVal nVirtKey As Integer) As Short
+        ' Negative (high bit) while the key or mouse button is down.
+        Return If(IsKeyDown(nVirtKey), CShort(-32768), CShort(0))
+    End Function
+    ' Whether a virtual key is down: mouse buttons and Shift/Ctrl/Alt from WinForms, other keys from
+    ' the key messages this program has seen (KeyStateFilter).
+    Public Function IsKeyDown(ByVal nVirtKey As Integer) As Boolean
+        Select Case nVirtKey
+            Case 1 : Return (System.Windows.Forms.Control.MouseButtons And System.Windows.Forms.MouseButtons.Left) <> 0
+            Case 2 : Return (System.Windows.Forms.Control.MouseButtons And System.Windows.Forms.MouseButtons.Right) <> 0
+            Case 4 : Return (System.Windows.Forms.Control.MouseButtons And System.Windows.Forms.MouseButtons.Middle) <> 0
+            Case 16 : Return (System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Shift) <> 0
+            Case 17 : Return (System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Control) <> 0
+            Case 18 : Return (System.Windows.Forms.Control.ModifierKeys And System.Windows.Forms.Keys.Alt) <> 0
+            Case Else : Return KeyStateFilter.colKeysDown.Contains(nVirtKey)
+        End Select
+    End Function
+    Private Class KeyStateFilter
+        Implements System.Windows.Forms.IMessageFilter
+        Public Shared colKeysDown As New HashSet(Of Integer)
+        Public Function PreFilterMessage(ByRef m As System.Windows.Forms.Message) As Boolean Implements System.Windows.Forms.IMessageFilter.PreFilterMessage
+            Select Case m.Msg
+                Case &H100, &H104 : colKeysDown.Add(m.WParam.ToInt32 And &HFF)     ' WM_KEYDOWN, WM_SYSKEYDOWN
+                Case &H101, &H105 : colKeysDown.Remove(m.WParam.ToInt32 And &HFF)  ' WM_KEYUP, WM_SYSKEYUP
+            End Select
+            Return False
+        End Function
+    End Class
+    Private oKeyStateFilter As KeyStateFilter = AddKeyStateFilter()
+    Private Function AddKeyStateFilter() As KeyStateFilter
+        Dim oFilter As New KeyStateFilter
+        System.Windows.Forms.Application.AddMessageFilter(oFilter)
+        Return oFilter
+    End Function
+    Private Function WindowFromHandle(ByVal hwnd As Integer) As System.Windows.Forms.Control
+        If hwnd = 0 Then Return Nothing
+        Return System.Windows.Forms.Control.FromHandle(New IntPtr(hwnd))
+    End Function
+    Public Function GetSystemMetrics(ByVal nIndex As Integer) As Integer
+        ' 0/1 screen width/height, 42 (SM_DBCSENABLED) whether the ANSI code page uses double-byte
+        ' characters (Japanese, Chinese, Korean).
+        Select Case nIndex
+            Case 0 : Return System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
+            Case 1 : Return System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height
+            Case 42
+                Select Case Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage
+                    Case 932, 936, 949, 950 : Return 1
+                End Select
+        End Select
+        Return 0
+    End Function
     Public Declare Function DrawText Lib "User32" Alias "DrawTextA" _
            (ByVal hDC As Integer, ByVal lpStr As String, ByVal nCount As Integer, _
             ByRef lpRect As RECT, ByVal wFormat As Integer) As Integer
     '---------------------------------------
     ' kernel32.dll library and process functions
     '---------------------------------------
-    Public Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As Integer
-    Public Declare Function FreeLibrary Lib "kernel32" Alias "FreeLibrary" (ByVal hLibModule As Integer) As Integer
-    Public Declare Sub ExitProcess Lib "kernel32" Alias "ExitProcess" (ByVal uExitCode As Integer)
+    Private Declare Function dlopen Lib "libdl.so.2" (ByVal sFileName As String, ByVal lFlags As Integer) As IntPtr
+    Private Declare Function dlclose Lib "libdl.so.2" (ByVal pHandle As IntPtr) As Integer
+    Private colLoadedLibraries As New List(Of IntPtr)
+    Public Function LoadLibrary(ByVal lpLibFileName As String) As Integer
+        ' Loads the named library, on Linux also under its name lib<name>.so beside the program (the
+        ' name the stand-in drivers carry). Returns a handle number, 0 when it cannot be loaded here.
+        Dim sSoName As String = "lib" & IO.Path.GetFileNameWithoutExtension(lpLibFileName).ToLower & ".so"
+        For Each sName As String In New String() {lpLibFileName, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, sSoName), sSoName}
+            Try
+                Dim pLib As IntPtr = dlopen(sName, 1)
+                If pLib <> IntPtr.Zero Then
+                    colLoadedLibraries.Add(pLib)
+                    Return colLoadedLibraries.Count
+                End If
+            Catch ex As Exception
+                Exit For
+            End Try
+        Next
+        Return 0
+    End Function
+    Public Function FreeLibrary(ByVal hLibModule As Integer) As Integer
+        If hLibModule < 1 Or hLibModule > colLoadedLibraries.Count OrElse colLoadedLibraries(hLibModule - 1) = IntPtr.Zero Then Return 0
+        dlclose(colLoadedLibraries(hLibModule - 1))
+        colLoadedLibraries(hLibModule - 1) = IntPtr.Zero
+        Return 1
+    End Function
+    Public Sub ExitProcess(ByVal uExitCode As Integer)
+        Environment.Exit(uExitCode)
+    End Sub
     Public Declare Function DragDetect Lib "User32" Alias "DragDetect" _
            (ByVal hwnd As Integer, ByVal px As Short, ByVal py As Short) As Integer
-    Public Declare Function GetTempFileName Lib "kernel32" Alias "GetTempFileNameA" _
-           (ByVal lpszPath As String, ByVal lpPrefixString As String, _
-            ByVal wUnique As Integer, ByVal lpTempFileName As String) As Integer
+    Public Function GetTempFileName(ByVal lpszPath As String, ByVal lpPrefixString As String,
+            ByVal wUnique As Integer, ByRef lpTempFileName As String) As Integer
+        ' <path>\<first 3 prefix characters><hex number>.tmp. With wUnique 0 a free number is taken and
+        ' the empty file created; otherwise wUnique is the number and nothing is created.
+        Dim sPrefix As String = LeftString(lpPrefixString, 3)
+        Dim lNumber As Integer = If(wUnique <> 0, wUnique And &HFFFF, (Environment.TickCount And &HFFFF) Or 1)
+        Dim sFile As String = IO.Path.Combine(lpszPath, sPrefix & Hex(lNumber) & ".tmp")
+        If wUnique = 0 Then
+            Try
+                Do While IO.File.Exists(sFile)
+                    lNumber = (lNumber Mod &HFFFF) + 1
+                    sFile = IO.Path.Combine(lpszPath, sPrefix & Hex(lNumber) & ".tmp")
+                Loop
+                IO.File.Create(sFile).Close()
+            Catch ex As Exception
+                Return 0
+            End Try
+        End If
+        lpTempFileName = sFile & vbNullChar
+        Return lNumber
+    End Function
     '---------------------------------------
     ' HTML help
     '---------------------------------------
-    Public Declare Function HtmlHelp Lib "hhctrl.ocx" Alias "HtmlHelpA" _
-           (ByVal hwndCaller As Integer, ByVal pszFile As String, _
+    Private oHelpProcess As Process
+    Public Function HtmlHelp(ByVal hwndCaller As Integer, ByVal pszFile As String,
             ByVal uCommand As Integer, ByVal dwData As Integer) As Integer
-    Public Declare Function HtmlHelpTopic Lib "hhctrl.ocx" Alias "HtmlHelpA" _
-           (ByVal hwnd As Integer, ByVal lpHelpFile As String, _
+        ' Opens the help file with the desktop's viewer and returns the viewer's id (0 if it cannot be
+        ' opened); HH_CLOSE_ALL closes the viewer again. A context number cannot be passed on.
+        Try
+            If uCommand = HH_CLOSE_ALL Then
+                If oHelpProcess IsNot Nothing AndAlso Not oHelpProcess.HasExited Then oHelpProcess.CloseMainWindow()
+                oHelpProcess = Nothing
+                Return 0
+            End If
+            If Not IO.File.Exists(pszFile) Then Return 0
+            oHelpProcess = Process.Start(New ProcessStartInfo(pszFile) With {.UseShellExecute = True})
+            Return If(oHelpProcess Is Nothing, 0, oHelpProcess.Id)
+        Catch ex As Exception
+            Return 0
+        End Try
+    End Function
+    Public Function HtmlHelpTopic(ByVal hwnd As Integer, ByVal lpHelpFile As String,
             ByVal lCommand As Integer, ByVal dwData As String) As Integer
-    Public Declare Function IsWindow Lib "User32.dll" Alias "IsWindow" (ByVal hwnd As Integer) As Integer
+        ' The viewer opens the file; the topic name cannot be passed on.
+        Return HtmlHelp(hwnd, lpHelpFile, lCommand, 0)
+    End Function
+    Public Function IsWindow(ByVal hwnd As Integer) As Integer
+        ' A window of this program, or the open help viewer.
+        If hwnd = 0 Then Return 0
+        If oHelpProcess IsNot Nothing AndAlso oHelpProcess.Id = hwnd AndAlso Not oHelpProcess.HasExited Then Return 1
+        Return If(WindowFromHandle(hwnd) Is Nothing, 0, 1)
+    End Function
     Public Declare Function MessageBoxIndirect Lib "User32.dll" Alias "MessageBoxIndirectA" _
            (ByRef lpMsgBoxParams As MSGBOXPARAMS) As Integer
     '---------------------------------------
@@ -366,7 +673,17 @@ Module Definitionen
            (ByVal hwnd As Integer, ByVal dwFlags As Integer) As Integer
     Public Declare Function EnumDisplayMonitors Lib "User32.dll" Alias "EnumDisplayMonitors" _
            (ByVal hDC As Integer, ByRef lprcClip As Object, ByVal lpfnEnum As Integer, ByVal dwData As Integer) As Integer
-    Public Declare Function EndMenu Lib "User32.dll" Alias "EndMenu" () As Integer
+    Public Function EndMenu() As Integer
+        ' Closes the open drop-down menus of this program's forms.
+        For Each oForm As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms
+            If oForm.MainMenuStrip IsNot Nothing Then
+                For Each oItem As System.Windows.Forms.ToolStripItem In oForm.MainMenuStrip.Items
+                    If TypeOf oItem Is System.Windows.Forms.ToolStripDropDownItem Then CType(oItem, System.Windows.Forms.ToolStripDropDownItem).HideDropDown()
+                Next
+            End If
+        Next
+        Return 1
+    End Function
     '---------------------------------------
     ' Registry functions
     '---------------------------------------
@@ -1136,9 +1453,29 @@ Module Definitionen
         Dim dwLanguageId As Integer
     End Structure
 
-    Public Declare Unicode Function MessageBoxEx Lib "User32" Alias "MessageBoxExW" _
-           (ByVal hwnd As Integer, ByVal lpText As String, ByVal lpCaption As String, _
+    Public Function MessageBoxEx(ByVal hwnd As Integer, ByVal lpText As String, ByVal lpCaption As String,
             ByVal uType As Integer, ByVal wLanguageId As Integer) As Integer
+        ' uType: buttons (low 4 bits), icon (&H10 error, &H20 question, &H30 warning, &H40 information)
+        ' and default button (&H100 second, &H200 third). Returns the button pressed (IDOK 1 ...
+        ' IDNO 7, the values DialogResult has too).
+        Dim eIcon As System.Windows.Forms.MessageBoxIcon
+        Select Case uType And &HF0
+            Case &H10 : eIcon = System.Windows.Forms.MessageBoxIcon.Error
+            Case &H20 : eIcon = System.Windows.Forms.MessageBoxIcon.Question
+            Case &H30 : eIcon = System.Windows.Forms.MessageBoxIcon.Warning
+            Case &H40 : eIcon = System.Windows.Forms.MessageBoxIcon.Information
+            Case Else : eIcon = System.Windows.Forms.MessageBoxIcon.None
+        End Select
+        Dim eDefault As System.Windows.Forms.MessageBoxDefaultButton
+        Select Case uType And &HF00
+            Case &H100 : eDefault = System.Windows.Forms.MessageBoxDefaultButton.Button2
+            Case &H200 : eDefault = System.Windows.Forms.MessageBoxDefaultButton.Button3
+            Case Else : eDefault = System.Windows.Forms.MessageBoxDefaultButton.Button1
+        End Select
+        Dim oOwner As System.Windows.Forms.Control = WindowFromHandle(hwnd)
+        If oOwner IsNot Nothing Then oOwner = oOwner.FindForm
+        Return System.Windows.Forms.MessageBox.Show(oOwner, lpText, lpCaption, CType(uType And &HF, System.Windows.Forms.MessageBoxButtons), eIcon, eDefault)
+    End Function
     '---------------------------------------
     '   100% Break Down Error
     '---------------------------------------
@@ -1175,7 +1512,11 @@ Module Definitionen
         Dim Y As Integer
     End Structure
 
-    Public Declare Function GetCursorPos Lib "user32" Alias "GetCursorPos" (ByRef lpPoint As POINTAPI) As Integer
+    Public Function GetCursorPos(ByRef lpPoint As POINTAPI) As Integer
+        lpPoint.X = System.Windows.Forms.Cursor.Position.X
+        lpPoint.Y = System.Windows.Forms.Cursor.Position.Y
+        Return 1
+    End Function
     Public Declare Function PtInRect Lib "user32" Alias "PtInRect" (ByRef lpRect As RECT, ByVal X As Integer, ByVal Y As Integer) As Integer
     Public Declare Function ScreenToClient Lib "user32" Alias "ScreenToClient" (ByVal hwnd As Integer, ByRef lpPoint As POINTAPI) As Integer
 
@@ -1978,6 +2319,7 @@ Module Definitionen
         Dim lMaskField() As Integer
         Dim wCurveField() As Short
         Dim wMapField() As Short
+        Dim wConfigRefCode As Short
     End Structure
 
     Public Structure CurveStruct
@@ -2228,6 +2570,12 @@ Module Definitionen
         eIoCurrOut = 11
         eIoSpeedIn = 12
         eIoBinaryInBWD = 13
+        IO_INPUT_ANALOG = eIoAnalogIn
+        IO_INPUT_TEMP = eIoTempIn
+        IO_INPUT_PWM = eIoPWMIn
+        IO_INPUT_FREQ = eIoFreqIn
+        Analog_Fixed_Input = eIoAnalogIn
+        Temperatur_Input = eIoTempIn
     End Enum
 
     Public Enum eListType
@@ -2322,6 +2670,8 @@ Module Definitionen
         eKE1xF
         eKV4xF
         eS32K14x
+        eMC68376
+        eMC68376_2
     End Enum
 
     Public Enum eSaveModes

@@ -33,7 +33,11 @@ Module Files
     ''' The ANSI entry point is bound, so the path passes through the system code page on the way
     ''' in.
     ''' </summary>
-    Private Declare Function PathIsRelative Lib "shlwapi" Alias "PathIsRelativeA" (ByVal pszPath As String) As Integer
+    Private Function PathIsRelative(ByVal pszPath As String) As Integer
+        ' Managed stand-in for shlwapi: Windows rules, so "C:\x", "\x" and "/x" are absolute here too.
+        If pszPath.StartsWith("\") Or pszPath.StartsWith("/") Or (pszPath.Length >= 2 AndAlso pszPath(1) = ":"c) Then Return 0
+        Return 1
+    End Function
 #End Region
 
     ''' <summary>
@@ -1968,7 +1972,7 @@ Module Files
         Try
             CheckTask = False
 
-            Dim task As Task(Of Boolean) = Task(Of Boolean).Factory.StartNew(t)
+            Dim task As System.Threading.Tasks.Task(Of Boolean) = System.Threading.Tasks.Task(Of Boolean).Factory.StartNew(t)
             task.Wait(4000)
             If task.Status = TaskStatus.RanToCompletion Then
 

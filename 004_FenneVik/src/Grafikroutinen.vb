@@ -1,5 +1,22 @@
 Module Grafikroutinen
-    Declare Function OleTranslateColor Lib "oleaut32.dll" (ByVal lOleColor As Integer, ByVal lHPalette As Integer, ByRef lColorRef As Integer) As Integer
+    Function OleTranslateColor(ByVal lOleColor As Integer, ByVal lHPalette As Integer, ByRef lColorRef As Integer) As Integer
+        ' Managed stand-in for oleaut32: an OLE colour (a COLORREF, or &H800000nn for system colour nn)
+        ' becomes a plain COLORREF &H00BBGGRR. Returns 0 (S_OK).
+        Dim eSysColors() As KnownColor = {KnownColor.ScrollBar, KnownColor.Desktop, KnownColor.ActiveCaption, KnownColor.InactiveCaption,
+            KnownColor.Menu, KnownColor.Window, KnownColor.WindowFrame, KnownColor.MenuText, KnownColor.WindowText, KnownColor.ActiveCaptionText,
+            KnownColor.ActiveBorder, KnownColor.InactiveBorder, KnownColor.AppWorkspace, KnownColor.Highlight, KnownColor.HighlightText,
+            KnownColor.Control, KnownColor.ControlDark, KnownColor.GrayText, KnownColor.ControlText, KnownColor.InactiveCaptionText,
+            KnownColor.ControlLightLight, KnownColor.ControlDarkDark, KnownColor.ControlLight, KnownColor.InfoText, KnownColor.Info,
+            KnownColor.Control, KnownColor.HotTrack, KnownColor.GradientActiveCaption, KnownColor.GradientInactiveCaption,
+            KnownColor.MenuHighlight, KnownColor.MenuBar}
+        If (lOleColor And &HFF000000) = &H80000000 Then
+            If (lOleColor And &HFFFFFF) > UBound(eSysColors) Then Return -2147024809 ' E_INVALIDARG
+            lColorRef = ColorTranslator.ToWin32(Color.FromArgb(Color.FromKnownColor(eSysColors(lOleColor And &HFFFFFF)).ToArgb))
+        Else
+            lColorRef = lOleColor And &HFFFFFF
+        End If
+        Return 0
+    End Function
     ''' <summary>
     ''' Both arrays stay Nothing until Initialize is called, which sizes them to indices 0 to 100.
     ''' </summary>

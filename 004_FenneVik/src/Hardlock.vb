@@ -538,11 +538,11 @@ Module Hardlock
         System.BitConverter.GetBytes(X).CopyTo(bDongleInfo, CInt(wPosition))
     End Sub
 
-    Private Function GetDongleInfoLong(ByVal wPosition As Short) As [Integer]
+    Private Function GetDongleInfoLong(ByVal wPosition As Short) As Integer
         GetDongleInfoLong = BitConverter.ToInt32(bDongleInfo, CInt(wPosition))
     End Function
 
-    Private Sub WriteDongleInfoLong(ByVal wPosition As Short, ByVal X As [Integer])
+    Private Sub WriteDongleInfoLong(ByVal wPosition As Short, ByVal X As Integer)
         System.BitConverter.GetBytes(X).CopyTo(bDongleInfo, CInt(wPosition))
     End Sub
 

@@ -108,7 +108,7 @@ Partial Module Params
         End Try
     End Function
 
-    Public Function GetTimeFormat(ByVal fValue As Double, Optional ByVal bWithSeconds = False) As String
+    Public Function GetTimeFormat(ByVal fValue As Double, Optional ByVal bWithSeconds As Boolean = False) As String
 
         '################### Declarations ########################
         Dim wHour As Integer

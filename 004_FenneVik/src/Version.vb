@@ -1,5 +1,5 @@
 Imports System.Management
-Module Version
+Module VersionNotes
 
     ''' <summary>
     ''' Empty private procedures; nothing in this module calls them.

@@ -97,14 +97,14 @@ Partial Friend Class frmAutoAdjustResult
     End Sub
 
 
-    Private Sub txtActuator_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtActuator_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtActuator.Enter
         Dim Index As Short = txtActuator.GetIndex(eventSender)
         ' Deferred with BeginInvoke so the select-all runs after the focus change has finished,
         ' rather than inside the Enter event.
         Me.BeginInvoke(New Action(Sub() SelectAllText(txtActuator.Item(Index))))
     End Sub
 
-    Private Sub txtActuator_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtActuator_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtActuator.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
         Dim Index As Short = txtActuator.GetIndex(eventSender)
 
@@ -157,7 +157,7 @@ Partial Friend Class frmAutoAdjustResult
 
     End Sub
 
-    Private Sub txtActuator_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtActuator_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtActuator.Leave
         Dim Index As Short = txtActuator.GetIndex(eventSender)
         ' Leaving a field feeds a Return key press to its KeyPress handler, so tabbing or clicking
         ' away is handled like pressing Return.

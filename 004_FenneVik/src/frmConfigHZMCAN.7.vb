@@ -31,7 +31,7 @@ Partial Friend Class frmConfigHZMCAN
         Public bActiv As Boolean
     End Structure
 
-    Private Enum TabsWithErrors As Integer
+    Friend Enum TabsWithErrors As Integer
         CMError = 0
     End Enum
 

@@ -5,7 +5,7 @@ Imports C1.Win.C1Chart
 Partial Friend Class frmCrankSpeed
     Inherits System.Windows.Forms.Form
 
-    Private Sub txtMax_Enter(eventSender As System.Object, eventArgs As System.EventArgs)
+    Private Sub txtMax_Enter(eventSender As System.Object, eventArgs As System.EventArgs) Handles txtMax.Enter
         Dim index As Short = CShort(Me.txtMax.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)))
         ' Selection is posted with BeginInvoke so it runs after focus handling ends. Selecting
         ' directly in Enter would be undone by the mouse click that gave the focus. Only indices 0
@@ -20,13 +20,13 @@ Partial Friend Class frmCrankSpeed
                                End Sub))
     End Sub
 
-    Private Sub txtMax_Leave(eventSender As System.Object, eventArgs As System.EventArgs)
+    Private Sub txtMax_Leave(eventSender As System.Object, eventArgs As System.EventArgs) Handles txtMax.Leave
         Dim index As Short = CShort(Me.txtMax.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)))
         ' Leaving the box commits its value the same way as pressing Enter.
         txtMax_KeyPress(txtMax(index), New KeyPressEventArgs(ChrW(Keys.Enter)))
     End Sub
 
-    Private Sub txtMin_Enter(eventSender As System.Object, eventArgs As System.EventArgs)
+    Private Sub txtMin_Enter(eventSender As System.Object, eventArgs As System.EventArgs) Handles txtMin.Enter
         Dim index As Short = CShort(Me.txtMin.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)))
         BeginInvoke(New Action(Sub()
                                    Select Case True
@@ -38,7 +38,7 @@ Partial Friend Class frmCrankSpeed
                                End Sub))
     End Sub
 
-    Private Sub txtMin_Leave(eventSender As System.Object, eventArgs As System.EventArgs)
+    Private Sub txtMin_Leave(eventSender As System.Object, eventArgs As System.EventArgs) Handles txtMin.Leave
         Dim index As Short = CShort(Me.txtMin.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)))
         txtMin_KeyPress(txtMin(index), New KeyPressEventArgs(ChrW(Keys.Enter)))
     End Sub
@@ -501,4 +501,127 @@ Partial Friend Class frmCrankSpeed
     Private Sub txtSpeedRange_Leave(eventSender As System.Object, eventArgs As System.EventArgs) Handles txtSpeedRange.Leave
         txtSpeedRange_KeyPress(txtSpeedRange, New KeyPressEventArgs(ChrW(Keys.Enter)))
     End Sub
+
+    ''' <summary>
+    ''' Loads what SaveIniCurve stored (section "SpeedExamine"), prepares the sample buffers and the
+    ''' analysis list, and marks the speed examination as open (bInjectExamineActive).
+    ''' </summary>
+    Private Sub frmCrankSpeed_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
+        Dim sSection As String = "SpeedExamine"
+
+        Cursor.Current = Cursors.WaitCursor
+        bFormIsLoaded = False
+        sSpeed.Initialize()
+        sGraphOut.Initialize()
+        ' The axis-limit boxes join their arrays by name, _txtMax_0, _txtMin_0 and so on.
+        For i As Integer = 0 To 9
+            Dim oMax As TextBox = CType(ReflectionInfo.GetControlByName("_txtMax_" & CStr(i), Me), TextBox)
+            Dim oMin As TextBox = CType(ReflectionInfo.GetControlByName("_txtMin_" & CStr(i), Me), TextBox)
+            If oMax Is Nothing And oMin Is Nothing Then Exit For
+            If oMax IsNot Nothing Then txtMax.SetIndex(oMax, i)
+            If oMin IsNot Nothing Then txtMin.SetIndex(oMin, i)
+        Next
+        wInjectExamineSetNumber = Kommunikation.GetNewSetNumber()
+
+        sGraphOut.fGraphMin(0) = GetRegistry(sSection, "LimitCrankMin", 0.0#)
+        sGraphOut.fGraphMax(0) = GetRegistry(sSection, "LimitCrankMax", 720.0#)
+        fSpeedRange = GetRegistry(sSection, "SpeedRange", 20.0#)
+        wOrderMax = CShort(GetRegistry(sSection, "FFTOrder", 12))
+        fAmplitudeMax = GetRegistry(sSection, "FFTAmplitude", 1.0#)
+        chkFourier.CheckState = CType(CInt(GetRegistry(sSection, "FourierAnalyze", "0")), CheckState)
+        chkFourierCurve.CheckState = CType(CInt(GetRegistry(sSection, "FourierCurve", "0")), CheckState)
+        chkShowTiming.CheckState = CType(CInt(GetRegistry(sSection, "ShowTiming", "0")), CheckState)
+        sSpeed.wSampleSize = CShort(GetRegistry(sSection, "SampleSize", "1"))
+        wAverageFilterSize = CShort(GetRegistry(sSection, "AverageFilter", "1"))
+
+        txtSpeedRange.Text = CStr(fSpeedRange)
+        txtOrder.Text = CStr(wOrderMax)
+        txtAmplitude.Text = CStr(fAmplitudeMax)
+        txtAverageFilter.Text = CStr(wAverageFilterSize)
+        txtMin(0).Text = CStr(sGraphOut.fGraphMin(0))
+        txtMax(0).Text = CStr(sGraphOut.fGraphMax(0))
+
+        IniLoadPos(Me, sSection)
+        InitLvwAnalysis()
+        SetLanguageText()
+        ConnectionStatusChange(eCommStatus.eParamAccessChange, 0, False)
+
+        bInjectExamineActive = True
+        bInitForm = True
+        bFormIsLoaded = True
+        ResizeForm()
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Enter takes the speed range shown around the average speed (greater than 0) and redraws.
+    ''' </summary>
+    Private Sub txtSpeedRange_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtSpeedRange.KeyPress
+        If NumericKeyPress(txtSpeedRange, eventArgs, False) Then
+            If IsNumeric(txtSpeedRange.Text) AndAlso TextToDouble(txtSpeedRange.Text) > 0 Then fSpeedRange = TextToDouble(txtSpeedRange.Text)
+            txtSpeedRange.Text = CStr(fSpeedRange)
+            txtSpeedRange.SelectAll()
+            If bFormIsLoaded Then PaintGraphNew()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Enter takes the highest Fourier order shown (at least 1; PaintFourierAmplitude limits it to
+    ''' the sample) and redraws.
+    ''' </summary>
+    Private Sub txtOrder_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtOrder.KeyPress
+        If NumericKeyPress(txtOrder, eventArgs, False, False) Then
+            If IsNumeric(txtOrder.Text) AndAlso Val(txtOrder.Text) >= 1 AndAlso Val(txtOrder.Text) <= Short.MaxValue Then wOrderMax = CShort(Val(txtOrder.Text))
+            txtOrder.Text = CStr(wOrderMax)
+            txtOrder.SelectAll()
+            If bFormIsLoaded And chkFourier.CheckState = CheckState.Checked Then
+                PaintFourierGrid()
+                PaintFourierAmplitude()
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Enter takes the Fourier amplitude scale (greater than 0) and redraws.
+    ''' </summary>
+    Private Sub txtAmplitude_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtAmplitude.KeyPress
+        If NumericKeyPress(txtAmplitude, eventArgs, False) Then
+            If IsNumeric(txtAmplitude.Text) AndAlso TextToDouble(txtAmplitude.Text) > 0 Then fAmplitudeMax = TextToDouble(txtAmplitude.Text)
+            txtAmplitude.Text = CStr(fAmplitudeMax)
+            txtAmplitude.SelectAll()
+            If bFormIsLoaded And chkFourier.CheckState = CheckState.Checked Then
+                PaintFourierGrid()
+                PaintFourierAmplitude()
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Enter takes the upper limit of the crank-angle axis (index 0) or of the speed axis (index 1);
+    ''' it must stay above the lower limit.
+    ''' </summary>
+    Private Sub txtMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMax.KeyPress
+        Dim index As Short = CShort(Me.txtMax.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)))
+        If NumericKeyPress(txtMax(index), eventArgs) Then
+            If IsNumeric(txtMax(index).Text) AndAlso TextToDouble(txtMax(index).Text) > sGraphOut.fGraphMin(index) Then
+                sGraphOut.fGraphMax(index) = TextToDouble(txtMax(index).Text)
+            End If
+            txtMax(index).Text = CStr(sGraphOut.fGraphMax(index))
+            txtMax(index).SelectAll()
+            If bFormIsLoaded Then PaintGraphNew()
+        End If
+    End Sub
+
+    Private Sub txtMin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMin.KeyPress
+        Dim index As Short = CShort(Me.txtMin.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)))
+        If NumericKeyPress(txtMin(index), eventArgs) Then
+            If IsNumeric(txtMin(index).Text) AndAlso TextToDouble(txtMin(index).Text) < sGraphOut.fGraphMax(index) Then
+                sGraphOut.fGraphMin(index) = TextToDouble(txtMin(index).Text)
+            End If
+            txtMin(index).Text = CStr(sGraphOut.fGraphMin(index))
+            txtMin(index).SelectAll()
+            If bFormIsLoaded Then PaintGraphNew()
+        End If
+    End Sub
+
 End Class

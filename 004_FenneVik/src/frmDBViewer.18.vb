@@ -292,7 +292,7 @@ Partial Friend Class frmDBViewer
 
 #Region "X-Axis Value Navigation"
 
-    Private Sub mnuRealDateOrTimeStamp_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub mnuRealDateOrTimeStamp_Click(sender As System.Object, e As System.EventArgs) Handles mnuRealDateOrTimeStamp.Click
 
         If bXYChartMode Then
             ' XY charts have no date/time switch of their own, so the X axis is changed instead.
@@ -395,7 +395,7 @@ Partial Friend Class frmDBViewer
         End Select
     End Function
 
-    Private Sub txtComment_Changed(sender As Object, e As System.EventArgs)
+    Private Sub txtComment_Changed(sender As Object, e As System.EventArgs) Handles txtComment.SizeChanged, txtComment.TextChanged
 
         Dim sz As Size
 

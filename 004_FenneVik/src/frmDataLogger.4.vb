@@ -361,7 +361,7 @@ Partial Friend Class frmDataLogger
 
 #Region " Form Handlers "
 
-    Private Sub frmDataLogger_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmDataLogger_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Try
             e.Cancel = False
             ' The close is questioned only in edit mode.
@@ -408,7 +408,7 @@ Partial Friend Class frmDataLogger
     End Sub
 
 
-    Private Sub frmDataLogger_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub frmDataLogger_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
 
 
         ' Ctrl shortcuts work only in development mode and while the sample button is enabled.

@@ -15,7 +15,7 @@ Partial Friend Class frmDataLogger
 
     'for check changing of listcount for dataloger record
 
-    Private Sub frmDataLogger_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDataLogger_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Cursor.Current = Cursors.WaitCursor
 
         Try

@@ -2,6 +2,10 @@ Partial Friend Class frmDataLogger
     Inherits HwParameters.BasicForm
     Implements AS_module.IMethodByName
 
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
     Friend WithEvents tabRecord As C1.Win.C1Command.C1DockingTabPage
     Friend WithEvents tabSnapShots As C1.Win.C1Command.C1DockingTabPage
     Private WithEvents flxSnapShotsInfo As C1.Win.C1FlexGrid.C1FlexGrid

@@ -581,4 +581,46 @@ FormatData:
 
     End Sub
 
+
+    ''' <summary>
+    ''' Digits only; Enter (and leaving the box) takes the load scan rate, at least 1.
+    ''' </summary>
+    Private Sub txtLoadScanRate_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtLoadScanRate.KeyPress
+        If NumericKeyPress(txtLoadScanRate, eventArgs, False, False) Then
+            If IsNumeric(txtLoadScanRate.Text) AndAlso Val(txtLoadScanRate.Text) <= Short.MaxValue Then
+                wLoadScanRate = CShort(Math.Max(1, Val(txtLoadScanRate.Text)))
+            End If
+            txtLoadScanRate.Text = CStr(wLoadScanRate)
+            txtLoadScanRate.SelectAll()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Digits only; Enter takes the recording scan rate in ms (at least 1); the time-buffer maximum
+    ''' depends on it and is checked again.
+    ''' </summary>
+    Private Sub txtRecScanRate_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRecScanRate.KeyPress
+        If NumericKeyPress(txtRecScanRate, eventArgs, False, False) Then
+            If IsNumeric(txtRecScanRate.Text) Then
+                sGraphOptions.lRecScanRate = CInt(Math.Max(1, Math.Min(Integer.MaxValue, Val(txtRecScanRate.Text))))
+            End If
+            txtRecScanRate.Text = CStr(sGraphOptions.lRecScanRate)
+            CheckMaxRecBuffer()
+            txtRecScanRate.SelectAll()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Digits only; Enter takes the number of points kept per curve (at least 1).
+    ''' </summary>
+    Private Sub txtSavePoints_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtSavePoints.KeyPress
+        If NumericKeyPress(txtSavePoints, eventArgs, False, False) Then
+            If IsNumeric(txtSavePoints.Text) Then
+                sGraphOptions.lMaxSavePoints = CInt(Math.Max(1, Math.Min(Integer.MaxValue, Val(txtSavePoints.Text))))
+            End If
+            txtSavePoints.Text = CStr(sGraphOptions.lMaxSavePoints)
+            txtSavePoints.SelectAll()
+        End If
+    End Sub
+
 End Class

@@ -13,20 +13,11 @@ Partial Friend Class frmGraphT
     Public WithEvents cmdTrigger As System.Windows.Forms.Button
 
     Private Const kDarkEndLineColor As Integer = &HC0C0C0           'argb = 0,192,192,192
-    Private kBrightFormBackColor As Color = SystemColors.Control
 
-    Private sGraph(0 To 20) As GraphStruct
-    Private sGraphNo(0 To 20) As GraphNoStruct
 
-    Private fGridX(0 To 15) As Double           'X-Unterteilung im Raster in Sekunden 0 bis 1.5
-    Private fGridY(0 To 9) As Double            'Y-Unterteilung im Raster in % von Y Achse Skalierung
 
-    Private lSavePosStart(0 To 20) As Integer
-    Private sZoomBorder(0 To 10) As ZoomBorder
 
-    Private TaskList As New List(Of Task)
 
-    Private oScrollType As Short = -1
 
     ''' <summary>
     ''' Setting True closes the form at once. The getter returns True only while Close runs, because

@@ -8,7 +8,7 @@ Partial Friend Class frmIgnitionCoils
 
 #Region "Main section"
 #Region "Load Form"
-    Private Sub frmIgnitionCoils_Load(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmIgnitionCoils_Load(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
         Dim RangeIndex As Integer = 0
         Dim textbox As System.Windows.Forms.TextBox = Nothing
 
@@ -172,7 +172,7 @@ Partial Friend Class frmIgnitionCoils
 #End Region
 
 #Region "Form Key Down"
-    Private Sub frmIgnitionCoils_KeyDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmIgnitionCoils_KeyDown(ByVal eventSender As Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         GlobalKeyHandler(eventArgs, Me)
     End Sub
 #End Region
@@ -254,7 +254,7 @@ Partial Friend Class frmIgnitionCoils
 #End Region
 
 #Region "Set Ignition Coils Active = False"
-    Private Sub frmIgnitionCoils_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmIgnitionCoils_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosed
         ' Cleared on close, pairing with the flag set at the end of Load.
         bIgninitionCoilsActive = False
     End Sub
@@ -767,4 +767,89 @@ Partial Friend Class frmIgnitionCoils
 #End Region
 
 #End Region
+
+#Region "Value boxes: show, step and write"
+    ''' <summary>
+    ''' Shows in the box the value of its parameter (ControlAndParameter) plus iOffset, the
+    ''' cylinder's offset; -1 means the shared parameter itself. The number shown is kept in Tag for
+    ''' the key handlers.
+    ''' </summary>
+    Private Sub SetValueInTextBox(ByVal oTextBox As System.Windows.Forms.TextBox, ByVal iOffset As Integer)
+        Dim lNumber As Integer = GetParameterNumber(oTextBox)
+        If lNumber < 0 Then Exit Sub
+        If iOffset > 0 Then lNumber += iOffset
+        oTextBox.Tag = lNumber
+        Dim lIndex As Integer = GetParamIndexByNumber(lNumber)
+        If lIndex >= 0 Then oTextBox.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
+    End Sub
+
+    ''' <summary>
+    ''' Shows a chart limit with one decimal.
+    ''' </summary>
+    Private Sub SetTextByFormat(ByVal oTextBox As System.Windows.Forms.TextBox, ByVal fValue As Double)
+        oTextBox.Text = Format(fValue, "0.0")
+    End Sub
+
+    ''' <summary>
+    ''' Up/Down step the parameter shown in the box by its step (Params.ValueStepChange) and write
+    ''' it; Enter writes the typed value. The box then shows the value the unit holds.
+    ''' </summary>
+    Private Sub ValueBoxKeyDown(ByVal oTextBox As System.Windows.Forms.TextBox, ByVal e As System.Windows.Forms.KeyEventArgs)
+        Dim lNumber As Integer = If(TypeOf oTextBox.Tag Is Integer, CInt(oTextBox.Tag), GetParameterNumber(oTextBox))
+        Dim lIndex As Integer = GetParamIndexByNumber(lNumber)
+        If lIndex < 0 Then Exit Sub
+        Select Case e.KeyCode
+            Case System.Windows.Forms.Keys.Up, System.Windows.Forms.Keys.Down
+                SetValue(lNumber, ValueStepChange(sParams(lIndex).fValue, lNumber, e), Me.Handle.ToInt32)
+                e.Handled = True
+            Case System.Windows.Forms.Keys.Enter
+                If IsNumeric(oTextBox.Text) Then SetValue(lNumber, TextToDouble(oTextBox.Text), Me.Handle.ToInt32)
+                e.Handled = True
+            Case Else
+                Exit Sub
+        End Select
+        oTextBox.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
+        oTextBox.SelectAll()
+        ChrtBankA.Invalidate()
+        ChrtBankB.Invalidate()
+    End Sub
+
+    Private Sub txtCorr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ValueBoxKeyDown(CType(sender, System.Windows.Forms.TextBox), e)
+    End Sub
+
+    Private Sub txtEnergyOrFlexParkCorr_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _
+    txtFlexsparkPeakCorr.KeyDown, _
+    txtFlexsparkLengthCorr.KeyDown, _
+    txtFlexsparkHoldCorr.KeyDown, _
+    txtIgnitionEnergyCorr.KeyDown
+        ValueBoxKeyDown(CType(sender, System.Windows.Forms.TextBox), e)
+    End Sub
+
+    ''' <summary>
+    ''' Enter takes the upper chart limit: at most the upper bound fDiagramRange(1) and at least 0.1
+    ''' above the current minimum, as txtMin_KeyDown keeps the minimum.
+    ''' </summary>
+    Private Sub txtMax_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtRangeMax.KeyDown
+        Dim lData As Double = fDiagramRange(3)
+        If e.KeyCode = System.Windows.Forms.Keys.Enter Then
+            If IsNumeric(txtRangeMax.Text) Then
+                lData = TextToDouble(txtRangeMax.Text)
+                If lData > fDiagramRange(1) Then lData = fDiagramRange(1)
+                If lData <= fDiagramRange(2) Then
+                    lData = fDiagramRange(2) + 0.1
+                End If
+                fDiagramRange(3) = lData
+                ChrtBankA.ChartArea.AxisY.Max = fDiagramRange(3)
+                ChrtBankA.ChartArea.AxisY2.Max = fDiagramRange(3)
+                ChrtBankB.ChartArea.AxisY.Max = ChrtBankA.ChartArea.AxisY.Max
+                ChrtBankB.ChartArea.AxisY2.Max = ChrtBankA.ChartArea.AxisY2.Max
+            End If
+            SetTextByFormat(txtRangeMax, lData)
+            txtRangeMax.SelectAll()
+            e.Handled = True
+        End If
+    End Sub
+#End Region
+
 End Class

@@ -3,7 +3,7 @@ Partial Friend Class frmIgnitionCoils
 
 #Region "Declarations"
 
-  Private Delegate Sub OnCurrentCylChangedEventHandler()
+  Friend Delegate Sub OnCurrentCylChangedEventHandler()
 
   Public Enum eTextBoxIndex
     X0

@@ -427,14 +427,14 @@ Partial Friend Class frmInitEMR
         Call ClearSet(wCoilsSetNumber, True)
     End Sub
 	
-    Private Sub txtBoard_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtBoard_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtBoard.Enter
         Dim Index As Short = txtBoard.GetIndex(eventSender)
         strLastValue = txtBoard(Index).Text
         ' generate an asynchronous call in order to avoid cross-thread calls in .NET
         BeginInvoke(CType(Sub() SelectAllText(txtBoard(Index)), Action))
     End Sub
 	
-    Private Sub txtBoard_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtBoard_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtBoard.KeyDown
         Dim Index As Short = txtBoard.GetIndex(eventSender)
         Select Case Index
             Case 0 'Board Year
@@ -446,7 +446,7 @@ Partial Friend Class frmInitEMR
         End Select
     End Sub
 
-    Private Sub txtBoard_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtBoard_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtBoard.Leave
         Dim Index As Short = txtBoard.GetIndex(eventSender)
 
         Select Case Index
@@ -482,7 +482,7 @@ Partial Friend Class frmInitEMR
         txtMessWert_KeyPress(Me.txtMessWert, New System.Windows.Forms.KeyPressEventArgs(ChrW(13)))
     End Sub
 
-    Private Sub txtPPS_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtPPS_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPPS.Enter
         Dim Index As Short = txtPPS.GetIndex(eventSender)
         strLastValue = txtPPS(Index).Text
 
@@ -490,7 +490,7 @@ Partial Friend Class frmInitEMR
         BeginInvoke(CType(Sub() SelectAllText(txtPPS(Index)), Action))
     End Sub
 
-    Private Sub txtPPS_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPPS_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtPPS.KeyDown
         Dim Index As Short = txtPPS.GetIndex(eventSender)
         Select Case Index
             Case 0 'PPS2
@@ -519,7 +519,7 @@ Partial Friend Class frmInitEMR
     End Sub
 
 
-    Private Sub txtPPS_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtPPS_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPPS.Leave
         Dim Index As Short = txtPPS.GetIndex(eventSender)
         Dim strContent As String = ""
         Select Case Index
@@ -571,7 +571,7 @@ Partial Friend Class frmInitEMR
         txtRefWert_KeyPress(Me.txtRefWert, New System.Windows.Forms.KeyPressEventArgs(ChrW(13)))
     End Sub
 	
-    Private Sub txtSerialDate_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtSerialDate_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSerialDate.Enter
         Dim Index As Short = txtSerialDate.GetIndex(eventSender)
         strLastValue = txtSerialDate(Index).Text
 
@@ -579,7 +579,7 @@ Partial Friend Class frmInitEMR
         BeginInvoke(CType(Sub() SelectAllText(txtSerialDate(Index)), Action))
     End Sub
 
-    Private Sub txtSerialDate_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSerialDate_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtSerialDate.KeyDown
         Dim Index As Short = txtSerialDate.GetIndex(eventSender)
         Select Case Index
             Case 0
@@ -589,7 +589,7 @@ Partial Friend Class frmInitEMR
         End Select
     End Sub
 	
-    Private Sub txtSerialDate_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtSerialDate_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSerialDate.Leave
         Dim Index As Short = txtSerialDate.GetIndex(eventSender)
         Select Case Index
             Case 0

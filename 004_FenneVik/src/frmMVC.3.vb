@@ -50,7 +50,7 @@ Partial Friend Class frmMVC
 	Friend WithEvents chkMask As CheckBoxArray
 #End Region
 
-    Private Sub chkBankA_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkBankA_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkBankA.CheckStateChanged
         Dim Index As Short = chkBankA.GetIndex(eventSender)
         Dim wBankedCyls As Short
         Dim dMask, dMaskLast As Integer
@@ -107,7 +107,7 @@ Partial Friend Class frmMVC
         End If
     End Sub
 
-    Private Sub chkBankB_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub chkBankB_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkBankB.CheckStateChanged
         Dim Index, j As Short
         Dim dMask, dMaskLast As Integer
         Dim dMaskCyl17To20 As Integer
@@ -193,7 +193,7 @@ Partial Friend Class frmMVC
         End If
     End Sub
 
-    Private Sub cmdBankA_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdBankA_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBankA.Click
         Dim wIndexA As Short = cmdBankA.GetIndex(eventSender)
 
         ' This tells SetCorrection that the index counts within bank A.
@@ -206,14 +206,14 @@ Partial Friend Class frmMVC
     ''' Moving focus with the keyboard selects a cylinder just like a click. Buttons beyond
     ''' wCylinderBankA belong to no cylinder and are ignored.
     ''' </summary>
-    Private Sub cmdBankA_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdBankA_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBankA.Enter
         Dim wIndexA As Short = cmdBankA.GetIndex(eventSender)
 
         If wIndexA >= wCylinderBankA Then Exit Sub
         cmdBankA_Click(cmdBankA(wIndexA), New System.EventArgs())
     End Sub
 
-    Private Sub cmdBankB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdBankB_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBankB.Click
         Dim wIndexB As Short = cmdBankB.GetIndex(eventSender)
 
         ' In cylinder mode the index continues after bank A. With 8 cylinders on A, B button 2
@@ -227,7 +227,7 @@ Partial Friend Class frmMVC
         End If
     End Sub
 
-    Private Sub cmdBankB_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmdBankB_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBankB.Enter
         Dim wIndexB As Short = cmdBankB.GetIndex(eventSender)
 
         If wIndexB >= wCylinderBankB Then Exit Sub

@@ -175,7 +175,7 @@ Partial Friend Class frmMVC
     ''' With only part of the text selected, Up and Down step the value of parameter lCorrX plus the
     ''' column index. With all of it selected, the arrows move focus through the grid instead.
     ''' </summary>
-    Private Sub txtBeginCorrX_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtBeginCorrX_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtBeginCorrX.KeyDown
 
         Dim Index As Short = txtBeginCorrX.GetIndex(eventSender)
         Dim lParNum As Integer = sMVCNumber.lCorrX + Index
@@ -222,12 +222,12 @@ Partial Friend Class frmMVC
     ''' <summary>
     ''' Leaving a field runs the Enter key path, so the typed value is committed as if confirmed.
     ''' </summary>
-    Private Sub txtBeginCorrX_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtBeginCorrX_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtBeginCorrX.Leave
         Dim Index As Short = txtBeginCorrX.GetIndex(eventSender)
         Call txtBeginCorrX_KeyPress(txtBeginCorrX.Item(Index), New System.Windows.Forms.KeyPressEventArgs(Chr(13)))
     End Sub
 
-    Private Sub txtBeginCorrY_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtBeginCorrY_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtBeginCorrY.Leave
         Dim Index As Short = txtBeginCorrY.GetIndex(eventSender)
         Call txtBeginCorrY_KeyPress(txtBeginCorrY.Item(Index), New System.Windows.Forms.KeyPressEventArgs(Chr(13)))
     End Sub
@@ -236,7 +236,7 @@ Partial Friend Class frmMVC
     ''' Follows the same edit and navigation rule as the X header, with parameter lCorrY plus the
     ''' row index. Up and Down wrap within the Y column.
     ''' </summary>
-    Private Sub txtBeginCorrY_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtBeginCorrY_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtBeginCorrY.KeyDown
         Dim Index As Short = txtBeginCorrY.GetIndex(eventSender)
         Dim lParNum As Integer = sMVCNumber.lCorrY + Index
 
@@ -278,7 +278,7 @@ Partial Friend Class frmMVC
         End Select
     End Sub
 
-    Private Sub txtBeginCorrZ_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtBeginCorrZ_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtBeginCorrZ.Leave
         Dim Index As Short = txtBeginCorrZ.GetIndex(eventSender)
         Call txtBeginCorrZ_KeyPress(txtBeginCorrZ.Item(Index), New System.Windows.Forms.KeyPressEventArgs(Chr(13)))
     End Sub
@@ -287,7 +287,7 @@ Partial Friend Class frmMVC
     ''' Z cells are row major, txtBeginCorrX.Count wide and txtBeginCorrY.Count high. Each cell's
     ''' parameter follows the cylinder's base parameter by the cell index.
     ''' </summary>
-    Private Sub txtBeginCorrZ_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtBeginCorrZ_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtBeginCorrZ.KeyDown
         Dim Index As Short = txtBeginCorrZ.GetIndex(eventSender)
         Dim lParNum As Integer
         If Not bSelectBankBOrA Then
@@ -433,7 +433,7 @@ Partial Friend Class frmMVC
     ''' <summary>
     ''' Mirrors txtBeginCorrX_KeyDown for the period grid, using the same lCorrX parameters.
     ''' </summary>
-    Private Sub txtPeriodCorrX_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPeriodCorrX_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtPeriodCorrX.KeyDown
 
         Dim Index As Short = txtPeriodCorrX.GetIndex(eventSender)
         Dim lParNum As Integer = sMVCNumber.lCorrX + Index
@@ -474,7 +474,7 @@ Partial Friend Class frmMVC
         End Select
     End Sub
 
-    Private Sub txtPeriodCorrX_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtPeriodCorrX_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPeriodCorrX.Leave
         Dim Index As Short = txtPeriodCorrX.GetIndex(eventSender)
         Call txtPeriodCorrX_KeyPress(txtPeriodCorrX.Item(Index), New System.Windows.Forms.KeyPressEventArgs(Chr(13)))
     End Sub
@@ -483,7 +483,7 @@ Partial Friend Class frmMVC
     ''' <summary>
     ''' Mirrors txtBeginCorrY_KeyDown for the period grid, using the same lCorrY parameters.
     ''' </summary>
-    Private Sub txtPeriodCorrY_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPeriodCorrY_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtPeriodCorrY.KeyDown
         Dim Index As Short = txtPeriodCorrY.GetIndex(eventSender)
         Dim lParNum As Integer = sMVCNumber.lCorrY + Index
 
@@ -523,7 +523,7 @@ Partial Friend Class frmMVC
         End Select
     End Sub
 
-    Private Sub txtPeriodCorrY_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtPeriodCorrY_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPeriodCorrY.Leave
         Dim Index As Short = txtPeriodCorrY.GetIndex(eventSender)
         Call txtPeriodCorrY_KeyPress(txtPeriodCorrY.Item(Index), New System.Windows.Forms.KeyPressEventArgs(Chr(13)))
     End Sub
@@ -531,7 +531,7 @@ Partial Friend Class frmMVC
     ''' <summary>
     ''' Mirrors txtBeginCorrZ_KeyDown for the period grid, counting cells from lPeriodCorrPar.
     ''' </summary>
-    Private Sub txtPeriodCorrZ_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPeriodCorrZ_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtPeriodCorrZ.KeyDown
         Dim Index As Short = txtPeriodCorrZ.GetIndex(eventSender)
         Dim lParNum As Integer
         If Not bSelectBankBOrA Then
@@ -584,7 +584,7 @@ Partial Friend Class frmMVC
         End If
     End Sub
 
-    Private Sub txtPeriodCorrZ_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub txtPeriodCorrZ_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtPeriodCorrZ.Leave
         Dim Index As Short = txtPeriodCorrZ.GetIndex(eventSender)
         Call txtPeriodCorrZ_KeyPress(txtPeriodCorrZ.Item(Index), New System.Windows.Forms.KeyPressEventArgs(Chr(13)))
     End Sub

@@ -205,7 +205,7 @@ Partial Friend Class frmMVC
 		Me.Close()
 	End Sub
 	
-	Private Sub chkMask_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub chkMask_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkMask.CheckStateChanged
 		
 		Dim sValue As Short = chkMask.GetIndex(CType(eventSender, CheckBox)).Value
 		' This returns while the form is initialising, so check states set during setup are not
@@ -555,4 +555,189 @@ Partial Friend Class frmMVC
 		End If
 		
 	End Sub
+
+#Region "Load, chart paint and value entry"
+	''' <summary>
+	''' Joins the control arrays to their designer controls (_chkBankA_0, _cmdBankA_0, ...), reads the
+	''' degree range SaveIni stored (section "MVCValves"), builds the read set and shows the banks.
+	''' </summary>
+	Private Sub frmMVC_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
+		Dim strSection As String = "MVCValves"
+
+		Cursor.Current = Cursors.WaitCursor
+		JoinArray("_chkBankA_", Sub(c, i) chkBankA.SetIndex(CType(c, CheckBox), i))
+		JoinArray("_chkBankB_", Sub(c, i) chkBankB.SetIndex(CType(c, CheckBox), i))
+		JoinArray("_cmdBankA_", Sub(c, i) cmdBankA.SetIndex(CType(c, Button), i))
+		JoinArray("_cmdBankB_", Sub(c, i) cmdBankB.SetIndex(CType(c, Button), i))
+		JoinArray("_chkMask_", Sub(c, i) chkMask.SetIndex(CType(c, CheckBox), i))
+		JoinArray("_txtBeginCorrX_", Sub(c, i) txtBeginCorrX.SetIndex(CType(c, TextBox), i))
+		JoinArray("_txtBeginCorrY_", Sub(c, i) txtBeginCorrY.SetIndex(CType(c, TextBox), i))
+		JoinArray("_txtBeginCorrZ_", Sub(c, i) txtBeginCorrZ.SetIndex(CType(c, TextBox), i))
+		JoinArray("_txtPeriodCorrX_", Sub(c, i) txtPeriodCorrX.SetIndex(CType(c, TextBox), i))
+		JoinArray("_txtPeriodCorrY_", Sub(c, i) txtPeriodCorrY.SetIndex(CType(c, TextBox), i))
+		JoinArray("_txtPeriodCorrZ_", Sub(c, i) txtPeriodCorrZ.SetIndex(CType(c, TextBox), i))
+
+		fDegreeMin(0) = GetRegistry(strSection, "DegreeMin", -30.0#)
+		fDegreeMax(0) = GetRegistry(strSection, "DegreeMax", 30.0#)
+		fDegreeMin(1) = GetRegistry(strSection, "DegreeMinB", fDegreeMin(0))
+		fDegreeMax(1) = GetRegistry(strSection, "DegreeMaxB", fDegreeMax(0))
+		If sDegreeFormat = "" Then sDegreeFormat = "0.0"
+		txtMin.Text = Format(fDegreeMin(wDegreeIndex), sDegreeFormat)
+		txtMax.Text = Format(fDegreeMax(wDegreeIndex), sDegreeFormat)
+
+		IniLoadPos(Me, "MVC")
+		wMVCSetNumber = Kommunikation.GetNewSetNumber()
+		MakeMVCSet()
+		SetLanguageText()
+		InitPics(bBankBActive)
+		ConnectionStatusChange(eCommStatus.eParamAccessChange, 0, False)
+		bMVCActive = True
+		bFormIsLoaded = True
+		tmrMVC.Enabled = True
+		Cursor.Current = Cursors.Default
+	End Sub
+
+	Private Sub JoinArray(ByVal sPrefix As String, ByVal oJoin As Action(Of Control, Integer))
+		For i As Integer = 0 To 99
+			Dim oControl As Control = ReflectionInfo.GetControlByName(sPrefix & CStr(i), Me)
+			If oControl Is Nothing Then Exit For
+			oJoin(oControl, i)
+		Next
+	End Sub
+
+	''' <summary>
+	''' Keeps the cylinder buttons and check boxes under their bars on every repaint.
+	''' </summary>
+	Private Sub ChrtBankA_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles ChrtBankA.Paint
+		If bFormIsLoaded Then cmdPos(e.Graphics)
+	End Sub
+
+	Private Sub ChrtBankB_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles ChrtBankB.Paint
+		If bFormIsLoaded And bBankBActive Then cmdPos(e.Graphics)
+	End Sub
+
+	''' <summary>
+	''' Up/Down step the upper degree limit as txtMin_KeyDown does the lower one.
+	''' </summary>
+	Private Sub txtMax_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles txtMax.KeyDown
+		Dim lngValue As Double
+		Select Case eventArgs.KeyCode
+			Case Windows.Forms.Keys.Up, Windows.Forms.Keys.Down
+				If txtMax.SelectionLength <> Len(txtMax.Text) Then
+					lngValue = TextToDouble(CStr(TextToDouble(txtMax.Text) + GetValueStep(eventArgs, False)))
+					If lngValue <> fDegreeMax(wDegreeIndex) And lngValue > fDegreeMin(wDegreeIndex) And lngValue <= 360 Then
+						fDegreeMax(wDegreeIndex) = lngValue
+						If Not sGovernor.bBiAmping Then
+							fDegreeMax(1) = fDegreeMax(0)
+						End If
+						Call ResizeForm()
+					End If
+					txtMax.Text = Format(fDegreeMax(wDegreeIndex), sDegreeFormat)
+					txtMax.SelectionStart = Len(txtMax.Text)
+					txtMax.SelectionLength = 0
+				Else
+					txtMin.Focus()
+				End If
+		End Select
+	End Sub
+
+	''' <summary>
+	''' Enter commits the typed upper limit (above the lower one, at most 360); other keys go
+	''' through CheckKey with signed numbers allowed, as for txtMin.
+	''' </summary>
+	Private Sub txtMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtMax.KeyPress
+		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+		Dim lngValue As Double
+		If KeyAscii = 13 Then
+			KeyAscii = 0
+			lngValue = TextToDouble(CStr(TextToDouble(txtMax.Text)))
+			If lngValue <> fDegreeMax(wDegreeIndex) And lngValue > fDegreeMin(wDegreeIndex) And lngValue <= 360 Then
+				fDegreeMax(wDegreeIndex) = lngValue
+				If Not sGovernor.bBiAmping Then
+					fDegreeMax(1) = fDegreeMax(0)
+				End If
+				Call InitPics(bBankBActive)
+			End If
+			txtMax.Text = Format(fDegreeMax(wDegreeIndex), sDegreeFormat)
+			If txtMax.SelectionLength = Len(txtMax.Text) Then
+				txtMax.SelectionStart = Len(txtMax.Text)
+				txtMax.SelectionLength = 0
+			Else
+				txtMax.SelectAll()
+			End If
+		Else
+			KeyAscii = CheckKey(KeyAscii, txtMax.Text, txtMax.SelectionLength, txtMax.SelectionStart, eDataType.eSign, 0)
+		End If
+		eventArgs.KeyChar = Chr(KeyAscii)
+		If KeyAscii = 0 Then
+			eventArgs.Handled = True
+		End If
+	End Sub
+
+	''' <summary>
+	''' Parameter of a correction cell: the X and Y headers follow sMVCNumber.lCorrX/lCorrY, the Z
+	''' cells the selected cylinder's begin or period correction, as the KeyDown handlers step them.
+	''' </summary>
+	Private Function GetCorrZParNum(ByVal bPeriod As Boolean, ByVal Index As Short) As Integer
+		If Not bSelectBankBOrA Then
+			If wSelectedCylNo < wCylinderBankA Then
+				Return If(bPeriod, sCylParamsBankA(wSelectedCylNo).lPeriodCorrPar, sCylParamsBankA(wSelectedCylNo).lBeginCorrPar) + Index
+			End If
+			Return If(bPeriod, sCylParamsBankB(wSelectedCylNo - wCylinderBankA).lPeriodCorrPar, sCylParamsBankB(wSelectedCylNo - wCylinderBankA).lBeginCorrPar) + Index
+		End If
+		' As the KeyDown handlers do: with a bank selected the begin cell reads bank B, the period
+		' cell bank A.
+		Return If(bPeriod, sCylParamsBankA(wSelectedCylNo).lPeriodCorrPar, sCylParamsBankB(wSelectedCylNo).lBeginCorrPar) + Index
+	End Function
+
+	''' <summary>
+	''' Enter writes the typed correction to lParNum and shows the value the unit holds; other keys
+	''' go through CheckKey with signed numbers allowed.
+	''' </summary>
+	Private Sub CorrKeyPress(ByVal oBox As TextBox, ByVal lParNum As Integer, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+		If KeyAscii = 13 Then
+			KeyAscii = 0
+			If IsNumeric(oBox.Text) Then Call SetValue(lParNum, TextToDouble(oBox.Text), Me.Handle.ToInt32)
+			Dim lIndex As Integer = GetParamIndexByNumber(lParNum)
+			If lIndex >= 0 Then oBox.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
+			oBox.SelectAll()
+		Else
+			KeyAscii = CheckKey(KeyAscii, oBox.Text, oBox.SelectionLength, oBox.SelectionStart, eDataType.eSign, 0)
+		End If
+		eventArgs.KeyChar = Chr(KeyAscii)
+		If KeyAscii = 0 Then eventArgs.Handled = True
+	End Sub
+
+	Private Sub txtBeginCorrX_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtBeginCorrX.KeyPress
+		Dim Index As Short = txtBeginCorrX.GetIndex(eventSender)
+		CorrKeyPress(txtBeginCorrX(Index), sMVCNumber.lCorrX + Index, eventArgs)
+	End Sub
+
+	Private Sub txtBeginCorrY_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtBeginCorrY.KeyPress
+		Dim Index As Short = txtBeginCorrY.GetIndex(eventSender)
+		CorrKeyPress(txtBeginCorrY(Index), sMVCNumber.lCorrY + Index, eventArgs)
+	End Sub
+
+	Private Sub txtBeginCorrZ_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtBeginCorrZ.KeyPress
+		Dim Index As Short = txtBeginCorrZ.GetIndex(eventSender)
+		CorrKeyPress(txtBeginCorrZ(Index), GetCorrZParNum(False, Index), eventArgs)
+	End Sub
+
+	Private Sub txtPeriodCorrX_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtPeriodCorrX.KeyPress
+		Dim Index As Short = txtPeriodCorrX.GetIndex(eventSender)
+		CorrKeyPress(txtPeriodCorrX(Index), sMVCNumber.lCorrX + Index, eventArgs)
+	End Sub
+
+	Private Sub txtPeriodCorrY_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtPeriodCorrY.KeyPress
+		Dim Index As Short = txtPeriodCorrY.GetIndex(eventSender)
+		CorrKeyPress(txtPeriodCorrY(Index), sMVCNumber.lCorrY + Index, eventArgs)
+	End Sub
+
+	Private Sub txtPeriodCorrZ_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtPeriodCorrZ.KeyPress
+		Dim Index As Short = txtPeriodCorrZ.GetIndex(eventSender)
+		CorrKeyPress(txtPeriodCorrZ(Index), GetCorrZParNum(True, Index), eventArgs)
+	End Sub
+#End Region
+
 End Class

@@ -604,4 +604,78 @@ Partial Friend Class frmMVCurrent
         ReadSample()
 
     End Sub
+
+    ''' <summary>
+    ''' Up/Down move between the upper-limit boxes; Enter takes the upper axis limit (above the lower
+    ''' one, at most the parameter's upper limit), as txtMin_KeyDown does the lower one.
+    ''' </summary>
+    Private Sub txtMax_KeyDown(ByVal eventSender As Object, ByVal eventArgs As KeyEventArgs)
+        Dim Index As Short = txtMax.GetIndex(eventSender)
+        Dim dTemp As Double
+
+        Select Case eventArgs.KeyCode
+            Case System.Windows.Forms.Keys.Up
+                Index = If(Index = 0, CShort(txtMax.Count - 1), CShort(Index - 1))
+                txtMax(Index).Focus()
+            Case System.Windows.Forms.Keys.Down
+                Index = If(Index = txtMax.Count - 1, CShort(0), CShort(Index + 1))
+                txtMax(Index).Focus()
+            Case System.Windows.Forms.Keys.Enter
+                dTemp = TextToDouble(txtMax(Index).Text)
+                If dTemp > sGraphOut.fGraphMin(Index) Then
+                    If dTemp > sGraph(Index).fParMax Then dTemp = sGraph(Index).fParMax
+                    If Not dTemp = sGraphOut.fGraphMax(Index) Then
+                        sGraphOut.fGraphMax(Index) = dTemp
+                        Select Case Index
+                            Case 0
+                                chaGraph.ChartArea.AxisX.Max = dTemp
+                            Case 1
+                                chaGraph.ChartArea.AxisY.Max = dTemp
+                            Case 2
+                                chaGraph.ChartArea.AxisY2.Max = dTemp
+                        End Select
+                    End If
+                End If
+                txtMax(Index).Text = Format(sGraphOut.fGraphMax(Index), sGraph(Index).sFormat)
+                txtMax(Index).SelectAll()
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Up/Down move between the valve set values; Enter writes the typed value to its parameter
+    ''' (lMVSetValueIndex indexes sParams), keeps it in fMVValue and redraws the threshold.
+    ''' </summary>
+    Private Sub txtAdjustValue_KeyDown(ByVal eventSender As Object, ByVal eventArgs As KeyEventArgs)
+        Dim Index As Short = txtAdjustValue.GetIndex(eventSender)
+        Dim lParIndex As Integer
+
+        Select Case eventArgs.KeyCode
+            Case System.Windows.Forms.Keys.Up
+                Index = If(Index = 0, CShort(txtAdjustValue.Count - 1), CShort(Index - 1))
+                txtAdjustValue(Index).Focus()
+            Case System.Windows.Forms.Keys.Down
+                Index = If(Index = txtAdjustValue.Count - 1, CShort(0), CShort(Index + 1))
+                txtAdjustValue(Index).Focus()
+            Case System.Windows.Forms.Keys.Enter
+                If lMVSetValueIndex Is Nothing OrElse Index > UBound(lMVSetValueIndex) Then Exit Sub
+                lParIndex = lMVSetValueIndex(Index)
+                If lParIndex <= 0 Then Exit Sub
+                If IsNumeric(txtAdjustValue(Index).Text) Then
+                    Call SetValue(sParams(lParIndex).lNumber, TextToDouble(txtAdjustValue(Index).Text), Me.Handle.ToInt32)
+                    fMVValue(Index) = sParams(lParIndex).fValue
+                    UpdateBipThreshold()
+                End If
+                txtAdjustValue(Index).Text = GetParamFormat(lParIndex, sParams(lParIndex).fValue, False)
+                txtAdjustValue(Index).SelectAll()
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The boxes commit on Enter in their KeyDown handlers; the Enter character itself is dropped
+    ''' so no beep follows.
+    ''' </summary>
+    Private Sub frmMVCurrent_KeyPress(ByVal eventSender As Object, ByVal eventArgs As KeyPressEventArgs) Handles Me.KeyPress
+        If eventArgs.KeyChar = Chr(13) Then eventArgs.Handled = True
+    End Sub
+
 End Class

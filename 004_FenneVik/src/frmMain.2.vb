@@ -29,7 +29,7 @@ Partial Public Class frmMain
     ''' communication, CAN, settings and the dongle. Leaving early at any step leaves the later
     ''' steps undone.
     ''' </summary>
-    Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         Dim frm As Form
         Dim lstCloseForms As New List(Of Form)
         Dim lstPromptForms As New List(Of Form)
@@ -99,7 +99,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub frmMain_Resize(sender As Object, e As EventArgs)
+    Private Sub frmMain_Resize(sender As Object, e As EventArgs) Handles MyBase.Resize
         Try
             If bFormIsLoaded Then
                 If WindowState = FormWindowState.Minimized Then
@@ -116,7 +116,7 @@ Partial Public Class frmMain
         End Try
     End Sub
 
-    Private Sub frmMain_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub frmMain_VisibleChanged(sender As Object, e As EventArgs) Handles MyBase.VisibleChanged
         ' bFormIsLoaded ignores the visibility changes that Load itself causes while it hides and
         ' shows the form.
         If bFormIsLoaded Then
@@ -124,7 +124,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Public Sub frmMain_Load(sender As Object, e As EventArgs)
+    Public Sub frmMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim aus As Boolean = False
         Dim bDemoMessage, bTimeDongle As Boolean
         Dim sText As String

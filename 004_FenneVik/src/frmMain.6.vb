@@ -545,7 +545,7 @@ Partial Public Class frmMain
 
 #Region " Shortcut keys "
 
-    Private Sub frmMain_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmMain_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         ' Only Q is passed on to the global key handler.
         If e.KeyCode = Keys.Q Then
             GlobalKeyHandler(e, Me)

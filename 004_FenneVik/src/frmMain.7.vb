@@ -482,7 +482,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub frmMain_Activated(sender As Object, e As EventArgs)
+    Private Sub frmMain_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
 
         ' The flag is only set here and never cleared, so it stays set after the window is
         ' restored.
@@ -490,6 +490,199 @@ Partial Public Class frmMain
             bRestoreWindowActive = True
         End If
 
+    End Sub
+
+    '-----------------------------------------------
+    'Regler > Konfiguration: Analoge / PWM / Digitale Ausgaenge, Sensoren, Schalterfunktionen
+    '(opened as frmConfigHZMCAN's and frmConfigCANopen's buttons open them)
+    '-----------------------------------------------
+    Private Sub MenuItemAnalogOutConfig_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAnalogOutConfig.Click
+        OpenOutputsConfig(0, eOutputsOn.eAnalogOut, bAnalogOutConfigActive, 1114, 360)
+    End Sub
+
+    Private Sub MenuItemPWMOutConfig_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemPWMOutConfig.Click
+        OpenOutputsConfig(1, eOutputsOn.ePWMOut, bPWMOutConfigActive, 1118, 361)
+    End Sub
+
+    Private Sub OpenOutputsConfig(ByVal wSlot As Integer, ByVal wOutputType As Integer, ByVal bActive As Boolean, ByVal wMsgText As Integer, ByVal wMsgTitle As Integer)
+        If Not bActive Then
+            wGlobalHandOver = wOutputType
+            frmDAConfig(wSlot) = New frmConfigOutputs
+            frmDAConfig(wSlot).MdiParent = Me
+            frmDAConfig(wSlot).Show()
+            ' Only a wGlobalReturnValue of -1 after Show keeps the window open.
+            If wGlobalReturnValue <> -1 Then
+                frmDAConfig(wSlot).Close()
+                NORROLIXMsgBox(sLanguage(wMsgText) & vbCrLf & sLanguage(780), MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, sLanguage(wMsgTitle), -1)
+            End If
+        Else
+            If frmDAConfig(wSlot).WindowState = FormWindowState.Minimized Then
+                frmDAConfig(wSlot).WindowState = FormWindowState.Normal
+            Else
+                frmDAConfig(wSlot).Focus()
+            End If
+        End If
+    End Sub
+
+    Private Sub MenuItemConfigDigOutputs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemConfigDigOutputs.Click
+        Dim sTextMsg As String = ""
+
+        If bConfigDigOutputsActive = False Then
+            gfrmConfigDigOutputs = New frmConfigDigOutputs
+            gfrmConfigDigOutputs.MdiParent = Me
+            gfrmConfigDigOutputs.Show()
+            ' A disabled window after Show could not open; its Tag holds the reason.
+            If gfrmConfigDigOutputs.Enabled = False Then
+                sTextMsg = gfrmConfigDigOutputs.Tag
+                gfrmConfigDigOutputs.Close()
+                If sTextMsg <> "" Then
+                    NORROLIXMsgBox(sTextMsg, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, sLanguage(464), -1)
+                End If
+            End If
+        Else
+            If gfrmConfigDigOutputs.WindowState = FormWindowState.Minimized Then
+                gfrmConfigDigOutputs.WindowState = FormWindowState.Normal
+            Else
+                gfrmConfigDigOutputs.Focus()
+            End If
+        End If
+    End Sub
+
+    Private Sub MenuItemSensorConfig_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSensorConfig.Click
+        If Not bSensorConfigActive Then
+            gfrmSensorConfig = New frmSensorConfig
+            gfrmSensorConfig.MdiParent = Me
+            ShowForm(gfrmSensorConfig)
+        Else
+            If gfrmSensorConfig.WindowState = FormWindowState.Minimized Then
+                gfrmSensorConfig.WindowState = FormWindowState.Normal
+            Else
+                gfrmSensorConfig.Activate()
+            End If
+        End If
+    End Sub
+
+    Private Sub MenuItemSwitchConfig_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSwitchConfig.Click
+        If Not bSwitchConfigActive Then
+            gfrmConfigSwitchFunctions = New frmConfigSwitchFunctions
+            gfrmConfigSwitchFunctions.MdiParent = Me
+            ShowForm(gfrmConfigSwitchFunctions)
+            ' A window that comes up disabled could not open: it is closed with a warning.
+            If Not gfrmConfigSwitchFunctions.Enabled Then
+                gfrmConfigSwitchFunctions.Close()
+                NORROLIXMsgBox(sLanguage(946) & vbNewLine & sLanguage(780), vbExclamation, sLanguage(947))
+            End If
+        Else
+            If gfrmConfigSwitchFunctions.WindowState = FormWindowState.Minimized Then
+                gfrmConfigSwitchFunctions.WindowState = FormWindowState.Normal
+            Else
+                gfrmConfigSwitchFunctions.Activate()
+            End If
+        End If
+    End Sub
+
+    '-----------------------------------------------
+    'Input line: parameter name and value boxes
+    '-----------------------------------------------
+    ''' <summary>
+    ''' Enter finds the first parameter at or after the selected one whose name holds the typed
+    ''' text (case ignored, wrapping round) and selects it; Up/Down move to the next or previous
+    ''' parameter as in the number box; Escape shows the selected parameter's name again.
+    ''' </summary>
+    Private Sub txtParaName_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtParaName.KeyDown
+        Select Case e.KeyCode
+            Case Keys.Enter
+                e.SuppressKeyPress = True
+                Dim sSearch As String = Trim(txtParaName.Text)
+                If sSearch <> "" AndAlso sParams IsNot Nothing Then
+                    Dim lStart As Integer = Math.Max(0, GetParamIndexByNumber(lSelectedNumber))
+                    For i As Integer = 1 To sParams.Length
+                        Dim lIndex As Integer = (lStart + i) Mod sParams.Length
+                        If sParams(lIndex) IsNot Nothing AndAlso sParams(lIndex).lNumber > 0 AndAlso sParams(lIndex).sName IsNot Nothing AndAlso InStr(sParams(lIndex).sName, sSearch, CompareMethod.Text) > 0 Then
+                            lSelectedNumber = sParams(lIndex).lNumber
+                            SetParamInInputLine(lSelectedNumber)
+                            Exit For
+                        End If
+                    Next
+                End If
+                txtParaName.SelectAll()
+            Case Keys.Escape
+                If lSelectedNumber > 0 Then SetParamInInputLine(lSelectedNumber)
+                txtParaName.SelectAll()
+            Case Keys.Up, Keys.Down
+                txtParaNummer_KeyDown(txtParaNummer, e)
+                e.Handled = True
+            Case Else
+                GlobalKeyHandler(e, Me)
+        End Select
+    End Sub
+
+    Private Sub txtParaName_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtParaName.KeyPress
+        ' Enter and Escape are handled in KeyDown; their characters would only beep.
+        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(27) Then e.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' Enter writes the typed value to the selected parameter (text, hex or number as the parameter
+    ''' is), Up/Down step it, Escape shows the held value again; the line then shows what the
+    ''' parameter holds. Leaving the box (bParamInInputLineLostFocus) writes only a changed text.
+    ''' </summary>
+    Private Sub txtParaValue_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtParaValue.KeyDown
+        Dim lIndex As Integer = GetParamIndexByNumber(lSelectedNumber)
+        Dim bLostFocus As Boolean = bParamInInputLineLostFocus
+        bParamInInputLineLostFocus = False
+        If lIndex < 0 Then Exit Sub
+
+        Select Case e.KeyCode
+            Case Keys.Enter
+                e.SuppressKeyPress = True
+                Dim sText As String = Trim(txtParaValue.Text)
+                With sParams(lIndex)
+                    If bLostFocus And sText = Trim(GetConfigGridValueText(lIndex)) Then Exit Sub
+                    If Not txtParaValue.Enabled Or txtParaValue.ReadOnly Then
+                        ' Nothing is written without access.
+                    ElseIf .bText Then
+                        SetTextValue(.lNumber, sText, 0)
+                    ElseIf .bHexValue Then
+                        If sText <> "" Then SetValue(.lNumber, Val("&H" & sText & "&"), 0)
+                    ElseIf IsNumeric(sText) Then
+                        SetValue(.lNumber, TextToDouble(sText), 0)
+                    End If
+                End With
+                SetParamInInputLine(lSelectedNumber)
+                If Not bLostFocus Then txtParaValue.SelectAll()
+            Case Keys.Up, Keys.Down
+                If txtParaValue.Enabled And Not txtParaValue.ReadOnly And Not sParams(lIndex).bText Then
+                    SetValue(lSelectedNumber, ValueStepChange(sParams(lIndex).fValue, lSelectedNumber, e), 0)
+                    SetParamInInputLine(lSelectedNumber)
+                    txtParaValue.SelectAll()
+                End If
+                e.Handled = True
+            Case Keys.Escape
+                SetParamInInputLine(lSelectedNumber)
+                txtParaValue.SelectAll()
+            Case Else
+                GlobalKeyHandler(e, Me)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Lets through what the selected parameter takes: any text for text parameters, hex digits for
+    ''' hex parameters, else a signed decimal number.
+    ''' </summary>
+    Private Sub txtParaValue_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtParaValue.KeyPress
+        Dim lIndex As Integer = GetParamIndexByNumber(lSelectedNumber)
+        If e.KeyChar = Chr(13) Or e.KeyChar = Chr(27) Then
+            e.Handled = True
+        ElseIf lIndex < 0 Then
+            e.Handled = True
+        ElseIf sParams(lIndex).bText Then
+            ' Text parameters take any character.
+        ElseIf sParams(lIndex).bHexValue Then
+            If Not Uri.IsHexDigit(e.KeyChar) And e.KeyChar <> Chr(8) Then e.Handled = True
+        Else
+            NumericKeyPress(txtParaValue, e)
+        End If
     End Sub
 
 End Class

@@ -583,4 +583,28 @@ Partial Friend Class frmOptions
         NumericKeyHandler(txtUDPLocalPort(nIndex), New System.Windows.Forms.KeyEventArgs(e.KeyData), 1000, 65535)
     End Sub
 
+    ''' <summary>
+    ''' Digits only; Enter (and leaving the box) takes the delay into wDelay, which OK stores as
+    ''' wDelayTime. Text that is no number shows the last value again.
+    ''' </summary>
+    Private Sub txtDelay_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtDelay.KeyPress
+        If NumericKeyPress(txtDelay, eventArgs, False, False) Then
+            If IsNumeric(txtDelay.Text) AndAlso Val(txtDelay.Text) <= Short.MaxValue Then
+                wDelay = CShort(Val(txtDelay.Text))
+            End If
+            txtDelay.Text = wDelay.ToString
+            txtDelay.SelectAll()
+        End If
+    End Sub
+
+    Private Sub txtGraphDelay_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtGraphDelay.KeyPress
+        If NumericKeyPress(txtGraphDelay, eventArgs, False, False) Then
+            If IsNumeric(txtGraphDelay.Text) AndAlso Val(txtGraphDelay.Text) <= Short.MaxValue Then
+                wGraphDelay = CShort(Val(txtGraphDelay.Text))
+            End If
+            txtGraphDelay.Text = wGraphDelay.ToString
+            txtGraphDelay.SelectAll()
+        End If
+    End Sub
+
 End Class

@@ -40,10 +40,4 @@ Partial Class frmParametrizing
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
 
-    Public ReadOnly Property ZebraColor As Color? Implements HwParameters.Parameters.IFlexGridWithFilter.ZebraColor
-        Get
-            Return oZebraColor
-        End Get
-    End Property
-
 End Class

@@ -42,7 +42,7 @@ Partial Friend Class frmParametrizing
 		End Get
 	End Property
 
-	Public Property ZebraColor() As System.Nullable(Of Color)
+	Public Property ZebraColor() As System.Nullable(Of Color) Implements IFlexGridWithFilter.ZebraColor
 		Get
 			Return oZebraColor
 		End Get
@@ -312,7 +312,7 @@ Partial Friend Class frmParametrizing
 		End Try
 	End Sub
 
-	Public Sub ConnectionStatusChange(ByVal eStatus As Kommunikation.eCommStatus, Optional lParamChangeNumber As Integer = 0, Optional bParamChangeApply As Boolean = False) Implements IFlexGridWithFilter.ConnectionStatusChange
+	Public Sub ConnectionStatusChange(ByVal eStatus As Kommunikation.eCommStatus, Optional lParamChangeNumber As Integer = 0, Optional bParamChangeApply As Boolean = False)
 		Dim oGrid As C1FlexGrid = _sevList_0
 		' Switching between offline and online discards pending grid edits.
 		If eStatus = Kommunikation.eCommStatus.eChangeToOffline Or eStatus = Kommunikation.eCommStatus.eChangeToOnline Then _

@@ -812,4 +812,19 @@ Partial Friend Class frmParametrizing
         treeParametrizing_DoubleClick(treeParametrizing.Item(1), Nothing)
     End Sub
 
+
+    ''' <summary>
+    ''' Double-click (also Ctrl+T and a click on the row's mask icon): takes the row's parameter into
+    ''' the mask or out of it, then redraws the row and the mask menu state.
+    ''' </summary>
+    Private Sub sevList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _sevList_0.DoubleClick
+        Dim oGrid As C1.Win.C1FlexGrid.C1FlexGrid = CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
+        If oGrid.Row < oGrid.Rows.Fixed OrElse oGrid.Rows(oGrid.Row).UserData Is Nothing Then Exit Sub
+        Dim lIndex As Integer = CInt(oGrid.Rows(oGrid.Row).UserData)
+        If lIndex <= 0 OrElse lIndex > UBound(sParams) Then Exit Sub
+        sParams(lIndex).bParamInMask = Not sParams(lIndex).bParamInMask
+        Params.SetParamInList(lIndex, False)
+        gfrmMain.SetMenuOnOffline()
+    End Sub
+
 End Class

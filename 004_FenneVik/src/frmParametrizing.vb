@@ -73,10 +73,6 @@ Partial Friend Class frmParametrizing
 	''' </summary>
 	Private oZebraColor As Color? ' a color for FlexGrid background, In ParamList
 	Private iListTopRow As Integer 'EtoCInfo
-	''' <summary>
-	''' Nothing until assigned, so any lookup before that throws a NullReferenceException.
-	''' </summary>
-	Private Property oCollFieldParametersInfoForView As Dictionary(Of Integer, HwParameters.Parameters.VisibleState)  ' L'insieme dei campi (visibili e nascosti e editabili o no) da modificare
 	Private bDropDataInList As Boolean
 	Private sOldFullPath As String 'EtoCInfo
 

@@ -1902,4 +1902,21 @@ CheckFileSizeError:
         bFlxGrdOut = False
     End Sub
 
+
+    ''' <summary>
+    ''' Digits only; Enter (and leaving the box) takes the scan rate in ms (1 to 10000, as the
+    ''' stored value is checked) for the current recorder tab, then the buffer maximum is checked
+    ''' again as for the time buffer.
+    ''' </summary>
+    Private Sub txtRecScanRate_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRecScanRate.KeyPress
+        If NumericKeyPress(txtRecScanRate, eventArgs, False, False) Then
+            If IsNumeric(txtRecScanRate.Text) Then
+                lRecScanRate(wRecTabIndex) = CInt(Math.Max(1, Math.Min(10000, Val(txtRecScanRate.Text))))
+            End If
+            txtRecScanRate.Text = CStr(lRecScanRate(wRecTabIndex))
+            CheckMaxRecBuffer()
+            txtRecScanRate.SelectAll()
+        End If
+    End Sub
+
 End Class

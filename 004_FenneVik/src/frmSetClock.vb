@@ -162,4 +162,33 @@ Partial Friend Class frmSetClock
         fOffsetMinuten = (updownOffset.Value * 30) * 60 'Offset in Minuten
         txtOffset_KeyPress(updownOffset, New System.Windows.Forms.KeyPressEventArgs(ChrW(Keys.Enter)))
     End Sub
+
+    ''' <summary>
+    ''' Sets the unit's clock to the PC time plus the chosen time-zone offset, writing year to second
+    ''' into the clock parameters (sRTCNumber), then reads the clock back into the RTC fields.
+    ''' </summary>
+    Private Sub cmdSetRTC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSetRTC.Click
+        Dim dNow As Date = Date.FromOADate(Now.ToOADate + fTimeZoneOffset)
+
+        If Not sRTCNumber.bRTCInit Then
+            MsgBox(sLanguage(801), MsgBoxStyle.Exclamation, sLanguage(791))
+            Exit Sub
+        End If
+        Cursor.Current = Cursors.WaitCursor
+        With sRTCNumber
+            SetValue(.wYear, dNow.Year, Me.Handle.ToInt32)
+            SetValue(.wMonth, dNow.Month, Me.Handle.ToInt32)
+            SetValue(.wDate, dNow.Day, Me.Handle.ToInt32)
+            SetValue(.wWeekDay, CInt(dNow.DayOfWeek), Me.Handle.ToInt32)
+            SetValue(.wHour, dNow.Hour, Me.Handle.ToInt32)
+            SetValue(.wMinute, dNow.Minute, Me.Handle.ToInt32)
+            SetValue(.wSecond, dNow.Second, Me.Handle.ToInt32)
+        End With
+        If GetRTC(True) Then
+            txtRTCDate.Text = Date.FromOADate(sRTC.fDate).ToShortDateString
+            txtRTCTime.Text = Date.FromOADate(sRTC.fTime).ToLongTimeString
+        End If
+        Cursor.Current = Cursors.Default
+    End Sub
+
 End Class

@@ -268,7 +268,7 @@ Friend Class frmSevList
             MessageBox.Show(ex.ToString())
         End Try
     End Sub
-    Public Sub SetLanguageText()
+    Public Sub SetLanguageText() Implements HwParameters.Parameters.IFlexGridWithFilter.SetLanguageText
         Dim objFormControl As C1.Win.C1FlexGrid.C1FlexGrid = Nothing
         Dim iFontStyle As System.Drawing.FontStyle = FontStyle.Regular
 
@@ -926,7 +926,7 @@ Friend Class frmSevList
         Call Params.RowsCountChange(sender, True, False, True)
         iSortCol = e.Col
     End Sub
-    Public Sub MakeContextMenuList(ByRef sObj As C1.Win.C1FlexGrid.C1FlexGrid, ByVal iVisibledRowsCount As Integer)
+    Public Sub MakeContextMenuList(ByRef sObj As C1.Win.C1FlexGrid.C1FlexGrid, ByVal iVisibledRowsCount As Integer) Implements HwParameters.Parameters.IFlexGridWithFilter.MakeContextMenuList
         Dim iGridsCount As Integer
         iGridsCount = iVisibledRowsCount
         bFullMenu = False
@@ -1289,7 +1289,7 @@ Friend Class frmSevList
         Params.CheckVisibilityListRows(Me, oGrid, bFilterActive)
     End Sub
 
-    Public Function IsFilterRowCompletelyEmpty(ByRef sObj As C1FlexGrid, iCol As Integer) As Boolean
+    Public Function IsFilterRowCompletelyEmpty(ByRef sObj As C1FlexGrid, iCol As Integer) As Boolean Implements HwParameters.Parameters.IFlexGridWithFilter.IsFilterRowCompletelyEmpty
         Return Params.IsFilterRowCompletelyEmpty(Me, sObj, -1)
     End Function
     Public Sub SetCommonFilter(sTextForSearch As String, Optional oGrid As C1FlexGrid = Nothing) Implements HwParameters.Parameters.IFlexGridWithFilter.SetCommonFilter
@@ -1390,4 +1390,19 @@ Friend Class frmSevList
             Next
         End If
     End Sub
+
+    ''' <summary>
+    ''' Double-click (also Ctrl+T and a click on the row's mask icon): takes the row's parameter into
+    ''' the mask or out of it, then redraws the row and the mask menu state.
+    ''' </summary>
+    Private Sub sevList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim oGrid As C1.Win.C1FlexGrid.C1FlexGrid = CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
+        If oGrid.Row < oGrid.Rows.Fixed OrElse oGrid.Rows(oGrid.Row).UserData Is Nothing Then Exit Sub
+        Dim lIndex As Integer = CInt(oGrid.Rows(oGrid.Row).UserData)
+        If lIndex <= 0 OrElse lIndex > UBound(sParams) Then Exit Sub
+        sParams(lIndex).bParamInMask = Not sParams(lIndex).bParamInMask
+        Params.SetParamInList(lIndex, False)
+        gfrmMain.SetMenuOnOffline()
+    End Sub
+
 End Class

@@ -563,4 +563,39 @@ Friend Class frmStoredErrors
 			e.Handled = True
 		End If
 	End Sub
+
+	''' <summary>
+	''' Saves the error memory list as a tab-separated text file, captions first.
+	''' </summary>
+	Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
+		Using dlgSave As New System.Windows.Forms.SaveFileDialog
+			dlgSave.Filter = "Textfiles (*.txt)|*.txt"
+			dlgSave.DefaultExt = "txt"
+			dlgSave.Title = Me.Text
+			If dlgSave.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+			Dim sLines As New List(Of String)
+			With flxStoreErrors
+				For lRow As Integer = 0 To .Rows.Count - 1
+					Dim sCells As New List(Of String)
+					For lCol As Integer = 0 To .Cols.Count - 1
+						If .Cols(lCol).Visible Then sCells.Add(If(lRow = 0 And .Cols(lCol).Caption <> "", .Cols(lCol).Caption, CStr(.Item(lRow, lCol))))
+					Next
+					sLines.Add(String.Join(vbTab, sCells))
+				Next
+			End With
+			System.IO.File.WriteAllLines(dlgSave.FileName, sLines)
+		End Using
+	End Sub
+
+	''' <summary>
+	''' Keeps the buttons that act on listed errors in step with the list: clearing needs errors
+	''' online, acknowledging also a selected error row.
+	''' </summary>
+	Private Sub tmrMain_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmrMain.Tick
+		Dim bErrors As Boolean = bOnline And flxStoreErrors.Rows.Count > flxStoreErrors.Rows.Fixed
+		If cmdClearErrors.Enabled <> bErrors Then cmdClearErrors.Enabled = bErrors
+		Dim bAck As Boolean = bErrors And flxStoreErrors.Row >= flxStoreErrors.Rows.Fixed
+		If cmdErrorACK.Enabled <> bAck Then cmdErrorACK.Enabled = bAck
+	End Sub
+
 End Class

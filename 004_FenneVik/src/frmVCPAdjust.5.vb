@@ -159,4 +159,79 @@ Partial Friend Class frmVCPAdjust
         SetRegistry(sBlock, "CTPrim", fCTPrimSide)
         SetRegistry(sBlock, "CTSec", wCTSecSideIndex)
     End Sub
+
+#Region "Value entry"
+    ''' <summary>
+    ''' Enter writes the typed factor of one phase to its parameter (lParIndex indexes sParams) and
+    ''' shows the value formatted as the parameter is; other keys are filtered to a number.
+    ''' </summary>
+    Private Sub AdjustKeyPress(ByVal oBox As TextBox, ByVal lParIndex As Integer, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        If NumericKeyPress(oBox, eventArgs) Then
+            If IsNumeric(oBox.Text) And lParIndex > 0 Then
+                Call SetValue(sParams(lParIndex).lNumber, TextToDouble(oBox.Text), Me.Handle.ToInt32)
+                oBox.Text = GetParamFormat(lParIndex, sParams(lParIndex).fValue, False)
+            End If
+            oBox.SelectAll()
+        End If
+    End Sub
+
+    Private Sub txtGenAdjustFactor_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        Dim Index As Short = txtGenAdjustFactor.GetIndex(DirectCast(eventSender, TextBox))
+        AdjustKeyPress(txtGenAdjustFactor(Index), sIndex.lGenVoltageAdjust(Index), eventArgs)
+    End Sub
+
+    Private Sub txtMainsAdjustFactor_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        Dim Index As Short = txtMainsAdjustFactor.GetIndex(DirectCast(eventSender, TextBox))
+        AdjustKeyPress(txtMainsAdjustFactor(Index), sIndex.lMainsVoltageAdjust(Index), eventArgs)
+    End Sub
+
+    Private Sub txtCurrentAdjustFactor_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        Dim Index As Short = txtCurrentAdjustFactor.GetIndex(DirectCast(eventSender, TextBox))
+        AdjustKeyPress(txtCurrentAdjustFactor(Index), sIndex.lCurrentAdjust(Index), eventArgs)
+    End Sub
+
+    Private Sub txtCurrentOffset_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        Dim Index As Short = txtCurrentOffset.GetIndex(DirectCast(eventSender, TextBox))
+        AdjustKeyPress(txtCurrentOffset(Index), sIndex.lCurrentOffset(Index), eventArgs)
+    End Sub
+
+    Private Sub txtPhaseShiftAdjustFactor_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        Dim Index As Short = txtPhaseShiftAdjustFactor.GetIndex(DirectCast(eventSender, TextBox))
+        AdjustKeyPress(txtPhaseShiftAdjustFactor(Index), sIndex.lCVPhaseAdjust(Index), eventArgs)
+    End Sub
+
+    ''' <summary>
+    ''' Enter takes a transformer value greater than 0; otherwise the last value is shown again.
+    ''' </summary>
+    Private Function TransformerKeyPress(ByVal oBox As TextBox, ByRef fValue As Double, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) As Boolean
+        If NumericKeyPress(oBox, eventArgs, False) Then
+            If IsNumeric(oBox.Text) AndAlso TextToDouble(oBox.Text) > 0 Then fValue = TextToDouble(oBox.Text)
+            oBox.Text = CStr(fValue)
+            oBox.SelectAll()
+            Return True
+        End If
+        Return False
+    End Function
+
+    Private Sub txtVTPrimSide_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtVTPrimSide.KeyPress
+        If TransformerKeyPress(txtVTPrimSide, fVTPrimSide, eventArgs) Then fVTPhaseFactor = fVTSecSide / fVTPrimSide
+    End Sub
+
+    Private Sub txtVTRatio_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtVTRatio.KeyPress
+        TransformerKeyPress(txtVTRatio, fVTRatio, eventArgs)
+    End Sub
+
+    Private Sub txtPTRatio_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtPTRatio.KeyPress
+        TransformerKeyPress(txtPTRatio, fPTRatio, eventArgs)
+    End Sub
+
+    Private Sub txtCTPrimSide_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtCTPrimSide.KeyPress
+        If TransformerKeyPress(txtCTPrimSide, fCTPrimSide, eventArgs) Then fCTPhaseFactor = (fCTSecSide / fCTPrimSide) * fCTRatio
+    End Sub
+
+    Private Sub txtCTRatio_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtCTRatio.KeyPress
+        If TransformerKeyPress(txtCTRatio, fCTRatio, eventArgs) Then fCTPhaseFactor = (fCTSecSide / fCTPrimSide) * fCTRatio
+    End Sub
+#End Region
+
 End Class

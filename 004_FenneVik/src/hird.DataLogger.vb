@@ -193,7 +193,7 @@ Inherits HwParameters.BasicForm
         End If
     End Sub
 
-    Private Sub frmDataLogger_Shown(sender As Object, e As EventArgs)
+    Private Sub frmDataLogger_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
         If (ShowMessageAboutErrorInPartitions()) Then
             ' The form is closed before the download starts.

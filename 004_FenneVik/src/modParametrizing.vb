@@ -4,7 +4,10 @@ Partial Module modParametrizing
     Public Const VK_RBUTTON As Short = 2
     Public Const VK_SHIFT As Short = 16
     Public Const VK_CONTROL As Short = 17
-    Declare Function GetAsyncKeyState Lib "user32" (ByVal vKey As Integer) As Short
+    Function GetAsyncKeyState(ByVal vKey As Integer) As Short
+        ' Managed stand-in for user32: negative (high bit) while the key or mouse button is down.
+        Return If(IsKeyDown(vKey), CShort(-32768), CShort(0))
+    End Function
     Public sListBuffer As String = ""
 
     Structure LinkType

@@ -12,9 +12,9 @@ namespace WinDashboard.Dashboard
     using WinDashboard.PropertyForms;
     using WinDashboard.SetControls;
     using WinDashboard.UserControls;
-    using static WinDashboard.Dashboard.Enums;
-    using static WinDashboard.HelperControls.Enums;
-    using static WinDashboard.PropertyForms.Enums;
+    using WinDashboard.Dashboard.Enums;
+    using WinDashboard.HelperControls.Enums;
+    using WinDashboard.PropertyForms.Enums;
 
     /// <summary>
     /// This class provides the DBMenu functionality.
@@ -821,9 +821,9 @@ namespace WinDashboard.Dashboard
                 ob.SendToBack();
             }
 
-            if (m.SourceControl.GetType() == typeof(Combobox))
+            if (m.SourceControl.GetType() == typeof(UserControls.Combobox))
             {
-                var ob = (Combobox)m.SourceControl;
+                var ob = (UserControls.Combobox)m.SourceControl;
                 currId = ob.Tag.ToString();
                 ob.SendToBack();
             }
@@ -930,9 +930,9 @@ namespace WinDashboard.Dashboard
                 ob.BringToFront();
             }
 
-            if (m.SourceControl.GetType() == typeof(Combobox))
+            if (m.SourceControl.GetType() == typeof(UserControls.Combobox))
             {
-                var ob = (Combobox)m.SourceControl;
+                var ob = (UserControls.Combobox)m.SourceControl;
                 currId = ob.Tag.ToString();
                 ob.BringToFront();
             }
@@ -1143,7 +1143,7 @@ namespace WinDashboard.Dashboard
                     // The panel's Bounds are in its parent's coordinates while the children's
                     // Bounds are in panel coordinates, so this test compares two coordinate
                     // spaces.
-                    Rectangle dr = dbPanel.Bounds;
+                    System.Drawing.Rectangle dr = dbPanel.Bounds;
 
                     if (dr.IntersectsWith(ao.Bounds))
                     {

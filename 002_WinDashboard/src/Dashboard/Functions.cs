@@ -84,7 +84,7 @@ namespace WinDashboard.Dashboard
                 o.CurrentForm.SetEnabledRibbonTabs(true);
                 // Standart pages go into c1DockingTab1. All other page types go into c1DockingTab2
                 // and are also listed in the property grid's selector.
-                if (newpage.PageType == PageType.Standart)
+                if (newpage.PageType == PageType.Standard)
                 {
                     o.CurrentForm.c1DockingTab1.TabPages.Add(newTabPage);
                     o.CurrentForm.c1DockingTab1.Visible = true;
@@ -127,7 +127,7 @@ namespace WinDashboard.Dashboard
                 if (!Global.IsEditMode)
                 {
                     conditions.SetConditionPage(pl, newpage);
-                    if ((newpage.PageType == PageType.Standart) &&
+                    if ((newpage.PageType == PageType.Standard) &&
                         (!newTabPage.TabVisible) && (o.CurrentForm.c1DockingTab1.SelectedIndex == o.CurrentForm.c1DockingTab1.TabPages.IndexOf(newTabPage)))
                         o.CurrentForm.c1DockingTab1.SelectedIndex = -1;
                 }

@@ -101,7 +101,7 @@ namespace WinDashboard.Dashboard
                {
                   this._hoveredIndex = index;
 
-                  Rectangle rect = this._view.GetBounds(this._view.HoveredElement);
+                  System.Drawing.Rectangle rect = this._view.GetBounds(this._view.HoveredElement);
 
                   Point point = rect.Location;
                   // The tooltip sits at the item's top-right corner: an item at (0, 40) and 120

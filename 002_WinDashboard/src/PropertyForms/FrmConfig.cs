@@ -10,6 +10,7 @@ using WinDashboard.Dashboard;
 using WinDashboard.Dashboard.Enums;
 using WinDashboard.PropertyForms;
 using WinDashboard.Properties;
+using Image = System.Drawing.Image;
 
 namespace WinDashboard.PropertyForms
 {

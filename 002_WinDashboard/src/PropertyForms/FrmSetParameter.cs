@@ -10,6 +10,7 @@ using C1.Win.C1FlexGrid;
 using System.Text.RegularExpressions;
 using WinDashboard.Dashboard;
 using HwParameters;
+using VisualStyle = C1.Win.C1FlexGrid.VisualStyle;
 
 namespace WinDashboard.PropertyForms
 {

@@ -86,8 +86,8 @@ namespace WinDashboard.SetControls
             // or the cast throws. Both indexes must be in range for that collection.
             if (dOld.GetType() == typeof(BulbImage))
             {
-                curPage.BulbImages[indexOld] = (BulbImage)dNew;
-                curPage.BulbImages[indexNew] = (BulbImage)dOld;
+                curPage.BulbImages[indexOld] = (Dashboard.BulbImage)dNew;
+                curPage.BulbImages[indexNew] = (Dashboard.BulbImage)dOld;
             }
 
             // Each check compares exact types with GetType(), so a subclass of one of these types
@@ -100,20 +100,20 @@ namespace WinDashboard.SetControls
 
             if (dOld.GetType() == typeof(Checkbox))
             {
-                curPage.Checkboxes[indexOld] = (Checkbox)dNew;
-                curPage.Checkboxes[indexNew] = (Checkbox)dOld;
+                curPage.Checkboxes[indexOld] = (Dashboard.Checkbox)dNew;
+                curPage.Checkboxes[indexNew] = (Dashboard.Checkbox)dOld;
             }
 
             if (dOld.GetType() == typeof(Circle))
             {
-                curPage.Circles[indexOld] = (Circle)dNew;
-                curPage.Circles[indexNew] = (Circle)dOld;
+                curPage.Circles[indexOld] = (Dashboard.Circle)dNew;
+                curPage.Circles[indexNew] = (Dashboard.Circle)dOld;
             }
 
             if (dOld.GetType() == typeof(Combobox))
             {
-                curPage.Comboboxes[indexOld] = (Combobox)dNew;
-                curPage.Comboboxes[indexNew] = (Combobox)dOld;
+                curPage.Comboboxes[indexOld] = (Dashboard.Combobox)dNew;
+                curPage.Comboboxes[indexNew] = (Dashboard.Combobox)dOld;
             }
 
             if (dOld.GetType() == typeof(Dashboard.FlowLayoutPanel))
@@ -124,50 +124,50 @@ namespace WinDashboard.SetControls
 
             if (dOld.GetType() == typeof(Gauge1))
             {
-                curPage.Gauge1s[indexOld] = (Gauge1)dNew;
-                curPage.Gauge1s[indexNew] = (Gauge1)dOld;
+                curPage.Gauge1s[indexOld] = (Dashboard.Gauge1)dNew;
+                curPage.Gauge1s[indexNew] = (Dashboard.Gauge1)dOld;
             }
 
             if (dOld.GetType() == typeof(Gauge2))
             {
-                curPage.Gauge2s[indexOld] = (Gauge2)dNew;
-                curPage.Gauge2s[indexNew] = (Gauge2)dOld;
+                curPage.Gauge2s[indexOld] = (Dashboard.Gauge2)dNew;
+                curPage.Gauge2s[indexNew] = (Dashboard.Gauge2)dOld;
             }
 
             if (dOld.GetType() == typeof(Gauge3))
             {
-                curPage.Gauge3s[indexOld] = (Gauge3)dNew;
-                curPage.Gauge3s[indexNew] = (Gauge3)dOld;
+                curPage.Gauge3s[indexOld] = (Dashboard.Gauge3)dNew;
+                curPage.Gauge3s[indexNew] = (Dashboard.Gauge3)dOld;
             }
 
             if (dOld.GetType() == typeof(Gauge4))
             {
-                curPage.Gauge4s[indexOld] = (Gauge4)dNew;
-                curPage.Gauge4s[indexNew] = (Gauge4)dOld;
+                curPage.Gauge4s[indexOld] = (Dashboard.Gauge4)dNew;
+                curPage.Gauge4s[indexNew] = (Dashboard.Gauge4)dOld;
             }
 
             if (dOld.GetType() == typeof(Gauge5))
             {
-                curPage.Gauge5s[indexOld] = (Gauge5)dNew;
-                curPage.Gauge5s[indexNew] = (Gauge5)dOld;
+                curPage.Gauge5s[indexOld] = (Dashboard.Gauge5)dNew;
+                curPage.Gauge5s[indexNew] = (Dashboard.Gauge5)dOld;
             }
 
             if (dOld.GetType() == typeof(Gauge6))
             {
-                curPage.Gauge6s[indexOld] = (Gauge6)dNew;
-                curPage.Gauge6s[indexNew] = (Gauge6)dOld;
+                curPage.Gauge6s[indexOld] = (Dashboard.Gauge6)dNew;
+                curPage.Gauge6s[indexNew] = (Dashboard.Gauge6)dOld;
             }
 
             if (dOld.GetType() == typeof(Gauge7))
             {
-                curPage.Gauge7s[indexOld] = (Gauge7)dNew;
-                curPage.Gauge7s[indexNew] = (Gauge7)dOld;
+                curPage.Gauge7s[indexOld] = (Dashboard.Gauge7)dNew;
+                curPage.Gauge7s[indexNew] = (Dashboard.Gauge7)dOld;
             }
 
             if (dOld.GetType() == typeof(Gauge9))
             {
-                curPage.Gauge9s[indexOld] = (Gauge9)dNew;
-                curPage.Gauge9s[indexNew] = (Gauge9)dOld;
+                curPage.Gauge9s[indexOld] = (Dashboard.Gauge9)dNew;
+                curPage.Gauge9s[indexNew] = (Dashboard.Gauge9)dOld;
             }
 
             if (dOld.GetType() == typeof(Dashboard.Image))
@@ -184,26 +184,26 @@ namespace WinDashboard.SetControls
 
             if (dOld.GetType() == typeof(Line))
             {
-                curPage.Lines[indexOld] = (Line)dNew;
-                curPage.Lines[indexNew] = (Line)dOld;
+                curPage.Lines[indexOld] = (Dashboard.Line)dNew;
+                curPage.Lines[indexNew] = (Dashboard.Line)dOld;
             }
 
             if (dOld.GetType() == typeof(Listbox))
             {
-                curPage.Listboxes[indexOld] = (Listbox)dNew;
-                curPage.Listboxes[indexNew] = (Listbox)dOld;
+                curPage.Listboxes[indexOld] = (Dashboard.Listbox)dNew;
+                curPage.Listboxes[indexNew] = (Dashboard.Listbox)dOld;
             }
 
             if (dOld.GetType() == typeof(LNLcontainer))
             {
-                curPage.LNLcontainers[indexOld] = (LNLcontainer)dNew;
-                curPage.LNLcontainers[indexNew] = (LNLcontainer)dOld;
+                curPage.LNLcontainers[indexOld] = (Dashboard.LNLcontainer)dNew;
+                curPage.LNLcontainers[indexNew] = (Dashboard.LNLcontainer)dOld;
             }
 
             if (dOld.GetType() == typeof(LTLcontainer))
             {
-                curPage.LTLcontainers[indexOld] = (LTLcontainer)dNew;
-                curPage.LTLcontainers[indexNew] = (LTLcontainer)dOld;
+                curPage.LTLcontainers[indexOld] = (Dashboard.LTLcontainer)dNew;
+                curPage.LTLcontainers[indexNew] = (Dashboard.LTLcontainer)dOld;
             }
 
             if (dOld.GetType() == typeof(Dashboard.NumericUpDown))
@@ -214,8 +214,8 @@ namespace WinDashboard.SetControls
 
             if (dOld.GetType() == typeof(OnOff))
             {
-                curPage.OnOffs[indexOld] = (OnOff)dNew;
-                curPage.OnOffs[indexNew] = (OnOff)dOld;
+                curPage.OnOffs[indexOld] = (Dashboard.OnOff)dNew;
+                curPage.OnOffs[indexNew] = (Dashboard.OnOff)dOld;
             }
 
             if (dOld.GetType() == typeof(Dashboard.Rectangle))
@@ -226,8 +226,8 @@ namespace WinDashboard.SetControls
 
             if (dOld.GetType() == typeof(Textbox))
             {
-                curPage.Textboxes[indexOld] = (Textbox)dNew;
-                curPage.Textboxes[indexNew] = (Textbox)dOld;
+                curPage.Textboxes[indexOld] = (Dashboard.Textbox)dNew;
+                curPage.Textboxes[indexNew] = (Dashboard.Textbox)dOld;
             }
         }
 

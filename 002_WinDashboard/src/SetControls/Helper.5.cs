@@ -21,7 +21,6 @@ namespace WinDashboard.SetControls
     using WinDashboard.PropertyForms;
     using WinDashboard.UserControls;
     using WinDashboard.Dashboard.Interfaces;
-    using Rectangle = System.Drawing.Rectangle;
 
     /// <summary>
     /// This class overrides some methods performed by the controls.
@@ -39,7 +38,7 @@ namespace WinDashboard.SetControls
                 DBPanel pnl;
                 int grCont = 0;
                 Control c;
-                Rectangle rect = Dashboard.Global.groupRectangle;
+                System.Drawing.Rectangle rect = Dashboard.Global.groupRectangle;
 
                 // The sender is either the panel itself or a Rectangle control on it; for a
                 // Rectangle the selection rectangle is stored relative to that control and has to
@@ -52,7 +51,7 @@ namespace WinDashboard.SetControls
                 {
                     pnl = (DBPanel)((UserControls.Rectangle)sender).Parent;
                     // Convert test rect location to point of DBPanel
-                    rect = new Rectangle(pnl.PointToClient(((UserControls.Rectangle)sender).PointToScreen(Dashboard.Global.groupRectangle.Location)), Dashboard.Global.groupRectangle.Size);
+                    rect = new System.Drawing.Rectangle(pnl.PointToClient(((UserControls.Rectangle)sender).PointToScreen(Dashboard.Global.groupRectangle.Location)), Dashboard.Global.groupRectangle.Size);
                 }
 
                 // Count number of controls in SelectionRect
@@ -98,7 +97,7 @@ namespace WinDashboard.SetControls
                     if (Dashboard.Global.SelectedControls.Count == 1)
                     {
                         pnl.DrawResizeRectangle(WinDashboard.HelperControls.Enums.SizableRectAction.Delete);
-                        Dashboard.Global.groupRectangle = new Rectangle(0, 0, 0, 0);
+                        Dashboard.Global.groupRectangle = new System.Drawing.Rectangle(0, 0, 0, 0);
                         ((Control)sender).Parent.Invalidate();
                     }
                     Dashboard.SelectedControlList.Clear();
@@ -198,7 +197,7 @@ namespace WinDashboard.SetControls
                 upperLeftY = Dashboard.Global.DashLineselectionStart.Y > Dashboard.Global.DashLineselectionEnd.Y ? Dashboard.Global.DashLineselectionEnd.Y : Dashboard.Global.DashLineselectionStart.Y;
                 w = Dashboard.Global.DashLineselectionStart.X > Dashboard.Global.DashLineselectionEnd.X ? Dashboard.Global.DashLineselectionStart.X - Dashboard.Global.DashLineselectionEnd.X : Dashboard.Global.DashLineselectionEnd.X - Dashboard.Global.DashLineselectionStart.X;
                 h = Dashboard.Global.DashLineselectionStart.Y > Dashboard.Global.DashLineselectionEnd.Y ? Dashboard.Global.DashLineselectionStart.Y - Dashboard.Global.DashLineselectionEnd.Y : Dashboard.Global.DashLineselectionEnd.Y - Dashboard.Global.DashLineselectionStart.Y;
-                Dashboard.Global.groupRectangle = new Rectangle(upperLeftX, upperLeftY, w, h);
+                Dashboard.Global.groupRectangle = new System.Drawing.Rectangle(upperLeftX, upperLeftY, w, h);
 
                 // The PictureBox is added only once per drag and is removed again in PanelMouseUp.
                 if (!((DBPanel)sender).Controls.Contains(groupRamen))
@@ -225,7 +224,7 @@ namespace WinDashboard.SetControls
                 w = DashLineselectionStartRect.X > DashLineselectionEndRect.X ? DashLineselectionStartRect.X - DashLineselectionEndRect.X : DashLineselectionEndRect.X - DashLineselectionStartRect.X;
                 h = DashLineselectionStartRect.Y > DashLineselectionEndRect.Y ? DashLineselectionStartRect.Y - DashLineselectionEndRect.Y : DashLineselectionEndRect.Y - DashLineselectionStartRect.Y;
 
-                Dashboard.Global.groupRectangle = new Rectangle(upperLeftX, upperLeftY, w, h);
+                Dashboard.Global.groupRectangle = new System.Drawing.Rectangle(upperLeftX, upperLeftY, w, h);
             }
 
             // The PictureBox always follows groupRectangle, so it must exist before this line; a
@@ -348,7 +347,7 @@ namespace WinDashboard.SetControls
                 if (Dashboard.Global.groupRectangle.Size != new Size(0, 0))
                 {
                     this.SetSelectedControls(sender);
-                    Dashboard.Global.groupRectangle = new Rectangle(0, 0, 0, 0);
+                    Dashboard.Global.groupRectangle = new System.Drawing.Rectangle(0, 0, 0, 0);
                     isResize = false;
                 }
 
@@ -978,7 +977,7 @@ namespace WinDashboard.SetControls
         /// <param name="isMove">Defines whether an object can be moved or not</param>
         private void mouseOverBulb(object sender, MouseEventArgs e, bool isMove)
         {
-            var ctrl = (Bulb)sender;
+            var ctrl = (UserControls.Bulb)sender;
             int width = ctrl.Width;
             int height = ctrl.Height;
             Point location = ctrl.Location;

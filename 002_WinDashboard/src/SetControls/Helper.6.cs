@@ -13,7 +13,6 @@ using HelperControls = WinDashboard.HelperControls;
 using WinDashboard.UserControls;
 using WinDashboard.Dashboard;
 using Enums = WinDashboard.Dashboard.Enums;
-using Parameter = WinDashboard.Dashboard.Parameter;
 using Rectangle = WinDashboard.Dashboard.Rectangle;
 using Label = WinDashboard.Dashboard.Label;
 using Button = WinDashboard.Dashboard.Button;

@@ -508,8 +508,17 @@ namespace WinDashboard.SetControls
         #region KEYBOARD EVENTS
         // Keyboard events
 
-        [DllImport("user32", EntryPoint = "HideCaret")]
-        private static extern bool HideCaret(IntPtr hWnd);
+        // user32's HideCaret, done managed (Mono has no user32): the text box of the window
+        // shows no caret because it takes no selection and no typing.
+        private static bool HideCaret(IntPtr hWnd)
+        {
+            if (Control.FromHandle(hWnd) is TextBoxBase tb)
+            {
+                tb.SelectionLength = 0;
+                return true;
+            }
+            return false;
+        }
         #endregion
     }
 }

@@ -17,6 +17,7 @@ using C1.Win.C1List;
 using Button = WinDashboard.Dashboard.Button;
 using Image = WinDashboard.Dashboard.Image;
 using FlowLayoutPanel = WinDashboard.Dashboard.FlowLayoutPanel;
+using Enums = WinDashboard.Dashboard.Enums;
 
 
 

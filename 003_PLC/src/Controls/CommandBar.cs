@@ -394,6 +394,11 @@ namespace PLC.Controls.Command
         /// Values up to 171 are taken as diagram command ids unchanged; the program's own commands
         /// above that are mapped to 172-186, and any other value falls back to 171.
         /// </summary>
+        internal static int ConvertToDiagramCommand(this int source)
+        {
+            return ((PlcDiagramCommand)source).ConvertToDiagramCommand();
+        }
+
         internal static int ConvertToDiagramCommand(this PlcDiagramCommand source)
         {
             if ((int)source <= 171)

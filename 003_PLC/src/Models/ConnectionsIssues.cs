@@ -160,8 +160,8 @@ namespace PLC.Models
                         // Parameters whose index is above 0 and that are not in seconds, or whose
                         // minimum is 0 or above, are offered conversion.
                         if (FunctionsScheme.GetOperatorByGuid(sourceShape.UniqueId).ParamIndex > 0
-                        && (Global.PlcParameters[MySourceOperator.ParamIndex].sUnit != "s"
-                        || Global.PlcParameters[MySourceOperator.ParamIndex].fParMin >= 0))
+                        && (Global.PlcParameters[MySourceOperator.testOperator.ParamNumbers(MySourceOperator)].sUnit != "s"
+                        || Global.PlcParameters[MySourceOperator.testOperator.ParamNumbers(MySourceOperator)].fParMin >= 0))
                         {
                             converShape = true;
                         }

@@ -25,7 +25,7 @@ namespace PLC.Models
         {
             return !warning_Errors.IsWarning() && !warning_Errors.IsInformation();
         }
-        internal static string GetDescription(this Issues warning_Errors, string[] additionalText)
+        internal static string GetDescription(this Issues warning_Errors, params string[] additionalText)
         {
             switch (warning_Errors)
             {

@@ -1,14 +1,9 @@
 using Nevron.Diagram;
 using Nevron.Diagram.Extensions;
 using Nevron.UI;
-using PLC.Methods;
 using System;
 using System.IO;
-using C1.Win.C1Document.Rels;
-using C1.Win.C1Document;
 using System.Windows.Forms;
-using PLC.Methods.Compilation;
-using PLC.Props;
 using Nevron.Serialization;
 using C1.Zip;
 using System.Security.Cryptography;

@@ -29,6 +29,7 @@ namespace PLC.Utils
             YesNoCancel = 3,
             YesNo = 4,
             RetryCancel = 5,
+            SaveCancel = 6,
             Critical = 16,
             Question = 32,
             Exclamation = 48,

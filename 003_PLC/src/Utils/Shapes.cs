@@ -55,13 +55,13 @@ namespace PLC.Utils
         }
 
         //현재 도형의 입력 인덱스로 연결된 개체 리턴
-        internal static NShape GetConnectedElementByInputIndex(NShape connectedShape, string inputIndex)
+        internal static NShape GetConnectedElementByInputIndex(this NShape connectedShape, string inputIndex)
         {
             return GetConnectedElementByPort(connectedShape, "Input" + inputIndex);
         }
 
         //현재 도형의 출력에 연결된 개체 리턴
-        internal static NShape GetConnectedElementByOutput(NShape connectedShape)
+        internal static NShape GetConnectedElementByOutput(this NShape connectedShape)
         {
             return GetConnectedElementByPort(connectedShape, "Output");
         }
@@ -779,9 +779,8 @@ namespace PLC.Utils
                     // Finds where the horizontal line for input i meets the small inner curve, so
                     // the input lead stops at the curved back edge instead of the bounding box.
                     double tempx = GetXFromBezierByY(new PointF[] { point1a, point2a, point3a, point4a }, ((i) * (height + startPoint.Y) / (inputCount + 1)));
-                    // This comparison with NaN is always false, so this fallback never runs and a
-                    // NaN from the search reaches the line end unchanged.
-                    if (tempx == double.NaN)
+                    // When the search finds no step, the point on the curve at t is used instead.
+                    if (double.IsNaN(tempx))
                     {
                         // x getting from bezier function
                         tempx = Math.Pow(1 - t, 3) * point1a.X + 3 * Math.Pow(1 - t, 2) * t * point2a.X + 3 * (1 - t) * Math.Pow(t, 2) * point3a.X + Math.Pow(t, 3) * point4a.X;

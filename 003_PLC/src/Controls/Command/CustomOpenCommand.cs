@@ -1,4 +1,5 @@
 using PLC.Models;
+using Nevron.Diagram;
 using Nevron.Diagram.WinForm;
 using Nevron.Diagram.WinForm.Commands;
 using System;

@@ -26,7 +26,7 @@ namespace PLC.Controls.Command
             Func<bool> _methodForEnabled,
             Func<bool> _methodForChecked,
             ICommandSettings settings)
-            : base((int)ENDiagramCommandRange.Custom, PlcDiagramCommand.DebugMode.ConvertToDiagramCommand())
+            : base((int)Nevron.Diagram.DiagramCommandRange.Custom, PlcDiagramCommand.DebugMode.ConvertToDiagramCommand())
         {
             MethodForExecute = _methodForExecute;
             MethodForEnabled = _methodForEnabled;

@@ -17,9 +17,10 @@ namespace PLC.Controls.Command
         View,
         Insert,
         Format,
-        Action,
-        Layout,
         Tools,
+        Layout,
+        Action,
+        Windows,
         Help,
         Test
     }

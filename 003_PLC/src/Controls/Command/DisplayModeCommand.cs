@@ -26,7 +26,7 @@ namespace PLC.Controls.Command
             Func<bool> _methodForEnabled,
             Func<bool> _methodForChecked,
             ICommandSettings settings)
-            : base((int)ENDiagramCommandRange.Custom, PlcDiagramCommand.DisplayMode.ConvertToDiagramCommand())
+            : base((int)Nevron.Diagram.DiagramCommandRange.Custom, PlcDiagramCommand.DisplayMode.ConvertToDiagramCommand())
         {
             MethodForExecute = _methodForExecute;
             MethodForEnabled = _methodForEnabled;

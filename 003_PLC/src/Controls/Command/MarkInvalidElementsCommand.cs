@@ -23,7 +23,7 @@ namespace PLC.Controls.Command
             Func<bool> _methodForEnabled,
             Func<bool> _methodForChecked,
             ICommandSettings settings)
-            : base((int)ENDiagramCommandRange.ToolsOption, PlcDiagramCommand.MarkInvalidElements.ConvertToDiagramCommand())
+            : base((int)DiagramCommandRange.Tools, PlcDiagramCommand.MarkInvalidElements.ConvertToDiagramCommand())
         {
             MethodForExecute = _methodForExecute;
             MethodForEnabled = _methodForEnabled;

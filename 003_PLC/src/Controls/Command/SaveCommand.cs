@@ -31,7 +31,7 @@ namespace PLC.Controls.Command
             Action<PlcDocument, string> _methodForExecute,
             Func<string> _getFileName,
             ICommandSettings settings)
-            : base((int)ENDiagramCommandRange.FileFileRelated, PlcDiagramCommand.Save.ConvertToDiagramCommand())
+            : base((int)DiagramCommandRange.File, PlcDiagramCommand.Save.ConvertToDiagramCommand())
         {
             MethodForExecute = _methodForExecute;
             GetFileName = _getFileName;

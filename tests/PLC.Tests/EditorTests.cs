@@ -1,0 +1,146 @@
+using System;
+using System.IO;
+using System.Linq;
+using System.Windows.Forms;
+using Nevron.Diagram;
+using Nevron.Diagram.Filters;
+using PLC.Models;
+using Xunit;
+
+namespace PLC.Tests
+{
+    /// <summary>The editor's jobs, run in the window the way a host opens it.</summary>
+    [Collection("editor")]
+    public class EditorTests
+    {
+        /// <summary>Parameter 100 on slot 0 -> NOT -> binary variable 3.</summary>
+        static (PlcCompositeShape input, PlcCompositeShape not, PlcCompositeShape output) BuildNotDiagram(TestEditor editor)
+        {
+            var input = Host.Place(editor, OperatorType.GetParameter, 20, 20);
+            var not = Host.Place(editor, OperatorType.Not, 150, 20);
+            var output = Host.Place(editor, OperatorType.SetBinaryVar, 300, 20);
+            Assert.True(Host.Connect(editor, Host.Port(input, "Output"), Host.Port(not, "Input0")));
+            Assert.True(Host.Connect(editor, Host.Port(not, "Output"), Host.Port(output, "Input0")));
+            editor.EditorPLCInfo.ParameterNumbers[0] = 100;
+            FunctionsScheme.GetOperatorByGuid(input.UniqueId).ParamIndex = 0;
+            input.ParamIndex = 0;
+            FunctionsScheme.GetOperatorByGuid(output.UniqueId).ParamIndex = 3;
+            output.ParamIndex = 3;
+            return (input, not, output);
+        }
+
+        [Fact]
+        public void Compile_NotDiagram_GivesPostfixCode()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                BuildNotDiagram(editor);
+                // SetBinaryVar 13 with index 3, NOT 22, GetParameter 1 with used-slot 0, read in postfix order.
+                Assert.Equal(new[] { 1, 0, 22, 13, 3 }, editor.Compile());
+            }
+        }
+
+        [Fact]
+        public void Decompile_CodeFromSystem_BuildsTheSameDiagram()
+        {
+            var info = new TestPlcInfo();
+            info.oPLCCode = new[] { 1, 0, 22, 13, 3 };
+            info.CurrConfig.iCodeSize = 5;
+            info.ParameterNumbers[0] = 100;
+            Assert.True(info.LoadPlcCode(info.PrepareDataForSaveInFile()));
+
+            using (var editor = Host.Open(Global.LoadingMode.SystemDiagram, info))
+            {
+                var blocks = editor.View.Document.ActiveLayer.Children(NFilters.Shape2D).OfType<PlcCompositeShape>().ToList();
+                Assert.Equal(new[] { OperatorType.Not, OperatorType.GetParameter, OperatorType.SetBinaryVar },
+                    blocks.Select(b => b.Operation).OrderBy(o => o).ToArray());
+                Assert.Equal(new[] { 1, 0, 22, 13, 3 }, editor.Compile());
+            }
+        }
+
+        [Fact]
+        public void Connect_InputBlockStraightToOutputBlock_IsRefused()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var input = Host.Place(editor, OperatorType.GetParameter, 20, 20);
+                var output = Host.Place(editor, OperatorType.SetBinaryVar, 150, 20);
+                var not = Host.Place(editor, OperatorType.Not, 300, 20);
+                Host.Messages.Clear();
+                Assert.False(Host.Connect(editor, Host.Port(input, "Output"), Host.Port(output, "Input0")));
+                Assert.Null(Host.Port(output, "Input0").Plugs);
+                Assert.Equal(new[] { "T2298" }, Host.Messages);
+                Assert.True(Host.Connect(editor, Host.Port(input, "Output"), Host.Port(not, "Input0")));
+            }
+        }
+
+        [Fact]
+        public void ErrorList_UnconnectedBlock_IsReportedAndSelectable()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var not = Host.Place(editor, OperatorType.Not, 150, 20);
+                var errors = (System.Collections.Generic.List<IssuesItem>)editor.Call("GetSchemaErrors");
+                var error = errors.First(e => e.OperatorId == not.UniqueId && PLC.Models.Extensions.IsError(e.Warning_ErrorsType));
+                editor.View.Selection.DeselectAll();
+                editor.Call("SelectElementOnView", error.OperatorId);
+                Assert.Same(not, editor.View.Selection.FirstNode);
+            }
+        }
+
+        [Fact]
+        public void SaveAndOpen_PlcFile_RestoresDiagramAndRecentFiles()
+        {
+            string file = Path.Combine(Path.GetTempPath(), "plc_test_" + Guid.NewGuid().ToString("N") + ".plc");
+            var db = new TestDb();
+            try
+            {
+                using (var editor = Host.Open(Global.LoadingMode.NewDiagram, null, db))
+                {
+                    BuildNotDiagram(editor);
+                    editor.FileToSave = file;
+                    editor.Run(2);
+                    Assert.True(File.Exists(file));
+                    Assert.Equal(file, editor.DefaultFileName);
+                    Assert.False(editor.View.Document.IsModified);
+                }
+                Assert.Single(db.Saved);
+
+                using (var editor = Host.Open(Global.LoadingMode.NewDiagram, null, db))
+                {
+                    editor.FileToOpen = file;
+                    editor.Run(1);
+                    Assert.Equal(3, editor.View.Document.ActiveLayer.Children(NFilters.Shape2D).OfType<PlcCompositeShape>().Count());
+                    Assert.Equal(new[] { 1, 0, 22, 13, 3 }, editor.Compile());
+                    Assert.Equal(file, editor.DefaultFileName);
+                    Assert.Equal(file, editor.RecentFile(0));
+                }
+            }
+            finally
+            {
+                File.Delete(file);
+            }
+        }
+
+        [Fact]
+        public void DebugMode_EvaluatesLogicFromParameterValues()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var d = BuildNotDiagram(editor);
+                Global.PlcParameters[100].fValue = 0;
+                editor.Run(174);
+                try
+                {
+                    Assert.True(DebugModeTest.IsExecuted);
+                    Assert.Equal(1, FunctionsScheme.GetOperatorByGuid(d.not.UniqueId).testOperator.Result);
+                }
+                finally
+                {
+                    editor.Run(174);
+                }
+                Assert.False(DebugModeTest.IsExecuted);
+            }
+        }
+    }
+}
