@@ -346,6 +346,8 @@ namespace WinDashboard
             this.treeView1.TabIndex = 0x64;
             this.imageList1.ImageStream = (ImageListStreamer)manager.GetObject("imageList1.ImageStream");
             this.imageList1.TransparentColor = Color.Transparent;
+            // the picture list of the check tree ships no pictures: blank placeholders for its four keys
+            if (this.imageList1.Images.Count == 0) for (int i = 0; i < 4; i++) this.imageList1.Images.Add(new Bitmap(16, 16));
             this.imageList1.Images.SetKeyName(0, "Link.png");
             this.imageList1.Images.SetKeyName(1, "Flag_redHS.png");
             this.imageList1.Images.SetKeyName(2, "Flag_blueHS.png");

@@ -70,7 +70,7 @@ Public MustInherit Class ControlArrays(Of T As Control)
     End Property
 
     Public Overridable Sub Add(ByVal item As T)
-        Item(UBound + 1) = item
+        Me.Item(UBound + 1) = item
     End Sub
 
     Public Overridable Sub Clear()

@@ -63,8 +63,8 @@ Partial Module Definitionen
     End Enum
 
     Public Enum LangMenu As Short
-        LoadConfig = 2410
-        SaveConfig = 2411
+        LoadConfig = 190        ' the texts of Datei > Auswahl laden / speichern (SetMenu)
+        SaveConfig = 191
     End Enum
 
     ''' <summary>A device mode owns the parameter numbers from wBaseNumber on (Params.3 print).</summary>

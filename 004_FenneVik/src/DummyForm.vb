@@ -22,6 +22,16 @@ Public Class DummyForm
         If MyParentForm Is Nothing Then MyParentForm = Me
     End Sub
 
+    ''' <summary>Owner window of a dialog with this caption (CMDialog.LoadiniDialog).</summary>
+    Public Function LoadiniDialog(ByVal sCaption As String) As Form
+        Return CMDialog.LoadiniDialog(Me, sCaption)
+    End Function
+
+    ''' <summary>Stores the dialog position and frees the owner (CMDialog.SaveiniDialog).</summary>
+    Public Sub SaveiniDialog()
+        CMDialog.SaveiniDialog(Me)
+    End Sub
+
     Public ReadOnly Property wLeft() As Integer
         Get
             Return Me.Left

@@ -432,7 +432,9 @@ Partial Module Kommunikation
         bVersionChecked = True
         If Not GetAllowedVersion(sProperties, False, True, wAllowedInfo, True) Then
             wVersionAllowed = wAllowedInfo
-            StopCommunication(True, False)
+            SendCommand("x", "")
+            GetResponse(fGlobalTimeout)
+            StopCommunication(True, True)
             bTimeOut = False
             Exit Function
         End If

@@ -150,4 +150,27 @@ Partial Friend Class frmChangeErrorRatings
 		lblName.Text = e.Item.SubItems(1).Text
 		xItem = e.Item
 	End Sub
+
+	''' <summary>
+	''' Digits only; Enter selects the error with the typed number in the list (and shows its name).
+	''' </summary>
+	Private Sub txtNumber_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+		If NumericKeyPress(txtNumber, eventArgs, False, False) Then SelectErrorByNumber()
+	End Sub
+
+	Private Sub txtNumber_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+		SelectErrorByNumber()
+	End Sub
+
+	Private Sub SelectErrorByNumber()
+		For Each oItem As ListViewItem In lvwErrorRatings.Items
+			If Trim(oItem.Text) = Trim(txtNumber.Text) Then
+				oItem.Selected = True
+				oItem.Focused = True
+				oItem.EnsureVisible()
+				Exit For
+			End If
+		Next
+	End Sub
+
 End Class

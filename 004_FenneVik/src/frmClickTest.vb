@@ -435,4 +435,23 @@ Partial Friend Class frmClickTest
     End Sub
 
 
+
+    ''' <summary>
+    ''' Starts or stops the click test (CommClickTest with the chosen cylinder, extended mode with the
+    ''' current tab); a failed command leaves the test off, as MainModule.ClickTest does.
+    ''' </summary>
+    Private Sub cmdStartStopTest_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim Res As Integer
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        bClickTestOn = Not bClickTestOn
+        Res = CommClickTest(bClickTestOn, If(bSinglClickTest, CInt(wClickTestValue), 0), bClickTestExtended, If(bClickTestExtended, CInt(wClickTestExtTab), 0))
+        If Res <> 0 Then
+            bClickTestOn = False
+            NORROLIXMsgBox(sLanguage(260), vbExclamation, sLanguage(259), -1)
+        End If
+        bClickTestStart = bClickTestOn
+        cmdStartStopTest.Text = If(bClickTestOn, sLanguage(1333), sLanguage(1334))
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+    End Sub
+
 End Class

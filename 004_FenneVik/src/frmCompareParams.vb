@@ -455,4 +455,28 @@ Friend Class frmCompareParams
             cmdSelApply.Enabled = False
         End If
     End Sub
+
+    ''' <summary>
+    ''' Writes the file values of the selected rows (the row's UserData is the parameter number, the
+    ''' value comes from the loaded file, sListPar) to the unit, then compares again.
+    ''' </summary>
+    Private Sub cmdSelApply_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
+        For Each oRow As C1.Win.C1FlexGrid.Row In flxCompare.Rows.Selected
+            If oRow.Index < flxCompare.Rows.Fixed OrElse oRow.UserData Is Nothing Then Continue For
+            Dim lNumber As Integer = CInt(oRow.UserData)
+            For j As Integer = 0 To sListPar.Count - 1
+                If sListPar(j).lIndex > 0 AndAlso sParams(sListPar(j).lIndex).lNumber = lNumber Then
+                    Call SetValue(lNumber, sListPar(j).fValue, Me.Handle.ToInt32)
+                    Exit For
+                End If
+            Next
+        Next
+        flxCompare.Rows.Count = 1
+        flxCompareNames.Rows.Count = 1
+        Call AS_module.gfrmParamLoad.CompareParams(CShort(flxCompare.Tag))
+        cmdSelApply.Enabled = False
+        Cursor.Current = System.Windows.Forms.Cursors.Default
+    End Sub
+
 End Class

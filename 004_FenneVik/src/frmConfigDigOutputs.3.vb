@@ -1194,4 +1194,63 @@ Partial Friend Class frmConfigDigOutputs
 
 	End Sub
 
+
+    ''' <summary>
+    ''' Simple mode: leaving the parameter box takes a typed list entry or parameter number as the
+    ''' output's parameter, as cmbParam_Leave does for the logical mode; anything else shows the
+    ''' parameter held before.
+    ''' </summary>
+    Private Sub cmbParamSimple_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim Index As Short = cmbParamSimple.GetIndex(eventSender)
+        Dim wList As Short
+
+        If Not bFormIsLoaded Or cmbParamSimple(Index).Text = "" Then Exit Sub
+        For wList = 1 To cmbParamSimple(Index).Items.Count - 1
+            If cmbParamSimple(Index).Text = cmbParamSimple(Index).Items.Item(wList).ToString Or Val(cmbParamSimple(Index).Text) = lNumParamInList(wList) Then
+                cmbParamSimple(Index).Text = cmbParamSimple(Index).Items.Item(wList).ToString
+                If sOut(Index).sParameter(0) <> cmbParamSimple(Index).Text Then
+                    sOut(Index).sParameter(0) = cmbParamSimple(Index).Text
+                    sOut(Index).lOutputNumber(0) = lNumParamInList(wList)
+                    Call SetDigitalOutNo(Index, 0)
+                    chkInvSimple(Index).Enabled = True
+                    If bUseMask Then
+                        sOut(Index).lMaskValue(0) = 0
+                        SetValue(sOut(Index).lAssignMaskNumber, 0, Me.Handle.ToInt32)
+                        cmdMaskSimple(Index).Enabled = True
+                    End If
+                End If
+                Exit Sub
+            End If
+        Next wList
+        cmbParamSimple(Index).Text = sOut(Index).sParameter(0)
+    End Sub
+
+    ''' <summary>
+    ''' Logical mode: the checked output becomes the one shown in the parameter frame, with its
+    ''' parameters, inversions, priorities and operators.
+    ''' </summary>
+    Private Sub optOutput_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim Index As Short = optOutput.GetIndex(eventSender)
+        Dim wIndex As Short
+        Dim bLoaded As Boolean = bFormIsLoaded
+
+        If Not CType(eventSender, RadioButton).Checked Then Exit Sub
+        wNumberOut = Index
+        ' The boxes are filled without their change handlers writing to the unit.
+        bFormIsLoaded = False
+        For wIndex = 0 To wNoOfParams - 1
+            cmbParam(wIndex).Text = sOut(wNumberOut).sParameter(wIndex)
+            chkInvert(wIndex).CheckState = If(sOut(wNumberOut).bInvers(wIndex), CheckState.Checked, CheckState.Unchecked)
+            chkInvert(wIndex).Enabled = (cmbParam(wIndex).Text <> "")
+            If bUsePrior Then
+                chkPrior(wIndex).CheckState = If(sOut(wNumberOut).bPrior(wIndex), CheckState.Checked, CheckState.Unchecked)
+                chkPrior(wIndex).Enabled = (cmbParam(wIndex).Text <> "")
+            End If
+        Next
+        For wIndex = 0 To wNoOfParams - 1
+            ParamPlace(wIndex)
+        Next
+        bFormIsLoaded = bLoaded
+    End Sub
+
 End Class

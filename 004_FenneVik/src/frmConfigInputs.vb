@@ -412,4 +412,66 @@ Friend Class frmConfigInputs
 		Dim grfx As Graphics = e.Graphics
     InitPic(grfx)
 	End Sub
+
+#Region "Value entry"
+	' The boxes take a number; Enter writes it to the input's filter, type and line parameters, or
+	' for the other boxes to the parameter whose number the display keeps in the box's Tag.
+	Private Sub txtFilterConst_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtFilterConst.KeyPress
+		ParamBoxKeyPress(txtFilterConst, eventArgs, Me.Handle.ToInt32, lChannelFilterNo)
+	End Sub
+
+	Private Sub txtTempType_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtTempType.KeyPress
+		ParamBoxKeyPress(txtTempType, eventArgs, Me.Handle.ToInt32, lTypeRefNo)
+	End Sub
+
+	Private Sub txtTempLine_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtTempLine.KeyPress
+		ParamBoxKeyPress(txtTempLine, eventArgs, Me.Handle.ToInt32, lLineRefNo)
+	End Sub
+
+	Private Sub txtFilterValue_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtFilterValue.KeyPress
+		ParamBoxKeyPress(txtFilterValue, eventArgs, Me.Handle.ToInt32)
+	End Sub
+
+	Private Sub txtRefMin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRefMin.KeyPress
+		ParamBoxKeyPress(txtRefMin, eventArgs, Me.Handle.ToInt32)
+	End Sub
+
+	Private Sub txtRefMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRefMax.KeyPress
+		ParamBoxKeyPress(txtRefMax, eventArgs, Me.Handle.ToInt32)
+	End Sub
+
+	Private Sub txtErrorMin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtErrorMin.KeyPress
+		ParamBoxKeyPress(txtErrorMin, eventArgs, Me.Handle.ToInt32)
+	End Sub
+
+	Private Sub txtErrorMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtErrorMax.KeyPress
+		ParamBoxKeyPress(txtErrorMax, eventArgs, Me.Handle.ToInt32)
+	End Sub
+
+	''' <summary>
+	''' Opens the input's linear curve (wSensorCurveNo) in the curve window, or hands it to the open
+	''' one, as the sensor configuration does.
+	''' </summary>
+	Private Sub cmdCurve_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCurve.Click
+		lGlobalHandOver = wSensorCurveNo
+		wGlobalHandOver = 0
+		If bEditCurveActive Then
+			If frm2DCurve(0).WindowState = FormWindowState.Minimized Then
+				frm2DCurve(0).WindowState = FormWindowState.Normal
+			Else
+				frm2DCurve(0).Focus()
+			End If
+			frm2DCurve(0).SetNewCurve(lGlobalHandOver)
+		Else
+			frm2DCurve(0) = New FenneVik.frmCurve()
+			frm2DCurve(0).MdiParent = gfrmMain
+			frm2DCurve(0).Show()
+			If Not frm2DCurve(0).Enabled Then
+				frm2DCurve(0).Close()
+				NORROLIXMsgBox((sLanguage(1067)), MsgBoxStyle.Exclamation, sLanguage(251), -1)
+			End If
+		End If
+	End Sub
+#End Region
+
 End Class

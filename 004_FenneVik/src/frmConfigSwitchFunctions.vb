@@ -1071,4 +1071,94 @@ Partial Friend Class frmConfigSwitchFunctions
     End Sub
 
 #End Region
+
+#Region "Switch input entry"
+    ''' <summary>
+    ''' Index 1 chooses the communication input, 0 and 2 the digital or analog input of the shown
+    ''' switch function; the choice is written and the function shown again.
+    ''' </summary>
+    Private Sub cmbSwitchInNum_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim Index As Short = cmbSwitchInNum.GetIndex(eventSender)
+        If bInit Or cmbSwitchInNum(Index).SelectedIndex < 0 Then Exit Sub
+        Dim lValue As Integer = CType(cmbSwitchInNum(Index).SelectedItem, Comboboxstructur).lItemdata
+        With sSwitchConf(wSwitchIndex)
+            If Index = 1 Then
+                SetValue(.lCommInputParamNum, If(.bInvertCommInput, -lValue, lValue), Me.Handle.ToInt32)
+            Else
+                SetValue(.lInputParamNum, If(If(Index = 0, .bInvertDI, .bInvertAI), -lValue, lValue), Me.Handle.ToInt32)
+            End If
+        End With
+        ItemIndexChange(wSwitchIndex)
+    End Sub
+
+    ''' <summary>
+    ''' An inverted input is written as the negative input number (index 0 digital, 1 communication,
+    ''' 2 analog input).
+    ''' </summary>
+    Private Sub chkSwitchInvert_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim Index As Short = chkSwitchInvert.GetIndex(eventSender)
+        If bInit Then Exit Sub
+        Dim bInvert As Boolean = (chkSwitchInvert(Index).CheckState = CheckState.Checked)
+        With sSwitchConf(wSwitchIndex)
+            Select Case Index
+                Case 0 : .bInvertDI = bInvert
+                Case 1 : .bInvertCommInput = bInvert
+                Case Else : .bInvertAI = bInvert
+            End Select
+            Dim lNumber As Integer = If(Index = 1, .lCommInputParamNum, .lInputParamNum)
+            Dim lIndex As Integer = GetParamIndexByNumber(lNumber)
+            If lIndex >= 0 Then
+                Dim fInput As Double = Math.Abs(sParams(lIndex).fValue)
+                SetValue(lNumber, If(bInvert, -fInput, fInput), Me.Handle.ToInt32)
+            End If
+        End With
+        ItemIndexChange(wSwitchIndex)
+    End Sub
+
+    ''' <summary>
+    ''' The chosen communication type is written; the PE module type only applies to type 2.
+    ''' </summary>
+    Private Sub cmbCommType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If bInit Or cmbCommType.SelectedIndex < 0 Then Exit Sub
+        Dim lValue As Integer = CType(cmbCommType.SelectedItem, Comboboxstructur).lItemdata
+        SetValue(sSwitchConf(wSwitchIndex).lCommTypeParamNum, lValue, Me.Handle.ToInt32)
+        sSwitchConf(wSwitchIndex).wCommType = CShort(lValue)
+        cmbPEType.Visible = (lValue = 2)
+        lblPESubType.Visible = (lValue = 2)
+        ItemIndexChange(wSwitchIndex)
+    End Sub
+
+    Private Sub cmbPEType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If bInit Or cmbPEType.SelectedIndex < 0 Then Exit Sub
+        SetValue(sSwitchConf(wSwitchIndex).lPESubTypeParamNum, CType(cmbPEType.SelectedItem, Comboboxstructur).lItemdata, Me.Handle.ToInt32)
+        ItemIndexChange(wSwitchIndex)
+    End Sub
+
+    ''' <summary>
+    ''' As chkBrokenWireDetectionIntern: writes the broken-wire enable of the shown switch function.
+    ''' </summary>
+    Private Sub chkBrokenWireDetection_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If bInit = False And chkBrokenWireDetection.Enabled = True Then
+            SetValue(sSwitchConf(wSwitchIndex).lBrokenWireEnableParamNum, chkBrokenWireDetection.CheckState, Me.Handle.ToInt32)
+            ItemIndexChange(wSwitchIndex)
+        End If
+    End Sub
+
+    Private Sub txtRefMin_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtRefMin.KeyPress
+        ParamBoxKeyPress(txtRefMin, e, Me.Handle.ToInt32)
+    End Sub
+
+    Private Sub txtRefMax_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtRefMax.KeyPress
+        ParamBoxKeyPress(txtRefMax, e, Me.Handle.ToInt32)
+    End Sub
+
+    Private Sub txtErrorMin_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtErrorMin.KeyPress
+        ParamBoxKeyPress(txtErrorMin, e, Me.Handle.ToInt32)
+    End Sub
+
+    Private Sub txtErrorMax_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtErrorMax.KeyPress
+        ParamBoxKeyPress(txtErrorMax, e, Me.Handle.ToInt32)
+    End Sub
+#End Region
+
 End Class

@@ -340,4 +340,19 @@ Partial Friend Class frmGMCU_II_Config
         End With
     End Sub
 
+
+    ''' <summary>
+    ''' A function chosen in the Function combo is marked as a channel change (closing then offers to
+    ''' save and restart the unit) and the ports are checked again.
+    ''' </summary>
+    Private Sub flxConfigGrid_AfterEdit(sender As Object, e As RowColEventArgs)
+        If e.Col <> eColsName.Funktion Or e.Row < flxConfigGrid.Rows.Fixed Then Exit Sub
+        Dim sText As String = CStr(flxConfigGrid(e.Row, e.Col))
+        If map Is Nothing OrElse String.IsNullOrEmpty(sText) Then Exit Sub
+        If map.Contains(sText) Then
+            bChannelChanged = True
+        End If
+        CheckAllPorts()
+    End Sub
+
 End Class

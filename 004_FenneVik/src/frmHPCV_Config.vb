@@ -353,4 +353,19 @@ Friend Class frmHPCV_Config
       GetFunctionalChannelDescription = String.Empty
     End If
   End Function
+
+    ''' <summary>
+    ''' A function chosen in the Function combo is marked as a channel change (closing then offers to
+    ''' save and restart the unit) and the values are shown again.
+    ''' </summary>
+    Private Sub flxGrd_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs)
+        If e.Col <> CInt(eColsName.Function) Or e.Row < flxGrd.Rows.Fixed Then Exit Sub
+        Dim sText As String = CStr(flxGrd(e.Row, e.Col))
+        If mComboMap Is Nothing OrElse String.IsNullOrEmpty(sText) Then Exit Sub
+        If mComboMap.Contains(sText) Then
+            bChannelChanged = True
+        End If
+        ShowAllValues()
+    End Sub
+
 End Class

@@ -613,4 +613,88 @@ Partial Friend Class frmInitEMR
     Private Sub txtSerialNumber_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSerialNumber.Leave
         If Not CheckValue(txtSerialNumber, 0, 65535) Then txtSerialNumber.Text = strLastValue
     End Sub
+
+#Region "Load, coil values and correction entry"
+    ''' <summary>
+    ''' Numbers of the coil correction parameters: 1950/1955 on hardware type 400, else 1961/1962
+    ''' (as cmdCancel_Click writes them back).
+    ''' </summary>
+    Private Function GetCorrParam(ByVal bRef As Boolean) As Integer
+        If sVersion.lHardwareTyp = 400 Then Return If(bRef, 1955, 1950)
+        Return If(bRef, 1962, 1961)
+    End Function
+
+    ''' <summary>
+    ''' Joins the control arrays, keeps the coil corrections for Cancel, shows them and the stored
+    ''' hardware identification, and starts the coil readings when online.
+    ''' </summary>
+    Private Sub frmInitEMR_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        Dim oControl As Control
+        For i As Integer = 0 To 9
+            oControl = ReflectionInfo.GetControlByName("_txtBoard_" & i, Me)
+            If oControl IsNot Nothing Then txtBoard.SetIndex(CType(oControl, TextBox), i)
+            oControl = ReflectionInfo.GetControlByName("_txtPPS_" & i, Me)
+            If oControl IsNot Nothing Then txtPPS.SetIndex(CType(oControl, TextBox), i)
+            oControl = ReflectionInfo.GetControlByName("_txtSerialDate_" & i, Me)
+            If oControl IsNot Nothing Then txtSerialDate.SetIndex(CType(oControl, TextBox), i)
+            oControl = ReflectionInfo.GetControlByName("_lblMinus_" & i, Me)
+            If oControl IsNot Nothing Then lblMinus.SetIndex(CType(oControl, Label), i)
+        Next
+
+        SetWinStartPos(Me)
+        wCoilsSetNumber = Kommunikation.GetNewSetNumber()
+
+        Dim lIndex As Integer = GetParamIndexByNumber(GetCorrParam(False))
+        If lIndex >= 0 Then fMessValue = sParams(lIndex).fValue
+        lIndex = GetParamIndexByNumber(GetCorrParam(True))
+        If lIndex >= 0 Then fRefValue = sParams(lIndex).fValue
+        txtMessWert.Text = CStr(fMessValue)
+        txtRefWert.Text = CStr(fRefValue)
+
+        With sHWIdent
+            txtSerialNumber.Text = CStr(.lSerialNumber)
+            txtSerialDate(0).Text = Format(.lSerialDateYearMonth \ 100, "00")
+            txtSerialDate(1).Text = Format(.lSerialDateYearMonth Mod 100, "00")
+            If .lSerialPart IsNot Nothing AndAlso UBound(.lSerialPart) >= 4 Then
+                For i As Integer = 0 To 3
+                    txtPPS(i).Text = CStr(.lSerialPart(i) Mod 10000)
+                Next
+                If .lSerialPart(4) > 0 Then txtPPS(4).Text = Chr(.lSerialPart(4))
+            End If
+            txtBoard(0).Text = CStr(.lBoardDateYear)
+            txtBoard(1).Text = CStr(.lBoardDateWeek)
+            txtBoard(2).Text = CStr(.lBoardNumber)
+        End With
+
+        SetLanguageText()
+        ConnectionStatusChange(eCommStatus.eParamAccessChange)
+        If bOnline Then ConnectionStatusChange(eCommStatus.eChangeToOnline)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the measured coil values (parameters 3950 and 3955 of the coil set).
+    ''' </summary>
+    Private Sub tmrCoils_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        If Not bOnline Then Exit Sub
+        If ReadSet(wCoilsSetNumber) Then
+            Dim lIndex As Integer = GetParamIndexByNumber(3950)
+            If lIndex >= 0 Then lblMessWert.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
+            lIndex = GetParamIndexByNumber(3955)
+            If lIndex >= 0 Then lblRefWert.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Enter writes the measuring-coil correction at once (Cancel restores the value held at
+    ''' opening).
+    ''' </summary>
+    Private Sub txtMessWert_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        ParamBoxKeyPress(txtMessWert, eventArgs, Me.Handle.ToInt32, GetCorrParam(False))
+    End Sub
+
+    Private Sub txtRefWert_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+        ParamBoxKeyPress(txtRefWert, eventArgs, Me.Handle.ToInt32, GetCorrParam(True))
+    End Sub
+#End Region
+
 End Class

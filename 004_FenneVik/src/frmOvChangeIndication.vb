@@ -178,4 +178,56 @@ EventExitSub:
             End With
         End If
     End Sub
+
+    ''' <summary>
+    ''' Takes the parameter number and range the caller handed over (lGlobalHandOver,
+    ''' fGlobalHandOver1/2; wGlobalReturnValue 1 for an instrument) and shows them.
+    ''' </summary>
+    Private Sub frmOvChangeIndication_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+        lNumber = Definitionen.lGlobalHandOver
+        fMin = Definitionen.fGlobalHandOver1
+        fMax = Definitionen.fGlobalHandOver2
+        bInstrument = (Definitionen.wGlobalReturnValue = 1)
+        SetLanguageText()
+        SetWinStartPos(Me)
+        ShowValues()
+        Definitionen.bOvChangeIndicationActive = True
+        bFormIsLoaded = True
+    End Sub
+
+    Private Sub ShowValues()
+        Dim lIndex As Integer = GetParamIndexByNumber(lNumber)
+        txtParam.Text = If(lNumber > 0, CStr(lNumber), "")
+        txtMin.Text = CStr(fMin)
+        txtMax.Text = CStr(fMax)
+        lblParamName.Text = If(lIndex >= 0, sParams(lIndex).sName, "")
+        lblUnitMin.Text = If(lIndex >= 0, sParams(lIndex).sUnit, "")
+        lblUnitMax.Text = lblUnitMin.Text
+    End Sub
+
+    ''' <summary>
+    ''' Commits field wField (0 parameter number, 1 lower, 2 upper limit): a number of the loaded
+    ''' definition becomes the shown parameter, taking its limits as the range when it changed; a
+    ''' limit is taken when it stays on its side of the other. Invalid input shows the held values
+    ''' again.
+    ''' </summary>
+    Private Sub PressKeyReturn(ByVal wField As Integer)
+        Select Case wField
+            Case 0
+                If IsNumeric(txtParam.Text) Then
+                    Dim lIndex As Integer = GetParamIndexByNumber(CInt(Val(txtParam.Text)))
+                    If lIndex >= 0 AndAlso sParams(lIndex).lNumber <> lNumber Then
+                        lNumber = sParams(lIndex).lNumber
+                        fMin = sParams(lIndex).fParMin
+                        fMax = sParams(lIndex).fParMax
+                    End If
+                End If
+            Case 1
+                If IsNumeric(txtMin.Text) AndAlso TextToDouble(txtMin.Text) < fMax Then fMin = TextToDouble(txtMin.Text)
+            Case 2
+                If IsNumeric(txtMax.Text) AndAlso TextToDouble(txtMax.Text) > fMin Then fMax = TextToDouble(txtMax.Text)
+        End Select
+        ShowValues()
+    End Sub
+
 End Class

@@ -5,7 +5,7 @@ Partial Friend Class frmParametrizing
     Private iListCurrRow As Integer
 
     ''' <summary>Current row of the list, kept like ListTopRow.</summary>
-    Public Property ListCurrRow As Integer Implements IFlexGridWithFilter.ListCurrRow
+    Public Property ListCurrRow As Integer Implements HwParameters.Parameters.IFlexGridWithFilter.ListCurrRow
         Get
             Return iListCurrRow
         End Get
@@ -15,7 +15,7 @@ Partial Friend Class frmParametrizing
     End Property
 
     ''' <summary>Takes off the filter on the selected rows (column 6), as the parameter lists do.</summary>
-    Public Sub FilterbySelectedRowsClear(Optional oGrid As C1FlexGrid = Nothing) Implements IFlexGridWithFilter.FilterbySelectedRowsClear
+    Public Sub FilterbySelectedRowsClear(Optional oGrid As C1FlexGrid = Nothing) Implements HwParameters.Parameters.IFlexGridWithFilter.FilterbySelectedRowsClear
         If oGrid Is Nothing Then oGrid = _sevList_0
         With oGrid
             If .Cols.Count > 6 AndAlso .Cols(6).Filter IsNot Nothing Then

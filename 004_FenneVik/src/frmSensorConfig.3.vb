@@ -421,7 +421,7 @@ Partial Friend Class frmSensorConfig
 	End Sub
 
 	Private Sub txtTeethNumber_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtTeethNumber.Leave
-		Call txtTeethNumber_KeyPress(Me.txtFilterValue,
+		Call txtTeethNumber_KeyPress(Me.txtTeethNumber,
 				 New System.Windows.Forms.KeyPressEventArgs(ChrW(System.Windows.Forms.Keys.Enter)))
 	End Sub
 
@@ -644,4 +644,88 @@ Partial Friend Class frmSensorConfig
 		End If
 	End Sub
 #End Region
+
+#Region "Value entry"
+	' The boxes take a number; Enter writes it to the parameter of the shown sensor the box stands
+	' for (the sensor table's reference, substitute, teeth and curve numbers), or for the other
+	' boxes to the parameter whose number the display keeps in the box's Tag.
+	Private Sub txtRefMin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRefMin.KeyPress
+		ParamBoxKeyPress(txtRefMin, eventArgs, Handle.ToInt32, sInOutChannel.sSensorTab(wSensorListIndex).lSensorURef)
+	End Sub
+
+	Private Sub txtRefMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRefMax.KeyPress
+		ParamBoxKeyPress(txtRefMax, eventArgs, Handle.ToInt32, sInOutChannel.sSensorTab(wSensorListIndex).lSensorORef)
+	End Sub
+
+	Private Sub txtSubstituteValue_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtSubstituteValue.KeyPress
+		ParamBoxKeyPress(txtSubstituteValue, eventArgs, Handle.ToInt32, sInOutChannel.sSensorTab(wSensorListIndex).lSensorSubst)
+	End Sub
+
+	Private Sub txtTeethNumber_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtTeethNumber.KeyPress
+		ParamBoxKeyPress(txtTeethNumber, eventArgs, Handle.ToInt32, sInOutChannel.sSensorTab(wSensorListIndex).lTeethNumber)
+	End Sub
+
+	Private Sub txtLinearCurNo_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtLinearCurNo.KeyPress
+		ParamBoxKeyPress(txtLinearCurNo, eventArgs, Handle.ToInt32, sInOutChannel.sSensorTab(wSensorListIndex).lLinearCurveAssign)
+	End Sub
+
+	Private Sub txtErrorMin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtErrorMin.KeyPress
+		ParamBoxKeyPress(txtErrorMin, eventArgs, Handle.ToInt32)
+	End Sub
+
+	Private Sub txtErrorMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtErrorMax.KeyPress
+		ParamBoxKeyPress(txtErrorMax, eventArgs, Handle.ToInt32)
+	End Sub
+
+	Private Sub txtFilterConst_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtFilterConst.KeyPress
+		ParamBoxKeyPress(txtFilterConst, eventArgs, Handle.ToInt32)
+	End Sub
+
+	Private Sub txtFilterValue_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtFilterValue.KeyPress
+		ParamBoxKeyPress(txtFilterValue, eventArgs, Handle.ToInt32)
+	End Sub
+
+	Private Sub txtRangeMin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRangeMin.KeyPress
+		ParamBoxKeyPress(txtRangeMin, eventArgs, Handle.ToInt32)
+	End Sub
+
+	Private Sub txtRangeMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtRangeMax.KeyPress
+		ParamBoxKeyPress(txtRangeMax, eventArgs, Handle.ToInt32)
+	End Sub
+
+	''' <summary>
+	''' A changed channel type redraws the channel picture and its texts.
+	''' </summary>
+	Private Sub cmbChanType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbChanType.SelectedIndexChanged
+		If Not bFormIsLoaded Or bInit Then Exit Sub
+		SetLngTxtForElementsWithChannelType()
+		PicSensorChannel_Refresh()
+	End Sub
+
+	''' <summary>
+	''' The chosen input channel is written as the sensor's assignment.
+	''' </summary>
+	Private Sub cmbSensorChannel_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbSensorChannel.SelectedIndexChanged
+		If Not bFormIsLoaded Or bInit Or cmbSensorChannel.SelectedIndex < 0 Then Exit Sub
+		SetValue(sInOutChannel.sSensorTab(wSensorListIndex).lAssign, CType(cmbSensorChannel.SelectedItem, Comboboxstructur).lItemdata, Handle.ToInt32)
+		PicSensorChannel_Refresh()
+	End Sub
+
+	''' <summary>
+	''' The chosen peripheral module is written as the sensor's module index.
+	''' </summary>
+	Private Sub cmbPENodeNum_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbPENodeNum.SelectedIndexChanged
+		If Not bFormIsLoaded Or bInit Or cmbPENodeNum.SelectedIndex < 0 Then Exit Sub
+		SetValue(sInOutChannel.sSensorTab(wSensorListIndex).lModulIndex, CType(cmbPENodeNum.SelectedItem, Comboboxstructur).lItemdata, Handle.ToInt32)
+	End Sub
+
+	''' <summary>
+	''' Opens the linear curve the channel uses (the number in txtLinearCurNo), as the sensor's
+	''' curve button does.
+	''' </summary>
+	Private Sub cmdChannelLinCurve_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdChannelLinCurve.Click
+		If IsNumeric(txtLinearCurNo.Text) Then Call ShowCurveWind(CLng(Val(txtLinearCurNo.Text)))
+	End Sub
+#End Region
+
 End Class

@@ -149,4 +149,49 @@ Friend Class frmSetCanNodeNumber
 		End Select
 		
 	End Sub
+
+	''' <summary>
+	''' Digits only; Enter writes a changed node number of the box to its parameter
+	''' (lCanOpenConfigParam, same position as the box) and shows the reset notice, since the unit
+	''' takes node numbers only after a restart.
+	''' </summary>
+	Private Sub txtCanOpenConfig_KeyPress(ByVal eventSender As Object, ByVal eventArgs As KeyPressEventArgs)
+		Dim thisText As TextBox = CType(eventSender, TextBox)
+		If Not NumericKeyPress(thisText, eventArgs, False, False) Then Exit Sub
+		CommitNodeNumber(thisText, Nothing)
+	End Sub
+
+	''' <summary>
+	''' Up/Down step the node number by its parameter's step and write it.
+	''' </summary>
+	Private Sub txtCanOpenConfig_KeyDown(ByVal eventSender As Object, ByVal eventArgs As KeyEventArgs)
+		If eventArgs.KeyCode = Keys.Up Or eventArgs.KeyCode = Keys.Down Then
+			CommitNodeNumber(CType(eventSender, TextBox), eventArgs)
+			eventArgs.Handled = True
+		End If
+	End Sub
+
+	Private Sub CommitNodeNumber(ByVal thisText As TextBox, ByVal eStep As KeyEventArgs)
+		Dim iIndex As Integer = txtCanOpenConfig.IndexOf(thisText)
+		If iIndex < 0 OrElse lCanOpenConfigParam Is Nothing OrElse iIndex > UBound(lCanOpenConfigParam) Then Exit Sub
+		Dim lNumber As Integer = lCanOpenConfigParam(iIndex)
+		Dim lIndex As Integer = GetParamIndexByNumber(lNumber)
+		If lIndex < 0 Then Exit Sub
+		Dim fValue As Double = sParams(lIndex).fValue
+		Dim fNew As Double
+		If eStep IsNot Nothing Then
+			fNew = ValueStepChange(fValue, lNumber, eStep)
+		ElseIf IsNumeric(thisText.Text) Then
+			fNew = TextToDouble(thisText.Text)
+		Else
+			fNew = fValue
+		End If
+		If fNew <> fValue Then
+			SetValue(lNumber, fNew, Me.Handle.ToInt32)
+			lblResetText.Visible = True
+		End If
+		thisText.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
+		thisText.SelectAll()
+	End Sub
+
 End Class

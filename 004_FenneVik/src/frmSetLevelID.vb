@@ -717,4 +717,77 @@ Partial Friend Class frmSetLevelID
 		End If
 
 	End Sub
+
+#Region "Value boxes"
+	''' <summary>
+	''' As txtLevel_KeyPress: Esc shows the stored value again; Enter clamps the number to lMin..lMax
+	''' and stores it at once; other keys are filtered to digits.
+	''' </summary>
+	Private Sub StoredValueKeyPress(ByVal oBox As System.Windows.Forms.TextBox, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs, ByRef lValue As Integer, ByVal lMin As Integer, ByVal lMax As Integer)
+		Select Case eventArgs.KeyChar
+			Case Chr(27)
+				eventArgs.Handled = True
+			Case Chr(13)
+				eventArgs.Handled = True
+				If IsNumeric(oBox.Text) Then lValue = CInt(Math.Max(lMin, Math.Min(lMax, Val(oBox.Text))))
+			Case Else
+				NumericKeyPress(oBox, eventArgs, False, False)
+				Exit Sub
+		End Select
+		oBox.Text = CStr(lValue)
+		oBox.SelectAll()
+	End Sub
+
+	Private Sub txtIdentifier_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtIdentifier.KeyPress
+		StoredValueKeyPress(txtIdentifier, eventArgs, sHPVersion.lIdentifier, 32767, 65535)
+	End Sub
+
+	Private Sub txtSerialDate_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtSerialDate.KeyPress
+		StoredValueKeyPress(txtSerialDate, eventArgs, sHPVersion.lSerialDateYearMonth, 0, 9912)
+	End Sub
+
+	Private Sub txtSerialNumber_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtSerialNumber.KeyPress
+		StoredValueKeyPress(txtSerialNumber, eventArgs, sHPVersion.lSerialNumber, 0, 65535)
+	End Sub
+
+	Private Sub txtBrightness_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtBrightness.KeyPress
+		Dim lValue As Integer = sHPVersion.wBrightness
+		StoredValueKeyPress(txtBrightness, eventArgs, lValue, 0, 100)
+		sHPVersion.wBrightness = CShort(lValue)
+	End Sub
+
+	Private Sub txtContrast_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtContrast.KeyPress
+		Dim lValue As Integer = sHPVersion.wContrast
+		StoredValueKeyPress(txtContrast, eventArgs, lValue, 0, 100)
+		sHPVersion.wContrast = CShort(lValue)
+	End Sub
+
+	''' <summary>
+	''' Slot 0 customer of the other versions: Enter takes a customer number and shows its mask text.
+	''' </summary>
+	Private Sub txtCustomer_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtCustomer.KeyPress
+		If eventArgs.KeyChar = Chr(13) Or eventArgs.KeyChar = Chr(27) Then
+			eventArgs.Handled = True
+			If eventArgs.KeyChar = Chr(13) AndAlso IsNumeric(txtCustomer.Text) Then sHPVersion.sAccess(0).lCustomer = CInt(Val(txtCustomer.Text))
+			txtCustomer.Text = GetCustomerMask(sHPVersion.sAccess(0).lCustomer, sHPVersion.wAccessMask(0))
+			txtCustomer.SelectAll()
+		End If
+	End Sub
+
+	Private Sub txtCust301_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+		Dim i As Short = CShort(txtCust301.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)).Value)
+		StoredValueKeyPress(txtCust301(i), eventArgs, sHPVersion.sAccess(i).lCustomer, 0, 65535)
+	End Sub
+
+	Private Sub txtVariant301_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+		Dim i As Short = CShort(txtVariant301.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)).Value)
+		StoredValueKeyPress(txtVariant301(i), eventArgs, sHPVersion.sAccess(i).lVariant, 0, 99)
+	End Sub
+
+	Private Sub txtIndex301_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+		Dim i As Short = CShort(txtIndex301.GetIndex(CType(eventSender, System.Windows.Forms.TextBox)).Value)
+		StoredValueKeyPress(txtIndex301(i), eventArgs, sHPVersion.sAccess(i).lChangeIndex, 0, 99)
+	End Sub
+#End Region
+
 End Class

@@ -157,4 +157,34 @@ Partial Friend Class frmSetTrigger
         Call txtLevel_KeyPress(txtLevel, New KeyPressEventArgs(CChar(ChrW(13))))
     End Sub
 
+
+    ''' <summary>
+    ''' Shows the chosen channel's trigger level and unit.
+    ''' </summary>
+    Private Sub cmbTriggerSource_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+        If Not bFormIsLoaded Or cmbTriggerSource.SelectedIndex < 0 Then Exit Sub
+        sCmbSelected = cmbTriggerSource.Items(cmbTriggerSource.SelectedIndex)
+        Call ShowTrigger(sCmbSelected.lItemdata)
+    End Sub
+
+    ''' <summary>
+    ''' A signed number; Enter takes it as the trigger level handed back on closing.
+    ''' </summary>
+    Private Sub txtLevel_KeyPress(ByVal eventSender As Object, ByVal eventArgs As KeyPressEventArgs)
+        If NumericKeyPress(txtLevel, eventArgs) Then
+            If IsNumeric(txtLevel.Text) Then fTriggerValue = TextToDouble(txtLevel.Text)
+            txtLevel.Text = CStr(fTriggerValue)
+            txtLevel.SelectAll()
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' Shows the trigger level for the chosen graph channel (ctlIndex, 0 to 19).
+    ''' </summary>
+    Private Sub ShowTrigger(ByVal ctlIndex As Integer)
+        txtLevel.Text = CStr(fTriggerValue)
+        lblLevel.Text = sLanguage(448) & " (" & CStr(ctlIndex + 1) & ")"
+    End Sub
+
 End Class

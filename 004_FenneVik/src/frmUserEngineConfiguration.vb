@@ -555,4 +555,21 @@ Friend Class frmUserEngineConfiguration
         ' is not moved by iConfIndex.
         KeyPressEditInGrid(flx, e, oDeviceMotorConfiguration.iParConfFirstTDCAngle + e.Row - 1, False)
     End Sub
+
+    ''' <summary>
+    ''' A changed cylinder count takes effect in the rows that can be chosen and in the
+    ''' Send/Back buttons, which compare the whole state with the one at opening.
+    ''' </summary>
+    Private Sub upDownCylsCount_ValueChanged(sender As Object, e As EventArgs)
+        flxNewConfig.Invalidate()
+        SetButtonsState()
+    End Sub
+
+    ''' <summary>
+    ''' An edited cell changes the state that Send writes, so the buttons are set again.
+    ''' </summary>
+    Private Sub flxNewConfig_AfterEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs)
+        SetButtonsState()
+    End Sub
+
 End Class

@@ -1163,4 +1163,38 @@ Friend Class frmVCPNew
         End If
     End Sub
 
+
+    ''' <summary>
+    ''' As txtMin_KeyPress for the upper limit: only a number passes; Return takes a new maximum above
+    ''' the minimum, lowered to the parameter's upper limit if higher, and redraws.
+    ''' </summary>
+    Private Sub txtMax_KeyPress(ByVal eventSender As Object, ByVal eventArgs As KeyPressEventArgs)
+        Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
+        Dim Index As Short = txtMax.GetIndex(CType(eventSender, TextBox))
+        Dim fNewLimit As Double
+
+        If Not eventArgs.KeyChar Like "[0-9.," & vbBack & ChrW(System.Windows.Forms.Keys.Return) & "]" Then KeyAscii = 0
+
+        If KeyAscii = Keys.Return Then
+            KeyAscii = 0
+
+            fNewLimit = TextToDouble(txtMax(Index).Text)
+            If fNewLimit > sGraphOut.fGraphMin(Index) Then
+                If fNewLimit > sGraph(Index).fParMax Then fNewLimit = sGraph(Index).fParMax
+                If fNewLimit <> sGraphOut.fGraphMax(Index) Then
+                    sGraphOut.fGraphMax(Index) = fNewLimit
+                    SingleScala()
+                    PaintGraphNew()
+                End If
+            End If
+            txtMax(Index).Text = Format(sGraphOut.fGraphMax(Index), sGraph(Index).sFormat)
+            txtMax(Index).SelectAll()
+        End If
+
+        eventArgs.KeyChar = Chr(KeyAscii)
+        If KeyAscii = 0 Then
+            eventArgs.Handled = True
+        End If
+    End Sub
+
 End Class

@@ -269,13 +269,13 @@ Inherits HwParameters.BasicForm
         With element
             ' With no match, FirstOrDefault gives a default pair whose Value is 0, so only missing
             ' parameter numbers above zero count as errors.
-            If .oNumParams.Where(Function(x) Params.NumberExist(x.Value, Nothing) = False).FirstOrDefault.Value > 0 Then Return True
+            If .oNumParams.Where(Function(x) NumberExist(x.Value, Nothing) = False).FirstOrDefault.Value > 0 Then Return True
             ' Here the default pair has Value Nothing, so any match counts as an error.
-            If .oConditions.Where(Function(x) Params.NumberExist(x.Value.iNumParam, Nothing) = False).FirstOrDefault.Value IsNot Nothing Then Return True
+            If .oConditions.Where(Function(x) NumberExist(x.Value.iNumParam, Nothing) = False).FirstOrDefault.Value IsNot Nothing Then Return True
 
             ' Events with ParamNumber 0 or less carry no parameter and never count.
             ' ClearErrorsInRecord uses the same rule.
-            If .oEventsInRec.Where(Function(x) (x.ParamNumber > 0) And (Params.NumberExist(x.ParamNumber, Nothing) = False)).FirstOrDefault IsNot Nothing Then Return True
+            If .oEventsInRec.Where(Function(x) (x.ParamNumber > 0) And (NumberExist(x.ParamNumber, Nothing) = False)).FirstOrDefault IsNot Nothing Then Return True
 
             Return False
         End With
@@ -286,17 +286,17 @@ Inherits HwParameters.BasicForm
 
             ' Keys are copied to an array first, because removing entries while enumerating the
             ' dictionary throws.
-            Dim iParamNumbersToDel() As Integer = .oNumParams.Where(Function(x) Params.NumberExist(x.Value, Nothing) = False).Select(Function(x) x.Key).ToArray
+            Dim iParamNumbersToDel() As Integer = .oNumParams.Where(Function(x) NumberExist(x.Value, Nothing) = False).Select(Function(x) x.Key).ToArray
             For Each iKey As Integer In iParamNumbersToDel
                 .oNumParams.Remove(iKey)
             Next
 
-            Dim iConditionsToDel() As Integer = .oConditions.Where(Function(x) Params.NumberExist(x.Value.iNumParam, Nothing) = False).Select(Function(x) x.Key).ToArray
+            Dim iConditionsToDel() As Integer = .oConditions.Where(Function(x) NumberExist(x.Value.iNumParam, Nothing) = False).Select(Function(x) x.Key).ToArray
             For Each iKey As Integer In iConditionsToDel
                 .oConditions.Remove(iKey)
             Next
 
-            .oEventsInRec.RemoveAll(Function(x) (x.ParamNumber > 0) And (Params.NumberExist(x.ParamNumber, Nothing) = False))
+            .oEventsInRec.RemoveAll(Function(x) (x.ParamNumber > 0) And (NumberExist(x.ParamNumber, Nothing) = False))
 
         End With
     End Sub

@@ -1033,4 +1033,32 @@ Partial Module modDashboard
 
 	End Sub
 
+	''' <summary>
+	''' Keeps what InitDashboard reads back (position, panel width, grid, recent documents), frees the
+	''' dashboard's measurement sets and forgets the window, so the next Grafik > Dashboard opens a new
+	''' one.
+	''' </summary>
+	Private Sub frmDash_FormClosed(sender As Object, e As FormClosedEventArgs)
+		If frmDash Is Nothing Then Exit Sub
+		IniSavePos(frmDash, "DashBoard")
+		SetRegistry("DashBoard", "LPanelSize", frmDash.LeftPanelWidth)
+		SetRegistry("DashBoard", "GridWidth", Dashboard.Global.RasterPixel)
+		SetRegistry("DashBoard", "GridEnabled", Dashboard.Global.RasterActive)
+		SetRegistry("DashBoard", "GridVisible", Dashboard.Global.RasterVisible)
+		SetRegistry("DashBoard", "PanelButtonsMinimized", frmDash.isPanelButtonsMinimazed)
+		For i As Integer = 0 To Math.Min(frmDash.RecentDocuments.Count, 5) - 1
+			SetRegistry("DashBoard", "RecentDocuments" & CStr(i + 1), CStr(frmDash.RecentDocuments(i)))
+		Next
+		If wDashboardSetNumber IsNot Nothing Then
+			For k As Integer = 0 To UBound(wDashboardSetNumber)
+				Kommunikation.ClearSet(wDashboardSetNumber(k).wSetNumber, False)
+			Next
+		End If
+		wDashboardSetNumber = Nothing
+		bDashBoardSet = False
+		RemoveHandler frmDash.FormClosed, AddressOf frmDash_FormClosed
+		RemoveHandler frmDash.FormClosing, AddressOf frmDash_FormClosing
+		frmDash = Nothing
+	End Sub
+
 End Module

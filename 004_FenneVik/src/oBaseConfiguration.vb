@@ -42,22 +42,22 @@ Friend Class oBaseConfiguration
     Public ReadOnly Property IsExistAllRequiredParams As Boolean
         Get
             'IParFirstOutput         IParamNumberOfCylinders    'IParamFirstTDCAngle    ConfFirstSensor
-            Return Params.NumberExist(iParFirstOutput) _
-                   And Params.NumberExist(iParConfNumberOfCylinders) _
-                   And Params.NumberExist(iParConfFirstTDCAngle) _
-                   And If(IsHaveConfSensor, Params.NumberExist(iParConfFirstSensor), True) _
-                   And If(IsHaveConfDgSensor, Params.NumberExist(iParConfFirstDgSensor), True)
+            Return NumberExist(iParFirstOutput) _
+                   And NumberExist(iParConfNumberOfCylinders) _
+                   And NumberExist(iParConfFirstTDCAngle) _
+                   And If(IsHaveConfSensor, NumberExist(iParConfFirstSensor), True) _
+                   And If(IsHaveConfDgSensor, NumberExist(iParConfFirstDgSensor), True)
         End Get
     End Property
     Public ReadOnly Property IsExistMinRequiredParams As Boolean
         Get
             'minimum for show table page
-            Return Params.NumberExist(iParFirstOutput)
+            Return NumberExist(iParFirstOutput)
         End Get
     End Property
     Public ReadOnly Property IsSupportSwitchSlaveUnit As Boolean
         Get
-            Return Params.NumberExist(iParMasterSlaveUnitNumber)
+            Return NumberExist(iParMasterSlaveUnitNumber)
         End Get
     End Property
     Public ReadOnly Property IsHaveConfDgSensor As Boolean
@@ -164,19 +164,19 @@ Friend Class oMVCConfiguration
 
     Public ReadOnly Property IsSupportSwitchMappingType As Boolean
         Get
-            Return Params.NumberExist(iParMappingType)
+            Return NumberExist(iParMappingType)
         End Get
     End Property
     Public ReadOnly Property IsSupportCoAmp As Boolean
         Get
-            Return Params.NumberExist(iParCoAmpNumberOfCylinders)
+            Return NumberExist(iParCoAmpNumberOfCylinders)
         End Get
     End Property
     Public ReadOnly Property IsSupportUnitedCoAmp As Boolean
         Get
             ' United signal routing is reported only when the separate current amplifier is
             ' absent, so the two are never both supported.
-            Return Params.NumberExist(iParUnitedCoAmpMappingType) AndAlso Not IsSupportCoAmp
+            Return NumberExist(iParUnitedCoAmpMappingType) AndAlso Not IsSupportCoAmp
         End Get
     End Property
 

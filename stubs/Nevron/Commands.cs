@@ -272,6 +272,7 @@ namespace Nevron.Diagram.WinForm.Commands
         Control parentControl;
         MenuStrip menuStrip;
         readonly List<ToolStrip> toolStrips = new List<ToolStrip>();
+        readonly Dictionary<ToolStripItem, NDockingToolbar> itemToolbars = new Dictionary<ToolStripItem, NDockingToolbar>();
         int builtVersion = -1;
 
         public NDiagramCommandBarsManager() : this(null) { }
@@ -425,6 +426,7 @@ namespace Nevron.Diagram.WinForm.Commands
             parentControl.SuspendLayout();
             foreach (var ts in toolStrips) { parentControl.Controls.Remove(ts); ts.Dispose(); }
             toolStrips.Clear();
+            itemToolbars.Clear();
             if (menuStrip != null) { parentControl.Controls.Remove(menuStrip); menuStrip.Dispose(); menuStrip = null; }
 
             var bars = Toolbars.Where(t => t.Visible && !t.IsMainMenu).ToList();
@@ -433,7 +435,12 @@ namespace Nevron.Diagram.WinForm.Commands
             {
                 if (strip.Items.Count > 0) strip.Items.Add(new ToolStripSeparator());
                 foreach (var c in tb.Commands)
-                    if (c != null && c.Properties.Visible) strip.Items.Add(CreateToolItem(c));
+                    if (c != null && c.Properties.Visible)
+                    {
+                        var item = CreateToolItem(c);
+                        itemToolbars[item] = tb;
+                        strip.Items.Add(item);
+                    }
             }
             toolStrips.Add(strip);
             parentControl.Controls.Add(strip);
@@ -493,7 +500,7 @@ namespace Nevron.Diagram.WinForm.Commands
         {
             if (!(item.Tag is NCommand c)) return;
             var cmd = c.Properties.ID >= 0 ? Commander.Commands.GetCommandFromId(c.Properties.ID) : null;
-            bool enabled = c.Enabled && (cmd == null || cmd.Enabled);
+            bool enabled = c.Enabled && (cmd == null || cmd.Enabled) && (!itemToolbars.TryGetValue(item, out var bar) || bar.Enabled);
             if (item.Enabled != enabled) item.Enabled = enabled;
             bool check = cmd is NDiagramCheckButtonCommand chk && chk.Checked;
             if (item is ToolStripMenuItem mi)

@@ -97,13 +97,8 @@ namespace Nevron.Diagram.WinForm
 
     public class NCreateConnectorTool : NTool
     {
-        internal NCreateConnectorTool() : base(NDiagram.ToolCreateConnectorName) { Enabled = false; }
+        internal NCreateConnectorTool() : base(NDWFR.ToolCreateConnector) { Enabled = false; }
         public ConnectorType ConnectorType { get; set; } = ConnectorType.Line;
-    }
-
-    internal static class NDiagram
-    {
-        internal const string ToolCreateConnectorName = NDWFR.ToolCreateConnector;
     }
 
     public class NToolCollection

@@ -30,6 +30,22 @@ namespace PLC.Tests
         }
 
         [Fact]
+        public void NewDrawing_OnModifiedDiagram_AsksAndStartsEmpty()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var d = BuildNotDiagram(editor);
+                Host.Messages.Clear();
+                Host.MessageAnswer = (int)DialogResult.No;
+                editor.Run(0);
+                Assert.Equal(new[] { "T1953" }, Host.Messages);
+                Assert.Equal(0, editor.View.Document.ActiveLayer.Children(NFilters.Shape2D).Count);
+                Assert.Empty(editor.Field<FunctionsScheme>("functionScheme").GetAllOperators());
+                Assert.Equal(0, editor.EditorPLCInfo.ParameterNumbers[0]);
+            }
+        }
+
+        [Fact]
         public void Compile_NotDiagram_GivesPostfixCode()
         {
             using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
@@ -140,6 +156,40 @@ namespace PLC.Tests
                     editor.Run(174);
                 }
                 Assert.False(DebugModeTest.IsExecuted);
+            }
+        }
+
+        [Fact]
+        public void SendToDevice_Online_SendsTheCompiledCode()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                BuildNotDiagram(editor);
+                var send = editor.Commands.Commander.Commands.GetCommandFromId(176);
+                Assert.False(send.Enabled);
+                Global.IsOnlineMode = () => true;
+                Assert.True(send.Enabled);
+                send.Execute();
+                Assert.EndsWith("0005" + "0001" + "0064", editor.SentCode.Substring(0, 44));
+                Assert.EndsWith("0100160D03", editor.SentCode);
+            }
+        }
+
+        [Fact]
+        public void DisplayMode_AfterSendWithCodeRunning_WatchesTheDiagramParameters()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                BuildNotDiagram(editor);
+                Global.IsOnlineMode = () => true;
+                editor.Run(176);
+                Global.PlcParameters[501].fValue = 1;
+                editor.Run(175);
+                Assert.True(editor.InDisplayMode);
+                Assert.Contains(100, editor.ParamNumberForDisplayTest);
+                Assert.Contains(703, editor.ParamNumberForDisplayTest);
+                editor.Run(175);
+                Assert.False(editor.InDisplayMode);
             }
         }
     }

@@ -87,7 +87,15 @@ namespace PLC.Tests
             DevicePLCInfo = deviceInfo;
         }
 
+        internal string SentCode;
+        internal bool InDisplayMode => isTestInDisplayMode;
+
         public override bool CheckCommonParams() => true;
+        protected override bool SendPlcCodeToDecive()
+        {
+            SentCode = EditorPLCInfo.PrepareDataForSaveInFile();
+            return true;
+        }
         public override string[] GetSystemInfo(string hardWareTyp = "", string softWare = "") =>
             hardWareTyp == "" && softWare == "" ? new[] { "SW 1234", "HW 7" } : new[] { "SW " + softWare, "HW " + hardWareTyp };
         protected override string ChoosePlcFileName() => FileToSave;

@@ -70,7 +70,7 @@ namespace WinDashboard.UserControls
             if (Model == null)
                 return false;
             var p = i == 1 ? Model.Pointer?.pointer1 : Model.Pointer?.pointer2;
-            return p != null && p.IsHasParameter;
+            return p != null && p.IsHasParameter();
         }
 
         protected override void OnPaint(PaintEventArgs e)

@@ -112,7 +112,7 @@ namespace WinDashboard.UserControls
 					// with no function, and both groups start collapsed.
 					if (selectedObject.GetType() == typeof(Button))
 					{
-						if (((Button)selectedObject).FuncName == Enums.FunctionName.CurveTime.ToString() || ((Button)selectedObject).FuncName == null)
+						if (((Dashboard.Button)selectedObject).FuncName == Enums.FunctionName.CurveTime.ToString() || ((Dashboard.Button)selectedObject).FuncName == null)
 						{
 							Functions.ShowProperty(selectedObject, "TraceParams", true);
 							Functions.ShowProperty(selectedObject, "MonitorParams", true);
@@ -374,11 +374,11 @@ namespace WinDashboard.UserControls
 								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == iCurrentValue).FirstOrDefault();
 								if (prm != null)
 								{
-									((Button)selectedControl).TraceParams[i] = iCurrentValue.ToString();
+									((Dashboard.Button)selectedControl).TraceParams[i] = iCurrentValue.ToString();
 								}
 								else
 								{
-									((Button)selectedControl).TraceParams[i] = string.Empty;
+									((Dashboard.Button)selectedControl).TraceParams[i] = string.Empty;
 								}
 
 
@@ -389,11 +389,11 @@ namespace WinDashboard.UserControls
 								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == iCurrentValue).FirstOrDefault();
 								if (prm != null)
 								{
-									((Button)selectedControl).MonitorParams[i] = iCurrentValue.ToString();
+									((Dashboard.Button)selectedControl).MonitorParams[i] = iCurrentValue.ToString();
 								}
 								else
 								{
-									((Button)selectedControl).MonitorParams[i] = string.Empty;
+									((Dashboard.Button)selectedControl).MonitorParams[i] = string.Empty;
 								}
 							}
 							else if (propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name == "ParameterPointer")
@@ -560,11 +560,11 @@ namespace WinDashboard.UserControls
 								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == iCurrentValue).FirstOrDefault();
 								if (prm != null)
 								{
-									((Button)selectedControl).TraceParams[i] = iCurrentValue.ToString();
+									((Dashboard.Button)selectedControl).TraceParams[i] = iCurrentValue.ToString();
 								}
 								else
 								{
-									((Button)selectedControl).TraceParams[i] = string.Empty;
+									((Dashboard.Button)selectedControl).TraceParams[i] = string.Empty;
 								}
 							}
 							else if (propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name == "MonitoringParameters")
@@ -573,11 +573,11 @@ namespace WinDashboard.UserControls
 								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == iCurrentValue).FirstOrDefault();
 								if (prm != null)
 								{
-									((Button)selectedControl).MonitorParams[i] = iCurrentValue.ToString();
+									((Dashboard.Button)selectedControl).MonitorParams[i] = iCurrentValue.ToString();
 								}
 								else
 								{
-									((Button)selectedControl).MonitorParams[i] = string.Empty;
+									((Dashboard.Button)selectedControl).MonitorParams[i] = string.Empty;
 								}
 
 							}
@@ -851,7 +851,7 @@ namespace WinDashboard.UserControls
 				}
 				else if (parameterName == "ControlBit16" || parameterName == "ControlBit32")
 				{
-					Checkbox ch = (Checkbox)propertyGrid1.SelectedObject;
+					Dashboard.Checkbox ch = (Dashboard.Checkbox)propertyGrid1.SelectedObject;
 					// A parameter with fIntMax above 255 uses the 32-bit bit number, otherwise the
 					// 16-bit one. English shows the chosen bit.
 					if (ch.Parameter.fIntMax > 255)
@@ -877,7 +877,7 @@ namespace WinDashboard.UserControls
 				}
 				else if (propertyGrid1.SelectedGridItem.Label == "MinValue")
 				{
-					if (propertyGrid1.SelectedObject is Listbox || propertyGrid1.SelectedObject is Combobox)
+					if (propertyGrid1.SelectedObject is Dashboard.Listbox || propertyGrid1.SelectedObject is Dashboard.Combobox)
 					{
 						// For list and combo boxes, MinValue may not go below the parameter
 						// minimum and MaxValue may not go above its maximum. An out-of-range edit
@@ -893,7 +893,7 @@ namespace WinDashboard.UserControls
 				}
 				else if (propertyGrid1.SelectedGridItem.Label == "MaxValue")
 				{
-					if (propertyGrid1.SelectedObject is Listbox || propertyGrid1.SelectedObject is Combobox)
+					if (propertyGrid1.SelectedObject is Dashboard.Listbox || propertyGrid1.SelectedObject is Dashboard.Combobox)
 					{
 						if (Convert.ToDouble(propertyGrid1.SelectedGridItem.Value) > ((DashObject)propertyGrid1.SelectedObject).Parameter.fParMax)
 						{
@@ -906,7 +906,7 @@ namespace WinDashboard.UserControls
 				}
 				else if (propertyGrid1.SelectedGridItem.Label == "Interval")
 				{
-					if (propertyGrid1.SelectedObject is Listbox || propertyGrid1.SelectedObject is Combobox)
+					if (propertyGrid1.SelectedObject is Dashboard.Listbox || propertyGrid1.SelectedObject is Dashboard.Combobox)
 					{
 						// Interval must be at least one resolution step and at most half of
 						// fParMax. With fNk 10 and fParMax 100, it may range from 0.1 to 50.
@@ -1539,86 +1539,86 @@ namespace WinDashboard.UserControls
 								selectedControl.ParameterName = prm.sName;
 								if (selectedControl.GetType() == typeof(LTLcontainer))
 								{
-									((LTLcontainer)selectedControl).UnitCaption = selectedControl.Parameter.sUnit;
+									((Dashboard.LTLcontainer)selectedControl).UnitCaption = selectedControl.Parameter.sUnit;
 									// The caption follows the parameter name only while it is
 									// empty or still equal to the old parameter's name, so a
 									// caption the user typed is kept.
-									if (string.IsNullOrEmpty(((LTLcontainer)selectedControl).English))
+									if (string.IsNullOrEmpty(((Dashboard.LTLcontainer)selectedControl).English))
 									{
-										((LTLcontainer)selectedControl).English = selectedControl.ParameterName;
+										((Dashboard.LTLcontainer)selectedControl).English = selectedControl.ParameterName;
 									}
 									else
 									{
-										if (IsParameterValid(oldParamNumber) && Global.MainParameters.Get(oldParamNumber).sName == (((LTLcontainer)selectedControl).English))
+										if (IsParameterValid(oldParamNumber) && Global.MainParameters.Get(oldParamNumber).sName == (((Dashboard.LTLcontainer)selectedControl).English))
 										{
-											((LTLcontainer)selectedControl).English = selectedControl.ParameterName;
+											((Dashboard.LTLcontainer)selectedControl).English = selectedControl.ParameterName;
 
 										}
 									}
-									((LTLcontainer)selectedControl).NameCaption = selectedControl.ParameterName;
+									((Dashboard.LTLcontainer)selectedControl).NameCaption = selectedControl.ParameterName;
 
 								}
 								else if (selectedControl.GetType() == typeof(LNLcontainer))
 								{
-									((LNLcontainer)selectedControl).UnitCaption = selectedControl.Parameter.sUnit;
-									if (string.IsNullOrEmpty(((LNLcontainer)selectedControl).English))
+									((Dashboard.LNLcontainer)selectedControl).UnitCaption = selectedControl.Parameter.sUnit;
+									if (string.IsNullOrEmpty(((Dashboard.LNLcontainer)selectedControl).English))
 									{
-										((LNLcontainer)selectedControl).English = selectedControl.ParameterName;
+										((Dashboard.LNLcontainer)selectedControl).English = selectedControl.ParameterName;
 									}
 									else
 									{
-										if (IsParameterValid(oldParamNumber) && Global.MainParameters.Get(oldParamNumber).sName == ((LNLcontainer)selectedControl).English)
+										if (IsParameterValid(oldParamNumber) && Global.MainParameters.Get(oldParamNumber).sName == ((Dashboard.LNLcontainer)selectedControl).English)
 										{
-											((LNLcontainer)selectedControl).English = selectedControl.ParameterName;
+											((Dashboard.LNLcontainer)selectedControl).English = selectedControl.ParameterName;
 
 										}
 									}
-									((LNLcontainer)selectedControl).NameCaption = selectedControl.ParameterName;
+									((Dashboard.LNLcontainer)selectedControl).NameCaption = selectedControl.ParameterName;
 
 								}
 								else if (selectedControl.GetType() == typeof(FlowLayoutPanel))
 								{
-									((FlowLayoutPanel)selectedControl).English0 = Global.MainParameters.GetParamFormat(selectedControl.Parameter.lNumber, (int)selectedControl.Parameter.fParMin, true); 
-									((FlowLayoutPanel)selectedControl).English1 = Global.MainParameters.GetParamFormat(selectedControl.Parameter.lNumber, (int)selectedControl.Parameter.fParMax, true); 
+									((Dashboard.FlowLayoutPanel)selectedControl).English0 = Global.MainParameters.GetParamFormat(selectedControl.Parameter.lNumber, (int)selectedControl.Parameter.fParMin, true); 
+									((Dashboard.FlowLayoutPanel)selectedControl).English1 = Global.MainParameters.GetParamFormat(selectedControl.Parameter.lNumber, (int)selectedControl.Parameter.fParMax, true); 
 								}
-								else if (selectedControl.GetType() == typeof(Checkbox))
+								else if (selectedControl.GetType() == typeof(Dashboard.Checkbox))
 								{
 									// For a bit parameter, a caption equal to the default checkbox
 									// text also counts as unset. A non-bit parameter sets the
 									// caption and both control bits to "1".
-									if (((Checkbox)selectedControl).Parameter.bBit)
+									if (((Dashboard.Checkbox)selectedControl).Parameter.bBit)
 									{
-										if (string.IsNullOrEmpty(((Checkbox)selectedControl).English) || Properties.Resources.Checkbox == ((Checkbox)selectedControl).English)
+										if (string.IsNullOrEmpty(((Dashboard.Checkbox)selectedControl).English) || Properties.Resources.Checkbox == ((Dashboard.Checkbox)selectedControl).English)
 										{
-											((Checkbox)selectedControl).English = selectedControl.ParameterName;
+											((Dashboard.Checkbox)selectedControl).English = selectedControl.ParameterName;
 										}
 										else
 										{
-											if (IsParameterValid(oldParamNumber) && Global.MainParameters.Get(oldParamNumber).sName == ((Checkbox)selectedControl).English)
+											if (IsParameterValid(oldParamNumber) && Global.MainParameters.Get(oldParamNumber).sName == ((Dashboard.Checkbox)selectedControl).English)
 											{
-												((Checkbox)selectedControl).English = selectedControl.ParameterName;
+												((Dashboard.Checkbox)selectedControl).English = selectedControl.ParameterName;
 
 											}
 										}
 									}
 									else
 									{
-										((Checkbox)selectedControl).English = "1";
-										((Checkbox)selectedControl).ControlBit16 = "1";
-										((Checkbox)selectedControl).ControlBit32 = "1";
+										((Dashboard.Checkbox)selectedControl).English = "1";
+										((Dashboard.Checkbox)selectedControl).ControlBit16 = "1";
+										((Dashboard.Checkbox)selectedControl).ControlBit32 = "1";
 									}
 								}
-								else if (selectedControl is Combobox)
+								else if (selectedControl is Dashboard.Combobox)
 								{
-									((Combobox)selectedControl).MinValue = prm.fParMin;
-									((Combobox)selectedControl).MaxValue = prm.fParMax;
-									((Combobox)selectedControl).Interval = 1 / prm.fNk;
+									((Dashboard.Combobox)selectedControl).MinValue = prm.fParMin;
+									((Dashboard.Combobox)selectedControl).MaxValue = prm.fParMax;
+									((Dashboard.Combobox)selectedControl).Interval = 1 / prm.fNk;
 								}
-								else if (selectedControl is Listbox)
+								else if (selectedControl is Dashboard.Listbox)
 								{
-									((Listbox)selectedControl).MinValue = prm.fParMin;
-									((Listbox)selectedControl).MaxValue = prm.fParMax;
-									((Listbox)selectedControl).Interval = 1 / prm.fNk;
+									((Dashboard.Listbox)selectedControl).MinValue = prm.fParMin;
+									((Dashboard.Listbox)selectedControl).MaxValue = prm.fParMax;
+									((Dashboard.Listbox)selectedControl).Interval = 1 / prm.fNk;
 								}
 								if (selectedControl is GaugeObject)
 								{
@@ -1659,17 +1659,17 @@ namespace WinDashboard.UserControls
 
 									if (selectedControl.GetType() == typeof(Gauge3))
 									{
-										((Gauge3)selectedControl).Range1From = cv;
-										((Gauge3)selectedControl).Range2From = r2;
-										((Gauge3)selectedControl).Range3From = r3;
+										((Dashboard.Gauge3)selectedControl).Range1From = cv;
+										((Dashboard.Gauge3)selectedControl).Range2From = r2;
+										((Dashboard.Gauge3)selectedControl).Range3From = r3;
 									}
 
 									// Gauge4 marks sit at 80% and 90% of px - cv. A scale from 0
 									// to 200 gives 160 and 180.
 									if (selectedControl.GetType() == typeof(Gauge4))
 									{
-										((Gauge4)selectedControl).Mark1Value = Math.Round((px - cv) * 0.8, iCurentParameter);
-										((Gauge4)selectedControl).Mark2Value = Math.Round((px - cv) * 0.9, iCurentParameter);
+										((Dashboard.Gauge4)selectedControl).Mark1Value = Math.Round((px - cv) * 0.8, iCurentParameter);
+										((Dashboard.Gauge4)selectedControl).Mark2Value = Math.Round((px - cv) * 0.9, iCurentParameter);
 
 									}
 									if (selectedControl is GaugeObject)
@@ -1692,22 +1692,22 @@ namespace WinDashboard.UserControls
 
 							if (selectedControl.GetType() == typeof(FlowLayoutPanel))
 							{
-								((FlowLayoutPanel)selectedControl).English0 = "RadioButton0";
-								((FlowLayoutPanel)selectedControl).English1 = "RadioButton1";
+								((Dashboard.FlowLayoutPanel)selectedControl).English0 = "RadioButton0";
+								((Dashboard.FlowLayoutPanel)selectedControl).English1 = "RadioButton1";
 
 							}
 							else 	if (selectedControl.GetType() == typeof(LTLcontainer))
 							{
-								((LTLcontainer)selectedControl).UnitCaption = "Unit";
-								((LTLcontainer)selectedControl).NameCaption = "Name";
-								((LTLcontainer)selectedControl).English = "Name";
+								((Dashboard.LTLcontainer)selectedControl).UnitCaption = "Unit";
+								((Dashboard.LTLcontainer)selectedControl).NameCaption = "Name";
+								((Dashboard.LTLcontainer)selectedControl).English = "Name";
 
 							}
 							else if (selectedControl.GetType() == typeof(LNLcontainer))
 							{
-								((LNLcontainer)selectedControl).UnitCaption = "Unit";
-								((LNLcontainer)selectedControl).NameCaption = "Name";
-								((LNLcontainer)selectedControl).English = "Name";
+								((Dashboard.LNLcontainer)selectedControl).UnitCaption = "Unit";
+								((Dashboard.LNLcontainer)selectedControl).NameCaption = "Name";
+								((Dashboard.LNLcontainer)selectedControl).English = "Name";
 
 							}
 							
@@ -1716,11 +1716,11 @@ namespace WinDashboard.UserControls
 								((GaugeObject)selectedControl).SetWithouParameter();
 								((GaugeObject)selectedControl).LstIsParameterChanged[0] = true;
 							}
-							else if (selectedControl is Listbox)
+							else if (selectedControl is Dashboard.Listbox)
 							{
-								(selectedControl as Listbox).MinValue = 0;
-								(selectedControl as Listbox).MaxValue = 0;
-								(selectedControl as Listbox).Interval = 0;
+								(selectedControl as Dashboard.Listbox).MinValue = 0;
+								(selectedControl as Dashboard.Listbox).MaxValue = 0;
+								(selectedControl as Dashboard.Listbox).Interval = 0;
 							}
 
 
@@ -1800,14 +1800,14 @@ namespace WinDashboard.UserControls
 
 				if (newD.GetType() == typeof(Gauge3))
 				{
-					((Gauge3)newD).Range1From = ((Gauge3)oldD).Range1From;
-					((Gauge3)newD).Range2From = ((Gauge3)oldD).Range2From;
-					((Gauge3)newD).Range3From = ((Gauge3)oldD).Range3From;
+					((Dashboard.Gauge3)newD).Range1From = ((Dashboard.Gauge3)oldD).Range1From;
+					((Dashboard.Gauge3)newD).Range2From = ((Dashboard.Gauge3)oldD).Range2From;
+					((Dashboard.Gauge3)newD).Range3From = ((Dashboard.Gauge3)oldD).Range3From;
 				}
 				if (newD.GetType() == typeof(Gauge4))
 				{
-					((Gauge4)newD).Mark1Value = ((Gauge4)oldD).Mark1Value;
-					((Gauge4)newD).Mark2Value = ((Gauge4)oldD).Mark2Value;
+					((Dashboard.Gauge4)newD).Mark1Value = ((Dashboard.Gauge4)oldD).Mark1Value;
+					((Dashboard.Gauge4)newD).Mark2Value = ((Dashboard.Gauge4)oldD).Mark2Value;
 
 				}
 				newD.UpdateScala(newD.CalcMinValue0, newD.CalcMaxValue0, prm.fParMin, prm.fParMax, newD.IntervalMarks1, newD.IntervalMarks2, newD.IntervalLabel);

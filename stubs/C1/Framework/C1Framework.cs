@@ -1,6 +1,5 @@
 // Stand-in for ComponentOne's shared parts: C1.Framework (XView element view, C1BitmapIcon/C1IconSet icon holders,
-// AutoSizeElement), C1.Util.Localization (Language), C1.Win (LongOperationEventArgs), and the namespaces the C# files
-// import without using a type from them (C1.Win.C1Document, C1.Win.C1Document.Rels, C1.Win.Command, C1.Win.Input).
+// AutoSizeElement), C1.Util.Localization (Language) and C1.Win (LongOperationEventArgs).
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -105,7 +104,3 @@ namespace C1.Win
 	public delegate void LongOperationEventHandler(object sender, LongOperationEventArgs e);
 }
 
-namespace C1.Win.C1Document { public static class NamespaceMarker { } }
-namespace C1.Win.C1Document.Rels { public static class NamespaceMarker { } }
-namespace C1.Win.Command { public static class NamespaceMarker { } }
-namespace C1.Win.Input { public static class NamespaceMarker { } }

@@ -180,7 +180,7 @@ namespace C1.Win.C1Input
 			set { _frmDropDown = value; if (value != null) value.OwnerControl = this; }
 		}
 		public DropDownFormAlignmentEnum DropDownFormAlign { get; set; }
-		public DropDownStyle DropDownStyle { get { return ReadOnly ? DropDownStyle.DropDownList : DropDownStyle.Default; } set { ReadOnly = value == DropDownStyle.DropDownList; } }
+		public DropDownStyle DropDownStyle { get { return ReadOnly ? DropDownStyle.DropDownList : DropDownStyle.Default; } set { ReadOnly = value == DropDownStyle.DropDownList; if (ReadOnly) BackColor = SystemColors.Window; } }
 		public Padding ImagePadding { get; set; }
 		public bool TextDetached { get; set; }
 		public int GapHeight { get; set; }
@@ -212,6 +212,12 @@ namespace C1.Win.C1Input
 		}
 
 		public virtual void CloseDropDown() { _frmDropDown?.Hide(); }
+
+		protected override void OnMouseDown(MouseEventArgs e)
+		{
+			base.OnMouseDown(e);
+			if (e.Button == MouseButtons.Left && DropDownStyle == DropDownStyle.DropDownList && _btnDrop.Visible) { if (DroppedDown) CloseDropDown(); else OpenDropDown(); }
+		}
 
 		protected override void Dispose(bool disposing)
 		{
@@ -360,15 +366,19 @@ namespace C1.Win.C1Input
 		public void EndInit() { }
 	}
 
-	public class C1CheckBox : CheckBox
+	public class C1CheckBox : CheckBox, ISupportInitialize
 	{
+		public void BeginInit() { }
+		public void EndInit() { }
 		public object Value { get { return Checked; } set { Checked = value != null && !(value is DBNull) && Convert.ToBoolean(value, CultureInfo.CurrentCulture); } }
 		public Color BorderColor { get; set; }
 		public BorderStyle BorderStyle { get; set; }
 	}
 
-	public class C1Button : Button
+	public class C1Button : Button, ISupportInitialize
 	{
+		public void BeginInit() { }
+		public void EndInit() { }
 		public VisualStyle VisualStyle { get; set; }
 		public VisualStyle VisualStyleBaseStyle { get; set; }
 	}
@@ -387,8 +397,10 @@ namespace C1.Win.C1Input
 	public delegate void DropDownItemClickedEventHandler(object sender, DropDownItemClickedEventArgs e);
 
 	/// <summary>Button whose right part opens a menu of its Items; a chosen item raises DropDownItemClicked.</summary>
-	public class C1SplitButton : Button
+	public class C1SplitButton : Button, ISupportInitialize
 	{
+		public void BeginInit() { }
+		public void EndInit() { }
 		const int ARROW_WIDTH = 16;
 		ContextMenuStrip _menu;
 

@@ -152,12 +152,12 @@ namespace C1.C1Preview
 
 	public class Offsets
 	{
-		public Unit Left { get; set; } = 0;
-		public Unit Right { get; set; } = 0;
-		public Unit Top { get; set; } = 0;
-		public Unit Bottom { get; set; } = 0;
-		public Unit All { set { Left = Right = Top = Bottom = value; } get { return Left; } }
-		internal bool IsSet;
+		internal Unit L, R, T, B;
+		public Unit Left { get { return L ?? 0; } set { L = value; } }
+		public Unit Right { get { return R ?? 0; } set { R = value; } }
+		public Unit Top { get { return T ?? 0; } set { T = value; } }
+		public Unit Bottom { get { return B ?? 0; } set { B = value; } }
+		public Unit All { set { L = R = T = B = value; } get { return Left; } }
 	}
 
 	public class Borders
@@ -167,7 +167,6 @@ namespace C1.C1Preview
 		public LineDef Top { get; set; }
 		public LineDef Bottom { get; set; }
 		public LineDef All { set { Left = Right = Top = Bottom = value; } get { return Left; } }
-		internal bool Any { get { return Left != null || Right != null || Top != null || Bottom != null; } }
 	}
 
 	public class ImageAlign { public bool BestFit { get; set; } = true; public bool KeepAspectRatio { get; set; } = true; }
@@ -176,6 +175,7 @@ namespace C1.C1Preview
 	public class Style
 	{
 		internal Style Parent;
+		internal bool OfObject;
 		Font _font; AlignHorzEnum? _alignH; AlignVertEnum? _alignV; bool? _bWrap; Color? _textColor; float? _angle;
 		public Font Font { get { return _font ?? Parent?.Font ?? SystemFonts.DefaultFont; } set { _font = value; } }
 		public bool FontBold { get { return Font.Bold; } set { Font = new Font(Font, value ? Font.Style | FontStyle.Bold : Font.Style & ~FontStyle.Bold); } }
@@ -185,6 +185,10 @@ namespace C1.C1Preview
 		public Color TextColor { get { return _textColor ?? Parent?.TextColor ?? Color.Black; } set { _textColor = value; } }
 		public float TextAngle { get { return _angle ?? Parent?.TextAngle ?? 0; } set { _angle = value; } }
 		public Color BackColor { get; set; } = Color.Empty;
+		/// <summary>A border side from this style or the nearest parent style that sets it.</summary>
+		internal LineDef Border(Func<Borders, LineDef> side) { for (Style st = this; st != null && (st == this || !st.OfObject); st = st.Parent) { LineDef l = side(st.Borders); if (l != null) return l; } return null; }
+		/// <summary>A padding side in mm from this style or the nearest parent style that sets it.</summary>
+		internal double Pad(LayoutContext c, Func<Offsets, Unit> side) { for (Style st = this; st != null && (st == this || !st.OfObject); st = st.Parent) { Unit u = side(st.Padding); if (u != null) return u.Mm(c, 0); } return 0; }
 		public Borders Borders { get; } = new Borders();
 		public Offsets Padding { get; } = new Offsets();
 		public ImageAlign ImageAlign { get; } = new ImageAlign();
@@ -198,6 +202,25 @@ namespace C1.C1Preview
 		public double DocUnitMm = 1, ContentWidth, ContentHeight;
 		public Graphics G;
 		public int PageNo, PageCount;
+		readonly Dictionary<Font, Font> _world = new Dictionary<Font, Font>(), _world10 = new Dictionary<Font, Font>();
+
+		/// <summary>The font with its size in millimetres (world units): G draws millimetres scaled to pixels.</summary>
+		public Font World(Font f, int wScale = 1)
+		{
+			Dictionary<Font, Font> d = wScale == 1 ? _world : _world10;
+			Font w;
+			if (!d.TryGetValue(f, out w)) { w = new Font(f.FontFamily, f.SizeInPoints * 25.4f / 72 * wScale, f.Style, GraphicsUnit.World); d[f] = w; }
+			return w;
+		}
+		/// <summary>Text size in millimetres, measured ten times larger so that rounding stays below 0.1 mm.</summary>
+		public SizeF Measure(string text, Font f, float width, StringFormat sf)
+		{
+			SizeF s = sf == null ? G.MeasureString(text, World(f, 10), new SizeF(width * 10, 1000000)) : G.MeasureString(text, World(f, 10), new SizeF(width * 10, 1000000), sf);
+			return new SizeF(s.Width / 10, s.Height / 10);
+		}
+		public float LineHeight(Font f) { return World(f).GetHeight(G); }
+		/// <summary>Prepares g to take millimetres: pixels per millimetre from its resolution.</summary>
+		public static void Scale(Graphics g) { g.PageUnit = GraphicsUnit.Pixel; g.ScaleTransform(g.DpiX / 25.4f, g.DpiY / 25.4f); }
 	}
 
 	public class RenderObjectCollection : Collection<RenderObject>
@@ -210,7 +233,7 @@ namespace C1.C1Preview
 	/// <summary>Base of what a document shows; Measure gives its height for a width, Draw paints it.</summary>
 	public class RenderObject
 	{
-		public RenderObject() { Children = new RenderObjectCollection { Owner = this }; Style = new Style(); }
+		public RenderObject() { Children = new RenderObjectCollection { Owner = this }; Style = new Style { OfObject = true }; }
 		internal RenderObject ParentObject;
 		public RenderObjectCollection Children { get; private set; }
 		public Style Style { get; private set; }
@@ -229,10 +252,10 @@ namespace C1.C1Preview
 			return double.IsNaN(w) ? Math.Min(parent, NaturalWidth(c, parent)) : w;
 		}
 		internal virtual double NaturalWidth(LayoutContext c, double parent) { return parent; }
-		internal double PadL(LayoutContext c) { return Style.Padding.Left.Mm(c, 0); }
-		internal double PadT(LayoutContext c) { return Style.Padding.Top.Mm(c, 0); }
-		internal double PadH(LayoutContext c) { return PadL(c) + Style.Padding.Right.Mm(c, 0); }
-		internal double PadV(LayoutContext c) { return PadT(c) + Style.Padding.Bottom.Mm(c, 0); }
+		internal double PadL(LayoutContext c) { return Style.Pad(c, o => o.L); }
+		internal double PadT(LayoutContext c) { return Style.Pad(c, o => o.T); }
+		internal double PadH(LayoutContext c) { return PadL(c) + Style.Pad(c, o => o.R); }
+		internal double PadV(LayoutContext c) { return PadT(c) + Style.Pad(c, o => o.B); }
 
 		/// <summary>Height for width w (mm).</summary>
 		internal double Measure(LayoutContext c, double w)
@@ -304,8 +327,8 @@ namespace C1.C1Preview
 
 		internal static double TextHeight(LayoutContext c, string text, Style st, double w)
 		{
-			if (string.IsNullOrEmpty(text)) return st.Font.GetHeight(c.G);
-			using (StringFormat sf = Format(st)) return c.G.MeasureString(text, st.Font, new SizeF((float)Math.Max(1, w), 100000), sf).Height;
+			if (string.IsNullOrEmpty(text)) return c.LineHeight(st.Font);
+			using (StringFormat sf = Format(st)) return c.Measure(text, st.Font, (float)Math.Max(1, w), sf).Height;
 		}
 
 		internal static void DrawText(LayoutContext c, string text, Style st, RectangleF r)
@@ -314,13 +337,13 @@ namespace C1.C1Preview
 			using (StringFormat sf = Format(st))
 			using (SolidBrush b = new SolidBrush(st.TextColor))
 			{
-				if (Math.Abs(st.TextAngle) < 0.01) { c.G.DrawString(text, st.Font, b, r, sf); return; }
+				if (Math.Abs(st.TextAngle) < 0.01) { c.G.DrawString(text, c.World(st.Font), b, r, sf); return; }
 				GraphicsState gs = c.G.Save();
 				c.G.TranslateTransform(r.X + r.Width / 2, r.Y + r.Height / 2);
 				c.G.RotateTransform(-st.TextAngle);
 				bool bVert = Math.Abs(Math.Abs(st.TextAngle) - 90) < 1;
 				SizeF sz = bVert ? new SizeF(r.Height, r.Width) : r.Size;
-				c.G.DrawString(text, st.Font, b, new RectangleF(-sz.Width / 2, -sz.Height / 2, sz.Width, sz.Height), sf);
+				c.G.DrawString(text, c.World(st.Font), b, new RectangleF(-sz.Width / 2, -sz.Height / 2, sz.Width, sz.Height), sf);
 				c.G.Restore(gs);
 			}
 		}
@@ -334,7 +357,7 @@ namespace C1.C1Preview
 		public RenderText(C1PrintDocument doc) { }
 		public RenderText(string text) { Text = text; }
 		public string Text { get; set; } = "";
-		internal override double NaturalWidth(LayoutContext c, double parent) { return Math.Min(parent, c.G.MeasureString(Text ?? "", Style.Font).Width + PadH(c) + 0.5); }
+		internal override double NaturalWidth(LayoutContext c, double parent) { return Math.Min(parent, c.Measure(Text ?? "", Style.Font, 100000, null).Width + PadH(c) + 0.5); }
 		internal override double MeasureContent(LayoutContext c, double w) { return TextHeight(c, Fields(c, Text), Style, w); }
 		internal override void DrawContent(LayoutContext c, RectangleF r) { DrawText(c, Fields(c, Text), Style, r); }
 	}
@@ -361,10 +384,10 @@ namespace C1.C1Preview
 			using (SolidBrush b = new SolidBrush(Style.TextColor))
 				foreach (KeyValuePair<string, Font> w in Words())
 				{
-					SizeF sz = c.G.MeasureString(w.Key, w.Value, 100000, sf);
+					SizeF sz = c.Measure(w.Key, w.Value, 100000, sf);
 					if (x > 0 && x + sz.Width > r.Width) { x = 0; y += lineH; lineH = 0; }
-					if (bDraw) c.G.DrawString(w.Key, w.Value, b, r.X + x, r.Y + y, sf);
-					x += sz.Width; lineH = Math.Max(lineH, w.Value.GetHeight(c.G));
+					if (bDraw) c.G.DrawString(w.Key, c.World(w.Value), b, r.X + x, r.Y + y, sf);
+					x += sz.Width; lineH = Math.Max(lineH, c.LineHeight(w.Value));
 				}
 			return y + lineH;
 		}
@@ -541,7 +564,7 @@ namespace C1.C1Preview
 				{
 					if (cell.SpanCols != 1 || !double.IsNaN(Cols[cell.Col].Width.Mm(c, w))) continue;
 					Style st = CellChain(cell);
-					double tw = c.G.MeasureString(Fields(c, cell.Text) ?? "", st.Font).Width + st.Padding.Left.Mm(c, 0) + st.Padding.Right.Mm(c, 0) + 0.5;
+					double tw = c.Measure(Fields(c, cell.Text) ?? "", st.Font, 100000, null).Width + st.Pad(c, o => o.L) + st.Pad(c, o => o.R) + 0.5;
 					natural[cell.Col] = Math.Max(natural[cell.Col], tw);
 				}
 				double rest = Math.Max(0, w - fixedSum), natSum = Enumerable.Range(0, n).Where(i => Cols[i].Visible && double.IsNaN(Cols[i].Width.Mm(c, w))).Sum(i => natural[i]);
@@ -568,7 +591,7 @@ namespace C1.C1Preview
 					Style st = cell != null ? CellChain(cell) : Rows[r].Style;
 					if (cell != null && cell.SpanRows > 1) continue;
 					double w = cell == null ? cw[col] : Enumerable.Range(col, Math.Min(cell.SpanCols, Cols.Count - col)).Sum(i => cw[i]);
-					double pad = st.Padding.Left.Mm(c, 0) + st.Padding.Right.Mm(c, 0), padV = st.Padding.Top.Mm(c, 0) + st.Padding.Bottom.Mm(c, 0);
+					double pad = st.Pad(c, o => o.L) + st.Pad(c, o => o.R), padV = st.Pad(c, o => o.T) + st.Pad(c, o => o.B);
 					double ch = cell?.RenderObject != null ? cell.RenderObject.Measure(c, w - pad) : TextHeight(c, cell == null ? "" : Fields(c, cell.Text), st, w - pad);
 					rh[r] = Math.Max(rh[r], ch + padV);
 				}
@@ -601,11 +624,11 @@ namespace C1.C1Preview
 					float h = (float)Enumerable.Range(row, sr).Where(i => Rows[i].Visible).Sum(i => rh[i]);
 					RectangleF cr = new RectangleF(r.X + (float)colX[col], y, (float)(colX[col + sc] - colX[col]), h);
 					if (!st.BackColor.IsEmpty) using (SolidBrush sb = new SolidBrush(st.BackColor)) c.G.FillRectangle(sb, cr);
-					RectangleF inner = new RectangleF(cr.X + (float)st.Padding.Left.Mm(c, 0), cr.Y + (float)st.Padding.Top.Mm(c, 0), cr.Width - (float)(st.Padding.Left.Mm(c, 0) + st.Padding.Right.Mm(c, 0)), cr.Height - (float)(st.Padding.Top.Mm(c, 0) + st.Padding.Bottom.Mm(c, 0)));
+					float pl = (float)st.Pad(c, o => o.L), pt = (float)st.Pad(c, o => o.T);
+					RectangleF inner = new RectangleF(cr.X + pl, cr.Y + pt, cr.Width - pl - (float)st.Pad(c, o => o.R), cr.Height - pt - (float)st.Pad(c, o => o.B));
 					if (cell?.RenderObject != null) cell.RenderObject.Draw(c, inner);
 					else if (cell != null) DrawText(c, Fields(c, cell.Text), st, inner);
-					Borders b = new Borders { Left = st.Borders.Left ?? Cols[col].Style.Borders.Left ?? Rows[row].Style.Borders.Left, Right = st.Borders.Right ?? Cols[col].Style.Borders.Right ?? Rows[row].Style.Borders.Right,
-						Top = st.Borders.Top ?? Rows[row].Style.Borders.Top ?? Cols[col].Style.Borders.Top, Bottom = st.Borders.Bottom ?? Rows[row].Style.Borders.Bottom ?? Cols[col].Style.Borders.Bottom };
+					Borders b = new Borders { Left = st.Border(x => x.Left), Right = st.Border(x => x.Right), Top = st.Border(x => x.Top), Bottom = st.Border(x => x.Bottom) };
 					DrawBorders(c, cr, b);
 					col += sc - 1;
 				}
@@ -685,10 +708,32 @@ namespace C1.C1Preview
 		public int MaxPageNo { get { return Count; } }
 	}
 
+	/// <summary>Prints the pages of its C1PrintDocument.</summary>
+	public class C1PrintDocumentAdapter : PrintDocument
+	{
+		int _wPage;
+		internal C1PrintDocumentAdapter(C1PrintDocument owner) { Owner = owner; }
+		public C1PrintDocument Owner { get; private set; }
+		public static implicit operator C1PrintDocument(C1PrintDocumentAdapter a) { return a?.Owner; }
+		protected override void OnBeginPrint(PrintEventArgs e) { base.OnBeginPrint(e); if (Owner.Pages.Count == 0) Owner.Generate(); _wPage = Math.Max(0, PrinterSettings.PrintRange == PrintRange.SomePages ? PrinterSettings.FromPage - 1 : 0); }
+		protected override void OnPrintPage(PrintPageEventArgs e)
+		{
+			base.OnPrintPage(e);
+			int wLast = PrinterSettings.PrintRange == PrintRange.SomePages ? Math.Min(Owner.Pages.Count, PrinterSettings.ToPage) : Owner.Pages.Count;
+			if (_wPage >= wLast) { e.HasMorePages = false; return; }
+			SizeF mm = Owner.Pages[_wPage].SizeMm;
+			using (Bitmap bmp = Owner.PageImage(_wPage, 300))
+				e.Graphics.DrawImage(bmp, new RectangleF(-e.PageSettings.HardMarginX, -e.PageSettings.HardMarginY, mm.Width / 25.4f * 100, mm.Height / 25.4f * 100));
+			_wPage++;
+			e.HasMorePages = _wPage < wLast;
+		}
+	}
+
 	public class C1PrintDocument : Component
 	{
 		bool _bDirect;
-		static readonly Bitmap MeasureBitmap = new Bitmap(1, 1);
+		static readonly Bitmap MeasureBitmap = MakeMeasureBitmap();
+		static Bitmap MakeMeasureBitmap() { Bitmap b = new Bitmap(1, 1); b.SetResolution(96, 96); return b; }
 
 		public C1PrintDocument()
 		{
@@ -706,7 +751,9 @@ namespace C1.C1Preview
 		public UnitTypeEnum DefaultUnit { get; set; } = UnitTypeEnum.Mm;
 		public UnitTypeEnum ResolvedUnit { get; set; } = UnitTypeEnum.Mm;
 		public DocumentInfo DocumentInfo { get; } = new DocumentInfo();
-		public C1PrintDocument Document { get { return this; } }
+		/// <summary>The document as a System.Drawing.Printing document (printer page settings, printing).</summary>
+		public C1PrintDocumentAdapter Document { get { if (_adapter == null) _adapter = new C1PrintDocumentAdapter(this); return _adapter; } }
+		C1PrintDocumentAdapter _adapter;
 		public C1.C1Preview.Export.ExportProviderCollection ExportProviders { get; private set; }
 		public bool OriginAtMargins { get; set; }
 
@@ -791,7 +838,7 @@ namespace C1.C1Preview
 		{
 			using (Graphics g = Graphics.FromImage(MeasureBitmap))
 			{
-				g.PageUnit = GraphicsUnit.Millimeter;
+				LayoutContext.Scale(g);
 				LayoutContext c = Context(g);
 				if (!_bDirect && Body.Children.Count > 0) Pages.Clear();
 				int wFirstBodyPage = Pages.Count;
@@ -848,7 +895,7 @@ namespace C1.C1Preview
 				if (chunk.Count == 0) return;
 				List<int> rows = chunk.ToList();
 				float py = (float)(tt + yy), fh = (float)chunkH;
-				AddBodyItem(c2 => t.DrawRows(c2, new RectangleF(Origin(c2).X + x, Origin(c2).Y + py, w, fh), rows));
+				AddBodyItem(c2 => { RectangleF rc = new RectangleF(Origin(c2).X + x, Origin(c2).Y + py, w, fh); t.DrawRows(c2, rc, rows); RenderObject.DrawBorders(c2, rc, t.Style.Borders); });
 				yy += chunkH; chunk.Clear(); chunkH = 0;
 			};
 			for (int r = 0; r < t.Rows.Count; r++)
@@ -893,7 +940,7 @@ namespace C1.C1Preview
 			using (Graphics g = Graphics.FromImage(bmp))
 			{
 				g.Clear(Color.White);
-				g.PageUnit = GraphicsUnit.Millimeter;
+				LayoutContext.Scale(g);
 				g.SmoothingMode = SmoothingMode.AntiAlias;
 				g.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias;
 				p.Draw(g);
@@ -915,23 +962,13 @@ namespace C1.C1Preview
 		public bool Print(PrinterSettings settings, OutputRange range, bool bShowProgress)
 		{
 			if (Pages.Count == 0) Generate();
-			int wFrom = Math.Max(1, range?.From ?? 1), wTo = Math.Min(Pages.Count, range?.To ?? Pages.Count), wPage = wFrom - 1;
-			using (PrintDocument pd = new PrintDocument())
-			{
-				if (settings != null) pd.PrinterSettings = settings;
-				pd.DefaultPageSettings.Landscape = PageLayout.PageSettings.Landscape;
-				pd.DocumentName = DocumentInfo.Title;
-				pd.PrintPage += (s, e) =>
-				{
-					e.Graphics.PageUnit = GraphicsUnit.Millimeter;
-					e.Graphics.TranslateTransform(-e.PageSettings.HardMarginX * 0.254f, -e.PageSettings.HardMarginY * 0.254f);
-					Pages[wPage].Draw(e.Graphics);
-					wPage++;
-					e.HasMorePages = wPage < wTo;
-				};
-				if (wFrom > wTo) return false;
-				pd.Print();
-			}
+			C1PrintDocumentAdapter pd = Document;
+			if (settings != null) pd.PrinterSettings = settings;
+			pd.DefaultPageSettings.Landscape = PageLayout.PageSettings.Landscape;
+			pd.DocumentName = DocumentInfo.Title;
+			if (range != null) { pd.PrinterSettings.PrintRange = PrintRange.SomePages; pd.PrinterSettings.FromPage = Math.Max(1, range.From); pd.PrinterSettings.ToPage = Math.Min(Pages.Count, range.To); }
+			if (pd.PrinterSettings.PrintRange == PrintRange.SomePages && pd.PrinterSettings.FromPage > pd.PrinterSettings.ToPage) return false;
+			pd.Print();
 			return true;
 		}
 	}

@@ -66,7 +66,7 @@ namespace C1.Win.C1Preview
 
 	public class NavigationToolBar : PreviewToolBar
 	{
-		internal readonly ToolStripTextBox PageNo = new ToolStripTextBox { Width = 40 };
+		internal readonly ToolStripLabel PageNo = new ToolStripLabel();
 		internal NavigationToolBar(C1PreviewPane pane)
 		{
 			Strip = new ToolStrip();
@@ -81,7 +81,6 @@ namespace C1.Win.C1Preview
 			GoLast = Button(">|", (s, e) => pane.Page = int.MaxValue);
 			HistoryPrev = Button("<<", (s, e) => pane.Page--);
 			HistoryNext = Button(">>", (s, e) => pane.Page++);
-			PageNo.KeyDown += (s, e) => { int w; if (e.KeyCode == Keys.Enter && int.TryParse(PageNo.Text, out w)) pane.Page = w - 1; };
 		}
 		public ToolStripButton GoFirst { get; private set; }
 		public ToolStripButton GoPrev { get; private set; }
@@ -173,6 +172,10 @@ namespace C1.Win.C1Preview
 		int _wPage;
 		float _fZoom = 1;
 		internal C1PrintDocument Document;
+		Bitmap _cache;
+		int _cachePage = -1;
+		float _cacheDpi;
+		C1Page _cacheDoc;
 		internal event EventHandler PageChanged;
 
 		public C1PreviewPane()
@@ -219,14 +222,14 @@ namespace C1.Win.C1Preview
 			if (r.IsEmpty) return;
 			e.Graphics.FillRectangle(Brushes.White, r);
 			e.Graphics.DrawRectangle(Pens.Black, r.X, r.Y, r.Width, r.Height);
-			System.Drawing.Drawing2D.GraphicsState gs = e.Graphics.Save();
-			float pxPerMm = e.Graphics.DpiX / 25.4f, f = r.Width / Document.Pages[_wPage].SizeMm.Width / pxPerMm;
-			e.Graphics.PageUnit = GraphicsUnit.Millimeter;
-			e.Graphics.TranslateTransform(r.X / pxPerMm, r.Y / pxPerMm);
-			e.Graphics.ScaleTransform(f, f);
-			e.Graphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias;
-			Document.Pages[_wPage].Draw(e.Graphics);
-			e.Graphics.Restore(gs);
+			float dpi = r.Width / (Document.Pages[_wPage].SizeMm.Width / 25.4f);
+			if (_cache == null || _cachePage != _wPage || Math.Abs(_cacheDpi - dpi) > 0.01f || _cacheDoc != Document.Pages[_wPage])
+			{
+				_cache?.Dispose();
+				_cache = Document.PageImage(_wPage, dpi);
+				_cachePage = _wPage; _cacheDpi = dpi; _cacheDoc = Document.Pages[_wPage];
+			}
+			e.Graphics.DrawImageUnscaled(_cache, (int)r.X, (int)r.Y);
 		}
 
 		protected override void OnMouseWheel(MouseEventArgs e)
@@ -239,7 +242,7 @@ namespace C1.Win.C1Preview
 	public class C1PrintPreviewControl : UserControl, ISupportInitialize
 	{
 		C1PrintDocument _doc;
-		readonly ToolStripPanel _top = new ToolStripPanel { Dock = DockStyle.Top };
+		readonly FlowLayoutPanel _top = new FlowLayoutPanel { Dock = DockStyle.Top, AutoSize = true, WrapContents = true };
 
 		public C1PrintPreviewControl()
 		{
@@ -249,7 +252,7 @@ namespace C1.Win.C1Preview
 			Controls.Add(PreviewPane);
 			Controls.Add(PreviewProgressBar);
 			Controls.Add(_top);
-			foreach (PreviewToolBar t in ToolBars.All.Reverse()) _top.Join(t.ToolStrip, 0);
+			foreach (PreviewToolBar t in ToolBars.All) { t.ToolStrip.Dock = DockStyle.None; t.ToolStrip.AutoSize = true; t.ToolStrip.GripStyle = ToolStripGripStyle.Hidden; _top.Controls.Add(t.ToolStrip); }
 			PreviewPane.PageChanged += (s, e) => ShowPageNo();
 		}
 

@@ -13,7 +13,7 @@ namespace C1.Win.C1SplitContainer
 	public class C1SplitterPanel : Panel
 	{
 		PanelDockStyle _dock;
-		internal Rectangle SplitterBounds;
+		internal Rectangle SplitterBounds { get; set; }
 
 		public new PanelDockStyle Dock { get { return _dock; } set { _dock = value; Parent?.PerformLayout(); } }
 		public int MinWidth { get; set; }

@@ -210,10 +210,11 @@ namespace WinDashboard.Dashboard
     {
         public bool On { get; set; }
         public bool bIsInvert { get; set; }
+        /// <summary>Bit of a 16-bit (32-bit) hex parameter the check box stands for.</summary>
         [Browsable(true)]
-        public int ControlBit16 { get; set; }
+        public string ControlBit16 { get; set; }
         [Browsable(true)]
-        public int ControlBit32 { get; set; }
+        public string ControlBit32 { get; set; }
     }
 
     [Serializable]
@@ -311,6 +312,8 @@ namespace WinDashboard.Dashboard
     [Serializable]
     public class ContainerObject : DashObject
     {
+        /// <summary>Text of the name label.</summary>
+        public string NameCaption { get; set; }
         public string UnitCaption { get; set; }
         public int NameWidth { get; set; } = 120;
         public int ParameterWidth { get; set; } = 80;
@@ -341,42 +344,16 @@ namespace WinDashboard.Dashboard
     [Serializable]
     public class LNLcontainer : ContainerObject { }
 
-    /// <summary>Parameter behind one pointer of a gauge.</summary>
-    [Serializable]
-    public class ParameterGO
-    {
-        public string ParameterNumber { get; set; }
-        public string ParameterName { get; set; }
-        public string ParameterMin { get; set; }
-        public string ParameterMax { get; set; }
-        public double FNk { get; set; }
-        public string LabelFormat { get; set; }
-        public string UnitCaption { get; set; }
-
-        public void Clear()
-        {
-            ParameterNumber = null;
-            ParameterName = null;
-            ParameterMin = null;
-            ParameterMax = null;
-            FNk = 0;
-            LabelFormat = null;
-            UnitCaption = null;
-        }
-
-        public override string ToString()
-        {
-            return ParameterNumber ?? "";
-        }
-    }
-
     [Serializable, TypeConverter(typeof(ExpandableObjectConverter))]
     public class GaugePointer
     {
         [Browsable(true)]
-        public ParameterGO ParameterPointer { get; set; } = new ParameterGO();
+        public GaugeObject.ParameterGO ParameterPointer { get; set; } = new GaugeObject.ParameterGO();
 
-        public bool IsHasParameter => !string.IsNullOrEmpty(ParameterPointer?.ParameterNumber);
+        public bool IsHasParameter()
+        {
+            return !string.IsNullOrEmpty(ParameterPointer?.ParameterNumber);
+        }
 
         public override string ToString()
         {
@@ -404,6 +381,35 @@ namespace WinDashboard.Dashboard
     [Serializable]
     public class GaugeObject : DashObject
     {
+        /// <summary>Parameter behind one pointer of a gauge.</summary>
+        [Serializable]
+        public class ParameterGO
+        {
+            public string ParameterNumber { get; set; }
+            public string ParameterName { get; set; }
+            public string ParameterMin { get; set; }
+            public string ParameterMax { get; set; }
+            public double FNk { get; set; }
+            public string LabelFormat { get; set; }
+            public string UnitCaption { get; set; }
+
+            public void Clear()
+            {
+                ParameterNumber = null;
+                ParameterName = null;
+                ParameterMin = null;
+                ParameterMax = null;
+                FNk = 0;
+                LabelFormat = null;
+                UnitCaption = null;
+            }
+
+            public override string ToString()
+            {
+                return ParameterNumber ?? "";
+            }
+        }
+
         public GaugeTypes GaugeType { get; set; }
         public double Value { get; set; }
         public double Value1 { get; set; }
@@ -582,7 +588,14 @@ namespace WinDashboard.Dashboard
 
     [Serializable] public class Gauge1 : GaugeObject { }
     [Serializable] public class Gauge2 : GaugeObject { }
-    [Serializable] public class Gauge3 : GaugeObject { }
+    /// <summary>Dial with three coloured ranges starting at Range1From/Range2From/Range3From.</summary>
+    [Serializable]
+    public class Gauge3 : GaugeObject
+    {
+        public double Range1From { get; set; }
+        public double Range2From { get; set; }
+        public double Range3From { get; set; }
+    }
     [Serializable] public class Gauge4 : GaugeObject { }
     [Serializable] public class Gauge5 : GaugeObject { }
     [Serializable] public class Gauge6 : GaugeObject { }
