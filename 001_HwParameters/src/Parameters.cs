@@ -85,6 +85,21 @@ namespace HwParameters
 		public Func<bool, string[]> IsChangableUnits;
 		public FileDropDelegate FileDrop;
 
+		// further members the program (004, modDashboard) sets for the dashboard
+		public delegate bool SetRegistryDelegate(string sKeyName, string sValueName, ref object vValue);
+		public Func<int, System.Windows.Forms.KeyEventArgs, double> ParamValueStepChangeKey;
+		public Func<double, double, double> GetGridDelta;
+		public Action UpdateParamClass;
+		public SetRegistryDelegate SetRegistry;
+		public Action<string, string> DelRegistryValue;
+		public bool bPortConfigAvailable;
+		public OnNormValue NormValue;
+		public OnUnnormValue UnnormValue;
+		public Func<double, int, double> ConvertValueToOrigin;
+		public Func<Parameter, Parameter> MakeNewUnit;
+		public System.Collections.ObjectModel.Collection<string> FunctionNamesCurve = new System.Collections.ObjectModel.Collection<string>();
+		public System.Collections.ObjectModel.Collection<string> FunctionNamesMap = new System.Collections.ObjectModel.Collection<string>();
+
 		public bool UnitAngloAmerican;
 		public int wLanguageIndex;
 		public string sHelpFile;

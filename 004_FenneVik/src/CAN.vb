@@ -248,7 +248,7 @@ Module CAN
         End If
     End Sub
     Public Function SetDeviceNr(ByVal wHWIndex As Short, ByVal lNewNumber As Integer) As Integer
-        SetDeviceNr = CanApi2.SetHwParam(wHWIndex, HwParam.DEV_NR, lNewNumber)
+        SetDeviceNr = CanApi2.SetHwParam(wHWIndex, CanApi2.HwParam.DEV_NR, lNewNumber)
     End Function
     ''' <summary>
     ''' Scans every driver in sAllDeviceNames for adapters, picks one, and then either joins the net
@@ -294,21 +294,21 @@ Module CAN
             wReturnValue = CanApi2.SetDeviceName(sAllDeviceNames(wDev))
             If wReturnValue = 0 Then
                 For wIndex = 16 To 1 Step -1
-                    wReturnValue = CanApi2.GetHwParam(wIndex, HwParam.GET_TYP, lPcanHardwareType, 0)
+                    wReturnValue = CanApi2.GetHwParam(wIndex, CanApi2.HwParam.GET_TYP, lPcanHardwareType, 0)
                     If wReturnValue = 0 Then
                         ReDim Preserve sCanHardware(UBound(sCanHardware) + 1)
                         HwStr = New System.Text.StringBuilder(21)
-                        wReturnValue = CanApi2.GetHwParam(wIndex, HwParam.GET_DSC, HwStr, 21)
-                        wReturnValue = CanApi2.GetHwParam(wIndex, HwParam.DEV_NR, lPcanHardwareNumber, 0)
+                        wReturnValue = CanApi2.GetHwParam(wIndex, CanApi2.HwParam.GET_DSC, HwStr, 21)
+                        wReturnValue = CanApi2.GetHwParam(wIndex, CanApi2.HwParam.DEV_NR, lPcanHardwareNumber, 0)
                         sCanHardware(UBound(sCanHardware)).wHWIndex = wIndex
                         sCanHardware(UBound(sCanHardware)).sHWName = HwStr.ToString
                         sCanHardware(UBound(sCanHardware)).lHWNumber = lPcanHardwareNumber
                         sCanHardware(UBound(sCanHardware)).sDeviceName = sAllDeviceNames(wDev)
-                        wReturnValue = CanApi2.GetHwParam(wIndex, HwParam.NET_HND, lPcanHardwareNumber, 0)
+                        wReturnValue = CanApi2.GetHwParam(wIndex, CanApi2.HwParam.NET_HND, lPcanHardwareNumber, 0)
                         sCanHardware(UBound(sCanHardware)).lNetHandle = lPcanHardwareNumber
                         If lPcanHardwareNumber <> 0 Then
                             NetStr = New System.Text.StringBuilder(21)
-                            wReturnValue = CanApi2.GetNetParam(lPcanHardwareNumber, NetParam.GET_NET_NAME, NetStr, 21)
+                            wReturnValue = CanApi2.GetNetParam(lPcanHardwareNumber, CanApi2.NetParam.GET_NET_NAME, NetStr, 21)
                             sNetName = NetStr.ToString
                             ' Remembers an adapter that already carries the default net name.
                             ' Another adapter then has to use a different net name.
@@ -380,7 +380,7 @@ Module CAN
                         CanError("CAN_SetDeviceName", wReturnValue)
                         Exit Sub
                     End If
-                    wReturnValue = CanApi2.GetHwParam(cCanHw, HwParam.NET_HND, lExistingNetHandle, 0)
+                    wReturnValue = CanApi2.GetHwParam(cCanHw, CanApi2.HwParam.NET_HND, lExistingNetHandle, 0)
                     If wReturnValue <> 0 Then
                         CanError("CanApi2.GetHwParam", wReturnValue)
                         Exit Sub
@@ -443,7 +443,7 @@ Module CAN
                                 ' NO_AUTO_RESET also acts as a marker that this adapter is being
                                 ' scanned. InitCAN and BaudrateScan read it back to tell whether
                                 ' another instance is still scanning.
-                                wReturnValue = CanApi2.SetHwParam(cCanHw, HwParam.NO_AUTO_RESET, -1)
+                                wReturnValue = CanApi2.SetHwParam(cCanHw, CanApi2.HwParam.NO_AUTO_RESET, -1)
                                 If wReturnValue <> 0 Then
                                     CanError("CanApi2.SetHwParam", wReturnValue)
                                     Exit Sub
@@ -456,7 +456,7 @@ Module CAN
                             End If
                         Else
                             ' The values are BTR0/BTR1 register pairs written through
-                            ' HwParam.BTR0BTR1. Any speed other than the four listed uses the 250
+                            ' CanApi2.HwParam.BTR0BTR1. Any speed other than the four listed uses the 250
                             ' value.
                             Select Case Val(lTestBaudrate)
                                 Case 125
@@ -470,7 +470,7 @@ Module CAN
                                 Case Else
                                     lNewBaudRate = &H813A
                             End Select
-                            wReturnValue = CanApi2.SetHwParam(cCanHw, HwParam.BTR0BTR1, lNewBaudRate)
+                            wReturnValue = CanApi2.SetHwParam(cCanHw, CanApi2.HwParam.BTR0BTR1, lNewBaudRate)
                             If wReturnValue <> 0 Then
                                 CanError("CAN_SetHwParam", wReturnValue)
                                 Exit Sub
@@ -487,7 +487,7 @@ Module CAN
                         End If
                         sCanNetName = NetStr.ToString
 
-                        wReturnValue = CanApi2.GetHwParam(cCanHw, HwParam.NO_AUTO_RESET, lExistingNetHandle, 0)
+                        wReturnValue = CanApi2.GetHwParam(cCanHw, CanApi2.HwParam.NO_AUTO_RESET, lExistingNetHandle, 0)
                         If wReturnValue <> 0 Then
                             CanError("CanApi2.GetHwParam", wReturnValue)
                             Exit Sub
@@ -554,7 +554,7 @@ Module CAN
         Dim lBaudrate As Integer
         Dim wReturnValue As Long
         Dim wIndex2 As Integer
-        wReturnValue = CanApi2.GetNetParam(cCanNet, NetParam.GET_BAUDRATE, lBaudrate, 0)
+        wReturnValue = CanApi2.GetNetParam(cCanNet, CanApi2.NetParam.GET_BAUDRATE, lBaudrate, 0)
         If wReturnValue <> 0 Then
             CanError("CAN_GetNetParam", wReturnValue)
             Exit Sub
@@ -647,7 +647,7 @@ Module CAN
         Dim wIndex2 As Integer
         Static lStartTime As Integer
         If eCanBaudScanStatus = eCanBaudScanStatusEnum.eSlaveListening Then
-            wReturnValue = CanApi2.GetHwParam(cCanHw, HwParam.NO_AUTO_RESET, lCanHwMode, 0)
+            wReturnValue = CanApi2.GetHwParam(cCanHw, CanApi2.HwParam.NO_AUTO_RESET, lCanHwMode, 0)
             If wReturnValue <> 0 Then
                 CanError("CanApi2.GetHwParam", wReturnValue)
                 Exit Sub
@@ -655,7 +655,7 @@ Module CAN
             ' Another instance has cleared its scan flag. If the adapter has no net any more, that
             ' instance has gone and this one takes over the scan from the start.
             If lCanHwMode = 0 Then
-                wReturnValue = CanApi2.GetHwParam(cCanHw, HwParam.NET_HND, lCanHwMode, 0)
+                wReturnValue = CanApi2.GetHwParam(cCanHw, CanApi2.HwParam.NET_HND, lCanHwMode, 0)
                 If wReturnValue <> 0 Then
                     CanError("CanApi2.GetHwParam", wReturnValue)
                     Exit Sub
@@ -695,7 +695,7 @@ Module CAN
                             End If
                         End If
                     End If
-                    wReturnValue = CanApi2.SetHwParam(cCanHw, HwParam.NO_AUTO_RESET, -1)
+                    wReturnValue = CanApi2.SetHwParam(cCanHw, CanApi2.HwParam.NO_AUTO_RESET, -1)
                     If wReturnValue <> 0 Then
                         CanError("CanApi2.SetHwParam", wReturnValue)
                         Exit Sub
@@ -753,7 +753,7 @@ Module CAN
             ' The scan flag is then cleared and the index is kept.
             wReturnValue = CanApi2.Read(cCanClient, sMsg, cData, sTimestamp)
             If wReturnValue = 0 AndAlso sMsg.cMsgType = 2 Then
-                wReturnValue = CanApi2.SetHwParam(cCanHw, HwParam.NO_AUTO_RESET, 0)
+                wReturnValue = CanApi2.SetHwParam(cCanHw, CanApi2.HwParam.NO_AUTO_RESET, 0)
                 If wReturnValue <> 0 Then
                     CanError("CanApi2.SetHwParam", wReturnValue)
                     Exit Sub
@@ -846,7 +846,7 @@ Module CAN
         ' A rescan happens only when this is the only client on the net. Otherwise the speed
         ' stays, because other clients rely on it.
         If GetNetClients(lClientsCount) = 1 Then
-            wReturnValue = CanApi2.SetHwParam(cCanHw, HwParam.NO_AUTO_RESET, -1)
+            wReturnValue = CanApi2.SetHwParam(cCanHw, CanApi2.HwParam.NO_AUTO_RESET, -1)
             If wReturnValue <> 0 Then
                 CanError("CanApi2.SetHwParam", wReturnValue)
                 Exit Sub
@@ -1324,7 +1324,7 @@ Module CAN
         ' The scan flag is cleared only by the instance that set it. A listening instance never
         ' set it.
         If bCANBaudrateScan And eCanBaudScanStatus <> eCanBaudScanStatusEnum.eSlaveListening Then
-            CanApi2.SetHwParam(cCanHw, HwParam.NO_AUTO_RESET, 0)
+            CanApi2.SetHwParam(cCanHw, CanApi2.HwParam.NO_AUTO_RESET, 0)
         End If
 
         If bCannInit Then

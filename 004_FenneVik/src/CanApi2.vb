@@ -69,7 +69,7 @@ Public Class CanApi2 'class to make source more re-usable
     Public Const ERR_ILLPARAMTYPE As Integer = &H4000 ' Invalid parameter
     Public Const ERR_ILLPARAMVAL As Integer = &H8000 ' invalid parameter value
     Public Const ERR_UNKNOWN As Integer = &H10000 ' unknown error 
-    Public Const ERR_ANYBUSERR As Boolean = &H1C 'general bus error mask
+    Public Const ERR_ANYBUSERR As Integer = &H1C 'general bus error mask
     '
     Public Const DRIVERTYPE_UNKNOWN As Integer = 0 ' unknown
     Public Const DRIVERTYPE_9X As Integer = 1 ' prevoius windows 95 and 98 (95-driver)

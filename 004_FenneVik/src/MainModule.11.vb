@@ -139,7 +139,7 @@ Partial Module MainModule
 
     Public Sub SnapToDefaultButton2(ByRef bButton As Windows.Forms.Button)
         Dim pCursor As System.Drawing.Point
-        If System.Windows.SystemParameters.SnapToDefaultButton Then
+        If CStr(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Control Panel\Mouse", "SnapToDefaultButton", "0")) = "1" Then
             ' Location is relative to the parent, so the button centre is converted with the
             ' parent's PointToScreen.
             pCursor = bButton.Location

@@ -661,8 +661,9 @@ Ende:
     Public Sub InitPath()
         sApplicationPath = My.Application.Info.DirectoryPath
 
-        ' ChDrive cannot take a UNC path, so it only runs for paths with a drive letter.
-        If Mid(sApplicationPath, 1, 2) = "\\" Then
+        ' ChDrive cannot take a UNC path or a path without a drive letter (Linux), so it only runs
+        ' for paths with a drive letter.
+        If Mid(sApplicationPath, 1, 2) = "\\" Or Mid(sApplicationPath, 2, 1) <> ":" Then
 
         Else
             ChDrive(sApplicationPath)

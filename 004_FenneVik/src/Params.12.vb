@@ -191,7 +191,7 @@ Partial Module Params
     ''' The value as text: hex parameters as "0x..", with bDescription the text of the value
     ''' description table where the value has one, else the number in the parameter's format.
     ''' </summary>
-    Public Function GetParamFormat(ByVal lIndex As Integer, ByVal fValue As Double, ByVal bDescription As Boolean) As String
+    Public Function GetParamFormat(ByVal lIndex As Integer, ByVal fValue As Double, Optional ByVal bDescription As Boolean = False) As String
         If lIndex <= 0 Or lIndex > UBound(Kommunikation.sParams) Then Return CStr(fValue)
         With Kommunikation.sParams(lIndex)
             If .bHexValue Then Return "0x" & Hex(CLng(fValue))

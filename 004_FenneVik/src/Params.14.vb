@@ -125,14 +125,14 @@ Partial Module Params
 
     ''' <summary>
     ''' Steps the parameter by the key (ValueStepChange), sets it (the form lHandle is not told)
-    ''' and returns the new value as text.
+    ''' and returns the value the parameter has then (the dashboard's ParamValueStepChange).
     ''' </summary>
-    Public Function ParamValueStepChange(ByVal lNumber As Integer, ByVal e As KeyEventArgs, Optional ByVal lHandle As Integer = 0) As String
+    Public Function ParamValueStepChange(ByVal lNumber As Integer, ByVal e As KeyEventArgs, Optional ByVal lHandle As Integer = 0) As Double
         Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
-        If lIndex = 0 Then Return ""
+        If lIndex = 0 Then Return 0
         Dim fValue As Double = ValueStepChange(Kommunikation.sParams(lIndex).fValue, lNumber, e)
         SetValue(lNumber, fValue, lHandle)
-        Return GetParamFormat(lIndex, Kommunikation.sParams(lIndex).fValue, False)
+        Return Kommunikation.sParams(lIndex).fValue
     End Function
 
     ''' <summary>Sets a text parameter (bText) from its shown text: the characters as codes, one per field element.</summary>
@@ -313,14 +313,14 @@ Partial Module Params
     End Sub
 
     ''' <summary>The numbers of the CSS data logger channels: parameters 29800.. (four of every five numbers).</summary>
-    Public Function GetParametersForCssConvert() As List(Of Integer)
+    Public Function GetParametersForCssConvert() As Integer()
         Dim lNumbers As New List(Of Integer)
         Dim lIndex As Integer
         For i As Integer = 0 To 39
             lIndex = GetParamIndexOfNumber(29800 + 5 * (i \ 4) + (i Mod 4))
             lNumbers.Add(If(lIndex > 0, CInt(Kommunikation.sParams(lIndex).fValue), 0))
         Next
-        Return lNumbers
+        Return lNumbers.ToArray
     End Function
 
     ''' <summary>Copies the numbers of a list box's items (lines "Number ...") to the clipboard.</summary>

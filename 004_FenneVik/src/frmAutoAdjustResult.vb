@@ -168,4 +168,57 @@ Partial Friend Class frmAutoAdjustResult
         GlobalKeyHandler(eventArgs, Me)
     End Sub
 
+
+	''' <summary>
+	''' Joins the label and box arrays, shows the result and sets the boxes by access.
+	''' </summary>
+	Private Sub frmAutoAdjustResult_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
+		For i As Integer = 0 To 7
+			Dim oLabel As Label = CType(ReflectionInfo.GetControlByName("_lblActuator_" & CStr(i), Me), Label)
+			Dim oBox As TextBox = CType(ReflectionInfo.GetControlByName("_txtActuator_" & CStr(i), Me), TextBox)
+			If oLabel IsNot Nothing Then lblActuator.SetIndex(oLabel, i)
+			If oBox IsNot Nothing Then txtActuator.SetIndex(oBox, i)
+		Next
+		SetWinStartPos(Me)
+		SetLanguageText()
+		RefreshResult()
+		ConnectionStatusChange(eCommStatus.eParamAccessChange)
+		bFormIsLoaded = True
+	End Sub
+
+	''' <summary>
+	''' Reads the result values (parameters lActAdjustNumber) from the unit and shows them; a box
+	''' without a parameter stays empty and disabled. The values shown are the ones OK writes.
+	''' </summary>
+	Private Sub RefreshResult()
+		For i As Integer = 0 To Math.Min(txtActuator.Count, lActAdjustNumber.Length) - 1
+			Dim lIndex As Integer = GetParamIndexByNumber(lActAdjustNumber(i))
+			If lIndex >= 0 AndAlso (Not bOnline OrElse GetValue(lActAdjustNumber(i), False)) Then
+				fActAdjustValue(i) = sParams(lIndex).fValue
+				txtActuator(i).Text = GetParamFormat(lIndex, fActAdjustValue(i), False)
+				txtActuator(i).Enabled = True
+			Else
+				txtActuator(i).Text = ""
+				txtActuator(i).Enabled = False
+			End If
+		Next
+	End Sub
+
+	''' <summary>
+	''' A number; Enter (and leaving the box) takes it as the value OK writes, within the
+	''' parameter's limits, and selects it.
+	''' </summary>
+	Private Sub txtActuator_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtActuator.KeyPress
+		Dim Index As Short = txtActuator.GetIndex(eventSender)
+		If Not NumericKeyPress(txtActuator(Index), eventArgs) Then Exit Sub
+		Dim lIndex As Integer = GetParamIndexByNumber(lActAdjustNumber(Index))
+		If IsNumeric(txtActuator(Index).Text) Then
+			Dim fValue As Double = TextToDouble(txtActuator(Index).Text)
+			If lIndex >= 0 Then fValue = Math.Max(sParams(lIndex).fParMin, Math.Min(sParams(lIndex).fParMax, fValue))
+			fActAdjustValue(Index) = fValue
+		End If
+		If lIndex >= 0 Then txtActuator(Index).Text = GetParamFormat(lIndex, fActAdjustValue(Index), False)
+		txtActuator(Index).SelectAll()
+	End Sub
+
 End Class

@@ -2195,4 +2195,152 @@ Friend Class frmCurve
 
   End Sub
 #End Region
+
+#Region "Handlers: table entry, limits, activation, save, chart mouse"
+  ''' <summary>
+  ''' Takes the editor's text as X (row 1) or Y (row 2) of point wPoint of the shown curve, marks
+  ''' the curve changed and sends it at once when direct sending is on.
+  ''' </summary>
+  Private Sub EnterValueX(ByVal editor As TextBox, ByVal wPoint As Integer)
+    EnterValue(editor, wPoint, True)
+  End Sub
+
+  Private Sub EnterValueY(ByVal editor As TextBox, ByVal wPoint As Integer)
+    EnterValue(editor, wPoint, False)
+  End Sub
+
+  Private Sub EnterValue(ByVal editor As TextBox, ByVal wPoint As Integer, ByVal bX As Boolean)
+    If editor Is Nothing OrElse Not IsNumeric(editor.Text) OrElse wPoint < 0 Then Exit Sub
+    With fCurveValue(wCurveIndex)
+      If wPoint > UBound(.X) Then Exit Sub
+      If bX Then
+        If Not sCurve(wCurveIndex).bChangeXAllowed Then Exit Sub
+        .X(wPoint) = TextToDouble(editor.Text)
+      Else
+        .Y(wPoint) = TextToDouble(editor.Text)
+      End If
+      .bValuesChanged = True
+      If .bValuesDirectToGov Then
+        SendData()
+      Else
+        cmdSendData.Enabled = True
+      End If
+    End With
+    PaintGraphNew(False)
+  End Sub
+
+  ''' <summary>
+  ''' Table editor: Enter takes the value as LeaveEdit does; Escape leaves the cell unchanged.
+  ''' </summary>
+  Private Sub FlxGrd_KeyDownEdit(ByVal sender As Object, ByVal e As KeyEditEventArgs)
+    Dim editor As TextBox = TryCast(FlxGrd.Editor, TextBox)
+    Select Case e.KeyCode
+      Case Keys.Enter
+        Select Case e.Row
+          Case 1 : EnterValueX(editor, e.Col - 1)
+          Case 2 : EnterValueY(editor, e.Col - 1)
+        End Select
+        bLeaveEdit = True
+      Case Keys.Escape
+        bLeaveEdit = True
+    End Select
+  End Sub
+
+  ''' <summary>
+  ''' The axis-limit boxes take a number; Enter keeps a limit that stays on its side of the other
+  ''' one and draws the curve again.
+  ''' </summary>
+  Private Sub txtMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As KeyPressEventArgs)
+    Dim Index As Short = txtMax.GetIndex(CType(eventSender, TextBox))
+    If Not NumericKeyPress(txtMax(Index), eventArgs) Then Exit Sub
+    If IsNumeric(txtMax(Index).Text) AndAlso TextToDouble(txtMax(Index).Text) > sGraphOut.fGraphMin(Index) Then
+      sGraphOut.fGraphMax(Index) = TextToDouble(txtMax(Index).Text)
+      PaintGraphNew(False)
+    End If
+    txtMax(Index).Text = Format(sGraphOut.fGraphMax(Index), sGraph(Index).sFormat)
+    txtMax(Index).SelectAll()
+  End Sub
+
+  Private Sub txtMin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As KeyPressEventArgs)
+    Dim Index As Short = txtMin.GetIndex(CType(eventSender, TextBox))
+    If Not NumericKeyPress(txtMin(Index), eventArgs) Then Exit Sub
+    If IsNumeric(txtMin(Index).Text) AndAlso TextToDouble(txtMin(Index).Text) < sGraphOut.fGraphMax(Index) Then
+      sGraphOut.fGraphMin(Index) = TextToDouble(txtMin(Index).Text)
+      PaintGraphNew(False)
+    End If
+    txtMin(Index).Text = Format(sGraphOut.fGraphMin(Index), sGraph(Index).sFormat)
+    txtMin(Index).SelectAll()
+  End Sub
+
+  ''' <summary>
+  ''' Up/Down step the limit by the value step and take it.
+  ''' </summary>
+  Private Sub txtMax_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As KeyEventArgs)
+    Dim Index As Short = txtMax.GetIndex(CType(eventSender, TextBox))
+    If eventArgs.KeyCode <> Keys.Enter AndAlso StepKeyDown(txtMax(Index), eventArgs, GetValueStep(eventArgs, False)) Then
+      txtMax_KeyPress(txtMax(Index), New KeyPressEventArgs(Chr(13)))
+    End If
+  End Sub
+
+  Private Sub txtMin_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As KeyEventArgs)
+    Dim Index As Short = txtMin.GetIndex(CType(eventSender, TextBox))
+    If eventArgs.KeyCode <> Keys.Enter AndAlso StepKeyDown(txtMin(Index), eventArgs, GetValueStep(eventArgs, False)) Then
+      txtMin_KeyPress(txtMin(Index), New KeyPressEventArgs(Chr(13)))
+    End If
+  End Sub
+
+  ''' <summary>
+  ''' Switches the curve's activation parameter on or off.
+  ''' </summary>
+  Private Sub chkActivateCurve_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    If Not bFormIsLoaded Then Exit Sub
+    If sCurve(wCurveIndex).lActivateParam <> 0 Then
+      SetValue(sCurve(wCurveIndex).lActivateParam, If(chkActivateCurve.CheckState = CheckState.Checked, 1, 0), Me.Handle.ToInt32)
+    End If
+  End Sub
+
+  ''' <summary>
+  ''' Sends changed values and stores them in the unit.
+  ''' </summary>
+  Private Sub cmdSaveData_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    If fCurveValue(wCurveIndex).bValuesChanged Then SendData()
+    If bOnline Then SaveParameter(True)
+  End Sub
+
+  ''' <summary>
+  ''' The crosshair (series 0 of group 0: points 0-1 horizontal, 3-4 vertical) follows the mouse
+  ''' over the plot area.
+  ''' </summary>
+  Private Sub chaCurve_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Dim X As Double
+    Dim Y As Double
+    If Not bFormIsLoaded Then Exit Sub
+    If chaCurve.ChartGroups(1).CoordToDataCoord(e.X, e.Y, X, Y) Then
+      With chaCurve.ChartGroups(0).ChartData(0)
+        .X(0) = sGraphOut.fGraphMin(0) : .Y(0) = Y
+        .X(1) = sGraphOut.fGraphMax(0) : .Y(1) = Y
+        .X(3) = X : .Y(3) = sGraphOut.fGraphMin(1)
+        .X(4) = X : .Y(4) = sGraphOut.fGraphMax(1)
+      End With
+    Else
+      CrossHairHide()
+    End If
+  End Sub
+
+  Private Sub chaCurve_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    ' A right click away from the press point hides the crosshair.
+    If e.Button = MouseButtons.Right And (e.X <> pMousePos.X Or e.Y <> pMousePos.Y) Then CrossHairHide()
+  End Sub
+
+  ''' <summary>
+  ''' In the edit view a double click adds a point where the mouse is.
+  ''' </summary>
+  Private Sub chaCurve_MouseDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Dim X As Double
+    Dim Y As Double
+    If Not bFormIsLoaded Or Not bEditValues Or bMeasOrEditCurve Or e.Button <> MouseButtons.Left Then Exit Sub
+    If chaCurve.ChartGroups(1).CoordToDataCoord(e.X, e.Y, X, Y) Then InsertLine(X, Y)
+  End Sub
+#End Region
+
 End Class

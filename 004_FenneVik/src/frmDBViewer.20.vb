@@ -495,4 +495,196 @@ Partial Friend Class frmDBViewer
     End Sub
 
 
+
+#Region "Handlers: time base, display start, limits, splitter, range chart, section delete"
+    ''' <summary>
+    ''' A number; Enter (and leaving the box) takes the shown time span in the current unit, at least
+    ''' the smallest time base, and draws the view again.
+    ''' </summary>
+    Private Sub txtTimeBase_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtTimeBase.KeyPress
+        If Not NumericKeyPress(txtTimeBase, e, False) Then Exit Sub
+        If sDB Is Nothing Then Exit Sub
+        If IsNumeric(txtTimeBase.Text) AndAlso TextToDouble(txtTimeBase.Text) > 0 Then
+            If bRealDateOrTimeBase Then
+                fTimeBase = TextToDouble(txtTimeBase.Text) * GetTimeBaseFactor(sTimeBaseUnit) * fTimeBaseMin
+            Else
+                fTimeBase = TextToDouble(txtTimeBase.Text) * fTimeBaseFactor
+            End If
+            If fTimeBase < fTimeBaseMin Then fTimeBase = fTimeBaseMin
+            Call RebuildCharts(False)
+        Else
+            Call ShowDisplayRange()
+        End If
+        txtTimeBase.SelectAll()
+    End Sub
+
+    ''' <summary>
+    ''' A number; Enter takes the start of the shown span in the current unit (not before the curve
+    ''' start) and draws the view again.
+    ''' </summary>
+    Private Sub txtDisplayStart_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtDisplayStart.KeyPress
+        If Not NumericKeyPress(txtDisplayStart, e) Then Exit Sub
+        If sDB Is Nothing Then Exit Sub
+        If IsNumeric(txtDisplayStart.Text) Then
+            fDisplayStart = Math.Max(fCurveStart, TextToDouble(txtDisplayStart.Text) * fTimeBaseFactor)
+            Call RebuildCharts(False)
+        Else
+            Call ShowDisplayRange()
+        End If
+        txtDisplayStart.SelectAll()
+    End Sub
+
+    ''' <summary>
+    ''' Min/Max cells of a series: Enter takes the typed limit (Max is the span above Min in offset
+    ''' mode) when it keeps Min below Max and sets the series' axis in both charts; Escape shows the
+    ''' held limits again.
+    ''' </summary>
+    Private Sub flxParams_KeyDownEdit(ByVal sender As Object, ByVal e As KeyEditEventArgs) Handles flxParams.KeyDownEdit
+        If e.Row < lRowOffset OrElse flxParams.Rows(e.Row).UserData Is Nothing Then Exit Sub
+        If e.Col <> flxParams.Cols("Min").Index And e.Col <> flxParams.Cols("Max").Index Then Exit Sub
+        Dim lSeriesNo As Integer = CInt(flxParams.Rows(e.Row).UserData)
+        Dim tb As TextBox = TryCast(flxParams.Editor, TextBox)
+        Dim sText As String = If(tb IsNot Nothing, tb.Text, CStr(flxParams(e.Row, e.Col)))
+
+        With sGraph(lSeriesNo)
+            If e.KeyCode = Keys.Enter AndAlso IsNumeric(sText) Then
+                Dim fValue As Double = TextToDouble(sText)
+                If e.Col = flxParams.Cols("Min").Index Then
+                    Dim fSpan As Double = .fGraphMax - .fGraphMin
+                    If bMinOffsetOrMinMax Then
+                        .fGraphMin = fValue
+                        .fGraphMax = fValue + fSpan
+                    ElseIf fValue < .fGraphMax Then
+                        .fGraphMin = fValue
+                    End If
+                Else
+                    If bMinOffsetOrMinMax Then
+                        If fValue > 0 Then .fGraphMax = .fGraphMin + fValue
+                    ElseIf fValue > .fGraphMin Then
+                        .fGraphMax = fValue
+                    End If
+                End If
+                If lSeriesNo < lnChartMain.ViewXY.YAxes.Count Then lnChartMain.ViewXY.YAxes(lSeriesNo).SetRange(.fGraphMin, .fGraphMax)
+                If lSeriesNo < lnChartRange.ViewXY.YAxes.Count Then lnChartRange.ViewXY.YAxes(lSeriesNo).SetRange(.fGraphMin, .fGraphMax)
+            ElseIf e.KeyCode <> Keys.Escape Then
+                Exit Sub
+            End If
+            Dim sShown As String = GetGraphFormat(CShort(lSeriesNo), If(e.Col = flxParams.Cols("Min").Index, .fGraphMin, If(bMinOffsetOrMinMax, .fGraphMax - .fGraphMin, .fGraphMax)))
+            If tb IsNot Nothing Then
+                tb.Text = sShown
+                tb.SelectAll()
+            End If
+            flxParams(e.Row, e.Col) = sShown
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' While the splitter between the analog and binary segments is dragged, its position sets the
+    ''' share of the binary segment (kept between a tenth and nine tenths), so the segments never
+    ''' overlap; the line then returns to the segment border.
+    ''' </summary>
+    Private Sub lnChartMain_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+        If Not bIsSpitterMouseDown Then Exit Sub
+        Dim oLine As LightningChartLib.WinForms.Charting.SeriesXY.ConstantLine = CType(sender, LightningChartLib.WinForms.Charting.SeriesXY.ConstantLine)
+        Dim oAxis = lnChartMain.ViewXY.YAxes(0)
+        Dim fRange As Double = oAxis.Maximum - oAxis.Minimum
+        If fRange <= 0 Then Exit Sub
+        Dim fTotal As Double = fChartHeightMain + fChartHeightBinary
+        Dim fMainShare As Double = fChartHeightMain / fTotal * (1 - (oLine.Value - oAxis.Minimum) / fRange)
+        fMainShare = Math.Max(0.1, Math.Min(0.9, fMainShare))
+        fChartHeightMain = fMainShare * fTotal
+        fChartHeightBinary = fTotal - fChartHeightMain
+        For Each oChart As LightningChartLib.WinForms.Charting.LightningChart In {lnChartMain, lnChartRange}
+            If oChart.ViewXY.AxisLayout.Segments.Count >= 2 Then
+                oChart.ViewXY.AxisLayout.Segments(0).Height = fChartHeightMain
+                oChart.ViewXY.AxisLayout.Segments(1).Height = fChartHeightBinary
+            End If
+        Next
+        RemoveHandler oLine.ValueChanged, AddressOf lnChartMain_ValueChanged
+        oLine.Value = oAxis.Minimum
+        AddHandler oLine.ValueChanged, AddressOf lnChartMain_ValueChanged
+    End Sub
+
+    ''' <summary>
+    ''' A double click on the main chart shows the whole curve.
+    ''' </summary>
+    Private Sub lnChartMain_MouseDoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lnChartMain.MouseDoubleClick
+        If sDB Is Nothing Or e.Button <> MouseButtons.Left Then Exit Sub
+        fDisplayStart = fCurveStart
+        fTimeBase = Math.Max(fTimeBaseMin, fCurveEnd - fCurveStart)
+        Call RebuildCharts(False)
+    End Sub
+
+    ''' <summary>
+    ''' Range chart: as chosen at the press (lnChartRange_MouseDown), dragging draws a new range,
+    ''' moves the band or one of its edges.
+    ''' </summary>
+    Private Sub lnChartRange_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lnChartRange.MouseMove
+        If e.Button <> MouseButtons.Left Or Not (bNewRangeStart Or bDragRange Or bMoveRange) Then Exit Sub
+        Dim fMouse As Double
+        Dim fDown As Double
+        lnChartRange.ViewXY.XAxes(0).CoordToValue(e.X, fMouse, False, True)
+        With lnChartRange.ViewXY.Bands(0)
+            If bNewRangeStart Then
+                lnChartRange.ViewXY.XAxes(0).CoordToValue(eMouseDownPos.X, fDown, False, True)
+                .SetValues(Math.Min(fDown, fMouse), Math.Max(fDown, fMouse))
+            ElseIf bDragRange Then
+                .SetValues(fMouse - fDragRangeOrigin, fMouse - fDragRangeOrigin + fDragRangeSize)
+            Else
+                ' The edge nearer to the pointer follows it.
+                If Math.Abs(fMouse - .ValueBegin) < Math.Abs(fMouse - .ValueEnd) Then
+                    .SetValues(Math.Min(fMouse, .ValueEnd), .ValueEnd)
+                Else
+                    .SetValues(.ValueBegin, Math.Max(fMouse, .ValueBegin))
+                End If
+            End If
+            .Visible = True
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Releasing after a range drag shows the chosen range in the main chart.
+    ''' </summary>
+    Private Sub lnChartRange_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lnChartRange.MouseUp
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        Dim bChanged As Boolean = bNewRangeStart Or bDragRange Or bMoveRange
+        bNewRangeStart = False
+        bDragRange = False
+        bMoveRange = False
+        If Not bChanged Or sDB Is Nothing Then Exit Sub
+        With lnChartRange.ViewXY.Bands(0)
+            If .ValueEnd <= .ValueBegin Then Exit Sub
+            fDisplayStart = Math.Max(fCurveStart, .ValueBegin * fTimeBaseFactor)
+            fTimeBase = Math.Max(fTimeBaseMin, (.ValueEnd - .ValueBegin) * fTimeBaseFactor)
+        End With
+        Call RebuildCharts(False)
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the samples of the chosen range (the range chart's band) from the shown record, after
+    ''' asking, and draws the curve again. A read-only database is left as it is.
+    ''' </summary>
+    Private Sub mnuDeleteSection_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDeleteSection.Click
+        If sDB Is Nothing Then Exit Sub
+        If bDataBaseIsReadOnly Then
+            NORROLIXMsgBox(sLanguage(2387), MsgBoxStyle.Exclamation, sLanguage(2054), -1)
+            Exit Sub
+        End If
+        If NORROLIXMsgBox(CStr(mnuDeleteSection.Tag), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, sLanguage(2054), -1) <> MsgBoxResult.Yes Then Exit Sub
+        Dim fFrom As Double = lnChartRange.ViewXY.Bands(0).ValueBegin * fTimeBaseFactor
+        Dim fTo As Double = lnChartRange.ViewXY.Bands(0).ValueEnd * fTimeBaseFactor
+        If bCombineRecordings Then
+            fFrom -= fTimeBaseShiftOffset
+            fTo -= fTimeBaseShiftOffset
+        End If
+        Using sqSQLCmd As SQLiteCommand = sDB.CreateCommand
+            sqSQLCmd.CommandText = "DELETE FROM " & DatabaseTable.RecordData.ToString & sRecordInfo(lRecordIndex).lID.ToString & " WHERE TimeStamp >= @From AND TimeStamp <= @To"
+            sqSQLCmd.Parameters.AddWithValue("@From", fFrom)
+            sqSQLCmd.Parameters.AddWithValue("@To", fTo)
+            sqSQLCmd.ExecuteNonQuery()
+        End Using
+        Call RebuildCharts(True)
+    End Sub
+#End Region
+
 End Class

@@ -622,4 +622,38 @@ Partial Friend Class frmGraphT
 
 
   End Sub
+
+  ''' <summary>
+  ''' The event buttons scroll the recorded graph so that the previous or next event (times in ms)
+  ''' before or after the start of the shown window stands at the window's start.
+  ''' </summary>
+  Private Sub cmdEventsLeft_Click(sender As Object, e As EventArgs) Handles cmdEventsLeft.Click
+    ShowNextEvent(False)
+  End Sub
+
+  Private Sub cmdEventsRight_Click(sender As Object, e As EventArgs) Handles cmdEventsRight.Click
+    ShowNextEvent(True)
+  End Sub
+
+  Private Sub ShowNextEvent(ByVal bNext As Boolean)
+    If sEventTime Is Nothing OrElse fGridDelta <= 0 OrElse Not HScrollGraph.Enabled Then Exit Sub
+    Dim fStart As Double = (-fGridDelta) * fDeltaScroll + fPaintTimeOffset
+    Dim fFound As Double = Double.NaN
+    For Each oEvent As EventInfo In sEventTime
+      If String.IsNullOrEmpty(oEvent.sEventParam) Then Continue For
+      Dim fTime As Double = oEvent.fEventTime / 1000
+      If bNext Then
+        If fTime > fStart + fGridDelta / 2 And (Double.IsNaN(fFound) OrElse fTime < fFound) Then fFound = fTime
+      Else
+        If fTime < fStart - fGridDelta / 2 And (Double.IsNaN(fFound) OrElse fTime > fFound) Then fFound = fTime
+      End If
+    Next
+    If Double.IsNaN(fFound) Then Exit Sub
+    ' Inverse of HScrollGraph_ValueChanged: the window start is fPaintTimeOffset less whole grid
+    ' steps.
+    Dim lSteps As Integer = CInt(Math.Floor((fPaintTimeOffset - fFound) / fGridDelta))
+    Dim lValue As Integer = HScrollGraph.Maximum - (HScrollGraph.LargeChange - 1) - lSteps
+    HScrollGraph.Value = Math.Max(HScrollGraph.Minimum, Math.Min(HScrollGraph.Maximum - (HScrollGraph.LargeChange - 1), lValue))
+  End Sub
+
 End Class

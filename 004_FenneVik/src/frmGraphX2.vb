@@ -447,4 +447,246 @@ Partial Friend Class frmGraphX
 	End Structure
 #End Region
 
+
+#Region "Handlers: parameter number entry, time base, mouse on the graph and zoom view"
+	''' <summary>
+	''' Number column (1) of the curve list: as FlxParams2_KeyDownEdit does for the indicator list,
+	''' Enter takes the typed parameter number for the row's curve (empty = 0 clears it), Shift+Up/
+	''' Down step it; the change goes through NewGraphNumber. Left/Right stay inside the text.
+	''' </summary>
+	Private Sub FlxParams_KeyDownEdit(ByVal sender As Object, ByVal e As KeyEditEventArgs) Handles FlxParams.KeyDownEdit
+		Dim flex As C1FlexGrid = DirectCast(sender, C1FlexGrid)
+		Dim tb As TextBox = TryCast(flex.Editor, TextBox)
+		Dim nIndex As Short = CShort(flex.Row)
+		Dim lNumber As Integer
+
+		If tb Is Nothing Or nIndex < 1 Then Exit Sub
+		If (e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right) Then
+			If Not (tb.SelectionLength = tb.Text.Length And tb.Text.Length > 0) And tb.Text.Length <> 0 Then Exit Sub
+		End If
+		If e.Col <> 1 Then Exit Sub
+		Select Case e.KeyCode
+			Case Keys.Escape
+				tb.Text = If(sGraph(nIndex - 1).lNumber > 0, CStr(sGraph(nIndex - 1).lNumber), "")
+				tb.SelectAll()
+				e.Handled = True
+			Case Keys.Enter
+				If (tb.SelectionLength = tb.Text.Length And tb.Text.Length > 0) Then
+					tb.SelectionStart = tb.Text.Length
+					tb.SelectionLength = 0
+					e.Handled = True
+					Exit Select
+				End If
+				If tb.Text = "" Then
+					lNumber = 0
+				ElseIf IsNumeric(tb.Text) Then
+					lNumber = CInt(Val(tb.Text))
+				Else
+					lNumber = sGraph(nIndex - 1).lNumber
+				End If
+				bParamSearchDir = True
+				If lNumber > lAktMaxNumber Then
+					lNumber = lAktMaxNumber
+					bParamSearchDir = False
+				End If
+				If lNumber < 0 Then lNumber = 0
+				If lNumber <> sGraph(nIndex - 1).lNumber Then
+					lNewNumber = lNumber
+					wNewIndex = nIndex
+					NewGraphNumber(True)
+				End If
+			Case Keys.Up, Keys.Down
+				If e.Shift Then
+					lNewNumber = sGraph(nIndex - 1).lNumber + If(e.KeyCode = Keys.Up, 1, -1)
+					If lNewNumber > lAktMaxNumber Then lNewNumber = lAktMaxNumber
+					If lNewNumber < 0 Then lNewNumber = 0
+					bParamSearchDir = (e.KeyCode = Keys.Up)
+					wNewIndex = nIndex
+					NewGraphNumber(True)
+					e.Handled = True
+				End If
+		End Select
+	End Sub
+
+	''' <summary>
+	''' Left button held after a press on the graph: draws the zoom rectangle in the graph's aspect
+	''' ratio, as picZoom_MouseMove does in the zoom view; a right button moved away from its press
+	''' point turns to relative measurement; otherwise the crosshair follows the mouse.
+	''' </summary>
+	Private Sub GraphAreaMouseMove(ByVal oArea As Control, ByVal eventArgs As System.Windows.Forms.MouseEventArgs)
+		Dim X As Single = eventArgs.X
+		Dim Y As Single = eventArgs.Y
+		Dim m_X As Single
+
+		Try
+			If bGrafikStart Or bPicZoomActive Then Return
+			If eventArgs.Button = MouseButtons.Right Then
+				If Not (pClick.X = CInt(X) And pClick.Y = CInt(Y)) Then
+					bMessRelativ = True
+					bShowPopUpMenu = False
+				End If
+			End If
+			If eventArgs.Button = MouseButtons.Left And bZoom Then
+				m_X = CSng((Y - fCaptureMouseY) * fGraphXmax / fGraphYmax + fCaptureMouseX)
+				If m_X < 0 Then m_X = 0
+				If m_X > fGraphXmax - 1 Then m_X = CSng(fGraphXmax - 1)
+				Y = CSng(fGraphYmax / fGraphXmax * (m_X - fCaptureMouseX) + fCaptureMouseY)
+				If Y < 0 Then Y = 0
+				If Y > fGraphYmax Then Y = CSng(fGraphYmax)
+				m_X = CSng((Y - fCaptureMouseY) * fGraphXmax / fGraphYmax + fCaptureMouseX)
+				oPbZoom.Location = New Point(CInt(Math.Min(m_X, fCaptureMouseX)), CInt(Math.Min(Y, fCaptureMouseY)))
+				oPbZoom.Height = CInt(Math.Abs(Y - fCaptureMouseY))
+				oPbZoom.Width = CInt(Math.Abs(m_X - fCaptureMouseX))
+				oPbZoom.Visible = True
+				fMouseOldX = m_X
+				fMouseOldY = Y
+			Else
+				If X > fGraphXmax - 1 Then X = CSng(fGraphXmax - 1)
+				If X < 0 Then X = 0
+				If Y > fGraphYmax Then Y = CSng(fGraphYmax)
+				If Y < 0 Then Y = 0
+				picVerticalHair.Left = CInt(oArea.Left + X)
+				picHorizontalHair.Top = CInt(oArea.Top + Y)
+				oArea.Refresh()
+				fMouseOldX = X
+				fMouseOldY = Y
+				If Not bGrafikStart Then picScalaY.Refresh()
+			End If
+		Catch ex As Exception
+			MessageBox.Show(ex.ToString)
+		End Try
+	End Sub
+
+	''' <summary>
+	''' Release in the zoom view: the right button ends the crosshair track and opens the graph menu
+	''' unless it was dragged; the left button ends moving the zoom or, for a rectangle larger than
+	''' 10 pixels, zooms into it as a release on the graph does.
+	''' </summary>
+	Private Sub picZoom_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles picZoom.MouseUp
+		Try
+			Dim X As Single = eventArgs.X
+			Dim Y As Single = eventArgs.Y
+
+			If eventArgs.Button = MouseButtons.Right Then
+				CrossHairTrackOnoff(False)
+				If bShowPopUpMenu And lAktSavePos <> -1 Then
+					PopUpGraph.Show(picZoom, CInt(X), CInt(Y))
+				Else
+					CrosshairOnOff(True)
+				End If
+				bZoomMessRelativ = False
+			End If
+
+			If eventArgs.Button = MouseButtons.Left Then
+				If bZoomMove Then
+					bZoomMove = False
+					bZoomBeforeMove = False
+				End If
+				If bZoom Then
+					bZoom = False
+					oPbZoom.Visible = False
+					If oPbZoom.Width > 10 And oPbZoom.Height > 10 Then
+						sZoomBorder(wAktZoomLevel).X1 = oPbZoom.Location.X
+						sZoomBorder(wAktZoomLevel).y1 = oPbZoom.Location.Y
+						sZoomBorder(wAktZoomLevel).x2 = oPbZoom.Location.X + oPbZoom.ClientRectangle.Width
+						sZoomBorder(wAktZoomLevel).y2 = oPbZoom.Location.Y + oPbZoom.ClientRectangle.Height
+						Zoom()
+						CrosshairInit()
+					Else
+						CrosshairOnOff(True)
+					End If
+				End If
+			End If
+		Catch ex As Exception
+			MessageBox.Show(ex.ToString)
+		End Try
+	End Sub
+
+	Private Sub picGraph_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles picGraph.MouseMove
+		GraphAreaMouseMove(picGraph, eventArgs)
+	End Sub
+
+	''' <summary>
+	''' Zoom view, as the graph's press: the right button remembers the point for the menu and the
+	''' crosshair track, the left button starts moving the zoom (in its move zone) or a new zoom
+	''' rectangle inside the margins.
+	''' </summary>
+	Private Sub picZoom_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles picZoom.MouseDown
+		Try
+			Dim X As Single = eventArgs.X
+			Dim Y As Single = eventArgs.Y
+			If eventArgs.Button = MouseButtons.Right Then
+				bShowPopUpMenu = True
+				pClick.X = CInt(X)
+				pClick.Y = CInt(Y)
+				CrossHairTrackOnoff(True)
+				picVerticalClick.Left = CInt(picZoom.Left + X)
+				picHorizontalClick.Top = CInt(picZoom.Top + Y)
+			End If
+			If eventArgs.Button = MouseButtons.Left And Not bZoom Then
+				If bZoomBeforeMove Then
+					bZoomMove = True
+				ElseIf X > 5 And X < (picZoom.ClientRectangle.Width - 5) And Y > 5 And Y < (picZoom.ClientRectangle.Height - 5) Then
+					CrosshairOnOff(False)
+					oPbZoom.BorderStyle = BorderStyle.FixedSingle
+					oPbZoom.Parent = picZoom
+					oPbZoom.BackColor = Color.Transparent
+					fCaptureMouseX = X
+					fCaptureMouseY = Y
+					bZoom = True
+				End If
+			End If
+		Catch ex As Exception
+			MessageBox.Show(ex.ToString)
+		End Try
+	End Sub
+
+	''' <summary>
+	''' Zoom view: a left drag draws the new zoom rectangle in the graph's aspect ratio, a right drag
+	''' turns to relative measurement, otherwise the crosshair follows (ZoomMouseMove).
+	''' </summary>
+	Private Sub picZoom_MouseMove(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles picZoom.MouseMove
+		Try
+			Dim X As Single = eventArgs.X
+			Dim Y As Single = eventArgs.Y
+			Dim m_X As Single
+			If Not bPicZoomActive Then Exit Sub
+			If eventArgs.Button = MouseButtons.Right Then
+				If Not (pClick.X = CInt(X) And pClick.Y = CInt(Y)) Then
+					bZoomMessRelativ = True
+					bShowPopUpMenu = False
+				End If
+			End If
+			If X > 5 And X < picZoom.ClientRectangle.Width - 5 And Y > 5 And Y < picZoom.ClientRectangle.Height - 5 Then
+				If eventArgs.Button = MouseButtons.Left And bZoom Then
+					m_X = CSng((Y - fCaptureMouseY) * fGraphXmax / fGraphYmax + fCaptureMouseX)
+					If m_X < 5 Then m_X = 5
+					If m_X > fGraphZoomXmax - 1 Then m_X = CSng(fGraphZoomXmax - 1)
+					Y = CSng(fGraphYmax / fGraphXmax * (m_X - fCaptureMouseX) + fCaptureMouseY)
+					If Y < 5 Then Y = 5
+					If Y > fGraphZoomYmax Then Y = CSng(fGraphZoomYmax)
+					m_X = CSng((Y - fCaptureMouseY) * fGraphXmax / fGraphYmax + fCaptureMouseX)
+					oPbZoom.Location = New Point(CInt(Math.Min(m_X, fCaptureMouseX)), CInt(Math.Min(Y, fCaptureMouseY)))
+					oPbZoom.Height = CInt(Math.Abs(Y - fCaptureMouseY))
+					oPbZoom.Width = CInt(Math.Abs(m_X - fCaptureMouseX))
+					oPbZoom.Visible = True
+					fMouseOldX = m_X
+					fMouseOldY = Y
+				Else
+					If Not bZoomMouseMoveInit Then
+						bZoomMouseMoveInit = True
+						CrosshairOnOff(True)
+					End If
+					If bMouseMoveStep = False Then ZoomMouseMove(X, Y)
+				End If
+				bMouseMoveStep = False
+			End If
+			bZoomBeforeMove = False
+			bZoomMove = False
+		Catch ex As Exception
+			MessageBox.Show(ex.ToString)
+		End Try
+	End Sub
+#End Region
+
 End Class

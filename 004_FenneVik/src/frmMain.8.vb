@@ -105,4 +105,46 @@ Partial Public Class frmMain
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A file dropped on the program (MainModule.FileDrop, on a worker thread): recorder
+    ''' databases open in the record viewer, parameter value files load like a recent file of
+    ''' the load button. The work runs on the window's thread.
+    ''' </summary>
+    Public Sub LoadFile(ByVal sFileName As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf LoadFile), sFileName)
+            Exit Sub
+        End If
+        Select Case IO.Path.GetExtension(sFileName).ToLower
+            Case ".recdb"
+                ShowRecoderDBFile(sFileName)
+            Case ".norrolix", ".hzc"
+                sFileDlg(eFileDlg.eLoadParam).sPath = GetPath(sFileName)
+                sFileDlg(eFileDlg.eLoadParam).sFileName = GetFilename(sFileName)
+                Call ParamValuesLoad(False, False, False)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' The parameter input line shows the parameter lNumber: number, name and value (0 or an
+    ''' unknown number empties the line).
+    ''' </summary>
+    Public Sub SetParamInInputLine(ByVal lNumber As Integer)
+        Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
+        If lNumber <= 0 Or lIndex = 0 Then
+            txtParaNummer.Text = ""
+            txtParaName.Text = ""
+            txtParaValue.Text = ""
+            Exit Sub
+        End If
+        With sParams(lIndex)
+            txtParaNummer.Text = CStr(.lNumber)
+            txtParaName.Text = .sName
+            txtParaValue.Text = GetParamFormat(lIndex, .fValue, True)
+            txtParaValue.MaxLength = GetMaxLengthParameterValue(.lNumber)
+            ' List 1 holds measured values, which cannot be set.
+            txtParaValue.ReadOnly = (.wListNumber = 1)
+        End With
+    End Sub
+
 End Class

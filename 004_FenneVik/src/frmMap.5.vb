@@ -632,4 +632,140 @@ Partial Friend Class frmMap
 	Private Sub cmdDefaultMap_Click(sender As Object, e As EventArgs) Handles cmdDefaultMap.Click
 		DefaultMap()
 	End Sub
+
+#Region "Handlers: table entry, limits, activation, save, instruments, 3D view"
+	''' <summary>
+	''' Map table: Enter takes the typed value for the cell (row 0 the X axis points, column 0 the Y
+	''' axis points, the other cells Z), marks the map changed and sends it at once when direct
+	''' sending is on; Escape shows the held value again.
+	''' </summary>
+	Private Sub FlxGrd_KeyDownEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles FlxGrd.KeyDownEdit
+		Dim tb As TextBox = TryCast(FlxGrd.Editor, TextBox)
+		Dim sText As String = If(tb IsNot Nothing, tb.Text, CStr(FlxGrd(e.Row, e.Col)))
+		If (e.Row = 0 And e.Col = 0) Or fMapValue Is Nothing Then Exit Sub
+		With fMapValue(wMapIndex)
+			If e.KeyCode = Keys.Enter AndAlso IsNumeric(sText) Then
+				Dim fValue As Double = TextToDouble(sText)
+				If e.Row = 0 Then
+					If Not sMap(wMapIndex).bChangeXAllowed OrElse e.Col - 1 > UBound(.X) Then Exit Sub
+					.X(e.Col - 1) = fValue
+				ElseIf e.Col = 0 Then
+					If Not sMap(wMapIndex).bChangeYAllowed OrElse e.Row - 1 > UBound(.Y) Then Exit Sub
+					.Y(e.Row - 1) = fValue
+				Else
+					If Not sMap(wMapIndex).bChangeZAllowed OrElse e.Col - 1 > UBound(.z, 1) OrElse e.Row - 1 > UBound(.z, 2) Then Exit Sub
+					.z(e.Col - 1, e.Row - 1) = fValue
+				End If
+				.bValuesChanged = True
+				If .bValuesDirectToGov Then
+					SendData()
+				Else
+					cmdSendData.Enabled = True
+				End If
+				FlxGrd(e.Row, e.Col) = sText
+				PaintMapNew()
+			ElseIf e.KeyCode = Keys.Escape Then
+				If tb IsNot Nothing Then tb.Text = CStr(FlxGrd(e.Row, e.Col))
+				e.Handled = True
+			End If
+		End With
+	End Sub
+
+	''' <summary>
+	''' The limit boxes take a number; Enter keeps it when the lower limit stays below the upper one
+	''' of the same index, else shows the held value.
+	''' </summary>
+	Private Sub txtMin_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+		Dim Index As Short = txtMin.GetIndex(eventSender)
+		If NumericKeyPress(txtMin(Index), eventArgs) Then CommitLimit(txtMin(Index), If(Index < txtMax.Count, txtMax(Index), Nothing), True)
+	End Sub
+
+	Private Sub txtMax_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+		Dim Index As Short = txtMax.GetIndex(eventSender)
+		If NumericKeyPress(txtMax(Index), eventArgs) Then CommitLimit(txtMax(Index), If(Index < txtMin.Count, txtMin(Index), Nothing), False)
+	End Sub
+
+	Private Sub txtMin_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+		Dim Index As Short = txtMin.GetIndex(eventSender)
+		If eventArgs.KeyCode <> Keys.Enter AndAlso StepKeyDown(txtMin(Index), eventArgs, GetValueStep(eventArgs, False)) Then CommitLimit(txtMin(Index), If(Index < txtMax.Count, txtMax(Index), Nothing), True)
+	End Sub
+
+	Private Sub txtMax_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+		Dim Index As Short = txtMax.GetIndex(eventSender)
+		If eventArgs.KeyCode <> Keys.Enter AndAlso StepKeyDown(txtMax(Index), eventArgs, GetValueStep(eventArgs, False)) Then CommitLimit(txtMax(Index), If(Index < txtMin.Count, txtMin(Index), Nothing), False)
+	End Sub
+
+	Private Sub CommitLimit(ByVal oBox As TextBox, ByVal oOther As TextBox, ByVal bLower As Boolean)
+		Dim bValid As Boolean = IsNumeric(oBox.Text)
+		If bValid AndAlso oOther IsNot Nothing AndAlso IsNumeric(oOther.Text) Then
+			bValid = If(bLower, TextToDouble(oBox.Text) < TextToDouble(oOther.Text), TextToDouble(oBox.Text) > TextToDouble(oOther.Text))
+		End If
+		If bValid Then
+			oBox.Tag = oBox.Text
+			PaintMapNew()
+		ElseIf oBox.Tag IsNot Nothing Then
+			oBox.Text = CStr(oBox.Tag)
+		End If
+		oBox.SelectAll()
+	End Sub
+
+	''' <summary>
+	''' Switches the map's activation parameter on or off.
+	''' </summary>
+	Private Sub chkActivateMap_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkActivateMap.CheckStateChanged
+		If Not bFormIsLoaded Or bMapFormInit Then Exit Sub
+		If sMap(wMapIndex).lActivateParam <> 0 Then
+			SetValue(sMap(wMapIndex).lActivateParam, If(chkActivateMap.CheckState = CheckState.Checked, 1, 0), Me.Handle.ToInt32)
+		End If
+	End Sub
+
+	''' <summary>
+	''' Sends changed values and stores them in the unit.
+	''' </summary>
+	Private Sub cmdSaveData_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSaveData.Click
+		If fMapValue(wMapIndex).bValuesChanged Then SendData()
+		If bOnline Then SaveParameter(True)
+	End Sub
+
+	''' <summary>
+	''' Reads the instruments' parameters while online and moves the pointers; the 3D view follows
+	''' the working point while it is shown.
+	''' </summary>
+	Private Sub tmr3DMap_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmr3DMap.Tick
+		If Not bOnline Or bMapFormInit Then Exit Sub
+		With sInstrument(wInstrumentActiv)
+			If .lNumber Is Nothing Then Exit Sub
+			For i As Short = 0 To 1
+				If .bNumerExist(i) Then
+					Dim lIndex As Integer = GetParamIndexByNumber(.lNumber(i))
+					If lIndex >= 0 Then
+						.fValue(i) = sParams(lIndex).fValue
+						PaintZeiger(i)
+						picDisplay(i).Invalidate()
+					End If
+				End If
+			Next
+		End With
+		If bShowCurrentPoint Then Chrt3D.Invalidate()
+	End Sub
+
+	Private Sub Chrt3D_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Chrt3D.Paint
+		If bMapFormInit Or bRotate Then Exit Sub
+		Paint3DCursor()
+	End Sub
+
+	''' <summary>
+	''' Numeric display of instrument value i.
+	''' </summary>
+	Private Sub picDisplay_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
+		Dim Index As Short = picDisplay.GetIndex(CType(sender, PictureBox))
+		With sInstrument(wInstrumentActiv)
+			If .fValue Is Nothing OrElse Index > UBound(.fValue) OrElse Not .bNumerExist(Index) Then Exit Sub
+			Dim lIndex As Integer = GetParamIndexByNumber(.lNumber(Index))
+			Dim sValue As String = If(lIndex >= 0, GetParamFormat(lIndex, .fValue(Index), False), CStr(.fValue(Index)))
+			NumericDisplay(e.Graphics, sValue, Index)
+		End With
+	End Sub
+#End Region
+
 End Class

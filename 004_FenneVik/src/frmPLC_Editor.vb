@@ -74,7 +74,6 @@ Friend Class frmPLC_Editor
     SetLanguageText()
     bPlcEditorActiv = True
 
-    LoadIni()
     ' Applies the current access rights at start through the same path used for later access
     ' changes.
     ConnectionStatusChange(Kommunikation.eCommStatus.eParamAccessChange)

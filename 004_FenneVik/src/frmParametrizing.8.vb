@@ -26,4 +26,34 @@ Partial Friend Class frmParametrizing
         End With
     End Sub
 
+    ''' <summary>Shows the rows of the parameters put into this list (bParamInList) anew.</summary>
+    Public Sub ListRebuild()
+        Try
+            With _sevList_0
+                .BeginUpdate()
+                .Rows.Count = .Rows.Fixed
+                For i As Integer = 1 To UBound(sParams)
+                    If sParams(i) IsNot Nothing AndAlso sParams(i).bParamInList Then
+                        Params.NewParamInList(_sevList_0, i, True, False, False, False, True)
+                    End If
+                Next
+                Params.RowsCountChange(_sevList_0, True, False, True)
+                .EndUpdate()
+            End With
+            FilterListRebuild()
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>The list follows the parameter filter (bFilter) or shows all its rows again.</summary>
+    Public Sub ToggleList(ByVal bFilter As Boolean)
+        If bFilter Then
+            SetCommonFilter(sParamFilterPattern, Nothing)
+        Else
+            SetCommonFilter(Nothing, Nothing)
+        End If
+        FilterListRebuild()
+    End Sub
+
 End Class

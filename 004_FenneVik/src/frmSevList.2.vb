@@ -29,4 +29,38 @@ Partial Friend Class frmSevList
         End If
     End Sub
 
+    ''' <summary>
+    ''' Fills the list anew from sParams: every parameter of this list (Tag) up to the current
+    ''' level, of a field only its reference entry; the mask and the filter work on these rows.
+    ''' </summary>
+    Public Sub ListRebuild(Optional ByVal bRefresh As Boolean = True)
+        Try
+            With _sevList_0
+                .BeginUpdate()
+                .Rows.Count = .Rows.Fixed
+                For i As Integer = 1 To UBound(sParams)
+                    If sParams(i) Is Nothing Then Continue For
+                    If sParams(i).wListNumber <> CInt(Tag) Then Continue For
+                    If sParams(i).bParamField And sParams(i).lNumber <> sParams(i).lFieldRefNumber Then Continue For
+                    Params.NewParamInList(_sevList_0, i, False, False, False, False, True)
+                Next
+                Params.RowsCountChange(_sevList_0, True, False, True)
+                .EndUpdate()
+            End With
+            FilterListRebuild(bRefresh)
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>A mask parameter (SetParamsToMask) gets its row in the list if it has none yet.</summary>
+    Public Sub ParamInListMask(ByVal lIndex As Integer)
+        With _sevList_0
+            For lRow As Integer = .Rows.Fixed To .Rows.Count - 1
+                If .Rows(lRow).UserData IsNot Nothing AndAlso CInt(.Rows(lRow).UserData) = lIndex Then Exit Sub
+            Next
+        End With
+        Params.NewParamInList(_sevList_0, lIndex, False, True, False, False, True)
+    End Sub
+
 End Class

@@ -483,7 +483,7 @@ Partial Module modDashboard
 
 					If lParamChangeNumber = Params.GetParSwitchPreUserConf.Item1 AndAlso Params.IsSupportUserEngineConf Then
 						If Params.IsEngineConfigAccessible Then
-							If Params.sParamClass.ActivePageParameters.Values.Where(Function(y) y.Count(Function(par) par.lNumber = 9) > 0).Count > 0 Then
+							If Params.sParamClass.ActivePageParameters.Values.Where(Function(y) Enumerable.Count(y, Function(par) par.lNumber = 9) > 0).Count > 0 Then
 								Dim possibleValues As System.Collections.ObjectModel.Collection(Of KeyValuePair(Of Integer, String)) = Params.sParamClass.ParameterCollection.Where(Function(x) x.lNumber = 9).ElementAtOrDefault(0).ParPossibleValues
 								If possibleValues IsNot Nothing Then
 									' TakeWhile counts only leading entries, so the list is
@@ -512,7 +512,7 @@ Partial Module modDashboard
 					End If
 
 					' The changed value is pushed only if it appears on one of the active pages.
-					If Params.sParamClass.ActivePageParameters.Values.Where(Function(y) y.Count(Function(par) par.lNumber = lParamChangeNumber) > 0).Count > 0 Then
+					If Params.sParamClass.ActivePageParameters.Values.Where(Function(y) Enumerable.Count(y, Function(par) par.lNumber = lParamChangeNumber) > 0).Count > 0 Then
 						Dashboard.Global.MainParameters.UpdateToDashboard(Params.sParamClass.Get(lParamChangeNumber))
 					End If
 

@@ -1,344 +1,696 @@
 /*
- * Stand-in for canapi2.dll, the CAN adapter driver (CAN-API 2) that 004_FenneVik/src/CanApi2.vb calls.
- * No CAN adapter exists here. This driver offers one adapter (device "pcan_usb", hardware handle 1)
- * whose bus is a UDP socket: every frame a client writes goes as one 14-byte datagram (the TCANMsg
- * layout: identifier long little endian, message type byte, data length byte, 8 data bytes) to
- * 127.0.0.1:2830 (another port through the environment variable CANAPI2_STANDIN_PORT), where the
- * device stand-in (stubs/device) answers; its frames come back the same way and are handed to every
- * client of the net whose registered identifier ranges (CAN_RegisterMsg) take them.
- * Nets, clients and message ranges live in this process only. The bus has no bit rate, so frames
- * pass at whatever rate is set. Only the functions the program calls are here.
+ * Stand-in for the CAN adapter driver canapi2.dll (CAN-API 2) that 004_FenneVik/src/CanApi2.vb loads by
+ * P/Invoke. There is no CAN hardware here: the stand-in offers one adapter, hardware handle 1 under the
+ * driver name "pcan_lan" (a CAN-over-network gateway), and carries its CAN frames over UDP to the device
+ * stand-in (stubs/device), one frame per datagram of 14 bytes: identifier (Int32, low byte first),
+ * message type, data length, 8 data bytes. The device answers to the sender; the answered frames go to
+ * every client on the adapter's net whose RegisterMsg ranges accept them, and Read hands them out.
  *
- * Parameter numbers (CAN_Get/SetHwParam, CAN_GetNetParam, CAN_GetClientParam):
- *   hardware: 1 no-auto-reset flag (kept as 0/1), 2 hardware type, 3 description (text),
- *             6 net handle, 7 bit rate (BTR0BTR1 word), 49 listen only, 50 device number
- *   net:      3 name (text), 6 hardware handle, 7 bit rate, 20 clients (one byte per client handle,
- *             1 = that client is connected)
- *   client:   3 name (text)
+ * Target: 127.0.0.1:2830, or CANAPI2_DEVICE=host[:port] from the environment.
+ *
+ * Only the entry points the program calls (CAN.vb, Kommunikation.vb, MainModule.11.vb, frmSelectCanHW.vb):
+ * SetDeviceName, Get/SetHwParam, GetNetParam, GetClientParam, RegisterClient, RemoveClient, RegisterNet,
+ * RemoveNet, ConnectToNet, DisconnectFromNet, RegisterMsg, RemoveAllMsgs, ResetClient, ResetHardware,
+ * Status, Read, Write, VersionInfo. Handles, nets, clients and filters live in this process.
+ *
+ * Parameter numbers (the enums HwParam, NetParam, ClientParam and Net_Client in CanApi2.2.vb):
+ *   hardware  1 no automatic reset, the program's scan marker (NO_AUTO_RESET, set/read: kept as 0 or 1)
+ *             2 type (GET_TYP, read)          3 description (GET_DSC, text)   6 net handle (NET_HND, read)
+ *             7 bit timing BTR0BTR1 (set)     49 listen only (set)            50 device number (DEV_NR)
+ *   net       3 name (GET_NET_NAME)            6 hardware handle (GET_HW_HND)  7 bit timing (GET_BAUDRATE)
+ *             20 clients (GET_CLIENTS): one byte per client handle, 1 (NETCLIENT_EXISTENT) = on this net
+ *   client    3 name (GET_NAME)
+ * Integer parameters take wBuffLen 0 or >= 4 (the program passes 0).
+ *
+ * Status of the adapter: a frame the target refuses (no device listening: ICMP port unreachable) counts
+ * as a frame nobody acknowledged and sets ERR_BUSHEAVY; ResetHardware or the next frame received clears
+ * it. In listen-only mode Write puts nothing on the wire.
  */
-#include <arpa/inet.h>
 #include <errno.h>
 #include <fcntl.h>
-#include <netinet/in.h>
-#include <stdint.h>
+#include <netdb.h>
+#include <pthread.h>
+#include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
 #include <sys/socket.h>
-#include <sys/time.h>
+#include <sys/types.h>
+#include <time.h>
 #include <unistd.h>
 
 #define ERR_OK 0x0
+#define ERR_BUSHEAVY 0x8
 #define ERR_QRCVEMPTY 0x20
-#define ERR_QXMTFULL 0x80
 #define ERR_NODRIVER 0x200
+#define ERR_HWINUSE 0x400
 #define ERR_NETINUSE 0x800
 #define ERR_ILLHW 0x1400
 #define ERR_ILLNET 0x1800
 #define ERR_ILLCLIENT 0x1C00
 #define ERR_RESOURCE 0x2000
 #define ERR_ILLPARAMTYPE 0x4000
+#define ERR_ILLPARAMVAL 0x8000
 
-#define P_NO_AUTO_RESET 1
-#define P_HWTYPE 2
-#define P_NAME 3
-#define P_HWNET 6
-#define P_BAUDRATE 7
-#define P_NETCLIENTS 20
-#define P_LISTEN_ONLY 49
-#define P_DEVICENR 50
+#define MSGTYPE_EXTENDED 0x2
+#define MAX_STANDARD_ID 0x7FF
+#define MAX_EXTENDED_ID 0x1FFFFFFF
+
+#define HW_GET_TYP 2
+#define HW_NAME 3
+#define HW_NET 6
+#define HW_BTR0BTR1 7
+#define HW_NO_AUTO_RESET 1
+#define HW_LISTEN_ONLY 49
+#define HW_DEVICENR 50
+#define NET_NAME 3
+#define NET_HW 6
+#define NET_BAUDRATE 7
+#define NET_CLIENTS 20
+#define CLIENT_NAME 3
+#define NETCLIENT_EXISTENT 1
 
 #define MAX_NET 32
-#define MAX_CLIENT 64
-#define MAX_RANGES 16
-#define QUEUE_LEN 1024
+#define MAX_CLIENT 63
+#define MAX_NAMELEN 20
+#define MAX_CLIENTNAMELEN 40
+#define MAX_RANGES 64
+#define QUEUE_LEN 4096
+
+#define ADAPTER_DRIVER "pcan_lan"
+#define ADAPTER_HW 1
+#define ADAPTER_TYPE 1
+#define DEFAULT_PORT "2830"
 
 #pragma pack(push, 1)
-typedef struct { int32_t id; uint8_t type; uint8_t len; uint8_t data[8]; } TCANMsg;
-typedef struct { int32_t millis; int16_t millis_overflow; int16_t micros; } TCANTimestamp;
+typedef struct {
+    int lIdentifier;
+    unsigned char cMsgType;
+    unsigned char cDataLength;
+    unsigned char cData[8];
+} TCANMsg;
+
+typedef struct {
+    int millis;
+    short millis_overflow;
+    short micros;
+} TCANTimestamp;
 #pragma pack(pop)
 
-typedef struct { int used; char name[21]; uint8_t hw; int32_t btr; } Net;
-typedef struct { int32_t lo, hi; uint8_t extended; } Range;
 typedef struct {
-    int used; char name[41]; uint8_t net;
-    Range ranges[MAX_RANGES]; int nranges;
-    TCANMsg queue[QUEUE_LEN]; TCANTimestamp stamps[QUEUE_LEN]; int head, count;
+    TCANMsg msg;
+    unsigned char net;
+    TCANTimestamp time;
+} Received;
+
+typedef struct {
+    unsigned char net;
+    int extended;
+    int from, to;
+} Range;
+
+typedef struct {
+    int used;
+    char name[MAX_NAMELEN + 1];
+    unsigned char hw;
+} Net;
+
+typedef struct {
+    int used;
+    char name[MAX_CLIENTNAMELEN + 1];
+    unsigned char nets[MAX_NET + 1];
+    Range ranges[MAX_RANGES];
+    int rangeCount;
+    Received queue[QUEUE_LEN];
+    int head, count;
 } Client;
 
-static int device_selected;
-static struct { int32_t type, devnr, btr, no_auto_reset, listen_only; uint8_t net; } hw = { 11, 0, 0x813A, 0, 0, 0 };
-static Net nets[MAX_NET + 1];
-static Client clients[MAX_CLIENT];
+static pthread_mutex_t lock = PTHREAD_MUTEX_INITIALIZER;
+static unsigned char hwNet;           /* net the adapter is on, 0 = none */
+static int hwBtr, hwNoAutoReset, hwListenOnly, hwDeviceNr, hwStatus;
 static int sock = -1;
-static struct sockaddr_in peer;
+static Net nets[MAX_NET + 1];
+static Client clients[MAX_CLIENT + 1];
+static struct timespec started;
 
-static TCANTimestamp now_stamp(void)
+static void stamp(TCANTimestamp *t)
 {
-    struct timeval tv;
-    gettimeofday(&tv, 0);
+    struct timespec now;
+    long long us;
+    if (started.tv_sec == 0 && started.tv_nsec == 0)
+        clock_gettime(CLOCK_MONOTONIC, &started);
+    clock_gettime(CLOCK_MONOTONIC, &now);
+    us = (long long)(now.tv_sec - started.tv_sec) * 1000000 + (now.tv_nsec - started.tv_nsec) / 1000;
+    if (t == NULL)
+        return;
+    t->millis = (int)(unsigned int)(us / 1000);
+    t->millis_overflow = (short)((us / 1000) >> 32);
+    t->micros = (short)(us % 1000);
+}
+
+/* Opens the adapter's socket, connected to the device stand-in (host[:port] from CANAPI2_DEVICE). */
+static int openSocket(void)
+{
+    struct addrinfo hints, *res = NULL;
+    char host[256] = "127.0.0.1";
+    const char *port = DEFAULT_PORT;
+    const char *env = getenv("CANAPI2_DEVICE");
+    char *colon;
+    int s;
+
+    if (sock >= 0)
+        return 0;
+    if (env != NULL && *env != 0) {
+        strncpy(host, env, sizeof(host) - 1);
+        colon = strrchr(host, ':');
+        if (colon != NULL) {
+            *colon = 0;
+            port = env + (colon - host) + 1;
+        }
+    }
+    memset(&hints, 0, sizeof(hints));
+    hints.ai_family = AF_INET;
+    hints.ai_socktype = SOCK_DGRAM;
+    if (getaddrinfo(host, port, &hints, &res) != 0 || res == NULL)
+        return ERR_RESOURCE;
+    s = socket(AF_INET, SOCK_DGRAM, 0);
+    if (s < 0 || connect(s, res->ai_addr, res->ai_addrlen) != 0) {
+        if (s >= 0)
+            close(s);
+        freeaddrinfo(res);
+        return ERR_RESOURCE;
+    }
+    freeaddrinfo(res);
+    fcntl(s, F_SETFL, fcntl(s, F_GETFL) | O_NONBLOCK);
+    sock = s;
+    return 0;
+}
+
+static void closeSocket(void)
+{
+    if (sock >= 0)
+        close(sock);
+    sock = -1;
+}
+
+static int accepts(const Client *c, unsigned char net, const TCANMsg *m)
+{
+    int i, extended = (m->cMsgType & MSGTYPE_EXTENDED) != 0;
+    for (i = 0; i < c->rangeCount; i++) {
+        const Range *r = &c->ranges[i];
+        if (r->net == net && r->extended == extended && m->lIdentifier >= r->from && m->lIdentifier <= r->to)
+            return 1;
+    }
+    return 0;
+}
+
+/* Puts a frame of the bus into the queue of every client on the net that accepts it, except skip. */
+static void deliver(unsigned char net, const TCANMsg *m, int skip)
+{
+    int i;
     TCANTimestamp t;
-    uint64_t ms = (uint64_t)tv.tv_sec * 1000 + tv.tv_usec / 1000;
-    t.millis = (int32_t)ms;
-    t.millis_overflow = (int16_t)(ms >> 32);
-    t.micros = (int16_t)(tv.tv_usec % 1000);
-    return t;
+    stamp(&t);
+    for (i = 1; i <= MAX_CLIENT; i++) {
+        Client *c = &clients[i];
+        Received *r;
+        if (!c->used || i == skip || !c->nets[net] || !accepts(c, net, m) || c->count == QUEUE_LEN)
+            continue;
+        r = &c->queue[(c->head + c->count) % QUEUE_LEN];
+        r->msg = *m;
+        r->net = net;
+        r->time = t;
+        c->count++;
+    }
 }
 
-static int open_bus(void)
+/* Takes what the device sent to the adapter; keep = 0 throws it away (controller reset). */
+static void drain(int keep)
 {
-    if (sock >= 0) return 1;
-    sock = socket(AF_INET, SOCK_DGRAM, 0);
-    if (sock < 0) return 0;
-    fcntl(sock, F_SETFL, fcntl(sock, F_GETFL, 0) | O_NONBLOCK);
-    const char *port = getenv("CANAPI2_STANDIN_PORT");
-    memset(&peer, 0, sizeof peer);
-    peer.sin_family = AF_INET;
-    peer.sin_port = htons(port ? (uint16_t)atoi(port) : 2830);
-    peer.sin_addr.s_addr = htonl(INADDR_LOOPBACK);
-    return 1;
-}
-
-/* Takes every frame waiting on the bus and queues it for the clients whose ranges take it. */
-static void poll_bus(void)
-{
-    uint8_t buf[64];
-    if (sock < 0) return;
+    unsigned char f[64];
+    TCANMsg m;
+    ssize_t n;
+    if (sock < 0)
+        return;
     for (;;) {
-        ssize_t n = recv(sock, buf, sizeof buf, 0);
-        if (n < 0) break;
-        if (n < (ssize_t)sizeof(TCANMsg)) continue;
-        TCANMsg msg;
-        memcpy(&msg, buf, sizeof msg);
-        TCANTimestamp stamp = now_stamp();
-        for (int c = 1; c < MAX_CLIENT; c++) {
-            Client *cl = &clients[c];
-            if (!cl->used || !cl->net) continue;
-            for (int r = 0; r < cl->nranges; r++) {
-                Range *rg = &cl->ranges[r];
-                if (((msg.type & 2) != 0) == rg->extended && msg.id >= rg->lo && msg.id <= rg->hi) {
-                    if (cl->count < QUEUE_LEN) {
-                        int tail = (cl->head + cl->count) % QUEUE_LEN;
-                        cl->queue[tail] = msg;
-                        cl->stamps[tail] = stamp;
-                        cl->count++;
-                    }
-                    break;
+        n = recv(sock, f, sizeof(f), 0);
+        if (n < 0) {
+            if (errno == ECONNREFUSED) {
+                hwStatus |= ERR_BUSHEAVY;
+                continue;
+            }
+            if (errno == EINTR)
+                continue;
+            return;
+        }
+        if (n != 14 || f[5] > 8)
+            continue;
+        hwStatus &= ~ERR_BUSHEAVY;
+        if (!keep || hwNet == 0)
+            continue;
+        memcpy(&m, f, 14);
+        m.lIdentifier = f[0] | f[1] << 8 | f[2] << 16 | (int)((unsigned int)f[3] << 24);
+        deliver(hwNet, &m, 0);
+    }
+}
+
+static int hwValid(unsigned char hHw)
+{
+    return hHw == ADAPTER_HW;
+}
+
+static Client *client(unsigned char hClient)
+{
+    if (hClient < 1 || hClient > MAX_CLIENT || !clients[hClient].used)
+        return NULL;
+    return &clients[hClient];
+}
+
+static Net *net(unsigned char hNet)
+{
+    if (hNet < 1 || hNet > MAX_NET || !nets[hNet].used)
+        return NULL;
+    return &nets[hNet];
+}
+
+static int putInt(void *pBuff, short wBuffLen, int value)
+{
+    if (pBuff == NULL || (wBuffLen != 0 && wBuffLen < 4))
+        return ERR_ILLPARAMVAL;
+    memcpy(pBuff, &value, 4);
+    return ERR_OK;
+}
+
+static int putText(void *pBuff, short wBuffLen, const char *text)
+{
+    if (pBuff == NULL || wBuffLen < 1)
+        return ERR_ILLPARAMVAL;
+    strncpy((char *)pBuff, text, (size_t)wBuffLen - 1);
+    ((char *)pBuff)[wBuffLen - 1] = 0;
+    return ERR_OK;
+}
+
+static int validId(const TCANMsg *m)
+{
+    int max = (m->cMsgType & MSGTYPE_EXTENDED) ? MAX_EXTENDED_ID : MAX_STANDARD_ID;
+    return m->lIdentifier >= 0 && m->lIdentifier <= max;
+}
+
+int CAN_SetDeviceName(const char *DeviceName)
+{
+    int result = ERR_NODRIVER;
+    pthread_mutex_lock(&lock);
+    if (DeviceName != NULL && strcmp(DeviceName, ADAPTER_DRIVER) == 0)
+        result = ERR_OK;
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_GetHwParam(unsigned char hHw, short wParam, void *pBuff, short wBuffLen)
+{
+    int result;
+    pthread_mutex_lock(&lock);
+    if (!hwValid(hHw))
+        result = ERR_ILLHW;
+    else
+        switch (wParam) {
+        case HW_GET_TYP: result = putInt(pBuff, wBuffLen, ADAPTER_TYPE); break;
+        case HW_NAME: result = putText(pBuff, wBuffLen, "CAN over UDP"); break;
+        case HW_NET: result = putInt(pBuff, wBuffLen, hwNet); break;
+        case HW_BTR0BTR1: result = putInt(pBuff, wBuffLen, hwBtr); break;
+        case HW_NO_AUTO_RESET: result = putInt(pBuff, wBuffLen, hwNoAutoReset); break;
+        case HW_LISTEN_ONLY: result = putInt(pBuff, wBuffLen, hwListenOnly); break;
+        case HW_DEVICENR: result = putInt(pBuff, wBuffLen, hwDeviceNr); break;
+        default: result = ERR_ILLPARAMTYPE; break;
+        }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_SetHwParam(unsigned char hHw, short wParam, int Value)
+{
+    int result = ERR_OK;
+    pthread_mutex_lock(&lock);
+    if (!hwValid(hHw))
+        result = ERR_ILLHW;
+    else
+        switch (wParam) {
+        case HW_BTR0BTR1: hwBtr = Value & 0xFFFF; break;
+        case HW_NO_AUTO_RESET: hwNoAutoReset = Value != 0; break;
+        case HW_LISTEN_ONLY: hwListenOnly = Value != 0; break;
+        case HW_DEVICENR: hwDeviceNr = Value; break;
+        default: result = ERR_ILLPARAMTYPE; break;
+        }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_GetNetParam(unsigned char hNet, short wParam, void *pBuff, short wBuffLen)
+{
+    int result, i;
+    Net *n;
+    pthread_mutex_lock(&lock);
+    n = net(hNet);
+    if (n == NULL)
+        result = ERR_ILLNET;
+    else
+        switch (wParam) {
+        case NET_NAME: result = putText(pBuff, wBuffLen, n->name); break;
+        case NET_HW: result = putInt(pBuff, wBuffLen, n->hw); break;
+        case NET_BAUDRATE: result = putInt(pBuff, wBuffLen, hwBtr); break;
+        case NET_CLIENTS:
+            if (pBuff == NULL || wBuffLen < 1) {
+                result = ERR_ILLPARAMVAL;
+                break;
+            }
+            for (i = 0; i < wBuffLen; i++)
+                ((unsigned char *)pBuff)[i] = (i >= 1 && i <= MAX_CLIENT && clients[i].used && clients[i].nets[hNet]) ? NETCLIENT_EXISTENT : 0;
+            result = ERR_OK;
+            break;
+        default: result = ERR_ILLPARAMTYPE; break;
+        }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_GetClientParam(unsigned char hClient, short wParam, void *pBuff, short wBuffLen)
+{
+    int result;
+    Client *c;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else if (wParam == CLIENT_NAME)
+        result = putText(pBuff, wBuffLen, c->name);
+    else
+        result = ERR_ILLPARAMTYPE;
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_RegisterClient(const char *Name, int hWnd, unsigned char *hClient)
+{
+    int i, result = ERR_RESOURCE;
+    pthread_mutex_lock(&lock);
+    for (i = 1; i <= MAX_CLIENT; i++)
+        if (!clients[i].used) {
+            memset(&clients[i], 0, sizeof(Client));
+            clients[i].used = 1;
+            strncpy(clients[i].name, Name != NULL ? Name : "", MAX_CLIENTNAMELEN);
+            *hClient = (unsigned char)i;
+            result = ERR_OK;
+            break;
+        }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_ConnectToNet(unsigned char hClient, const char *lpszNetName, unsigned char *hNet)
+{
+    int i, result = ERR_ILLNET;
+    Client *c;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else
+        for (i = 1; i <= MAX_NET; i++)
+            if (nets[i].used && lpszNetName != NULL && strcmp(nets[i].name, lpszNetName) == 0) {
+                c->nets[i] = 1;
+                *hNet = (unsigned char)i;
+                result = ERR_OK;
+                break;
+            }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_RegisterNet(unsigned char hNet, const char *lpszName, unsigned char hHw, unsigned short wBTR0BTR1)
+{
+    int i, result = ERR_OK;
+    pthread_mutex_lock(&lock);
+    if (hNet < 1 || hNet > MAX_NET)
+        result = ERR_ILLNET;
+    else if (nets[hNet].used)
+        result = ERR_NETINUSE;
+    else if (!hwValid(hHw))
+        result = ERR_ILLHW;
+    else if (hwNet != 0)
+        result = ERR_HWINUSE;
+    else if (lpszName == NULL || *lpszName == 0 || strlen(lpszName) > MAX_NAMELEN)
+        result = ERR_ILLPARAMVAL;
+    else {
+        for (i = 1; i <= MAX_NET; i++)
+            if (nets[i].used && strcmp(nets[i].name, lpszName) == 0)
+                result = ERR_NETINUSE;
+        if (result == ERR_OK)
+            result = openSocket();
+        if (result == ERR_OK) {
+            nets[hNet].used = 1;
+            strcpy(nets[hNet].name, lpszName);
+            nets[hNet].hw = hHw;
+            hwNet = hNet;
+            hwBtr = wBTR0BTR1;
+            hwStatus = 0;
+        }
+    }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_RemoveNet(unsigned char hNet)
+{
+    int i, result = ERR_OK;
+    pthread_mutex_lock(&lock);
+    if (net(hNet) == NULL)
+        result = ERR_ILLNET;
+    else {
+        for (i = 1; i <= MAX_CLIENT; i++)
+            if (clients[i].used && clients[i].nets[hNet])
+                result = ERR_NETINUSE;
+        if (result == ERR_OK) {
+            if (hwNet == hNet) {
+                hwNet = 0;
+                closeSocket();
+            }
+            memset(&nets[hNet], 0, sizeof(Net));
+        }
+    }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+static void dropRanges(Client *c, unsigned char hNet)
+{
+    int i, j = 0;
+    for (i = 0; i < c->rangeCount; i++)
+        if (c->ranges[i].net != hNet)
+            c->ranges[j++] = c->ranges[i];
+    c->rangeCount = j;
+}
+
+int CAN_DisconnectFromNet(unsigned char hClient, unsigned char hNet)
+{
+    int result = ERR_OK;
+    Client *c;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else if (net(hNet) == NULL || !c->nets[hNet])
+        result = ERR_ILLNET;
+    else {
+        c->nets[hNet] = 0;
+        dropRanges(c, hNet);
+    }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_RemoveClient(unsigned char hClient)
+{
+    int result = ERR_OK;
+    Client *c;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else
+        c->used = 0;
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_RegisterMsg(unsigned char hClient, unsigned char hNet, const TCANMsg *Msg1, const TCANMsg *Msg2)
+{
+    int i, result = ERR_OK;
+    Client *c;
+    Range r;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else if (net(hNet) == NULL || !c->nets[hNet])
+        result = ERR_ILLNET;
+    else if (!validId(Msg1) || !validId(Msg2) || Msg1->lIdentifier > Msg2->lIdentifier)
+        result = ERR_ILLPARAMVAL;
+    else {
+        r.net = hNet;
+        r.extended = (Msg1->cMsgType & MSGTYPE_EXTENDED) != 0;
+        r.from = Msg1->lIdentifier;
+        r.to = Msg2->lIdentifier;
+        for (i = 0; i < c->rangeCount; i++)
+            if (c->ranges[i].net == r.net && c->ranges[i].extended == r.extended && c->ranges[i].from == r.from && c->ranges[i].to == r.to)
+                break;
+        if (i == c->rangeCount) {
+            if (c->rangeCount == MAX_RANGES)
+                result = ERR_RESOURCE;
+            else
+                c->ranges[c->rangeCount++] = r;
+        }
+    }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_RemoveAllMsgs(unsigned char hClient, unsigned char hNet)
+{
+    int result = ERR_OK;
+    Client *c;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else if (net(hNet) == NULL || !c->nets[hNet])
+        result = ERR_ILLNET;
+    else
+        dropRanges(c, hNet);
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_ResetClient(unsigned char hClient)
+{
+    int result = ERR_OK;
+    Client *c;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else {
+        drain(1);
+        c->head = 0;
+        c->count = 0;
+    }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_ResetHardware(unsigned char hHw)
+{
+    int result = ERR_OK;
+    pthread_mutex_lock(&lock);
+    if (!hwValid(hHw))
+        result = ERR_ILLHW;
+    else {
+        drain(0);
+        hwStatus = 0;
+    }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_Status(unsigned char hHw)
+{
+    int result;
+    pthread_mutex_lock(&lock);
+    if (!hwValid(hHw))
+        result = ERR_ILLHW;
+    else {
+        drain(1);
+        result = hwStatus;
+    }
+    pthread_mutex_unlock(&lock);
+    return result;
+}
+
+int CAN_Write(unsigned char hClient, unsigned char hNet, const TCANMsg *msgbuff, TCANTimestamp *SendTime)
+{
+    int result = ERR_OK, tries;
+    unsigned char f[14];
+    Client *c;
+    Net *n;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    n = net(hNet);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else if (n == NULL || !c->nets[hNet])
+        result = ERR_ILLNET;
+    else if (!validId(msgbuff) || msgbuff->cDataLength > 8)
+        result = ERR_ILLPARAMVAL;
+    else {
+        drain(1);
+        if (SendTime != NULL)
+            stamp(SendTime);
+        deliver(hNet, msgbuff, hClient);
+        if (n->hw == ADAPTER_HW && !hwListenOnly) {
+            result = openSocket();
+            if (result == ERR_OK) {
+                f[0] = (unsigned char)msgbuff->lIdentifier;
+                f[1] = (unsigned char)(msgbuff->lIdentifier >> 8);
+                f[2] = (unsigned char)(msgbuff->lIdentifier >> 16);
+                f[3] = (unsigned char)(msgbuff->lIdentifier >> 24);
+                f[4] = msgbuff->cMsgType;
+                f[5] = msgbuff->cDataLength;
+                memcpy(f + 6, msgbuff->cData, 8);
+                /* a refusal reported here belongs to an earlier frame; the frame is sent once more */
+                for (tries = 0; tries < 3 && send(sock, f, sizeof(f), 0) < 0; tries++) {
+                    if (errno == ECONNREFUSED)
+                        hwStatus |= ERR_BUSHEAVY;
+                    else if (errno != EINTR)
+                        break;
                 }
             }
         }
     }
+    pthread_mutex_unlock(&lock);
+    return result;
 }
 
-static int valid_client(uint8_t h) { return h > 0 && h < MAX_CLIENT && clients[h].used; }
-static int valid_net(uint8_t h) { return h > 0 && h <= MAX_NET && nets[h].used; }
-
-static void copy_text(char *dst, int len, const char *src)
+int CAN_Read(unsigned char hClient, TCANMsg *msgbuff, unsigned char *hRcvNet, TCANTimestamp *pRcvTime)
 {
-    if (!dst || len <= 0) return;
-    strncpy(dst, src, (size_t)len - 1);
-    dst[len - 1] = 0;
-}
-
-int CAN_SetDeviceName(const char *name)
-{
-    device_selected = name && strcmp(name, "pcan_usb") == 0;
-    return device_selected ? ERR_OK : ERR_NODRIVER;
-}
-
-int CAN_GetHwParam(uint8_t hHw, int16_t param, void *buff, int16_t len)
-{
-    if (!device_selected || hHw != 1) return ERR_ILLHW;
-    int32_t *value = (int32_t *)buff;
-    switch (param) {
-    case P_NAME: copy_text((char *)buff, len, "CAN-UDP stand-in"); return ERR_OK;
-    case P_HWTYPE: *value = hw.type; return ERR_OK;
-    case P_HWNET: *value = hw.net; return ERR_OK;
-    case P_BAUDRATE: *value = hw.btr; return ERR_OK;
-    case P_NO_AUTO_RESET: *value = hw.no_auto_reset; return ERR_OK;
-    case P_LISTEN_ONLY: *value = hw.listen_only; return ERR_OK;
-    case P_DEVICENR: *value = hw.devnr; return ERR_OK;
-    }
-    return ERR_ILLPARAMTYPE;
-}
-
-int CAN_SetHwParam(uint8_t hHw, int16_t param, int32_t value)
-{
-    if (!device_selected || hHw != 1) return ERR_ILLHW;
-    switch (param) {
-    case P_BAUDRATE: hw.btr = value & 0xFFFF; if (hw.net) nets[hw.net].btr = hw.btr; return ERR_OK;
-    case P_NO_AUTO_RESET: hw.no_auto_reset = value != 0; return ERR_OK;
-    case P_LISTEN_ONLY: hw.listen_only = value != 0; return ERR_OK;
-    case P_DEVICENR: hw.devnr = value; return ERR_OK;
-    }
-    return ERR_ILLPARAMTYPE;
-}
-
-int CAN_RegisterNet(uint8_t hNet, const char *name, uint8_t hHw, uint16_t btr)
-{
-    if (hNet == 0 || hNet > MAX_NET) return ERR_ILLNET;
-    if (nets[hNet].used) return ERR_NETINUSE;
-    if (hHw != 1) return ERR_ILLHW;
-    for (int n = 1; n <= MAX_NET; n++)
-        if (nets[n].used && strncmp(nets[n].name, name ? name : "", 20) == 0) return ERR_NETINUSE;
-    nets[hNet].used = 1;
-    copy_text(nets[hNet].name, sizeof nets[hNet].name, name ? name : "");
-    nets[hNet].hw = hHw;
-    nets[hNet].btr = btr;
-    hw.net = hNet;
-    hw.btr = btr;
-    return ERR_OK;
-}
-
-int CAN_RemoveNet(uint8_t hNet)
-{
-    if (!valid_net(hNet)) return ERR_ILLNET;
-    for (int c = 1; c < MAX_CLIENT; c++)
-        if (clients[c].used && clients[c].net == hNet) return ERR_NETINUSE;
-    nets[hNet].used = 0;
-    if (hw.net == hNet) hw.net = 0;
-    return ERR_OK;
-}
-
-int CAN_RegisterClient(const char *name, int32_t hWnd, uint8_t *hClient)
-{
-    for (int c = 1; c < MAX_CLIENT; c++) {
-        if (!clients[c].used) {
-            memset(&clients[c], 0, sizeof clients[c]);
-            clients[c].used = 1;
-            copy_text(clients[c].name, sizeof clients[c].name, name ? name : "");
-            *hClient = (uint8_t)c;
-            return ERR_OK;
+    int result = ERR_OK;
+    Client *c;
+    Received *r;
+    pthread_mutex_lock(&lock);
+    c = client(hClient);
+    if (c == NULL)
+        result = ERR_ILLCLIENT;
+    else {
+        drain(1);
+        if (c->count == 0)
+            result = ERR_QRCVEMPTY;
+        else {
+            r = &c->queue[c->head];
+            c->head = (c->head + 1) % QUEUE_LEN;
+            c->count--;
+            *msgbuff = r->msg;
+            if (hRcvNet != NULL)
+                *hRcvNet = r->net;
+            if (pRcvTime != NULL)
+                *pRcvTime = r->time;
         }
     }
-    return ERR_RESOURCE;
+    pthread_mutex_unlock(&lock);
+    return result;
 }
 
-int CAN_ConnectToNet(uint8_t hClient, const char *netName, uint8_t *hNet)
+int CAN_VersionInfo(char *lpszTextBuff)
 {
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    for (int n = 1; n <= MAX_NET; n++) {
-        if (nets[n].used && strncmp(nets[n].name, netName ? netName : "", 20) == 0) {
-            if (!open_bus()) return ERR_RESOURCE;
-            clients[hClient].net = (uint8_t)n;
-            *hNet = (uint8_t)n;
-            return ERR_OK;
-        }
-    }
-    return ERR_ILLNET;
-}
-
-int CAN_DisconnectFromNet(uint8_t hClient, uint8_t hNet)
-{
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    if (clients[hClient].net != hNet) return ERR_ILLNET;
-    clients[hClient].net = 0;
-    clients[hClient].nranges = 0;
-    clients[hClient].count = 0;
-    return ERR_OK;
-}
-
-int CAN_RemoveClient(uint8_t hClient)
-{
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    clients[hClient].used = 0;
-    return ERR_OK;
-}
-
-int CAN_RegisterMsg(uint8_t hClient, uint8_t hNet, const TCANMsg *msg1, const TCANMsg *msg2)
-{
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    if (clients[hClient].net != hNet) return ERR_ILLNET;
-    Client *cl = &clients[hClient];
-    if (cl->nranges >= MAX_RANGES) return ERR_RESOURCE;
-    Range *rg = &cl->ranges[cl->nranges++];
-    rg->lo = msg1->id < msg2->id ? msg1->id : msg2->id;
-    rg->hi = msg1->id < msg2->id ? msg2->id : msg1->id;
-    rg->extended = (msg1->type & 2) != 0;
-    return ERR_OK;
-}
-
-int CAN_RemoveAllMsgs(uint8_t hClient, uint8_t hNet)
-{
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    clients[hClient].nranges = 0;
-    return ERR_OK;
-}
-
-/* The bus of the stand-in never fails: status 0 while the adapter is there. */
-int CAN_Status(uint8_t hHw)
-{
-    return hHw == 1 ? ERR_OK : ERR_ILLHW;
-}
-
-/* Drops the frames waiting in every client's queue, as a reset of the controller does. */
-int CAN_ResetHardware(uint8_t hHw)
-{
-    if (hHw != 1) return ERR_ILLHW;
-    poll_bus();
-    for (int c = 1; c < MAX_CLIENT; c++) clients[c].count = 0;
-    return ERR_OK;
-}
-
-int CAN_ResetClient(uint8_t hClient)
-{
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    poll_bus();
-    clients[hClient].count = 0;
-    return ERR_OK;
-}
-
-int CAN_Write(uint8_t hClient, uint8_t hNet, const TCANMsg *msg, TCANTimestamp *sendTime)
-{
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    if (!valid_net(hNet) || clients[hClient].net != hNet) return ERR_ILLNET;
-    if (hw.listen_only) return ERR_OK;
-    TCANMsg out = *msg;
-    if (out.len > 8) out.len = 8;
-    if (sendto(sock, &out, sizeof out, 0, (struct sockaddr *)&peer, sizeof peer) < 0)
-        return errno == EAGAIN || errno == EWOULDBLOCK ? ERR_QXMTFULL : ERR_RESOURCE;
-    return ERR_OK;
-}
-
-int CAN_Read(uint8_t hClient, TCANMsg *msg, uint8_t *hRcvNet, TCANTimestamp *rcvTime)
-{
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    poll_bus();
-    Client *cl = &clients[hClient];
-    if (cl->count == 0) return ERR_QRCVEMPTY;
-    *msg = cl->queue[cl->head];
-    if (rcvTime) *rcvTime = cl->stamps[cl->head];
-    if (hRcvNet) *hRcvNet = cl->net;
-    cl->head = (cl->head + 1) % QUEUE_LEN;
-    cl->count--;
-    return ERR_OK;
-}
-
-int CAN_GetNetParam(uint8_t hNet, int16_t param, void *buff, int16_t len)
-{
-    if (!valid_net(hNet)) return ERR_ILLNET;
-    int32_t *value = (int32_t *)buff;
-    switch (param) {
-    case P_NAME: copy_text((char *)buff, len, nets[hNet].name); return ERR_OK;
-    case P_HWNET: *value = nets[hNet].hw; return ERR_OK;
-    case P_BAUDRATE: *value = nets[hNet].btr; return ERR_OK;
-    case P_NETCLIENTS:
-        memset(buff, 0, (size_t)len);
-        for (int c = 1; c < MAX_CLIENT && c < len; c++)
-            if (clients[c].used && clients[c].net == hNet) ((uint8_t *)buff)[c] = 1;
-        return ERR_OK;
-    }
-    return ERR_ILLPARAMTYPE;
-}
-
-int CAN_GetClientParam(uint8_t hClient, int16_t param, void *buff, int16_t len)
-{
-    if (!valid_client(hClient)) return ERR_ILLCLIENT;
-    if (param == P_NAME) { copy_text((char *)buff, len, clients[hClient].name); return ERR_OK; }
-    return ERR_ILLPARAMTYPE;
-}
-
-int CAN_VersionInfo(char *text)
-{
-    strcpy(text, "CAN-API2 stand-in driver: CAN frames over UDP to the device stand-in");
+    const char *host = getenv("CANAPI2_DEVICE");
+    if (lpszTextBuff == NULL)
+        return ERR_ILLPARAMVAL;
+    snprintf(lpszTextBuff, 128, "CAN-API2 stand-in 1.0, CAN frames over UDP to %.60s",
+             host != NULL && *host != 0 ? host : "127.0.0.1:" DEFAULT_PORT);
     return ERR_OK;
 }

@@ -120,6 +120,18 @@ namespace C1.Win.C1Input
 			}
 			if (DisplayFormat.FormatType == FormatTypeEnum.CustomFormat && v is IFormattable && !string.IsNullOrEmpty(DisplayFormat.CustomFormat))
 				return ((IFormattable)v).ToString(DisplayFormat.CustomFormat, CultureInfo.CurrentCulture);
+			if (v is DateTime)
+			{
+				DateTime d = (DateTime)v;
+				switch (DisplayFormat.FormatType)
+				{
+					case FormatTypeEnum.LongDate: return d.ToLongDateString();
+					case FormatTypeEnum.LongTime: return d.ToLongTimeString();
+					case FormatTypeEnum.ShortTime: return d.ToShortTimeString();
+					case FormatTypeEnum.GeneralDate: return d.ToString(CultureInfo.CurrentCulture);
+					default: return d.ToShortDateString();
+				}
+			}
 			return sText;
 		}
 
@@ -163,12 +175,19 @@ namespace C1.Win.C1Input
 		{
 			_btnDrop.Dock = DockStyle.Right;
 			_btnDrop.Width = 16;
-			_btnDrop.Text = "▾";
+			_btnDrop.Image = ArrowImage();
 			_btnDrop.FlatStyle = FlatStyle.Flat;
 			_btnDrop.Cursor = Cursors.Arrow;
 			_btnDrop.TabStop = false;
 			_btnDrop.Click += (s, e) => { if (DroppedDown) CloseDropDown(); else OpenDropDown(); };
 			Controls.Add(_btnDrop);
+		}
+
+		static Bitmap ArrowImage()
+		{
+			Bitmap b = new Bitmap(9, 5);
+			using (Graphics g = Graphics.FromImage(b)) g.FillPolygon(Brushes.Black, new[] { new Point(0, 0), new Point(8, 0), new Point(4, 4) });
+			return b;
 		}
 
 		public event CancelEventHandler BeforeDropDownOpen;
@@ -185,6 +204,7 @@ namespace C1.Win.C1Input
 		public bool TextDetached { get; set; }
 		public int GapHeight { get; set; }
 		public ButtonImages ButtonImages { get; } = new ButtonImages();
+		internal void ShowDropImage() { if (ButtonImages.DropImage != null) _btnDrop.Image = ButtonImages.DropImage; }
 		DropDownControlButtonFlags _visibleButtons = DropDownControlButtonFlags.DropDown;
 		public DropDownControlButtonFlags VisibleButtons
 		{
@@ -201,6 +221,7 @@ namespace C1.Win.C1Input
 		{
 			if ((VisibleButtons & DropDownControlButtonFlags.Modal) != 0 && (VisibleButtons & DropDownControlButtonFlags.DropDown) == 0)
 			{ ModalButtonClick?.Invoke(this, EventArgs.Empty); return; }
+			ShowDropImage();
 			CancelEventArgs e = new CancelEventArgs();
 			BeforeDropDownOpen?.Invoke(this, e);
 			if (e.Cancel || _frmDropDown == null) return;

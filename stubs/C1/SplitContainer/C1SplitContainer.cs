@@ -23,6 +23,10 @@ namespace C1.Win.C1SplitContainer
 		public bool Resizable { get; set; } = true;
 		public bool Collapsible { get; set; }
 		internal bool Horizontal { get { return _dock == PanelDockStyle.Left || _dock == PanelDockStyle.Right; } }
+		internal bool LayingOut;
+		internal Size Requested;
+		/// <summary>The size set by the form or a splitter drag, kept apart from the size the layout gives.</summary>
+		protected override void OnSizeChanged(EventArgs e) { if (!LayingOut) Requested = Size; base.OnSizeChanged(e); }
 	}
 
 	public class C1SplitterPanelCollection : Collection<C1SplitterPanel>
@@ -67,10 +71,12 @@ namespace C1.Win.C1SplitContainer
 					C1SplitterPanel p = Panels[i];
 					p.SplitterBounds = Rectangle.Empty;
 					if (!p.Visible && p.Parent == this && i < Panels.Count - 1) continue;
-					if (i == Panels.Count - 1) { p.Bounds = rest; break; }
+					p.LayingOut = true;
+					try { if (i == Panels.Count - 1) { p.Bounds = rest; break; } } finally { p.LayingOut = false; }
 					bool bH = p.Horizontal;
 					int total = bH ? rest.Width : rest.Height;
-					int size = p.SizeRatio > 0 && p.KeepRelativeSize ? (int)(total * p.SizeRatio / 100f) : (bH ? p.Width : p.Height);
+					int size = p.SizeRatio > 0 && p.KeepRelativeSize ? (int)(total * p.SizeRatio / 100f) : (bH ? p.Requested.Width : p.Requested.Height);
+					p.LayingOut = true;
 					size = Math.Max(bH ? p.MinWidth : p.MinHeight, Math.Min(size, Math.Max(0, total - SplitterWidth)));
 					switch (p.Dock)
 					{
@@ -79,6 +85,7 @@ namespace C1.Win.C1SplitContainer
 						case PanelDockStyle.Bottom: p.Bounds = new Rectangle(rest.X, rest.Bottom - size, rest.Width, size); p.SplitterBounds = new Rectangle(rest.X, rest.Bottom - size - SplitterWidth, rest.Width, SplitterWidth); rest.Height -= size + SplitterWidth; break;
 						default: p.Bounds = new Rectangle(rest.X, rest.Y, rest.Width, size); p.SplitterBounds = new Rectangle(rest.X, rest.Y + size, rest.Width, SplitterWidth); rest.Y += size + SplitterWidth; rest.Height -= size + SplitterWidth; break;
 					}
+					p.LayingOut = false;
 					rest.Width = Math.Max(0, rest.Width); rest.Height = Math.Max(0, rest.Height);
 				}
 			}

@@ -1,0 +1,2 @@
+' The program's assembly attributes: its tests (tests/FenneVik.Tests) reach the modules and forms.
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("FenneVik.Tests")>
