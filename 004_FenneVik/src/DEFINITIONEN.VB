@@ -1953,6 +1953,7 @@ Module Definitionen
         <VBFixedArray(1)> Dim lPumpCode() As Integer
         Dim lMaskBankA As Integer
         Dim lMaskBankB As Integer
+        Dim lMaskCyl17to20 As Integer
         <VBFixedArray(1)> Dim lMaskOn() As Integer
         Dim lActiveCylBankA As Integer
         Dim lActiveCylBankB As Integer
@@ -2576,6 +2577,12 @@ Module Definitionen
         IO_INPUT_FREQ = eIoFreqIn
         Analog_Fixed_Input = eIoAnalogIn
         Temperatur_Input = eIoTempIn
+        Analog_Output = eIoAnalogOut
+        Digital_Input = eIoBinaryIn
+        Digital_Output = eIoBinaryOut
+        PWM_Input = eIoPWMIn
+        PWM_Output = eIoPWMOut
+        Frequence_Input = eIoFreqIn
     End Enum
 
     Public Enum eListType
@@ -2640,6 +2647,7 @@ Module Definitionen
         eNOx
         eGMCU_II
         eHPCV
+        eMVC01Ariadne
     End Enum
 
     Public Enum eProcFamilyTypes
@@ -2724,6 +2732,8 @@ Module Definitionen
         eSaveDescriptonOfParamsToFile
         eConverterCSVToDB
         eAnyCustomMethod
+        eSendPLCCode = eAnyCustomMethod
+        eWaitingPlcCode = eAnyCustomMethod
     End Enum
 
     Public Enum eWaitingType
@@ -2732,6 +2742,8 @@ Module Definitionen
         eAniProgBarOnly
         eMsgAndProgBar
         eProgBarOnly
+        eWindow = eMsgAndAniProgBar
+        eWaitingStart = eMsgAndAniProgBar
     End Enum
 
     Public Structure sRTCType_Type

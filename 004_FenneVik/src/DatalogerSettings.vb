@@ -392,6 +392,8 @@ Partial Class frmDataLogger
         Public Property iBitsConf As Integer
         Public Property fLeftValue As Double
         Public Property fRightValue As Double
+        ''' <summary>FlxConditions row that shows the condition (not part of the device data).</summary>
+        Public Property iRowOnFlxGrid As Integer
 
         Public Sub New(ByVal id As Integer, ByVal iParam As Integer, ByVal iBit As Integer, ByVal fFirstValue As Double, ByVal fSecondValue As Double)
             idCondition = id

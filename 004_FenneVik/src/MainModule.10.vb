@@ -481,6 +481,7 @@ NextPos:
         End If
     End Function
 
+    <System.Runtime.CompilerServices.Extension>
     Public Function EquallyOfAny(findValue As String, ParamArray arrayString As String()) As Boolean
         ' An empty or Nothing findValue never matches, even against an empty element.
         If String.IsNullOrEmpty(findValue) Then Return False

@@ -94,7 +94,7 @@ Partial Module Params
     ''' <summary>
     ''' Fills the in/out channel table from the [InOutList] section: lines "Field=Value" name the
     ''' fields of InOutChannelStruct, lists are comma separated ("lAnalogInTab=101,102").
-    ''' Fields above wMaxLevel... are the same for all levels; wMaxLevel is kept for the callers.
+    ''' The in/out module types ([PEModules], modCommModule) are read with it.
     ''' </summary>
     Public Sub GetInOutList(ByRef vParFile() As String, ByRef sInOut As InOutChannelStruct, ByVal wMaxLevel As Integer)
         Dim lLine As Integer
@@ -104,6 +104,7 @@ Partial Module Params
         Dim wPos As Integer
 
         Try
+            modCommModule.ReadPEModules(vParFile)
             lLine = FindParSection(vParFile, kInOutListSection)
             If lLine < 0 Then Exit Sub
             For lLine = lLine + 1 To UBound(vParFile)
@@ -171,6 +172,7 @@ Partial Module Params
             .lCanEcyParPEModul = 0
             .lPEOutOn = Nothing
         End With
+        modCommModule.sPEModuleTypes.Clear()
     End Sub
 
     ''' <summary>

@@ -47,7 +47,49 @@ Partial Module Params
         sParamClass.wLanguageIndex = wLanguageIndex
     End Sub
 
+    ''' <summary>
+    ''' Checks a key typed into a value box of parameter lNumber (sText with the selection
+    ''' iSelStart/iSelLength is the box): gives the key back when the value can take it, else 0.
+    ''' Control keys always pass; digits; a minus at the start when the minimum is negative; one
+    ''' decimal point when the parameter has decimals; hex digits for hex parameters; any
+    ''' printable character for text parameters.
+    ''' </summary>
+    Public Function GetKeyParValue(ByVal iKeyAscii As Integer, ByVal sText As String, ByVal iSelStart As Integer, ByVal iSelLength As Integer, ByVal lNumber As Integer) As Integer
+        Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
+        Dim cKey As Char = ChrW(iKeyAscii)
+        Dim sRest As String = sText & ""
+        If iSelStart >= 0 AndAlso iSelStart <= sRest.Length Then sRest = sRest.Remove(iSelStart, Math.Min(Math.Max(0, iSelLength), sRest.Length - iSelStart))
+        If Char.IsControl(cKey) Then Return iKeyAscii
+        If lIndex = 0 Then Return If(Char.IsDigit(cKey), iKeyAscii, 0)
+        With Kommunikation.sParams(lIndex)
+            If .bText Then Return If(HwParameters.Parameters.IsCharForTextParameterValid(cKey), iKeyAscii, 0)
+            If .bHexValue Then Return If(Uri.IsHexDigit(cKey), AscW(Char.ToUpper(cKey)), 0)
+            If Char.IsDigit(cKey) Then Return iKeyAscii
+            If cKey = "-"c Then Return If(.fParMin < 0 And iSelStart <= 0 And Not sRest.Contains("-"), iKeyAscii, 0)
+            If cKey = "."c Or cKey = ","c Then Return If(.fNk > 1 And Not (sRest.Contains(".") Or sRest.Contains(",")), iKeyAscii, 0)
+        End With
+        Return 0
+    End Function
+
+    ''' <summary>Number format of scale labels with the spacing fDelta: as many decimals as the spacing needs ("0", "0.0", "0.00", ...).</summary>
+    Public Function GetScaleFormat(ByVal fDelta As Double) As String
+        Dim wDecimals As Integer = 0
+        fDelta = Math.Abs(fDelta)
+        While wDecimals < 6 AndAlso fDelta > 0 AndAlso Math.Abs(fDelta * 10 ^ wDecimals - Math.Round(fDelta * 10 ^ wDecimals)) > 0.000001
+            wDecimals += 1
+        End While
+        Return If(wDecimals = 0, "0", "0." & New String("0"c, wDecimals))
+    End Function
+
+    ''' <summary>Composite format ("{0:0.00}") of the parameter lIndex for String.Format, as the print tables use it.</summary>
+    Public Function GetParamFormatC1(ByVal lIndex As Integer, ByVal fValue As Double, ByVal bDescription As Boolean) As String
+        If lIndex <= 0 Or lIndex > UBound(Kommunikation.sParams) Then Return "{0}"
+        If String.IsNullOrEmpty(Kommunikation.sParams(lIndex).sFormat) Then Return "{0}"
+        Return "{0:" & Kommunikation.sParams(lIndex).sFormat & "}"
+    End Function
+
 End Module
+
 
 Partial Module MainModule
 

@@ -526,4 +526,181 @@ Partial Friend Class frmConfigHZMCAN
 
     End Sub
 
+
+#Region " Handlers of the baud rate, error masks, node boxes and CAN-mode grids "
+
+    ''' <summary>Item data of a combo entry (Comboboxstructur), else its index.</summary>
+    Private Shared Function ComboValue(ByVal cmb As ComboBox) As Integer
+        If cmb.SelectedIndex < 0 Then Return -1
+        Dim oItem As Object = cmb.Items(cmb.SelectedIndex)
+        If TypeOf oItem Is Definitionen.Comboboxstructur Then Return CType(oItem, Definitionen.Comboboxstructur).lItemdata
+        Return cmb.SelectedIndex
+    End Function
+
+    ''' <summary>Writes a typed value to a parameter and shows the value it then holds.</summary>
+    Private Sub WriteBoxValue(ByVal oBox As TextBox, ByVal lNumber As Integer)
+        If lNumber <= 0 Then Exit Sub
+        Dim lIndex As Integer = GetParamIndexByNumber(lNumber)
+        If lIndex < 0 Then Exit Sub
+        If IsNumeric(oBox.Text) Then Kommunikation.SetValue(lNumber, TextToDouble(oBox.Text), Handle.ToInt32)
+        oBox.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
+        oBox.SelectAll()
+    End Sub
+
+    Private Sub cmbBaudrate_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbBaudrate.SelectedIndexChanged
+        If Not bFormIsLoaded Or bInit Then Exit Sub
+        Dim lValue As Integer = ComboValue(cmbBaudrate)
+        If lValue >= 0 And lBaudrateParam > 0 Then Kommunikation.SetValue(lBaudrateParam, lValue, Handle.ToInt32)
+    End Sub
+
+    ''' <summary>Opens frmErrorBit for the error mask of the AC (wWhich 0) or PE module (1) and writes the result.</summary>
+    Private Sub EditModuleErrorMask(ByVal wWhich As Short)
+        Dim lParam As Integer = If(wWhich = 0, sInOutChannel.lCanErrorMaskACModul, sInOutChannel.lCanErrorMaskPEModul)
+        wGlobalHandOver = wWhich
+        lGlobalHandOver = 0
+        fGlobalHandOver1 = 1
+        Call ShowModalWindow(New frmErrorBit)
+        If lParam > 0 Then Call SetValue(lParam, fGlobalHandOver1, Me.Handle.ToInt32)
+    End Sub
+
+    Private Sub cmdACFehlerKonfiguration_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdACFehlerKonfiguration.Click
+        EditModuleErrorMask(0)
+    End Sub
+
+    Private Sub cmdPEFehlerKonfiguration_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPEFehlerKonfiguration.Click
+        EditModuleErrorMask(1)
+    End Sub
+
+    ''' <summary>Option 1 (Segmente) configures the bit segments, option 0 the baud rate.</summary>
+    Private Sub optSegmentOrBaudrate_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim Index As Short = optSegmentOrBaudrate.GetIndex(sender)
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        SetSegmentOrBaud(Index)
+        If bFormIsLoaded And Not bInit And lSegmentOrBaudParam > 0 Then
+            Kommunikation.SetValue(lSegmentOrBaudParam, Index, Handle.ToInt32)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The designer gives optHZMCANActiv the same two buttons as optSegmentOrBaudrate, and no
+    ''' _optHZMCANActiv_n control exists, so there is nothing more to do than what
+    ''' optSegmentOrBaudrate_CheckedChanged does for those buttons.
+    ''' </summary>
+    Private Sub optHZMCANActiv_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    End Sub
+
+    Private Sub txtHZMCANConfig_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim Index As Short = txtHZMCANConfig.GetIndex(sender)
+        If NumericKeyPress(CType(sender, TextBox), e, False, False) Then WriteBoxValue(CType(sender, TextBox), lConfigHZMCANParam(Index))
+    End Sub
+
+    Private Sub txtHZMCANConfig_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Dim Index As Short = txtHZMCANConfig.GetIndex(sender)
+        If e.KeyCode <> Keys.Enter AndAlso StepKeyDown(CType(sender, TextBox), e, 1, 0) Then WriteBoxValue(CType(sender, TextBox), lConfigHZMCANParam(Index))
+    End Sub
+
+    Private Sub txtKnotenNummer_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim Index As Short = txtKnotenNummer.GetIndex(sender)
+        If NumericKeyPress(CType(sender, TextBox), e, False, False) Then
+            WriteBoxValue(CType(sender, TextBox), lAllValues(Index, kNodeNo))
+            If bFormIsLoaded Then CheckAllTab()
+        End If
+    End Sub
+
+    Private Sub txtKnotenNummer_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Dim Index As Short = txtKnotenNummer.GetIndex(sender)
+        If e.KeyCode <> Keys.Enter AndAlso StepKeyDown(CType(sender, TextBox), e, 1, 0) Then
+            WriteBoxValue(CType(sender, TextBox), lAllValues(Index, kNodeNo))
+            If bFormIsLoaded Then CheckAllTab()
+        End If
+    End Sub
+
+    Private Sub txtKnotenNummerSensors_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim Index As Short = txtKnotenNummerSensors.GetIndex(sender)
+        If NumericKeyPress(CType(sender, TextBox), e, False, False) Then
+            WriteBoxValue(CType(sender, TextBox), lAllSensors(Index, kNodeNo))
+            If bFormIsLoaded Then CheckAllTabSensors()
+        End If
+    End Sub
+
+    Private Sub txtKnotenNummerSensors_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Dim Index As Short = txtKnotenNummerSensors.GetIndex(sender)
+        If e.KeyCode <> Keys.Enter AndAlso StepKeyDown(CType(sender, TextBox), e, 1, 0) Then
+            WriteBoxValue(CType(sender, TextBox), lAllSensors(Index, kNodeNo))
+            If bFormIsLoaded Then CheckAllTabSensors()
+        End If
+    End Sub
+
+    Private Sub cmbKnotenTyp_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim Index As Short = cmbKnotenTyp.GetIndex(sender)
+        If Not bFormIsLoaded Or bInit Then Exit Sub
+        Dim lValue As Integer = ComboValue(CType(sender, ComboBox))
+        If lValue >= 0 And lAllValues(Index, kNodeType) > 0 Then Kommunikation.SetValue(lAllValues(Index, kNodeType), lValue, Handle.ToInt32)
+        CheckAllTab()
+    End Sub
+
+    Private Sub cmbKnotenTypSensors_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Dim Index As Short = cmbKnotenTypSensors.GetIndex(sender)
+        If Not bFormIsLoaded Or bInit Then Exit Sub
+        Dim lValue As Integer = ComboValue(CType(sender, ComboBox))
+        If lValue >= 0 And lAllSensors(Index, kNodeType) > 0 Then Kommunikation.SetValue(lAllSensors(Index, kNodeType), lValue, Handle.ToInt32)
+        CheckAllTabSensors()
+    End Sub
+
+    ''' <summary>Parameter of a grid cell value: writes it and shows the value it then holds.</summary>
+    Private Sub WriteGridValue(ByVal grid As C1.Win.C1FlexGrid.C1FlexGrid, ByVal iRow As Integer, ByVal iCol As Integer, ByVal lNumber As Integer)
+        If lNumber <= 0 Then Exit Sub
+        Dim lIndex As Integer = GetParamIndexByNumber(lNumber)
+        If lIndex < 0 Then Exit Sub
+        Dim oValue As Object = grid(iRow, iCol)
+        If oValue IsNot Nothing AndAlso IsNumeric(oValue) Then Kommunikation.SetValue(lNumber, TextToDouble(CStr(oValue)), Handle.ToInt32)
+        grid(iRow, iCol) = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
+    End Sub
+
+    ''' <summary>The time-out column of a receive telegram row writes its time-out parameter.</summary>
+    Private Sub flxReceiveCM_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxReceiveCM.AfterEdit
+        If e.Row < flxReceiveCM.Rows.Fixed Or e.Col <> CMRxColsName.TimeOut Then Exit Sub
+        Dim lNumber As Integer = 0
+        If wCMRxParams IsNot Nothing AndAlso e.Row <= wCMRxParams.GetUpperBound(0) Then
+            lNumber = wCMRxParams(e.Row)
+        ElseIf e.Row - 1 <= wCMTimeOutParam.GetUpperBound(0) Then
+            lNumber = wCMTimeOutParam(e.Row - 1)
+        End If
+        WriteGridValue(flxReceiveCM, e.Row, e.Col, lNumber)
+        ShowBusLoad()
+    End Sub
+
+    ''' <summary>
+    ''' A send telegram row writes its send rate or, for group 3, the assigned parameter number
+    ''' (whose name goes to the Name column).
+    ''' </summary>
+    Private Sub flxSendCM_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxSendCM.AfterEdit
+        If e.Row < flxSendCM.Rows.Fixed OrElse CMSendParams Is Nothing OrElse e.Row > CMSendParams.GetUpperBound(0) Then Exit Sub
+        Select Case e.Col
+            Case CMTxColsName.SendRate
+                WriteGridValue(flxSendCM, e.Row, e.Col, CMSendParams(e.Row).wSendRateParam)
+            Case CMTxColsName.Number
+                Dim lAssign As Integer
+                If CMSendParams(e.Row).wAssingSetParam > 0 AndAlso Integer.TryParse(CStr(flxSendCM(e.Row, e.Col)), lAssign) Then
+                    Kommunikation.SetValue(CMSendParams(e.Row).wAssingSetParam, lAssign, Handle.ToInt32)
+                    Dim lIndex As Integer = GetParamIndexByNumber(lAssign)
+                    flxSendCM(e.Row, CMTxColsName.Name) = If(lIndex >= 0, Trim(sParams(lIndex).sName), "")
+                End If
+            Case Else
+                Exit Sub
+        End Select
+        ShowBusLoad()
+    End Sub
+
+    ''' <summary>The Active check box of a send telegram row switches the telegram on or off.</summary>
+    Private Sub flxSendCM_CellChecked(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxSendCM.CellChecked
+        If e.Row < flxSendCM.Rows.Fixed OrElse e.Col <> CMTxColsName.Active OrElse CMSendParams Is Nothing OrElse e.Row > CMSendParams.GetUpperBound(0) Then Exit Sub
+        If CMSendParams(e.Row).wTelOnParam <= 0 Then Exit Sub
+        Dim wValue As Integer = If(flxSendCM.GetCellCheck(e.Row, e.Col) = C1.Win.C1FlexGrid.CheckEnum.Checked, 1, 0)
+        Kommunikation.SetValue(CMSendParams(e.Row).wTelOnParam, wValue, Handle.ToInt32)
+        ShowBusLoad()
+    End Sub
+
+#End Region
+
 End Class

@@ -523,4 +523,296 @@ Partial Friend Class frmDataLogger
     End Sub
 
 
+
+#Region " Edit handlers of the record, parameter, condition and event grids "
+
+    ''' <summary>
+    ''' Bits of ConditionInfo.iBitsConf as this form writes and reads them. &amp;H8 (AND with the
+    ''' condition before) is the bit flxResultConditions_AfterEdit and ShowResultConditions use.
+    ''' </summary>
+    <Flags>
+    Private Enum eConditionBits
+        Negation = &H1
+        Range = &H2
+        AndOperator = &H8
+        LeftLimit = &H10
+        RightLimit = &H20
+    End Enum
+
+
+
+    Private Shared Function ParamNameOf(ByVal lNumber As Integer) As String
+        Dim lIndex As Integer = Kommunikation.GetParamIndexOfNumber(lNumber)
+        If lIndex <= 0 OrElse sParams(lIndex) Is Nothing Then Return ""
+        Return Trim(sParams(lIndex).sName)
+    End Function
+
+    Private Shared Function CellDouble(ByVal oValue As Object) As Double
+        Dim fValue As Double
+        If oValue Is Nothing Then Return 0
+        Double.TryParse(CStr(oValue).Replace(","c, "."c), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, fValue)
+        Return fValue
+    End Function
+
+    ''' <summary>
+    ''' Shows the detail grids (parameters, conditions, events, snapshot settings) of the record
+    ''' row the selection moves to. RaiseEventBeforeRowColChange sets bForced to refresh the
+    ''' current row.
+    ''' </summary>
+    Private Sub FlxRecordInfo_BeforeRowColChange(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RangeEventArgs) Handles FlxRecordInfo.BeforeRowColChange
+        Dim iRow As Integer = e.NewRange.r1
+        If iRow = e.OldRange.r1 And Not bForced Then Exit Sub
+        bForced = False
+        If iRow < FlxRecordInfo.Rows.Fixed Or iRow >= FlxRecordInfo.Rows.Count Then Exit Sub
+
+        Dim oRecords As RecordsInfo = If(chkEdit.Checked, oDataRecordsNew, oDataRecords)
+        Dim element As RecordInfo = If(oRecords Is Nothing, Nothing, oRecords("id" & iRow))
+
+        FlxParameterinfo.Clear(ClearFlags.Content, 1, 1, FlxParameterinfo.Rows.Count - 1, FlxParameterinfo.Cols.Count - 1)
+        FlxConditions.Clear(ClearFlags.Content, FlxConditions.Rows.Fixed, 1, FlxConditions.Rows.Count - 1, FlxConditions.Cols.Count - 1)
+        For i As Integer = FlxConditions.Rows.Fixed To FlxConditions.Rows.Count - 1
+            FlxConditions.SetUserData(i, eColNameConditions.TypeCondition, -1)
+        Next
+
+        If element IsNot Nothing Then
+            For Each oParam As KeyValuePair(Of Integer, Integer) In element.oNumParams
+                If oParam.Key > 0 And oParam.Key < FlxParameterinfo.Rows.Count Then
+                    FlxParameterinfo.SetData(oParam.Key, 1, oParam.Value)
+                    FlxParameterinfo.SetData(oParam.Key, 2, ParamNameOf(oParam.Value))
+                End If
+            Next
+            SetConditionsInList(element, True)
+            SetEventsOfRecInList(element)
+            If GetValueOfBits(element, eBitsConfiguration.TypeOfRecord) = eTypeRecords.SnapShot Then
+                FillListSnapshotsConfig(element)
+            End If
+        End If
+        AllowEditGridsOfRec(iRow)
+        SetTabsCaptions(iRow)
+    End Sub
+
+    ''' <summary>
+    ''' Takes the parameter number typed in column 1 into the edited record: a known number is
+    ''' stored for the row with its name in column 2, an empty or unknown number clears the row.
+    ''' FlxParameterinfo_AfterEdit then removes duplicates and recalculates sizes.
+    ''' </summary>
+    Private Sub FlxParameterinfo_LeaveEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxParameterinfo.LeaveEdit
+        Dim flx As C1FlexGrid = CType(sender, C1FlexGrid)
+        If e.Row < 1 Or e.Col <> 1 Or Not chkEdit.Checked Then Exit Sub
+        Dim element As RecordInfo = oDataRecordsNew("id" & FlxRecordInfo.Row)
+        If element Is Nothing Then Exit Sub
+
+        Dim lNumber As Integer
+        Dim sText As String = CStr(If(flx.GetData(e.Row, 1), ""))
+        If Integer.TryParse(sText, lNumber) AndAlso lNumber > 0 AndAlso NumberExist(lNumber, Nothing) Then
+            If element.oNumParams.ContainsKey(e.Row) AndAlso element.oNumParams(e.Row) = lNumber Then Exit Sub
+            element.AddParam(e.Row, lNumber)
+            flx.SetData(e.Row, 2, ParamNameOf(lNumber))
+        Else
+            flx.Clear(ClearFlags.Content, e.Row, 1, e.Row, flx.Cols.Count - 1)
+            If Not element.oNumParams.ContainsKey(e.Row) Then Exit Sub
+            element.RemoveParam(e.Row)
+        End If
+        FlxParameterinfo_AfterEdit(sender, e)
+    End Sub
+
+    ''' <summary>Sets which characters FlxConditions_KeyPressEdit lets into the cell being edited.</summary>
+    Private Sub FlxConditions_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxConditions.StartEdit
+        Select Case e.Col
+            Case eColNameConditions.Value, eColNameConditions.LeftValue, eColNameConditions.RightValue
+                bNegativeValueAllowed = True
+                bDecimalValueAllowed = True
+            Case Else
+                bNegativeValueAllowed = False
+                bDecimalValueAllowed = False
+        End Select
+        bBitValueAllowed = False
+    End Sub
+
+    ''' <summary>
+    ''' Escape restores the cell, Enter finishes, Up/Down step the parameter number in column 1
+    ''' (Shift 10, Ctrl 100), as FlxGrd_KeyDownEdit does for the parameter grid.
+    ''' </summary>
+    Private Sub FlxConditions_KeyDownEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles FlxConditions.KeyDownEdit
+        Dim flx As C1FlexGrid = CType(sender, C1FlexGrid)
+        Dim oTextBox As TextBox = TryCast(flx.Editor, TextBox)
+        If oTextBox Is Nothing Or e.Row < flx.Rows.Fixed Then Exit Sub
+        Select Case e.KeyCode
+            Case Keys.Escape
+                oTextBox.Text = CStr(If(flx.GetData(e.Row, e.Col), ""))
+                oTextBox.SelectAll()
+                e.Handled = True
+            Case Keys.Up, Keys.Down
+                If e.Col = eColNameConditions.Number Then
+                    oTextBox.Text = CStr(Params.CheckInputNumber(oTextBox.Text, New KeyEventArgs(e.KeyData)))
+                    oTextBox.SelectAll()
+                    e.Handled = True
+                End If
+            Case Keys.Enter
+                flx.FinishEditing()
+                e.Handled = True
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Writes the edited condition row into the edited record: column 1 the parameter, column 3
+    ''' negation, column 4 Value or Range, column 5 the compared value, columns 6–9 the range
+    ''' limits. An empty or unknown parameter number removes the condition of that row.
+    ''' </summary>
+    Private Sub FlxConditions_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxConditions.AfterEdit
+        Dim flx As C1FlexGrid = CType(sender, C1FlexGrid)
+        If e.Row < flx.Rows.Fixed Or Not chkEdit.Checked Then Exit Sub
+        Dim element As RecordInfo = oDataRecordsNew("id" & FlxRecordInfo.Row)
+        If element Is Nothing Then Exit Sub
+
+        Dim oCondition As ConditionInfo = element.oConditions.Values.FirstOrDefault(Function(x) x.iRowOnFlxGrid = e.Row)
+        Dim lNumber As Integer
+        Integer.TryParse(CStr(If(flx.GetData(e.Row, eColNameConditions.Number), "")), lNumber)
+
+        If lNumber <= 0 OrElse Not NumberExist(lNumber, Nothing) Then
+            If oCondition IsNot Nothing Then
+                RemoveConditionFromList(element, FlxRecordInfo.Row, e.Row)
+            Else
+                flx.Clear(ClearFlags.Content, e.Row, 1, e.Row, flx.Cols.Count - 1)
+            End If
+            Exit Sub
+        End If
+
+        If oCondition Is Nothing Then
+            If element.ConditionsCount >= oDataLoggerInfo.iMaxCountConditions Then
+                flx.Clear(ClearFlags.Content, e.Row, 1, e.Row, flx.Cols.Count - 1)
+                Exit Sub
+            End If
+            Dim iKey As Integer = 1
+            While element.oConditions.ContainsKey(iKey)
+                iKey += 1
+            End While
+            oCondition = New ConditionInfo(e.Row - flx.Rows.Fixed + 1, lNumber, 0, 0, 0)
+            oCondition.iRowOnFlxGrid = e.Row
+            element.AddCondition(iKey, oCondition)
+            flx.SetData(e.Row, eColNameConditions.Index, "C" & oCondition.idCondition)
+            flx.SetUserData(e.Row, eColNameConditions.TypeCondition, eConditionsObject.Value)
+            flx.SetData(e.Row, eColNameConditions.TypeCondition, sLanguage(550))
+        End If
+        oCondition.iNumParam = lNumber
+        flx.SetData(e.Row, eColNameConditions.Name, ParamNameOf(lNumber))
+
+        If e.Col = eColNameConditions.TypeCondition Then
+            flx.SetUserData(e.Row, eColNameConditions.TypeCondition,
+                            If(CStr(flx.GetData(e.Row, e.Col)) = sLanguage(552), eConditionsObject.Range, eConditionsObject.Value))
+        End If
+
+        Dim iBits As Integer = oCondition.iBitsConf And eConditionBits.AndOperator
+        If flx.GetCellCheck(e.Row, eColNameConditions.Negation) = CheckEnum.Checked Then iBits = iBits Or eConditionBits.Negation
+        If CInt(flx.GetUserData(e.Row, eColNameConditions.TypeCondition)) = eConditionsObject.Range Then
+            iBits = iBits Or eConditionBits.Range
+            If flx.GetCellCheck(e.Row, eColNameConditions.LeftLimit) = CheckEnum.Checked Then iBits = iBits Or eConditionBits.LeftLimit
+            If flx.GetCellCheck(e.Row, eColNameConditions.RightLimit) = CheckEnum.Checked Then iBits = iBits Or eConditionBits.RightLimit
+            oCondition.fLeftValue = CellDouble(flx.GetData(e.Row, eColNameConditions.LeftValue))
+            oCondition.fRightValue = CellDouble(flx.GetData(e.Row, eColNameConditions.RightValue))
+        Else
+            oCondition.fLeftValue = CellDouble(flx.GetData(e.Row, eColNameConditions.Value))
+            oCondition.fRightValue = 0
+        End If
+        oCondition.iBitsConf = iBits
+
+        ShowResultConditions(element)
+        UpdateInfoInRecordsList(FlxRecordInfo.Row)
+        SetTabsCaptions(FlxRecordInfo.Row)
+    End Sub
+
+    ''' <summary>
+    ''' Shows one condition in its grid row (the row it was entered in, else the first free row),
+    ''' the inverse of FlxConditions_AfterEdit.
+    ''' </summary>
+    Private Sub SetConditionRow(ByVal oCondition As ConditionInfo)
+        Dim flx As C1FlexGrid = FlxConditions
+        Dim iRow As Integer = oCondition.iRowOnFlxGrid
+        If iRow < flx.Rows.Fixed Or iRow >= flx.Rows.Count Then
+            iRow = flx.Rows.Fixed
+            While iRow < flx.Rows.Count - 1 AndAlso flx.GetData(iRow, eColNameConditions.Number) IsNot Nothing
+                iRow += 1
+            End While
+            oCondition.iRowOnFlxGrid = iRow
+        End If
+        flx.SetData(iRow, eColNameConditions.Index, "C" & oCondition.idCondition)
+        flx.SetData(iRow, eColNameConditions.Number, oCondition.iNumParam)
+        flx.SetData(iRow, eColNameConditions.Name, ParamNameOf(oCondition.iNumParam))
+        flx.SetCellCheck(iRow, eColNameConditions.Negation, If((oCondition.iBitsConf And eConditionBits.Negation) <> 0, CheckEnum.Checked, CheckEnum.Unchecked))
+        If (oCondition.iBitsConf And eConditionBits.Range) <> 0 Then
+            flx.SetUserData(iRow, eColNameConditions.TypeCondition, eConditionsObject.Range)
+            flx.SetData(iRow, eColNameConditions.TypeCondition, sLanguage(552))
+            flx.SetData(iRow, eColNameConditions.Value, "")
+            flx.SetCellCheck(iRow, eColNameConditions.LeftLimit, If((oCondition.iBitsConf And eConditionBits.LeftLimit) <> 0, CheckEnum.Checked, CheckEnum.Unchecked))
+            flx.SetCellCheck(iRow, eColNameConditions.RightLimit, If((oCondition.iBitsConf And eConditionBits.RightLimit) <> 0, CheckEnum.Checked, CheckEnum.Unchecked))
+            flx.SetData(iRow, eColNameConditions.LeftValue, CStr(oCondition.fLeftValue))
+            flx.SetData(iRow, eColNameConditions.RightValue, CStr(oCondition.fRightValue))
+        Else
+            flx.SetUserData(iRow, eColNameConditions.TypeCondition, eConditionsObject.Value)
+            flx.SetData(iRow, eColNameConditions.TypeCondition, sLanguage(550))
+            flx.SetData(iRow, eColNameConditions.Value, CStr(oCondition.fLeftValue))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Writes an edited event row into the edited record: column 1 switches the event on or off,
+    ''' column 2 names the parameter of a custom event (empty removes it), column 3 the edge
+    ''' (sRisingEdge 0, sFallingEdge 1) and column 4 the hex mask.
+    ''' </summary>
+    Private Sub flxEventsInRec_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles flxEventsInRecord.AfterEdit
+        Dim flx As C1FlexGrid = CType(sender, C1FlexGrid)
+        If e.Row < flx.Rows.Fixed Or e.Row > oDataLoggerInfo.oAllowedEventsInRec.Count Then Exit Sub
+        Dim element As RecordInfo = oDataRecordsNew("id" & FlxRecordInfo.Row)
+        If element Is Nothing Then Exit Sub
+
+        Dim idEvent As Integer = oDataLoggerInfo.oAllowedEventsInRec(CInt(flx(e.Row, 0)) - 1)
+        Dim bCustom As Boolean = idEvent > DatalogerSettings.MaxIdEvents
+        Dim bChecked As Boolean = flx.GetCellCheck(e.Row, 1) = CheckEnum.Checked
+        Dim iActivation As Integer = If(CStr(flx.GetData(e.Row, 3)) = sFallingEdge, 1, 0)
+        Dim iMask As Integer = 0
+        Dim sMask As String = CStr(If(flx.GetData(e.Row, 4), "")).Trim
+        If sMask <> "" Then Integer.TryParse(sMask.Replace("&H", "").Replace("0x", ""), Globalization.NumberStyles.HexNumber, Nothing, iMask)
+
+        Dim oEvent As EventsRecord = element.ItemEvent(idEvent)
+        If bCustom Then
+            Dim sName As String = CStr(If(flx.GetData(e.Row, 2), ""))
+            If sName = "" Or sName = sCustomEvent Then
+                element.RemoveEvent(idEvent, True)
+                flx.SetCellCheck(e.Row, 1, CheckEnum.Unchecked)
+                flx.SetData(e.Row, 3, Nothing)
+                flx.SetData(e.Row, 4, Nothing)
+            Else
+                If e.Col = 2 AndAlso oEvent IsNot Nothing Then
+                    element.RemoveEvent(idEvent, True)
+                    oEvent = Nothing
+                End If
+                If oEvent Is Nothing Then
+                    If e.Col = 2 Then bChecked = True : flx.SetCellCheck(e.Row, 1, CheckEnum.Checked)
+                    If flx.GetData(e.Row, 3) Is Nothing Then flx.SetData(e.Row, 3, sRisingEdge)
+                    oEvent = element.AddEventsRecord(idEvent, sName, iActivation, iMask)
+                End If
+                If oEvent IsNot Nothing Then
+                    oEvent.iActivationType = iActivation
+                    oEvent.Mask = iMask
+                    oEvent.bState = bChecked
+                End If
+            End If
+        Else
+            If bChecked Then
+                If oEvent Is Nothing Then
+                    element.AddEventsRecord(idEvent)
+                Else
+                    element.RestoreEvent(idEvent)
+                End If
+            Else
+                element.RemoveEvent(idEvent)
+            End If
+        End If
+
+        UpdateInfoInRecordsList(FlxRecordInfo.Row)
+        SetTabsCaptions(FlxRecordInfo.Row)
+    End Sub
+
+#End Region
+
 End Class

@@ -32,7 +32,7 @@ Partial Friend Class frmParametrizing
             Dim sTagsWithAddedProp As String() = {"cfg", "norrolix", "crv", "crvT"} 'Tags bei denen ein weiteres Property dazu kommt. Das zweite Property sorgt dafür dass z.B. cfg sortiert nach Sensortyp im Tree angezeigt wird.
             If tx.Tag.ToString = ty.Tag.ToString Then 'gleiche Tags - einfach alphabetisches sortieren
                 Return String.Compare(tx.Text, ty.Text)
-            ElseIf sTagsWithAddedProp.EquallyOfAny(tx.Tag.ToString) Or sTagsWithAddedProp.EquallyOfAny(ty.Tag.ToString) Then
+            ElseIf EquallyOfAny(tx.Tag.ToString, sTagsWithAddedProp) Or EquallyOfAny(ty.Tag.ToString, sTagsWithAddedProp) Then
                 ' IndexOf gives -1 for a tag missing from ConstOrder, so such a node sorts ahead
                 ' of any listed tag.
                 If Array.IndexOf(modAddNode.Tags.ConstOrder, tx.Tag.ToString) < Array.IndexOf(modAddNode.Tags.ConstOrder, ty.Tag.ToString) Then

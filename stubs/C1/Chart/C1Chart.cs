@@ -205,7 +205,6 @@ namespace C1.Win.C1Chart
 		public ChartLineStyle LineStyle { get; } = new ChartLineStyle();
 		public ChartSymbolStyle SymbolStyle { get; } = new ChartSymbolStyle();
 		public FitTypeEnum FitType { get; set; }
-		public string Label { get; set; } = "";
 		public int Length { get { return PointData.Length; } }
 		public bool IsHole(object value)
 		{
@@ -335,7 +334,7 @@ namespace C1.Win.C1Chart
 		public string Text { get; set; } = "";
 	}
 	public class LabelsCollection : Collection<Label> { public Label AddNewLabel() { Label l = new Label(); Add(l); return l; } }
-	public class ChartLabels { public LabelsCollection LabelsCollection { get; } = new LabelsCollection(); public Style DefaultLabelStyle { get; } = new Style(); }
+	public class ChartLabels { public LabelsCollection LabelsCollection { get; } = new LabelsCollection(); }
 
 	public class C1Chart : Control, ISupportInitialize
 	{
@@ -410,7 +409,7 @@ namespace C1.Win.C1Chart
 		}
 
 		/// <summary>Draws the whole chart into rect.</summary>
-		public void DrawChart(Graphics g, Rectangle rect)
+		internal void DrawChart(Graphics g, Rectangle rect)
 		{
 			Layout(rect);
 			g.SmoothingMode = UseAntiAliasedGraphics ? SmoothingMode.AntiAlias : SmoothingMode.None;
@@ -597,7 +596,6 @@ namespace C1.Win.C1Chart
 			PrepareLayout();
 			return bmp;
 		}
-		public Image GetImage() { return GetImage(ImageFormat.Png, ClientSize); }
 
 		static string ColorText(Color c) { return c.IsEmpty ? "" : c.ToArgb().ToString(CultureInfo.InvariantCulture); }
 		static Color ColorOf(string s) { return string.IsNullOrEmpty(s) ? Color.Empty : Color.FromArgb(int.Parse(s, CultureInfo.InvariantCulture)); }

@@ -50,7 +50,7 @@ namespace C1.Win.C1Chart3D
 		internal C1Chart3D Owner;
 		internal double[,] Z;
 		internal double X0, DX = 1, Y0, DY = 1;
-		public void SetGrid(double x0, double dx, double y0, double dy, double[,] z) { X0 = x0; DX = dx; Y0 = y0; DY = dy; Z = z; Owner?.Invalidate(); }
+		internal void SetGrid(double x0, double dx, double y0, double dy, double[,] z) { X0 = x0; DX = dx; Y0 = y0; DY = dy; Z = z; Owner?.Invalidate(); }
 		/// <summary>Data point under a pixel of the chart, from the map seen from above.</summary>
 		public bool CoordToDataCoord(int px, int py, ref double x, ref double y, ref double z)
 		{

@@ -66,7 +66,7 @@ namespace C1.Win.C1Command
 		protected override void OnTextChanged(EventArgs e) { base.OnTextChanged(e); OwnerTab?.PerformLayout(); OwnerTab?.Invalidate(); }
 	}
 
-	public class C1DockingTabPageCollection : IList<C1DockingTabPage>, IList
+	public class C1DockingTabPageCollection : IList<C1DockingTabPage>
 	{
 		readonly C1DockingTab _owner;
 		internal readonly List<C1DockingTabPage> List = new List<C1DockingTabPage>();
@@ -91,17 +91,6 @@ namespace C1.Win.C1Command
 		public void CopyTo(C1DockingTabPage[] array, int arrayIndex) { List.CopyTo(array, arrayIndex); }
 		public IEnumerator<C1DockingTabPage> GetEnumerator() { return List.ToList().GetEnumerator(); }
 		IEnumerator IEnumerable.GetEnumerator() { return GetEnumerator(); }
-
-		object IList.this[int index] { get { return List[index]; } set { throw new NotSupportedException(); } }
-		bool IList.IsFixedSize { get { return false; } }
-		bool ICollection.IsSynchronized { get { return false; } }
-		object ICollection.SyncRoot { get { return this; } }
-		int IList.Add(object value) { Add((C1DockingTabPage)value); return IndexOf((C1DockingTabPage)value); }
-		bool IList.Contains(object value) { return value is C1DockingTabPage && Contains((C1DockingTabPage)value); }
-		int IList.IndexOf(object value) { return value is C1DockingTabPage ? IndexOf((C1DockingTabPage)value) : -1; }
-		void IList.Insert(int index, object value) { Insert(index, (C1DockingTabPage)value); }
-		void IList.Remove(object value) { if (value is C1DockingTabPage) Remove((C1DockingTabPage)value); }
-		void ICollection.CopyTo(Array array, int index) { ((ICollection)List).CopyTo(array, index); }
 	}
 
 	/// <summary>Tab control drawing its own tab strip; pages are its child C1DockingTabPage panels.</summary>

@@ -355,7 +355,7 @@ namespace C1.C1Preview
 	{
 		public RenderText() { }
 		public RenderText(C1PrintDocument doc) { }
-		public RenderText(string text) { Text = text; }
+		internal RenderText(string text) { Text = text; }
 		public string Text { get; set; } = "";
 		internal override double NaturalWidth(LayoutContext c, double parent) { return Math.Min(parent, c.Measure(Text ?? "", Style.Font, 100000, null).Width + PadH(c) + 0.5); }
 		internal override double MeasureContent(LayoutContext c, double w) { return TextHeight(c, Fields(c, Text), Style, w); }
@@ -397,8 +397,6 @@ namespace C1.C1Preview
 
 	public class RenderImage : RenderObject
 	{
-		public RenderImage() { }
-		public RenderImage(Image image) { Image = image; }
 		public Image Image { get; set; }
 		internal override double MeasureContent(LayoutContext c, double w)
 		{
@@ -771,7 +769,7 @@ namespace C1.C1Preview
 		public void Clear() { Body.Children.Clear(); Pages.Clear(); _bDirect = false; }
 		public void StartDoc() { Pages.Clear(); _bDirect = true; NewPage(); }
 		public void EndDoc() { _bDirect = false; DocumentChanged?.Invoke(this, EventArgs.Empty); }
-		public void NewPage() { Pages.Add(new C1Page { Doc = this, Index = Pages.Count, SizeMm = PageLayout.PageSettings.PaperMm() }); }
+		internal void NewPage() { Pages.Add(new C1Page { Doc = this, Index = Pages.Count, SizeMm = PageLayout.PageSettings.PaperMm() }); }
 
 		C1Page Current { get { if (Pages.Count == 0) NewPage(); return Pages[Pages.Count - 1]; } }
 		PointF Origin(LayoutContext c) { C1PageSettings ps = PageLayout.PageSettings; return new PointF((float)ps.LeftMargin.Mm(c, 0), (float)ps.TopMargin.Mm(c, 0)); }

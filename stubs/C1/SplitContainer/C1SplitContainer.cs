@@ -24,7 +24,7 @@ namespace C1.Win.C1SplitContainer
 		public bool Collapsible { get; set; }
 		internal bool Horizontal { get { return _dock == PanelDockStyle.Left || _dock == PanelDockStyle.Right; } }
 		internal bool LayingOut;
-		internal Size Requested;
+		internal Size Requested { get; private set; }
 		/// <summary>The size set by the form or a splitter drag, kept apart from the size the layout gives.</summary>
 		protected override void OnSizeChanged(EventArgs e) { if (!LayingOut) Requested = Size; base.OnSizeChanged(e); }
 	}

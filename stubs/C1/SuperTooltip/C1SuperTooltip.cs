@@ -50,7 +50,6 @@ namespace C1.Win.C1SuperTooltip
 		}
 
 		public void SetToolTip(Control control, string text) { _tip.SetToolTip(control, PlainText(text)); }
-		public string GetToolTip(Control control) { return _tip.GetToolTip(control); }
 		public void Show(string text, IWin32Window window, Point location) { _tip.Show(PlainText(text), window, location); }
 		public void Hide() { foreach (Form f in Application.OpenForms) _tip.Hide(f); }
 		public void Hide(IWin32Window window) { _tip.Hide(window); }

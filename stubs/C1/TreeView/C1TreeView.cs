@@ -94,12 +94,9 @@ namespace C1.Win.TreeView
 		public C1TreeNodeCollection ParentCollection { get; internal set; }
 		public C1TreeNode Parent { get { return ParentCollection?.Parent; } }
 		public bool HasChildren { get { return Node.Nodes.Count > 0; } }
-		public bool Expanded { get { return Node.IsExpanded; } }
 		public object GetValue() { return Node.Text; }
 		public object GetValue(int column) { return Node.Text; }
-		public void SetValue(object value) { Node.Text = Convert.ToString(value); }
 		public void Expand(bool ignoreChildren) { if (ignoreChildren) Node.Expand(); else Node.ExpandAll(); }
-		public void Collapse() { Node.Collapse(); }
 		public bool Selected
 		{
 			get { return Node.TreeView != null && Node.TreeView.SelectedNode == Node; }
@@ -119,7 +116,6 @@ namespace C1.Win.TreeView
 		public C1TreeNode this[int index] { get { return (C1TreeNode)_nodes[index].Tag; } }
 		public C1TreeNode Add(string text) { C1TreeNode n = new C1TreeNode(text); Add(n); return n; }
 		public void Add(C1TreeNode node) { node.ParentCollection = this; _nodes.Add(node.Node); }
-		public void Insert(int index, C1TreeNode node) { node.ParentCollection = this; _nodes.Insert(index, node.Node); }
 		public void Remove(C1TreeNode node) { _nodes.Remove(node.Node); node.ParentCollection = null; }
 		public void Clear() { _nodes.Clear(); }
 		public IEnumerator<C1TreeNode> GetEnumerator() { return _nodes.Cast<TreeNode>().Select(n => (C1TreeNode)n.Tag).ToList().GetEnumerator(); }
