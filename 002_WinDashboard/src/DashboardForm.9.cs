@@ -75,13 +75,13 @@ namespace WinDashboard
             }
 
             // Reached only when the number, unit, min and max all match.
-            if (isBitType || !Global.MainParameters.Get(Convert.ToInt32(parameter.lNumber)).bBit)
+            if (isBitType && !Global.MainParameters.Get(Convert.ToInt32(parameter.lNumber)).bBit)
             {
                 return DashboardEnums.ItemStatus.ParamterNotBit;
             }
 
 
-            return DashboardEnums.ItemStatus.ParameterNotExist;
+            return DashboardEnums.ItemStatus.Ok;
         }
         DashboardEnums.ItemStatus SetItemStatus(int parameterNumber, double parameterValue)
         {
@@ -97,7 +97,7 @@ namespace WinDashboard
                 return DashboardEnums.ItemStatus.ParameterMaxValueNotMatch;
             }
 
-            return DashboardEnums.ItemStatus.ParameterNotExist;
+            return DashboardEnums.ItemStatus.Ok;
         }
 
         /// <summary>

@@ -3,6 +3,7 @@ using System.Collections.ObjectModel;
 using System.ComponentModel;
 using System.Diagnostics;
 using System.IO;
+using System.Linq;
 using System.Runtime.InteropServices;
 using System.Threading;
 using System.Windows.Forms;
@@ -279,10 +280,11 @@ namespace WinDashboard
             this.SetStyle(ControlStyles.OptimizedDoubleBuffer, true);
             this.SetStyle(ControlStyles.ResizeRedraw, true);
 
-            // This reaches a child of the PropertyGrid by position. If that internal control
-            // layout differs, the index throws ArgumentOutOfRangeException and Load stops with the
-            // window still locked.
-            userPropertyGrid.propertyGrid1.Controls[2].Controls[1].KeyDown += userPropertyGrid.propertyGrid1_KeyDown;
+            // This reaches the PropertyGrid's edit box, which sits at another place in the control
+            // tree of each platform's PropertyGrid (Controls[2].Controls[1] on Windows).
+            Func<Control, Control> editBox = null;
+            editBox = c => c is TextBoxBase ? c : c.Controls.Cast<Control>().Select(x => editBox(x)).FirstOrDefault(x => x != null);
+            editBox(userPropertyGrid.propertyGrid1).KeyDown += userPropertyGrid.propertyGrid1_KeyDown;
 
             // ContinueLoad sets bIsAllLoaded itself, so this runs only on the first pass.
             if (!bIsAllLoaded)
@@ -381,6 +383,7 @@ namespace WinDashboard
                         UseVersionStatus();
                         break;
                     case WinDashboard.HelperControls.Enums.OpenAction.Create:
+                    case WinDashboard.HelperControls.Enums.OpenAction.NewFLow:
                         CreateNewFile();
                         UseVersionStatus();
                         break;

@@ -22,6 +22,14 @@ Public Class BufferedDraw
         End Get
     End Property
 
+    ''' <summary>The off-screen picture itself (for copying a part of it, e.g. into a zoom view).</summary>
+    Public ReadOnly Property Image() As Bitmap
+        Get
+            If bmpBuffer Is Nothing Then MakeBuffer()
+            Return bmpBuffer
+        End Get
+    End Property
+
     Private Sub MakeBuffer()
         Dim wWidth As Integer = Math.Max(1, Me.ClientSize.Width)
         Dim wHeight As Integer = Math.Max(1, Me.ClientSize.Height)

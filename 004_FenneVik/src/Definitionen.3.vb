@@ -98,4 +98,11 @@ Partial Module Definitionen
         eLBfrmDrehzahl = 2414
     End Enum
 
+    ''' <summary>Key codes under the names the key handlers use (the System.Windows.Forms.Keys values).</summary>
+    Public Const vbKeyTab As Integer = Keys.Tab
+    Public Const vbKeyReturn As Integer = Keys.Return
+    Public Const vbKeyShift As Integer = Keys.ShiftKey
+    Public Const vbKey0 As Integer = Keys.D0
+    Public Const vbKey9 As Integer = Keys.D9
+
 End Module

@@ -47,6 +47,28 @@ Partial Module Params
         sParamClass.wLanguageIndex = wLanguageIndex
     End Sub
 
+    ''' <summary>Number format of scale labels with the spacing fDelta: as many decimals as the spacing needs ("0", "0.0", "0.00", ...).</summary>
+    Public Function GetScaleFormat(ByVal fDelta As Double) As String
+        Dim wDecimals As Integer = 0
+        fDelta = Math.Abs(fDelta)
+        While wDecimals < 6 AndAlso fDelta > 0 AndAlso Math.Abs(fDelta * 10 ^ wDecimals - Math.Round(fDelta * 10 ^ wDecimals)) > 0.000001
+            wDecimals += 1
+        End While
+        Return If(wDecimals = 0, "0", "0." & New String("0"c, wDecimals))
+    End Function
+
+    ''' <summary>Composite format ("{0:0.00}") of the parameter lIndex for String.Format, as the print tables use it.</summary>
+    Public Function GetParamFormatC1(ByVal lIndex As Integer, ByVal fValue As Double, ByVal bDescription As Boolean) As String
+        If lIndex <= 0 Or lIndex > UBound(Kommunikation.sParams) Then Return "{0}"
+        If String.IsNullOrEmpty(Kommunikation.sParams(lIndex).sFormat) Then Return "{0}"
+        Return "{0:" & Kommunikation.sParams(lIndex).sFormat & "}"
+    End Function
+
+End Module
+
+
+Partial Module MainModule
+
     ''' <summary>
     ''' Checks a key typed into a value box of parameter lNumber (sText with the selection
     ''' iSelStart/iSelLength is the box): gives the key back when the value can take it, else 0.
@@ -71,31 +93,15 @@ Partial Module Params
         Return 0
     End Function
 
-    ''' <summary>Number format of scale labels with the spacing fDelta: as many decimals as the spacing needs ("0", "0.0", "0.00", ...).</summary>
-    Public Function GetScaleFormat(ByVal fDelta As Double) As String
-        Dim wDecimals As Integer = 0
-        fDelta = Math.Abs(fDelta)
-        While wDecimals < 6 AndAlso fDelta > 0 AndAlso Math.Abs(fDelta * 10 ^ wDecimals - Math.Round(fDelta * 10 ^ wDecimals)) > 0.000001
-            wDecimals += 1
-        End While
-        Return If(wDecimals = 0, "0", "0." & New String("0"c, wDecimals))
-    End Function
-
-    ''' <summary>Composite format ("{0:0.00}") of the parameter lIndex for String.Format, as the print tables use it.</summary>
-    Public Function GetParamFormatC1(ByVal lIndex As Integer, ByVal fValue As Double, ByVal bDescription As Boolean) As String
-        If lIndex <= 0 Or lIndex > UBound(Kommunikation.sParams) Then Return "{0}"
-        If String.IsNullOrEmpty(Kommunikation.sParams(lIndex).sFormat) Then Return "{0}"
-        Return "{0:" & Kommunikation.sParams(lIndex).sFormat & "}"
-    End Function
-
-End Module
-
-
-Partial Module MainModule
-
     ''' <summary>Grid line spacing for a scale from min to max (about 15 lines: 1, 2 or 5 times a power of ten).</summary>
     Public Function GetGridDelta(ByVal min As Double, ByVal max As Double) As Double
-        Dim fFactor As Double = (max - min) / 15
+        Return GetGridDelta(min, max, 15)
+    End Function
+
+    ''' <summary>Grid line spacing for a scale from min to max with about wLines lines: 1, 2 or 5 times a power of ten.</summary>
+    Public Function GetGridDelta(ByVal min As Double, ByVal max As Double, ByVal wLines As Integer) As Double
+        If wLines <= 0 Then wLines = 15
+        Dim fFactor As Double = (max - min) / wLines
         If fFactor <= 0 Or Double.IsNaN(fFactor) Or Double.IsInfinity(fFactor) Then Return 0
         Dim potence As Double = 10 ^ Fix(Math.Log10(fFactor) + 1)
         fFactor = Fix(fFactor / potence * 1000) / 1000

@@ -821,7 +821,7 @@ L0:
             CmbBoxList(17 - i) = ComboItem
             CollComboInList.Add(i, hc)
         Next
-        For Each val In CollComboInList.Values
+        For Each val As AS_module.HostedControl In CollComboInList.Values
             val.Visible = True
             val.Enabled = True
         Next
@@ -855,7 +855,7 @@ L0:
     ''' height.
     ''' </summary>
     Private Sub FlxViewBitsInfo_Paint(sender As Object, e As PaintEventArgs) Handles FlxParameterToBits.Paint
-        For Each val In CollComboInList.Values
+        For Each val As AS_module.HostedControl In CollComboInList.Values
             val.UpdatePosition(AS_module.HostedControl.eAlign.Left, New Size(FlxParameterToBits.Cols(3).Width, FlxParameterToBits.Rows.DefaultSize))
         Next
     End Sub

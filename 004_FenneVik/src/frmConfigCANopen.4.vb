@@ -487,7 +487,7 @@ Partial Friend Class frmConfigCANopen
 
         ' When this parameter number does not exist, both status cells in row 3 are blanked
         ' instead of labelled.
-        If Params.NumberExist(Definitionen.sInOutChannel.lCANopenTPDOTelLen + 16) = False Then
+        If NumberExist(Definitionen.sInOutChannel.lCANopenTPDOTelLen + 16) = False Then
             FlxGrd_Status(3, 2) = ""
             FlxGrd_Status(3, 3) = ""
         Else
@@ -595,7 +595,7 @@ Partial Friend Class frmConfigCANopen
                     ' Or evaluates both operands, so NumberExist is always called. The form closes
                     ' on non-basis software or when this parameter does not exist in the new
                     ' version.
-                    If sProperties.bBasisSoftware = False Or Not Params.NumberExist(sInOutChannel.lCANopenActiveNumber, CShort(7)) Then
+                    If sProperties.bBasisSoftware = False Or Not NumberExist(sInOutChannel.lCANopenActiveNumber, CShort(7)) Then
                         Me.Close()
 
                     Else

@@ -236,11 +236,11 @@ Partial Friend Class frmConfigCANopen
     Private Function ExistExtendedConfForNodeNumber() As ExtendedConfig
         ' The four-parameter set is tested first, so it wins when both sets exist; the last number
         ' of the chosen set is kept as the extended node number.
-        If Params.lCanOpenNodeNoConfigWithFourParameters.All(Function(x) Params.NumberExist(x, CShort(7))) Then
+        If Params.lCanOpenNodeNoConfigWithFourParameters.All(Function(x) NumberExist(x, CShort(7))) Then
             lCANopenExtendedNodeNo = Params.lCanOpenNodeNoConfigWithFourParameters.Last
             Return ExtendedConfig.ConfigWithFourParameters
         End If
-        If Params.lCanOpenNodeNoConfigWithTwoParameters.All(Function(x) Params.NumberExist(x, CShort(7))) Then
+        If Params.lCanOpenNodeNoConfigWithTwoParameters.All(Function(x) NumberExist(x, CShort(7))) Then
             lCANopenExtendedNodeNo = Params.lCanOpenNodeNoConfigWithTwoParameters.Last
             Return ExtendedConfig.ConfigWithTwoParameters
         End If
@@ -277,7 +277,7 @@ Partial Friend Class frmConfigCANopen
 
         ' One existing number in each block is enough, unlike the All test used for the node
         ' number.
-        If Array.Exists(lTPDOAssign, Function(x) Params.NumberExist(x, CShort(7))) AndAlso Array.Exists(lTPDOHyst, Function(x) Params.NumberExist(x, CShort(7))) Then
+        If Array.Exists(lTPDOAssign, Function(x) NumberExist(x, CShort(7))) AndAlso Array.Exists(lTPDOHyst, Function(x) NumberExist(x, CShort(7))) Then
             Return True
         End If
         Return False

@@ -162,26 +162,26 @@ Partial Friend Class frmConfigCANopen
         Me._lblTPDOHystUnit_3 = New System.Windows.Forms.Label()
         Me._lblChangeValues_2 = New System.Windows.Forms.Label()
         Me.FlxGrd_Status = New C1.Win.C1FlexGrid.C1FlexGrid()
-        Me.txtSensorMask = New TextBoxArray(Me.components)
-        Me.txtCanOpenConfig = New TextBoxArray(Me.components)
-        Me.txtTPDOHyst = New TextBoxArray(Me.components)
-        Me.txtTPDOAssign = New TextBoxArray(Me.components)
-        Me.txtSwitchMask = New TextBoxArray(Me.components)
-        Me.lblID_EMCYProdUnit = New LabelArray(Me.components)
-        Me.lblNodeID = New LabelArray(Me.components)
-        Me.lblSensorMask = New LabelArray(Me.components)
-        Me.lblSensorMaskUnit = New LabelArray(Me.components)
-        Me.lblSwitchMask = New LabelArray(Me.components)
-        Me.lblSwitchMaskUnit = New LabelArray(Me.components)
-        Me.lblTPDOAssign = New LabelArray(Me.components)
-        Me.lblTPDOHystUnit = New LabelArray(Me.components)
-        Me.lblTPDOTxType = New LabelArray(Me.components)
-        Me.optSupervisionOpt = New RadioButtonArray(Me.components)
-        Me.fraTab = New PanelArray(Me.components)
-        Me.fraConfigGeneral = New GroupBoxArray(Me.components)
-        Me.fraSupervisionOpt = New GroupBoxArray(Me.components)
-        Me.cmdEDSFile = New ButtonArray(Me.components)
-        Me.lblChangeValues = New LabelArray(Me.components)
+        Me.txtSensorMask = New TextBoxArray()
+        Me.txtCanOpenConfig = New TextBoxArray()
+        Me.txtTPDOHyst = New TextBoxArray()
+        Me.txtTPDOAssign = New TextBoxArray()
+        Me.txtSwitchMask = New TextBoxArray()
+        Me.lblID_EMCYProdUnit = New LabelArray()
+        Me.lblNodeID = New LabelArray()
+        Me.lblSensorMask = New LabelArray()
+        Me.lblSensorMaskUnit = New LabelArray()
+        Me.lblSwitchMask = New LabelArray()
+        Me.lblSwitchMaskUnit = New LabelArray()
+        Me.lblTPDOAssign = New LabelArray()
+        Me.lblTPDOHystUnit = New LabelArray()
+        Me.lblTPDOTxType = New LabelArray()
+        Me.optSupervisionOpt = New RadioButtonArray()
+        Me.fraTab = New PanelArray()
+        Me.fraConfigGeneral = New GroupBoxArray()
+        Me.fraSupervisionOpt = New GroupBoxArray()
+        Me.cmdEDSFile = New ButtonArray()
+        Me.lblChangeValues = New LabelArray()
         Me.tabCanOpenConfig.SuspendLayout()
         Me.Allgemein.SuspendLayout()
         Me._fraTab_0.SuspendLayout()
@@ -392,7 +392,7 @@ Partial Friend Class frmConfigCANopen
         '
         Me.lblID_EMCYProd.Name = "lblID_EMCYProd"
         Me.lblID_EMCYProd.Location = New System.Drawing.Point(10, 46)
-        Me.lblID_EMCYProd.Size = New System.Drawing.Size(150, 16)
+        Me.lblID_EMCYProd.Size = New System.Drawing.Size(128, 16)
         Me.lblID_EMCYProd.Text = "COB-ID"
         Me.lblID_EMCYProd.AutoSize = False
         Me._fraConfigGeneral_3.Controls.Add(Me.lblID_EMCYProd)
@@ -400,7 +400,7 @@ Partial Friend Class frmConfigCANopen
         '_lblID_EMCYProdUnit_0
         '
         Me._lblID_EMCYProdUnit_0.Name = "_lblID_EMCYProdUnit_0"
-        Me._lblID_EMCYProdUnit_0.Location = New System.Drawing.Point(160, 46)
+        Me._lblID_EMCYProdUnit_0.Location = New System.Drawing.Point(142, 46)
         Me._lblID_EMCYProdUnit_0.Size = New System.Drawing.Size(22, 16)
         Me._lblID_EMCYProdUnit_0.Text = "0x"
         Me._lblID_EMCYProdUnit_0.AutoSize = False
@@ -409,24 +409,24 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_9
         '
         Me._txtCanOpenConfig_9.Name = "_txtCanOpenConfig_9"
-        Me._txtCanOpenConfig_9.Location = New System.Drawing.Point(184, 43)
+        Me._txtCanOpenConfig_9.Location = New System.Drawing.Point(164, 43)
         Me._txtCanOpenConfig_9.Size = New System.Drawing.Size(56, 20)
         Me._fraConfigGeneral_3.Controls.Add(Me._txtCanOpenConfig_9)
         '
         '_lblNodeID_2
         '
         Me._lblNodeID_2.Name = "_lblNodeID_2"
-        Me._lblNodeID_2.Location = New System.Drawing.Point(242, 46)
+        Me._lblNodeID_2.Location = New System.Drawing.Point(222, 46)
         Me._lblNodeID_2.Size = New System.Drawing.Size(46, 16)
         Me._lblNodeID_2.Text = "+$NODEID"
-        Me._lblNodeID_2.AutoSize = False
+        Me._lblNodeID_2.AutoSize = True
         Me._fraConfigGeneral_3.Controls.Add(Me._lblNodeID_2)
         '
         'lblEMCYInhibitTime
         '
         Me.lblEMCYInhibitTime.Name = "lblEMCYInhibitTime"
         Me.lblEMCYInhibitTime.Location = New System.Drawing.Point(10, 72)
-        Me.lblEMCYInhibitTime.Size = New System.Drawing.Size(150, 16)
+        Me.lblEMCYInhibitTime.Size = New System.Drawing.Size(128, 16)
         Me.lblEMCYInhibitTime.Text = "Inhibit"
         Me.lblEMCYInhibitTime.AutoSize = False
         Me._fraConfigGeneral_3.Controls.Add(Me.lblEMCYInhibitTime)
@@ -434,14 +434,14 @@ Partial Friend Class frmConfigCANopen
         'txtEMCYInhibitTime
         '
         Me.txtEMCYInhibitTime.Name = "txtEMCYInhibitTime"
-        Me.txtEMCYInhibitTime.Location = New System.Drawing.Point(184, 69)
+        Me.txtEMCYInhibitTime.Location = New System.Drawing.Point(164, 69)
         Me.txtEMCYInhibitTime.Size = New System.Drawing.Size(56, 20)
         Me._fraConfigGeneral_3.Controls.Add(Me.txtEMCYInhibitTime)
         '
         'lblEMCYInhibitTimeUnit
         '
         Me.lblEMCYInhibitTimeUnit.Name = "lblEMCYInhibitTimeUnit"
-        Me.lblEMCYInhibitTimeUnit.Location = New System.Drawing.Point(242, 72)
+        Me.lblEMCYInhibitTimeUnit.Location = New System.Drawing.Point(222, 72)
         Me.lblEMCYInhibitTimeUnit.Size = New System.Drawing.Size(40, 16)
         Me.lblEMCYInhibitTimeUnit.Text = "100us"
         Me.lblEMCYInhibitTimeUnit.AutoSize = False
@@ -467,7 +467,7 @@ Partial Friend Class frmConfigCANopen
         '
         Me.lblID_SYNCCons.Name = "lblID_SYNCCons"
         Me.lblID_SYNCCons.Location = New System.Drawing.Point(6, 17)
-        Me.lblID_SYNCCons.Size = New System.Drawing.Size(148, 16)
+        Me.lblID_SYNCCons.Size = New System.Drawing.Size(128, 16)
         Me.lblID_SYNCCons.Text = "SYNC"
         Me.lblID_SYNCCons.AutoSize = False
         Me.fraSYNC.Controls.Add(Me.lblID_SYNCCons)
@@ -475,7 +475,7 @@ Partial Friend Class frmConfigCANopen
         'lblID_SYNCConsUnit
         '
         Me.lblID_SYNCConsUnit.Name = "lblID_SYNCConsUnit"
-        Me.lblID_SYNCConsUnit.Location = New System.Drawing.Point(154, 17)
+        Me.lblID_SYNCConsUnit.Location = New System.Drawing.Point(136, 17)
         Me.lblID_SYNCConsUnit.Size = New System.Drawing.Size(22, 16)
         Me.lblID_SYNCConsUnit.Text = "0x"
         Me.lblID_SYNCConsUnit.AutoSize = False
@@ -484,24 +484,24 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_10
         '
         Me._txtCanOpenConfig_10.Name = "_txtCanOpenConfig_10"
-        Me._txtCanOpenConfig_10.Location = New System.Drawing.Point(178, 14)
+        Me._txtCanOpenConfig_10.Location = New System.Drawing.Point(158, 14)
         Me._txtCanOpenConfig_10.Size = New System.Drawing.Size(56, 20)
         Me.fraSYNC.Controls.Add(Me._txtCanOpenConfig_10)
         '
         '_lblNodeID_3
         '
         Me._lblNodeID_3.Name = "_lblNodeID_3"
-        Me._lblNodeID_3.Location = New System.Drawing.Point(236, 17)
+        Me._lblNodeID_3.Location = New System.Drawing.Point(216, 17)
         Me._lblNodeID_3.Size = New System.Drawing.Size(42, 16)
         Me._lblNodeID_3.Text = "+$NODEID"
-        Me._lblNodeID_3.AutoSize = False
+        Me._lblNodeID_3.AutoSize = True
         Me.fraSYNC.Controls.Add(Me._lblNodeID_3)
         '
         'lblID_ClientSDO
         '
         Me.lblID_ClientSDO.Name = "lblID_ClientSDO"
         Me.lblID_ClientSDO.Location = New System.Drawing.Point(12, 66)
-        Me.lblID_ClientSDO.Size = New System.Drawing.Size(148, 16)
+        Me.lblID_ClientSDO.Size = New System.Drawing.Size(128, 16)
         Me.lblID_ClientSDO.Text = "Client SDO"
         Me.lblID_ClientSDO.AutoSize = False
         Me._fraConfigGeneral_2.Controls.Add(Me.lblID_ClientSDO)
@@ -509,7 +509,7 @@ Partial Friend Class frmConfigCANopen
         'lblID_ClientSDOUnit
         '
         Me.lblID_ClientSDOUnit.Name = "lblID_ClientSDOUnit"
-        Me.lblID_ClientSDOUnit.Location = New System.Drawing.Point(160, 66)
+        Me.lblID_ClientSDOUnit.Location = New System.Drawing.Point(142, 66)
         Me.lblID_ClientSDOUnit.Size = New System.Drawing.Size(22, 16)
         Me.lblID_ClientSDOUnit.Text = "0x"
         Me.lblID_ClientSDOUnit.AutoSize = False
@@ -518,24 +518,24 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_11
         '
         Me._txtCanOpenConfig_11.Name = "_txtCanOpenConfig_11"
-        Me._txtCanOpenConfig_11.Location = New System.Drawing.Point(184, 63)
+        Me._txtCanOpenConfig_11.Location = New System.Drawing.Point(164, 63)
         Me._txtCanOpenConfig_11.Size = New System.Drawing.Size(56, 20)
         Me._fraConfigGeneral_2.Controls.Add(Me._txtCanOpenConfig_11)
         '
         '_lblNodeID_4
         '
         Me._lblNodeID_4.Name = "_lblNodeID_4"
-        Me._lblNodeID_4.Location = New System.Drawing.Point(242, 66)
+        Me._lblNodeID_4.Location = New System.Drawing.Point(222, 66)
         Me._lblNodeID_4.Size = New System.Drawing.Size(46, 16)
         Me._lblNodeID_4.Text = "+$NODEID"
-        Me._lblNodeID_4.AutoSize = False
+        Me._lblNodeID_4.AutoSize = True
         Me._fraConfigGeneral_2.Controls.Add(Me._lblNodeID_4)
         '
         'lblID_ServerSDO
         '
         Me.lblID_ServerSDO.Name = "lblID_ServerSDO"
         Me.lblID_ServerSDO.Location = New System.Drawing.Point(12, 94)
-        Me.lblID_ServerSDO.Size = New System.Drawing.Size(148, 16)
+        Me.lblID_ServerSDO.Size = New System.Drawing.Size(128, 16)
         Me.lblID_ServerSDO.Text = "Server SDO"
         Me.lblID_ServerSDO.AutoSize = False
         Me._fraConfigGeneral_2.Controls.Add(Me.lblID_ServerSDO)
@@ -543,7 +543,7 @@ Partial Friend Class frmConfigCANopen
         'lblID_ServerSDOUnit
         '
         Me.lblID_ServerSDOUnit.Name = "lblID_ServerSDOUnit"
-        Me.lblID_ServerSDOUnit.Location = New System.Drawing.Point(160, 94)
+        Me.lblID_ServerSDOUnit.Location = New System.Drawing.Point(142, 94)
         Me.lblID_ServerSDOUnit.Size = New System.Drawing.Size(22, 16)
         Me.lblID_ServerSDOUnit.Text = "0x"
         Me.lblID_ServerSDOUnit.AutoSize = False
@@ -552,17 +552,17 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_12
         '
         Me._txtCanOpenConfig_12.Name = "_txtCanOpenConfig_12"
-        Me._txtCanOpenConfig_12.Location = New System.Drawing.Point(184, 91)
+        Me._txtCanOpenConfig_12.Location = New System.Drawing.Point(164, 91)
         Me._txtCanOpenConfig_12.Size = New System.Drawing.Size(56, 20)
         Me._fraConfigGeneral_2.Controls.Add(Me._txtCanOpenConfig_12)
         '
         '_lblNodeID_5
         '
         Me._lblNodeID_5.Name = "_lblNodeID_5"
-        Me._lblNodeID_5.Location = New System.Drawing.Point(242, 94)
+        Me._lblNodeID_5.Location = New System.Drawing.Point(222, 94)
         Me._lblNodeID_5.Size = New System.Drawing.Size(46, 16)
         Me._lblNodeID_5.Text = "+$NODEID"
-        Me._lblNodeID_5.AutoSize = False
+        Me._lblNodeID_5.AutoSize = True
         Me._fraConfigGeneral_2.Controls.Add(Me._lblNodeID_5)
         '
         '_fraConfigGeneral_1
@@ -642,7 +642,7 @@ Partial Friend Class frmConfigCANopen
         '
         Me.lblHBeatConsTime.Name = "lblHBeatConsTime"
         Me.lblHBeatConsTime.Location = New System.Drawing.Point(12, 62)
-        Me.lblHBeatConsTime.Size = New System.Drawing.Size(160, 16)
+        Me.lblHBeatConsTime.Size = New System.Drawing.Size(128, 16)
         Me.lblHBeatConsTime.Text = "Consumer time"
         Me.lblHBeatConsTime.AutoSize = False
         Me._fraSupervisionOpt_0.Controls.Add(Me.lblHBeatConsTime)
@@ -650,14 +650,14 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_3
         '
         Me._txtCanOpenConfig_3.Name = "_txtCanOpenConfig_3"
-        Me._txtCanOpenConfig_3.Location = New System.Drawing.Point(184, 59)
+        Me._txtCanOpenConfig_3.Location = New System.Drawing.Point(164, 59)
         Me._txtCanOpenConfig_3.Size = New System.Drawing.Size(56, 20)
         Me._fraSupervisionOpt_0.Controls.Add(Me._txtCanOpenConfig_3)
         '
         'lblHBeatConsTimeUnit
         '
         Me.lblHBeatConsTimeUnit.Name = "lblHBeatConsTimeUnit"
-        Me.lblHBeatConsTimeUnit.Location = New System.Drawing.Point(242, 62)
+        Me.lblHBeatConsTimeUnit.Location = New System.Drawing.Point(222, 62)
         Me.lblHBeatConsTimeUnit.Size = New System.Drawing.Size(36, 16)
         Me.lblHBeatConsTimeUnit.Text = "ms"
         Me.lblHBeatConsTimeUnit.AutoSize = False
@@ -667,7 +667,7 @@ Partial Friend Class frmConfigCANopen
         '
         Me.lblHBeatProdTime.Name = "lblHBeatProdTime"
         Me.lblHBeatProdTime.Location = New System.Drawing.Point(12, 86)
-        Me.lblHBeatProdTime.Size = New System.Drawing.Size(160, 16)
+        Me.lblHBeatProdTime.Size = New System.Drawing.Size(128, 16)
         Me.lblHBeatProdTime.Text = "Producer time"
         Me.lblHBeatProdTime.AutoSize = False
         Me._fraSupervisionOpt_0.Controls.Add(Me.lblHBeatProdTime)
@@ -675,14 +675,14 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_4
         '
         Me._txtCanOpenConfig_4.Name = "_txtCanOpenConfig_4"
-        Me._txtCanOpenConfig_4.Location = New System.Drawing.Point(184, 83)
+        Me._txtCanOpenConfig_4.Location = New System.Drawing.Point(164, 83)
         Me._txtCanOpenConfig_4.Size = New System.Drawing.Size(56, 20)
         Me._fraSupervisionOpt_0.Controls.Add(Me._txtCanOpenConfig_4)
         '
         'lblHBeatProdTimeUnit
         '
         Me.lblHBeatProdTimeUnit.Name = "lblHBeatProdTimeUnit"
-        Me.lblHBeatProdTimeUnit.Location = New System.Drawing.Point(242, 86)
+        Me.lblHBeatProdTimeUnit.Location = New System.Drawing.Point(222, 86)
         Me.lblHBeatProdTimeUnit.Size = New System.Drawing.Size(36, 16)
         Me.lblHBeatProdTimeUnit.Text = "ms"
         Me.lblHBeatProdTimeUnit.AutoSize = False
@@ -692,7 +692,7 @@ Partial Friend Class frmConfigCANopen
         '
         Me.lblID_HBeatCons.Name = "lblID_HBeatCons"
         Me.lblID_HBeatCons.Location = New System.Drawing.Point(12, 110)
-        Me.lblID_HBeatCons.Size = New System.Drawing.Size(148, 16)
+        Me.lblID_HBeatCons.Size = New System.Drawing.Size(128, 16)
         Me.lblID_HBeatCons.Text = "COB-ID"
         Me.lblID_HBeatCons.AutoSize = False
         Me._fraSupervisionOpt_0.Controls.Add(Me.lblID_HBeatCons)
@@ -700,7 +700,7 @@ Partial Friend Class frmConfigCANopen
         'lblID_HBeatConsUnit
         '
         Me.lblID_HBeatConsUnit.Name = "lblID_HBeatConsUnit"
-        Me.lblID_HBeatConsUnit.Location = New System.Drawing.Point(160, 110)
+        Me.lblID_HBeatConsUnit.Location = New System.Drawing.Point(142, 110)
         Me.lblID_HBeatConsUnit.Size = New System.Drawing.Size(22, 16)
         Me.lblID_HBeatConsUnit.Text = "0x"
         Me.lblID_HBeatConsUnit.AutoSize = False
@@ -709,24 +709,24 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_5
         '
         Me._txtCanOpenConfig_5.Name = "_txtCanOpenConfig_5"
-        Me._txtCanOpenConfig_5.Location = New System.Drawing.Point(184, 107)
+        Me._txtCanOpenConfig_5.Location = New System.Drawing.Point(164, 107)
         Me._txtCanOpenConfig_5.Size = New System.Drawing.Size(56, 20)
         Me._fraSupervisionOpt_0.Controls.Add(Me._txtCanOpenConfig_5)
         '
         '_lblNodeID_0
         '
         Me._lblNodeID_0.Name = "_lblNodeID_0"
-        Me._lblNodeID_0.Location = New System.Drawing.Point(242, 110)
+        Me._lblNodeID_0.Location = New System.Drawing.Point(222, 110)
         Me._lblNodeID_0.Size = New System.Drawing.Size(40, 16)
         Me._lblNodeID_0.Text = "+$NODEID"
-        Me._lblNodeID_0.AutoSize = False
+        Me._lblNodeID_0.AutoSize = True
         Me._fraSupervisionOpt_0.Controls.Add(Me._lblNodeID_0)
         '
         'lblID_HBeatProd
         '
         Me.lblID_HBeatProd.Name = "lblID_HBeatProd"
         Me.lblID_HBeatProd.Location = New System.Drawing.Point(12, 134)
-        Me.lblID_HBeatProd.Size = New System.Drawing.Size(148, 16)
+        Me.lblID_HBeatProd.Size = New System.Drawing.Size(128, 16)
         Me.lblID_HBeatProd.Text = "COB-ID"
         Me.lblID_HBeatProd.AutoSize = False
         Me._fraSupervisionOpt_0.Controls.Add(Me.lblID_HBeatProd)
@@ -734,7 +734,7 @@ Partial Friend Class frmConfigCANopen
         'lblID_HBeatProdUnit
         '
         Me.lblID_HBeatProdUnit.Name = "lblID_HBeatProdUnit"
-        Me.lblID_HBeatProdUnit.Location = New System.Drawing.Point(160, 134)
+        Me.lblID_HBeatProdUnit.Location = New System.Drawing.Point(142, 134)
         Me.lblID_HBeatProdUnit.Size = New System.Drawing.Size(22, 16)
         Me.lblID_HBeatProdUnit.Text = "0x"
         Me.lblID_HBeatProdUnit.AutoSize = False
@@ -743,17 +743,17 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_6
         '
         Me._txtCanOpenConfig_6.Name = "_txtCanOpenConfig_6"
-        Me._txtCanOpenConfig_6.Location = New System.Drawing.Point(184, 131)
+        Me._txtCanOpenConfig_6.Location = New System.Drawing.Point(164, 131)
         Me._txtCanOpenConfig_6.Size = New System.Drawing.Size(56, 20)
         Me._fraSupervisionOpt_0.Controls.Add(Me._txtCanOpenConfig_6)
         '
         '_lblNodeID_1
         '
         Me._lblNodeID_1.Name = "_lblNodeID_1"
-        Me._lblNodeID_1.Location = New System.Drawing.Point(242, 134)
+        Me._lblNodeID_1.Location = New System.Drawing.Point(222, 134)
         Me._lblNodeID_1.Size = New System.Drawing.Size(40, 16)
         Me._lblNodeID_1.Text = "+$NODEID"
-        Me._lblNodeID_1.AutoSize = False
+        Me._lblNodeID_1.AutoSize = True
         Me._fraSupervisionOpt_0.Controls.Add(Me._lblNodeID_1)
         '
         '_fraSupervisionOpt_1
@@ -768,7 +768,7 @@ Partial Friend Class frmConfigCANopen
         '
         Me.lblGuardingTime.Name = "lblGuardingTime"
         Me.lblGuardingTime.Location = New System.Drawing.Point(12, 18)
-        Me.lblGuardingTime.Size = New System.Drawing.Size(160, 16)
+        Me.lblGuardingTime.Size = New System.Drawing.Size(128, 16)
         Me.lblGuardingTime.Text = "Guard time"
         Me.lblGuardingTime.AutoSize = False
         Me._fraSupervisionOpt_1.Controls.Add(Me.lblGuardingTime)
@@ -776,14 +776,14 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_7
         '
         Me._txtCanOpenConfig_7.Name = "_txtCanOpenConfig_7"
-        Me._txtCanOpenConfig_7.Location = New System.Drawing.Point(184, 15)
+        Me._txtCanOpenConfig_7.Location = New System.Drawing.Point(164, 15)
         Me._txtCanOpenConfig_7.Size = New System.Drawing.Size(56, 20)
         Me._fraSupervisionOpt_1.Controls.Add(Me._txtCanOpenConfig_7)
         '
         'lblGuardingTimeUnit
         '
         Me.lblGuardingTimeUnit.Name = "lblGuardingTimeUnit"
-        Me.lblGuardingTimeUnit.Location = New System.Drawing.Point(242, 18)
+        Me.lblGuardingTimeUnit.Location = New System.Drawing.Point(222, 18)
         Me.lblGuardingTimeUnit.Size = New System.Drawing.Size(36, 16)
         Me.lblGuardingTimeUnit.Text = "ms"
         Me.lblGuardingTimeUnit.AutoSize = False
@@ -793,7 +793,7 @@ Partial Friend Class frmConfigCANopen
         '
         Me.lblLifeTimeFactor.Name = "lblLifeTimeFactor"
         Me.lblLifeTimeFactor.Location = New System.Drawing.Point(12, 42)
-        Me.lblLifeTimeFactor.Size = New System.Drawing.Size(160, 16)
+        Me.lblLifeTimeFactor.Size = New System.Drawing.Size(128, 16)
         Me.lblLifeTimeFactor.Text = "Life time factor"
         Me.lblLifeTimeFactor.AutoSize = False
         Me._fraSupervisionOpt_1.Controls.Add(Me.lblLifeTimeFactor)
@@ -801,7 +801,7 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_8
         '
         Me._txtCanOpenConfig_8.Name = "_txtCanOpenConfig_8"
-        Me._txtCanOpenConfig_8.Location = New System.Drawing.Point(184, 39)
+        Me._txtCanOpenConfig_8.Location = New System.Drawing.Point(164, 39)
         Me._txtCanOpenConfig_8.Size = New System.Drawing.Size(56, 20)
         Me._fraSupervisionOpt_1.Controls.Add(Me._txtCanOpenConfig_8)
         '
@@ -809,7 +809,7 @@ Partial Friend Class frmConfigCANopen
         '
         Me.lblID_LifeTimeGuarding.Name = "lblID_LifeTimeGuarding"
         Me.lblID_LifeTimeGuarding.Location = New System.Drawing.Point(12, 66)
-        Me.lblID_LifeTimeGuarding.Size = New System.Drawing.Size(148, 16)
+        Me.lblID_LifeTimeGuarding.Size = New System.Drawing.Size(128, 16)
         Me.lblID_LifeTimeGuarding.Text = "COB-ID"
         Me.lblID_LifeTimeGuarding.AutoSize = False
         Me._fraSupervisionOpt_1.Controls.Add(Me.lblID_LifeTimeGuarding)
@@ -817,7 +817,7 @@ Partial Friend Class frmConfigCANopen
         'Label1
         '
         Me.Label1.Name = "Label1"
-        Me.Label1.Location = New System.Drawing.Point(160, 66)
+        Me.Label1.Location = New System.Drawing.Point(142, 66)
         Me.Label1.Size = New System.Drawing.Size(22, 16)
         Me.Label1.Text = "0x"
         Me.Label1.AutoSize = False
@@ -826,17 +826,17 @@ Partial Friend Class frmConfigCANopen
         '_txtCanOpenConfig_13
         '
         Me._txtCanOpenConfig_13.Name = "_txtCanOpenConfig_13"
-        Me._txtCanOpenConfig_13.Location = New System.Drawing.Point(184, 63)
+        Me._txtCanOpenConfig_13.Location = New System.Drawing.Point(164, 63)
         Me._txtCanOpenConfig_13.Size = New System.Drawing.Size(56, 20)
         Me._fraSupervisionOpt_1.Controls.Add(Me._txtCanOpenConfig_13)
         '
         '_lblNodeID_6
         '
         Me._lblNodeID_6.Name = "_lblNodeID_6"
-        Me._lblNodeID_6.Location = New System.Drawing.Point(242, 66)
+        Me._lblNodeID_6.Location = New System.Drawing.Point(222, 66)
         Me._lblNodeID_6.Size = New System.Drawing.Size(40, 16)
         Me._lblNodeID_6.Text = "+$NODEID"
-        Me._lblNodeID_6.AutoSize = False
+        Me._lblNodeID_6.AutoSize = True
         Me._fraSupervisionOpt_1.Controls.Add(Me._lblNodeID_6)
         '
         'fraEDSFile

@@ -274,13 +274,13 @@ Partial Friend Class frmConfigHZMCAN
         ' Error 2 takes precedence. When it is set, errors 0 and 1 are not shown at all.
         If Not sStartConfigErr(2) = "" Then
             sMsg = sStartConfigErr(2)
-            If sMsg <> "" Then NORROLIXMsgBox(sMsg & vbCrLf & sLanguage.Item(1443).Replace("xxx", "FenneVik"), vbExclamation, Me.Text, -1)
+            If sMsg <> "" Then NORROLIXMsgBox(sMsg & vbCrLf & sLanguage(1443).Replace("xxx", "FenneVik"), vbExclamation, Me.Text, -1)
         Else
             ' Errors 0 and 1 are joined line by line before text 1159 is appended. When both are
             ' empty, no box appears.
             If Not sStartConfigErr(0) = "" Then sMsg = sStartConfigErr(0) & vbCrLf
             If Not sStartConfigErr(1) = "" Then sMsg = sMsg & sStartConfigErr(1) & vbCrLf
-            If sMsg <> "" Then NORROLIXMsgBox(sMsg & sLanguage.Item(1159), vbExclamation, Me.Text, -1)
+            If sMsg <> "" Then NORROLIXMsgBox(sMsg & sLanguage(1159), vbExclamation, Me.Text, -1)
         End If
 
     End Sub

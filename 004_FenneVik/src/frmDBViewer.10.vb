@@ -35,8 +35,8 @@ Partial Friend Class frmDBViewer
         Dim ColAxisNormalText As Color
         Dim ColAxisCursor As Color
 
-        If Not flxParams(lRow).UserData Is Nothing Then
-            iSeriesIndex = CInt(flxParams(lRow).UserData)
+        If Not flxParams.Rows(lRow).UserData Is Nothing Then
+            iSeriesIndex = CInt(flxParams.Rows(lRow).UserData)
             ' A nonzero bDarkOrBrightBackground selects the dark colour. IIf evaluates both
             ' arguments and returns Object, hence the CInt.
             lRGBColor = ColorFromOle(CInt(IIf(bDarkOrBrightBackground, sGraph(iSeriesIndex).lColorDark, sGraph(iSeriesIndex).lColorBright)))

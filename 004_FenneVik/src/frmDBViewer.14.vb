@@ -104,7 +104,7 @@ Partial Friend Class frmDBViewer
             ' No stored layout, for example on first start, falls back to the default layout kept
             ' in the resources.
             If sData Is Nothing Then sData = My.Resources.DBViewerDefaultLayout
-            Dim mStream As New IO.MemoryStream(Text.Encoding.Default.GetBytes(sData))
+            Dim mStream As New IO.MemoryStream(System.Text.Encoding.Default.GetBytes(sData))
 
             C1DockingTab.RestoreLayout(Me, mStream)
 

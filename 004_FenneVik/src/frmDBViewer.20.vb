@@ -674,8 +674,8 @@ Partial Friend Class frmDBViewer
         Dim fFrom As Double = lnChartRange.ViewXY.Bands(0).ValueBegin * fTimeBaseFactor
         Dim fTo As Double = lnChartRange.ViewXY.Bands(0).ValueEnd * fTimeBaseFactor
         If bCombineRecordings Then
-            fFrom -= fTimeBaseShiftOffset
-            fTo -= fTimeBaseShiftOffset
+            fFrom -= sRecordInfo(lRecordIndex).fTimeBaseShiftOffset
+            fTo -= sRecordInfo(lRecordIndex).fTimeBaseShiftOffset
         End If
         Using sqSQLCmd As SQLiteCommand = sDB.CreateCommand
             sqSQLCmd.CommandText = "DELETE FROM " & DatabaseTable.RecordData.ToString & sRecordInfo(lRecordIndex).lID.ToString & " WHERE TimeStamp >= @From AND TimeStamp <= @To"

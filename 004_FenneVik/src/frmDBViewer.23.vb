@@ -518,7 +518,7 @@ Partial Friend Class frmDBViewer
 
 
     ''' <summary>
-    ''' Replaces each "[n]" (n being an lGraphNo of record lRecIndex) with that entry's sGraph
+    ''' Replaces each "[n]" (n being an lID of record lRecIndex) with that entry's sGraph
     ''' index. If graph 2 sits at index 7, "[2]*2" becomes "[7]*2". An unmatched number leaves "[]".
     ''' </summary>
     Private Function FormulaIdToSeriesNo(ByVal sFormula As String, ByVal lRecIndex As Integer) As String
@@ -544,7 +544,7 @@ Partial Friend Class frmDBViewer
                 lIndexRight = sFormula.IndexOf("]", lIndexLeft + 1)
                 If lIndexRight >= 0 Then
                     lSeriesNoFound = Convert.ToInt32(sFormula.Substring(lIndexLeft + 1, lIndexRight - lIndexLeft - 1))
-                    Dim iSeriesNo As Integer = Array.FindIndex(Of GraphStruct)(sGraph, New Predicate(Of GraphStruct)(Function(tmp As GraphStruct) tmp.lGraphNo = lSeriesNoFound AndAlso tmp.lRecIndex = lRecIndex))
+                    Dim iSeriesNo As Integer = Array.FindIndex(Of GraphStruct)(sGraph, New Predicate(Of GraphStruct)(Function(tmp As GraphStruct) tmp.lID = lSeriesNoFound AndAlso tmp.lRecIndex = lRecIndex))
 
                     If iSeriesNo >= 0 Then
                         sFormulaNew &= CStr(iSeriesNo)

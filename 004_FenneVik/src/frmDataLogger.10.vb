@@ -247,6 +247,7 @@ Partial Friend Class frmDataLogger
             If sAllRecords <> "" Then
                 ' True marks the final call, so any data still buffered is written out.
                 sAllRecords = WriteDataLoggerToFile(sAllRecords, iCurRecordId, True)
+                If bSaveInDBFile Then sqlTransaction.Commit()
             Else
                 If Not bSaveInDBFile Then
                     ' The text file formats TotalTime with the current culture, while the database
@@ -461,6 +462,7 @@ Partial Friend Class frmDataLogger
                         sLanguage(2105) & " " & MyStopWatch.ElapsedMilliseconds & " ms " & Math.Round((iTotalReceiveSize / 1024 * (1000 / MyStopWatch.ElapsedMilliseconds)), 2) & " kB/s"
             If sAllRecords <> "" Then
                 sAllRecords = WriteDataLoggerToFile(sAllRecords, iCurRecordId, True)
+                If bSaveInDBFile Then sqlTransaction.Commit()
             Else
                 If Not bSaveInDBFile Then
                     DataLoggerWriter.Write("[TotalTime]" & vbNewLine & Format(fRecTime, "0.000") & vbNewLine)

@@ -656,7 +656,7 @@ Partial Friend Class frmDataLogger
 
     ''' <summary>
     ''' Writes the edited condition row into the edited record: column 1 the parameter, column 3
-    ''' negation, column 4 Value or Range, column 5 the compared value, columns 6–9 the range
+    ''' negation, column 4 Value or Range, column 5 the compared value, columns 6-9 the range
     ''' limits. An empty or unknown parameter number removes the condition of that row.
     ''' </summary>
     Private Sub FlxConditions_AfterEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxConditions.AfterEdit
@@ -755,6 +755,53 @@ Partial Friend Class frmDataLogger
     End Sub
 
     ''' <summary>
+    ''' Shows the events of a record in flxEventsInRecord, one row per allowed event (the inverse of
+    ''' flxEventsInRec_AfterEdit): column 1 on/off, column 2 the event name, or for a custom event a
+    ''' "number name" list of the parameters (style csCombo), column 3 its edge, column 4 its mask.
+    ''' </summary>
+    Private Sub SetEventsOfRecInList(ByVal element As RecordInfo)
+        Dim flx As C1FlexGrid = flxEventsInRecord
+        Dim sParamList As String = Nothing
+        flx.BeginUpdate()
+        Try
+            If flx.Rows.Count < oDataLoggerInfo.oAllowedEventsInRec.Count + 1 Then flx.Rows.Count = oDataLoggerInfo.oAllowedEventsInRec.Count + 1
+            For i As Integer = 0 To oDataLoggerInfo.oAllowedEventsInRec.Count - 1
+                Dim iRow As Integer = i + 1
+                Dim idEvent As Integer = oDataLoggerInfo.oAllowedEventsInRec(i)
+                Dim oEvent As RecordInfo.EventsRecord = If(element Is Nothing, Nothing, element.ItemEvent(idEvent))
+                flx.SetData(iRow, 0, iRow)
+                flx.SetCellCheck(iRow, 1, If(oEvent IsNot Nothing AndAlso oEvent.bState, CheckEnum.Checked, CheckEnum.Unchecked))
+                If idEvent > DatalogerSettings.MaxIdEvents Then
+                    If sParamList Is Nothing Then
+                        Dim sb As New System.Text.StringBuilder
+                        For Each p As Kommunikation.Parameter In sParams
+                            If p Is Nothing OrElse p.lNumber <= 0 OrElse p.wLevel > wAktLevel Then Continue For
+                            sb.Append("|"c).Append(p.lNumber).Append(" "c).Append(Trim(p.sName).Replace("|", "/"))
+                        Next
+                        sParamList = sb.ToString
+                    End If
+                    Dim style As CellStyle = If(flx.Styles.Contains("csCombo" & iRow), flx.Styles("csCombo" & iRow), flx.Styles.Add("csCombo" & iRow))
+                    style.ComboList = sParamList
+                    flx.SetCellStyle(iRow, 2, style)
+                    If oEvent IsNot Nothing AndAlso oEvent.ParamNumber > 0 Then
+                        flx.SetData(iRow, 2, oEvent.ParamNumber & " " & ParamNameOf(oEvent.ParamNumber))
+                        flx.SetData(iRow, 3, If(oEvent.iActivationType = 1, sFallingEdge, sRisingEdge))
+                        flx.SetData(iRow, 4, If(oEvent.Mask <> 0, Hex(oEvent.Mask), Nothing))
+                    Else
+                        flx.SetData(iRow, 2, sCustomEvent)
+                        flx.SetData(iRow, 3, Nothing)
+                        flx.SetData(iRow, 4, Nothing)
+                    End If
+                Else
+                    flx.SetData(iRow, 2, If([Enum].IsDefined(GetType(EventsInRec), idEvent), [Enum].GetName(GetType(EventsInRec), idEvent), CStr(idEvent)))
+                End If
+            Next
+        Finally
+            flx.EndUpdate()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Writes an edited event row into the edited record: column 1 switches the event on or off,
     ''' column 2 names the parameter of a custom event (empty removes it), column 3 the edge
     ''' (sRisingEdge 0, sFallingEdge 1) and column 4 the hex mask.
@@ -773,7 +820,7 @@ Partial Friend Class frmDataLogger
         Dim sMask As String = CStr(If(flx.GetData(e.Row, 4), "")).Trim
         If sMask <> "" Then Integer.TryParse(sMask.Replace("&H", "").Replace("0x", ""), Globalization.NumberStyles.HexNumber, Nothing, iMask)
 
-        Dim oEvent As EventsRecord = element.ItemEvent(idEvent)
+        Dim oEvent As RecordInfo.EventsRecord = element.ItemEvent(idEvent)
         If bCustom Then
             Dim sName As String = CStr(If(flx.GetData(e.Row, 2), ""))
             If sName = "" Or sName = sCustomEvent Then

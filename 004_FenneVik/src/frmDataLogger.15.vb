@@ -53,7 +53,7 @@ Partial Friend Class frmDataLogger
             RaiseEvent RecordsCountChanged(Me, New newEventArgs(oDataRecords.Count))
         End Sub
 
-        Default Public ReadOnly Property Item(sKey As String) As RecordInfo
+        Default Public Property Item(sKey As String) As RecordInfo
             Get
                 Dim iIndex As Integer = Me.Getindex(sKey)
                 If iIndex > -1 Then
@@ -61,6 +61,10 @@ Partial Friend Class frmDataLogger
                 End If
                 Return Nothing
             End Get
+            Set(value As RecordInfo)
+                Dim iIndex As Integer = Me.Getindex(sKey)
+                If iIndex > -1 Then oDataRecords(iIndex) = value
+            End Set
         End Property
         Default Public ReadOnly Property Item(index As Integer) As RecordInfo
             Get

@@ -58,6 +58,7 @@ Partial Friend Class frmDataLogger
         Level
         TypeOfRecord 'Normaler Record/Snapshot (select, write parameters values)
         CommentId
+        bActiv = Ring
     End Enum
 
 #End Region
@@ -140,6 +141,8 @@ Partial Friend Class frmDataLogger
         RightLimit
         RightValue
         Example
+        SourceValue = TypeCondition
+        Param = Number
     End Enum
 
     Enum eColNameEventsInRec
@@ -318,6 +321,7 @@ Partial Friend Class frmDataLogger
         SoftReset = 27
         DailyValue = 28
         MeasurementsReady = 29
+        StateMassage = 30
         SnapshotEvent = 55
         SnapshotEnd = 56
         TestParameter = 199
@@ -345,6 +349,8 @@ Partial Friend Class frmDataLogger
         Base
         SnapShot
         Extended
+        PeriodicRecording = Base
+        FenneVikRecording = SnapShot
     End Enum
 
     Enum eTypeMemory

@@ -341,19 +341,19 @@ Partial Class frmDataLogger
                 c.AllowSorting = False
 
                 ' Same rule as the records grid: columns are named by literal strings but matched
-                ' by eColConditions value, so each enum value must equal its column position
+                ' by eColNameConditions value, so each enum value must equal its column position
                 ' (Index 0 to Example 10).
                 Select Case c.Index
-                    Case eColConditions.Index, eColConditions.Name, eColConditions.Example
+                    Case eColNameConditions.Index, eColNameConditions.Name, eColNameConditions.Example
                         c.AllowEditing = False
                         c.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
-                    Case eColConditions.Negation, eColConditions.LeftLimit, eColConditions.RightLimit
+                    Case eColNameConditions.Negation, eColNameConditions.LeftLimit, eColNameConditions.RightLimit
                         c.AllowEditing = True
                         c.ImageAlign = C1.Win.C1FlexGrid.ImageAlignEnum.CenterCenter
-                    Case eColConditions.Value, eColConditions.LeftValue, eColConditions.RightValue
+                    Case eColNameConditions.Value, eColNameConditions.LeftValue, eColNameConditions.RightValue
                         c.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.RightCenter
                         c.AllowEditing = True
-                    Case eColConditions.TypeCondition
+                    Case eColNameConditions.TypeCondition
                         c.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
                         c.AllowEditing = True
                 End Select

@@ -4,6 +4,7 @@ Partial Friend Class frmDataLogger
 
     Public Sub New()
         InitializeComponent()
+        InitXmlNames()
     End Sub
 
     Friend WithEvents tabRecord As C1.Win.C1Command.C1DockingTabPage

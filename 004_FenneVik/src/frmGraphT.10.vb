@@ -40,7 +40,7 @@ Partial Friend Class frmGraphT
             End If
 
             wTimeBase = CShort(modRegistry.GetRegistry(KeyName, "Timebase", 10))
-            Parameters.ValueRangeChecking(wTimeBase, 1, 32000)
+            HwParameters.Parameters.ValueRangeChecking(wTimeBase, 1, 32000)
             ' Old and current time base start equal, so no change is seen until the user edits it.
             wTimeBaseOld = wTimeBase
             txtTimeBase.Text = CStr(wTimeBase)
@@ -61,10 +61,10 @@ Partial Friend Class frmGraphT
             End With
 
             fRealTimeFactor = modRegistry.GetRegistry(KeyName, "RealTime", 1.0)
-            Parameters.ValueRangeChecking(fRealTimeFactor, 0.1, 100.0)
+            HwParameters.Parameters.ValueRangeChecking(fRealTimeFactor, 0.1, 100.0)
 
             wMaxGraph = CShort(modRegistry.GetRegistry(KeyName, "MaxGraph", 6))
-            Parameters.ValueRangeChecking(wMaxGraph, 2, 20)
+            HwParameters.Parameters.ValueRangeChecking(wMaxGraph, 2, 20)
             wSplitterDistance = modRegistry.GetRegistry(KeyName, "GraphHeight", 330)
             wFontSize = modRegistry.GetRegistry(KeyName, "FontSize", Me.Font.Size)
 
@@ -93,7 +93,7 @@ Partial Friend Class frmGraphT
                 ' From the database the row count follows the larger of the trace and monitor
                 ' lists; entries whose Val is 0 and numbers ParamExist rejects are not counted.
                 wMaxGraph = Math.Max(ntraceparams, nmonitorparams)
-                Parameters.ValueRangeChecking(wMaxGraph, 2, 20)
+                HwParameters.Parameters.ValueRangeChecking(wMaxGraph, 2, 20)
 
                 ' Row 0 is the header, so curve x sits in row x+1, e.g. 6 curves need 7 rows.
                 FlxParams.Rows.Count = wMaxGraph + 1

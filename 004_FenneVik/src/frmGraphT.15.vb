@@ -29,7 +29,9 @@ Partial Friend Class frmGraphT
             If bGraphEnd Then
                 bGraphEnd = False
                 Me.Close()
+                Exit Sub
             End If
+            GraphTask()
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

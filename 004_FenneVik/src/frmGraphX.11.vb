@@ -25,7 +25,9 @@ Partial Friend Class frmGraphX
             If bGraphEnd Then
                 bGraphEnd = False
                 Me.Close()
+                Exit Sub
             End If
+            GraphTask()
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

@@ -38,7 +38,7 @@ Partial Friend Class frmGraphX
     '************************************************************************************
     Sub GetYScala()
         Try
-            Dim wTextHeight As Short = TextHeight("0", picScalaY, Me)
+            Dim wTextHeight As Short = TextHeight("0", picScalaY.CreateGraphics, Me.Font)
             Dim wCurveAnz, wCurveNo, wPos As Short
 
             wCurveAnz = 0

@@ -10,7 +10,7 @@ Partial Class frmHardwareIdentification
 		Me.ssSerie = New System.Windows.Forms.GroupBox()
 		Me._lblMacAddress_0 = New System.Windows.Forms.Label()
 		Me._txtMacAddress_1 = New System.Windows.Forms.TextBox()
-		Me.txtTORBETECIdentNumber = New System.Windows.Forms.TextBox()
+		Me.txtLMBIdentNumber = New System.Windows.Forms.TextBox()
 		Me._txtMacAddress_0 = New System.Windows.Forms.TextBox()
 		Me._lblMacAddress_1 = New System.Windows.Forms.Label()
 		Me.txtBarcode = New System.Windows.Forms.TextBox()
@@ -25,7 +25,7 @@ Partial Class frmHardwareIdentification
 		Me._txtPPS_3 = New System.Windows.Forms.TextBox()
 		Me._txtSerialDate_0 = New System.Windows.Forms.TextBox()
 		Me.txtSerialNumber = New System.Windows.Forms.TextBox()
-		Me.lblTORBETECIdentNumber = New System.Windows.Forms.Label()
+		Me.lblLMBIdentNumber = New System.Windows.Forms.Label()
 		Me.lblBarcode = New System.Windows.Forms.Label()
 		Me._lblMinus_5 = New System.Windows.Forms.Label()
 		Me._lblMinus_7 = New System.Windows.Forms.Label()
@@ -166,7 +166,7 @@ Partial Class frmHardwareIdentification
 		Me.ssSerie.BackColor = System.Drawing.SystemColors.Control
 		Me.ssSerie.Controls.Add(Me._lblMacAddress_0)
 		Me.ssSerie.Controls.Add(Me._txtMacAddress_1)
-		Me.ssSerie.Controls.Add(Me.txtTORBETECIdentNumber)
+		Me.ssSerie.Controls.Add(Me.txtLMBIdentNumber)
 		Me.ssSerie.Controls.Add(Me._txtMacAddress_0)
 		Me.ssSerie.Controls.Add(Me._lblMacAddress_1)
 		Me.ssSerie.Controls.Add(Me.txtBarcode)
@@ -181,7 +181,7 @@ Partial Class frmHardwareIdentification
 		Me.ssSerie.Controls.Add(Me._txtPPS_3)
 		Me.ssSerie.Controls.Add(Me._txtSerialDate_0)
 		Me.ssSerie.Controls.Add(Me.txtSerialNumber)
-		Me.ssSerie.Controls.Add(Me.lblTORBETECIdentNumber)
+		Me.ssSerie.Controls.Add(Me.lblLMBIdentNumber)
 		Me.ssSerie.Controls.Add(Me.lblBarcode)
 		Me.ssSerie.Controls.Add(Me._lblMinus_5)
 		Me.ssSerie.Controls.Add(Me._lblMinus_7)
@@ -242,21 +242,21 @@ Partial Class frmHardwareIdentification
 		'
 		'txtTORBETECIdentNumber
 		'
-		Me.txtTORBETECIdentNumber.AcceptsReturn = True
-		Me.txtTORBETECIdentNumber.BackColor = System.Drawing.SystemColors.Window
-		Me.txtTORBETECIdentNumber.Cursor = System.Windows.Forms.Cursors.IBeam
-		Me.txtTORBETECIdentNumber.ForeColor = System.Drawing.SystemColors.WindowText
-		Me.txtMacAddress.SetIndex(Me.txtTORBETECIdentNumber, Nothing)
-		Me.txtPPS.SetIndex(Me.txtTORBETECIdentNumber, Nothing)
-		Me.txtSerialDate.SetIndex(Me.txtTORBETECIdentNumber, Nothing)
-		Me.txtBoard.SetIndex(Me.txtTORBETECIdentNumber, Nothing)
-		Me.txtTORBETECIdentNumber.Location = New System.Drawing.Point(150, 181)
-		Me.txtTORBETECIdentNumber.MaxLength = 0
-		Me.txtTORBETECIdentNumber.Name = "txtTORBETECIdentNumber"
-		Me.txtTORBETECIdentNumber.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.txtTORBETECIdentNumber.Size = New System.Drawing.Size(185, 20)
-		Me.txtTORBETECIdentNumber.TabIndex = 50
-		Me.txtTORBETECIdentNumber.Visible = False
+		Me.txtLMBIdentNumber.AcceptsReturn = True
+		Me.txtLMBIdentNumber.BackColor = System.Drawing.SystemColors.Window
+		Me.txtLMBIdentNumber.Cursor = System.Windows.Forms.Cursors.IBeam
+		Me.txtLMBIdentNumber.ForeColor = System.Drawing.SystemColors.WindowText
+		Me.txtMacAddress.SetIndex(Me.txtLMBIdentNumber, Nothing)
+		Me.txtPPS.SetIndex(Me.txtLMBIdentNumber, Nothing)
+		Me.txtSerialDate.SetIndex(Me.txtLMBIdentNumber, Nothing)
+		Me.txtBoard.SetIndex(Me.txtLMBIdentNumber, Nothing)
+		Me.txtLMBIdentNumber.Location = New System.Drawing.Point(150, 181)
+		Me.txtLMBIdentNumber.MaxLength = 0
+		Me.txtLMBIdentNumber.Name = "txtTORBETECIdentNumber"
+		Me.txtLMBIdentNumber.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.txtLMBIdentNumber.Size = New System.Drawing.Size(185, 20)
+		Me.txtLMBIdentNumber.TabIndex = 50
+		Me.txtLMBIdentNumber.Visible = False
 		'
 		'_txtMacAddress_0
 		'
@@ -503,23 +503,23 @@ Partial Class frmHardwareIdentification
 		'
 		'lblTORBETECIdentNumber
 		'
-		Me.lblTORBETECIdentNumber.BackColor = System.Drawing.SystemColors.Control
-		Me.lblTORBETECIdentNumber.Cursor = System.Windows.Forms.Cursors.Default
-		Me.lblTORBETECIdentNumber.ForeColor = System.Drawing.SystemColors.ControlText
-		Me.lblLEDsOnBoardSMC.SetIndex(Me.lblTORBETECIdentNumber, Nothing)
-		Me.lblCANBus.SetIndex(Me.lblTORBETECIdentNumber, Nothing)
-		Me.lblFeedbackDigOrAnl.SetIndex(Me.lblTORBETECIdentNumber, Nothing)
-		Me.lblCANBusSMC.SetIndex(Me.lblTORBETECIdentNumber, Nothing)
-		Me.lblMinus.SetIndex(Me.lblTORBETECIdentNumber, Nothing)
-		Me.lblLEDsOnBoard.SetIndex(Me.lblTORBETECIdentNumber, Nothing)
-		Me.lblMacAddress.SetIndex(Me.lblTORBETECIdentNumber, Nothing)
-		Me.lblTORBETECIdentNumber.Location = New System.Drawing.Point(17, 183)
-		Me.lblTORBETECIdentNumber.Name = "lblTORBETECIdentNumber"
-		Me.lblTORBETECIdentNumber.RightToLeft = System.Windows.Forms.RightToLeft.No
-		Me.lblTORBETECIdentNumber.Size = New System.Drawing.Size(109, 13)
-		Me.lblTORBETECIdentNumber.TabIndex = 51
-		Me.lblTORBETECIdentNumber.Text = "TORBETEC-Identnummer:"
-		Me.lblTORBETECIdentNumber.Visible = False
+		Me.lblLMBIdentNumber.BackColor = System.Drawing.SystemColors.Control
+		Me.lblLMBIdentNumber.Cursor = System.Windows.Forms.Cursors.Default
+		Me.lblLMBIdentNumber.ForeColor = System.Drawing.SystemColors.ControlText
+		Me.lblLEDsOnBoardSMC.SetIndex(Me.lblLMBIdentNumber, Nothing)
+		Me.lblCANBus.SetIndex(Me.lblLMBIdentNumber, Nothing)
+		Me.lblFeedbackDigOrAnl.SetIndex(Me.lblLMBIdentNumber, Nothing)
+		Me.lblCANBusSMC.SetIndex(Me.lblLMBIdentNumber, Nothing)
+		Me.lblMinus.SetIndex(Me.lblLMBIdentNumber, Nothing)
+		Me.lblLEDsOnBoard.SetIndex(Me.lblLMBIdentNumber, Nothing)
+		Me.lblMacAddress.SetIndex(Me.lblLMBIdentNumber, Nothing)
+		Me.lblLMBIdentNumber.Location = New System.Drawing.Point(17, 183)
+		Me.lblLMBIdentNumber.Name = "lblTORBETECIdentNumber"
+		Me.lblLMBIdentNumber.RightToLeft = System.Windows.Forms.RightToLeft.No
+		Me.lblLMBIdentNumber.Size = New System.Drawing.Size(109, 13)
+		Me.lblLMBIdentNumber.TabIndex = 51
+		Me.lblLMBIdentNumber.Text = "TORBETEC-Identnummer:"
+		Me.lblLMBIdentNumber.Visible = False
 		'
 		'lblBarcode
 		'

@@ -129,7 +129,7 @@ Partial Friend Class frmMVC
 			' The reads for one cylinder follow a fixed sequence: the mask word, fly time, the
 			' error word, the main begin and period, then a begin/period pair for each set mask
 			' bit.
-			lMVAExists = PLC.Kommunikation.ReadWord 'mva1-6 = bit 0-5; one injection only = 0; prepost exists = 1-6
+			lMVAExists = Kommunikation.ReadWord 'mva1-6 = bit 0-5; one injection only = 0; prepost exists = 1-6
 			sValvesBankA(wIndex).fFlyTime = GetValveValue(CInt(Definitionen.sMVCNumber.lFlyTime(0)))
 			wCylError = Kommunikation.ReadWord
 			lErrorIndex = Kommunikation.ParamNumberToErrorIndex(CInt(sCylParamsBankA(wIndex).lError))
@@ -166,7 +166,7 @@ Partial Friend Class frmMVC
 			OverlayCheck(sValvesBankA(wIndex))
 		Else
 			
-			lMVAExists = PLC.Kommunikation.ReadWord 'mva1-6 = bit 0-5; one injection only = 0; prepost exists = 1-6
+			lMVAExists = Kommunikation.ReadWord 'mva1-6 = bit 0-5; one injection only = 0; prepost exists = 1-6
 			
 			sValvesBankB(CShort(wIndex - wCylinderBankA)).fFlyTime = GetValveValue(CInt(Definitionen.sMVCNumber.lFlyTime(0)))
 			

@@ -22,7 +22,7 @@ Partial Friend Class frmMVCurrent
         Try
             Dim i As Short
             Dim txtTemp As TextBox = Nothing
-            Dim lblTemp As Label = Nothing
+            Dim lblTemp As System.Windows.Forms.Label = Nothing
 
             i = 0
             ' The loop stops at the first missing index. A gap in the control names leaves every

@@ -125,26 +125,4 @@ Partial Public Class frmMain
         End Select
     End Sub
 
-    ''' <summary>
-    ''' The parameter input line shows the parameter lNumber: number, name and value (0 or an
-    ''' unknown number empties the line).
-    ''' </summary>
-    Public Sub SetParamInInputLine(ByVal lNumber As Integer)
-        Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
-        If lNumber <= 0 Or lIndex = 0 Then
-            txtParaNummer.Text = ""
-            txtParaName.Text = ""
-            txtParaValue.Text = ""
-            Exit Sub
-        End If
-        With sParams(lIndex)
-            txtParaNummer.Text = CStr(.lNumber)
-            txtParaName.Text = .sName
-            txtParaValue.Text = GetParamFormat(lIndex, .fValue, True)
-            txtParaValue.MaxLength = GetMaxLengthParameterValue(.lNumber)
-            ' List 1 holds measured values, which cannot be set.
-            txtParaValue.ReadOnly = (.wListNumber = 1)
-        End With
-    End Sub
-
 End Class

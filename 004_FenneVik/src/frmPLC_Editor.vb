@@ -140,7 +140,7 @@ Friend Class frmPLC_Editor
     End If
 
     For Each lNumber As Integer In sCommonPLC.commonParamsNumber
-      If Not Params.NumberExist(lNumber, Nothing) Then
+      If Not NumberExist(lNumber, Nothing) Then
         Return False
       End If
     Next
@@ -149,7 +149,7 @@ Friend Class frmPLC_Editor
     ' checks 1000 to 1003.
     For i As Integer = 0 To sCommonPLC.MaxConfig.iNoOfVariables - 1
       Dim lNumber = sCommonPLC.commonParamsNumber(2) + i
-      If Not Params.NumberExist(lNumber, Nothing) Then
+      If Not NumberExist(lNumber, Nothing) Then
         Return False
       End If
     Next
@@ -159,7 +159,7 @@ Friend Class frmPLC_Editor
     ' commonParamsNumber(3).
     For i As Integer = 0 To sCommonPLC.MaxConfig.iNoOfBinary * 16 - 1
       Dim lNumber = sCommonPLC.commonParamsNumber(3) + i
-      If Not Params.NumberExist(lNumber, Nothing) Then
+      If Not NumberExist(lNumber, Nothing) Then
         Return False
       End If
     Next

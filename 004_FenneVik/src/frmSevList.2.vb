@@ -63,4 +63,14 @@ Partial Friend Class frmSevList
         Params.NewParamInList(_sevList_0, lIndex, False, True, False, False, True)
     End Sub
 
+    ''' <summary>The parameters of the rows selected in this list leave the mask.</summary>
+    Public Sub RemoveFromMask()
+        With _sevList_0
+            For Each oRow As C1.Win.C1FlexGrid.Row In .Rows.Selected
+                If oRow.UserData IsNot Nothing Then sParams(CInt(oRow.UserData)).bParamInMask = False
+            Next
+        End With
+        SetParamsToMask()
+    End Sub
+
 End Class

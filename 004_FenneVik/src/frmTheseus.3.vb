@@ -23,7 +23,7 @@ Partial Friend Class frmTheseus
         Try
 
             Dim wCount As Short
-            Dim lblLabel As Label
+            Dim lblLabel As System.Windows.Forms.Label
             Dim gauGauge As C1.Win.C1Gauge.C1Gauge
             Dim chrtChart As C1.Win.C1Chart.C1Chart
             Dim GroupBox As GroupBox

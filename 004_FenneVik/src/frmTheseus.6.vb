@@ -117,7 +117,7 @@ Partial Friend Class frmTheseus
                 panGovTime(1).Visible = True
             End If
             panGovTime(1).Caption = sDate
-            sTooltip.SetToolTip(panGovTime(1), sToolTip)
+            Me.sTooltip.SetToolTip(panGovTime(1), sToolTip)
         Else
             If panGovTime(1).Visible Then
                 panGovTime(0).Height = panGovTime(1).Height * 2
@@ -125,7 +125,7 @@ Partial Friend Class frmTheseus
             End If
         End If
         panGovTime(0).Caption = sTime
-        sTooltip.SetToolTip(panGovTime(0), sToolTip)
+        Me.sTooltip.SetToolTip(panGovTime(0), sToolTip)
     End Sub
 
     Public Sub ShowGovTime()

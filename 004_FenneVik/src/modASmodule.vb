@@ -283,8 +283,8 @@ Public Function ComboWidth(ByVal oCombo As C1.Win.C1Input.C1ComboBox, ByVal oFor
 End Function
 
 Public Function GetFontStyle(ByVal bBold As Boolean,
-ByVal bItalic As Boolean, ByVal bUnderline As Boolean,
-ByVal bStrikeout As Boolean) As FontStyle
+ByVal bItalic As Boolean, Optional ByVal bUnderline As Boolean = False,
+Optional ByVal bStrikeout As Boolean = False) As FontStyle
 
 	Dim oS As FontStyle
 

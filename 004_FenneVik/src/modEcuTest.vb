@@ -880,7 +880,7 @@ Module modEcuTest
         If nFunct.IsError = False Then
             ' CInt rounds half to even, so 100.5 gives 100 and 101.5 gives 102.
             lParNumber = CInt(fParNumber)
-            If Params.NumberExist(lParNumber, o) Then
+            If NumberExist(lParNumber, o) Then
                 v = fParNumber
                 EvaluateParNumber = ""
             Else
@@ -947,16 +947,16 @@ Module modEcuTest
                     bOutside = Not bOutside
                     If bOutside Then
                         If InStr(VSplit(wCounter), PLUS & PLUS) <> 0 Then
-                            ' The text left of ++ is repeated after EQUAL, followed by NUMMER and
-                            ' PLUS.
+                            ' The text left of ++ is repeated after EQUAL, followed by PLUS and
+                            ' NUMMER: "i++" becomes "i=i+1".
                             VSplit(wCounter) = Replace(VSplit(wCounter), PLUS & PLUS,
                                                 EQUAL & Left(VSplit(wCounter), InStr(VSplit(wCounter), PLUS & PLUS) - 1) &
-                                                NUMMER & PLUS)
+                                                PLUS & NUMMER)
                         End If
                         If InStr(VSplit(wCounter), MINUS & MINUS) <> 0 Then
                             VSplit(wCounter) = Replace(VSplit(wCounter), MINUS & MINUS,
                                                 EQUAL & Left(VSplit(wCounter), InStr(VSplit(wCounter), MINUS & MINUS) - 1) &
-                                                NUMMER & MINUS)
+                                                MINUS & NUMMER)
                         End If
 
                         VSplit(wCounter) = Replace(VSplit(wCounter), "[", "GetParamValue(")
@@ -1705,7 +1705,7 @@ Module modEcuTest
             End If
             If bOnline And bVersionInit Then
                 ResetControlUnit(True, "", "")
-                If wGlobalHandOver = eErrorNumbers.erNoError Then
+                If wGlobalHandOver = eHandOver._onAutoreset Then
                     muResultText = "Reset control unit successful."
                     muReset = 0
                 Else

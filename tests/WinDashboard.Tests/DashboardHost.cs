@@ -1,5 +1,6 @@
 using System;
 using System.Collections.Generic;
+using System.Collections.ObjectModel;
 using System.IO;
 using System.Linq;
 using System.Windows.Forms;
@@ -27,8 +28,8 @@ namespace WinDashboard.Tests
 			{
 				ParameterCollection = new List<Parameter>
 				{
-					new Parameter { lNumber = 10, sName = "Speed", sUnit = "rpm", sFormat = "0", fParMin = 0, fParMax = 3000, fNk = 1, fValue = 1500 },
-					new Parameter { lNumber = 20, sName = "Switch", sUnit = "", sFormat = "0", fParMin = 0, fParMax = 1, fNk = 1, bBit = true, fValue = 0 }
+					new Parameter { lNumber = 10, sName = "Speed", sUnit = "rpm", sFormat = "0", fParMin = 0, fParMax = 3000, fNk = 1, fValue = 1500, ParPossibleValues = new Collection<KeyValuePair<int, string>>(), ClearTextValues = new Dictionary<int, string>() },
+					new Parameter { lNumber = 20, sName = "Switch", sUnit = "", sFormat = "0", fParMin = 0, fParMax = 1, fNk = 1, bBit = true, fValue = 0, ParPossibleValues = new Collection<KeyValuePair<int, string>>(), ClearTextValues = new Dictionary<int, string> { { 0, "Off" }, { 1, "On" } } }
 				}
 			};
 			oParams.GetParamFormat = (n, v, b) => v.ToString();
@@ -39,6 +40,7 @@ namespace WinDashboard.Tests
 			oParams.ShowModalWindow = f => f.ShowDialog();
 			oParams.ParameterToHost = (p, s) => SentToHost.Add((p.lNumber, p.fValue));
 			Global.MainParameters = oParams;
+			Global.VersionDB = new ConfigPackager { sSoftwareVersionName = "01.00.00", lHardware = 1 };
 			Global.IsEditMode = bEditMode;
 			Global.CurrentFile = "";
 			Form = new DashboardForm { OpenActions = HelperControls.Enums.OpenAction.Create, currentSW = "01.00.00", VersionStatus = ConfigPackager.VersionStatus.Ok };
@@ -50,6 +52,9 @@ namespace WinDashboard.Tests
 		{
 			Global.isFormClosing = true;
 			Form.Dispose();
+			// controls taken off a page are left to the finalizer; it runs while the display is still open
+			GC.Collect();
+			GC.WaitForPendingFinalizers();
 			try { Directory.Delete(Folder, true); } catch (IOException) { }
 		}
 	}

@@ -1532,15 +1532,15 @@ namespace WinDashboard.Dashboard
         /// <param name="bValue"></param>
         internal static void ShowProperty(object dashObject, string propertyName, bool bValue)
         {
-            // Flips the private "browsable" field of the property's BrowsableAttribute by
-            // reflection. The descriptor comes from the type, so the change applies to every
+            // Flips the private flag field of the property's BrowsableAttribute ("browsable" on
+            // .NET, named otherwise on Mono) by reflection. The descriptor comes from the type, so the change applies to every
             // object of that type. The property must carry a Browsable attribute, or attrib is
             // null.
             var MemberDescriptor = TypeDescriptor.GetProperties(dashObject.GetType())[propertyName];
             if (MemberDescriptor != null)
             {
                 var attrib = (BrowsableAttribute)MemberDescriptor.Attributes[typeof(BrowsableAttribute)];
-                attrib.GetType().GetField("browsable", BindingFlags.NonPublic | BindingFlags.Instance).SetValue(attrib, bValue);
+                attrib.GetType().GetFields(BindingFlags.NonPublic | BindingFlags.Instance).First(f => f.FieldType == typeof(bool)).SetValue(attrib, bValue);
             }
         }
 
@@ -1554,7 +1554,7 @@ namespace WinDashboard.Dashboard
             if (MemberDescriptor != null)
             {
                 var attrib = (BrowsableAttribute)MemberDescriptor.Attributes[typeof(BrowsableAttribute)];
-                return (bool)attrib.GetType().GetField("browsable", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(attrib);
+                return (bool)attrib.GetType().GetFields(BindingFlags.NonPublic | BindingFlags.Instance).First(f => f.FieldType == typeof(bool)).GetValue(attrib);
             }
             return false;
         }
@@ -1700,7 +1700,7 @@ namespace WinDashboard.Dashboard
             {
                 C1.Zip.C1ZipFile zipArchive = new C1.Zip.C1ZipFile();
                 string path = System.IO.Path.GetDirectoryName(SaveFile);
-                zipArchive.Open(System.IO.Path.Combine(path, "tmpSave.d2h"));
+                zipArchive.Create(System.IO.Path.Combine(path, "tmpSave.d2h"));
 
                 zipArchive.Entries.Add(System.IO.Path.Combine(Global.TempFolder, System.IO.Path.GetFileName(SaveFile)
                 ));
@@ -1737,7 +1737,7 @@ namespace WinDashboard.Dashboard
             {
                 C1.Zip.C1ZipFile zipArchive = new C1.Zip.C1ZipFile();
                 string path = System.IO.Path.GetDirectoryName(SaveFile);
-                zipArchive.Open(System.IO.Path.Combine(path, "tmpSave.d2h"));
+                zipArchive.Create(System.IO.Path.Combine(path, "tmpSave.d2h"));
                 zipArchive.Entries.Add(SaveFile
                 );
                 foreach (Image f in page.Images)

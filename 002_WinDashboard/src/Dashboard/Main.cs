@@ -2148,7 +2148,6 @@ namespace WinDashboard.Dashboard
                 {
                     stream = File.Open(fileName, FileMode.Open);
                     var objectForLoad = (Main)bFormatter.Deserialize(stream);
-                    bFormatter.Serialize(stream, this);
                     stream.Close();
                     return objectForLoad;
                 }
@@ -2223,7 +2222,7 @@ namespace WinDashboard.Dashboard
                 return false;
             }
 
-            for (var i = 0; i < newHash.Length - 1; i++)
+            for (var i = 0; i < newHash.Length; i++)
             {
                 if (newHash[i] != oldHash[i])
                 {

@@ -15,7 +15,7 @@ namespace WinDashboard.PropertyForms
             InitializeComponent();
         }
 
-        private GaugeObject Model => CurrentObject is UserControls.GaugeControl g ? g.Model : (CurrentObject as UserControls.Gauge10)?.Model;
+        private GaugeObject Model => CurrentObject is UserControls.IGaugeControl g ? g.Model : (CurrentObject as UserControls.Gauge10)?.Model;
 
         private void ConfigScala_Load(object sender, EventArgs e)
         {
@@ -39,7 +39,7 @@ namespace WinDashboard.PropertyForms
                 m.IntervalMarks1 = fMarks;
                 m.IntervalMarks2 = fMarks / 5;
                 m.IntervalLabel = fLabels;
-                if (CurrentObject is UserControls.GaugeControl g)
+                if (CurrentObject is UserControls.IGaugeControl g)
                     g.setupGauge();
                 else if (CurrentObject is UserControls.Gauge10 g10)
                     g10.SetupGauge();

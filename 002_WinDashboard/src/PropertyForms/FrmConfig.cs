@@ -1801,6 +1801,8 @@ namespace WinDashboard.PropertyForms
 			// 
 			this.imageList1.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject("imageList1.ImageStream")));
 			this.imageList1.TransparentColor = System.Drawing.Color.Transparent;
+			// the menu picture list ships no pictures: blank placeholders for its 44 keys
+			if (this.imageList1.Images.Count == 0) for (int i = 0; i < 44; i++) this.imageList1.Images.Add(new System.Drawing.Bitmap(16, 16));
 			this.imageList1.Images.SetKeyName(0, "Empty");
 			this.imageList1.Images.SetKeyName(1, "Empty1");
 			this.imageList1.Images.SetKeyName(2, "MenuItemLoadParam");

@@ -53,7 +53,6 @@ namespace WinDashboard.SetControls
         protected override void ToControl(Dashboard.Checkbox m, C1CheckBox c, Helper o)
         {
             c.Text = Translation.GetCaption(m) ?? "";
-            c.Checked = m.On;
             c.AutoCheck = Global.IsEditMode || m.Enabled();
         }
 
@@ -100,9 +99,9 @@ namespace WinDashboard.SetControls
                         index = cb.Items.Count - 1;
                 }
             }
-            else
+            else if (m.Interval > 0)
             {
-                double step = m.Interval <= 0 ? 1 : m.Interval;
+                double step = m.Interval;
                 for (double v = m.MinValue; v <= m.MaxValue + step / 1000 && cb.Items.Count < 1000; v += step)
                 {
                     string s = p == null ? v.ToString() : v.ToString(p.sFormat);
@@ -282,8 +281,9 @@ namespace WinDashboard.SetControls
             c.ParameterWidth = m.ParameterWidth;
             c.UnitWidth = m.UnitWidth;
             m.Size = c.Size;
+            c.NameCaption = Translation.GetCaption(m) ?? m.ParameterName;
+            c.UnitCaption = m.UnitCaption;
             c.SetControlText();
-            c.SetValue();
         }
 
         internal UserControls.LTLcontainer Create(Helper o, Dashboard.LTLcontainer copy = null, bool bClone = false) => CreateElement(o, copy, bClone);
@@ -335,7 +335,7 @@ namespace WinDashboard.SetControls
 
     internal abstract class FigureBuilder<TModel, TControl> : ElementBuilder<TModel, TControl>
         where TModel : Dashboard.Figure, new()
-        where TControl : UserControls.Figure
+        where TControl : Control, IFigure
     {
         protected override void ToControl(TModel m, TControl c, Helper o)
         {
@@ -458,7 +458,7 @@ namespace WinDashboard.SetControls
 
     internal abstract class GaugeBuilder<TModel, TControl> : ElementBuilder<TModel, TControl>
         where TModel : GaugeObject, new()
-        where TControl : GaugeControl, new()
+        where TControl : Control, IGaugeControl, new()
     {
         protected virtual Size DefaultSize(GaugeTypes t) => new Size(150, 150);
 

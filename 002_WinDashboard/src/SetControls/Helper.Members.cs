@@ -25,7 +25,7 @@ namespace WinDashboard.SetControls
                         ptb.SetControlText();
                 }
                 else if (sctl is UserControls.LTLcontainer ltl)
-                    ltl.SetValue();
+                    ltl.SetControlText();
             }
             catch (Exception ex)
             {

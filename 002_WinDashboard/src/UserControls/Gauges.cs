@@ -10,51 +10,33 @@ namespace WinDashboard.UserControls
 {
     /// <summary>
     /// Gauges of a dashboard page, drawn from their model (scale ends, intervals, colours) with the
-    /// pointer at Value (and the extra pointers at Value1/Value2). The style follows GaugeType.
+    /// pointer at Value (and the extra pointers at Value1/Value2). Each gauge derives straight from
+    /// Transparent; GaugeDrawing holds the drawing they share.
     /// </summary>
-    internal abstract class GaugeControl : Transparent
+    internal interface IGaugeControl
     {
-        private double fValue, fValue1, fValue2;
+        GaugeObject Model { get; set; }
+        string UnitCaption { get; set; }
+        string UnitCaption2 { get; set; }
+        double Value { get; set; }
+        double Value1 { get; set; }
+        double Value2 { get; set; }
+        void setupGauge();
+    }
 
-        internal GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
-        internal string UnitCaption { get; set; }
-        internal string UnitCaption2 { get; set; }
+    internal static class GaugeDrawing
+    {
+        private static double Min(IGaugeControl g) => g.Model?.CalcMinValue ?? 0;
+        private static double Max(IGaugeControl g) => g.Model == null || g.Model.CalcMaxValue <= g.Model.CalcMinValue ? Min(g) + 100 : g.Model.CalcMaxValue;
 
-        internal double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        internal double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        internal double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Takes unit and pointer values from the model and redraws.</summary>
-        internal void setupGauge()
+        private static float Fraction(IGaugeControl g, double v)
         {
-            if (Model != null)
-            {
-                UnitCaption = Model.UnitCaption;
-                UnitCaption2 = Model.UnitCaption2;
-                fValue = Model.Value;
-                fValue1 = Model.Value1;
-                fValue2 = Model.Value2;
-            }
-            Invalidate();
+            return (float)Math.Max(0, Math.Min(1, (v - Min(g)) / (Max(g) - Min(g))));
         }
 
-        internal void SetupGauge()
+        private static string Format(IGaugeControl g, double v)
         {
-            setupGauge();
-        }
-
-        protected double Min => Model?.CalcMinValue ?? 0;
-        protected double Max => Model == null || Model.CalcMaxValue <= Model.CalcMinValue ? Min + 100 : Model.CalcMaxValue;
-
-        protected float Fraction(double v)
-        {
-            return (float)Math.Max(0, Math.Min(1, (v - Min) / (Max - Min)));
-        }
-
-        protected string Format(double v)
-        {
-            string f = Model?.LabelFormat;
+            string f = g.Model?.LabelFormat;
             try
             {
                 return string.IsNullOrEmpty(f) ? v.ToString("G4", CultureInfo.CurrentCulture) : v.ToString(f, CultureInfo.CurrentCulture);
@@ -65,161 +47,343 @@ namespace WinDashboard.UserControls
             }
         }
 
-        protected bool HasPointer(int i)
+        private static bool HasPointer(IGaugeControl g, int i)
         {
-            if (Model == null)
+            if (g.Model == null)
                 return false;
-            var p = i == 1 ? Model.Pointer?.pointer1 : Model.Pointer?.pointer2;
+            var p = i == 1 ? g.Model.Pointer?.pointer1 : g.Model.Pointer?.pointer2;
             return p != null && p.IsHasParameter();
         }
 
-        protected override void OnPaint(PaintEventArgs e)
+        /// <summary>Takes unit and pointer values from the model.</summary>
+        internal static void Setup(IGaugeControl g)
         {
-            e.Graphics.SmoothingMode = SmoothingMode.AntiAlias;
-            Draw(e.Graphics);
+            if (g.Model == null)
+                return;
+            g.UnitCaption = g.Model.UnitCaption;
+            g.UnitCaption2 = g.Model.UnitCaption2;
+            g.Value = g.Model.Value;
+            g.Value1 = g.Model.Value1;
+            g.Value2 = g.Model.Value2;
         }
 
-        protected abstract void Draw(Graphics g);
-
         /// <summary>Round scale from startAngle over sweep degrees.</summary>
-        protected void DrawDial(Graphics g, float startAngle, float sweep, RectangleF r)
+        internal static void DrawDial(Graphics gr, IGaugeControl g, float startAngle, float sweep, RectangleF r)
         {
+            gr.SmoothingMode = SmoothingMode.AntiAlias;
             using (var pen = new Pen(Color.DimGray, 2))
-                g.DrawArc(pen, r, startAngle, sweep);
+                gr.DrawArc(pen, r, startAngle, sweep);
             var c = new PointF(r.Left + r.Width / 2, r.Top + r.Height / 2);
             float radius = r.Width / 2;
-            double interval = Model != null && Model.IntervalLabel > 0 ? Model.IntervalLabel : (Max - Min) / 10;
-            int n = (int)Math.Min(50, Math.Round((Max - Min) / interval));
+            double interval = g.Model != null && g.Model.IntervalLabel > 0 ? g.Model.IntervalLabel : (Max(g) - Min(g)) / 10;
+            int n = (int)Math.Min(50, Math.Round((Max(g) - Min(g)) / interval));
             using (var font = new Font("Microsoft Sans Serif", 7f))
             {
                 for (int i = 0; i <= n; i++)
                 {
-                    double v = Min + i * interval;
-                    double a = (startAngle + sweep * Fraction(v)) * Math.PI / 180;
+                    double v = Min(g) + i * interval;
+                    double a = (startAngle + sweep * Fraction(g, v)) * Math.PI / 180;
                     var p1 = new PointF(c.X + (float)Math.Cos(a) * radius, c.Y + (float)Math.Sin(a) * radius);
                     var p2 = new PointF(c.X + (float)Math.Cos(a) * (radius - 6), c.Y + (float)Math.Sin(a) * (radius - 6));
-                    g.DrawLine(Pens.Black, p1, p2);
-                    string s = Format(v);
-                    var sz = g.MeasureString(s, font);
+                    gr.DrawLine(Pens.Black, p1, p2);
+                    string s = Format(g, v);
+                    var sz = gr.MeasureString(s, font);
                     var pl = new PointF(c.X + (float)Math.Cos(a) * (radius - 14) - sz.Width / 2, c.Y + (float)Math.Sin(a) * (radius - 14) - sz.Height / 2);
-                    g.DrawString(s, font, Brushes.Black, pl);
+                    gr.DrawString(s, font, Brushes.Black, pl);
                 }
-                if (!string.IsNullOrEmpty(UnitCaption))
+                if (!string.IsNullOrEmpty(g.UnitCaption))
                 {
-                    var sz = g.MeasureString(UnitCaption, font);
-                    g.DrawString(UnitCaption, font, Brushes.Black, c.X - sz.Width / 2, c.Y + radius / 3);
+                    var sz = gr.MeasureString(g.UnitCaption, font);
+                    gr.DrawString(g.UnitCaption, font, Brushes.Black, c.X - sz.Width / 2, c.Y + radius / 3);
                 }
             }
-            DrawNeedle(g, c, radius - 4, startAngle + sweep * Fraction(fValue), Color.Red);
-            if (HasPointer(1))
-                DrawNeedle(g, c, radius - 10, startAngle + sweep * Fraction(fValue1), Color.Blue);
-            if (HasPointer(2))
-                DrawNeedle(g, c, radius - 16, startAngle + sweep * Fraction(fValue2), Color.Green);
-            g.FillEllipse(Brushes.Black, c.X - 4, c.Y - 4, 8, 8);
+            DrawNeedle(gr, c, radius - 4, startAngle + sweep * Fraction(g, g.Value), Color.Red);
+            if (HasPointer(g, 1))
+                DrawNeedle(gr, c, radius - 10, startAngle + sweep * Fraction(g, g.Value1), Color.Blue);
+            if (HasPointer(g, 2))
+                DrawNeedle(gr, c, radius - 16, startAngle + sweep * Fraction(g, g.Value2), Color.Green);
+            gr.FillEllipse(Brushes.Black, c.X - 4, c.Y - 4, 8, 8);
         }
 
-        private static void DrawNeedle(Graphics g, PointF c, float len, float angle, Color color)
+        private static void DrawNeedle(Graphics gr, PointF c, float len, float angle, Color color)
         {
             double a = angle * Math.PI / 180;
             using (var pen = new Pen(color, 2))
-                g.DrawLine(pen, c, new PointF(c.X + (float)Math.Cos(a) * len, c.Y + (float)Math.Sin(a) * len));
+                gr.DrawLine(pen, c, new PointF(c.X + (float)Math.Cos(a) * len, c.Y + (float)Math.Sin(a) * len));
         }
 
         /// <summary>Straight scale (horizontal or vertical bar with marks).</summary>
-        protected void DrawBar(Graphics g, bool bVertical)
+        internal static void DrawBar(Graphics gr, IGaugeControl g, Control c, bool bVertical)
         {
-            var r = bVertical ? new RectangleF(Width / 2f - 8, 8, 16, Height - 16) : new RectangleF(8, Height / 2f - 8, Width - 16, 16);
-            g.DrawRectangle(Pens.DimGray, r.X, r.Y, r.Width, r.Height);
-            float f = Fraction(fValue);
+            gr.SmoothingMode = SmoothingMode.AntiAlias;
+            var r = bVertical ? new RectangleF(c.Width / 2f - 8, 8, 16, c.Height - 16) : new RectangleF(8, c.Height / 2f - 8, c.Width - 16, 16);
+            gr.DrawRectangle(Pens.DimGray, r.X, r.Y, r.Width, r.Height);
+            float f = Fraction(g, g.Value);
             var fill = bVertical ? new RectangleF(r.X, r.Bottom - r.Height * f, r.Width, r.Height * f) : new RectangleF(r.X, r.Y, r.Width * f, r.Height);
-            g.FillRectangle(Brushes.SteelBlue, fill);
+            gr.FillRectangle(Brushes.SteelBlue, fill);
             using (var font = new Font("Microsoft Sans Serif", 7f))
             {
-                g.DrawString(Format(Min), font, Brushes.Black, bVertical ? new PointF(r.Right + 2, r.Bottom - 10) : new PointF(r.Left, r.Bottom + 2));
-                g.DrawString(Format(Max), font, Brushes.Black, bVertical ? new PointF(r.Right + 2, r.Top) : new PointF(r.Right - 20, r.Bottom + 2));
-                g.DrawString(Format(fValue) + " " + UnitCaption, font, Brushes.Black, bVertical ? new PointF(0, 0) : new PointF(r.Left, 0));
+                gr.DrawString(Format(g, Min(g)), font, Brushes.Black, bVertical ? new PointF(r.Right + 2, r.Bottom - 10) : new PointF(r.Left, r.Bottom + 2));
+                gr.DrawString(Format(g, Max(g)), font, Brushes.Black, bVertical ? new PointF(r.Right + 2, r.Top) : new PointF(r.Right - 20, r.Bottom + 2));
+                gr.DrawString(Format(g, g.Value) + " " + g.UnitCaption, font, Brushes.Black, bVertical ? new PointF(0, 0) : new PointF(r.Left, 0));
             }
         }
     }
 
     /// <summary>Round gauge.</summary>
-    internal class Gauge1 : GaugeControl
+    internal class Gauge1 : Transparent, IGaugeControl
     {
-        protected override void Draw(Graphics g)
+        private double fValue, fValue1, fValue2;
+
+        public GaugeObject Model { get; set; }
+        internal DashObject DashObject => Model;
+        public string UnitCaption { get; set; }
+        public string UnitCaption2 { get; set; }
+        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
+        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
+        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
+
+        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
+        public void setupGauge()
+        {
+            GaugeDrawing.Setup(this);
+            Invalidate();
+        }
+
+        internal void SetupGauge()
+        {
+            setupGauge();
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
         {
             float s = Math.Min(Width, Height) - 4;
-            DrawDial(g, 135, 270, new RectangleF((Width - s) / 2, (Height - s) / 2, s, s));
+            GaugeDrawing.DrawDial(e.Graphics, this, 135, 270, new RectangleF((Width - s) / 2, (Height - s) / 2, s, s));
         }
     }
 
     /// <summary>Half-round gauge opening to the left.</summary>
-    internal class Gauge2 : GaugeControl
+    internal class Gauge2 : Transparent, IGaugeControl
     {
-        protected override void Draw(Graphics g)
+        private double fValue, fValue1, fValue2;
+
+        public GaugeObject Model { get; set; }
+        internal DashObject DashObject => Model;
+        public string UnitCaption { get; set; }
+        public string UnitCaption2 { get; set; }
+        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
+        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
+        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
+
+        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
+        public void setupGauge()
+        {
+            GaugeDrawing.Setup(this);
+            Invalidate();
+        }
+
+        internal void SetupGauge()
+        {
+            setupGauge();
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
         {
             float s = Math.Min(Width * 2, Height) - 4;
-            DrawDial(g, 90, 180, new RectangleF(Width - s / 2 - 2, (Height - s) / 2, s, s));
+            GaugeDrawing.DrawDial(e.Graphics, this, 90, 180, new RectangleF(Width - s / 2 - 2, (Height - s) / 2, s, s));
         }
     }
 
     /// <summary>Dial.</summary>
-    internal class Gauge3 : GaugeControl
+    internal class Gauge3 : Transparent, IGaugeControl
     {
-        protected override void Draw(Graphics g)
+        private double fValue, fValue1, fValue2;
+
+        public GaugeObject Model { get; set; }
+        internal DashObject DashObject => Model;
+        public string UnitCaption { get; set; }
+        public string UnitCaption2 { get; set; }
+        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
+        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
+        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
+
+        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
+        public void setupGauge()
+        {
+            GaugeDrawing.Setup(this);
+            Invalidate();
+        }
+
+        internal void SetupGauge()
+        {
+            setupGauge();
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
         {
             float s = Math.Min(Width, Height) - 4;
-            DrawDial(g, 180, 180, new RectangleF((Width - s) / 2, (Height - s) / 2 + s / 4, s, s));
+            GaugeDrawing.DrawDial(e.Graphics, this, 180, 180, new RectangleF((Width - s) / 2, (Height - s) / 2 + s / 4, s, s));
         }
     }
 
     /// <summary>Vertical scale.</summary>
-    internal class Gauge4 : GaugeControl
+    internal class Gauge4 : Transparent, IGaugeControl
     {
-        protected override void Draw(Graphics g)
+        private double fValue, fValue1, fValue2;
+
+        public GaugeObject Model { get; set; }
+        internal DashObject DashObject => Model;
+        public string UnitCaption { get; set; }
+        public string UnitCaption2 { get; set; }
+        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
+        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
+        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
+
+        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
+        public void setupGauge()
         {
-            DrawBar(g, true);
+            GaugeDrawing.Setup(this);
+            Invalidate();
+        }
+
+        internal void SetupGauge()
+        {
+            setupGauge();
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            GaugeDrawing.DrawBar(e.Graphics, this, this, true);
         }
     }
 
     /// <summary>Horizontal scale.</summary>
-    internal class Gauge5 : GaugeControl
+    internal class Gauge5 : Transparent, IGaugeControl
     {
-        protected override void Draw(Graphics g)
+        private double fValue, fValue1, fValue2;
+
+        public GaugeObject Model { get; set; }
+        internal DashObject DashObject => Model;
+        public string UnitCaption { get; set; }
+        public string UnitCaption2 { get; set; }
+        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
+        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
+        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
+
+        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
+        public void setupGauge()
         {
-            DrawBar(g, false);
+            GaugeDrawing.Setup(this);
+            Invalidate();
+        }
+
+        internal void SetupGauge()
+        {
+            setupGauge();
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            GaugeDrawing.DrawBar(e.Graphics, this, this, false);
         }
     }
 
     /// <summary>Thermometer.</summary>
-    internal class Gauge6 : GaugeControl
+    internal class Gauge6 : Transparent, IGaugeControl
     {
-        protected override void Draw(Graphics g)
+        private double fValue, fValue1, fValue2;
+
+        public GaugeObject Model { get; set; }
+        internal DashObject DashObject => Model;
+        public string UnitCaption { get; set; }
+        public string UnitCaption2 { get; set; }
+        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
+        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
+        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
+
+        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
+        public void setupGauge()
         {
-            DrawBar(g, true);
-            float r = 12;
-            g.FillEllipse(Brushes.SteelBlue, Width / 2f - r, Height - 2 * r, 2 * r, 2 * r);
+            GaugeDrawing.Setup(this);
+            Invalidate();
+        }
+
+        internal void SetupGauge()
+        {
+            setupGauge();
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
+        {
+            GaugeDrawing.DrawBar(e.Graphics, this, this, true);
+            e.Graphics.FillEllipse(Brushes.SteelBlue, Width / 2f - 12, Height - 24, 24, 24);
         }
     }
 
     /// <summary>Half-round gauge opening to the right.</summary>
-    internal class Gauge7 : GaugeControl
+    internal class Gauge7 : Transparent, IGaugeControl
     {
-        protected override void Draw(Graphics g)
+        private double fValue, fValue1, fValue2;
+
+        public GaugeObject Model { get; set; }
+        internal DashObject DashObject => Model;
+        public string UnitCaption { get; set; }
+        public string UnitCaption2 { get; set; }
+        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
+        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
+        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
+
+        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
+        public void setupGauge()
+        {
+            GaugeDrawing.Setup(this);
+            Invalidate();
+        }
+
+        internal void SetupGauge()
+        {
+            setupGauge();
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
         {
             float s = Math.Min(Width * 2, Height) - 4;
-            DrawDial(g, 270, 180, new RectangleF(2 - s / 2, (Height - s) / 2, s, s));
+            GaugeDrawing.DrawDial(e.Graphics, this, 270, 180, new RectangleF(2 - s / 2, (Height - s) / 2, s, s));
         }
     }
 
     /// <summary>Synchroscope: lamp ("Leuchte") with the phase pointer.</summary>
-    internal class Gauge9 : GaugeControl
+    internal class Gauge9 : Transparent, IGaugeControl
     {
-        protected override void Draw(Graphics g)
+        private double fValue, fValue1, fValue2;
+
+        public GaugeObject Model { get; set; }
+        internal DashObject DashObject => Model;
+        public string UnitCaption { get; set; }
+        public string UnitCaption2 { get; set; }
+        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
+        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
+        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
+
+        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
+        public void setupGauge()
+        {
+            GaugeDrawing.Setup(this);
+            Invalidate();
+        }
+
+        internal void SetupGauge()
+        {
+            setupGauge();
+        }
+
+        protected override void OnPaint(PaintEventArgs e)
         {
             float s = Math.Min(Width, Height) - 4;
-            DrawDial(g, 270, 360, new RectangleF((Width - s) / 2, (Height - s) / 2, s, s));
+            GaugeDrawing.DrawDial(e.Graphics, this, 270, 360, new RectangleF((Width - s) / 2, (Height - s) / 2, s, s));
         }
     }
+
 }
 
 namespace WinDashboard.UserControls

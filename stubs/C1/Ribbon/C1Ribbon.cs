@@ -638,6 +638,27 @@ namespace C1.Win.Ribbon
             base.Refresh();
         }
 
+        /// <summary>The items of all tabs, groups and menus go with the ribbon.</summary>
+        protected override void Dispose(bool disposing)
+        {
+            if (disposing)
+            {
+                var items = new List<ToolStripItem>();
+                foreach (RibbonTab t in Tabs)
+                {
+                    items.Add(t.ToolStripItem);
+                    foreach (RibbonGroup g in t.Groups)
+                        foreach (RibbonItem item in g.Items)
+                            items.Add(item.ToolStripItem);
+                }
+                tabStrip.Items.Clear();
+                itemStrip.Items.Clear();
+                foreach (ToolStripItem item in items)
+                    item.Dispose();
+            }
+            base.Dispose(disposing);
+        }
+
         private void TabButton_Click(object sender, EventArgs e)
         {
             SelectedTab = (RibbonTab)((ToolStripItem)sender).Tag;

@@ -107,7 +107,7 @@ namespace WinDashboard.Dashboard
         public override void Update(Control c, bool bPaste)
         {
             base.Update(c, bPaste);
-            if (c is UserControls.Figure f)
+            if (c is UserControls.IFigure f)
             {
                 f.LineColor = LineColor;
                 f.LineWidth = LineWidth;
@@ -231,9 +231,9 @@ namespace WinDashboard.Dashboard
         [Browsable(true)]
         public double MinValue { get; set; }
         [Browsable(true)]
-        public double MaxValue { get; set; } = 10;
+        public double MaxValue { get; set; }
         [Browsable(true)]
-        public double Interval { get; set; } = 1;
+        public double Interval { get; set; }
     }
 
     [Serializable]
@@ -243,9 +243,9 @@ namespace WinDashboard.Dashboard
         [Browsable(true)]
         public double MinValue { get; set; }
         [Browsable(true)]
-        public double MaxValue { get; set; } = 10;
+        public double MaxValue { get; set; }
         [Browsable(true)]
-        public double Interval { get; set; } = 1;
+        public double Interval { get; set; }
 
         /// <summary>
         /// Fills the list box with "[value] text" entries: the parameter's possible values, else MinValue..MaxValue
@@ -265,9 +265,9 @@ namespace WinDashboard.Dashboard
                         key = lb.Items.Count - 1;
                 }
             }
-            else
+            else if (Interval > 0)
             {
-                double step = Interval <= 0 ? 1 : Interval;
+                double step = Interval;
                 for (double v = MinValue; v <= MaxValue + step / 1000 && lb.Items.Count < 1000; v += step)
                 {
                     lb.Items.Add(new ItemToopTip(v.ToString(), v.ToString()));

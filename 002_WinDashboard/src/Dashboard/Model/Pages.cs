@@ -96,7 +96,7 @@ namespace WinDashboard.Dashboard
             set { isLoaded = value; }
         }
 
-        /// <summary>Makes this an empty page numbered wNumber and appends it to main's page list.</summary>
+        /// <summary>Makes this an empty page numbered wNumber of main (the caller adds it to main's page list).</summary>
         internal void CreateNew(Main main, int wNumber)
         {
             Id = Guid.NewGuid().ToString();
@@ -111,7 +111,6 @@ namespace WinDashboard.Dashboard
             HostContols = new Collection<object>();
             if (PageType == PageType.Standard && main.TabGroups.Count > 0 && main.TabGroups.All(x => x.ControlName != GroupName))
                 GroupName = main.TabGroups[0].ControlName;
-            main.PageList.Add(this);
         }
 
         /// <summary>Makes this page a copy of source (new ids for the page and its elements) after source in the dashboard.</summary>
