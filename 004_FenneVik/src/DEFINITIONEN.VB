@@ -2571,6 +2571,8 @@ Module Definitionen
         eIoCurrOut = 11
         eIoSpeedIn = 12
         eIoBinaryInBWD = 13
+        ePE_GEN = 14 ' generator input of an in/out module (sensor configuration)
+        ePE_PED = 15 ' pedal input of an in/out module
         IO_INPUT_ANALOG = eIoAnalogIn
         IO_INPUT_TEMP = eIoTempIn
         IO_INPUT_PWM = eIoPWMIn

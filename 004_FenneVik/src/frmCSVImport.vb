@@ -104,7 +104,7 @@ Friend Class frmCSVImport
             Case 1
                 sCsvImport.eCsvImportMode = eCsvImportModes.eEDMotorTestBench
             Case 2
-                sCsvImport.eCsvImportMode = eCsvImportModes.eRenvinoDataLogger
+                sCsvImport.eCsvImportMode = eCsvImportModes.eNiemetzDataLogger
             Case 3
                 sCsvImport.eCsvImportMode = eCsvImportModes.eCAT
 

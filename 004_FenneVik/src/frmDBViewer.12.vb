@@ -226,10 +226,10 @@ Partial Friend Class frmDBViewer
         ' redraw.
         tmrZoom.Enabled = False
         If bXYChartMode = False Then
-            ' Converts the wheel range from chart units into display units. With a factor of 60, a
-            ' range of 120 to 600 gives a start of 2 and a time base of 8.
-            fDisplayStart = fWheelZoomMin / fTimeBaseFactor
-            fTimeBase = (fWheelZoomMax - fWheelZoomMin) / fTimeBaseFactor
+            ' Converts the wheel range from chart units into stored time. With a factor of 60, a
+            ' range of 2 to 10 gives a start of 120 and a time base of 480.
+            fDisplayStart = fWheelZoomMin * fTimeBaseFactor
+            fTimeBase = (fWheelZoomMax - fWheelZoomMin) * fTimeBaseFactor
             ShowInChart(fWheelZoomMin, fWheelZoomMax, True)
         Else
             ' In XY mode the wheel range is ignored and the last stored start and time base are

@@ -654,8 +654,8 @@ Partial Friend Class frmDBViewer
         If Not bChanged Or sDB Is Nothing Then Exit Sub
         With lnChartRange.ViewXY.Bands(0)
             If .ValueEnd <= .ValueBegin Then Exit Sub
-            fDisplayStart = Math.Max(fCurveStart, .ValueBegin * fTimeBaseFactor)
-            fTimeBase = Math.Max(fTimeBaseMin, (.ValueEnd - .ValueBegin) * fTimeBaseFactor)
+            fDisplayStart = Math.Max(fCurveStart, .ValueBegin * fTimeBaseFactor * fTimeBaseMin)
+            fTimeBase = Math.Max(fTimeBaseMin, (.ValueEnd - .ValueBegin) * fTimeBaseFactor * fTimeBaseMin)
         End With
         Call RebuildCharts(False)
     End Sub
@@ -671,19 +671,20 @@ Partial Friend Class frmDBViewer
             Exit Sub
         End If
         If NORROLIXMsgBox(CStr(mnuDeleteSection.Tag), MsgBoxStyle.YesNo Or MsgBoxStyle.Question, sLanguage(2054), -1) <> MsgBoxResult.Yes Then Exit Sub
-        Dim fFrom As Double = lnChartRange.ViewXY.Bands(0).ValueBegin * fTimeBaseFactor
-        Dim fTo As Double = lnChartRange.ViewXY.Bands(0).ValueEnd * fTimeBaseFactor
-        If bCombineRecordings Then
+        Dim fFrom As Double = lnChartRange.ViewXY.Bands(0).ValueBegin * fTimeBaseFactor * fTimeBaseMin
+        Dim fTo As Double = lnChartRange.ViewXY.Bands(0).ValueEnd * fTimeBaseFactor * fTimeBaseMin
+        If bCombineRecordings And Not bRealDateOrTimeBase Then
             fFrom -= sRecordInfo(lRecordIndex).fTimeBaseShiftOffset
             fTo -= sRecordInfo(lRecordIndex).fTimeBaseShiftOffset
         End If
         Using sqSQLCmd As SQLiteCommand = sDB.CreateCommand
-            sqSQLCmd.CommandText = "DELETE FROM " & DatabaseTable.RecordData.ToString & sRecordInfo(lRecordIndex).lID.ToString & " WHERE TimeStamp >= @From AND TimeStamp <= @To"
+            sqSQLCmd.CommandText = "DELETE FROM " & DatabaseTable.RecordData.ToString & sRecordInfo(lRecordIndex).lID.ToString & If(bRealDateOrTimeBase, " WHERE RealDate >= @From AND RealDate <= @To", " WHERE TimeStamp >= @From AND TimeStamp <= @To")
             sqSQLCmd.Parameters.AddWithValue("@From", fFrom)
             sqSQLCmd.Parameters.AddWithValue("@To", fTo)
             sqSQLCmd.ExecuteNonQuery()
         End Using
-        Call RebuildCharts(True)
+        ' The record's time range and stop lines change, so it is read again.
+        LoadRecord(sRecorderFileName, lRecordIndex)
     End Sub
 #End Region
 

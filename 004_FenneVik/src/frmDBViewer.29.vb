@@ -24,6 +24,9 @@ Partial Friend Class frmDBViewer
         Dim bOverlay As Boolean
 
         Try
+            ' No file (e.g. the viewer opened without a recording) loads nothing; a file that is no
+            ' recorder database is named in a message.
+            If String.IsNullOrEmpty(sFileName) OrElse Not File.Exists(sFileName) Then Exit Sub
             If Not CheckDataBaseFileStructure(sFileName, True) Then
                 NORROLIXMsgBox(sFileName, MsgBoxStyle.Exclamation, sLanguage(2054), -1)
                 Exit Sub
@@ -33,6 +36,8 @@ Partial Friend Class frmDBViewer
             bCurveLoadInProgress = True
 
             If sDB IsNot Nothing Then
+                ' The settings of the file shown so far are kept in it before another file is opened.
+                If Not String.Equals(sRecorderFileName, sFileName, StringComparison.OrdinalIgnoreCase) Then UpdateDBValues(True, False)
                 sDB.Close()
                 sDB.Dispose()
                 sDB = Nothing
@@ -73,7 +78,7 @@ Partial Friend Class frmDBViewer
                     Using sRead As SQLiteDataReader = sCmd.ExecuteReader
                         If sRead.Read() Then
                             bRowFound = True
-                            bOverlay = GetReaderInteger(sRead, "OverlayEnabled", 0) <> 0
+                            bOverlay = ReadInt(sRead, "OverlayEnabled", 0) <> 0
                         End If
                     End Using
                     If Not bRowFound AndAlso Not bDataBaseIsReadOnly Then
@@ -87,24 +92,24 @@ Partial Friend Class frmDBViewer
                     While sRead.Read() AndAlso lRec < lRecordCount
                         lRec += 1
                         With sRecordInfo(lRec)
-                            .lID = GetReaderInteger(sRead, "ID")
+                            .lID = ReadInt(sRead, "ID", 0)
                             Try
-                                .sRecordingTime = GetRecordingTimeDate(GetReaderString(sRead, "RecordingTime"))
+                                .sRecordingTime = GetRecordingTimeDate(ReadStr(sRead, "RecordingTime"))
                             Catch
                                 .sRecordingTime = Date.MinValue
                             End Try
-                            .fTotalTime = GetReaderDouble(sRead, "TotalTime")
+                            .fTotalTime = ReadDbl(sRead, "TotalTime")
                             .fTotalTimeOriginal = .fTotalTime
-                            .sComment = GetReaderString(sRead, "Comment")
-                            .fDisplayStart = GetReaderDouble(sRead, "DisplayStart")
-                            .fTimeBase = GetReaderDouble(sRead, "TimeBase")
-                            .lXAxis = GetReaderInteger(sRead, "XAxis", 1)
-                            .lCurveIndex = GetReaderInteger(sRead, "CurveIndex", 0)
-                            .sSoftwareVersionName = GetReaderString(sRead, "SoftwareVersion")
-                            .sSystemName = GetReaderString(sRead, "System")
-                            .sParFile = GetReaderString(sRead, "ParFile")
-                            .bUseForGrouping = GetReaderInteger(sRead, "Overlay", 0) <> 0
-                            .fTimeBaseShiftOffset = GetReaderDouble(sRead, "TimeOffset")
+                            .sComment = ReadStr(sRead, "Comment")
+                            .fDisplayStart = ReadDbl(sRead, "DisplayStart")
+                            .fTimeBase = ReadDbl(sRead, "TimeBase")
+                            .lXAxis = ReadInt(sRead, "XAxis", 1)
+                            .lCurveIndex = ReadInt(sRead, "CurveIndex", 0)
+                            .sSoftwareVersionName = ReadStr(sRead, "SoftwareVersion")
+                            .sSystemName = ReadStr(sRead, "System")
+                            .sParFile = ReadStr(sRead, "ParFile")
+                            .bUseForGrouping = ReadInt(sRead, "Overlay", 0) <> 0
+                            .fTimeBaseShiftOffset = ReadDbl(sRead, "TimeOffset")
                             If Double.IsNaN(.fTimeBaseShiftOffset) Then .fTimeBaseShiftOffset = 0
                             .bStopLineTableDetermined = False
                             .sStopLineTable = Nothing
@@ -219,31 +224,31 @@ Partial Friend Class frmDBViewer
                         While sRead.Read()
                             Dim oGraph As New GraphStruct
                             With oGraph
-                                .lID = GetReaderInteger(sRead, "ID")
+                                .lID = ReadInt(sRead, "ID", 0)
                                 .lRecIndex = lRec
-                                .lNumber = GetReaderInteger(sRead, "ParNumber", 0)
-                                .sName = GetReaderString(sRead, "ParName")
-                                .sUnit = GetReaderString(sRead, "Unit")
-                                .sFormat = GetReaderString(sRead, "Format")
+                                .lNumber = ReadInt(sRead, "ParNumber", 0)
+                                .sName = ReadStr(sRead, "ParName")
+                                .sUnit = ReadStr(sRead, "Unit")
+                                .sFormat = ReadStr(sRead, "Format")
                                 If String.IsNullOrEmpty(.sFormat) Then .sFormat = "0.000"
                                 .bHexValue = (.sFormat = "FormatHex")
-                                .fParMin = GetReaderDouble(sRead, "ParMin")
-                                .fParMax = GetReaderDouble(sRead, "ParMax")
-                                .fGraphMin = GetReaderDouble(sRead, "GraphMin")
-                                .fGraphMax = GetReaderDouble(sRead, "GraphMax")
+                                .fParMin = ReadDbl(sRead, "ParMin")
+                                .fParMax = ReadDbl(sRead, "ParMax")
+                                .fGraphMin = ReadDbl(sRead, "GraphMin")
+                                .fGraphMax = ReadDbl(sRead, "GraphMax")
                                 ' A range never stored (both 0) starts as the parameter's limits.
                                 If .fGraphMin = 0 AndAlso .fGraphMax = 0 Then .fGraphMin = .fParMin : .fGraphMax = .fParMax
                                 If Double.IsNaN(.fGraphMin) Then .fGraphMin = 0
                                 If Double.IsNaN(.fGraphMax) OrElse .fGraphMax <= .fGraphMin Then .fGraphMax = .fGraphMin + 1
-                                .bVisible = GetReaderInteger(sRead, "Visible", 1) <> 0
-                                .bSeriesInverted = GetReaderInteger(sRead, "Inverted", 0) <> 0
-                                .bSeriesHighLight = GetReaderInteger(sRead, "Highlight", 0) <> 0
-                                .lColorDark = GetReaderInteger(sRead, "ColorBlack", 0)
-                                .lColorBright = GetReaderInteger(sRead, "ColorBright", 0)
+                                .bVisible = ReadInt(sRead, "Visible", 1) <> 0
+                                .bSeriesInverted = ReadInt(sRead, "Inverted", 0) <> 0
+                                .bSeriesHighLight = ReadInt(sRead, "Highlight", 0) <> 0
+                                .lColorDark = ReadInt(sRead, "ColorBlack", 0)
+                                .lColorBright = ReadInt(sRead, "ColorBright", 0)
                                 ' Channels without stored colours take the default palette by position.
                                 If .lColorDark = 0 Then .lColorDark = lDefaultColorDark(oGraphs.Count Mod lDefaultColorDark.Length)
                                 If .lColorBright = 0 Then .lColorBright = lDefaultColorBright(oGraphs.Count Mod lDefaultColorBright.Length)
-                                .sVirtualSeriesFormula = GetReaderString(sRead, "SeriesFormula")
+                                .sVirtualSeriesFormula = ReadStr(sRead, "SeriesFormula")
                                 .bIsVirtualSeries = Not String.IsNullOrEmpty(.sVirtualSeriesFormula)
                                 .bIsBinary = Not .bIsVirtualSeries AndAlso .fParMin = 0 AndAlso .fParMax = 1
                                 .fDataMin = Double.NaN : .fDataMax = Double.NaN : .fDataAvg = Double.NaN
@@ -311,8 +316,8 @@ Partial Friend Class frmDBViewer
                         sCmd.CommandText = String.Format("SELECT DisplayStart, TimeBase FROM {0} WHERE ID = 1", DatabaseTable.DataBaseInfo)
                         Using sRead As SQLiteDataReader = sCmd.ExecuteReader
                             If sRead.Read() Then
-                                fDisplayStart = GetReaderDouble(sRead, "DisplayStart")
-                                fTimeBase = GetReaderDouble(sRead, "TimeBase")
+                                fDisplayStart = ReadDbl(sRead, "DisplayStart")
+                                fTimeBase = ReadDbl(sRead, "TimeBase")
                             End If
                         End Using
                     End Using
@@ -801,6 +806,29 @@ Partial Friend Class frmDBViewer
                 e.Cancel = True
         End Select
     End Sub
+
+    ''' <summary>True when the reader has the column (older files, or read-only ones that could not be brought up to date, lack some).</summary>
+    Private Function HasColumn(ByVal sRead As SQLiteDataReader, ByVal sColumn As String) As Boolean
+        For c As Integer = 0 To sRead.FieldCount - 1
+            If String.Equals(sRead.GetName(c), sColumn, StringComparison.OrdinalIgnoreCase) Then Return True
+        Next
+        Return False
+    End Function
+
+    Private Function ReadInt(ByVal sRead As SQLiteDataReader, ByVal sColumn As String, ByVal lDefault As Integer) As Integer
+        If Not HasColumn(sRead, sColumn) Then Return lDefault
+        Return GetReaderInteger(sRead, sColumn, lDefault)
+    End Function
+
+    Private Function ReadDbl(ByVal sRead As SQLiteDataReader, ByVal sColumn As String) As Double
+        If Not HasColumn(sRead, sColumn) Then Return 0
+        Return GetReaderDouble(sRead, sColumn)
+    End Function
+
+    Private Function ReadStr(ByVal sRead As SQLiteDataReader, ByVal sColumn As String) As String
+        If Not HasColumn(sRead, sColumn) Then Return String.Empty
+        Return GetReaderString(sRead, sColumn)
+    End Function
 
     ''' <summary>Grid spacing for min..max with about lLines lines (1, 2 or 5 times a power of ten).</summary>
     Private Function GetGridDelta(ByVal min As Double, ByVal max As Double, ByVal lLines As Integer) As Double

@@ -54,7 +54,9 @@ Partial Friend Class frmDataLogger
                 oRecord.iTimeAfter = ReadWord()
                 oRecord.SnapshotsCount = ReadByte()
                 oRecord.iSnapshotsSize = ReadLong()
-                oRecord.TimeFirstActive = ConvertToDate(ReadLong())
+                oRecord.iRecordSize = ReadLong()
+                Dim lFirstActive As Integer = ReadLong()
+                oRecord.TimeFirstActive = If(lFirstActive = 0, Date.FromOADate(0), ConvertToDate(lFirstActive))
 
                 ' parameters: one word per parameter number
                 GetInfo(eTypeCommand.eGetRecordParam, oRecord.idRecord)
@@ -128,7 +130,7 @@ Partial Friend Class frmDataLogger
                 sBlock.Append(ChrW(eTypeCommand.eSetRecordInfo) & ChrW(oRecord.idRecord))
                 sBlock.Append(WordToBytes(oRecord.iTimeSpan) & WordToBytes(oRecord.iBitsConf) & WordToBytes(oRecord.iDurationRecByCondition))
                 sBlock.Append(WordToBytes(oRecord.iTimeBefore) & WordToBytes(oRecord.iTimeAfter) & ChrW(oRecord.SnapshotsCount And &HFF))
-                sBlock.Append(LongToBytes(oRecord.iSnapshotsSize) & LongToBytes(0))
+                sBlock.Append(LongToBytes(oRecord.iSnapshotsSize) & LongToBytes(oRecord.iRecordSize) & LongToBytes(0))
                 oBlocks.Add(sBlock.ToString)
 
                 sBlock.Clear()
@@ -425,17 +427,22 @@ Partial Friend Class frmDataLogger
     ''' <summary>Ctrl+E (development): writes one read of the selected record (GetDataLoggerSampleData) to the recording file.</summary>
     Private Sub ReadDataLoggerSample(ByVal oSampleData As Object)
         Dim sSample As String = CStr(If(oSampleData, ""))
-        Dim iRecordId As Integer = CInt(Me.Invoke(Function() FlxRecordInfo(FlxRecordInfo.Row, 0)))
-        bSaveInDBFile = False
-        NewTime = DateTime.MinValue : OldTime = DateTime.MinValue : StartTime = DateTime.MinValue
-        fRecTime = 0 : bNewRec = True : iEventNumInFile = 0 : bInitSaveFile = False
-        sDataLoggerFile = sExportPath & GetFileName(eTypeRecords.Base) & sFileExtensionByDefault
-        DataLoggerWriter = New StreamWriter(sDataLoggerFile, False, Encoding.Default)
-        Try
-            WriteDataLoggerToFile(sSample, iRecordId, True)
-        Finally
-            DataLoggerWriter.Close()
-        End Try
+        ' runs on the task; the grid, the file name and the writer belong to the window
+        Me.Invoke(Sub()
+                      Dim iRecordId As Integer = CInt(FlxRecordInfo(FlxRecordInfo.Row, 0))
+                      Dim bSaveInDB As Boolean = bSaveInDBFile
+                      bSaveInDBFile = False
+                      NewTime = DateTime.MinValue : OldTime = DateTime.MinValue : StartTime = DateTime.MinValue
+                      fRecTime = 0 : bNewRec = True : iEventNumInFile = 0 : bInitSaveFile = False
+                      sDataLoggerFile = sExportPath & GetFileName(eTypeRecords.Base) & sFileExtensionByDefault
+                      DataLoggerWriter = New StreamWriter(sDataLoggerFile, False, Encoding.Default)
+                      Try
+                          WriteDataLoggerToFile(sSample, iRecordId, True)
+                      Finally
+                          DataLoggerWriter.Close()
+                          bSaveInDBFile = bSaveInDB
+                      End Try
+                  End Sub)
     End Sub
 
     Private Sub AuslesenDataFehler(ByVal oTaskDone As Task)
@@ -457,8 +464,8 @@ Partial Friend Class frmDataLogger
     End Sub
 
     ''' <summary>
-    ''' Reads one record configuration from the front of sBuffer (same layout as the answer to
-    ''' subcommand 11, followed by the parameter count byte and the parameter words) and removes it.
+    ''' Reads one record configuration from the front of sBuffer (the layout of the answer to
+    ''' subcommand 11, then the parameter count byte and the parameter words) and removes it.
     ''' </summary>
     Private Sub SetDataToDataLoggerObject(ByVal oRecord As RecordInfo, ByVal sBuffer As StringBuilder)
         Dim iPos As Integer = 0
@@ -471,7 +478,9 @@ Partial Friend Class frmDataLogger
         oRecord.iTimeAfter = ReadBuffer(iPos, 2)
         oRecord.SnapshotsCount = ReadBuffer(iPos, 1)
         oRecord.iSnapshotsSize = ReadBuffer(iPos, 4)
-        oRecord.TimeFirstActive = ConvertToDate(ReadBuffer(iPos, 4))
+        oRecord.iRecordSize = ReadBuffer(iPos, 4)
+        Dim lFirstActive As Integer = ReadBuffer(iPos, 4)
+        oRecord.TimeFirstActive = If(lFirstActive = 0, Date.FromOADate(0), ConvertToDate(lFirstActive))
         Dim iCount As Integer = ReadBuffer(iPos, 1)
         For i As Integer = 1 To iCount
             oRecord.AddParam(i, ReadBuffer(iPos, 2))

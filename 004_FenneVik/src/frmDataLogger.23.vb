@@ -13,6 +13,21 @@ Partial Friend Class frmDataLogger
     ''' Element and attribute names of the configuration file, read by BasicImportConfiguration
     ''' and written by BasicExportConfiguration.
     ''' </summary>
+    ''' <summary>
+    ''' Fields the window needs before Load: the logger list, the byte buffer of dump files, the
+    ''' empty record set, the memory and event names and the default file extension of recordings.
+    ''' </summary>
+    Private Sub InitDataLoggerFields()
+        oMainInfoOfDatalogers = New MainInfoOfDatalogers()
+        sInBuffer1 = New System.Text.StringBuilder()
+        oDataRecords = New RecordsInfo With {.oDataInfo = oDataLoggerInfo}
+        oDataRecordsNew = New RecordsInfo With {.oDataInfo = oDataLoggerInfo}
+        sMemoryType = [Enum].GetNames(GetType(eTypeMemory))
+        sCustomEvent = [Enum].GetName(GetType(EventsInRec), EventsInRec.CustomEvent)
+        sFileExtensionByDefault = ".rec"
+        InitXmlNames()
+    End Sub
+
     Private Sub InitXmlNames()
         sXmlFileField = {"DataLogger", "Version"}
         sXmlStartName = {"Records", "Record", "Condition", "FileInfo", "Event"}

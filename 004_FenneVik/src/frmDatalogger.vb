@@ -4,7 +4,7 @@ Partial Friend Class frmDataLogger
 
     Public Sub New()
         InitializeComponent()
-        InitXmlNames()
+        InitDataLoggerFields()
     End Sub
 
     Friend WithEvents tabRecord As C1.Win.C1Command.C1DockingTabPage

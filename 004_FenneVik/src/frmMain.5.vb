@@ -157,10 +157,10 @@ Partial Public Class frmMain
             Case "btnScanNetwork"
                 ' The network scan acts only for CAN or UDP; any other default communication type
                 ' does nothing.
-                If wDefComm = PLC.Communication.CommTypes.Can Then
+                If wDefComm = Kommunikation.eCommunicationType.cCAN Then
                     MenuItemCanComm_Click(Nothing, Nothing)
                 End If
-                If wDefComm = PLC.Communication.CommTypes.UDP Then
+                If wDefComm = Kommunikation.eCommunicationType.cUDP Then
                     MenuItemUDPComm_Click(Nothing, Nothing)
                 End If
             Case "btnAccess"

@@ -506,11 +506,11 @@ Partial Friend Class frmSensorConfig
 			' case wins.
 			Select Case wTypNum
 				Case 0 ' Generator
-					bChannelType = IsChannelType(wChannelNum, ePE_GEN)
+					bChannelType = IsChannelType(wChannelNum, eIoType.ePE_GEN)
 				Case wTempChanType ' ModulTemp Standard oder universal
-					bChannelType = IsChannelType(wChannelNum, eIoTempIn, sSensorTypes(wTypNum).wTempLinIndex)
+					bChannelType = IsChannelType(wChannelNum, eIoType.eIoTempIn, sSensorTypes(wTypNum).wTempLinIndex)
 				Case 1 ' Pedal
-					bChannelType = IsChannelType(wChannelNum, ePE_PED)
+					bChannelType = IsChannelType(wChannelNum, eIoType.ePE_PED)
 				Case Else
 					bChannelType = True
 			End Select

@@ -1,5 +1,6 @@
 // Stand-in for ComponentOne C1.Win.Ribbon (C1Ribbon and its tabs, groups, buttons, toggle/split buttons,
-// menus, check/numeric boxes, labels, application menu) as used by 002_WinDashboard.
+// menus, check/numeric boxes, labels, application menu, and the C1StatusBar with its panes) as used by
+// 002_WinDashboard.
 // Built on WinForms: the ribbon is a Control holding a tab strip (application menu + one button per tab)
 // and an item strip that shows the groups of the selected tab. Every ribbon item owns one ToolStripItem
 // and raises the events (Click, CheckedChanged, ValueChanged, ...) that the dashboard handles.
