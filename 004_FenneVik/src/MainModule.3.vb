@@ -528,8 +528,8 @@ Partial Module MainModule
                     Case Else
 
                 End Select
-                .Items("btncomm").Text = sCommTypeMenu
-                .Items("btncomm").ToolTipText = sLanguage(1858)
+                .Items("btnComm").Text = sCommTypeMenu
+                .Items("btnComm").ToolTipText = sLanguage(1858)
 
                 gfrmMain.mnuSeriell.Text = sLanguage(877)
                 gfrmMain.mnuUdp.Text = sLanguage(1954)  ' UDP Kommunikation

@@ -54,21 +54,20 @@ Partial Module Params
         End Function
 
         ''' <summary>
-        ''' The PLC code string is a row of 4-digit hex words; the last word is the sum of all
-        ''' words before it (16 bit).
+        ''' A PLC code string as PrepareDataForSaveInFile writes it: hex throughout, ten 4-digit
+        ''' header words, then one 4-digit word per parameter (header word 1, MaxConfig
+        ''' iNoOfParameters) and two digits per code byte (header word 8, CurrConfig iCodeSize);
+        ''' the string must have exactly that length.
         ''' </summary>
         Public Overrides Function VerifyChecksum(ByVal plcCodeString As String) As Boolean
             Dim sCode As String = (plcCodeString & "").Replace(vbCr, "").Replace(vbLf, "").Trim
-            Dim lSum As Integer = 0
-            If sCode.Length < 8 Or sCode.Length Mod 4 <> 0 Then Return False
-            Try
-                For i As Integer = 0 To sCode.Length - 8 Step 4
-                    lSum = (lSum + Convert.ToInt32(sCode.Substring(i, 4), 16)) And &HFFFF
-                Next
-                Return lSum = Convert.ToInt32(sCode.Substring(sCode.Length - 4, 4), 16)
-            Catch ex As FormatException
-                Return False
-            End Try
+            If sCode.Length < 40 Then Return False
+            For Each c As Char In sCode
+                If Not Uri.IsHexDigit(c) Then Return False
+            Next
+            Dim lParameters As Integer = Convert.ToInt32(sCode.Substring(4, 4), 16)
+            Dim lCodeSize As Integer = Convert.ToInt32(sCode.Substring(32, 4), 16)
+            Return sCode.Length = 40 + 4 * lParameters + 2 * lCodeSize
         End Function
     End Class
 

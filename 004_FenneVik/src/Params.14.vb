@@ -48,10 +48,7 @@ Partial Module Params
             Next
             If bWithPLC AndAlso sCommonPLC.oPLCCode IsNot Nothing AndAlso sCommonPLC.CurrConfig.iCodeSize > 0 Then
                 sText.AppendLine("[PLC]")
-                For Each lWord As Integer In sCommonPLC.oPLCCode
-                    sText.Append(Hex(lWord And &HFFFF).PadLeft(4, "0"c))
-                Next
-                sText.AppendLine()
+                sText.AppendLine(sCommonPLC.PrepareDataForSaveInFile())
                 sText.AppendLine("[PLCEnd]")
             End If
             Return ConvertTextAndSaveToFile(sFileName, sText.ToString, bCoded)

@@ -40,7 +40,15 @@ Partial Module Params
         Dim oList As New List(Of HwParameters.Parameter)
         If Kommunikation.sParams IsNot Nothing Then
             For i As Integer = 1 To UBound(Kommunikation.sParams)
-                If Kommunikation.sParams(i) IsNot Nothing AndAlso Kommunikation.sParams(i).wLevel <= wAktLevel Then oList.Add(Kommunikation.sParams(i))
+                If Kommunikation.sParams(i) IsNot Nothing AndAlso Kommunikation.sParams(i).wLevel <= wAktLevel Then
+                    ' The dashboard's lists and combo boxes offer the value descriptions as (value, text).
+                    Dim sTexts() As String = GetParValDescription(Kommunikation.sParams(i).lParValDescriptionIndex)
+                    Kommunikation.sParams(i).ParPossibleValues = New System.Collections.ObjectModel.Collection(Of KeyValuePair(Of Integer, String))
+                    For j As Integer = 0 To UBound(sTexts)
+                        If Not String.IsNullOrEmpty(sTexts(j)) Then Kommunikation.sParams(i).ParPossibleValues.Add(New KeyValuePair(Of Integer, String)(j, sTexts(j)))
+                    Next
+                    oList.Add(Kommunikation.sParams(i))
+                End If
             Next
         End If
         sParamClass.ParameterCollection = oList

@@ -17,7 +17,7 @@ Partial Module Params
     '--------------------------------------
     Public sParamClass As New HwParameters.Parameters
 
-    Dim cnn As New OleDbConnection
+    Dim cnn As OleDbConnection
     Dim connectionstring As String
 
     Private Sub BuildConnectionString(ByVal sPathDB As String)

@@ -58,6 +58,8 @@ Partial Friend Class frmCurve
         Dim lIndexX, lIndexY As Integer
         Dim sSection As String
         Try
+            ' The curve chosen in the list (SetNewCurve chooses it there too).
+            If cmbCurve.SelectedIndex >= 0 Then wCurveIndex = CType(cmbCurve.SelectedItem, Comboboxstructur).lItemdata
             With sCurve(wCurveIndex)
                 sMsgBoxTitle = .sName
                 lIndexX = GetParamIndexOfNumber(.sParam(0).X)
@@ -114,15 +116,13 @@ Partial Friend Class frmCurve
                     AddToSet(.sMeasParam.X, wMeasCurveSetNumber)
                     AddToSet(.sMeasParam.Y, wMeasCurveSetNumber)
                 End If
-                If bOnline Then
-                    If bMeasOrEditCurve Then
-                        For k As Integer = 0 To .wMaxParCount
-                            AddToSet(.sParam(k).X, wMeasCurveSetNumber)
-                            AddToSet(.sParam(k).Y, wMeasCurveSetNumber)
-                        Next
-                    End If
-                    If sSet(wMeasCurveSetNumber).wSetLength > 0 Then MakeSet(wMeasCurveSetNumber)
+                If bMeasOrEditCurve Then
+                    For k As Integer = 0 To .wMaxParCount
+                        AddToSet(.sParam(k).X, wMeasCurveSetNumber)
+                        AddToSet(.sParam(k).Y, wMeasCurveSetNumber)
+                    Next
                 End If
+                If bOnline And sSet(wMeasCurveSetNumber).wSetLength > 0 Then MakeSet(wMeasCurveSetNumber)
                 cmdStartStop.Visible = bMeasParam Or bMeasOrEditCurve
 
                 If .lActivateParam <> 0 Then
@@ -325,6 +325,7 @@ Partial Friend Class frmCurve
         Try
             Select Case eStatus
                 Case eCommStatus.eChangeToOnline
+                    If sSet(wMeasCurveSetNumber).wSetLength > 0 Then MakeSet(wMeasCurveSetNumber)
                     cmdStartStop.Enabled = True
                     cmdSendData.Enabled = fCurveValue(wCurveIndex).bValuesChanged
                     chkDirectToGovernor.Enabled = True

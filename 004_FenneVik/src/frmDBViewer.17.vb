@@ -392,7 +392,7 @@ Partial Friend Class frmDBViewer
                                                         ' Only annotations inside the currently shown X
                                                         ' range belong to the exported window.
                                                         If .TargetAxisValues.X >= lnChartMain.ViewXY.XAxes(0).Minimum AndAlso .TargetAxisValues.X <= lnChartMain.ViewXY.XAxes(0).Maximum Then
-                                                            Call UpdateAnnotation(i, lNewRecordIndex, sDB, 0)
+                                                            Call UpdateAnnotation(i, lNewRecordIndex, sRecDB, 0)
                                                         End If
                                                     End If
                                                 End With

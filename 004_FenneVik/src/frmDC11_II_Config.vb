@@ -518,6 +518,7 @@ Partial Friend Class frmDC11_II_Config
         Dim sText As String = CStr(flxGrd(e.Row, e.Col))
         If mComboMap Is Nothing OrElse String.IsNullOrEmpty(sText) Then Exit Sub
         If mComboMap.Contains(sText) Then
+            SetValue(kDC11_II_ConfigBase + CInt(flxGrd.Rows(e.Row).UserData), CDbl(mComboMap(sText)), Me.Handle.ToInt32)
             bChannelChanged = True
         End If
         ShowAllValues()

@@ -117,8 +117,6 @@ Partial Friend Class frmDataLogger
             sqlTransaction = sDB.BeginTransaction()
         End If
 
-        ' The update that writes TotalTime below uses the Count of this dictionary as the record
-        ' id.
         If oMainInfoOfDatalogers.DatalogerVersion > 1 Then CollCommentChanges = New Dictionary(Of Integer, Dictionary(Of String, Integer))
         If IsRequireNewDatalogger(iCurRecordId) Then
             DataLoggerWriterExtra = New MyStreamWriter(System.IO.Path.GetDirectoryName(sDataLoggerFile) & "\" & System.IO.Path.GetFileNameWithoutExtension(sDataLoggerFile) & ".txt", False, System.Text.Encoding.Default)
@@ -254,7 +252,7 @@ Partial Friend Class frmDataLogger
                     ' stores it with the invariant culture.
                     DataLoggerWriter.Write("[TotalTime]" & vbNewLine & Format(fRecTime, "0.000") & vbNewLine)
                 Else
-                    UpdateTable(DatabaseTable.RecordInfo, New (String, Object)() {("@TotalTime", Math.Round(fRecTime, 3).ToString(CultureInfo.InvariantCulture))}, sDB, $"update {DatabaseTable.RecordInfo} set TotalTime=@TotalTime  where id=" & CollCommentChanges.Count.ToString())
+                    UpdateTable(DatabaseTable.RecordInfo, New (String, Object)() {("@TotalTime", Math.Round(fRecTime, 3).ToString(CultureInfo.InvariantCulture))}, sDB, $"update {DatabaseTable.RecordInfo} set TotalTime=@TotalTime  where id=" & iTableNumber.ToString())
                     sqlTransaction.Commit()
                 End If
             End If

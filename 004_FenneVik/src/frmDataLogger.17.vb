@@ -14,13 +14,13 @@ Partial Friend Class frmDataLogger
     End Enum
 
     ''' <summary>
-    ''' Layout of flxSnapShotsInfo: one fixed header row, the download button after the state
-    ''' column; iOneIndent turns a count into the last index.
+    ''' Layout of flxSnapShotsInfo (2 columns): one fixed header row, the download button at the
+    ''' right end of the state column; iOneIndent turns a count into the last index.
     ''' </summary>
     Enum eFlxConf
         iFixedRows = 1
         iOneIndent = 1
-        iColIndex_CustomDownloadSnap = 2
+        iColIndex_CustomDownloadSnap = 1
     End Enum
 
     ''' <summary>

@@ -105,6 +105,8 @@ Partial Friend Class frmDataLogger
                     End If
                 End If
 
+                ' the monitor (Timer1_Tick) sets isExistFalseData of these records
+                AddHandler oRecord.FalseDataDetected, AddressOf Record_FalseDataDetected
                 oRecords.Add(oRecord)
             Next
 
@@ -254,11 +256,12 @@ Partial Friend Class frmDataLogger
     End Function
 
     ''' <summary>
-    ''' Writes the complete samples of sAllRecords to the recording (DataLoggerWriter or sDB) and
-    ''' returns the bytes of an incomplete last sample. A sample is: time (long, seconds), event
+    ''' Writes one block the unit sent (whole samples, then its 2 checksum bytes, as sInBuffer
+    ''' holds it after WaitForBytes) to the recording (DataLoggerWriter or sDB); nothing is left
+    ''' over, so "" is returned. A sample is: time (long, the RTC format of ConvertToDate), event
     ''' id (byte), [milliseconds (word) for a ms record], one word per parameter, [event value
-    ''' (word) from protocol 4 on]; see RecordInfo.GetCountByteInSample. bLastCall closes the
-    ''' recording ([TotalTime]).
+    ''' (word) from protocol 4 on]; see RecordInfo.GetCountByteInSample. A time going back starts
+    ''' a new recording. bLastCall closes the recording ([TotalTime]).
     ''' </summary>
     Private Function WriteDataLoggerToFile(ByVal sAllRecords As String, ByVal iRecordId As Integer, ByVal bLastCall As Boolean) As String
         Dim oRecord As RecordInfo = oDataRecords("id" & iRecordId)
@@ -269,9 +272,10 @@ Partial Friend Class frmDataLogger
         If iSampleSize <= 0 Then iSampleSize = 5 + iParamsCount * 2
         Dim lNumbers() As Integer = oRecord.oNumParams.OrderBy(Function(x) x.Key).Select(Function(x) x.Value).ToArray()
         Dim wPos As Integer = 0
+        Dim wDataLen As Integer = Math.Max(0, sBuffer.Length - 2)
 
         Try
-            Do While wPos + iSampleSize <= sBuffer.Length
+            Do While wPos + iSampleSize <= wDataLen
                 Dim iPos As Integer = wPos
                 Dim lTime As Integer = ReadLongFromStringBuilder(sBuffer, iPos) : iPos += 4
                 Dim idEvent As Integer = ReadByteFromStringBuilder(sBuffer, iPos) : iPos += 1
@@ -328,6 +332,7 @@ Partial Friend Class frmDataLogger
                 End If
 
                 If idEvent > 0 AndAlso DataLoggerWriterExtra IsNot Nothing Then
+                    DataLoggerWriterExtra.AddHeader("[Events]" & Environment.NewLine & StartTime.ToString("#yyyy-MM-dd#, #HH:mm:ss#"))
                     iEventNumInFile += 1
                     Dim sEventName As String = If([Enum].IsDefined(GetType(EventsInRec), idEvent), [Enum].GetName(GetType(EventsInRec), idEvent), CStr(idEvent))
                     DataLoggerWriterExtra.WriteLine(iEventNumInFile & vbTab & dSample.ToString("yyyy-MM-dd HH:mm:ss.fff") & vbTab & fRecTime.ToString("0.000", CultureInfo.InvariantCulture) & vbTab & sEventName & If(lEventValue <> 0, vbTab & lEventValue, ""))
@@ -335,14 +340,10 @@ Partial Friend Class frmDataLogger
             Loop
         Catch ex As Exception
             MsgBox(ex.Message)
-            wPos = sBuffer.Length
         End Try
 
-        If bLastCall Then
-            If Not bNewRec Then WriteRecordingEnd()
-            Return String.Empty
-        End If
-        Return sBuffer.ToString(wPos, sBuffer.Length - wPos)
+        If bLastCall AndAlso Not bNewRec Then WriteRecordingEnd()
+        Return String.Empty
     End Function
 
     ''' <summary>Header of a recording section: rec text or RecordInfo/RecordParams/RecordData tables.</summary>
@@ -355,11 +356,6 @@ Partial Friend Class frmDataLogger
         End If
 
         If bSaveInDBFile Then
-            If iTableNumber = 0 Then
-                iTableNumber = 1
-            Else
-                iTableNumber += 1
-            End If
             Dim oInfo As New Dictionary(Of String, Object)
             oInfo.Add("@RecordingTime", GetInvariantTimeString(dStart))
             oInfo.Add("@XAxis", 1)
@@ -370,6 +366,11 @@ Partial Friend Class frmDataLogger
             oInfo.Add("@TotalTime", 0)
             oInfo.Add("@ParFile", Path.GetFileNameWithoutExtension(sDataLoggerFile))
             InsertInTable(DatabaseTable.RecordInfo, oInfo, sDB)
+            ' the record number of the tables is the id of the new RecordInfo row
+            Using oCommand As SQLiteCommand = sDB.CreateCommand()
+                oCommand.CommandText = "SELECT last_insert_rowid()"
+                iTableNumber = CInt(oCommand.ExecuteScalar())
+            End Using
             CreateTableParams(iTableNumber, sDB)
             For Each lNumber As Integer In lNumbers
                 Dim oParam As New Dictionary(Of String, Object)

@@ -50,7 +50,8 @@ Partial Friend Class frmDataLogger
             For Each oRecord As RecordInfo In odata
                 oWriter.WriteStartElement(sXmlStartName(1) & oRecord.idRecord)
                 oWriter.WriteElementString(sXmRecordFields(0), CStr(oRecord.idRecord))
-                oWriter.WriteElementString(sXmRecordFields(1), CStr(oRecord.iTimeSpan))
+                ' files 1.x (protocol 0) carry the index of the period in the list of periods
+                oWriter.WriteElementString(sXmRecordFields(1), CStr(If(oDataLoggerInfo.iVersOfProtocol > 0, oRecord.iTimeSpan, DatalogerSettings.GetIndex(oRecord.iTimeSpan, oRecord.iTimeUnit))))
                 oWriter.WriteElementString(sXmRecordFields(2), CStr(oRecord.iBitsConf))
                 oWriter.WriteElementString(sXmRecordFields(3), CStr(oRecord.iRecordSize))
                 ' every number is followed by a space: the reader takes the tokens before the last space
@@ -120,8 +121,7 @@ Partial Friend Class frmDataLogger
             Dim iValue As Integer
             If oAttr(sXmlConditionFields(0)) IsNot Nothing AndAlso Integer.TryParse(oAttr(sXmlConditionFields(0)).Value, iValue) Then oCondInfo.idCondition = iValue
             If Not Integer.TryParse(oAttr(sXmlConditionFields(1)).Value, iValue) Then Return False
-            Dim stempName As Object = Nothing
-            If Not NumberExist(iValue, stempName) Then Return False
+            If Not NumberExist(iValue) Then Return False
             oCondInfo.iNumParam = iValue
             If oAttr(sXmlConditionFields(2)) IsNot Nothing AndAlso Integer.TryParse(oAttr(sXmlConditionFields(2)).Value, iValue) Then oCondInfo.iBitsConf = iValue
             Dim fValue As Double

@@ -122,7 +122,7 @@ Partial Friend Class frmDataLogger
                                 Dim stempName As Object = Nothing
                                 ' Unknown parameter numbers and repeated ones are dropped
                                 ' silently. The key is the token position, so keys may have gaps.
-                                If NumberExist(iNumbParam, stempName) Then
+                                If NumberExist(iNumbParam) Then
                                     If Not RecInfo.oNumParams.ContainsValue(CInt(stemp)) Then
                                         RecInfo.AddParam(i, CInt(stemp))
                                     End If
@@ -312,7 +312,7 @@ Partial Friend Class frmDataLogger
 
                 Dim iNumbParam As Integer = oEventInfo.ParamNumber
                 Dim stempName As Object = Nothing
-                If Not NumberExist(iNumbParam, stempName) Then
+                If Not NumberExist(iNumbParam) Then
                     Return False
 
                 End If

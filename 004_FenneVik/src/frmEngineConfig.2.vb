@@ -37,3 +37,30 @@ Partial Friend Class frmEngineConfig
     End Enum
 
 End Class
+
+Partial Friend Class frmEngineConfig
+
+    ''' <summary>
+    ''' Phlox view: a unit that works as master/slave pair (AvailableMasterSlaveState) has the
+    ''' terminals of both units (24) and an extra column for the unit of each output, a single unit
+    ''' the 16 terminals of one.
+    ''' </summary>
+    Private Sub PhloxCheckMasterSlaveState(ByRef oDeviceExtMotorConfiguration As oPhloxConfiguration)
+
+        oDeviceExtMotorConfiguration = CType(oDeviceMotorConfiguration, oPhloxConfiguration)
+
+        If Not oDeviceExtMotorConfiguration.AvailableMasterSlaveState Then
+            sTerminalBlockPhlox = sTerminalBlockPhlox16
+        Else
+            sTerminalBlockPhlox = sTerminalBlockPhlox24
+            With flxConfigDetails
+                ' One extra column, only once, for the Phlox unit of each output.
+                If .Cols.Count < 5 Then
+                    .Cols.Add()
+                    .Cols(.Cols.Count - 1).Caption = "Phlox"
+                End If
+            End With
+        End If
+    End Sub
+
+End Class

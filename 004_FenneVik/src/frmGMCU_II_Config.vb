@@ -350,6 +350,7 @@ Partial Friend Class frmGMCU_II_Config
         Dim sText As String = CStr(flxConfigGrid(e.Row, e.Col))
         If map Is Nothing OrElse String.IsNullOrEmpty(sText) Then Exit Sub
         If map.Contains(sText) Then
+            SetValue(kGMCU_II_ConfigBase + CInt(flxConfigGrid.Rows(e.Row).UserData), CDbl(map(sText)), Me.Handle.ToInt32)
             bChannelChanged = True
         End If
         CheckAllPorts()

@@ -171,8 +171,8 @@ Partial Friend Class frmGovernorInfo
         With FlxSensoren
             ' Row 0 merges columns 0 to 3 under one caption and columns 4 to 5 under another. Row
             ' 1 holds the single column titles.
-            .GetCellRange(0, 0, 0, 3).Data = sLanguage(308) 'Sensor name
-            .GetCellRange(0, 4, 0, 5).Data = sLanguage(324) 'Error management
+            .SetData(.GetCellRange(0, 0, 0, 3), sLanguage(308)) 'Sensor name
+            .SetData(.GetCellRange(0, 4, 0, 5), sLanguage(324)) 'Error management
             .Item(1, 0) = sLanguage(307)
             .Item(1, 1) = sLanguage(308)
             .Item(1, 2) = sLanguage(306)

@@ -15,6 +15,10 @@ Partial Friend Class frmGraphT
     Dim fZoomLevelMin(kMaxZoomLevel + 1, 20) As Double
     Dim fZoomLevelMax(kMaxZoomLevel + 1, 20) As Double
     Dim wShownZoomLevel As Short = -1
+    ''' <summary>Value of the trigger curve at the sample before (edge detection).</summary>
+    Dim fTriggerOldValue As Double
+    ''' <summary>Column of the end line drawn last (-1: none).</summary>
+    Dim fEndLineX As Double = -1
     Dim oCopyImage As Image
 
 #Region "Parameters and sets"
@@ -186,9 +190,9 @@ Partial Friend Class frmGraphT
         Dim fDelta As Double
         Try
             If Not bOnline Or bRecorderDataShow Then Exit Sub
+            If Not (bGrafikStart Or bRecorderOn Or bSet2Started) Then Exit Sub
             If Not bSetInit Then CheckParamSets()
             If Not bSetInit Then Exit Sub
-            If Not (bGrafikStart Or bRecorderOn Or bSet2Started) Then Exit Sub
             If Not GetSet(wGraphTSetNumber) Then Exit Sub
 
             lTick = Environment.TickCount
@@ -221,16 +225,22 @@ Partial Friend Class frmGraphT
 
             If bGrafikStart Then
                 ' Trigger: a sweep starts only on the chosen edge of the trigger curve.
-                If bTriggerOn And Not bTriggered And fXNew = 0 Then
-                    Dim fOld As Double = sGraph(wTriggerGraphNo).fMessValue
-                    sGraph(wTriggerGraphNo).fMessValue = sGraph(wTriggerGraphNo).fValue
+                If bTriggerOn And Not bTriggered Then
+                    Dim fOld As Double = fTriggerOldValue
+                    fTriggerOldValue = sGraph(wTriggerGraphNo).fValue
                     If bTriggerEdgeRiseOrFall Then
                         bTriggered = fOld < fTriggerLevel And sGraph(wTriggerGraphNo).fValue >= fTriggerLevel
                     Else
                         bTriggered = fOld > fTriggerLevel And sGraph(wTriggerGraphNo).fValue <= fTriggerLevel
                     End If
                     If Not bTriggered Then Exit Sub
+                    ' A sweep starts at the left edge with the triggering sample.
                     fDelta = 0
+                    fPaintTimeOffset = fGraphTime
+                    picGraph2.Graphics.Clear(picGraph2.BackColor)
+                    PaintGrid()
+                    fEndLineX = -1
+                    bGraphInit = True
                 End If
                 SaveSample(fDelta)
                 PaintSample()
@@ -246,6 +256,13 @@ Partial Friend Class frmGraphT
             ' First sample after a start: no line leads to it.
             bSavePosInit = False
             fDelta = 0
+        End If
+        If lAktSavePos = -1 Then
+            ' The buffer was cleared: the time axis starts again at 0.
+            fGraphTime = 0
+            fPaintTimeOffset = 0
+            fDelta = 0
+            bGraphInit = True
         End If
         lAktSavePos += 1
         If lAktSavePos > sGraphOptionsT.lMaxSavePoints Then
@@ -269,39 +286,53 @@ Partial Friend Class frmGraphT
     ''' <summary>Draws the newest sample as a line from the one before; at the right edge the sweep starts again.</summary>
     Private Sub PaintSample()
         Dim fYNew As Double
-        fXNew = (fGraphTime - fPaintTimeOffset) * 1000 / fTPix
-        If fXNew > fGraphXmax Or bGraphInit Then
-            If fXNew > fGraphXmax Then
+        If fTPix = 0 Or wTimeBase <= 0 Then Exit Sub
+        ' fXNew counts pixels from the graph start (StartStop and PicGraphPaint turn it back
+        ' into time); the sweep draws it at fXNew less the window's start.
+        fXNew = fGraphTime * 1000 / fTPix
+        Dim fX As Double = fXNew - fPaintTimeOffset * 1000 / fTPix
+        If fX > fGraphXmax Or fX < 0 Or bGraphInit Then
+            If fX > fGraphXmax Or fX < 0 Then
+                ' The sweep starts again at the left edge with the next time base.
                 fPaintTimeOffset = Int(fGraphTime / wTimeBase) * wTimeBase
-                fXNew = (fGraphTime - fPaintTimeOffset) * 1000 / fTPix
+                fX = fXNew - fPaintTimeOffset * 1000 / fTPix
                 If bTriggerOn Then bTriggered = False
                 picGraph2.Graphics.Clear(picGraph2.BackColor)
                 PaintGrid()
-                fXStart = fPaintTimeOffset
-                fXEnd = fPaintTimeOffset + wTimeBase
-                picScalaX.Refresh()
+                fEndLineX = -1
             End If
-            fXOld = fXNew
+            fXStart = fPaintTimeOffset
+            fXEnd = fPaintTimeOffset + wTimeBase
+            picScalaX.Refresh()
+            fXOld = fX
             bGraphInit = False
             For i As Short = 0 To wMaxGraph - 1
                 sGraph(i).fYOldPos = ValueToY(i, sGraph(i).fValue, sGraph(i).fGraphMin, sGraph(i).fGraphMax, fGraphYmax)
             Next
         End If
+        If fEndLineX >= 0 Then
+            ' The end line of the sample before is taken away again.
+            Using b As New SolidBrush(picGraph2.BackColor)
+                picGraph2.Graphics.FillRectangle(b, CSng(fEndLineX), 0, 1, CSng(fGraphYmax + 1))
+            End Using
+            fEndLineX = -1
+        End If
         For i As Short = 0 To wMaxGraph - 1
             If sGraph(i).lNumber = 0 Or sGraph(i).bCurveBlank Then Continue For
             fYNew = ValueToY(i, sGraph(i).fValue, sGraph(i).fGraphMin, sGraph(i).fGraphMax, fGraphYmax)
             Using p As New Pen(ColorFromOle(sGraph(i).lColor), If(sGraph(i).bCurveHighLight, 3, 1))
-                picGraph2.Graphics.DrawLine(p, CSng(fXOld), CSng(sGraph(i).fYOldPos), CSng(fXNew), CSng(fYNew))
+                picGraph2.Graphics.DrawLine(p, CSng(fXOld), CSng(sGraph(i).fYOldPos), CSng(fX), CSng(fYNew))
             End Using
             sGraph(i).fYOldPos = fYNew
         Next
         If Not bWithoutEndLine Then
             ' The end line marks where the sweep writes.
+            fEndLineX = fX + 2
             Using p As New Pen(ColorFromOle(lEndLineColor), 1)
-                picGraph2.Graphics.DrawLine(p, CSng(fXNew + 1), 0, CSng(fXNew + 1), CSng(fGraphYmax))
+                picGraph2.Graphics.DrawLine(p, CSng(fEndLineX), 0, CSng(fEndLineX), CSng(fGraphYmax))
             End Using
         End If
-        fXOld = fXNew
+        fXOld = fX
         picGraph2.Invalidate()
     End Sub
 
@@ -353,7 +384,8 @@ Partial Friend Class frmGraphT
                 fMin = fZoomLevelMin(wLevel, i) : fMax = fZoomLevelMax(wLevel, i)
             End If
             Using p As New Pen(ColorFromOle(sGraph(i).lColor), If(sGraph(i).bCurveHighLight, 3, 1))
-                Dim bStarted As Boolean = (lSavePosStart(i) <= 0)
+                ' A start beyond the newest entry is left from before the buffer was cleared.
+                Dim bStarted As Boolean = (lSavePosStart(i) <= 0) Or (Not bSavePosOverflow And lSavePosStart(i) > lAktSavePos)
                 For k As Integer = 1 To oIndex.Count - 1
                     If oIndex(k) = lSavePosStart(i) Then bStarted = True : Continue For
                     If Not bStarted Or sSavePos(oIndex(k)).X = 0 Then Continue For

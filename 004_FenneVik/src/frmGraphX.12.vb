@@ -151,9 +151,9 @@ Partial Friend Class frmGraphX
         Dim fDelta As Double
         Try
             If Not bOnline Or bRecorderDataShow Then Exit Sub
+            If Not (bGrafikStart Or bRecorderOn Or bSet2Started) Then Exit Sub
             If Not bSetInit Then CheckParamSets()
             If Not bSetInit Then Exit Sub
-            If Not (bGrafikStart Or bRecorderOn Or bSet2Started) Then Exit Sub
             If Not GetSet(wGraphXSetNumber) Then Exit Sub
 
             lTick = Environment.TickCount

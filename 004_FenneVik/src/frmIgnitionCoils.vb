@@ -94,24 +94,24 @@ Partial Friend Class frmIgnitionCoils
     ''' </summary>
     Private Const kMaxCountCylInPortA As Integer = 12
 
-    Private fDiagramRange() As Double
+    Private fDiagramRange() As Double = GetDiagramRange()
     Private lAngleCylParameter() As Integer
     Private lErrorsCylParameter() As Integer
     Private lDurationCylParameter() As Integer
-    Private lAdvancedParameters() As Integer
+    Private lAdvancedParameters() As Integer = GetAdvancedParameters()
     Private lCylCount As Int16
 
     Private bAcrivateCorr() As Boolean
-    Private wIgnitionCoilsSetNumber As Int16
+    Private wIgnitionCoilsSetNumber As Int16 = GetNewSetNumber()
 
     Private bPictureUpdate As Boolean
     Private bSetReady As Boolean
 
     Private oCylInfo() As CylinderInfo
 
-    Private txtAngleCorrection As List(Of TextBox)
-    Private ChkBoxCyls As List(Of FenneVikCheckBox)
-    Private CmdCyls As List(Of Button)
+    Private txtAngleCorrection As New List(Of TextBox)
+    Private ChkBoxCyls As New List(Of FenneVikCheckBox)
+    Private CmdCyls As New List(Of Button)
 
     Private TypeHardware As eHardware
 

@@ -226,7 +226,9 @@ Partial Public Class frmMain
             ' keeps it off screen while the list windows are built under LockWindowUpdate.
             sngTop = Me.Top
             Me.Top = 10000
-            Me.Visible = True
+            ' Under Mono, Load runs from the window's own mapping, and making it visible again here
+            ' waits forever for a map event that has already come; there it is visible anyway.
+            If Environment.OSVersion.Platform <> PlatformID.Unix Then Me.Visible = True
             MenuItemStartStopComm.Enabled = False
             Definitionen.LockWindowUpdate(Me.Handle.ToInt32())
             For i = 0 To 3

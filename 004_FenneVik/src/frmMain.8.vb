@@ -38,6 +38,8 @@ Partial Public Class frmMain
                     If oMethod IsNot Nothing Then oMethod.Invoke(oForm, Nothing)
                     If Not bOnline Then Exit For
                 Next
+                ' The dashboard (a WinDashboard form, no MainLoop) reads its measurement sets here.
+                If frmDash IsNot Nothing AndAlso bOnline Then DashboardLoop()
             End If
 
             ' Error display in the status line: the number of current errors, shown while online.

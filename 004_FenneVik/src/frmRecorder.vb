@@ -609,8 +609,9 @@ Partial Friend Class frmRecorder
                 dTemp = CDbl(sTemp)
                 If bBinRecActiv(Index) Then
                     FilePut(wRecFileNumber(Index), dTemp)
+                    RecorderPutValues(Index)
                 Else
-                    FilePut(wRecFileNumber(Index), sTemp & vbNewLine, -1, False)
+                    FilePut(wRecFileNumber(Index), sTemp & RecorderValuesText(Index) & vbNewLine, -1, False)
                 End If
                 lRecActPos(Index) = Seek(wRecFileNumber(Index))
                 ' lRecStopPos tracks the furthest byte ever written. Before the first wrap it

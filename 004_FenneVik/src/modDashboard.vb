@@ -178,7 +178,7 @@ Partial Module modDashboard
 	''' </summary>
 	Private Function ConvertValueToOrigin(ByVal value As Double, ByVal parameterNumber As Integer) As Double
 
-		Dim param As Kommunikation.Parameter = Params.GetParamInfo(Kommunikation.sParams, parameterNumber)
+		Dim param As HwParameters.Parameter = If(Params.GetParamInfo(Kommunikation.sParams, parameterNumber), New Kommunikation.Parameter).Copy()
 		If param.lNumber = Nothing Then
 			Return value
 		End If
@@ -205,7 +205,7 @@ Partial Module modDashboard
 	''' </summary>
 	Private Function RestoreValueFromOrigin(ByVal value As Double, ByVal parameterNumber As Integer, Optional ByVal param As HwParameters.Parameter = Nothing) As Double
 
-		Dim wParam As Kommunikation.Parameter = Nothing
+		Dim wParam As HwParameters.Parameter = New Kommunikation.Parameter
 
 		If param IsNot Nothing Then
 			wParam.fNk = param.fNk
@@ -220,7 +220,7 @@ Partial Module modDashboard
 			wParam.fOriginalParMin = param.fOriginalParMin
 			wParam.fOriginalParMax = param.fOriginalParMax
 		Else
-			wParam = Params.GetParamInfo(Kommunikation.sParams, parameterNumber)
+			wParam = If(Params.GetParamInfo(Kommunikation.sParams, parameterNumber), New Kommunikation.Parameter).Copy()
 		End If
 
 		If wParam.lNumber = Nothing Then
@@ -312,7 +312,7 @@ Partial Module modDashboard
 				End If
 				frmDash.VersionStatus = ConfigPackager.checkVersions(Dashboard.Global.VersionDB.lHardware, Kommunikation.sVersion.lHardware, Dashboard.Global.VersionDB.sSoftwareVersionName, Definitionen.sProperties.sSoftwareVersionName, Dashboard.Global.VersionDB.SoftwareVersionNamePrevious)
 				If frmDash.VersionStatus = ConfigPackager.VersionStatus.Ok Then
-					frmDash.OpenActions = WinDashboard.HelperControls.Enums.OpenAction.Cancel
+					frmDash.OpenActions = WinDashboard.HelperControls.Enums.OpenAction.Show
 					frmDash.Show()
 				Else
 					showBeforeOpenFile(False)

@@ -177,8 +177,8 @@ Partial Module modEcuTest
                 If NumberExist(lNumber) Then
                     If SetValue(lNumber, fParamValue) Then
                         ' The table holds the value the unit took.
-                        muSetParamValue = sParams(GetParamIndexOfNumber(lNumber)).fValue
-                        muResultText = "Parameter " & fParamNo & " set to " & ConvertComma(muSetParamValue) & "."
+                        muResultText = "Parameter " & fParamNo & " set to " & ConvertComma(sParams(GetParamIndexOfNumber(lNumber)).fValue) & "."
+                        muSetParamValue = 0
                     Else
                         muResultText = "Error: Parameter " & fParamNo & " could not be set."
                         muSetParamValue = -1
@@ -375,12 +375,13 @@ Partial Module modEcuTest
     Private Function SetAndPrint(ByVal fParamNo As Double, ByVal fParamValue As Double, ByVal bTex As Boolean) As Double
         Dim fValue As Double
 
-        fValue = muSetParamValue(fParamNo, fParamValue)
+        SetAndPrint = muSetParamValue(fParamNo, fParamValue)
         If LeftString(muResultText, Len("Error:")) <> "Error:" Then
+            ' Printed with the value the unit took.
+            fValue = sParams(GetParamIndexOfNumber(CInt(fParamNo))).fValue
             muResultText = ParamPrintText(CInt(fParamNo), fValue, bTex)
             sLogText = muResultText
         End If
-        Return fValue
     End Function
 
     Public Function muGetAndPrintParam(ByVal fParamNo As Double) As Double

@@ -190,6 +190,14 @@ namespace LightningChartLib.WinForms.Charting
                         g.DrawString(label, axis.LabelsFont, labelBrush, x - size.Width / 2, graph.Bottom + 5);
                     }
                 }
+                foreach (ScaleBreak scaleBreak in axis.ScaleBreaks)
+                    if (scaleBreak.Enabled)
+                        using (Pen breakPen = scaleBreak.LineStyle.CreatePen())
+                            foreach (double edge in new[] { scaleBreak.Begin, scaleBreak.End })
+                            {
+                                float x = (float)axis.ValueToCoordD(edge, false);
+                                if (x >= graph.Left && x <= graph.Right) g.DrawLine(breakPen, x, graph.Top, x, graph.Bottom);
+                            }
                 if (axis.AxisThickness > 0)
                     using (var axisPen = new Pen(axis.AxisColor, axis.AxisThickness))
                         g.DrawLine(axisPen, graph.Left, graph.Bottom, graph.Right, graph.Bottom);

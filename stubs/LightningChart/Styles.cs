@@ -318,6 +318,7 @@ namespace LightningChartLib.WinForms.Charting
     /// <summary>A gap in the X axis (begin/end value); drawn as a break line.</summary>
     public class ScaleBreak
     {
+        public bool Enabled { get; set; } = true;
         public double Begin { get; set; }
         public double End { get; set; }
         public LineStyle LineStyle { get; } = new LineStyle();

@@ -154,6 +154,8 @@ namespace C1.Win.C1Command
 			{
 				if (value < -1 || value >= TabPages.Count) throw new ArgumentOutOfRangeException(nameof(value));
 				if (value == _wSelected) return;
+				// Between BeginInit and EndInit (the designer's InitializeComponent) the selection is only taken over.
+				if (_bInitializing) { _wSelected = value; ShowSelected(); return; }
 				SelectedIndexChangingEventArgs e = new SelectedIndexChangingEventArgs(_wSelected, value);
 				SelectedIndexChanging?.Invoke(this, e);
 				if (e.Cancel) return;
@@ -171,8 +173,9 @@ namespace C1.Win.C1Command
 		}
 
 		public void ScrollToSelectedTab() { Invalidate(); }
-		public void BeginInit() { }
-		public void EndInit() { PerformLayout(); }
+		bool _bInitializing;
+		public void BeginInit() { _bInitializing = true; }
+		public void EndInit() { _bInitializing = false; PerformLayout(); }
 
 		void ShowSelected()
 		{

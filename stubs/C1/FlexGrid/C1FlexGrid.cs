@@ -327,6 +327,8 @@ namespace C1.Win.C1FlexGrid
 			return c == null ? null : c.UserData;
 		}
 
+		public object GetUserData(int row, string colName) { return GetUserData(row, Cols[colName].Index); }
+
 		public void SetUserData(int row, int col, object userData) { CellAt(row, col, true).UserData = userData; }
 
 		public void SetUserData(CellRange range, object userData) { range._grid = this; range.UserData = userData; }
@@ -339,7 +341,6 @@ namespace C1.Win.C1FlexGrid
 
 		public void SetCellStyle(int row, int col, CellStyle style) { CellAt(row, col, true).Style = style; Invalidate(); }
 
-		public void SetCellStyle(int row, int col, string styleName) { SetCellStyle(row, col, Styles[styleName]); }
 
 		public void SetCellStyle(int row, string colName, CellStyle style) { SetCellStyle(row, Cols[colName].Index, style); }
 

@@ -974,7 +974,6 @@ namespace C1.C1Preview
 
 namespace C1.C1Preview.Export
 {
-	public enum TargetImageFormat { Metafile, Png, Jpeg, Bmp, Gif, Tiff }
 
 	public class ExportProvider
 	{

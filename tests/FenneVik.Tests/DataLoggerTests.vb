@@ -1,0 +1,122 @@
+Imports System.Reflection
+Imports FenneVik
+
+Public Class DataLoggerTests
+
+    Private Shared Function CallPrivate(ByVal oForm As frmDataLogger, ByVal sName As String, ParamArray oArgs() As Object) As Object
+        Return GetType(frmDataLogger).GetMethod(sName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oForm, oArgs)
+    End Function
+
+    ''' <summary>Regler > Datenlogger, export and import of the record configuration (*.xml).</summary>
+    <Fact>
+    Public Sub ConfigurationFileKeepsParamsConditionsAndEvents()
+        Dim sOldParams() As Kommunikation.Parameter = sParams
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "dlog_conf_" & Guid.NewGuid().ToString("N") & ".xml")
+        Dim frm As New frmDataLogger()
+        Try
+            sParams = {Nothing, New Kommunikation.Parameter With {.lNumber = 100, .wLevel = 2}, New Kommunikation.Parameter With {.lNumber = 101}}
+            wAktLevel = 4
+            frmDataLogger.DatalogerSettings.SetTimeSpanList()
+
+            Dim oInfo As New frmDataLogger.DataLoggerInfo(Date.FromOADate(0))
+            oInfo.iMaxCountRecords = 4 : oInfo.iMaxCountParamsInRec = 8 : oInfo.iMaxCountConditions = 4 : oInfo.iMaxCountEventsInRec = 4
+            oInfo.oBitsInfo.Add(frmDataLogger.eBitsConfiguration.Ring, New frmDataLogger.BitInfo(0, 1))
+            oInfo.oBitsInfo.Add(frmDataLogger.eBitsConfiguration.TypeMemory, New frmDataLogger.BitInfo(1, 2))
+            oInfo.oBitsInfo.Add(frmDataLogger.eBitsConfiguration.Level, New frmDataLogger.BitInfo(9, 3))
+            oInfo.oAllowedEventsInRec.Add(frmDataLogger.EventsInRec.EngineRunning)
+            GetType(frmDataLogger).GetField("oDataLoggerInfo", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, oInfo)
+
+            Dim oRecords As New frmDataLogger.RecordsInfo With {.oDataInfo = oInfo}
+            Dim oRecord As New frmDataLogger.RecordInfo With {.dataRecords = oRecords, .idRecord = 1, .iTimeSpan = 10, .iRecordSize = 1000}
+            oRecord.AddParam(1, 100)
+            oRecord.AddParam(2, 101)
+            oRecord.AddCondition(1, New frmDataLogger.ConditionInfo(1, 101, 0, 5, 0))
+            oRecord.AddEventsRecord(frmDataLogger.EventsInRec.EngineRunning, 1, 0, 0, True)
+            oRecords.Add(oRecord)
+
+            Assert.Equal(frmDataLogger.eResultProcess.Correct, CallPrivate(frm, "ExportConfigurationToFile", oRecords, sFile, frmDataLogger.eExportFileFormat.xml))
+            Assert.Equal(frmDataLogger.eResultProcess.Correct, CallPrivate(frm, "ImportConfFromFile", sFile, frmDataLogger.eImportFileFormat.xml))
+
+            Dim oRead As frmDataLogger.RecordsInfo = GetType(frmDataLogger).GetField("oDataRecordsNew", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)
+            Assert.Equal(1, oRead.Length)
+            Dim oReadRecord As frmDataLogger.RecordInfo = oRead("id1")
+            Assert.Equal(10, oReadRecord.iTimeSpan)
+            Assert.Equal({100, 101}, oReadRecord.oNumParams.OrderBy(Function(x) x.Key).Select(Function(x) x.Value).ToArray())
+            Assert.Equal(1, oReadRecord.ConditionsCount)
+            Assert.Equal(101, oReadRecord.oConditions.Values.First().iNumParam)
+            Assert.Equal(5.0, oReadRecord.oConditions.Values.First().fLeftValue)
+            Assert.True(oReadRecord.isItemEventsActive(frmDataLogger.EventsInRec.EngineRunning))
+        Finally
+            sParams = sOldParams
+            frm.Dispose()
+            If File.Exists(sFile) Then File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>Regler > Datenlogger, reading a record into a recording database (*.recdb).</summary>
+    <Fact>
+    Public Sub DownloadedBlockBecomesARecordingDatabase()
+        Dim sOldParams() As Kommunikation.Parameter = sParams
+        Dim wOldRTCType As Short = wRTCType
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "dlog_rec_" & Guid.NewGuid().ToString("N") & ".recdb")
+        Dim frm As New frmDataLogger()
+        Dim tForm As Type = GetType(frmDataLogger)
+        Dim eFlags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Try
+            sParams = {Nothing, New Kommunikation.Parameter With {.lNumber = 100, .bNorm = True, .fIntMin = 0, .fIntMax = 1000, .fParMin = 0, .fParMax = 100}}
+            wRTCType = Kommunikation.RTCInfoStruct.RTCInfo_LongType
+
+            Dim oInfo As New frmDataLogger.DataLoggerInfo(Date.FromOADate(0))
+            oInfo.iVersOfProtocol = 1
+            oInfo.oBitsInfo.Add(frmDataLogger.eBitsConfiguration.TimeUnit, New frmDataLogger.BitInfo(3, 2))
+            oInfo.oBitsInfo.Add(frmDataLogger.eBitsConfiguration.TypeOfRecord, New frmDataLogger.BitInfo(9, 2))
+            Dim oRecords As New frmDataLogger.RecordsInfo With {.oDataInfo = oInfo}
+            ' period 1 s (time unit bits = 1)
+            Dim oRecord As New frmDataLogger.RecordInfo With {.dataRecords = oRecords, .idRecord = 1, .iTimeSpan = 1, .iBitsConf = 8}
+            oRecord.AddParam(1, 100)
+            oRecord.AddParam(2, 101)
+            oRecords.Add(oRecord)
+            tForm.GetField("oDataRecords", eFlags).SetValue(frm, oRecords)
+
+            Dim oDB As System.Data.SQLite.SQLiteConnection = Nothing
+            CreateRecDBTableRecordParams(sFile, 0, oDB, False)
+            tForm.GetField("sDB", eFlags).SetValue(frm, oDB)
+            tForm.GetField("sDataLoggerFile", eFlags).SetValue(frm, sFile)
+            tForm.GetField("bSaveInDBFile", eFlags).SetValue(frm, True)
+            tForm.GetField("bNewRec", eFlags).SetValue(frm, True)
+
+            ' two samples one second apart: time long, event byte, parameter words; then the checksum word
+            Dim bBlock() As Byte = {&H0, &HF1, &H53, &H65, 0, &HF4, &H1, 7, 0,
+                                    &H1, &HF1, &H53, &H65, 0, &HE8, &H3, 9, 0,
+                                    &H12, &H34}
+            Dim sBlock As String = New String(bBlock.Select(Function(b) ChrW(b)).ToArray())
+            tForm.GetMethod("WriteDataLoggerToFile", eFlags).Invoke(frm, New Object() {sBlock, 1, True})
+            oDB.Close()
+
+            Assert.True(CheckDataBaseFileStructure(sFile, True))
+            Using oConn As New System.Data.SQLite.SQLiteConnection("Data Source = " & sFile)
+                oConn.Open()
+                Using oCmd As System.Data.SQLite.SQLiteCommand = oConn.CreateCommand()
+                    oCmd.CommandText = "SELECT TimeStamp, Parameter1, Parameter2 FROM RecordData1 ORDER BY ID"
+                    Dim oRows As New List(Of Double())
+                    Using oReader = oCmd.ExecuteReader()
+                        While oReader.Read()
+                            oRows.Add({oReader.GetDouble(0), oReader.GetDouble(1), oReader.GetDouble(2)})
+                        End While
+                    End Using
+                    Assert.Equal(2, oRows.Count)
+                    Assert.Equal({0.0, 50.0, 7.0}, oRows(0))
+                    Assert.Equal({1.0, 100.0, 9.0}, oRows(1))
+                    oCmd.CommandText = "SELECT TotalTime FROM RecordInfo WHERE ID = 1"
+                    Assert.Equal(1.0, Convert.ToDouble(oCmd.ExecuteScalar()))
+                End Using
+            End Using
+        Finally
+            sParams = sOldParams
+            wRTCType = wOldRTCType
+            frm.Dispose()
+            System.Data.SQLite.SQLiteConnection.ClearAllPools()
+            If File.Exists(sFile) Then File.Delete(sFile)
+        End Try
+    End Sub
+End Class
