@@ -422,14 +422,14 @@ Module Files
     End Function
 
     ''' <summary>
-    ''' The result ends with a backslash except on the fallback path. With no backslash in sFile,
+    ''' The result ends with a backslash except on the fallback path. With no \ or / in sFile,
     ''' FileInfo gets an empty string and throws, so the application directory is returned without a
     ''' trailing backslash. FileInfo resolves relative input against the current directory.
     ''' </summary>
     Public Function GetPath(sFile As String) As String
         ' Extract path from full paths+filenames (e.g.: c:\data\docs\ABC.TXT -> c:\data\docs\)
         Try
-            Dim informationForFilename = New FileInfo(sFile.Remove(sFile.LastIndexOf("\") + 1))
+            Dim informationForFilename = New FileInfo(sFile.Remove(sFile.LastIndexOfAny("\/".ToCharArray) + 1))
             ' DirectoryName has no value for a drive root, so "c:\" stays "c:\" instead of gaining
             ' a second backslash.
             Return CStr(IIf(informationForFilename.DirectoryName = vbNullString, informationForFilename.FullName, informationForFilename.DirectoryName & "\"))

@@ -13,6 +13,14 @@ Partial Friend Class frmCurve
         Dim lFirst As Integer = -1
         Dim sItem As Comboboxstructur
         bParFileChanged = False
+        ' The chart's series: group 0 the crosshair and the measured point, group 1 the lines to
+        ' the axis ends, the curve and the marks of the polar view.
+        While chaCurve.ChartGroups(0).ChartData.SeriesList.Count < 2
+            chaCurve.ChartGroups(0).ChartData.SeriesList.AddNewSeries()
+        End While
+        While chaCurve.ChartGroups(1).ChartData.SeriesList.Count < 3
+            chaCurve.ChartGroups(1).ChartData.SeriesList.AddNewSeries()
+        End While
         bCurveFormActualize = True
         cmbCurve.Items.Clear()
         For i As Integer = 0 To wMaxCurveCount

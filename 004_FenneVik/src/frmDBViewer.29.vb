@@ -544,6 +544,7 @@ Partial Friend Class frmDBViewer
             If bXY Then oXYPoints(i) = New List(Of SeriesPoint)
         Next
         Dim oHoles As New List(Of SeriesPoint)
+        Dim oBreaks As New List(Of KeyValuePair(Of Double, Double))
         Dim oEvents As New List(Of KeyValuePair(Of Double, String))
         Dim fPrevDate As Double = Double.NaN, fPrevX As Double = Double.NaN
 
@@ -577,6 +578,7 @@ Partial Friend Class frmDBViewer
                         For Each i As Integer In oLoad
                             oPoints(i).Add(New SeriesPoint(fPrevX + (fX - fPrevX) / 2, Double.NaN))
                         Next
+                        oBreaks.Add(New KeyValuePair(Of Double, Double)(fPrevX, fX))
                         oHoles.Add(New SeriesPoint(fPrevX, 5))
                         oHoles.Add(New SeriesPoint(fX, 5))
                         oHoles.Add(New SeriesPoint(fX, Double.NaN))
@@ -642,6 +644,15 @@ Partial Friend Class frmDBViewer
                 ChartName.ViewXY.PointLineSeries(lHoleSeriesIndex).AddPoints(oHoles.ToArray(), False)
             End If
             If bFirstRecord Then ChartName.ViewXY.PointLineSeries(lStopLineSeriesIndex).Points = New SeriesPoint() {}
+            ' The gaps are also the scale breaks of the time axis (shown while bShowScaleBreaks).
+            If bFirstRecord Then ChartName.ViewXY.XAxes(0).ScaleBreaks.Clear()
+            For Each oGap As KeyValuePair(Of Double, Double) In oBreaks
+                Dim oBreak As New ScaleBreak
+                oBreak.Begin = oGap.Key
+                oBreak.End = oGap.Value
+                oBreak.Enabled = bShowScaleBreaks
+                ChartName.ViewXY.XAxes(0).ScaleBreaks.Add(oBreak)
+            Next
             If sRecordInfo(lRecIndex).sStopLineTable IsNot Nothing AndAlso sRecordInfo(lRecIndex).sStopLineTable.Rows.Count > 0 Then
                 Dim oStops As New List(Of SeriesPoint)
                 For Each oRow As DataRow In sRecordInfo(lRecIndex).sStopLineTable.Rows

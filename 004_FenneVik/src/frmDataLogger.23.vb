@@ -5,6 +5,18 @@ Partial Friend Class frmDataLogger
 
     Private components As System.ComponentModel.IContainer
 
+    ''' <summary>The designer part of the window: disposing it disposes its components (tmrGetEntryCount).</summary>
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
 #Region "Configuration file (xml, cfgc)"
     ''' <summary>Attributes of a condition element (ReadConditionFromXml, BasicExportConfiguration).</summary>
     Private sXmlConditionFields() As String

@@ -471,7 +471,10 @@ Partial Friend Class frmGraphT
                 wAktZoomLevel = 0
                 wMaxZoomLevel = 0
             End If
-            If wShownZoomLevel = wAktZoomLevel And fGraphXmaxOld = fGraphXmax And wAktZoomLevel < kMaxZoomLevel Then
+            ' After a resize (the zoom window has another size than when it was drawn) the level
+            ' shown is only drawn again.
+            Dim bResized As Boolean = bPicZoomActive And picZoom.Visible And picZoom.Size <> picGraph2.Size
+            If wShownZoomLevel = wAktZoomLevel And Not bResized And wAktZoomLevel < kMaxZoomLevel Then
                 ' A new rectangle in the level shown: the next level is made from it.
                 wFrom = wAktZoomLevel
                 Dim fW As Double = If(wFrom = 0, fGraphXmax, fGraphZoomXmax)

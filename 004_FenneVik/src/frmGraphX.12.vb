@@ -333,7 +333,10 @@ Partial Friend Class frmGraphX
                 wAktZoomLevel = 0
                 wMaxZoomLevel = 0
             End If
-            If wShownZoomLevel = wAktZoomLevel And fGraphXmaxOld = fGraphXmax And wAktZoomLevel < 10 Then
+            ' After a resize (the zoom window has another size than when it was drawn) the level
+            ' shown is only drawn again.
+            Dim bResized As Boolean = bPicZoomActive And picZoom.Visible And picZoom.Size <> picGraph.Size
+            If wShownZoomLevel = wAktZoomLevel And Not bResized And wAktZoomLevel < 10 Then
                 Dim wFrom As Short = wAktZoomLevel
                 Dim fW As Double = If(wFrom = 0, fGraphXmax, fGraphZoomXmax)
                 Dim fH As Double = If(wFrom = 0, fGraphYmax, fGraphZoomYmax)

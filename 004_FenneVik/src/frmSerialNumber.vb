@@ -39,14 +39,15 @@ Friend Class frmSerialNumber
        End Sub
 
        ''' <summary>
-       ''' Shows the unit's serial number and date (both words) when online.
+       ''' Shows the unit's serial number and date when online (the reply holds date, then number, as
+       ''' HP_GetLevelID reads it).
        ''' </summary>
        Private Sub frmSerialNumber_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
            SetLanguageText()
            SetWinStartPos(Me)
-           If bOnline AndAlso CommGetNORROLIXSerialNoDate() = 0 Then
-               txtSerialNumber.Text = CStr(ReadWord())
+           If bOnline AndAlso CommGetNORROLIXSerialNoDate() Then
                txtSerialDate.Text = CStr(ReadWord())
+               txtSerialNumber.Text = CStr(ReadWord())
            End If
        End Sub
 

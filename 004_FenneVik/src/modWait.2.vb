@@ -108,8 +108,9 @@ Partial Module modWait
                 lNumbers(i) = i + 1
                 sName(i) = If(i < sNames.Count AndAlso sNames(i) <> "", sNames(i), "Column " & (i + 1))
                 sUnit(i) = If(i < sUnits.Count, sUnits(i), "")
-                fMin(i) = fValues.Select(Function(x) x(i)).DefaultIfEmpty(0).Min
-                fMax(i) = fValues.Select(Function(x) x(i)).DefaultIfEmpty(0).Max
+                Dim wColumn As Integer = i
+                fMin(i) = fValues.Select(Function(x) x(wColumn)).DefaultIfEmpty(0).Min
+                fMax(i) = fValues.Select(Function(x) x(wColumn)).DefaultIfEmpty(0).Max
                 If fMax(i) <= fMin(i) Then fMax(i) = fMin(i) + 1
                 sFormats(i) = "0.000"
             Next i

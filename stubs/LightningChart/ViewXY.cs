@@ -230,7 +230,7 @@ namespace LightningChartLib.WinForms.Charting.Views.ViewXY
             var rows = new List<RectangleF>();
             Rectangle graph = GraphRect;
             var heights = new List<double>();
-            if (Segmented && AxisLayout.Segments.Count > 0)
+            if (AxisLayout.Segments.Count > 0)
                 foreach (YAxisSegment s in AxisLayout.Segments) heights.Add(Math.Max(0, s.Height));
             else if (Segmented)
                 foreach (AxisY y in YAxes) heights.Add(y.Visible ? 1 : 0);
@@ -255,7 +255,7 @@ namespace LightningChartLib.WinForms.Charting.Views.ViewXY
         {
             List<RectangleF> rows = GetRows();
             int index = 0;
-            if (Segmented && AxisLayout.Segments.Count > 0)
+            if (AxisLayout.Segments.Count > 0)
                 index = axis.SegmentIndex;
             else if (Segmented)
                 index = YAxes.IndexOf(axis);

@@ -11,7 +11,9 @@
 //          customer*1000 + variant*100 + change index)
 //   [Unit]            key=value lines: Hardware, ParameterVersion, UserSoftware, Additional,
 //                     ParamNameLength, RTC (Long|String), Capabilities (names of GovernorStruct flags,
-//                     comma separated), ErrorParameters (numbers of the current-error parameters)
+//                     comma separated), ErrorParameters (numbers of the current-error parameters),
+//                     SampleSpeed, SampleVoltage (numbers of engine speed and supply voltage for 'd';
+//                     default 1 and 3)
 //   [ParameterList]   Number;Name;Unit;Level;List;IntMin;IntMax;ParMin;ParMax;Decimals;Value
 //                     (Value is the internal value the unit starts with; list 1 = measurements, read only)
 //   [ErrorMemory]     Number;Value  (stored errors the unit starts with)
@@ -37,7 +39,31 @@
 //   date, serial number.  'G' page (1 = reference page) -> R: the unit keeps two value pages.
 //   'u','I','j','o','l','h','H','y','z','S','B','M','K','W','b': the data is kept and acknowledged;
 //   'Y' -> the bytes last sent with 'W'; 'f' -> 0 (no configuration error).
-//   Older commands: 'Q' 0x7C -> baud index word, 'Q' n -> R; 'U' (framed) -> R; '[' and 'd' -> empty block.
+//   Older commands: 'Q' 0x7C -> baud index word, 'Q' n -> R; 'U' (framed) -> R.
+//   Measurements (list 1) swing 2 % around their table value (20 s period) in the samples of '[' and 'd'.
+//   '[' data logger (framed; payload: subcommand, logger/record id, snapshot/comment id, data). One logger
+//       (id 0), protocol 5, 4 records of up to 8 parameters, 4 conditions, 4 events, 4 comments of 40 chars.
+//       40 id -> state (9 = logger, last slot; other ids 8), version.  41 -> system code (long), 42 -> a new one.
+//       0 -> max records, parameters, conditions, events, custom events (bytes), RAM, flash, USB size (longs),
+//       flags (bits 3-4: 1 = 250 ms minimum), protocol, max records with conditions (bytes), flash segment (long).
+//       4 -> date of the last complete download (RTC format, 0 = none).  5 -> 32 bytes mask of allowed event
+//       ids (1..8); 5 id -> R (0 = allowed).  10 0 -> R, clears the records.  10 id, period, config bits, duration,
+//       before, after (words), snapshots (byte), snapshot size, record size, first active (longs) -> R, starts the
+//       record; 11 id -> the same back (first active = start), empty = no record.  12/13 id parameter words,
+//       14/15 id conditions (12 bytes each), 16/17 id events (6 bytes each): set -> R / read back.  3 id -> R,
+//       restarts.  A record samples its parameters from its start at its period (config bits 3-4: ms, s, h, d)
+//       into record size (0: RAM) / sample size samples; bit 0 ring keeps the newest, else it stops when full.
+//       1/8/21 id snap -> one block per request of whole samples: time (long, RTC), event (byte, 0), [ms word
+//       when the unit is ms], one word per parameter, event value word (0); an empty block ends the download.
+//       20 id -> flags byte (0), fill word (65535 = full), [events word, protocol byte when bits 9-10 = 1];
+//       9 id -> fill % word, 2 id -> fill % byte, [cycles word, events byte].  7 id snap -> start, state 4 (data)
+//       or 0 (empty).  6 -> R: 0 a record holds data, 1 none.  50 -> comment count byte, length word.
+//       52 logger, comment, text -> R.  51 logger, comment -> date (long), record byte, byte sum word, text.
+//       53 logger, record -> comment byte.  54 logger, record (0 = all), comment -> R.  43 -> empty block.
+//   'd' sampling screens (not framed): 11 cylinder, resolution (255 = stop), start, 0 -> R.  12 -> 0, potential
+//       bits 11 (words).  10 -> valve current of one injection: sample time word (20 us * (resolution + 1)),
+//       200 current words (mA; supply voltage / 1.5 ohm, 2 ms on).  13 -> timer clock (long, 1 MHz), 60 tooth
+//       times (longs) of one revolution at the engine speed with a 1 % ripple.  Others -> empty block.
 //   Node scan: 0x00 on port 2829 -> data block: HW type, customer (words), variant, change index,
 //   connect state (bytes), serial date, serial number (words).
 //
@@ -55,6 +81,7 @@
 using System;
 using System.Collections.Generic;
 using System.IO;
+using System.Globalization;
 using System.Linq;
 using System.Net;
 using System.Net.Sockets;
@@ -70,6 +97,7 @@ namespace FenneVik.Device
         public int Level;
         public int List;
         public long IntMin, IntMax;
+        public double ParMin, ParMax;
         public int Value;
     }
 
@@ -131,7 +159,8 @@ namespace FenneVik.Device
                     var p = new ParamEntry
                     {
                         Number = int.Parse(f[0]), Name = f[1], Level = int.Parse(f[3]), List = int.Parse(f[4]),
-                        IntMin = long.Parse(f[5]), IntMax = long.Parse(f[6]), Value = int.Parse(f[10])
+                        IntMin = long.Parse(f[5]), IntMax = long.Parse(f[6]), Value = int.Parse(f[10]),
+                        ParMin = double.Parse(f[7], CultureInfo.InvariantCulture), ParMax = double.Parse(f[8], CultureInfo.InvariantCulture)
                     };
                     Table[p.Number] = p;
                 }
@@ -194,15 +223,15 @@ namespace FenneVik.Device
             char op = (char)req[0];
             if (op == 'Q')
                 return req.Length > 1 && req[1] == 0x7C ? Response(7) : Response(0);
-            if (op == '[' || op == 'd')
-                return op == 'd' && req.Length > 1 && req[1] == 11 ? Response(0) : Block(new List<byte>());
-            if (Framed.IndexOf(op) < 0 || req.Length < 5) return Response(2);
+            if (op == 'd')
+                lock (this) return Sample(req);
+            if (!IsFramed(op) || req.Length < 5) return Response(2);
             int len = req[1] | req[2] << 8;
             if (req.Length < 3 + len) return Response(1);
             byte[] payload = req.Skip(3).Take(len - 2).ToArray();
             int chk = req[3 + len - 2] | req[3 + len - 1] << 8;
             if ((req.Skip(1).Take(len).Sum(b => (int)b) & 0xFFFF) != chk) return Response(1);
-            lock (this) return Execute(op, payload);
+            lock (this) return op == '[' ? Logger(payload) : Execute(op, payload);
         }
 
         byte[] Execute(char op, byte[] p)
@@ -361,6 +390,228 @@ namespace FenneVik.Device
                     kept[op] = p;
                     return Response(0);
             }
+        }
+
+        // ---- measurements over time: list 1 values swing 2 % around the table value (20 s period) ----
+        int ValueAt(int nr, DateTime t)
+        {
+            if (!Table.TryGetValue(nr, out var e)) return 0;
+            if (e.List != 1) return e.Value;
+            double v = e.Value * (1 + 0.02 * Math.Sin(2 * Math.PI * t.TimeOfDay.TotalSeconds / 20));
+            return (int)Math.Max(e.IntMin, Math.Min(e.IntMax, Math.Round(v)));
+        }
+        double ShownAt(string key, int def, DateTime t)
+        {
+            int nr = Get(key, "") == "" ? def : GetInt(key);
+            if (!Table.TryGetValue(nr, out var e)) return 0;
+            int v = ValueAt(nr, t);
+            return e.IntMax == e.IntMin ? v : e.ParMin + (v - e.IntMin) * (e.ParMax - e.ParMin) / (e.IntMax - e.IntMin);
+        }
+        int Rtc(DateTime t) => Get("RTC", "Long") == "String"
+            ? (t.Year - 2000) << 26 | t.Month << 22 | t.Day << 17 | t.Hour << 12 | t.Minute << 6 | t.Second
+            : (int)(t - new DateTime(1970, 1, 1)).TotalSeconds;
+        static int W(byte[] b, int i) => b[i] | b[i + 1] << 8;
+
+        // ---- sampling screens ('d') ----
+        int sampleResolution;
+        byte[] Sample(byte[] req)
+        {
+            var d = new List<byte>();
+            DateTime now = DateTime.UtcNow;
+            switch (req.Length > 1 ? req[1] : -1)
+            {
+                case 11:
+                    if (req.Length > 3 && req[3] != 255) sampleResolution = Math.Min((int)req[3], 7);
+                    return Response(0);
+                case 12:
+                    Word(d, 0); Word(d, 1 | 2 | 8);
+                    break;
+                case 10:
+                    {   // one injection: the valve current rises with the supply voltage over R, L/R for 2 ms, then decays
+                        int dt = 20 * (1 + sampleResolution);
+                        double peak = ShownAt("SampleVoltage", 3, now) / 1.5;
+                        Word(d, dt);
+                        for (int k = 0; k < 200; k++)
+                        {
+                            double t = k * dt / 1000.0, on = peak * (1 - Math.Exp(-Math.Min(t, 2) / 0.4));
+                            Word(d, (int)(1000 * (t < 2 ? on : on * Math.Exp(-(t - 2) / 0.1))));
+                        }
+                        break;
+                    }
+                case 13:
+                    {   // tooth times of one revolution (60 teeth, 1 MHz timer) at the engine speed, with a small ripple
+                        double rpm = ShownAt("SampleSpeed", 1, now);
+                        if (rpm <= 0) break;
+                        Long(d, 1000000);
+                        for (int k = 0; k < 60; k++)
+                            Long(d, (int)Math.Round(1e6 / (rpm * (1 + 0.01 * Math.Sin(2 * Math.PI * k * 3 / 60)))));
+                        break;
+                    }
+            }
+            return Block(d);
+        }
+
+        // ---- data logger ('[') ----
+        const int LogVersion = 5, LogRecords = 4, LogParams = 8, LogConditions = 4, LogEvents = 4, LogComments = 4;
+        const int LogRam = 65536;
+        class LogRecord
+        {
+            public byte[] Info;                 // the block of subcommand 11 (id ... first active)
+            public int[] Params = new int[0];
+            public byte[] Conditions = new byte[0], Events = new byte[0];
+            public DateTime Start, LastRead;
+            public int Comment;
+            public byte[] Pending; public int ReadPos;
+            public int Bits => W(Info, 3);
+            public bool Ms => ((Bits >> 3) & 3) == 0;
+            public double PeriodMs => W(Info, 1) * new[] { 1.0, 1000, 3600000, 86400000 }[(Bits >> 3) & 3];
+            public int SampleSize => 5 + 2 * Params.Length + (Ms ? 2 : 0) + 2;
+            public int Capacity
+            {
+                get { int size = Info[16] | Info[17] << 8 | Info[18] << 16 | Info[19] << 24; return Math.Max(1, Math.Min(20000, (size > 0 ? size : LogRam) / SampleSize)); }
+            }
+            // samples since Start at the period; a ring keeps the newest, else the record stops when full
+            public void Window(DateTime now, out long first, out long count)
+            {
+                first = count = 0;
+                if (PeriodMs <= 0 || Params.Length == 0 || now < Start) return;
+                long total = (long)((now - Start).TotalMilliseconds / PeriodMs) + 1;
+                count = Math.Min(total, Capacity);
+                if ((Bits & 1) != 0) first = total - count;
+            }
+        }
+        readonly SortedDictionary<int, LogRecord> records = new SortedDictionary<int, LogRecord>();
+        readonly Dictionary<int, byte[]> comments = new Dictionary<int, byte[]>();
+        readonly Dictionary<int, DateTime> commentDates = new Dictionary<int, DateTime>();
+        int systemCode = 1;
+        DateTime lastLoad;
+
+        byte[] Samples(LogRecord r, DateTime now)
+        {
+            var d = new List<byte>();
+            r.Window(now, out long first, out long count);
+            for (long k = first; k < first + count; k++)
+            {
+                DateTime t = r.Start.AddMilliseconds(k * r.PeriodMs);
+                Long(d, Rtc(t)); d.Add(0);
+                if (r.Ms) Word(d, t.Millisecond);
+                foreach (int nr in r.Params) Word(d, ValueAt(nr, t) & 0xFFFF);
+                Word(d, 0);
+            }
+            return d.ToArray();
+        }
+
+        byte[] Logger(byte[] p)
+        {
+            var d = new List<byte>();
+            int sub = p.Length > 0 ? p[0] : -1, id = p.Length > 1 ? p[1] : 0;
+            records.TryGetValue(id, out LogRecord r);
+            DateTime now = DateTime.UtcNow;
+            byte[] rest = p.Skip(2).ToArray();
+            switch (sub)
+            {
+                case 40: d.Add((byte)(id == 0 ? 9 : 8)); d.Add(LogVersion); break;
+                case 41: Long(d, systemCode); break;
+                case 42: Long(d, ++systemCode); break;
+                case 50: d.Add(LogComments); Word(d, 40); break;
+                case 0:
+                    d.AddRange(new byte[] { LogRecords, LogParams, LogConditions, LogEvents, 0 });
+                    Long(d, LogRam); Long(d, 1 << 20); Long(d, 0);
+                    d.Add(1 << 3); d.Add(LogVersion); d.Add(LogRecords / 2); Long(d, 4096);
+                    break;
+                case 4: Long(d, lastLoad == default(DateTime) ? 0 : Rtc(lastLoad)); break;
+                case 5:
+                    if (p.Length > 1) return Response(id >= 1 && id <= 8 ? 0 : 3);
+                    d.Add(0xFE); d.Add(0x01); d.AddRange(new byte[30]);
+                    break;
+                case 10:
+                    if (p.Length <= 2) { records.Clear(); return Response(0); }
+                    if (id < 1 || id > LogRecords || p.Length < 25) return Response(3);
+                    if (r == null) records[id] = r = new LogRecord();
+                    r.Info = p.Skip(1).Take(24).ToArray(); r.Start = now; r.Pending = null;
+                    break;
+                case 11:
+                    if (r == null) break;
+                    d.AddRange(r.Info.Take(20)); Long(d, Rtc(r.Start));
+                    break;
+                case 12:
+                    if (r == null || rest.Length / 2 > LogParams) return Response(3);
+                    r.Params = Enumerable.Range(0, rest.Length / 2).Select(k => W(rest, 2 * k)).ToArray();
+                    r.Start = now; r.Pending = null;
+                    break;
+                case 13: if (r != null) foreach (int nr in r.Params) Word(d, nr); break;
+                case 14:
+                    if (r == null || rest.Length % 12 != 0 || rest.Length / 12 > LogConditions) return Response(3);
+                    r.Conditions = rest;
+                    break;
+                case 15: if (r != null) d.AddRange(r.Conditions); break;
+                case 16:
+                    if (r == null || rest.Length % 6 != 0 || rest.Length / 6 > LogEvents) return Response(3);
+                    r.Events = rest;
+                    break;
+                case 17: if (r != null) d.AddRange(r.Events); break;
+                case 3:
+                    if (r == null) return Response(3);
+                    r.Start = now; r.Pending = null;
+                    break;
+                case 20: case 9: case 2:
+                    {
+                        if (r == null) break;
+                        r.Window(now, out long first, out long count);
+                        double fill = (double)count / r.Capacity;
+                        bool snap = ((r.Bits >> 9) & 3) == 1;
+                        if (sub == 20) { d.Add(0); Word(d, (int)(fill * 65535)); if (snap) { Word(d, 0); d.Add(LogVersion); } }
+                        else
+                        {
+                            if (sub == 9) Word(d, (int)(fill * 100)); else d.Add((byte)(fill * 100));
+                            if (snap) { Word(d, 0); d.Add(0); }
+                        }
+                        break;
+                    }
+                case 7:
+                    {
+                        if (r == null) break;
+                        r.Window(now, out long first, out long count);
+                        Long(d, Rtc(r.Start)); d.Add((byte)(count > 0 ? 4 : 0));
+                        break;
+                    }
+                case 1: case 8: case 21:
+                    {
+                        if (r == null) break;
+                        if (r.Pending == null || (now - r.LastRead).TotalSeconds > 10) { r.Pending = Samples(r, now); r.ReadPos = 0; }
+                        r.LastRead = now;
+                        int take = Math.Min(Math.Max(1, 1000 / r.SampleSize) * r.SampleSize, r.Pending.Length - r.ReadPos);
+                        if (take == 0) { r.Pending = null; lastLoad = now; break; }
+                        d.AddRange(r.Pending.Skip(r.ReadPos).Take(take)); r.ReadPos += take;
+                        break;
+                    }
+                case 6:
+                    return Response(records.Values.Any(x => { x.Window(now, out long f, out long c); return c > 0; }) ? 0 : 1);
+                case 51:
+                    {
+                        int cid = rest.Length > 0 ? rest[0] : 0;
+                        byte[] text = comments.TryGetValue(cid, out var t) ? t : new byte[0];
+                        Long(d, commentDates.TryGetValue(cid, out var date) ? Rtc(date) : 0);
+                        d.Add((byte)records.Where(x => x.Value.Comment == cid && cid > 0).Select(x => x.Key).FirstOrDefault());
+                        Word(d, text.Sum(b => (int)b) & 0xFFFF); d.AddRange(text);
+                        break;
+                    }
+                case 52:
+                    {
+                        int cid = rest.Length > 0 ? rest[0] : 0;
+                        if (cid < 1 || cid > LogComments) return Response(3);
+                        comments[cid] = rest.Skip(1).Take(40).ToArray(); commentDates[cid] = now;
+                        return Response(0);
+                    }
+                case 53: d.Add((byte)(rest.Length > 0 && records.TryGetValue(rest[0], out var cr) ? cr.Comment : 0)); break;
+                case 54:
+                    if (rest.Length < 2) return Response(3);
+                    foreach (var kv in records) if (rest[0] == 0 || kv.Key == rest[0]) kv.Value.Comment = rest[1];
+                    break;
+                case 43: break;   // information of older loggers: this one has none
+                default: return Response(2);
+            }
+            return sub == 10 || sub == 12 || sub == 14 || sub == 16 || sub == 3 || sub == 54 ? Response(0) : Block(d);
         }
     }
 

@@ -11,6 +11,7 @@ Public Class DataLoggerTests
     <Fact>
     Public Sub ConfigurationFileKeepsParamsConditionsAndEvents()
         Dim sOldParams() As Kommunikation.Parameter = sParams
+        Dim wOldLevel As Integer = wAktLevel
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "dlog_conf_" & Guid.NewGuid().ToString("N") & ".xml")
         Dim frm As New frmDataLogger()
         Try
@@ -48,6 +49,7 @@ Public Class DataLoggerTests
             Assert.True(oReadRecord.isItemEventsActive(frmDataLogger.EventsInRec.EngineRunning))
         Finally
             sParams = sOldParams
+            wAktLevel = wOldLevel
             frm.Dispose()
             If File.Exists(sFile) Then File.Delete(sFile)
         End Try

@@ -13,22 +13,46 @@ Public Class StartTests
         Assert.True(UBound(sLanguage) >= 2408)
     End Sub
 
+    ''' <summary>
+    ''' Main as the program runs it, in an application domain of its own, so that the program
+    ''' folder is the test output folder with FenneVik.exe and its language files: frmMain's Load
+    ''' creates the four parameter list windows as its MDI children.
+    ''' </summary>
     <Fact>
     Public Sub MainWindowLoadCreatesTheParameterWindows()
-        Environment.SetEnvironmentVariable("MONO_IOMAP", "all")
-        gfrmMain = New frmMain()
-        gfrmMain.Name = "frmMain"
-        Try
-            gfrmMain.Show()
-            Application.DoEvents()
-            For i As Integer = 0 To 3
-                Assert.NotNull(frmLvwListe(i))
-                Assert.Same(gfrmMain, frmLvwListe(i).MdiParent)
-            Next
-        Finally
-            gfrmMain.MainTimer.Stop()
-            gfrmMain.Dispose()
-        End Try
+        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim oSetup As New AppDomainSetup With {.ApplicationBase = sDir, .ConfigurationFile = Path.Combine(sDir, "FenneVik.exe.config")}
+        Dim oDomain As AppDomain = AppDomain.CreateDomain("FenneVik", Nothing, oSetup)
+        Dim oProbe As StartProbe = CType(oDomain.CreateInstanceAndUnwrap(GetType(StartProbe).Assembly.FullName, GetType(StartProbe).FullName), StartProbe)
+        Dim oMain As New Threading.Thread(Sub() oDomain.ExecuteAssembly(Path.Combine(sDir, "FenneVik.exe")))
+        oMain.SetApartmentState(Threading.ApartmentState.STA)
+        oMain.IsBackground = True
+        oMain.Start()
+        Dim wWindows As Integer = 0
+        For i As Integer = 1 To 600
+            wWindows = oProbe.ParameterWindowCount()
+            If wWindows = 4 Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        oProbe.CloseMainWindow()
+        Assert.Equal(4, wWindows)
+        Assert.True(oMain.Join(30000))
+    End Sub
+
+End Class
+
+''' <summary>Looks into the program's application domain from the test.</summary>
+Public Class StartProbe
+    Inherits MarshalByRefObject
+
+    ''' <summary>Parameter list windows that stand as MDI children of the main window.</summary>
+    Public Function ParameterWindowCount() As Integer
+        If gfrmMain Is Nothing OrElse frmLvwListe Is Nothing Then Return 0
+        Return Enumerable.Range(0, 4).Count(Function(i) frmLvwListe(i) IsNot Nothing AndAlso frmLvwListe(i).MdiParent Is gfrmMain)
+    End Function
+
+    Public Sub CloseMainWindow()
+        If gfrmMain IsNot Nothing AndAlso gfrmMain.IsHandleCreated Then gfrmMain.Invoke(New Action(AddressOf gfrmMain.Close))
     End Sub
 
 End Class

@@ -354,6 +354,8 @@ namespace C1.Win.C1FlexGrid
 
 		public void SetCellImage(int row, int col, Image image) { CellAt(row, col, true).Image = image; Invalidate(); }
 
+		public void SetCellImage(int row, string colName, Image image) { SetCellImage(row, Cols[colName].Index, image); }
+
 		public CheckEnum GetCellCheck(int row, int col)
 		{
 			if (IsBoolCell(row, col))
