@@ -22,7 +22,7 @@ Partial Module Kommunikation
             sVers.lAdditional = ReadWord()
             lFlags = ReadLong()
             sGov = New GovernorStruct
-            Dim oBox As Object = sGov
+            Dim oBox As ValueType = sGov
             Dim wBit As Integer = 0
             For Each oField In GetType(GovernorStruct).GetFields()
                 If oField.FieldType Is GetType(Boolean) Then

@@ -35,7 +35,8 @@ Partial Module Kommunikation
     Public Function NumberExist(ByVal lNumber As Integer, Optional ByVal wLevel As Integer = -1) As Boolean
         Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
         If lIndex = 0 Then Return False
-        If wLevel < 0 Then wLevel = wAktLevel
+        ' No level given (Nothing, as frmPLC_Editor.CheckCommonParams passes it): the current level.
+        If wLevel <= 0 Then wLevel = wAktLevel
         Return sParams(lIndex).wLevel <= wLevel
     End Function
 

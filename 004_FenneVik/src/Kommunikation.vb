@@ -385,6 +385,7 @@ Partial Module Kommunikation
             If bNewVersionLoaded Then
                 bNewVersionLoaded = False
                 OpenFormsStatusChange(eCommStatus.eVersionChange, 0, False)
+                AllListsRebuild(False, False)
                 OpenFormsStatusChange(eCommStatus.eVersionChangeParamsLoaded, 0, False)
             End If
             OpenFormsStatusChange(eCommStatus.eChangeToOnline, 0, False)

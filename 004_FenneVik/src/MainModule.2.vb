@@ -704,7 +704,9 @@ Ende:
                 Version1 = GetFileVersion("CANAPI2.DLL")
                 Version2 = "2.57.1.126"
 
-                If IsOlderVersion(Version1, Version2) Then
+                ' A native library without a version resource (the driver's .so under Mono) gives ""
+                ' and is taken as it is.
+                If Version1 <> "" AndAlso IsOlderVersion(Version1, Version2) Then
                     wCanErrCode = 2
                 End If
             Else

@@ -402,6 +402,8 @@ Partial Module MainModule
 
         'Anzahl der Paramter im Parameterdefinitionsfile
         ReDim sParams(1)
+        ' The unit's properties keep their four access types before any unit is read (the dashboard copies them offline).
+        sProperties.Initialize()
         ReDim sSet(0)
         ReDim sParamSet(0)
 

@@ -453,7 +453,8 @@ Partial Module Params
         ''' Without a delegate, fValue reads the stored value.
         ''' </summary>
         Sub New(ByRef param As Kommunikation.Parameter)
-            Me.oCommonParameter = param
+            ' Nothing (GetParamInfo of number 0, the editor's special parameters) gives an empty parameter.
+            Me.oCommonParameter = If(param, New Kommunikation.Parameter)
             Me.oCallGetParamValue = Nothing
         End Sub
 

@@ -13,6 +13,7 @@ Partial Module Params
 
     Public Const kParameterListSection As String = "[ParameterList]"
     Public Const kInOutListSection As String = "[InOutList]"
+    Public Const kPLCInfoSection As String = "[PLCInfo]"
 
 #Region "Parameter definition"
 
@@ -134,6 +135,44 @@ Partial Module Params
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The unit's PLC description (sCommonPLC) from the [PLCInfo] section: one line per
+    ''' PLC.Global.PlcCommonParams member, "Name=parameter number" (for Var and BinaryVar the first
+    ''' number of the block), and "MaxConfig=" the seven limits in InfoStruct order (parameters,
+    ''' variables, binaries, timers, governors, code size, stack size). Without the section the
+    ''' unit has no PLC: the numbers and limits stay 0.
+    ''' </summary>
+    Public Sub GetPLCCommonInfo(ByRef vParFile() As String)
+        Dim sKey As String = "", sValue As String = ""
+        Dim lLine As Integer
+        Dim eParam As PLC.Global.PlcCommonParams
+
+        sCommonPLC.commonParamsNumber = New Integer([Enum].GetNames(GetType(PLC.Global.PlcCommonParams)).Length - 1) {}
+        sCommonPLC.MaxConfig.ClearConfiguration()
+        lLine = FindParSection(vParFile, kPLCInfoSection)
+        If lLine < 0 Then Exit Sub
+        For lLine = lLine + 1 To UBound(vParFile)
+            If LeftString(Trim(vParFile(lLine)), 1) = "[" Then Exit For
+            If Not SplitKeyValue(vParFile(lLine), sKey, sValue) Then Continue For
+            If String.Compare(sKey, "MaxConfig", True) = 0 Then
+                Dim lLimits() As Integer = NumberList(sValue)
+                If lLimits.Length < 7 Then Continue For
+                With sCommonPLC.MaxConfig
+                    .iNoOfParameters = lLimits(0)
+                    .iNoOfVariables = lLimits(1)
+                    .iNoOfBinary = lLimits(2)
+                    .iNoOfTimers = lLimits(3)
+                    .iNoOfGovernors = lLimits(4)
+                    .iCodeSize = lLimits(5)
+                    .iStackSize = lLimits(6)
+                End With
+            Else
+                If [Enum].TryParse(sKey, True, eParam) Then sCommonPLC.commonParamsNumber(eParam) = FirstNumber(NumberList(sValue))
+            End If
+        Next lLine
+        sCommonPLC.ParamListInit()
     End Sub
 
     ''' <summary>

@@ -33,7 +33,7 @@ Partial Module Params
         Dim sText As New StringBuilder
         Try
             sText.AppendLine("[HW]")
-            sText.AppendLine(CStr(sVersion.lHardwareTyp))
+            sText.AppendLine(CStr(sVersion.lHardware))
             sText.AppendLine("[SW]")
             sText.AppendLine(CStr(sVersion.lSoftware))
             sText.AppendLine("[UW]")

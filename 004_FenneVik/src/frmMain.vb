@@ -40,7 +40,7 @@ Partial Public Class frmMain
     ' Hier werden Menueeinträge, die das Einblenden einer Dialogbox aufrufen,  weggetan
     '   um zu verhindern, dass das gleiche Fenster mehrfach geöffnet wird.
     ' Nach Schließen des Fensters wird das Item wieder eingereiht.
-    Private dicMnuMainRemoved As Dictionary(Of Integer, Object)
+    Private dicMnuMainRemoved As New Dictionary(Of Integer, Object)
 
     ''' <summary>
     ''' This holds FormWindowState.Normal, the enum's zero value, until it is assigned.

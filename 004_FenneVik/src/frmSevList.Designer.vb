@@ -2,6 +2,7 @@
 #Region "Windows Form Designer generated code "
 	<System.Diagnostics.DebuggerNonUserCode()> Public Sub New()
 		MyBase.New()
+		Tag = wGlobalHandOver
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
 		Me.Left = gfrmMain.Width + 100

@@ -77,9 +77,8 @@ Friend Class frmSevList
 
     Private Sub frmSevList_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Try
-            ' The form Tag must be set before InitSevList and LoadIniList, because both read it:
+            ' The form Tag (set in New from wGlobalHandOver) is read by InitSevList and LoadIniList:
             ' ShowButtons, the settings section and the help topic depend on it.
-            Tag = wGlobalHandOver
             HelpProvider1.HelpNamespace = sHelpFile
 
             InitSevList(_sevList_0)

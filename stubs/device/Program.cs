@@ -17,6 +17,7 @@
 //   [ParameterList]   Number;Name;Unit;Level;List;IntMin;IntMax;ParMin;ParMax;Decimals;Value
 //                     (Value is the internal value the unit starts with; list 1 = measurements, read only)
 //   [ErrorMemory]     Number;Value  (stored errors the unit starts with)
+//   [PLCInfo]         the unit's PLC description, read by the program only (Params.GetPLCCommonInfo)
 //   A section ends at an empty line.
 //
 // Protocol (bytes; words and longs low byte first):
@@ -73,7 +74,7 @@
 //   wDefComm 1: 29-bit identifiers prio<<27 | destType<<23 | destNo<<18 | srcType<<13 | srcNo<<8 | command.
 //     The unit is CAN type CanType, node CanNode ([Unit], default 1/1); the PC is type 7. The command
 //     field of each frame carries the opcode, the data bytes the rest of the request; replies go back the
-//     same way (command = opcode). Node scan: command 0, data 00 to node 0 (or the unit's node) ->
+//     same way (command = opcode). Node scan: command 0, no data, to node 0 (or the unit's node) ->
 //     command 0 with 8 bytes: PC node connected (0 = free), 0, HW type, customer (big endian words),
 //     variant, change index; then command 1: serial date, serial number (big endian words).
 //   wDefComm 5: all request bytes (opcode first) on identifier WrapRx (default 48), replies on WrapTx
@@ -662,7 +663,7 @@ namespace FenneVik.Device
             int cmd = id & 255, srcNo = (id >> 8) & 31, srcType = (id >> 13) & 15, destNo = (id >> 18) & 31, destType = (id >> 23) & 15;
             if (destType != unit.CanType || (destNo != unit.CanNode && destNo != 0)) return;
             int replyBase = (7 << 23) | (srcNo << 18) | (unit.CanType << 13) | (unit.CanNode << 8);
-            if (cmd == 0 && dlc == 1 && data[0] == 0)
+            if (cmd == 0 && dlc == 0)
             {
                 byte[] d0 = { (byte)unit.ConnectedPcNode, 0, (byte)(unit.HwType >> 8), (byte)unit.HwType,
                               (byte)(unit.Customer >> 8), (byte)unit.Customer, (byte)unit.Variant, (byte)unit.ChangeIndex };

@@ -256,9 +256,8 @@ namespace C1.Win.C1FlexGrid
 
 		public object GetData(int row, int col)
 		{
+			// a cell outside the grid reads as empty: callers read grids that are still being filled
 			Cell c = CellAt(row, col, false);
-			if (c == null && (row < 0 || col < 0 || row >= Rows.Count || col >= Cols.Count))
-				throw new IndexOutOfRangeException(string.Format("Cell ({0}, {1}) is outside the grid ({2} x {3}).", row, col, Rows.Count, Cols.Count));
 			return c == null ? null : c.Data;
 		}
 
