@@ -402,6 +402,7 @@ Partial Module MainModule
 
         'Anzahl der Paramter im Parameterdefinitionsfile
         ReDim sParams(1)
+        sParams(0) = New Kommunikation.Parameter : sParams(1) = New Kommunikation.Parameter
         ' The unit's properties keep their four access types before any unit is read (the dashboard copies them offline).
         sProperties.Initialize()
         ReDim sSet(0)

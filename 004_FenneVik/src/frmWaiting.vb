@@ -67,6 +67,7 @@ Friend Class frmWaiting
 
   Private Sub RunSubRoutine()
     System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+    Application.DoEvents() ' lets the pending paint of title and message through before the routine takes the thread
     Try
       ExecSubRoutine(sWaiting.eSubroutine)
     Finally
