@@ -72,6 +72,8 @@ namespace WinDashboard
         public string sOpenConfigFile, sApplicationDataPath;
         public bool isPanelButtonsMinimazed = false;
         internal bool bIsAllLoaded = false;
+        // Mono raises Load again when the window leaves or rejoins the MDI parent (LockUnlockWindow).
+        private bool bLoadDone = false;
         internal BackgroundWorker bw = new BackgroundWorker();
         internal BackgroundWorker bwGroup = new BackgroundWorker();
         private long hLockClient = 0;
@@ -238,6 +240,9 @@ namespace WinDashboard
 
         private void DashboardForm_Load(object sender, System.EventArgs e)
         {
+            if (bLoadDone)
+                return;
+            bLoadDone = true;
             // Window redrawing stays frozen from here until LockWindowUpdate(0) near the end of
             // this handler. Any path that leaves the handler before that line leaves the window
             // unpainted.

@@ -66,7 +66,7 @@ Partial Module Definitionen
     Public Enum eFileDlg As Short
         eLoadParam = 0              ' *.norrolix
         DcfgDatei = 24              ' Datalogger.dcfg
-        eConvertRecoderDat = 38     ' *.recdb of the Rec to DB conversion
+        eConvertRecoderDat = 31     ' *.recdb of the Rec to DB conversion (the viewer's file)
     End Enum
 
     ''' <summary>Output kind frmConfigOutputs is opened for (wGlobalHandOver).</summary>

@@ -670,7 +670,9 @@ Module Files
     '     key
     Public Sub IniSavePos(ByRef sForm As Form, section As String)
         ' Stores WindowState, Left, Top, Width and Height under PositionNET\section for
-        ' IniLoadPos. Skipped in command mode.
+        ' IniLoadPos. Skipped in command mode, and for a form already disposed (Mono disposes a
+        ' closing MDI child before its FormClosed handler runs).
+        If sForm.IsDisposed Then Exit Sub
         Dim posX As Integer,
             posY As Integer,
             lWidth As Integer,

@@ -100,7 +100,7 @@ Partial Module Params
     Public Sub GetInOutList(ByRef vParFile() As String, ByRef sInOut As InOutChannelStruct, ByVal wMaxLevel As Integer)
         Dim lLine As Integer
         Dim sLine As String
-        Dim oBoxed As Object = sInOut
+        Dim oBoxed As ValueType = sInOut
         Dim oField As Reflection.FieldInfo
         Dim wPos As Integer
 
@@ -141,7 +141,8 @@ Partial Module Params
     ''' The unit's PLC description (sCommonPLC) from the [PLCInfo] section: one line per
     ''' PLC.Global.PlcCommonParams member, "Name=parameter number" (for Var and BinaryVar the first
     ''' number of the block), and "MaxConfig=" the seven limits in InfoStruct order (parameters,
-    ''' variables, binaries, timers, governors, code size, stack size). Without the section the
+    ''' variables, binaries, timers, governors, code size, stack size), "Version=" the PLC code
+    ''' version the unit runs (library blocks up to that version). Without the section the
     ''' unit has no PLC: the numbers and limits stay 0.
     ''' </summary>
     Public Sub GetPLCCommonInfo(ByRef vParFile() As String)
@@ -168,6 +169,8 @@ Partial Module Params
                     .iCodeSize = lLimits(5)
                     .iStackSize = lLimits(6)
                 End With
+            ElseIf String.Compare(sKey, "Version", True) = 0 Then
+                sCommonPLC.iVersion = FirstNumber(NumberList(sValue))
             Else
                 If [Enum].TryParse(sKey, True, eParam) Then sCommonPLC.commonParamsNumber(eParam) = FirstNumber(NumberList(sValue))
             End If
@@ -287,9 +290,9 @@ Partial Module Params
                         Dim lNumbers() As Integer = NumberList(sValue)
                         Select Case sKey.ToLower
                             Case "params"
-                                .wMaxParCount = CShort(lNumbers.Length \ 2)
-                                ReDim .sParam(Math.Max(0, .wMaxParCount - 1))
-                                For j As Integer = 0 To .wMaxParCount - 1
+                                .wMaxParCount = CShort(lNumbers.Length \ 2 - 1)
+                                ReDim .sParam(Math.Max(0, .wMaxParCount))
+                                For j As Integer = 0 To .wMaxParCount
                                     .sParam(j).X = lNumbers(2 * j)
                                     .sParam(j).Y = lNumbers(2 * j + 1)
                                 Next
@@ -340,9 +343,9 @@ Partial Module Params
                     If SplitKeyValue(vParFile(lParFileIndex), sKey, sValue) Then
                         Dim lNumbers() As Integer = NumberList(sValue)
                         Select Case sKey.ToLower
-                            Case "x" : .sParam.X = lNumbers : .sMaxParCount.X = lNumbers.Length
-                            Case "y" : .sParam.Y = lNumbers : .sMaxParCount.Y = lNumbers.Length
-                            Case "z" : .sParam.Z = lNumbers : .sMaxParCount.Z = lNumbers.Length
+                            Case "x" : .sParam.X = lNumbers : .sMaxParCount.X = lNumbers.Length - 1
+                            Case "y" : .sParam.Y = lNumbers : .sMaxParCount.Y = lNumbers.Length - 1
+                            Case "z" : .sParam.Z = lNumbers : .sMaxParCount.Z = lNumbers.Length - 1
                             Case "meas"
                                 If lNumbers.Length >= 3 Then .sMeasParam.X = lNumbers(0) : .sMeasParam.Y = lNumbers(1) : .sMeasParam.Z = lNumbers(2)
                             Case "activate" : .lActivateParam = FirstNumber(lNumbers)

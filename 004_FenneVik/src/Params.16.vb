@@ -138,5 +138,5 @@ End Module
 
 ''' <summary>Ids of child windows that frmParametrizing asks GetActivChildForm about.</summary>
 Public Enum DcForm As Short
-    frmSensorMonitoring = 39
+    frmSensorMonitoring = eChildForm.SensorMonitoring
 End Enum

@@ -39,15 +39,15 @@ Friend Class frmCommentsDataLogger
     If GetActiveCommentId IsNot Nothing Then wActiveId = GetActiveCommentId(True)
     lvwComments.Items.Clear()
     If oComments IsNot Nothing Then
-      For i As Integer = 0 To oComments.Count - 1
+      ' The comment id is the list index: slot 0 stays unused (InitCollection makes count + 1 slots).
+      For i As Integer = 1 To oComments.Count - 1
         If oComments(i) Is Nothing Then Continue For
-        ' Comment ids count from 1 in the order the data logger keeps them.
-        Dim oItem As New ListViewItem(CStr(i + 1))
+        Dim oItem As New ListViewItem(CStr(i))
         oItem.SubItems.Add(oComments(i).sCommentDate)
         oItem.SubItems.Add(oComments(i).sCommentText)
         oItem.SubItems.Add(If(oComments(i).lInUseRecordId > 0, CStr(oComments(i).lInUseRecordId), ""))
-        oItem.Tag = i + 1
-        If i + 1 = wActiveId Or oComments(i).bActiveComment Then oItem.Font = New Font(lvwComments.Font, FontStyle.Bold)
+        oItem.Tag = i
+        If i = wActiveId Or oComments(i).bActiveComment Then oItem.Font = New Font(lvwComments.Font, FontStyle.Bold)
         lvwComments.Items.Add(oItem)
       Next
     End If

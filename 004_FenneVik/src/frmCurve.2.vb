@@ -13,6 +13,8 @@ Partial Friend Class frmCurve
         Dim lFirst As Integer = -1
         Dim sItem As Comboboxstructur
         bParFileChanged = False
+        ' Without a parameter definition file read there are no curves.
+        If sCurve Is Nothing Then Return False
         ' The chart's series: group 0 the crosshair and the measured point, group 1 the lines to
         ' the axis ends, the curve and the marks of the polar view.
         While chaCurve.ChartGroups(0).ChartData.SeriesList.Count < 2
@@ -108,6 +110,9 @@ Partial Friend Class frmCurve
                     sGraphOut.fGraphMin(kAxisY) = sGraph(kAxisY).fParMin
                     sGraphOut.fGraphMax(kAxisY) = sGraph(kAxisY).fParMax
                 End If
+                ' A style change (cmbGraphikStyle) takes the X limits from fXMin/fXMax.
+                sGraphOut.fXMin = sGraphOut.fGraphMin(kAxisX)
+                sGraphOut.fXMax = sGraphOut.fGraphMax(kAxisX)
                 txtMin(kAxisX).Text = Format(sGraphOut.fGraphMin(kAxisX) + fOffset, sGraph(kAxisX).sFormat)
                 txtMax(kAxisX).Text = Format(sGraphOut.fGraphMax(kAxisX) - fOffset, sGraph(kAxisX).sFormat)
                 txtMin(kAxisY).Text = Format(sGraphOut.fGraphMin(kAxisY), sGraph(kAxisY).sFormat)

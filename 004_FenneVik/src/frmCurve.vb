@@ -2255,6 +2255,7 @@ Friend Class frmCurve
     If Not NumericKeyPress(txtMax(Index), eventArgs) Then Exit Sub
     If IsNumeric(txtMax(Index).Text) AndAlso TextToDouble(txtMax(Index).Text) > sGraphOut.fGraphMin(Index) Then
       sGraphOut.fGraphMax(Index) = TextToDouble(txtMax(Index).Text)
+      If Index = kAxisX Then sGraphOut.fXMax = sGraphOut.fGraphMax(Index)
       PaintGraphNew(False)
     End If
     txtMax(Index).Text = Format(sGraphOut.fGraphMax(Index), sGraph(Index).sFormat)
@@ -2266,6 +2267,7 @@ Friend Class frmCurve
     If Not NumericKeyPress(txtMin(Index), eventArgs) Then Exit Sub
     If IsNumeric(txtMin(Index).Text) AndAlso TextToDouble(txtMin(Index).Text) < sGraphOut.fGraphMax(Index) Then
       sGraphOut.fGraphMin(Index) = TextToDouble(txtMin(Index).Text)
+      If Index = kAxisX Then sGraphOut.fXMin = sGraphOut.fGraphMin(Index)
       PaintGraphNew(False)
     End If
     txtMin(Index).Text = Format(sGraphOut.fGraphMin(Index), sGraph(Index).sFormat)

@@ -11,6 +11,7 @@ Friend Class frmCylinderClass
   Private Const sSection As String = "CylinderClass"
 
   Private Sub frmCylinderClass_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Me.Tag = eChildForm.CylinderClass
     InitConfigGrid(flxGrd)
     If AddConfigGridRowsByName(flxGrd, "Injector|class") = 0 Then
       Me.Enabled = False
@@ -51,9 +52,21 @@ Friend Class frmCylinderClass
     GlobalKeyHandler(e, Me)
   End Sub
 
+  ''' <summary>
+  ''' Mono ignores the close message of a disabled window, so the menu's Close after a load without
+  ''' injector parameters would leave it on screen: it is disposed instead.
+  ''' </summary>
+  Protected Overrides Sub WndProc(ByRef m As Message)
+    If m.Msg = &H10 AndAlso Not Me.Enabled Then
+      Me.Dispose()
+      Exit Sub
+    End If
+    MyBase.WndProc(m)
+  End Sub
+
   Private Sub frmCylinderClass_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Me.Enabled Then Files.IniSavePos(Me, sSection)
+    If Me.Enabled And Not IsDisposed Then Files.IniSavePos(Me, sSection)
     bCylinderClassActive = False
   End Sub
 

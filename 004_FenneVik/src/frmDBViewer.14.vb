@@ -206,15 +206,21 @@ Partial Friend Class frmDBViewer
 
     End Function
 
-    Private Sub frmDBViewer_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub frmDBViewer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        ' Values are written back while sDB is still open. The database is closed only after that
-        ' and after the settings are saved.
-        UpdateDBValues(True, True)
+        ' Mono disposes an MDI child before FormClosed, so the window position, grids and layout
+        ' are saved (and the window unlocked) while the form still stands.
         SaveIniDBViewer()
-        If sDB IsNot Nothing Then sDB.Close() : sDB = Nothing
         'unlock app if locked
         If hLockClient <> 0 Then LockUnlock()
+
+    End Sub
+
+    Private Sub frmDBViewer_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+
+        ' Values are written back while sDB is still open. The database is closed only after that.
+        UpdateDBValues(True, True)
+        If sDB IsNot Nothing Then sDB.Close() : sDB = Nothing
         bDBViewerActive = False
 
     End Sub

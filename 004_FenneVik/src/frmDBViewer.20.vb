@@ -643,9 +643,11 @@ Partial Friend Class frmDBViewer
     End Sub
 
     ''' <summary>
-    ''' Releasing after a range drag shows the chosen range in the main chart.
+    ''' Releasing after a range drag shows the chosen range in the main chart; a right click opens
+    ''' the range chart's menu (delete or save the chosen range), as the main chart does its own.
     ''' </summary>
     Private Sub lnChartRange_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lnChartRange.MouseUp
+        If e.Button = MouseButtons.Right AndAlso sDB IsNot Nothing Then ShowMenu(cmChartRange, lnChartRange, e.X, e.Y)
         If e.Button <> MouseButtons.Left Then Exit Sub
         Dim bChanged As Boolean = bNewRangeStart Or bDragRange Or bMoveRange
         bNewRangeStart = False

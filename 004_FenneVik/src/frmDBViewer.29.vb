@@ -331,6 +331,7 @@ Partial Friend Class frmDBViewer
                 fFirstTimeStamp = .fTimeBaseStartOffset
                 fFirstRealDate = .fRealDateStart
                 txtComment.Text = .sComment
+                lblRecordingTime.Text = sLanguage(2098) & ": " & .sRecordingTime
             End With
             ' A stored range outside the curve (or none) shows the whole curve.
             If Double.IsNaN(fTimeBase) OrElse fTimeBase <= 0 OrElse fTimeBase > fCurveEnd - fCurveStart Then fTimeBase = fCurveEnd - fCurveStart
@@ -359,6 +360,13 @@ Partial Friend Class frmDBViewer
             SetCurveColors()
             InitAnnotations()
             SetCaption()
+            ' The recording's fields (hidden in the designer while no file is open) show with a
+            ' record: the start as a date on the real date axis, as a number on the time axis.
+            For Each oControl As Control In dtabRecording.Controls : oControl.Visible = True : Next
+            dtPicker.Visible = bRealDateOrTimeBase
+            txtDisplayStart.Visible = Not bRealDateOrTimeBase
+            lblDSUnit.Visible = Not bRealDateOrTimeBase
+            SetGroupingTheme()
 
             bCurveLoadInProgress = False
             RebuildCharts(True)

@@ -2,7 +2,7 @@ Imports C1.Win.C1FlexGrid
 
 ''' <summary>
 ''' Configuration screen of the DC10_4Q module (Regler > Konfiguration, menu text sLanguage(1782)): a grid
-''' of the module's parameters from the loaded .par definition (those whose name holds "DC10"),
+''' of the module's parameters from the loaded .par definition (the function of channel n is parameter kDC10_4Q_ConfigBase + n),
 ''' their values read from sParams and written to the unit through the communication module.
 ''' </summary>
 Friend Class frmDC10_4Q_Config
@@ -12,7 +12,9 @@ Friend Class frmDC10_4Q_Config
   Private Sub frmDC10_4Q_Config_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Cursor.Current = Cursors.WaitCursor
     InitConfigGrid(flxGrd)
-    AddConfigGridRowsByName(flxGrd, "DC10")
+    For wChannel As Integer = 0 To kDC10_4Q_Max_IoChannels - 1
+      AddConfigGridRow(flxGrd, kDC10_4Q_ConfigBase + wChannel, CStr(wChannel + 1))
+    Next
     If Not Files.IniLoadPos(Me, sSection) Then
       If gfrmMain IsNot Nothing Then
         Left = CInt((gfrmMain.Width - Width) / 2)
@@ -58,7 +60,7 @@ Friend Class frmDC10_4Q_Config
 
   Private Sub frmDC10_4Q_Config_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    Files.IniSavePos(Me, sSection)
+    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
     bDC10_4Q_ConfigActive = False
   End Sub
 

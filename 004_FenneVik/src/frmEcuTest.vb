@@ -23,6 +23,7 @@ Friend Class frmEcuTest
 
 #Region "Form"
   Private Sub frmEcuTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Me.Tag = eForm.frmEcuTest
     InitGrid(FlxGrdDebugLog, {"Time", "Text"})
     InitGrid(FlxGrdTestCases, {"No.", "Test", "Result", "Line", "File"})
     InitGrid(FlxGrdWatch, {"Name", "Value"})
@@ -58,7 +59,7 @@ Friend Class frmEcuTest
 
   Private Sub frmEcuTest_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
     lSciHandle = 0
-    Files.IniSavePos(Me, sSection)
+    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
     SetRegistry(sSection, "LastFile", sEditFile)
     SetRegistry(sSection, "SearchText", btnSearchText.Text)
     If IsFormOpen(gfrmFindReplace) Then gfrmFindReplace.Close()
@@ -189,7 +190,7 @@ Friend Class frmEcuTest
         If sEditFile = "" Or Scintilla.Modified Then SaveTestFile(eSaveModes.eSaveAll)
         If sEditFile = "" Then Exit Sub
         ' A new run starts from the first line with fresh defines; a halted one goes on.
-        If Not bTestRunning And lCurrentRunLine = -1 Then
+        If Not bTestRunning And bInitLogging Then
           sFileDlg(eFileName.EcuTestFile).sPath = GetPath(sEditFile)
           sFileDlg(eFileName.EcuTestFile).sFileName = GetFilename(sEditFile)
           sTestBasePath = sFileDlg(eFileName.EcuTestFile).sPath
@@ -251,7 +252,7 @@ Friend Class frmEcuTest
   End Sub
 
   ''' <summary>
-  ''' Shows the defines and variables of the running test with their values.
+  ''' Shows the defines and variables (Dim, in the parser nFunct) of the running test with their values.
   ''' </summary>
   Public Sub UpdateVariables()
     GridClear(FlxGrdWatch, True)
@@ -262,6 +263,11 @@ Friend Class frmEcuTest
         .Rows.Count = .Rows.Count + 1
         .Item(.Rows.Count - 1, 0) = oDef.sDefine
         .Item(.Rows.Count - 1, 1) = If(String.IsNullOrEmpty(oDef.sValue), CStr(oDef.fValue), oDef.sValue)
+      Next
+      For Each oVar As KeyValuePair(Of String, muParser.ParserVariable) In nFunct.GetVarDir()
+        .Rows.Count = .Rows.Count + 1
+        .Item(.Rows.Count - 1, 0) = oVar.Key
+        .Item(.Rows.Count - 1, 1) = CStr(oVar.Value.Value)
       Next
     End With
   End Sub

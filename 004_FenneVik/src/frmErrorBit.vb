@@ -1,14 +1,16 @@
 ''' <summary>
 ''' Error mask dialog of frmConfigHZMCAN (AC, PE and actuator error configuration). The caller hands
 ''' over wGlobalHandOver (0 AC module, 1 PE module, 2 actuators), lGlobalHandOver (first actuator
-''' for 2) and fGlobalHandOver1 (number of 16-bit masks). Each mask bit is listed with its text from
+''' for 2) and fGlobalHandOver1 (number of masks). Each mask bit is listed with its text from
 ''' the .par error-mask tables, ticked as the mask parameter holds it. On return the masks stand in
 ''' fGlobalHandOver1 (one mask) or vGlobalHandOver(0..n-1); Cancel hands back the unchanged masks,
 ''' so the caller's write changes nothing. wGlobalReturnValue is 1 after OK, else 0.
 ''' </summary>
 Friend Class frmErrorBit
 
-  Private Const wBitsPerMask As Integer = 16
+  ' Bits 0 to 13 are error bits, as the .par bit tables (GetErrorDefinition) and the error lists hold them;
+  ' bits 14 and 15 keep their value.
+  Private Const wBitsPerMask As Integer = 14
   Private wMaskCount As Integer
   Private lMaskParam() As Integer
   Private lMaskValue() As Integer
@@ -67,6 +69,9 @@ Friend Class frmErrorBit
 
   Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
     Dim lNew(wMaskCount - 1) As Integer
+    For i As Integer = 0 To wMaskCount - 1
+      lNew(i) = lMaskValue(i) And Not ((1 << wBitsPerMask) - 1)
+    Next
     For i As Integer = 0 To lstBits.Items.Count - 1
       If lstBits.GetItemChecked(i) Then
         lNew(i \ wBitsPerMask) = lNew(i \ wBitsPerMask) Or (1 << (i Mod wBitsPerMask))

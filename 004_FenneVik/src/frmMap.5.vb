@@ -733,6 +733,7 @@ Partial Friend Class frmMap
 	''' </summary>
 	Private Sub tmr3DMap_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmr3DMap.Tick
 		If Not bOnline Or bMapFormInit Then Exit Sub
+		If wInstrumentActiv >= 0 Then
 		With sInstrument(wInstrumentActiv)
 			If .lNumber Is Nothing Then Exit Sub
 			For i As Short = 0 To 1
@@ -746,6 +747,7 @@ Partial Friend Class frmMap
 				End If
 			Next
 		End With
+		End If
 		If bShowCurrentPoint Then Chrt3D.Invalidate()
 	End Sub
 
@@ -759,6 +761,7 @@ Partial Friend Class frmMap
 	''' </summary>
 	Private Sub picDisplay_Paint(ByVal sender As Object, ByVal e As PaintEventArgs)
 		Dim Index As Short = picDisplay.GetIndex(CType(sender, PictureBox))
+		If wInstrumentActiv < 0 Then Exit Sub
 		With sInstrument(wInstrumentActiv)
 			If .fValue Is Nothing OrElse Index > UBound(.fValue) OrElse Not .bNumerExist(Index) Then Exit Sub
 			Dim lIndex As Integer = GetParamIndexByNumber(.lNumber(Index))

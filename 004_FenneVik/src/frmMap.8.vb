@@ -15,6 +15,8 @@ Partial Friend Class frmMap
     Private Function InitAllMaps(ByVal bRead As Boolean) As Boolean
         Dim lFirst As Integer = -1
         Dim sItem As Definitionen.Comboboxstructur
+        ' Without a parameter definition file read there are no maps.
+        If sMap Is Nothing Then Return False
         bMapFormActualize = True
         cmbMap.Items.Clear()
         If wMapIndex <= 0 Then LoadIniMapIndex()
@@ -210,7 +212,7 @@ Partial Friend Class frmMap
                     fMapGrid(ix, iy) = MapValueAt(fX, fY)
                 Next
             Next
-            Chrt3D.Invalidate()
+            Chrt3D.ChartGroups(0).ChartData.SetGrid = New C1.Win.C1Chart3D.Chart3DDataSetGrid(Graph(0).g_min, Graph(1).g_min, (Graph(0).g_max - Graph(0).g_min) / kSteps, (Graph(1).g_max - Graph(1).g_min) / kSteps, fMapGrid)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

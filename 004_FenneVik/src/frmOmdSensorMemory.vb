@@ -13,6 +13,7 @@ Friend Class frmOmdSensorMemory
   Private Const sSection As String = "OmdSensorMemory"
 
   Private Sub frmOmdSensorMemory_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Me.Tag = eChildForm.OmdSensor
     InitConfigGrid(flxGrd)
     AddConfigGridRowsByName(flxGrd, "OMD|Event")
     Files.IniLoadPos(Me, sSection)
@@ -80,7 +81,7 @@ Friend Class frmOmdSensorMemory
   End Sub
 
   Private Sub frmOmdSensorMemory_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-    Files.IniSavePos(Me, sSection)
+    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
     bOmdSensorMemoryActive = False
   End Sub
 

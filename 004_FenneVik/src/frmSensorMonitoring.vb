@@ -29,6 +29,7 @@ Friend Class frmSensorMonitoring
   End Property
 
   Private Sub frmSensorMonitoring_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Me.Tag = eChildForm.SensorMonitoring
     Cursor.Current = Cursors.WaitCursor
     InitConfigGrid(flxGrd)
     cmbSensor.Items.Clear()
@@ -78,6 +79,8 @@ Friend Class frmSensorMonitoring
       For wLimit As Integer = 0 To 1
         AddConfigGridRow(flxGrd, oSensorMonitorNumber(i)(wLimit).lLimit, "Limit " & CStr(wLimit + 1))
         AddConfigGridRow(flxGrd, oSensorMonitorNumber(i)(wLimit).lDelay, "Limit " & CStr(wLimit + 1))
+        AddConfigGridRow(flxGrd, oSensorMonitorNumber(i)(wLimit).lLimRiseOrFall, "Limit " & CStr(wLimit + 1))
+        AddConfigGridRow(flxGrd, oSensorMonitorNumber(i)(wLimit).lLimEcyOrWarn, "Limit " & CStr(wLimit + 1))
       Next
     End With
   End Sub
@@ -105,7 +108,7 @@ Friend Class frmSensorMonitoring
 
   Private Sub frmSensorMonitoring_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    Files.IniSavePos(Me, sSection)
+    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
     bSensorMonitoringActive = False
   End Sub
 

@@ -2,7 +2,7 @@ Imports C1.Win.C1FlexGrid
 
 ''' <summary>
 ''' Configuration screen of the StG_EC module (Regler > Konfiguration, menu text sLanguage(1923)): a grid
-''' of the module's parameters from the loaded .par definition (those whose name holds "StG"),
+''' of the module's parameters from the loaded .par definition (the function of channel n is parameter kStG_EC_ConfigBase + n),
 ''' their values read from sParams and written to the unit through the communication module.
 ''' </summary>
 Friend Class frmStG_EC_Config
@@ -12,7 +12,9 @@ Friend Class frmStG_EC_Config
   Private Sub frmStG_EC_Config_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Cursor.Current = Cursors.WaitCursor
     InitConfigGrid(flxGrd)
-    AddConfigGridRowsByName(flxGrd, "StG")
+    For wChannel As Integer = 0 To kStG_EC_Max_IoChannels - 1
+      AddConfigGridRow(flxGrd, kStG_EC_ConfigBase + wChannel, CStr(wChannel + 1))
+    Next
     If Not Files.IniLoadPos(Me, sSection) Then
       If gfrmMain IsNot Nothing Then
         Left = CInt((gfrmMain.Width - Width) / 2)
@@ -58,7 +60,7 @@ Friend Class frmStG_EC_Config
 
   Private Sub frmStG_EC_Config_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    Files.IniSavePos(Me, sSection)
+    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
     bStG_EC_ConfigActive = False
   End Sub
 

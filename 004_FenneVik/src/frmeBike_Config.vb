@@ -2,7 +2,7 @@ Imports C1.Win.C1FlexGrid
 
 ''' <summary>
 ''' Configuration screen of the eBike module (Regler > Konfiguration, menu text sLanguage(1950)): a grid
-''' of the module's parameters from the loaded .par definition (those whose name holds "eBike"),
+''' of the module's parameters from the loaded .par definition (the function of channel n is parameter keBike_ConfigBase + n),
 ''' their values read from sParams and written to the unit through the communication module.
 ''' </summary>
 Friend Class frmeBike_Config
@@ -12,7 +12,9 @@ Friend Class frmeBike_Config
   Private Sub frmeBike_Config_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     Cursor.Current = Cursors.WaitCursor
     InitConfigGrid(flxGrd)
-    AddConfigGridRowsByName(flxGrd, "eBike")
+    For wChannel As Integer = 0 To keBike_Max_IoChannels - 1
+      AddConfigGridRow(flxGrd, keBike_ConfigBase + wChannel, CStr(wChannel + 1))
+    Next
     If Not Files.IniLoadPos(Me, sSection) Then
       If gfrmMain IsNot Nothing Then
         Left = CInt((gfrmMain.Width - Width) / 2)
@@ -58,7 +60,7 @@ Friend Class frmeBike_Config
 
   Private Sub frmeBike_Config_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    Files.IniSavePos(Me, sSection)
+    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
     bEbike_ConfigActive = False
   End Sub
 

@@ -118,6 +118,8 @@ Partial Module modDashboard
 		' Passes the host's cancel decision to the dashboard so it can tell whether closing was
 		' stopped.
 		frmDash.bCloseCanceling = e.Cancel
+		' The position is kept while the window still exists (under Mono it is disposed by FormClosed).
+		If Not e.Cancel Then IniSavePos(frmDash, "DashBoard")
 	End Sub
 
 	Private Sub GeneralFunctions()
@@ -1034,13 +1036,12 @@ Partial Module modDashboard
 	End Sub
 
 	''' <summary>
-	''' Keeps what InitDashboard reads back (position, panel width, grid, recent documents), frees the
+	''' Keeps what InitDashboard reads back (panel width, grid, recent documents), frees the
 	''' dashboard's measurement sets and forgets the window, so the next Grafik > Dashboard opens a new
 	''' one.
 	''' </summary>
 	Private Sub frmDash_FormClosed(sender As Object, e As FormClosedEventArgs)
 		If frmDash Is Nothing Then Exit Sub
-		IniSavePos(frmDash, "DashBoard")
 		SetRegistry("DashBoard", "LPanelSize", frmDash.LeftPanelWidth)
 		SetRegistry("DashBoard", "GridWidth", Dashboard.Global.RasterPixel)
 		SetRegistry("DashBoard", "GridEnabled", Dashboard.Global.RasterActive)

@@ -41,9 +41,9 @@ Partial Module modEcuTest
         eSendCommandsChangeselection = 7
     End Enum
 
-    ''' <summary>Child-form id of the test window (its Tag), as GetActivChildForm returns it.</summary>
+    ''' <summary>Child-form id of the test window (its Tag), as GetActivChildForm returns it (41 is frmMVC01_3G_Config's).</summary>
     Public Enum eForm As Short
-        frmEcuTest = 41
+        frmEcuTest = 40
     End Enum
 
     ''' <summary>Set by RunEcuTest when a console run (-u) could open its console.</summary>

@@ -1083,7 +1083,8 @@ Module modEcuTest
             End If
             ' Tabs are removed entirely, not replaced with spaces.
             sLineText = RTrim(Replace(sLineText, vbTab, ""))
-            sLineText = RTrim(Replace(sLineText, vbCrLf, "  "))
+            ' A line may also end in a bare line feed (the editor's text box, a file written on Linux).
+            sLineText = RTrim(Replace(Replace(sLineText, vbCrLf, "  "), vbLf, " "))
             GetTestLine = True
         Else
             GetTestLine = False

@@ -160,7 +160,7 @@ Module modRegistry
                     Case vbArray + vbByte
                         objReg.SetValue(sValueName, oValue, RegistryValueKind.Binary)
                     Case Else
-                        objReg.SetValue(sValueName, oValue, RegistryValueKind.String)
+                        objReg.SetValue(sValueName, CStr(oValue), RegistryValueKind.String)
                 End Select
                 objReg.Close()
                 ' True only when the key was opened or created and the value was written.

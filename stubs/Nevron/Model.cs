@@ -295,7 +295,9 @@ namespace Nevron.Diagram
         {
             Text = text; this.x = x; this.y = y; Width = width; Height = height;
         }
-        public string Text { get; set; }
+        string text;
+        /// <summary>A changed text marks the document modified, as every change of a document element does.</summary>
+        public string Text { get => text; set { if (text == value) return; text = value; var doc = Document; if (doc != null) doc.IsModified = true; } }
         public float Width { get; set; }
         public float Height { get; set; }
         public NPointF Location
@@ -325,7 +327,9 @@ namespace Nevron.Diagram
     public class NBoundsLabel : NDiagramElement
     {
         public NBoundsLabel(string text, Guid shapeId, NMargins margins) { Text = text; ShapeId = shapeId; Margins = margins; Style = null; }
-        public string Text { get; set; }
+        string text;
+        /// <summary>A changed text marks the document modified, as every change of a document element does.</summary>
+        public string Text { get => text; set { if (text == value) return; text = value; var doc = Document; if (doc != null) doc.IsModified = true; } }
         public Guid ShapeId { get; }
         public NMargins Margins { get; set; }
         public bool Visible { get; set; } = true;

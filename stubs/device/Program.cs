@@ -17,7 +17,11 @@
 //   [ParameterList]   Number;Name;Unit;Level;List;IntMin;IntMax;ParMin;ParMax;Decimals;Value
 //                     (Value is the internal value the unit starts with; list 1 = measurements, read only)
 //   [ErrorMemory]     Number;Value  (stored errors the unit starts with)
-//   [PLCInfo]         the unit's PLC description, read by the program only (Params.GetPLCCommonInfo)
+//   [PLCInfo]         the unit's PLC description (Params.GetPLCCommonInfo); the unit takes from it the
+//                     numbers of plcCodeRunning and enabledPlcCode: plcCodeRunning shows 1 while code
+//                     sent with 'L' is held and enabledPlcCode is not 0
+//   [InOutList], [PEModules], [ErrorMask]  the unit's in/out channel table, PE module types and error
+//                     mask texts, read by the program only (Params.GetInOutList, ReadPEModules, ReadParFile)
 //   A section ends at an empty line.
 //
 // Protocol (bytes; words and longs low byte first):
@@ -148,7 +152,7 @@ namespace FenneVik.Device
                 string line = raw.Trim();
                 if (line.StartsWith("[")) { section = line; continue; }
                 if (line == "") { section = ""; continue; }
-                if (section == "[Unit]")
+                if (section == "[Unit]" || section == "[PLCInfo]")
                 {
                     int i = line.IndexOf('=');
                     if (i > 0) Info[line.Substring(0, i).Trim()] = line.Substring(i + 1).Trim();
@@ -181,6 +185,13 @@ namespace FenneVik.Device
         }
 
         string Get(string key, string def) => Info.TryGetValue(key, out string v) ? v : def;
+        /// <summary>The PLC runs the code it holds while it is enabled ([PLCInfo] plcCodeRunning, enabledPlcCode).</summary>
+        void PlcRunning()
+        {
+            if (!Table.TryGetValue(GetInt("plcCodeRunning"), out var running)) return;
+            bool enabled = !Table.TryGetValue(GetInt("enabledPlcCode"), out var en) || en.Value != 0;
+            running.Value = plcCode.Count > 0 && enabled ? 1 : 0;
+        }
         int GetInt(string key) => int.TryParse(Get(key, "0"), out int v) ? v : 0;
         bool LongNumbers => (Flags & (1 << 20)) != 0;
         public int NumberWidth => LongNumbers ? 4 : 2;
@@ -274,6 +285,7 @@ namespace FenneVik.Device
                         if (!Table.TryGetValue(nr, out var e) || e.List == 1) return Response(3);
                         if (value < e.IntMin || value > e.IntMax) return Response(3);
                         e.Value = value;
+                        PlcRunning();
                         return Response(0);
                     }
                 case 'm':
@@ -360,6 +372,7 @@ namespace FenneVik.Device
                     {
                         int offset = RdLong(p, ref i);
                         for (int k = 0; i + 1 < p.Length; k++) plcCode[offset + k] = RdWord(p, ref i);
+                        PlcRunning();
                         return Response(0);
                     }
                 case 'X':

@@ -91,6 +91,43 @@ namespace PLC.Tests
         }
 
         [Fact]
+        public void Connect_OutputToOutput_IsRefusedByThePortsRule()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var input = Host.Place(editor, OperatorType.GetParameter, 20, 20);
+                var not = Host.Place(editor, OperatorType.Not, 150, 20);
+                Host.Messages.Clear();
+                Assert.False(Host.Connect(editor, Host.Port(input, "Output"), Host.Port(not, "Output")));
+                Assert.Equal(new[] { "T2301" }, Host.Messages);
+            }
+        }
+
+        [Fact]
+        public void Properties_ChosenParameter_FillsASlotAndMarksTheDiagramModified()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var input = Host.Place(editor, OperatorType.GetParameter, 20, 20);
+                editor.View.Document.IsModified = false;
+                EventHandler answer = null;
+                answer = (s, e) =>
+                {
+                    var dialog = Application.OpenForms.OfType<PLC.Forms.FrmContextMenuItem>().FirstOrDefault();
+                    if (dialog == null) return;
+                    Application.Idle -= answer;
+                    var combo = dialog.Controls.Find("cboParameter", true).OfType<ComboBox>().First();
+                    combo.SelectedIndex = combo.Items.Cast<object>().ToList().FindIndex(i => i.ToString().StartsWith("101 "));
+                    dialog.Controls.Find("cmdOk", true).OfType<Button>().First().PerformClick();
+                };
+                Application.Idle += answer;
+                editor.Call("ContextMenuForm", 0, new[] { input.UniqueId, Guid.Empty, Guid.Empty });
+                Assert.Equal(101, editor.EditorPLCInfo.ParameterNumbers[input.ParamIndex]);
+                Assert.True(editor.View.Document.IsModified);
+            }
+        }
+
+        [Fact]
         public void ErrorList_UnconnectedBlock_IsReportedAndSelectable()
         {
             using (var editor = Host.Open(Global.LoadingMode.NewDiagram))

@@ -107,6 +107,22 @@ namespace WinDashboard.Tests
 		}
 
 		[Fact]
+		public void LoadRaisedAgain_KeepsTheOpenDashboard()
+		{
+			// Mono raises Load again when the window leaves the MDI parent (Unlock, LockUnlockWindow).
+			using (var host = new DashboardHost())
+			{
+				new SetControls.Label().Create(host.Form.Helper);
+				var main = Global.MainDashboard;
+
+				typeof(Form).GetMethod("OnLoad", System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.NonPublic).Invoke(host.Form, new object[] { System.EventArgs.Empty });
+
+				Assert.Same(main, Global.MainDashboard);
+				Assert.Single(Global.ActivePage.Labels);
+			}
+		}
+
+		[Fact]
 		public void SwitchedOnOff_SendsTheValueToTheHost()
 		{
 			using (var host = new DashboardHost())

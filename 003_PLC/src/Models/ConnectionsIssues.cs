@@ -33,8 +33,8 @@ namespace PLC.Models
                 {
                     NPort inPort = targetPlug.Shape.EndPlug.InwardPort ?? targetPlug.Shape.StartPlug.InwardPort;
                     // The input index is the last character of the port name, so only input
-                    // numbers 0 to 9 parse; a non-digit ending throws.
-                    targetInputIndex = int.Parse(inPort.Name.ToCharArray().Last().ToString());
+                    // numbers 0 to 9 parse; an output at the other end leaves 0 (CheckPortsType refuses it).
+                    int.TryParse(inPort.Name.ToCharArray().Last().ToString(), out targetInputIndex);
                     targetShape = (PlcCompositeShape)(targetPlug.Shape.ToShape ?? targetPlug.Shape.FromShape);
                     sourceShape = (PlcCompositeShape)targetPort.Shape;
                 } else targetInputIndex = int.Parse(targetPort.Name.ToCharArray().Last().ToString());

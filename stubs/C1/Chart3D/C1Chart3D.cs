@@ -1,6 +1,6 @@
 // Stand-in for ComponentOne C1.Win.C1Chart3D: a plain renderer for the 3-D map chart. It holds the view, style and
-// contour settings the parts set and a grid of Z values per group (none is given by the parts, so it draws its frame
-// and, when a grid is present, a zoned colour map of it seen from above). SaveChartToString/PropBag keep the text.
+// contour settings the parts set and a grid of Z values per group (ChartData.SetGrid); it draws its frame
+// and, when a grid is present, a zoned colour map of it seen from above. SaveChartToString/PropBag keep the text.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -50,7 +50,9 @@ namespace C1.Win.C1Chart3D
 		internal C1Chart3D Owner;
 		internal double[,] Z;
 		internal double X0, DX = 1, Y0, DY = 1;
-		internal void SetGrid(double x0, double dx, double y0, double dy, double[,] z) { X0 = x0; DX = dx; Y0 = y0; DY = dy; Z = z; Owner?.Invalidate(); }
+		Chart3DDataSetGrid _grid;
+		/// <summary>The grid of Z values the chart shows (frmMap.CalculateMap hands over the calculated map).</summary>
+		public Chart3DDataSetGrid SetGrid { get { return _grid; } set { _grid = value; if (value != null) { X0 = value.X0; DX = value.DX; Y0 = value.Y0; DY = value.DY; Z = value.Z; } Owner?.Invalidate(); } }
 		/// <summary>Data point under a pixel of the chart, from the map seen from above.</summary>
 		public bool CoordToDataCoord(int px, int py, ref double x, ref double y, ref double z)
 		{
@@ -62,6 +64,12 @@ namespace C1.Win.C1Chart3D
 			x = X0 + ix * DX; y = Y0 + iy * DY; z = Z[ix, iy];
 			return true;
 		}
+	}
+	/// <summary>Z values over an even grid: X from x0 in steps of dx, Y from y0 in steps of dy.</summary>
+	public class Chart3DDataSetGrid
+	{
+		internal double X0, Y0, DX, DY; internal double[,] Z;
+		public Chart3DDataSetGrid(double x0, double y0, double dx, double dy, double[,] z) { X0 = x0; Y0 = y0; DX = dx; DY = dy; Z = z; }
 	}
 	public class Chart3DGroup { public Chart3DContour Contour { get; } = new Chart3DContour(); public Chart3DData ChartData { get; } = new Chart3DData(); }
 	public class Chart3DGroups

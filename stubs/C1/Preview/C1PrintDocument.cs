@@ -730,6 +730,8 @@ namespace C1.C1Preview
 	public class C1PrintDocument : Component
 	{
 		bool _bDirect;
+		/// <summary>Items of each page drawn directly between StartDoc and EndDoc (null: none); Generate keeps them.</summary>
+		List<int> _directItems;
 		static readonly Bitmap MeasureBitmap = MakeMeasureBitmap();
 		static Bitmap MakeMeasureBitmap() { Bitmap b = new Bitmap(1, 1); b.SetResolution(96, 96); return b; }
 
@@ -766,9 +768,9 @@ namespace C1.C1Preview
 			return c;
 		}
 
-		public void Clear() { Body.Children.Clear(); Pages.Clear(); _bDirect = false; }
-		public void StartDoc() { Pages.Clear(); _bDirect = true; NewPage(); }
-		public void EndDoc() { _bDirect = false; DocumentChanged?.Invoke(this, EventArgs.Empty); }
+		public void Clear() { Body.Children.Clear(); Pages.Clear(); _bDirect = false; _directItems = null; }
+		public void StartDoc() { Pages.Clear(); _bDirect = true; _directItems = null; NewPage(); }
+		public void EndDoc() { _bDirect = false; _directItems = Pages.Select(p => p.Items.Count).ToList(); DocumentChanged?.Invoke(this, EventArgs.Empty); }
 		internal void NewPage() { Pages.Add(new C1Page { Doc = this, Index = Pages.Count, SizeMm = PageLayout.PageSettings.PaperMm() }); }
 
 		C1Page Current { get { if (Pages.Count == 0) NewPage(); return Pages[Pages.Count - 1]; } }
@@ -838,8 +840,14 @@ namespace C1.C1Preview
 			{
 				LayoutContext.Scale(g);
 				LayoutContext c = Context(g);
-				if (!_bDirect && Body.Children.Count > 0) Pages.Clear();
-				int wFirstBodyPage = Pages.Count;
+				if (_directItems != null)
+				{
+					// pages drawn directly stay as drawn; the body goes on from the last of them
+					while (Pages.Count > _directItems.Count) Pages.RemoveAt(Pages.Count - 1);
+					for (int i = 0; i < Pages.Count; i++) Pages[i].Items.RemoveRange(_directItems[i], Pages[i].Items.Count - _directItems[i]);
+				}
+				else if (!_bDirect && Body.Children.Count > 0) Pages.Clear();
+				int wFirstBodyPage = _directItems != null && Pages.Count > 0 ? Pages.Count - 1 : Pages.Count;
 				List<RenderObject> items = Body.Children.Where(o => o.Visibility == VisibilityEnum.Visible).ToList();
 				if (items.Count == 0 && Pages.Count == 0) NewPage();
 				double y = 0, top = 0, avail = 0;
@@ -852,7 +860,13 @@ namespace C1.C1Preview
 					avail = c.ContentHeight - top - (ftr == null ? 0 : ftr.Measure(c, ftr.ResolveWidth(c, c.ContentWidth)));
 					y = 0;
 				};
-				if (items.Count > 0) newPage();
+				if (items.Count > 0 && wFirstBodyPage < Pages.Count)
+				{
+					RenderObject hdr = HeaderFor(wFirstBodyPage), ftr = FooterFor(wFirstBodyPage);
+					top = hdr == null ? 0 : hdr.Measure(c, hdr.ResolveWidth(c, c.ContentWidth));
+					avail = c.ContentHeight - top - (ftr == null ? 0 : ftr.Measure(c, ftr.ResolveWidth(c, c.ContentWidth)));
+				}
+				else if (items.Count > 0) newPage();
 				for (int i = 0; i < items.Count; i++)
 				{
 					RenderObject o = items[i];
