@@ -559,11 +559,8 @@ Module CAN
             CanError("CAN_GetNetParam", wReturnValue)
             Exit Sub
         End If
-        ' The rate comes back as an unsigned 16-bit value and is folded to the signed range used
-        ' by lBaudField. Example: &H833A = 33594 becomes 33594 - 65536 = -31942.
-        If lBaudrate > 32767 Then
-            lBaudrate -= 65536
-        End If
+        ' The rate comes back as the unsigned 16-bit bus timing word, as lBaudField holds it
+        ' (&H833A = 33594) and RegisterNet takes it.
         ' A rate not yet in lBaudField is stored in the first slot holding -1. If there is no
         ' match and no free slot, the index stays -1.
         wCanBaudRateIndex = -1
@@ -716,9 +713,6 @@ Module CAN
                     If wReturnValue <> 0 Then
                         CanError("CanApi2.GetNetParam", wReturnValue)
                         Exit Sub
-                    End If
-                    If lCanHwMode > 32767 Then
-                        lCanHwMode -= 65536
                     End If
                     wCanBaudRateIndex = -1
                     For wIndex2 = 0 To UBound(lBaudField)

@@ -11,6 +11,8 @@ Public MustInherit Class ControlArrays(Of T As Control)
     Implements IExtenderProvider, ISupportInitialize, IEnumerable(Of T)
 
     Private colItems As New SortedList(Of Integer, T)
+    ' The designer's (control, index) pairs, kept until the form is built (see Resolve).
+    Private colPairs As New List(Of KeyValuePair(Of T, Integer?))
 
     Public Event Click As EventHandler
     Public Event DoubleClick As EventHandler
@@ -39,6 +41,7 @@ Public MustInherit Class ControlArrays(Of T As Control)
     Default Public Overridable Property Item(ByVal index As Integer) As T
         Get
             Dim ctl As T = Nothing
+            Resolve()
             colItems.TryGetValue(index, ctl)
             Return ctl
         End Get
@@ -57,6 +60,7 @@ Public MustInherit Class ControlArrays(Of T As Control)
 
     Public ReadOnly Property Count() As Integer
         Get
+            Resolve()
             Return colItems.Count
         End Get
     End Property
@@ -64,6 +68,7 @@ Public MustInherit Class ControlArrays(Of T As Control)
     ''' <summary>Highest Index in use (-1 when empty).</summary>
     Public ReadOnly Property UBound() As Integer
         Get
+            Resolve()
             If colItems.Count = 0 Then Return -1
             Return colItems.Keys(colItems.Count - 1)
         End Get
@@ -74,6 +79,7 @@ Public MustInherit Class ControlArrays(Of T As Control)
     End Sub
 
     Public Overridable Sub Clear()
+        Resolve()
         For Each ctl As T In colItems.Values
             UnhookElement(ctl)
         Next
@@ -82,6 +88,7 @@ Public MustInherit Class ControlArrays(Of T As Control)
 
     ''' <summary>Puts item at index; the elements from index on move up by one.</summary>
     Public Overridable Sub Insert(ByVal index As Integer, ByVal item As T)
+        Resolve()
         RemoveFromList(item)
         Dim wKeys As New List(Of Integer)(colItems.Keys)
         For i As Integer = wKeys.Count - 1 To 0 Step -1
@@ -115,6 +122,7 @@ Public MustInherit Class ControlArrays(Of T As Control)
     ''' <summary>Index extender property: Nothing takes the control out of the array.</summary>
     Public Overridable Sub SetIndex(ByVal control As T, ByVal index As Integer?)
         If control Is Nothing Then Return
+        If colPairs IsNot Nothing Then colPairs.Add(New KeyValuePair(Of T, Integer?)(control, index))
         If Not index.HasValue Then
             Remove(control)
         Else
@@ -129,6 +137,7 @@ Public MustInherit Class ControlArrays(Of T As Control)
 
     Public Function GetIndex(ByVal control As T) As Integer?
         If control Is Nothing Then Return Nothing
+        Resolve()
         Dim i As Integer = colItems.IndexOfValue(control)
         If i < 0 Then Return Nothing
         Return colItems.Keys(i)
@@ -145,12 +154,42 @@ Public MustInherit Class ControlArrays(Of T As Control)
     End Sub
 
     Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
+        Resolve()
         Return New List(Of T)(colItems.Values).GetEnumerator()
     End Function
 
     Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
         Return GetEnumerator()
     End Function
+
+    ''' <summary>
+    ''' The designers give every array of a control type an Index line for every control of that type.
+    ''' Once the form is built, the array keeps of the designer's pairs only its own elements, named
+    ''' _array_index (the array's field on the form is array, or _array for WithEvents); an array whose
+    ''' elements are named otherwise keeps them all.
+    ''' </summary>
+    Private Sub Resolve()
+        If colPairs Is Nothing Then Return
+        Dim ctl As Control = Nothing
+        For Each p As KeyValuePair(Of T, Integer?) In colPairs
+            If p.Key.FindForm() IsNot Nothing Then ctl = p.Key : Exit For
+        Next
+        If ctl Is Nothing Then Return
+        Dim colDesigner As List(Of KeyValuePair(Of T, Integer?)) = colPairs, sPrefix As String = Nothing
+        colPairs = Nothing
+        Do While ctl IsNot Nothing AndAlso sPrefix Is Nothing
+            For Each fld As Reflection.FieldInfo In ctl.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
+                If fld.GetValue(ctl) Is Me Then sPrefix = "_" & fld.Name.TrimStart("_"c) & "_"
+            Next
+            ctl = ctl.Parent
+        Loop
+        Dim bOwn As Predicate(Of KeyValuePair(Of T, Integer?)) = Function(p) p.Value.HasValue AndAlso p.Key.Name = sPrefix & p.Value.Value
+        If sPrefix Is Nothing OrElse Not colDesigner.Exists(bOwn) Then Return
+        Clear()
+        For Each p As KeyValuePair(Of T, Integer?) In colDesigner
+            If Not p.Value.HasValue OrElse bOwn(p) Then SetIndex(p.Key, p.Value)
+        Next
+    End Sub
 
     Private Sub RemoveFromList(ByVal item As T)
         Dim i As Integer = colItems.IndexOfValue(item)

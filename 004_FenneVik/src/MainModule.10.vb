@@ -197,10 +197,14 @@ Partial Module MainModule
 
         For Each oProcess In aProcess
             ' The current process is counted too, so more than one match means another instance is
-            ' running. Names match by substring.
+            ' running. Names match by substring. A process that has ended since the list was taken
+            ' (Mono reads its name only here and then throws) is no running instance.
+            Try
             If oProcess.ProcessName.ToLower.Contains("FenneVik".ToLower) And Not oProcess.ProcessName.ToLower.Contains("vshost".ToLower) Then
                 lProcessCount = lProcessCount + 1
             End If
+            Catch ex As InvalidOperationException
+            End Try
         Next
 
         Return lProcessCount > 1

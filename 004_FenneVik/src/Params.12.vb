@@ -14,6 +14,11 @@ Partial Module Params
     Public Const kParameterListSection As String = "[ParameterList]"
     Public Const kInOutListSection As String = "[InOutList]"
     Public Const kPLCInfoSection As String = "[PLCInfo]"
+    Public Const kMVCNumbersSection As String = "[MVCNumbers]"
+    Public Const kMVCurrentNumbersSection As String = "[MVCurrentNumbers]"
+    Public Const kRTCNumbersSection As String = "[RTCNumbers]"
+    Public Const kTheseusNumbersSection As String = "[TheseusNumbers]"
+    Public Const kVCPNumbersSection As String = "[VCPNumbers]"
 
 #Region "Parameter definition"
 
@@ -98,44 +103,75 @@ Partial Module Params
     ''' The in/out module types ([PEModules], modCommModule) are read with it.
     ''' </summary>
     Public Sub GetInOutList(ByRef vParFile() As String, ByRef sInOut As InOutChannelStruct, ByVal wMaxLevel As Integer)
-        Dim lLine As Integer
-        Dim sLine As String
-        Dim oBoxed As ValueType = sInOut
-        Dim oField As Reflection.FieldInfo
-        Dim wPos As Integer
-
         Try
             modCommModule.ReadPEModules(vParFile)
-            lLine = FindParSection(vParFile, kInOutListSection)
-            If lLine < 0 Then Exit Sub
-            For lLine = lLine + 1 To UBound(vParFile)
-                sLine = Trim(vParFile(lLine))
-                If LeftString(sLine, 1) = "[" Then Exit For
-                wPos = InStr(sLine, "=")
-                If sLine = "" Or LeftString(sLine, 1) = "#" Or wPos < 2 Then Continue For
-                oField = GetType(InOutChannelStruct).GetField(Trim(sLine.Substring(0, wPos - 1)), Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
-                If oField Is Nothing Then Continue For
-                Dim sValue As String = Trim(sLine.Substring(wPos))
-                If oField.FieldType.IsArray Then
-                    Dim sItems() As String = Split(sValue, ",")
-                    Dim oArray As Array = Array.CreateInstance(oField.FieldType.GetElementType(), sItems.Length)
-                    For j As Integer = 0 To sItems.Length - 1
-                        oArray.SetValue(Convert.ChangeType(If(oField.FieldType.GetElementType() Is GetType(String), CObj(Trim(sItems(j))), CObj(TextToNumber(sItems(j)))), oField.FieldType.GetElementType()), j)
-                    Next
-                    oField.SetValue(oBoxed, oArray)
-                ElseIf oField.FieldType Is GetType(String) Then
-                    oField.SetValue(oBoxed, sValue)
-                ElseIf oField.FieldType Is GetType(Boolean) Then
-                    oField.SetValue(oBoxed, sValue = "1" Or String.Compare(sValue, "True", True) = 0)
-                ElseIf oField.FieldType.IsPrimitive Then
-                    oField.SetValue(oBoxed, Convert.ChangeType(TextToNumber(sValue), oField.FieldType))
-                End If
-            Next lLine
-            sInOut = CType(oBoxed, InOutChannelStruct)
+            ReadParFields(vParFile, kInOutListSection, sInOut)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The unit's parameter-number tables from their sections, read like [InOutList]: [MVCNumbers]
+    ''' (sMVCNumber), [MVCurrentNumbers] (sMVCurrentNumber), [RTCNumbers] (sRTCNumber, the clock
+    ''' parameters wYear..wSecond), [TheseusNumbers] (sTheseusNumber), [VCPNumbers] (sVCPNumber). A
+    ''' table's Init flag is set when the file has its section.
+    ''' </summary>
+    Public Sub GetParNumbers(ByRef vParFile() As String)
+        Try
+            sMVCNumber.Initialize()
+            sMVCurrentNumber.Initialize()
+            sMVCNumber.bMVCInit = ReadParFields(vParFile, kMVCNumbersSection, sMVCNumber)
+            sMVCurrentNumber.bMVCurrentInit = ReadParFields(vParFile, kMVCurrentNumbersSection, sMVCurrentNumber)
+            sRTCNumber.bRTCInit = ReadParFields(vParFile, kRTCNumbersSection, sRTCNumber)
+            sTheseusNumber.bTheseusInit = ReadParFields(vParFile, kTheseusNumbersSection, sTheseusNumber)
+            sVCPNumber.bVCPInit = ReadParFields(vParFile, kVCPNumbersSection, sVCPNumber)
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The "Field=Value" lines of a section into the fields of sTable of the same name (case
+    ''' ignored); lists are comma separated, an array keeps at least the size it had. False when
+    ''' the file has no such section.
+    ''' </summary>
+    Private Function ReadParFields(Of T As Structure)(ByRef vParFile() As String, ByVal sSection As String, ByRef sTable As T) As Boolean
+        Dim lLine As Integer
+        Dim sLine As String
+        Dim oBoxed As ValueType = sTable
+        Dim oField As Reflection.FieldInfo
+        Dim wPos As Integer
+
+        lLine = FindParSection(vParFile, sSection)
+        If lLine < 0 Then Return False
+        For lLine = lLine + 1 To UBound(vParFile)
+            sLine = Trim(vParFile(lLine))
+            If LeftString(sLine, 1) = "[" Then Exit For
+            wPos = InStr(sLine, "=")
+            If sLine = "" Or LeftString(sLine, 1) = "#" Or wPos < 2 Then Continue For
+            oField = GetType(T).GetField(Trim(sLine.Substring(0, wPos - 1)), Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+            If oField Is Nothing Then Continue For
+            Dim sValue As String = Trim(sLine.Substring(wPos))
+            If oField.FieldType.IsArray Then
+                Dim sItems() As String = Split(sValue, ",")
+                Dim oOld As Array = CType(oField.GetValue(oBoxed), Array)
+                Dim oArray As Array = Array.CreateInstance(oField.FieldType.GetElementType(), Math.Max(sItems.Length, If(oOld Is Nothing, 0, oOld.Length)))
+                For j As Integer = 0 To sItems.Length - 1
+                    oArray.SetValue(Convert.ChangeType(If(oField.FieldType.GetElementType() Is GetType(String), CObj(Trim(sItems(j))), CObj(TextToNumber(sItems(j)))), oField.FieldType.GetElementType()), j)
+                Next
+                oField.SetValue(oBoxed, oArray)
+            ElseIf oField.FieldType Is GetType(String) Then
+                oField.SetValue(oBoxed, sValue)
+            ElseIf oField.FieldType Is GetType(Boolean) Then
+                oField.SetValue(oBoxed, sValue = "1" Or String.Compare(sValue, "True", True) = 0)
+            ElseIf oField.FieldType.IsPrimitive Then
+                oField.SetValue(oBoxed, Convert.ChangeType(TextToNumber(sValue), oField.FieldType))
+            End If
+        Next lLine
+        sTable = CType(oBoxed, T)
+        Return True
+    End Function
 
     ''' <summary>
     ''' The unit's PLC description (sCommonPLC) from the [PLCInfo] section: one line per

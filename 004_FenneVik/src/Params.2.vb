@@ -105,6 +105,7 @@ Partial Module Params
 
                GetParamList(sParConfig)
                GetInOutList(sParConfig, sInOutChannel, Hardlock.GetMaxLevel(wDongleAccessMode))
+               GetParNumbers(sParConfig)
                GetPLCCommonInfo(sParConfig)
                GetFunctionDescription(Not sParFileChanged.bChangedParFile)
 

@@ -499,10 +499,13 @@ Partial Module Params
             If gfrmParametrizing.WindowState = System.Windows.Forms.FormWindowState.Minimized Then Exit Sub
             flex = gfrmParametrizing._sevList_0
             UpdateMeasurement(flex, lParamMeasUpdateIndex)
+            ' The row just read shows the value the unit holds now.
+            If Not bMeasurementsEmpty Then SetParamInList(flex.Rows(lParamMeasUpdateIndex - 1).UserData)
         Else
             If frmLvwListe(1).WindowState = System.Windows.Forms.FormWindowState.Minimized Then Exit Sub
             flex = frmLvwListe(1)._sevList_0
             UpdateMeasurement(flex, lMeasUpdateIndex)
+            If Not bMeasurementsEmpty Then SetParamInList(flex.Rows(lMeasUpdateIndex - 1).UserData)
         End If
 
 

@@ -559,7 +559,8 @@ Partial Friend Class frmMVC
 #Region "Load, chart paint and value entry"
 	''' <summary>
 	''' Joins the control arrays to their designer controls (_chkBankA_0, _cmdBankA_0, ...), reads the
-	''' degree range SaveIni stored (section "MVCValves"), builds the read set and shows the banks.
+	''' degree range SaveIni stored (section "MVCValves"), takes the cylinders and masks of the unit
+	''' (InitMVC: its parameters in sMVCNumber), builds the read set and shows the banks.
 	''' </summary>
 	Private Sub frmMVC_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Load
 		Dim strSection As String = "MVCValves"
@@ -587,7 +588,7 @@ Partial Friend Class frmMVC
 
 		IniLoadPos(Me, "MVC")
 		wMVCSetNumber = Kommunikation.GetNewSetNumber()
-		MakeMVCSet()
+		InitMVC()
 		SetLanguageText()
 		InitPics(bBankBActive)
 		ConnectionStatusChange(eCommStatus.eParamAccessChange, 0, False)

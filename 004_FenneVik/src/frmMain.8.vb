@@ -32,6 +32,8 @@ Partial Public Class frmMain
 
             ' Online, each open window with a MainLoop exchanges its data with the unit.
             If bOnline And Not bComInit Then
+                ' Regler > Messwerte aktualisieren: each pass reads the next measurement of the visible list.
+                If bUpdateMeasurements Then UpdateVisibleMeasurements(GetActivChildForm())
                 For Each oForm As Form In Me.MdiChildren
                     If oForm Is gfrmGraphT OrElse oForm Is gfrmGraphX Then Continue For
                     Dim oMethod As Reflection.MethodInfo = oForm.GetType().GetMethod("MainLoop", Type.EmptyTypes)

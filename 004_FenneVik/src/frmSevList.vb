@@ -259,6 +259,11 @@ Friend Class frmSevList
             If eStatus = Kommunikation.eCommStatus.eParamAccessChange Then
                 Call Me.ListRowStyle()
             End If
+            ' A value written elsewhere (input line, other windows) is shown by the list that holds it.
+            If eStatus = Kommunikation.eCommStatus.eParamsChanged And lParamChangeNumber > 0 Then
+                Dim lIndex As Integer = GetParamIndexOfNumber(lParamChangeNumber)
+                If lIndex > 0 AndAlso frmLvwListe(sParams(lIndex).wListNumber) Is Me Then Params.SetParamInList(lIndex)
+            End If
             If eStatus = Kommunikation.eCommStatus.eChangeToOffline Or eStatus = Kommunikation.eCommStatus.eChangeToOnline Then
                 ' Pending grid edits are dropped when switching between online and offline.
                 Params.CancelChangesByEditGrid(FlxgObj)

@@ -22,6 +22,10 @@
 //                     sent with 'L' is held and enabledPlcCode is not 0
 //   [InOutList], [PEModules], [ErrorMask]  the unit's in/out channel table, PE module types and error
 //                     mask texts, read by the program only (Params.GetInOutList, ReadPEModules, ReadParFile)
+//   [RTCNumbers]      the numbers of the unit's clock parameters (wYear, wMonth, wDate, wWeekDay, wHour,
+//                     wMinute, wSecond): they show the clock 'T' answers, writing one sets the clock;
+//                     [MVCNumbers], [MVCurrentNumbers], [TheseusNumbers], [VCPNumbers] are read by the program
+//                     only (Params.GetParNumbers)
 //   A section ends at an empty line.
 //
 // Protocol (bytes; words and longs low byte first):
@@ -152,7 +156,7 @@ namespace FenneVik.Device
                 string line = raw.Trim();
                 if (line.StartsWith("[")) { section = line; continue; }
                 if (line == "") { section = ""; continue; }
-                if (section == "[Unit]" || section == "[PLCInfo]")
+                if (section == "[Unit]" || section == "[PLCInfo]" || section == "[RTCNumbers]")
                 {
                     int i = line.IndexOf('=');
                     if (i > 0) Info[line.Substring(0, i).Trim()] = line.Substring(i + 1).Trim();
@@ -193,6 +197,26 @@ namespace FenneVik.Device
             running.Value = plcCode.Count > 0 && enabled ? 1 : 0;
         }
         int GetInt(string key) => int.TryParse(Get(key, "0"), out int v) ? v : 0;
+        // The unit's clock runs from the PC clock with the offset its clock parameters were set to.
+        static readonly string[] ClockKeys = { "wYear", "wMonth", "wDate", "wWeekDay", "wHour", "wMinute", "wSecond" };
+        TimeSpan clockOffset;
+        DateTime Clock => DateTime.UtcNow + clockOffset;
+        /// <summary>The clock parameters ([RTCNumbers] wYear..wSecond) show the clock.</summary>
+        void ClockToParams()
+        {
+            DateTime t = Clock;
+            int[] v = { t.Year, t.Month, t.Day, (int)t.DayOfWeek, t.Hour, t.Minute, t.Second };
+            for (int k = 0; k < ClockKeys.Length; k++)
+                if (Table.TryGetValue(GetInt(ClockKeys[k]), out var e)) e.Value = v[k];
+        }
+        /// <summary>A written clock parameter sets the clock to the date and time the clock parameters hold.</summary>
+        void ParamsToClock(int nr)
+        {
+            if (!ClockKeys.Any(k => GetInt(k) == nr)) return;
+            int[] v = ClockKeys.Select(k => Table.TryGetValue(GetInt(k), out var e) ? e.Value : 0).ToArray();
+            try { clockOffset = new DateTime(v[0], v[1], Math.Min(v[2], DateTime.DaysInMonth(v[0], v[1])), v[4], v[5], v[6]) - DateTime.UtcNow; }
+            catch (ArgumentOutOfRangeException) { }
+        }
         bool LongNumbers => (Flags & (1 << 20)) != 0;
         public int NumberWidth => LongNumbers ? 4 : 2;
 
@@ -250,6 +274,7 @@ namespace FenneVik.Device
         {
             int i = 0;
             var d = new List<byte>();
+            ClockToParams();
             switch (op)
             {
                 case 'v':
@@ -286,6 +311,7 @@ namespace FenneVik.Device
                         if (value < e.IntMin || value > e.IntMax) return Response(3);
                         e.Value = value;
                         PlcRunning();
+                        ParamsToClock(nr);
                         return Response(0);
                     }
                 case 'm':
@@ -350,7 +376,7 @@ namespace FenneVik.Device
                     return Block(d);
                 case 'T':
                     {
-                        DateTime now = DateTime.UtcNow;
+                        DateTime now = Clock;
                         if (Get("RTC", "Long") == "String")
                         {
                             Word(d, now.Year); d.Add((byte)now.Month); d.Add((byte)now.Day); d.Add((byte)now.DayOfWeek);

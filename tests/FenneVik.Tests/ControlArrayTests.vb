@@ -31,4 +31,29 @@ Public Class ControlArrayTests
         Assert.Equal(0, arr.Count)
     End Sub
 
+    ''' <summary>Two arrays of a form whose designer gives each array an Index line for every label.</summary>
+    Private Class frmTwoArrays
+        Inherits Form
+        Friend WithEvents lblA As New LabelArray()
+        Friend lblB As New LabelArray()
+        Friend _lblA_0 As New Label(), _lblA_1 As New Label(), _lblB_0 As New Label()
+        Public Sub New()
+            lblA.SetIndex(_lblA_0, 0) : lblB.SetIndex(_lblA_0, 1) : _lblA_0.Name = "_lblA_0"
+            lblA.SetIndex(_lblA_1, 1) : lblB.SetIndex(_lblA_1, 0) : _lblA_1.Name = "_lblA_1"
+            lblA.SetIndex(_lblB_0, 2) : lblB.SetIndex(_lblB_0, 0) : _lblB_0.Name = "_lblB_0"
+            Controls.AddRange(New Control() {_lblA_0, _lblA_1, _lblB_0})
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub EachArrayKeepsOnlyItsOwnElementsOfTheDesignerLines()
+        Dim frm As New frmTwoArrays()
+        Assert.Equal(2, frm.lblA.Count)
+        Assert.Same(frm._lblA_0, frm.lblA(0))
+        Assert.Same(frm._lblA_1, frm.lblA(1))
+        Assert.Equal(1, frm.lblB.Count)
+        Assert.Same(frm._lblB_0, frm.lblB(0))
+        Assert.False(frm.lblB.GetIndex(frm._lblA_0).HasValue)
+    End Sub
+
 End Class

@@ -159,7 +159,7 @@ namespace C1.Win.C1Chart
 		public int Length
 		{
 			get { return _values.Count; }
-			set { if (value < _values.Count) _values.RemoveRange(value, _values.Count - value); while (_values.Count < value) _values.Add(0.0); Owner?.Changed(); }
+			set { value = Math.Max(0, value); if (value < _values.Count) _values.RemoveRange(value, _values.Count - value); while (_values.Count < value) _values.Add(0.0); Owner?.Changed(); }
 		}
 		public void CopyDataIn(object data)
 		{

@@ -1,0 +1,189 @@
+Imports System.Drawing
+Imports System.Net
+Imports System.Net.Sockets
+Imports FenneVik
+
+''' <summary>
+''' The device stand-in (stubs/device, built beside the tests) answering on a free 127.0.0.x address
+''' with its unit file 025803E9.par; stopped when the test class is done.
+''' </summary>
+Public Class DeviceFixture
+    Implements IDisposable
+
+    Public ReadOnly sIP As String
+    Public ReadOnly sParPath As String
+    Private ReadOnly oDevice As Process
+
+    Public Sub New()
+        Dim sRoot As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(sRoot, "FenneVik.sln"))
+            sRoot = Path.GetDirectoryName(sRoot.TrimEnd("/"c, "\"c))
+        Loop
+        Dim sExe As String = Directory.GetFiles(Path.Combine(sRoot, "stubs", "device", "bin"), "device.exe", SearchOption.AllDirectories)(0)
+        sParPath = Path.GetDirectoryName(sExe)
+        Dim oRandom As New Random()
+        sIP = Enumerable.Range(0, 50).Select(Function(i) "127.0.0." & CStr(oRandom.Next(2, 255))).First(Function(sAddress) {2828, 2829, 2830}.All(Function(lPort) PortFree(sAddress, lPort)))
+        Dim sArgs As String = """" & sExe & """ """ & Path.Combine(sParPath, "025803E9.par") & """ " & sIP
+        oDevice = Process.Start(New ProcessStartInfo("mono", sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.StartsWith("device:", oDevice.StandardOutput.ReadLine())
+    End Sub
+
+    Private Shared Function PortFree(ByVal sAddress As String, ByVal lPort As Integer) As Boolean
+        Try
+            Using oClient As New UdpClient(New IPEndPoint(IPAddress.Parse(sAddress), lPort))
+            End Using
+            Return True
+        Catch ex As SocketException
+            Return False
+        End Try
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not oDevice.HasExited Then oDevice.Kill()
+        oDevice.Dispose()
+    End Sub
+
+End Class
+
+''' <summary>
+''' The tool windows whose job needs the unit online, each connected to the device stand-in.
+''' </summary>
+Public Class OnlineToolTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oDevice As DeviceFixture
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oDevice = oFixture
+    End Sub
+
+    ''' <summary>
+    ''' Runs oTest online, on a thread of its own (under Mono a quit message that an earlier test's
+    ''' window left in a pooled thread's queue would end the wait window's modal loop at once).
+    ''' Connects as Regler > UDP-Verbindung does once the unit is chosen (InitCommunication), with the
+    ''' link settings LoadIniFile reads from the registry (Options DefComm, UDPConnection UDPLocalIP /
+    ''' UDPRemoteIP) set in this process only, the unit file found in the data path and the demo
+    ''' dongle information frmMain's Load gets from InitDongle (no key). The values of lStale are
+    ''' then put out of date in the program's table, so only a read from the unit brings them back.
+    ''' </summary>
+    Private Sub RunOnline(ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
+        Dim oError As Exception = Nothing
+        Dim oThread As New Threading.Thread(
+            Sub()
+                Try
+                    sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
+                    wLanguageIndex = 1
+                    Files.GetLanguageText()
+                    Hardlock.InitDongle()
+                    wDefComm = 6
+                    bUDPComm_Remote = False
+                    sUDPLocalIP = oDevice.sIP
+                    sUDPRemoteIP = oDevice.sIP
+                    sApplicationDataPathReadOnly = oDevice.sParPath
+                    gfrmMain = New frmMain()
+                    Try
+                        Assert.True(InitCommunication())
+                        For Each lNumber As Integer In lStale
+                            sParams(GetParamIndexByNumber(lNumber)).fValue = 0
+                        Next
+                        oTest()
+                    Finally
+                        StopCommunication(True, False)
+                        gfrmMain.Dispose()
+                        gfrmMain = Nothing
+                        wDefComm = 0
+                    End Try
+                Catch ex As Exception
+                    oError = ex
+                End Try
+            End Sub)
+        oThread.SetApartmentState(Threading.ApartmentState.STA)
+        oThread.Start()
+        oThread.Join()
+        If oError IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(oError).Throw()
+    End Sub
+
+    Private Shared Function GridValues(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid) As Dictionary(Of Integer, String)
+        Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).ToDictionary(Function(r) CInt(flx.Rows(r).UserData), Function(r) CStr(flx(r, eConfigGridCols.Value)))
+    End Function
+
+    ''' <summary>Regler > Konfiguration > OMD-Sensor: Read fetches the event parameters from the unit.</summary>
+    <Fact>
+    Public Sub OmdSensorMemoryReadsTheEventsFromTheUnit()
+        RunOnline(Sub()
+                      gfrmOmdSensorMemory = New frmOmdSensorMemory()
+                      Try
+                          gfrmOmdSensorMemory.Show()
+                          Assert.Equal("0", GridValues(gfrmOmdSensorMemory.flxGrd)(4200))
+                          gfrmOmdSensorMemory.cmdRead.PerformClick()
+                          Dim oValues = GridValues(gfrmOmdSensorMemory.flxGrd)
+                          Assert.Equal("3", oValues(4200))
+                          Assert.Equal("1180", oValues(4201))
+                      Finally
+                          gfrmOmdSensorMemory.Close()
+                          gfrmOmdSensorMemory.Dispose()
+                      End Try
+                  End Sub, 4200, 4201)
+    End Sub
+
+    ''' <summary>Grafik > Pickup-Oszilloskop: Start reads the chosen parameter every 100 ms and draws it.</summary>
+    <Fact>
+    Public Sub PickupOscilloscopeReadsAndDrawsTheChosenParameter()
+        RunOnline(Sub()
+                      Dim frm As New frmPickupOscilloscope()
+                      Try
+                          frm.Show()
+                          Assert.Equal("1  Engine speed", frm.cmbParam.Text)
+                          frm.chkRun.Checked = True
+                          Dim oWatch As Stopwatch = Stopwatch.StartNew()
+                          Dim bDrawn As Boolean = False
+                          Do Until bDrawn Or oWatch.ElapsedMilliseconds > 5000
+                              Application.DoEvents()
+                              Threading.Thread.Sleep(20)
+                              Using oBitmap As New Bitmap(frm.picScope.Width, frm.picScope.Height)
+                                  frm.picScope.DrawToBitmap(oBitmap, New Rectangle(0, 0, oBitmap.Width, oBitmap.Height))
+                                  bDrawn = Enumerable.Range(0, oBitmap.Width).Any(Function(x) oBitmap.GetPixel(x, oBitmap.Height - 4).ToArgb() = Color.Lime.ToArgb())
+                              End Using
+                          Loop
+                          Assert.True(bDrawn)
+                          Assert.StartsWith("1500", frm.lblValue.Text)
+                      Finally
+                          frm.Close()
+                          frm.Dispose()
+                      End Try
+                  End Sub, 1)
+    End Sub
+
+    ''' <summary>
+    ''' Regler > Autom. Klopfabgleich: Start in the adjust window reads the knock parameters, the
+    ''' result window then shows what was read.
+    ''' </summary>
+    <Fact>
+    Public Sub AutoKnockAdjustShowsTheKnockValuesReadFromTheUnit()
+        RunOnline(Sub()
+                      Dim oResult As Dictionary(Of Integer, String) = Nothing
+                      Dim oUser As New Timer With {.Interval = 50}
+                      AddHandler oUser.Tick, Sub()
+                                                 If gfrmAutoKnockAdjustResult IsNot Nothing AndAlso gfrmAutoKnockAdjustResult.Visible Then
+                                                     oResult = GridValues(gfrmAutoKnockAdjustResult.flxGrd)
+                                                     gfrmAutoKnockAdjustResult.cmdClose.PerformClick()
+                                                 ElseIf gfrmAutoKnockAdjust IsNot Nothing AndAlso gfrmAutoKnockAdjust.Visible Then
+                                                     If gfrmAutoKnockAdjust.cmdStart.Enabled Then gfrmAutoKnockAdjust.cmdStart.PerformClick() Else gfrmAutoKnockAdjust.Close()
+                                                 End If
+                                             End Sub
+                      Try
+                          oUser.Start()
+                          AutomaticKnockAdjust()
+                          Assert.NotNull(oResult)
+                          Assert.Equal({4100, 4101, 4110}, oResult.Keys.ToArray())
+                          Assert.Equal(GetParamFormat(GetParamIndexByNumber(4101), 1.35, True), oResult(4101))
+                          Assert.Equal(GetParamFormat(GetParamIndexByNumber(4110), 2.5, True), oResult(4110))
+                      Finally
+                          oUser.Dispose()
+                          gfrmAutoKnockAdjust = Nothing
+                          gfrmAutoKnockAdjustResult = Nothing
+                      End Try
+                  End Sub, 4100, 4101, 4110)
+    End Sub
+
+End Class
