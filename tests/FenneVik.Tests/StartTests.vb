@@ -14,6 +14,23 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
+    ''' The start's instance check (GetInstanceNum, before the language texts) reads the name of
+    ''' every process; one that ends meanwhile must not stop the start (Mono reads names late).
+    ''' </summary>
+    <Fact>
+    Public Sub InstanceCheckSkipsProcessesThatEnd()
+        Using oChurn As Diagnostics.Process = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("sh", "-c ""while :; do /bin/true; done""") With {.UseShellExecute = False})
+            Try
+                For i As Integer = 1 To 50
+                    AppPrevInstance()
+                Next
+            Finally
+                oChurn.Kill()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Main as the program runs it, in an application domain of its own, so that the program
     ''' folder is the test output folder with FenneVik.exe and its language files: frmMain's Load
     ''' creates the four parameter list windows as its MDI children.
