@@ -133,8 +133,9 @@ Partial Module Params
 
     ''' <summary>
     ''' The "Field=Value" lines of a section into the fields of sTable of the same name (case
-    ''' ignored); lists are comma separated, an array keeps at least the size it had. False when
-    ''' the file has no such section.
+    ''' ignored); lists are comma separated, an array keeps at least the size it had.
+    ''' "Array.Field=v0,v1" sets Field of each element of an array of structures (sCanCtrl). False
+    ''' when the file has no such section.
     ''' </summary>
     Private Function ReadParFields(Of T As Structure)(ByRef vParFile() As String, ByVal sSection As String, ByRef sTable As T) As Boolean
         Dim lLine As Integer
@@ -150,10 +151,21 @@ Partial Module Params
             If LeftString(sLine, 1) = "[" Then Exit For
             wPos = InStr(sLine, "=")
             If sLine = "" Or LeftString(sLine, 1) = "#" Or wPos < 2 Then Continue For
-            oField = GetType(T).GetField(Trim(sLine.Substring(0, wPos - 1)), Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+            Dim sKey() As String = Split(Trim(sLine.Substring(0, wPos - 1)), ".")
+            oField = GetType(T).GetField(sKey(0), Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
             If oField Is Nothing Then Continue For
             Dim sValue As String = Trim(sLine.Substring(wPos))
-            If oField.FieldType.IsArray Then
+            If sKey.Length = 2 AndAlso oField.FieldType.IsArray Then
+                Dim oElements As Array = CType(oField.GetValue(oBoxed), Array)
+                Dim oSub As Reflection.FieldInfo = oField.FieldType.GetElementType().GetField(sKey(1), Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
+                If oElements Is Nothing OrElse oSub Is Nothing Then Continue For
+                Dim sItems() As String = Split(sValue, ",")
+                For j As Integer = 0 To Math.Min(sItems.Length, oElements.Length) - 1
+                    Dim oElement As ValueType = CType(oElements.GetValue(j), ValueType)
+                    oSub.SetValue(oElement, Convert.ChangeType(TextToNumber(sItems(j)), oSub.FieldType))
+                    oElements.SetValue(oElement, j)
+                Next
+            ElseIf oField.FieldType.IsArray Then
                 Dim sItems() As String = Split(sValue, ",")
                 Dim oOld As Array = CType(oField.GetValue(oBoxed), Array)
                 Dim oArray As Array = Array.CreateInstance(oField.FieldType.GetElementType(), Math.Max(sItems.Length, If(oOld Is Nothing, 0, oOld.Length)))

@@ -110,6 +110,7 @@ Partial Module Params
                 .txtParaValue.Text = ""
                 Exit Sub
             End If
+            lSelectedNumber = sParams(lIndex).lNumber   ' the line's Enter/Up/Down work on this parameter
             .txtParaNummer.Text = CStr(sParams(lIndex).lNumber)
             .txtParaName.Text = sParams(lIndex).sName
             .txtParaValue.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, True)

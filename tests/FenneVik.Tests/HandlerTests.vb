@@ -54,15 +54,22 @@ Public Class HandlerTests
     <Fact>
     Public Sub ArrowKeyStepsTheValueAndEnterWritesTheTypedOne()
         LoadUnit()
-        lSelectedNumber = 100
+        lSelectedNumber = 0
         Using oMain As New frmMain()
-            Dim oBox As Control = Ctl(oMain, "txtParaValue")
-            Dim fBefore As Double = ValueOf(100)
-            Raise(oBox, "OnKeyDown", New KeyEventArgs(Keys.Up))
-            Assert.Equal(fBefore + 1, ValueOf(100))
-            oBox.Text = "1555"
-            Raise(oBox, "OnKeyDown", New KeyEventArgs(Keys.Enter))
-            Assert.Equal(1555, ValueOf(100))
+            gfrmMain = oMain
+            Try
+                ' The parameter picked into the input line is the one the keys work on.
+                Params.SetParamInInputLine(100)
+                Dim oBox As Control = Ctl(oMain, "txtParaValue")
+                Dim fBefore As Double = ValueOf(100)
+                Raise(oBox, "OnKeyDown", New KeyEventArgs(Keys.Up))
+                Assert.Equal(fBefore + 1, ValueOf(100))
+                oBox.Text = "1555"
+                Raise(oBox, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+                Assert.Equal(1555, ValueOf(100))
+            Finally
+                gfrmMain = Nothing
+            End Try
         End Using
     End Sub
 
