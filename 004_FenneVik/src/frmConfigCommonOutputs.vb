@@ -64,7 +64,7 @@ Friend Class frmConfigCommonOutputs
 
   Private Sub frmConfigCommonOutputs_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bCommonOutputConfigActive = False
   End Sub
 

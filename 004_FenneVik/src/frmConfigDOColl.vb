@@ -65,7 +65,7 @@ Friend Class frmConfigDOColl
 
   Private Sub frmConfigDOColl_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bActiveDOColl(wCollIndex) = False
     bDOCollConfigActive = bActiveDOColl.Contains(True)
   End Sub

@@ -73,7 +73,7 @@ Friend Class frmConfigOutputs
 
   Private Sub frmConfigOutputs_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     If bPWM Then
       bPWMOutConfigActive = False
     Else

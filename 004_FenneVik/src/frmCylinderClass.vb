@@ -66,7 +66,7 @@ Friend Class frmCylinderClass
 
   Private Sub frmCylinderClass_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Me.Enabled And Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    If Me.Enabled Then Files.IniSavePos(Me, sSection)
     bCylinderClassActive = False
   End Sub
 

@@ -60,7 +60,7 @@ Friend Class frmDC10_4Q_Config
 
   Private Sub frmDC10_4Q_Config_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bDC10_4Q_ConfigActive = False
   End Sub
 

@@ -59,7 +59,7 @@ Friend Class frmEcuTest
 
   Private Sub frmEcuTest_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
     lSciHandle = 0
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     SetRegistry(sSection, "LastFile", sEditFile)
     SetRegistry(sSection, "SearchText", btnSearchText.Text)
     If IsFormOpen(gfrmFindReplace) Then gfrmFindReplace.Close()

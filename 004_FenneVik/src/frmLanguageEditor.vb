@@ -111,7 +111,7 @@ Friend Class frmLanguageEditor
   End Sub
 
   Private Sub frmLanguageEditor_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-    If Not IsDisposed Then Files.IniSavePos(Me, "LanguageEditor")
+    Files.IniSavePos(Me, "LanguageEditor")
   End Sub
 
 End Class

@@ -60,7 +60,7 @@ Friend Class frmMVC01_3G_Config
 
   Private Sub frmMVC01_3G_Config_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bMVC01_3G_ConfigActive = False
   End Sub
 

@@ -81,7 +81,7 @@ Friend Class frmOmdSensorMemory
   End Sub
 
   Private Sub frmOmdSensorMemory_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bOmdSensorMemoryActive = False
   End Sub
 

@@ -86,7 +86,7 @@ Friend Class frmPickupOscilloscope
 
   Private Sub frmPickupOscilloscope_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrScope.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bPickupOscilloscope = False
   End Sub
 

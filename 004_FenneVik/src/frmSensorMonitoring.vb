@@ -108,7 +108,7 @@ Friend Class frmSensorMonitoring
 
   Private Sub frmSensorMonitoring_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bSensorMonitoringActive = False
   End Sub
 

@@ -60,7 +60,7 @@ Friend Class frmStG_EC_Config
 
   Private Sub frmStG_EC_Config_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bStG_EC_ConfigActive = False
   End Sub
 

@@ -60,7 +60,7 @@ Friend Class frmXIOSConfig
 
   Private Sub frmXIOSConfig_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bXIOSConfigActive = False
   End Sub
 

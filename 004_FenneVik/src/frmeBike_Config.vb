@@ -60,7 +60,7 @@ Friend Class frmeBike_Config
 
   Private Sub frmeBike_Config_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
     tmrUpdate.Enabled = False
-    If Not IsDisposed Then Files.IniSavePos(Me, sSection)
+    Files.IniSavePos(Me, sSection)
     bEbike_ConfigActive = False
   End Sub
 
