@@ -58,35 +58,43 @@ Partial Friend Class frmParamLoad
     End Sub
 
     ''' <summary>
+    ''' Runs oEntry for the file entries (their sListPar index): wMode 1 all of them, 0 only the rows
+    ''' selected in the four lists, with oField for the parameter index of a selected field.
+    ''' </summary>
+    Private Sub ForEachEntry(ByVal wMode As Short, ByVal oEntry As Action(Of Integer), ByVal oField As Action(Of Integer))
+        Dim iCnt As Integer
+        Dim lRow As Integer
+        Dim oGrid As C1FlexGrid
+        If wMode = 1 Then
+            For iCnt = 0 To sListPar.Count - 1
+                oEntry(iCnt)
+            Next iCnt
+        Else
+            For iCnt = 0 To 3
+                oGrid = Me.Controls("FlxGrid_" & iCnt)
+                For lRow = 1 To oGrid.Rows.Count - 1
+                    If oGrid.Rows(lRow).Selected And oGrid.Rows(lRow).UserData IsNot Nothing Then
+                        If CInt(oGrid.Rows(lRow).UserData) >= 0 Then
+                            oEntry(CInt(oGrid.Rows(lRow).UserData))
+                            If sParams(sListPar(CInt(oGrid.Rows(lRow).UserData)).lIndex).bParamField Then oField(sListPar(CInt(oGrid.Rows(lRow).UserData)).lIndex)
+                        End If
+                    End If
+                Next lRow
+            Next iCnt
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Fills the compare window (gfrmCompareParams) with the file values that differ from the
     ''' values in the program: wMode 1 all file entries, 0 only the rows selected in the lists
     ''' (with the members of a selected field). The mode stays in flxCompare.Tag, so the compare
     ''' window can run the comparison again.
     ''' </summary>
     Friend Sub CompareParams(ByVal wMode As Short)
-        Dim iCnt As Integer
-        Dim lRow As Integer
-        Dim oGrid As C1FlexGrid
         Try
             bUnknownUnit = False
             gfrmCompareParams.flxCompare.Tag = wMode
-            If wMode = 1 Then
-                For iCnt = 0 To sListPar.Count - 1
-                    SetInCompareList(iCnt)
-                Next iCnt
-            Else
-                For iCnt = 0 To 3
-                    oGrid = Me.Controls("FlxGrid_" & iCnt)
-                    For lRow = 1 To oGrid.Rows.Count - 1
-                        If oGrid.Rows(lRow).Selected And oGrid.Rows(lRow).UserData IsNot Nothing Then
-                            If CInt(oGrid.Rows(lRow).UserData) >= 0 Then
-                                SetInCompareList(CInt(oGrid.Rows(lRow).UserData))
-                                If sParams(sListPar(CInt(oGrid.Rows(lRow).UserData)).lIndex).bParamField Then GetFieldParam(sListPar(CInt(oGrid.Rows(lRow).UserData)).lIndex)
-                            End If
-                        End If
-                    Next lRow
-                Next iCnt
-            End If
+            ForEachEntry(wMode, AddressOf SetInCompareList, AddressOf GetFieldParam)
         Catch ex As System.Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -97,29 +105,10 @@ Partial Friend Class frmParamLoad
     ''' entries, 0 only the selected rows (with the members of a selected field).
     ''' </summary>
     Private Sub LoadParams(ByVal wMode As Short)
-        Dim iCnt As Integer
-        Dim lRow As Integer
-        Dim oGrid As C1FlexGrid
         Try
             bLoadParam = True
             Cursor.Current = Cursors.WaitCursor
-            If wMode = 1 Then
-                For iCnt = 0 To sListPar.Count - 1
-                    LoadParamFromList(iCnt)
-                Next iCnt
-            Else
-                For iCnt = 0 To 3
-                    oGrid = Me.Controls("FlxGrid_" & iCnt)
-                    For lRow = 1 To oGrid.Rows.Count - 1
-                        If oGrid.Rows(lRow).Selected And oGrid.Rows(lRow).UserData IsNot Nothing Then
-                            If CInt(oGrid.Rows(lRow).UserData) >= 0 Then
-                                LoadParamFromList(CInt(oGrid.Rows(lRow).UserData))
-                                If sParams(sListPar(CInt(oGrid.Rows(lRow).UserData)).lIndex).bParamField Then LoadFieldParam(sListPar(CInt(oGrid.Rows(lRow).UserData)).lIndex)
-                            End If
-                        End If
-                    Next lRow
-                Next iCnt
-            End If
+            ForEachEntry(wMode, AddressOf LoadParamFromList, AddressOf LoadFieldParam)
             OpenFormsStatusChange(eCommStatus.eParamsChanged, 0, True)
         Catch ex As System.Exception
             MessageBox.Show(ex.ToString)
