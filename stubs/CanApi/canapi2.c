@@ -288,6 +288,17 @@ static int putText(void *pBuff, short wBuffLen, const char *text)
     return ERR_OK;
 }
 
+/* Client hClient (into *pc) that has connected to net hNet: ERR_OK, ERR_ILLCLIENT or ERR_ILLNET. Under the lock. */
+static int clientOnNet(unsigned char hClient, unsigned char hNet, Client **pc)
+{
+    *pc = client(hClient);
+    if (*pc == NULL)
+        return ERR_ILLCLIENT;
+    if (net(hNet) == NULL || !(*pc)->nets[hNet])
+        return ERR_ILLNET;
+    return ERR_OK;
+}
+
 static int validId(const TCANMsg *m)
 {
     int max = (m->cMsgType & MSGTYPE_EXTENDED) ? MAX_EXTENDED_ID : MAX_STANDARD_ID;
@@ -493,12 +504,8 @@ int CAN_DisconnectFromNet(unsigned char hClient, unsigned char hNet)
     int result = ERR_OK;
     Client *c;
     pthread_mutex_lock(&lock);
-    c = client(hClient);
-    if (c == NULL)
-        result = ERR_ILLCLIENT;
-    else if (net(hNet) == NULL || !c->nets[hNet])
-        result = ERR_ILLNET;
-    else {
+    result = clientOnNet(hClient, hNet, &c);
+    if (result == ERR_OK) {
         c->nets[hNet] = 0;
         dropRanges(c, hNet);
     }
@@ -526,14 +533,10 @@ int CAN_RegisterMsg(unsigned char hClient, unsigned char hNet, const TCANMsg *Ms
     Client *c;
     Range r;
     pthread_mutex_lock(&lock);
-    c = client(hClient);
-    if (c == NULL)
-        result = ERR_ILLCLIENT;
-    else if (net(hNet) == NULL || !c->nets[hNet])
-        result = ERR_ILLNET;
-    else if (!validId(Msg1) || !validId(Msg2) || Msg1->lIdentifier > Msg2->lIdentifier)
+    result = clientOnNet(hClient, hNet, &c);
+    if (result == ERR_OK && (!validId(Msg1) || !validId(Msg2) || Msg1->lIdentifier > Msg2->lIdentifier))
         result = ERR_ILLPARAMVAL;
-    else {
+    else if (result == ERR_OK) {
         r.net = hNet;
         r.extended = (Msg1->cMsgType & MSGTYPE_EXTENDED) != 0;
         r.from = Msg1->lIdentifier;
@@ -557,12 +560,8 @@ int CAN_RemoveAllMsgs(unsigned char hClient, unsigned char hNet)
     int result = ERR_OK;
     Client *c;
     pthread_mutex_lock(&lock);
-    c = client(hClient);
-    if (c == NULL)
-        result = ERR_ILLCLIENT;
-    else if (net(hNet) == NULL || !c->nets[hNet])
-        result = ERR_ILLNET;
-    else
+    result = clientOnNet(hClient, hNet, &c);
+    if (result == ERR_OK)
         dropRanges(c, hNet);
     pthread_mutex_unlock(&lock);
     return result;
@@ -620,15 +619,11 @@ int CAN_Write(unsigned char hClient, unsigned char hNet, const TCANMsg *msgbuff,
     Client *c;
     Net *n;
     pthread_mutex_lock(&lock);
-    c = client(hClient);
+    result = clientOnNet(hClient, hNet, &c);
     n = net(hNet);
-    if (c == NULL)
-        result = ERR_ILLCLIENT;
-    else if (n == NULL || !c->nets[hNet])
-        result = ERR_ILLNET;
-    else if (!validId(msgbuff) || msgbuff->cDataLength > 8)
+    if (result == ERR_OK && (!validId(msgbuff) || msgbuff->cDataLength > 8))
         result = ERR_ILLPARAMVAL;
-    else {
+    else if (result == ERR_OK) {
         drain(1);
         if (SendTime != NULL)
             stamp(SendTime);

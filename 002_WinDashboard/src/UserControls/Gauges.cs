@@ -11,7 +11,7 @@ namespace WinDashboard.UserControls
     /// <summary>
     /// Gauges of a dashboard page, drawn from their model (scale ends, intervals, colours) with the
     /// pointer at Value (and the extra pointers at Value1/Value2). Each gauge derives straight from
-    /// Transparent; GaugeDrawing holds the drawing they share.
+    /// Transparent; GaugeDrawing holds the drawing and value handling they share.
     /// </summary>
     internal interface IGaugeControl
     {
@@ -22,6 +22,7 @@ namespace WinDashboard.UserControls
         double Value1 { get; set; }
         double Value2 { get; set; }
         void setupGauge();
+        void Invalidate();
     }
 
     internal static class GaugeDrawing
@@ -55,16 +56,25 @@ namespace WinDashboard.UserControls
             return p != null && p.IsHasParameter();
         }
 
-        /// <summary>Takes unit and pointer values from the model.</summary>
+        /// <summary>Takes unit and pointer values from the model (when there is one), then redraws.</summary>
         internal static void Setup(IGaugeControl g)
         {
-            if (g.Model == null)
-                return;
-            g.UnitCaption = g.Model.UnitCaption;
-            g.UnitCaption2 = g.Model.UnitCaption2;
-            g.Value = g.Model.Value;
-            g.Value1 = g.Model.Value1;
-            g.Value2 = g.Model.Value2;
+            if (g.Model != null)
+            {
+                g.UnitCaption = g.Model.UnitCaption;
+                g.UnitCaption2 = g.Model.UnitCaption2;
+                g.Value = g.Model.Value;
+                g.Value1 = g.Model.Value1;
+                g.Value2 = g.Model.Value2;
+            }
+            g.Invalidate();
+        }
+
+        /// <summary>Stores a pointer value of the gauge and redraws it.</summary>
+        internal static void Set(IGaugeControl g, ref double f, double v)
+        {
+            f = v;
+            g.Invalidate();
         }
 
         /// <summary>Round scale from startAngle over sweep degrees.</summary>
@@ -136,24 +146,12 @@ namespace WinDashboard.UserControls
         private double fValue, fValue1, fValue2;
 
         public GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
         public string UnitCaption { get; set; }
         public string UnitCaption2 { get; set; }
-        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
-        public void setupGauge()
-        {
-            GaugeDrawing.Setup(this);
-            Invalidate();
-        }
-
-        internal void SetupGauge()
-        {
-            setupGauge();
-        }
+        public double Value { get { return fValue; } set { GaugeDrawing.Set(this, ref fValue, value); } }
+        public double Value1 { get { return fValue1; } set { GaugeDrawing.Set(this, ref fValue1, value); } }
+        public double Value2 { get { return fValue2; } set { GaugeDrawing.Set(this, ref fValue2, value); } }
+        public void setupGauge() => GaugeDrawing.Setup(this);
 
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -168,24 +166,12 @@ namespace WinDashboard.UserControls
         private double fValue, fValue1, fValue2;
 
         public GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
         public string UnitCaption { get; set; }
         public string UnitCaption2 { get; set; }
-        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
-        public void setupGauge()
-        {
-            GaugeDrawing.Setup(this);
-            Invalidate();
-        }
-
-        internal void SetupGauge()
-        {
-            setupGauge();
-        }
+        public double Value { get { return fValue; } set { GaugeDrawing.Set(this, ref fValue, value); } }
+        public double Value1 { get { return fValue1; } set { GaugeDrawing.Set(this, ref fValue1, value); } }
+        public double Value2 { get { return fValue2; } set { GaugeDrawing.Set(this, ref fValue2, value); } }
+        public void setupGauge() => GaugeDrawing.Setup(this);
 
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -200,24 +186,12 @@ namespace WinDashboard.UserControls
         private double fValue, fValue1, fValue2;
 
         public GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
         public string UnitCaption { get; set; }
         public string UnitCaption2 { get; set; }
-        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
-        public void setupGauge()
-        {
-            GaugeDrawing.Setup(this);
-            Invalidate();
-        }
-
-        internal void SetupGauge()
-        {
-            setupGauge();
-        }
+        public double Value { get { return fValue; } set { GaugeDrawing.Set(this, ref fValue, value); } }
+        public double Value1 { get { return fValue1; } set { GaugeDrawing.Set(this, ref fValue1, value); } }
+        public double Value2 { get { return fValue2; } set { GaugeDrawing.Set(this, ref fValue2, value); } }
+        public void setupGauge() => GaugeDrawing.Setup(this);
 
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -232,24 +206,12 @@ namespace WinDashboard.UserControls
         private double fValue, fValue1, fValue2;
 
         public GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
         public string UnitCaption { get; set; }
         public string UnitCaption2 { get; set; }
-        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
-        public void setupGauge()
-        {
-            GaugeDrawing.Setup(this);
-            Invalidate();
-        }
-
-        internal void SetupGauge()
-        {
-            setupGauge();
-        }
+        public double Value { get { return fValue; } set { GaugeDrawing.Set(this, ref fValue, value); } }
+        public double Value1 { get { return fValue1; } set { GaugeDrawing.Set(this, ref fValue1, value); } }
+        public double Value2 { get { return fValue2; } set { GaugeDrawing.Set(this, ref fValue2, value); } }
+        public void setupGauge() => GaugeDrawing.Setup(this);
 
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -263,24 +225,12 @@ namespace WinDashboard.UserControls
         private double fValue, fValue1, fValue2;
 
         public GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
         public string UnitCaption { get; set; }
         public string UnitCaption2 { get; set; }
-        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
-        public void setupGauge()
-        {
-            GaugeDrawing.Setup(this);
-            Invalidate();
-        }
-
-        internal void SetupGauge()
-        {
-            setupGauge();
-        }
+        public double Value { get { return fValue; } set { GaugeDrawing.Set(this, ref fValue, value); } }
+        public double Value1 { get { return fValue1; } set { GaugeDrawing.Set(this, ref fValue1, value); } }
+        public double Value2 { get { return fValue2; } set { GaugeDrawing.Set(this, ref fValue2, value); } }
+        public void setupGauge() => GaugeDrawing.Setup(this);
 
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -294,24 +244,12 @@ namespace WinDashboard.UserControls
         private double fValue, fValue1, fValue2;
 
         public GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
         public string UnitCaption { get; set; }
         public string UnitCaption2 { get; set; }
-        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
-        public void setupGauge()
-        {
-            GaugeDrawing.Setup(this);
-            Invalidate();
-        }
-
-        internal void SetupGauge()
-        {
-            setupGauge();
-        }
+        public double Value { get { return fValue; } set { GaugeDrawing.Set(this, ref fValue, value); } }
+        public double Value1 { get { return fValue1; } set { GaugeDrawing.Set(this, ref fValue1, value); } }
+        public double Value2 { get { return fValue2; } set { GaugeDrawing.Set(this, ref fValue2, value); } }
+        public void setupGauge() => GaugeDrawing.Setup(this);
 
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -326,24 +264,12 @@ namespace WinDashboard.UserControls
         private double fValue, fValue1, fValue2;
 
         public GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
         public string UnitCaption { get; set; }
         public string UnitCaption2 { get; set; }
-        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
-        public void setupGauge()
-        {
-            GaugeDrawing.Setup(this);
-            Invalidate();
-        }
-
-        internal void SetupGauge()
-        {
-            setupGauge();
-        }
+        public double Value { get { return fValue; } set { GaugeDrawing.Set(this, ref fValue, value); } }
+        public double Value1 { get { return fValue1; } set { GaugeDrawing.Set(this, ref fValue1, value); } }
+        public double Value2 { get { return fValue2; } set { GaugeDrawing.Set(this, ref fValue2, value); } }
+        public void setupGauge() => GaugeDrawing.Setup(this);
 
         protected override void OnPaint(PaintEventArgs e)
         {
@@ -358,24 +284,12 @@ namespace WinDashboard.UserControls
         private double fValue, fValue1, fValue2;
 
         public GaugeObject Model { get; set; }
-        internal DashObject DashObject => Model;
         public string UnitCaption { get; set; }
         public string UnitCaption2 { get; set; }
-        public double Value { get { return fValue; } set { fValue = value; Invalidate(); } }
-        public double Value1 { get { return fValue1; } set { fValue1 = value; Invalidate(); } }
-        public double Value2 { get { return fValue2; } set { fValue2 = value; Invalidate(); } }
-
-        /// <summary>Unit and pointer values from the model, then a redraw.</summary>
-        public void setupGauge()
-        {
-            GaugeDrawing.Setup(this);
-            Invalidate();
-        }
-
-        internal void SetupGauge()
-        {
-            setupGauge();
-        }
+        public double Value { get { return fValue; } set { GaugeDrawing.Set(this, ref fValue, value); } }
+        public double Value1 { get { return fValue1; } set { GaugeDrawing.Set(this, ref fValue1, value); } }
+        public double Value2 { get { return fValue2; } set { GaugeDrawing.Set(this, ref fValue2, value); } }
+        public void setupGauge() => GaugeDrawing.Setup(this);
 
         protected override void OnPaint(PaintEventArgs e)
         {
