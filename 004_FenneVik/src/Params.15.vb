@@ -101,6 +101,26 @@ Partial Module MainModule
         Return 0
     End Function
 
+    ''' <summary>Table index of parameter lNumber; 0 for no number (0 or below) or when it does not exist.</summary>
+    Public Function ParIndex(ByVal lNumber As Integer) As Integer
+        If lNumber <= 0 Then Return 0
+        Return GetParamIndexOfNumber(lNumber)
+    End Function
+
+    ''' <summary>Value of parameter lNumber; 0 when it does not exist.</summary>
+    Public Function ParValue(ByVal lNumber As Integer) As Double
+        Dim lIndex As Integer = ParIndex(lNumber)
+        If lIndex = 0 Then Return 0
+        Return sParams(lIndex).fValue
+    End Function
+
+    ''' <summary>fParMax (bMax) or fParMin of parameter lNumber; 0 when it does not exist.</summary>
+    Public Function ParamLimit(ByVal lNumber As Integer, ByVal bMax As Boolean) As Double
+        Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
+        If lIndex = 0 Then Return 0
+        Return If(bMax, sParams(lIndex).fParMax, sParams(lIndex).fParMin)
+    End Function
+
     ''' <summary>Grid line spacing for a scale from min to max (about 15 lines: 1, 2 or 5 times a power of ten).</summary>
     Public Function GetGridDelta(ByVal min As Double, ByVal max As Double) As Double
         Return GetGridDelta(min, max, 15)

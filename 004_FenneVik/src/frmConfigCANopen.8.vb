@@ -65,7 +65,7 @@ Partial Friend Class frmConfigCANopen
     End Function
 
     ''' <summary>Writes the box's value to the parameter and shows the value the parameter then has.</summary>
-    Private Sub WriteBox(ByVal oBox As TextBox, ByVal lNumber As Integer, Optional ByVal bHex As Boolean = False)
+    Private Sub WriteBox(ByVal oBox As TextBox, ByVal lNumber As Integer, Optional ByVal bHex As Boolean = False, Optional ByVal bSelect As Boolean = True)
         If ParamIndex(lNumber) = 0 Then Exit Sub
         Dim fValue As Double
         If ParseBox(oBox.Text, bHex, fValue) AndAlso fValue <> ParamValue(lNumber) Then
@@ -73,7 +73,7 @@ Partial Friend Class frmConfigCANopen
             ShowChangeWarning()
         End If
         oBox.Text = ParamText(lNumber, bHex)
-        SelectAllText(oBox)
+        If bSelect Then SelectAllText(oBox)
     End Sub
 
     ''' <summary>Up/Down steps the parameter of a box (Shift 10, Ctrl 100) and shows the new value.</summary>
@@ -657,13 +657,7 @@ Partial Friend Class frmConfigCANopen
                 txt.SelectAll()
                 ShowChangeWarning()
             Case Keys.Enter
-                If ParamIndex(lNumber) = 0 Then Exit Sub
-                Dim fValue As Double
-                If ParseBox(txt.Text, bHex, fValue) AndAlso fValue <> ParamValue(lNumber) Then
-                    Kommunikation.SetValue(lNumber, fValue, Handle.ToInt32)
-                    ShowChangeWarning()
-                End If
-                txt.Text = ParamText(lNumber, bHex)
+                WriteBox(txt, lNumber, bHex, False)
         End Select
     End Sub
 

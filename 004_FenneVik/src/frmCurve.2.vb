@@ -53,13 +53,6 @@ Partial Friend Class frmCurve
         Return True
     End Function
 
-    ''' <summary>fParMax (bMax) or fParMin of parameter lNumber; 0 when it does not exist.</summary>
-    Private Function ParamLimit(ByVal lNumber As Integer, ByVal bMax As Boolean) As Double
-        Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
-        If lIndex = 0 Then Return 0
-        Return If(bMax, sParams(lIndex).fParMax, sParams(lIndex).fParMin)
-    End Function
-
     ''' <summary>
     ''' Shows the curve wCurveIndex: axes from its parameters (or the limits saved for it), its
     ''' values from the unit, the measuring set of its measured point, then draws it.

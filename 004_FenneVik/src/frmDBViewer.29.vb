@@ -849,23 +849,6 @@ Partial Friend Class frmDBViewer
         Return GetReaderString(sRead, sColumn)
     End Function
 
-    ''' <summary>Grid spacing for min..max with about lLines lines (1, 2 or 5 times a power of ten).</summary>
-    Private Function GetGridDelta(ByVal min As Double, ByVal max As Double, ByVal lLines As Integer) As Double
-        Dim fFactor As Double = (max - min) / Math.Max(1, lLines)
-        If fFactor <= 0 Or Double.IsNaN(fFactor) Or Double.IsInfinity(fFactor) Then Return 0
-        Dim potence As Double = 10 ^ Fix(Math.Log10(fFactor) + 1)
-        fFactor = Fix(fFactor / potence * 1000) / 1000
-        If fFactor <= 0.1 Then
-            Return 1 / 10 * potence
-        ElseIf fFactor <= 0.2 Then
-            Return 2 / 10 * potence
-        ElseIf fFactor <= 0.5 Then
-            Return 5 / 10 * potence
-        Else
-            Return 1 * potence
-        End If
-    End Function
-
 #End Region
 
 End Class

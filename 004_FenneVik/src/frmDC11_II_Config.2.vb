@@ -40,17 +40,8 @@ Partial Friend Class frmDC11_II_Config
 
     ''' <summary>The measured value of the channel in row lRow for the function it has.</summary>
     Private Sub ShowMeasurmentValue(ByVal lRow As Integer)
-        Dim wChannel, lFunction, lType As Integer
-
         If lRow < 1 Or lRow > lUsedRows Then Exit Sub
-        wChannel = CInt(flxGrd.Rows(lRow).UserData)
-        lFunction = GetChannelFunction(kDC11_II_ConfigBase, wChannel, UBound(sDC11_II_ChannelTypes))
-        lType = lDC11_II_ChannelTypes(lFunction)
-        If lType < 0 Then
-            flxGrd.Item(lRow, eColsName.Value) = ""
-        Else
-            flxGrd.Item(lRow, eColsName.Value) = GetChannelMeasValueText(lMeasOParamNo(wChannel, lType))
-        End If
+        flxGrd.Item(lRow, eColsName.Value) = GetChannelTypeValueText(kDC11_II_ConfigBase, CInt(flxGrd.Rows(lRow).UserData), UBound(sDC11_II_ChannelTypes), lDC11_II_ChannelTypes, lMeasOParamNo)
     End Sub
 
     ''' <summary>
@@ -58,7 +49,7 @@ Partial Friend Class frmDC11_II_Config
     ''' it: its own while the main channel is not used, else only "Not Available".
     ''' </summary>
     Private Function GetChannelBConfig(ByVal lChannel As Integer) As Integer()
-        If lChannel > 0 AndAlso GetChannelFunction(kDC11_II_ConfigBase, lChannel - 1, UBound(sDC11_II_ChannelTypes)) <> 0 Then
+        If IsMainChannelUsed(kDC11_II_ConfigBase, lChannel, UBound(sDC11_II_ChannelTypes)) Then
             Return New Integer() {0}
         End If
         Return sFunction(lChannel).lConfigs

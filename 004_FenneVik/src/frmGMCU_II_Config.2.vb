@@ -68,7 +68,7 @@ Partial Friend Class frmGMCU_II_Config
     ''' its own while the main channel is not used, else only "Not Available".
     ''' </summary>
     Private Function GetChannelBConfig(ByVal lChannel As Integer) As Integer()
-        If lChannel > 0 AndAlso GetChannelFunction(kGMCU_II_ConfigBase, lChannel - 1, UBound(sGMCU_II_ChannelTypes)) <> 0 Then
+        If IsMainChannelUsed(kGMCU_II_ConfigBase, lChannel, UBound(sGMCU_II_ChannelTypes)) Then
             Return New Integer() {0}
         End If
         Return sFunction(lChannel).lConfigs

@@ -20,17 +20,6 @@ Partial Friend Class frmGovernorInfo
 
 #Region "Parameter values"
 
-    Private Function ParIndex(ByVal lNumber As Integer) As Integer
-        If lNumber <= 0 Then Return 0
-        Return GetParamIndexOfNumber(lNumber)
-    End Function
-
-    Private Function ParValue(ByVal lNumber As Integer) As Double
-        Dim lIndex As Integer = ParIndex(lNumber)
-        If lIndex = 0 Then Return 0
-        Return sParams(lIndex).fValue
-    End Function
-
     Private Function ParName(ByVal lNumber As Integer) As String
         Dim lIndex As Integer = ParIndex(lNumber)
         If lIndex = 0 Then Return ""

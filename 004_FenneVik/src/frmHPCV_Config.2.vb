@@ -41,17 +41,8 @@ Partial Friend Class frmHPCV_Config
 
     ''' <summary>The measured value of the channel in row lRow for the function it has.</summary>
     Private Sub ShowMeasurmentValue(ByVal lRow As Integer)
-        Dim wChannel, lFunction, lType As Integer
-
         If lRow < 1 Or lRow > lUsedRows Then Exit Sub
-        wChannel = CInt(flxGrd.Rows(lRow).UserData)
-        lFunction = GetChannelFunction(kHPCV_ConfigBase, wChannel, UBound(sHPCV_ChannelTypes))
-        lType = lHPCV_ChannelTypes(lFunction)
-        If lType < 0 Or wChannel > lMeasOParamNo.GetUpperBound(0) Then
-            flxGrd.Item(lRow, eColsName.Value) = ""
-        Else
-            flxGrd.Item(lRow, eColsName.Value) = GetChannelMeasValueText(lMeasOParamNo(wChannel, lType))
-        End If
+        flxGrd.Item(lRow, eColsName.Value) = GetChannelTypeValueText(kHPCV_ConfigBase, CInt(flxGrd.Rows(lRow).UserData), UBound(sHPCV_ChannelTypes), lHPCV_ChannelTypes, lMeasOParamNo)
     End Sub
 
     ''' <summary>
@@ -59,7 +50,7 @@ Partial Friend Class frmHPCV_Config
     ''' it: its own while the main channel is not used, else only "Not Available".
     ''' </summary>
     Private Function GetChannelBConfig(ByVal lChannel As Integer) As Integer()
-        If lChannel > 0 AndAlso GetChannelFunction(kHPCV_ConfigBase, lChannel - 1, UBound(sHPCV_ChannelTypes)) <> 0 Then
+        If IsMainChannelUsed(kHPCV_ConfigBase, lChannel, UBound(sHPCV_ChannelTypes)) Then
             Return New Integer() {0}
         End If
         Return sFunction(lChannel).lConfigs

@@ -26,6 +26,21 @@ Partial Friend Class frmMVC
         End With
     End Function
 
+    ''' <summary>The parameters of the wCount cylinders of bank wBank (0 A, 1 B): each follows the bank's first one (0: none).</summary>
+    Private Sub FillCylParams(ByVal sBank() As struct_cyl_param, ByVal wCount As Integer, ByVal wBank As Short)
+        With sMVCNumber
+            For i As Integer = 0 To wCount - 1
+                sBank(i).lFlyTime = If(.lFlyTime(wBank) <> 0, .lFlyTime(wBank) + i, 0)
+                sBank(i).lError = If(.lError(wBank) <> 0, .lError(wBank) + i, 0)
+                sBank(i).lErrorCode = If(.lErrorCode(wBank) <> 0, .lErrorCode(wBank) + i, 0)
+                sBank(i).lBeginCorr = If(.lBeginCorr(wBank) <> 0, .lBeginCorr(wBank) + i, 0)
+                sBank(i).lPeriodCorr = If(.lPeriodCorr(wBank) <> 0, .lPeriodCorr(wBank) + i, 0)
+                sBank(i).wBankPosNr = wBank
+                sBank(i).wCylPosNr = CShort(i)
+            Next
+        End With
+    End Sub
+
     ''' <summary>Value of parameter lNumber in the table (0 when it does not exist).</summary>
     Private Function ParValue(ByVal lNumber As Integer) As Double
         Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
@@ -63,24 +78,8 @@ Partial Friend Class frmMVC
             wCylinderAll = wCylinderBankA + wCylinderBankB
             ReDim sCylParamsBankA(Math.Max(0, wCylinderBankA - 1))
             ReDim sCylParamsBankB(Math.Max(0, wCylinderBankB - 1))
-            For i As Integer = 0 To wCylinderBankA - 1
-                sCylParamsBankA(i).lFlyTime = If(.lFlyTime(0) <> 0, .lFlyTime(0) + i, 0)
-                sCylParamsBankA(i).lError = If(.lError(0) <> 0, .lError(0) + i, 0)
-                sCylParamsBankA(i).lErrorCode = If(.lErrorCode(0) <> 0, .lErrorCode(0) + i, 0)
-                sCylParamsBankA(i).lBeginCorr = If(.lBeginCorr(0) <> 0, .lBeginCorr(0) + i, 0)
-                sCylParamsBankA(i).lPeriodCorr = If(.lPeriodCorr(0) <> 0, .lPeriodCorr(0) + i, 0)
-                sCylParamsBankA(i).wBankPosNr = 0
-                sCylParamsBankA(i).wCylPosNr = CShort(i)
-            Next
-            For i As Integer = 0 To wCylinderBankB - 1
-                sCylParamsBankB(i).lFlyTime = If(.lFlyTime(1) <> 0, .lFlyTime(1) + i, 0)
-                sCylParamsBankB(i).lError = If(.lError(1) <> 0, .lError(1) + i, 0)
-                sCylParamsBankB(i).lErrorCode = If(.lErrorCode(1) <> 0, .lErrorCode(1) + i, 0)
-                sCylParamsBankB(i).lBeginCorr = If(.lBeginCorr(1) <> 0, .lBeginCorr(1) + i, 0)
-                sCylParamsBankB(i).lPeriodCorr = If(.lPeriodCorr(1) <> 0, .lPeriodCorr(1) + i, 0)
-                sCylParamsBankB(i).wBankPosNr = 1
-                sCylParamsBankB(i).wCylPosNr = CShort(i)
-            Next
+            FillCylParams(sCylParamsBankA, wCylinderBankA, 0)
+            FillCylParams(sCylParamsBankB, wCylinderBankB, 1)
         End With
     End Sub
 

@@ -49,13 +49,6 @@ Partial Friend Class frmMap
         Return True
     End Function
 
-    ''' <summary>fParMax (bMax) or fParMin of parameter lNumber; 0 when it does not exist.</summary>
-    Private Function ParamLimit(ByVal lNumber As Integer, ByVal bMax As Boolean) As Double
-        Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
-        If lIndex = 0 Then Return 0
-        Return If(bMax, sParams(lIndex).fParMax, sParams(lIndex).fParMin)
-    End Function
-
     ''' <summary>
     ''' Shows the map chosen in cmbMap: axis limits (saved ones or the parameters'), names and
     ''' units, its values from the unit, the grid and the picture.

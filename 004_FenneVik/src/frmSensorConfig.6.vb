@@ -13,17 +13,6 @@ Partial Friend Class frmSensorConfig
 
 #Region "Parameter values"
 
-    Private Function ParIndex(ByVal lNumber As Integer) As Integer
-        If lNumber <= 0 Then Return 0
-        Return GetParamIndexOfNumber(lNumber)
-    End Function
-
-    Private Function ParValue(ByVal lNumber As Integer) As Double
-        Dim lIndex As Integer = ParIndex(lNumber)
-        If lIndex = 0 Then Return 0
-        Return sParams(lIndex).fValue
-    End Function
-
     ''' <summary>Shows parameter lNumber in oBox (number in Tag for ParamBoxKeyPress) and its unit.</summary>
     Private Sub ShowParamBox(ByVal oBox As TextBox, ByVal oUnit As Label, ByVal lNumber As Integer)
         Dim lIndex As Integer = ParIndex(lNumber)

@@ -36,4 +36,19 @@ Module modIoChannelConfig
         Return Trim(GetParamFormat(lIndex, sParams(lIndex).fValue, True) & " " & sParams(lIndex).sUnit)
     End Function
 
+    ''' <summary>
+    ''' The measured value of channel wChannel for the function it has: lChannelTypes gives the
+    ''' column of lMeasOParamNo for that function (below 0: none); "" without one.
+    ''' </summary>
+    Public Function GetChannelTypeValueText(ByVal lConfigBase As Integer, ByVal wChannel As Integer, ByVal wMaxType As Integer, ByVal lChannelTypes() As Integer, ByVal lMeasOParamNo(,) As Integer) As String
+        Dim lType As Integer = lChannelTypes(GetChannelFunction(lConfigBase, wChannel, wMaxType))
+        If lType < 0 Or wChannel > lMeasOParamNo.GetUpperBound(0) Then Return ""
+        Return GetChannelMeasValueText(lMeasOParamNo(wChannel, lType))
+    End Function
+
+    ''' <summary>True when the main channel before a second channel lChannel is used (then the second offers only "Not Available").</summary>
+    Public Function IsMainChannelUsed(ByVal lConfigBase As Integer, ByVal lChannel As Integer, ByVal wMaxType As Integer) As Boolean
+        Return lChannel > 0 AndAlso GetChannelFunction(lConfigBase, lChannel - 1, wMaxType) <> 0
+    End Function
+
 End Module
