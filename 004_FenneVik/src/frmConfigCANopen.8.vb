@@ -30,20 +30,9 @@ Partial Friend Class frmConfigCANopen
 
 #Region "Parameter helpers"
 
-    Private Shared Function ParamIndex(ByVal lNumber As Integer) As Integer
-        If lNumber <= 0 Then Return 0
-        Return Kommunikation.GetParamIndexOfNumber(lNumber)
-    End Function
-
-    Private Shared Function ParamValue(ByVal lNumber As Integer) As Double
-        Dim lIndex As Integer = ParamIndex(lNumber)
-        If lIndex = 0 Then Return 0
-        Return Kommunikation.sParams(lIndex).fValue
-    End Function
-
     ''' <summary>Value of the parameter as the box shows it: hex ("1A0") or in its own format.</summary>
     Private Shared Function ParamText(ByVal lNumber As Integer, Optional ByVal bHex As Boolean = False) As String
-        Dim lIndex As Integer = ParamIndex(lNumber)
+        Dim lIndex As Integer = ParIndex(lNumber)
         If lIndex = 0 Then Return ""
         If bHex Then Return Hex(CLng(Kommunikation.sParams(lIndex).fValue))
         Return GetParamFormat(lIndex, Kommunikation.sParams(lIndex).fValue, False)
@@ -66,9 +55,9 @@ Partial Friend Class frmConfigCANopen
 
     ''' <summary>Writes the box's value to the parameter and shows the value the parameter then has.</summary>
     Private Sub WriteBox(ByVal oBox As TextBox, ByVal lNumber As Integer, Optional ByVal bHex As Boolean = False, Optional ByVal bSelect As Boolean = True)
-        If ParamIndex(lNumber) = 0 Then Exit Sub
+        If ParIndex(lNumber) = 0 Then Exit Sub
         Dim fValue As Double
-        If ParseBox(oBox.Text, bHex, fValue) AndAlso fValue <> ParamValue(lNumber) Then
+        If ParseBox(oBox.Text, bHex, fValue) AndAlso fValue <> ParValue(lNumber) Then
             Kommunikation.SetValue(lNumber, fValue, Handle.ToInt32)
             ShowChangeWarning()
         End If
@@ -80,7 +69,7 @@ Partial Friend Class frmConfigCANopen
     Private Sub StepBox(ByVal oBox As TextBox, ByVal e As KeyEventArgs, ByVal lNumber As Integer, Optional ByVal bHex As Boolean = False)
         If e.KeyCode <> Keys.Up And e.KeyCode <> Keys.Down Then Exit Sub
         e.Handled = True
-        If ParamIndex(lNumber) = 0 Then Exit Sub
+        If ParIndex(lNumber) = 0 Then Exit Sub
         ParamValueStepChange(lNumber, e, Handle.ToInt32)
         oBox.Text = ParamText(lNumber, bHex)
         SelectAllText(oBox)
@@ -169,7 +158,7 @@ Partial Friend Class frmConfigCANopen
         End If
 
         ShowCanOpenConfigValues()
-        Return ParamIndex(sInOutChannel.lCANopenActiveNumber) <> 0
+        Return ParIndex(sInOutChannel.lCANopenActiveNumber) <> 0
     End Function
 
     ''' <summary>Shows the values the CANopen parameters hold now in all boxes and grids.</summary>
@@ -177,48 +166,48 @@ Partial Friend Class frmConfigCANopen
         Dim bLoaded As Boolean = bFormIsLoaded
         bFormIsLoaded = False
         Try
-            chkCanOpenOn.Checked = ParamValue(sInOutChannel.lCANopenActiveNumber) <> 0
-            chkCanOpenOn.Enabled = ParamIndex(sInOutChannel.lCANopenActiveNumber) <> 0
-            chkEMCYOn.Checked = ParamValue(sInOutChannel.lCANopenEMCYOn) <> 0
-            chkEMCYOn.Enabled = ParamIndex(sInOutChannel.lCANopenEMCYOn) <> 0
+            chkCanOpenOn.Checked = ParValue(sInOutChannel.lCANopenActiveNumber) <> 0
+            chkCanOpenOn.Enabled = ParIndex(sInOutChannel.lCANopenActiveNumber) <> 0
+            chkEMCYOn.Checked = ParValue(sInOutChannel.lCANopenEMCYOn) <> 0
+            chkEMCYOn.Enabled = ParIndex(sInOutChannel.lCANopenEMCYOn) <> 0
 
             For i As Integer = 0 To Math.Min(txtCanOpenConfig.Count - 1, 15)
                 Dim bHex As Boolean = Array.IndexOf(wHexBoxes, i) >= 0
                 txtCanOpenConfig(i).Text = ParamText(lCanOpenConfigParam(i), bHex)
-                If ParamIndex(lCanOpenConfigParam(i)) = 0 Then txtCanOpenConfig(i).Enabled = False
+                If ParIndex(lCanOpenConfigParam(i)) = 0 Then txtCanOpenConfig(i).Enabled = False
             Next
-            txtCanOpenConfig(9).Enabled = chkEMCYOn.Checked And ParamIndex(lCanOpenConfigParam(9)) <> 0
+            txtCanOpenConfig(9).Enabled = chkEMCYOn.Checked And ParIndex(lCanOpenConfigParam(9)) <> 0
             txtEMCYInhibitTime.Text = ParamText(sInOutChannel.lCANopenEMCYInhibitTime)
-            txtEMCYInhibitTime.Enabled = chkEMCYOn.Checked And ParamIndex(sInOutChannel.lCANopenEMCYInhibitTime) <> 0
+            txtEMCYInhibitTime.Enabled = chkEMCYOn.Checked And ParIndex(sInOutChannel.lCANopenEMCYInhibitTime) <> 0
 
-            Dim lBaud As Integer = CInt(ParamValue(sInOutChannel.lCANopenBaudrate))
+            Dim lBaud As Integer = CInt(ParValue(sInOutChannel.lCANopenBaudrate))
             cmbBaudrate.SelectedIndex = -1
             For i As Integer = 0 To cmbBaudrate.Items.Count - 1
                 If CType(cmbBaudrate.Items(i), Definitionen.Comboboxstructur).lItemdata = lBaud Then cmbBaudrate.SelectedIndex = i
             Next
-            cmbBaudrate.Enabled = ParamIndex(sInOutChannel.lCANopenBaudrate) <> 0
+            cmbBaudrate.Enabled = ParIndex(sInOutChannel.lCANopenBaudrate) <> 0
 
-            Dim bHeartbeat As Boolean = ParamValue(lCanOpenConfigParam(3)) <> 0 Or ParamValue(lCanOpenConfigParam(4)) <> 0
-            Dim bGuarding As Boolean = ParamValue(lCanOpenConfigParam(7)) <> 0
+            Dim bHeartbeat As Boolean = ParValue(lCanOpenConfigParam(3)) <> 0 Or ParValue(lCanOpenConfigParam(4)) <> 0
+            Dim bGuarding As Boolean = ParValue(lCanOpenConfigParam(7)) <> 0
             chkSupervisionOn.Checked = bHeartbeat Or bGuarding
             optSupervisionOpt(0).Checked = Not bGuarding
             optSupervisionOpt(1).Checked = bGuarding
             ShowSupervision()
 
             For wRow As Integer = 1 To FlxGrdRPDO.Rows.Count - 1
-                Dim bOn As Boolean = sInOutChannel.lCANopenRPDOOn > 0 AndAlso ParamValue(sInOutChannel.lCANopenRPDOOn + wRow - 1) <> 0
+                Dim bOn As Boolean = sInOutChannel.lCANopenRPDOOn > 0 AndAlso ParValue(sInOutChannel.lCANopenRPDOOn + wRow - 1) <> 0
                 FlxGrdRPDO.SetCellCheck(wRow, RPDOColsName.Active, If(bOn, CheckEnum.Checked, CheckEnum.Unchecked))
                 FlxGrdRPDO(wRow, RPDOColsName.ID) = If(sInOutChannel.lCANopenRPDOID > 0, ParamText(sInOutChannel.lCANopenRPDOID + wRow - 1, True), "")
                 FlxGrdRPDO(wRow, RPDOColsName.EvtTim) = If(sInOutChannel.lCANopenRPDOEvtTim > 0, ParamText(sInOutChannel.lCANopenRPDOEvtTim + wRow - 1), "")
-                FlxGrdRPDO(wRow, RPDOColsName.TelLen) = If(sInOutChannel.lCANopenRPDOTelLen > 0, CStr(ParamValue(sInOutChannel.lCANopenRPDOTelLen + wRow - 1)), "0")
+                FlxGrdRPDO(wRow, RPDOColsName.TelLen) = If(sInOutChannel.lCANopenRPDOTelLen > 0, CStr(ParValue(sInOutChannel.lCANopenRPDOTelLen + wRow - 1)), "0")
                 SetStyleforTelLen0(FlxGrdRPDO, RPDOColsName.Active, RPDOColsName.TelLen, wRow)
                 CheckStateRPDO(If(bOn, 1S, 0S), CShort(wRow))
             Next
             For wRow As Integer = 1 To FlxGrdTPDO.Rows.Count - 1
-                Dim bOn As Boolean = sInOutChannel.lCANopenTPDOOn > 0 AndAlso ParamValue(sInOutChannel.lCANopenTPDOOn + wRow - 1) <> 0
+                Dim bOn As Boolean = sInOutChannel.lCANopenTPDOOn > 0 AndAlso ParValue(sInOutChannel.lCANopenTPDOOn + wRow - 1) <> 0
                 FlxGrdTPDO.SetCellCheck(wRow, TPDOColsName.Active, If(bOn, CheckEnum.Checked, CheckEnum.Unchecked))
                 FlxGrdTPDO(wRow, TPDOColsName.ID) = If(sInOutChannel.lCANopenTPDOID > 0, ParamText(sInOutChannel.lCANopenTPDOID + wRow - 1, True), "")
-                FlxGrdTPDO(wRow, TPDOColsName.TelLen) = If(sInOutChannel.lCANopenTPDOTelLen > 0, CStr(ParamValue(sInOutChannel.lCANopenTPDOTelLen + wRow - 1)), "0")
+                FlxGrdTPDO(wRow, TPDOColsName.TelLen) = If(sInOutChannel.lCANopenTPDOTelLen > 0, CStr(ParValue(sInOutChannel.lCANopenTPDOTelLen + wRow - 1)), "0")
                 SetStyleforTelLen0(FlxGrdTPDO, TPDOColsName.Active, TPDOColsName.TelLen, wRow)
                 RowsEnabled(FlxGrdTPDO, CShort(wRow), wRow - 1 = wOldTabTPDOIndex, 0)
             Next
@@ -259,7 +248,7 @@ Partial Friend Class frmConfigCANopen
             fraTPDOTel.Text = "TPDO " & (wTPDO + 1)
 
             Dim lTxType As Integer = TxTypeParam()
-            Dim wType As Integer = CInt(ParamValue(lTxType))
+            Dim wType As Integer = CInt(ParValue(lTxType))
             If wType >= 1 And wType <= kSyncStartValueMax Then
                 cmbTPDOTxType.SelectedIndex = 1
                 txtTPDOTxType.Text = CStr(wType)
@@ -268,13 +257,13 @@ Partial Friend Class frmConfigCANopen
                 txtTPDOTxType.Text = ""
             End If
             txtTPDOTxType.Enabled = cmbTPDOTxType.SelectedIndex = 1
-            fraTPDOTel.Enabled = ParamIndex(lTxType) <> 0
+            fraTPDOTel.Enabled = ParIndex(lTxType) <> 0
 
             lCanOpenConfigParam(14) = TPDOParam(sInOutChannel.lCANopenTPDOEvtTim)
             lCanOpenConfigParam(15) = TPDOParam(sInOutChannel.lCANopenTPDOInhTim)
             For i As Integer = 14 To Math.Min(15, txtCanOpenConfig.Count - 1)
                 txtCanOpenConfig(i).Text = ParamText(lCanOpenConfigParam(i))
-                txtCanOpenConfig(i).Enabled = ParamIndex(lCanOpenConfigParam(i)) <> 0
+                txtCanOpenConfig(i).Enabled = ParIndex(lCanOpenConfigParam(i)) <> 0
             Next
 
             Dim bAssign As Boolean = CheckParamsForTPDOAssignment(wTPDO)
@@ -282,9 +271,9 @@ Partial Friend Class frmConfigCANopen
             fraTPDOHyst.Enabled = bAssign
             For k As Integer = 0 To txtTPDOAssign.Count - 1
                 Dim lAssign As Integer = TPDOParam(sInOutChannel.lCANopenTPDOAssign, k)
-                Dim lAssigned As Integer = CInt(ParamValue(lAssign))
-                txtTPDOAssign(k).Text = If(ParamIndex(lAssign) = 0, "", CStr(lAssigned))
-                Dim lNameIndex As Integer = ParamIndex(lAssigned)
+                Dim lAssigned As Integer = CInt(ParValue(lAssign))
+                txtTPDOAssign(k).Text = If(ParIndex(lAssign) = 0, "", CStr(lAssigned))
+                Dim lNameIndex As Integer = ParIndex(lAssigned)
                 Dim sName As String = If(lNameIndex = 0, "", Trim(Kommunikation.sParams(lNameIndex).sName))
                 ToolTip1.SetToolTip(txtTPDOAssign(k), sName)
                 If k < lblTPDOAssign.Count Then lblTPDOAssign(k).Text = CStr(k + 1) & If(sName = "", "", " " & sName)
@@ -301,9 +290,9 @@ Partial Friend Class frmConfigCANopen
     Private Sub GetHystInConfigValue(ByVal k As Integer)
         Dim lHyst As Integer = TPDOParam(sInOutChannel.lCANopenTPDOHyst, k)
         txtTPDOHyst(k).Text = ParamText(lHyst)
-        txtTPDOHyst(k).Enabled = ParamIndex(lHyst) <> 0
-        Dim lAssigned As Integer = CInt(ParamValue(TPDOParam(sInOutChannel.lCANopenTPDOAssign, k)))
-        Dim lIndex As Integer = ParamIndex(lAssigned)
+        txtTPDOHyst(k).Enabled = ParIndex(lHyst) <> 0
+        Dim lAssigned As Integer = CInt(ParValue(TPDOParam(sInOutChannel.lCANopenTPDOAssign, k)))
+        Dim lIndex As Integer = ParIndex(lAssigned)
         If k < lblTPDOHystUnit.Count Then lblTPDOHystUnit(k).Text = If(lIndex = 0, "", Trim(Kommunikation.sParams(lIndex).sUnit))
     End Sub
 
@@ -312,7 +301,7 @@ Partial Friend Class frmConfigCANopen
     ''' lCANopenStatusFirst as green/grey marks, the telegram lengths in rows 2 and 3; grey offline.
     ''' </summary>
     Private Sub ShowCanOpenState()
-        Dim lStatus As Integer = If(bOnline, CInt(ParamValue(sInOutChannel.lCANopenStatusFirst)), 0)
+        Dim lStatus As Integer = If(bOnline, CInt(ParValue(sInOutChannel.lCANopenStatusFirst)), 0)
         Dim wBit As Integer = 0
         For wRow As Integer = 1 To FlxGrd_Status.Rows.Count - 1
             If wRow = 5 Then Continue For
@@ -322,15 +311,15 @@ Partial Friend Class frmConfigCANopen
             FlxGrd_Status.SetCellStyle(wRow, 0, style)
             wBit += 1
         Next
-        FlxGrd_Status(2, 3) = If(bOnline AndAlso ParamIndex(sInOutChannel.lCANopenStatusFirst + 1) <> 0, CStr(ParamValue(sInOutChannel.lCANopenStatusFirst + 1)), "")
-        FlxGrd_Status(3, 3) = If(bOnline AndAlso ParamIndex(sInOutChannel.lCANopenTPDOTelLen + 16) <> 0, CStr(ParamValue(sInOutChannel.lCANopenTPDOTelLen + 16)), "")
+        FlxGrd_Status(2, 3) = If(bOnline AndAlso ParIndex(sInOutChannel.lCANopenStatusFirst + 1) <> 0, CStr(ParValue(sInOutChannel.lCANopenStatusFirst + 1)), "")
+        FlxGrd_Status(3, 3) = If(bOnline AndAlso ParIndex(sInOutChannel.lCANopenTPDOTelLen + 16) <> 0, CStr(ParValue(sInOutChannel.lCANopenTPDOTelLen + 16)), "")
     End Sub
 
     ''' <summary>Builds the read set of the status page (status word, its successor, TPDO length 17).</summary>
     Private Sub MakeCanOpenSet()
         ClearSet(wCanOpenSet, False)
         For Each lNumber As Integer In {sInOutChannel.lCANopenStatusFirst, sInOutChannel.lCANopenStatusFirst + 1, sInOutChannel.lCANopenTPDOTelLen + 16}
-            If ParamIndex(lNumber) <> 0 Then AddToSet(lNumber, wCanOpenSet)
+            If ParIndex(lNumber) <> 0 Then AddToSet(lNumber, wCanOpenSet)
         Next
         bStartCanOpenSet = MakeSet(wCanOpenSet)
     End Sub
@@ -399,13 +388,13 @@ Partial Friend Class frmConfigCANopen
             sb.AppendLine((i + 1) & "=" & oOptional(i))
         Next
         sb.AppendLine("")
-        MakeObjectDescription(sb, "1005", "COB-ID SYNC", "", "0x7", "0x0007", "", "", "rw", HexText(CLng(ParamValue(lCanOpenConfigParam(10))), 8), "0")
-        MakeObjectDescription(sb, "1017", "Producer Heartbeat Time", "", "0x7", "0x0006", "", "", "rw", CStr(CLng(ParamValue(lCanOpenConfigParam(4)))), "0")
+        MakeObjectDescription(sb, "1005", "COB-ID SYNC", "", "0x7", "0x0007", "", "", "rw", HexText(CLng(ParValue(lCanOpenConfigParam(10))), 8), "0")
+        MakeObjectDescription(sb, "1017", "Producer Heartbeat Time", "", "0x7", "0x0006", "", "", "rw", CStr(CLng(ParValue(lCanOpenConfigParam(4)))), "0")
         For i As Integer = 0 To FlxGrdRPDO.Rows.Count - 2
             Dim sObj As String = Hex(&H1400 + i)
             MakeObjectDescription(sb, sObj, "Receive PDO " & (i + 1) & " Parameter", "2", "0x9")
             MakeObjectDescription(sb, sObj & "sub0", "Highest sub-index", "", "0x7", "0x0005", "", "", "ro", "2", "0")
-            Dim lCobId As Long = If(sInOutChannel.lCANopenRPDOID > 0, CLng(ParamValue(sInOutChannel.lCANopenRPDOID + i)), 0)
+            Dim lCobId As Long = If(sInOutChannel.lCANopenRPDOID > 0, CLng(ParValue(sInOutChannel.lCANopenRPDOID + i)), 0)
             If FlxGrdRPDO.GetCellCheck(i + 1, RPDOColsName.Active) <> CheckEnum.Checked Then lCobId = lCobId Or &H80000000L
             MakeObjectDescription(sb, sObj & "sub1", "COB-ID", "", "0x7", "0x0007", "", "", "rw", HexText(lCobId, 8), "0")
         Next
@@ -413,10 +402,10 @@ Partial Friend Class frmConfigCANopen
             Dim sObj As String = Hex(&H1800 + i)
             MakeObjectDescription(sb, sObj, "Transmit PDO " & (i + 1) & " Parameter", "3", "0x9")
             MakeObjectDescription(sb, sObj & "sub0", "Highest sub-index", "", "0x7", "0x0005", "", "", "ro", "3", "0")
-            Dim lCobId As Long = If(sInOutChannel.lCANopenTPDOID > 0, CLng(ParamValue(sInOutChannel.lCANopenTPDOID + i)), 0)
+            Dim lCobId As Long = If(sInOutChannel.lCANopenTPDOID > 0, CLng(ParValue(sInOutChannel.lCANopenTPDOID + i)), 0)
             If FlxGrdTPDO.GetCellCheck(i + 1, TPDOColsName.Active) <> CheckEnum.Checked Then lCobId = lCobId Or &H80000000L
             MakeObjectDescription(sb, sObj & "sub1", "COB-ID", "", "0x7", "0x0007", "", "", "rw", HexText(lCobId, 8), "0")
-            Dim lType As Long = If(sInOutChannel.lCANopenTPDOTxType > 0, CLng(ParamValue(sInOutChannel.lCANopenTPDOTxType + i)), 255)
+            Dim lType As Long = If(sInOutChannel.lCANopenTPDOTxType > 0, CLng(ParValue(sInOutChannel.lCANopenTPDOTxType + i)), 255)
             MakeObjectDescription(sb, sObj & "sub2", "Transmission Type", "", "0x7", "0x0005", "", "", "rw", HexText(lType, 2), "0")
         Next
 
@@ -459,8 +448,8 @@ Partial Friend Class frmConfigCANopen
             sb.AppendLine("TPDO " & wRow & vbTab & "COB-ID 0x" & CStr(FlxGrdTPDO(wRow, TPDOColsName.ID)) & CStr(FlxGrdTPDO(wRow, TPDOColsName.NodeID)) & vbTab & "Len " & CStr(FlxGrdTPDO(wRow, TPDOColsName.TelLen)))
             If sInOutChannel.lCANopenTPDOAssign <= 0 Then Continue For
             For k As Integer = 0 To 3
-                Dim lAssigned As Integer = CInt(ParamValue(sInOutChannel.lCANopenTPDOAssign + (wRow - 1) * 4 + k))
-                Dim lIndex As Integer = ParamIndex(lAssigned)
+                Dim lAssigned As Integer = CInt(ParValue(sInOutChannel.lCANopenTPDOAssign + (wRow - 1) * 4 + k))
+                Dim lIndex As Integer = ParIndex(lAssigned)
                 If lIndex <> 0 Then sb.AppendLine(vbTab & (k + 1) & vbTab & lAssigned & vbTab & Trim(Kommunikation.sParams(lIndex).sName))
             Next
         Next
@@ -533,7 +522,7 @@ Partial Friend Class frmConfigCANopen
         Else
             txtTPDOTxType.Text = ""
         End If
-        If ParamIndex(TxTypeParam()) <> 0 AndAlso ParamValue(TxTypeParam()) <> wType Then
+        If ParIndex(TxTypeParam()) <> 0 AndAlso ParValue(TxTypeParam()) <> wType Then
             Kommunikation.SetValue(TxTypeParam(), wType, Handle.ToInt32)
             ShowChangeWarning()
         End If
@@ -554,7 +543,7 @@ Partial Friend Class frmConfigCANopen
         Dim lAssign As Integer = TPDOParam(sInOutChannel.lCANopenTPDOAssign, Index)
         Dim fValue As Double
         If ParseBox(txtTPDOAssign(Index).Text, False, fValue) AndAlso fValue <> 0 AndAlso Not NumberExist(CInt(fValue)) Then
-            txtTPDOAssign(Index).Text = CStr(CInt(ParamValue(lAssign)))
+            txtTPDOAssign(Index).Text = CStr(CInt(ParValue(lAssign)))
         End If
         WriteBox(txtTPDOAssign(Index), lAssign)
         ShowTPDOValues(wOldTabTPDOIndex)
@@ -609,7 +598,7 @@ Partial Friend Class frmConfigCANopen
     Private Sub cmbBaudrate_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbBaudrate.SelectedIndexChanged
         If Not bFormIsLoaded Or cmbBaudrate.SelectedIndex < 0 Then Exit Sub
         Dim lValue As Integer = CType(cmbBaudrate.Items(cmbBaudrate.SelectedIndex), Definitionen.Comboboxstructur).lItemdata
-        If ParamIndex(sInOutChannel.lCANopenBaudrate) <> 0 AndAlso ParamValue(sInOutChannel.lCANopenBaudrate) <> lValue Then
+        If ParIndex(sInOutChannel.lCANopenBaudrate) <> 0 AndAlso ParValue(sInOutChannel.lCANopenBaudrate) <> lValue Then
             Kommunikation.SetValue(sInOutChannel.lCANopenBaudrate, lValue, Handle.ToInt32)
             ShowChangeWarning()
         End If
@@ -651,7 +640,7 @@ Partial Friend Class frmConfigCANopen
                 e.Handled = True
             Case Keys.Up, Keys.Down
                 e.Handled = True
-                If ParamIndex(lNumber) = 0 Then Exit Sub
+                If ParIndex(lNumber) = 0 Then Exit Sub
                 ParamValueStepChange(lNumber, New KeyEventArgs(e.KeyData), Handle.ToInt32)
                 txt.Text = ParamText(lNumber, bHex)
                 txt.SelectAll()

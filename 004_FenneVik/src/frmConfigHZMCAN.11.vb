@@ -30,36 +30,25 @@ Partial Friend Class frmConfigHZMCAN
 
 #Region "Parameter helpers"
 
-    Private Shared Function ParamIndex(ByVal lNumber As Integer) As Integer
-        If lNumber <= 0 Then Return 0
-        Return Kommunikation.GetParamIndexOfNumber(lNumber)
-    End Function
-
     ''' <summary>lNumber when the loaded definition has it, else 0.</summary>
     Private Shared Function ParamNumber(ByVal lNumber As Integer) As Integer
-        Return If(ParamIndex(lNumber) <> 0, lNumber, 0)
-    End Function
-
-    Private Shared Function ParamValue(ByVal lNumber As Integer) As Double
-        Dim lIndex As Integer = ParamIndex(lNumber)
-        If lIndex = 0 Then Return 0
-        Return Kommunikation.sParams(lIndex).fValue
+        Return If(ParIndex(lNumber) <> 0, lNumber, 0)
     End Function
 
     Private Shared Function ParamText(ByVal lNumber As Integer) As String
-        Dim lIndex As Integer = ParamIndex(lNumber)
+        Dim lIndex As Integer = ParIndex(lNumber)
         If lIndex = 0 Then Return ""
         Return GetParamFormat(lIndex, Kommunikation.sParams(lIndex).fValue, False)
     End Function
 
     Private Shared Function ParamName(ByVal lNumber As Integer) As String
-        Dim lIndex As Integer = ParamIndex(lNumber)
+        Dim lIndex As Integer = ParIndex(lNumber)
         If lIndex = 0 Then Return ""
         Return Trim(Kommunikation.sParams(lIndex).sName & "")
     End Function
 
     Private Shared Function ParamUnit(ByVal lNumber As Integer) As String
-        Dim lIndex As Integer = ParamIndex(lNumber)
+        Dim lIndex As Integer = ParIndex(lNumber)
         If lIndex = 0 Then Return ""
         Return Trim(Kommunikation.sParams(lIndex).sUnit & "")
     End Function
@@ -80,7 +69,7 @@ Partial Friend Class frmConfigHZMCAN
     Private Shared Function CountModules(ByVal lFirst As Integer) As Short
         Dim w As Short = 0
         If lFirst <= 0 Then Return 0
-        Do While w < 16 AndAlso ParamIndex(lFirst + w) <> 0
+        Do While w < 16 AndAlso ParIndex(lFirst + w) <> 0
             w = CShort(w + 1)
         Loop
         Return w
@@ -94,14 +83,14 @@ Partial Friend Class frmConfigHZMCAN
 
     ''' <summary>Sets a check box from code only when it differs, so its handler writes nothing new.</summary>
     Private Shared Sub ShowCheck(ByVal oBox As CheckBox, ByVal lNumber As Integer)
-        Dim bValue As Boolean = ParamValue(lNumber) <> 0
+        Dim bValue As Boolean = ParValue(lNumber) <> 0
         If oBox.Checked <> bValue Then oBox.Checked = bValue
         oBox.Enabled = lNumber > 0
     End Sub
 
     ''' <summary>Name of a module type: the value text of the type parameter, else the number.</summary>
     Private Shared Function TypeName(ByVal lTypeParam As Integer, ByVal wType As Integer) As String
-        Dim lIndex As Integer = ParamIndex(lTypeParam)
+        Dim lIndex As Integer = ParIndex(lTypeParam)
         If lIndex = 0 Then Return CStr(wType)
         Return GetParamFormat(lIndex, wType, True)
     End Function
@@ -150,7 +139,7 @@ Partial Friend Class frmConfigHZMCAN
         tsCANControl.Items.Clear()
         If sInOutChannel.sCanCtrl IsNot Nothing Then
             For i = 0 To UBound(sInOutChannel.sCanCtrl)
-                If ParamIndex(sInOutChannel.sCanCtrl(i).lCanBaudrate) <> 0 Or ParamIndex(sInOutChannel.sCanCtrl(i).lCanPrescaler) <> 0 Then
+                If ParIndex(sInOutChannel.sCanCtrl(i).lCanBaudrate) <> 0 Or ParIndex(sInOutChannel.sCanCtrl(i).lCanPrescaler) <> 0 Then
                     Dim tsb As New ToolStripButton(" CAN " & CStr(i + 1) & " ")
                     tsb.Tag = CShort(i)
                     tsCANControl.Items.Add(tsb)
@@ -246,7 +235,7 @@ Partial Friend Class frmConfigHZMCAN
 
     Private Sub ShowCanCtrl()
         Dim wIndex As Integer
-        Dim wSegmentOrBaud As Short = CShort(ParamValue(lSegmentOrBaudParam))
+        Dim wSegmentOrBaud As Short = CShort(ParValue(lSegmentOrBaudParam))
 
         For wIndex = 0 To 5
             bSegmExist(wIndex) = lConfigHZMCANParam(wIndex) > 0
@@ -262,7 +251,7 @@ Partial Friend Class frmConfigHZMCAN
         optSegmentOrBaudrate(1).Enabled = lSegmentOrBaudParam > 0
         cmbBaudrate.SelectedIndex = -1
         For wIndex = 0 To cmbBaudrate.Items.Count - 1
-            If CType(cmbBaudrate.Items(wIndex), Definitionen.Comboboxstructur).lItemdata = CInt(ParamValue(lBaudrateParam)) Then
+            If CType(cmbBaudrate.Items(wIndex), Definitionen.Comboboxstructur).lItemdata = CInt(ParValue(lBaudrateParam)) Then
                 cmbBaudrate.SelectedIndex = wIndex
                 Exit For
             End If
@@ -359,7 +348,7 @@ Partial Friend Class frmConfigHZMCAN
             wTypes.AddRange(sPEModuleTypes.Keys)
             wTypes.Sort()
         Else
-            Dim lIndex As Integer = ParamIndex(lTypeParam)
+            Dim lIndex As Integer = ParIndex(lTypeParam)
             If lIndex <> 0 Then
                 For w As Integer = CInt(Math.Max(0, sParams(lIndex).fParMin)) To CInt(Math.Min(255, sParams(lIndex).fParMax))
                     wTypes.Add(CShort(w))
@@ -377,7 +366,7 @@ Partial Friend Class frmConfigHZMCAN
     Private Sub FillTypeList(ByVal cmb As ComboBox, ByVal grid As C1FlexGrid, ByVal sPrefix As String, ByVal lTypeFirst As Integer,
                              ByVal wModules As Short, ByVal wActModule As Short, ByVal wTypes As List(Of Short))
         Dim bLoaded As Boolean = bFormIsLoaded
-        Dim wActType As Short = CShort(ParamValue(lTypeFirst + wActModule))
+        Dim wActType As Short = CShort(ParValue(lTypeFirst + wActModule))
         bFormIsLoaded = False
         Try
             cmb.Items.Clear()
@@ -415,7 +404,7 @@ Partial Friend Class frmConfigHZMCAN
                     .Item(r + 1, 0) = TypeName(lTypeFirst, wTypes(r))
                     For m As Integer = 0 To wModules - 1
                         .SetUserData(r + 1, m + 1, CShort(m))
-                        .Item(r + 1, m + 1) = If(CShort(ParamValue(lTypeFirst + m)) = wTypes(r), "X", "")
+                        .Item(r + 1, m + 1) = If(CShort(ParValue(lTypeFirst + m)) = wTypes(r), "X", "")
                     Next
                 Next
                 .EndUpdate()
@@ -447,16 +436,16 @@ Partial Friend Class frmConfigHZMCAN
                 lPETypeParam = If(.lCanPEType > 0, ParamNumber(.lCanPEType + wActPEModule), 0)
                 lConfigHZMCANParam(8) = If(.lCanPENumber > 0, ParamNumber(.lCanPENumber + wActPEModule), 0)
                 ShowBox(txtHZMCANConfig(8), lConfigHZMCANParam(8))
-                wType = CShort(ParamValue(lPETypeParam))
+                wType = CShort(ParValue(lPETypeParam))
                 ' The first actuator of this module follows the actuators of the modules before it.
                 wPEModulActuator = 0
                 For i = 0 To wActPEModule - 1
-                    wPEModulActuator = CShort(wPEModulActuator + GetCanPEInOut(eCanPEInOut.eCanPEActuator, CShort(ParamValue(.lCanPEType + i))))
+                    wPEModulActuator = CShort(wPEModulActuator + GetCanPEInOut(eCanPEInOut.eCanPEActuator, CShort(ParValue(.lCanPEType + i))))
                 Next
                 wPEModulActuatorAnz = GetCanPEInOut(eCanPEInOut.eCanPEActuator, wType)
                 lPEErrorMask = ParamNumber(.lCanErrorMaskPEModul)
                 fraPEConfigErrors.Visible = lPEErrorMask > 0
-                fraPEErrorFatal.Visible = .lCanEcyParPEModul > 0 AndAlso ParamIndex(.lCanEcyParPEModul) <> 0
+                fraPEErrorFatal.Visible = .lCanEcyParPEModul > 0 AndAlso ParIndex(.lCanEcyParPEModul) <> 0
                 If fraPEErrorFatal.Visible Then ShowCheck(chkPEFatalError, .lCanEcyParPEModul)
                 ShowTypeError(lblPEErr, If(.lCanPETypeMeas > 0, .lCanPETypeMeas + wActPEModule, 0), GetTypes(.lCanPEType, True))
             End With
@@ -485,7 +474,7 @@ Partial Friend Class frmConfigHZMCAN
                 ShowBox(txtHZMCANConfig(13), lConfigHZMCANParam(13))
                 lACErrorMask = ParamNumber(.lCanErrorMaskACModul)
                 fraACConfigErrors.Visible = lACErrorMask > 0
-                fraACErrorFatal.Visible = .lCanEcyParACModul > 0 AndAlso ParamIndex(.lCanEcyParACModul) <> 0
+                fraACErrorFatal.Visible = .lCanEcyParACModul > 0 AndAlso ParIndex(.lCanEcyParACModul) <> 0
                 If fraACErrorFatal.Visible Then ShowCheck(chkACFatalError, .lCanEcyParACModul)
                 lblACErr.Visible = False
             End With
@@ -501,8 +490,8 @@ Partial Friend Class frmConfigHZMCAN
     ''' </summary>
     Private Sub ShowTypeError(ByVal lblErr As Label, ByVal lMeasParam As Integer, ByVal wTypes As List(Of Short))
         If lblErr.Tag Is Nothing OrElse CStr(lblErr.Tag) = "" Then lblErr.Tag = lblErr.Text
-        Dim wMeas As Short = CShort(ParamValue(lMeasParam))
-        lblErr.Visible = bOnline AndAlso ParamIndex(lMeasParam) <> 0 AndAlso wMeas <> 0 AndAlso Not wTypes.Contains(wMeas)
+        Dim wMeas As Short = CShort(ParValue(lMeasParam))
+        lblErr.Visible = bOnline AndAlso ParIndex(lMeasParam) <> 0 AndAlso wMeas <> 0 AndAlso Not wTypes.Contains(wMeas)
         If lblErr.Visible Then
             lblErr.Text = Replace(CStr(lblErr.Tag), "XXX", CStr(wMeas))
             If sStartConfigErr IsNot Nothing AndAlso bInit Then sStartConfigErr(0) = lblErr.Text
@@ -511,7 +500,7 @@ Partial Friend Class frmConfigHZMCAN
 
     ''' <summary>Writes the type of PE module wModule; the page and the type grid follow.</summary>
     Private Sub SetPEType(ByVal wModule As Short, ByVal wType As Short)
-        If sInOutChannel.lCanPEType <= 0 Or ParamIndex(sInOutChannel.lCanPEType + wModule) = 0 Then Exit Sub
+        If sInOutChannel.lCanPEType <= 0 Or ParIndex(sInOutChannel.lCanPEType + wModule) = 0 Then Exit Sub
         Kommunikation.SetValue(sInOutChannel.lCanPEType + wModule, wType, Handle.ToInt32)
         If wModule = wActPEModule Then
             wPEModulActuatorAnz = GetCanPEInOut(eCanPEInOut.eCanPEActuator, wType)
@@ -522,7 +511,7 @@ Partial Friend Class frmConfigHZMCAN
 
     ''' <summary>Writes the type of AC module wModule; the type grid follows.</summary>
     Private Sub SetACType(ByVal wModule As Short, ByVal wType As Short)
-        If sInOutChannel.lCanACType <= 0 Or ParamIndex(sInOutChannel.lCanACType + wModule) = 0 Then Exit Sub
+        If sInOutChannel.lCanACType <= 0 Or ParIndex(sInOutChannel.lCanACType + wModule) = 0 Then Exit Sub
         Kommunikation.SetValue(sInOutChannel.lCanACType + wModule, wType, Handle.ToInt32)
         GetACTypeList()
     End Sub
@@ -589,7 +578,7 @@ Partial Friend Class frmConfigHZMCAN
         cmb.SelectedIndex = -1
         If lNumber <= 0 Then Exit Sub
         For i As Integer = 0 To cmb.Items.Count - 1
-            If CType(cmb.Items(i), Definitionen.Comboboxstructur).lItemdata = CInt(ParamValue(lNumber)) Then cmb.SelectedIndex = i
+            If CType(cmb.Items(i), Definitionen.Comboboxstructur).lItemdata = CInt(ParValue(lNumber)) Then cmb.SelectedIndex = i
         Next
     End Sub
 
@@ -643,14 +632,14 @@ Partial Friend Class frmConfigHZMCAN
         Dim lNode As Integer
         Dim wType As Integer
         If lNodeNoParam > 0 Then
-            lNode = CInt(ParamValue(lNodeNoParam))
-            If lNode < 1 Or lNode > 31 Or (lConfigHZMCANParam(6) > 0 AndAlso lNode = CInt(ParamValue(lConfigHZMCANParam(6)))) Then
+            lNode = CInt(ParValue(lNodeNoParam))
+            If lNode < 1 Or lNode > 31 Or (lConfigHZMCANParam(6) > 0 AndAlso lNode = CInt(ParValue(lConfigHZMCANParam(6)))) Then
                 sErr &= sRow & ": " & ParamName(lNodeNoParam) & " = " & CStr(lNode) & vbCrLf
             End If
         End If
         If lNodeTypeParam > 0 Then
-            wType = CInt(ParamValue(lNodeTypeParam))
-            If wType < 1 Or wType > 16 OrElse lHZMCANComActivParam(wType - 1) = 0 OrElse ParamValue(lHZMCANComActivParam(wType - 1)) = 0 Then
+            wType = CInt(ParValue(lNodeTypeParam))
+            If wType < 1 Or wType > 16 OrElse lHZMCANComActivParam(wType - 1) = 0 OrElse ParValue(lHZMCANComActivParam(wType - 1)) = 0 Then
                 sErr &= sRow & ": " & ParamName(lNodeTypeParam) & " = " & CStr(wType) & vbCrLf
             End If
         End If
@@ -661,7 +650,7 @@ Partial Friend Class frmConfigHZMCAN
     Private Sub CheckAllTab()
         Dim sErr As String = ""
         For r As Integer = 0 To Math.Min(2, chkAnwenden.Count - 1)
-            Dim bUse As Boolean = lAllValues(r, kUse) > 0 AndAlso ParamValue(lAllValues(r, kUse)) <> 0
+            Dim bUse As Boolean = lAllValues(r, kUse) > 0 AndAlso ParValue(lAllValues(r, kUse)) <> 0
             txtKnotenNummer(r).Enabled = bUse And lAllValues(r, kNodeNo) > 0
             cmbKnotenTyp(r).Enabled = bUse And lAllValues(r, kNodeType) > 0
             If bUse Then sErr &= CheckAllRow(ParamName(lAllValues(r, kUse)), lAllValues(r, kNodeNo), lAllValues(r, kNodeType))
@@ -674,7 +663,7 @@ Partial Friend Class frmConfigHZMCAN
     Private Sub CheckAllTabSensors()
         Dim sErr As String = ""
         For r As Integer = 0 To kAllSensorsMaxLines
-            Dim bUse As Boolean = lAllSensors(r, kUse) > 0 AndAlso ParamValue(lAllSensors(r, kUse)) <> 0
+            Dim bUse As Boolean = lAllSensors(r, kUse) > 0 AndAlso ParValue(lAllSensors(r, kUse)) <> 0
             If bUse Then sErr &= CheckAllRow(ParamName(lAllSensors(r, kUse)), lAllSensors(r, kNodeNo), lAllSensors(r, kNodeType))
         Next
         txtAllErrorSensors.Text = sErr
@@ -687,7 +676,7 @@ Partial Friend Class frmConfigHZMCAN
     ''' </summary>
     Private Function HZMCANConfigErr() As Boolean
         Dim sErr As String = ""
-        If lHZMCANComActivParam IsNot Nothing AndAlso lHZMCANComActivParam(15) > 0 AndAlso ParamValue(lHZMCANComActivParam(15)) <> 0 Then
+        If lHZMCANComActivParam IsNot Nothing AndAlso lHZMCANComActivParam(15) > 0 AndAlso ParValue(lHZMCANComActivParam(15)) <> 0 Then
             CheckAllTab()
             CheckAllTabSensors()
             sErr = txtAllError.Text & txtAllErrorSensors.Text
@@ -737,14 +726,14 @@ Partial Friend Class frmConfigHZMCAN
     ''' </summary>
     Private Sub GetNodeState(ByVal Index As Short)
         Dim wRow As Integer = wNetListRow(Index)
-        Dim lOwnNode As Integer = If(lConfigHZMCANParam(6) > 0, CInt(ParamValue(lConfigHZMCANParam(6))), 0)
-        Dim bActive As Boolean = lHZMCANComActivParam(Index) > 0 AndAlso ParamValue(lHZMCANComActivParam(Index)) <> 0
+        Dim lOwnNode As Integer = If(lConfigHZMCANParam(6) > 0, CInt(ParValue(lConfigHZMCANParam(6))), 0)
+        Dim bActive As Boolean = lHZMCANComActivParam(Index) > 0 AndAlso ParValue(lHZMCANComActivParam(Index)) <> 0
         Dim bOnlineNode As Boolean
         Dim lColor As Integer
 
         If wRow = 0 Then Exit Sub
-        lCanNodeState15to01(Index) = If(bOnline, CInt(ParamValue(lCanNodeState15to01Param(Index))), 0)
-        lCanNodeState31to16(Index) = If(bOnline, CInt(ParamValue(lCanNodeState31to16Param(Index))), 0)
+        lCanNodeState15to01(Index) = If(bOnline, CInt(ParValue(lCanNodeState15to01Param(Index))), 0)
+        lCanNodeState31to16(Index) = If(bOnline, CInt(ParValue(lCanNodeState31to16Param(Index))), 0)
         For wNode As Integer = 1 To 31
             If wNode <= 15 Then
                 bOnlineNode = (lCanNodeState15to01(Index) And (1 << (wNode - 1))) <> 0
@@ -782,7 +771,7 @@ Partial Friend Class frmConfigHZMCAN
 
     ''' <summary>The column of the unit's own node number is headed "*n" (bClear: plain again).</summary>
     Private Sub SetOwnNodeNumber(ByVal bClear As Boolean)
-        Dim lOwnNode As Integer = If(lConfigHZMCANParam(6) > 0, CInt(ParamValue(lConfigHZMCANParam(6))), 0)
+        Dim lOwnNode As Integer = If(lConfigHZMCANParam(6) > 0, CInt(ParValue(lConfigHZMCANParam(6))), 0)
         For wNode As Integer = 1 To Math.Min(31, sevNetList.Cols.Count - 1)
             sevNetList.Cols(wNode).Caption = If(Not bClear And wNode = lOwnNode, "*" & CStr(wNode), CStr(wNode))
         Next
@@ -799,7 +788,7 @@ Partial Friend Class frmConfigHZMCAN
         With sInOutChannel
             For Each lNumber As Integer In { .lCanTxBufferStateNumber, .lCanRxBufferStateNumber, .lCanRxTimeoutNumber, .lCanTypeMismatchNumber,
                                             .lCanPEErrorNumber, .lCanACErrorNumber, .lCanActuatorError}
-                If ParamIndex(lNumber) <> 0 Then
+                If ParIndex(lNumber) <> 0 Then
                     WriteErrorRow(CStr(lNumber), ParamName(lNumber) & If(bOnline, " = " & ParamText(lNumber), ""))
                 End If
             Next
@@ -879,7 +868,7 @@ Partial Friend Class frmConfigHZMCAN
         Dim i As Integer
 
         For i = 0 To UBound(wCMTxActivParam)
-            If ParamIndex(wCMTxActivParam(i)) <> 0 Then lRows.Add(i)
+            If ParIndex(wCMTxActivParam(i)) <> 0 Then lRows.Add(i)
         Next
         ReDim CMSendParams(lRows.Count)
         With flxSendCM
@@ -901,7 +890,7 @@ Partial Friend Class frmConfigHZMCAN
         Dim i As Integer
 
         For i = 0 To UBound(wCMTimeOutParam)
-            If ParamIndex(wCMTimeOutParam(i)) <> 0 Then lRows.Add(i)
+            If ParIndex(wCMTimeOutParam(i)) <> 0 Then lRows.Add(i)
         Next
         ReDim wCMRxParams(lRows.Count)
         With flxReceiveCM
@@ -922,7 +911,7 @@ Partial Friend Class frmConfigHZMCAN
     Private Sub ShowCMValues()
         If bCMSendInit Then
             For r As Integer = 1 To flxSendCM.Rows.Count - 1
-                flxSendCM.SetCellCheck(r, CMTxColsName.Active, If(ParamValue(CMSendParams(r).wTelOnParam) <> 0, CheckEnum.Checked, CheckEnum.Unchecked))
+                flxSendCM.SetCellCheck(r, CMTxColsName.Active, If(ParValue(CMSendParams(r).wTelOnParam) <> 0, CheckEnum.Checked, CheckEnum.Unchecked))
                 If CMSendParams(r).wSendRateParam > 0 Then flxSendCM(r, CMTxColsName.SendRate) = ParamText(CMSendParams(r).wSendRateParam)
             Next
         End If
@@ -939,8 +928,8 @@ Partial Friend Class frmConfigHZMCAN
         Dim fCount As Double = 0
         If Not bCMSendInit Then Return 0
         For r As Integer = 1 To flxSendCM.Rows.Count - 1
-            If ParamValue(CMSendParams(r).wTelOnParam) <> 0 AndAlso ParamValue(CMSendParams(r).wSendRateParam) > 0 Then
-                fCount += 1 / ParamValue(CMSendParams(r).wSendRateParam)
+            If ParValue(CMSendParams(r).wTelOnParam) <> 0 AndAlso ParValue(CMSendParams(r).wSendRateParam) > 0 Then
+                fCount += 1 / ParValue(CMSendParams(r).wSendRateParam)
             End If
         Next
         Return fCount
@@ -951,7 +940,7 @@ Partial Friend Class frmConfigHZMCAN
     ''' 135 bits per 8-byte standard frame (stuff bits included). 0 when the baud rate is unknown.
     ''' </summary>
     Private Function GetBusLoad(ByVal fTelegramsPerSecond As Double) As Integer
-        Dim fBaud As Double = ParamValue(lBaudrateParam) * 1000
+        Dim fBaud As Double = ParValue(lBaudrateParam) * 1000
         If fBaud <= 0 Then Return 0
         Return CInt(Math.Round(fTelegramsPerSecond * 135 / fBaud * 100))
     End Function
@@ -961,7 +950,7 @@ Partial Friend Class frmConfigHZMCAN
         Dim oList As New List(Of KeyValuePair(Of String, Integer))
         If Not bCMSendInit Then Return oList
         For r As Integer = 1 To flxSendCM.Rows.Count - 1
-            If ParamValue(CMSendParams(r).wTelOnParam) <> 0 Then
+            If ParValue(CMSendParams(r).wTelOnParam) <> 0 Then
                 Dim sTel As String = CStr(flxSendCM(r, CMTxColsName.Tel))
                 Dim lId As Integer
                 If Integer.TryParse(Mid(sTel, InStr(sTel, "_") + 1), Globalization.NumberStyles.HexNumber, Nothing, lId) Then

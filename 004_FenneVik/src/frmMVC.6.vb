@@ -41,12 +41,6 @@ Partial Friend Class frmMVC
         End With
     End Sub
 
-    ''' <summary>Value of parameter lNumber in the table (0 when it does not exist).</summary>
-    Private Function ParValue(ByVal lNumber As Integer) As Double
-        Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
-        Return If(lIndex > 0, sParams(lIndex).fValue, 0)
-    End Function
-
     ''' <summary>Marks the injections of a valve that overlap another one (begin..begin+period).</summary>
     Private Sub OverlayCheck(ByRef sValve As struct_valves)
         For i As Integer = 0 To 6
