@@ -112,15 +112,22 @@ Partial Friend Class frmGraphT
         End Try
     End Sub
 
-    ''' <summary>Puts lNewNumber as curve into grid row wNewIndex; bInit rebuilds the sets now.</summary>
-    Private Sub NewGraphNumber(ByVal bInit As Boolean)
-        Dim wIndex As Short = wNewIndex - 1
-        If wIndex < 0 Or wIndex >= wMaxGraph Then Exit Sub
+    ''' <summary>Grid row wNewIndex as wIndex (False when it names no row); lNewNumber without parameter goes on to the next existing one.</summary>
+    Private Function GetNewIndexAndNumber(ByRef wIndex As Short) As Boolean
+        wIndex = wNewIndex - 1
+        If wIndex < 0 Or wIndex >= wMaxGraph Then Return False
         If lNewNumber <> 0 And Not NumberExist(lNewNumber) Then
             ' Shift+Up/Down and typed numbers go on to the next existing parameter.
             Dim bSearchBack As Boolean
             lNewNumber = SearchNextNumber(lNewNumber, bParamSearchDir, bSearchBack, 0)
         End If
+        Return True
+    End Function
+
+    ''' <summary>Puts lNewNumber as curve into grid row wNewIndex; bInit rebuilds the sets now.</summary>
+    Private Sub NewGraphNumber(ByVal bInit As Boolean)
+        Dim wIndex As Short
+        If Not GetNewIndexAndNumber(wIndex) Then Exit Sub
         If sGraph(wIndex).lNumber <> lNewNumber Then
             sGraph(wIndex).lNumber = lNewNumber
             sGraph(wIndex).fGraphMin = 0
@@ -136,12 +143,8 @@ Partial Friend Class frmGraphT
 
     ''' <summary>Puts lNewNumber as read parameter into grid row wNewIndex; bInit rebuilds the sets now.</summary>
     Private Sub NewIndicateNumber(ByVal bInit As Boolean)
-        Dim wIndex As Short = wNewIndex - 1
-        If wIndex < 0 Or wIndex >= wMaxGraph Then Exit Sub
-        If lNewNumber <> 0 And Not NumberExist(lNewNumber) Then
-            Dim bSearchBack As Boolean
-            lNewNumber = SearchNextNumber(lNewNumber, bParamSearchDir, bSearchBack, 0)
-        End If
+        Dim wIndex As Short
+        If Not GetNewIndexAndNumber(wIndex) Then Exit Sub
         sGraphNo(wIndex).lNumber = lNewNumber
         If bInit Then CheckParamSets()
     End Sub
@@ -481,14 +484,7 @@ Partial Friend Class frmGraphT
                 Dim fH As Double = If(wFrom = 0, fGraphYmax, fGraphZoomYmax)
                 If fW <= 0 Or fH <= 0 Then Exit Sub
                 With sZoomBorder(wFrom)
-                    Dim fSpan As Double = fZoomLevelXEnd(wFrom) - fZoomLevelXStart(wFrom)
-                    fZoomLevelXStart(wFrom + 1) = fZoomLevelXStart(wFrom) + fSpan * .X1 / fW
-                    fZoomLevelXEnd(wFrom + 1) = fZoomLevelXStart(wFrom) + fSpan * .x2 / fW
-                    For i = 0 To wMaxGraph - 1
-                        Dim fRange As Double = fZoomLevelMax(wFrom, i) - fZoomLevelMin(wFrom, i)
-                        fZoomLevelMax(wFrom + 1, i) = fZoomLevelMin(wFrom, i) + fRange * (fH - .y1) / fH
-                        fZoomLevelMin(wFrom + 1, i) = fZoomLevelMin(wFrom, i) + fRange * (fH - .y2) / fH
-                    Next
+                    MakeNextZoomLevel(wFrom, .X1, .x2, .y1, .y2, fW, fH, wMaxGraph, fZoomLevelXStart, fZoomLevelXEnd, fZoomLevelMin, fZoomLevelMax)
                 End With
                 wAktZoomLevel = wFrom + 1
                 wMaxZoomLevel = wAktZoomLevel
@@ -505,14 +501,7 @@ Partial Friend Class frmGraphT
                 sGraph(i).fZoomMax = fZoomLevelMax(wAktZoomLevel, i)
             Next
 
-            picZoom.Location = picGraph2.Location
-            picZoom.Size = picGraph2.Size
-            picZoom.BackColor = picGraph2.BackColor
-            picZoom.Visible = True
-            picZoom.BringToFront()
-            fGraphZoomXmax = picZoom.ClientRectangle.Width
-            fGraphZoomYmax = picZoom.ClientRectangle.Height - 1
-            picZoom.Graphics.Clear(picZoom.BackColor)
+            ShowZoomWindow(picZoom, picGraph2, fGraphZoomXmax, fGraphZoomYmax)
             If fZoomXEnd > fZoomXStart Then PaintSaved(picZoom, fZoomXStart, fZoomXEnd, wAktZoomLevel)
             picZoom.Invalidate()
             bPicZoom = True

@@ -35,16 +35,12 @@ Partial Friend Class frmGraphX
 
     ''' <summary>Composite format ("{0:0.0}") of graph i for String.Format, from the format the graph keeps (also for recorder data).</summary>
     Private Function GetRecorderParamFormat(ByVal i As Integer) As String
-        If sGraph(i).bHexValue Then Return "{0:X}"
-        If String.IsNullOrEmpty(sGraph(i).sFormat) Then Return "{0}"
-        Return "{0:" & sGraph(i).sFormat & "}"
+        Return GetGraphValueFormat(sGraph(i).bHexValue, sGraph(i).sFormat)
     End Function
 
     ''' <summary>The value of graph i as text in the format the graph keeps (also for recorder data).</summary>
     Private Function GetRecorderParamFormat(ByVal i As Integer, ByVal fValue As Double) As String
-        If sGraph(i).bHexValue Then Return "0x" & Hex(CLng(fValue))
-        If String.IsNullOrEmpty(sGraph(i).sFormat) Then Return CStr(fValue)
-        Return Format(fValue, sGraph(i).sFormat)
+        Return GetGraphValueText(sGraph(i).bHexValue, sGraph(i).sFormat, fValue)
     End Function
 
 End Class

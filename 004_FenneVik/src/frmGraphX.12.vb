@@ -41,15 +41,22 @@ Partial Friend Class frmGraphX
         End Try
     End Sub
 
+    ''' <summary>lNewNumber as lNumber (with bSearch a number without parameter goes on to the next existing one); False when wNewIndex names no row.</summary>
+    Private Function GetNewNumber(ByVal bSearch As Boolean, ByRef lNumber As Integer) As Boolean
+        Dim bBack As Boolean
+        lNumber = lNewNumber
+        If wNewIndex < 1 Or wNewIndex > wMaxGraph Then Return False
+        If lNumber > 0 And GetParamIndexOfNumber(lNumber) = 0 And bSearch Then
+            lNumber = SearchNextNumber(lNumber, bParamSearchDir, bBack, 1)
+        End If
+        Return True
+    End Function
+
     ''' <summary>Puts parameter lNewNumber into curve row wNewIndex (sGraph(wNewIndex - 1); row 1 is the X axis).</summary>
     Private Sub NewGraphNumber(ByVal bSearch As Boolean)
-        Dim lNumber As Integer = lNewNumber
-        Dim bBack As Boolean
+        Dim lNumber As Integer
         Try
-            If wNewIndex < 1 Or wNewIndex > wMaxGraph Then Exit Sub
-            If lNumber > 0 And GetParamIndexOfNumber(lNumber) = 0 And bSearch Then
-                lNumber = SearchNextNumber(lNumber, bParamSearchDir, bBack, 1)
-            End If
+            If Not GetNewNumber(bSearch, lNumber) Then Exit Sub
             If sGraph(wNewIndex - 1).lNumber <> lNumber Then lSavePosStart(wNewIndex - 1) = lAktSavePos + 1
             SetGraphParam(wNewIndex - 1, lNumber)
             bNewNumber = True
@@ -61,13 +68,9 @@ Partial Friend Class frmGraphX
 
     ''' <summary>Puts parameter lNewNumber into row wNewIndex of the read parameters (FlxParams2, sGraphNo).</summary>
     Private Sub NewIndicateNumber(ByVal bSearch As Boolean)
-        Dim lNumber As Integer = lNewNumber
-        Dim bBack As Boolean
+        Dim lNumber As Integer
         Try
-            If wNewIndex < 1 Or wNewIndex > wMaxGraph Then Exit Sub
-            If lNumber > 0 And GetParamIndexOfNumber(lNumber) = 0 And bSearch Then
-                lNumber = SearchNextNumber(lNumber, bParamSearchDir, bBack, 1)
-            End If
+            If Not GetNewNumber(bSearch, lNumber) Then Exit Sub
             SetIndicateParam(wNewIndex - 1, lNumber)
             bNewNumber2 = True
             If bSearch And bOnline Then MakeParamSet()
@@ -342,14 +345,7 @@ Partial Friend Class frmGraphX
                 Dim fH As Double = If(wFrom = 0, fGraphYmax, fGraphZoomYmax)
                 If fW <= 0 Or fH <= 0 Then Exit Sub
                 With sZoomBorder(wFrom)
-                    Dim fSpan As Double = fZoomLevelXEnd(wFrom) - fZoomLevelXStart(wFrom)
-                    fZoomLevelXStart(wFrom + 1) = fZoomLevelXStart(wFrom) + fSpan * .X1 / fW
-                    fZoomLevelXEnd(wFrom + 1) = fZoomLevelXStart(wFrom) + fSpan * .x2 / fW
-                    For i = 0 To wMaxGraph - 1
-                        Dim fRange As Double = fZoomLevelMax(wFrom, i) - fZoomLevelMin(wFrom, i)
-                        fZoomLevelMax(wFrom + 1, i) = fZoomLevelMin(wFrom, i) + fRange * (fH - .y1) / fH
-                        fZoomLevelMin(wFrom + 1, i) = fZoomLevelMin(wFrom, i) + fRange * (fH - .y2) / fH
-                    Next
+                    MakeNextZoomLevel(wFrom, .X1, .x2, .y1, .y2, fW, fH, wMaxGraph, fZoomLevelXStart, fZoomLevelXEnd, fZoomLevelMin, fZoomLevelMax)
                 End With
                 wAktZoomLevel = wFrom + 1
                 wMaxZoomLevel = wAktZoomLevel
@@ -365,14 +361,7 @@ Partial Friend Class frmGraphX
                 sGraph(i).fZoomMin = fZoomLevelMin(wAktZoomLevel, i)
                 sGraph(i).fZoomMax = fZoomLevelMax(wAktZoomLevel, i)
             Next
-            picZoom.Location = picGraph.Location
-            picZoom.Size = picGraph.Size
-            picZoom.BackColor = picGraph.BackColor
-            picZoom.Visible = True
-            picZoom.BringToFront()
-            fGraphZoomXmax = picZoom.ClientRectangle.Width
-            fGraphZoomYmax = picZoom.ClientRectangle.Height - 1
-            picZoom.Graphics.Clear(picZoom.BackColor)
+            ShowZoomWindow(picZoom, picGraph, fGraphZoomXmax, fGraphZoomYmax)
             For Each k As Integer In SavedIndices()
                 PaintPoint(picZoom, k, wAktZoomLevel)
             Next
