@@ -690,6 +690,15 @@ Ende:
             sApplicationDataPathReadOnly = sApplicationPath
         End If
 
+        ' What an install leaves in the data folder: the sub-folders the program writes into and
+        ' the version files ("._pp", shipped beside the program) that Regler > Ohne Regler offers.
+        For Each sFolder As String In {"\Data Sets", "\Record Sets", "\EDS", "\Dashboard", "\PLCEditor"}
+            Directory.CreateDirectory(sApplicationDataPath & sFolder)
+        Next
+        For Each sFile As String In Directory.GetFiles(sApplicationPath, "*._pp")
+            If File.GetLastWriteTime(sFile) > File.GetLastWriteTime(sApplicationDataPath & "\" & Path.GetFileName(sFile)) Then File.Copy(sFile, sApplicationDataPath & "\" & Path.GetFileName(sFile), True)
+        Next
+
     End Sub
 
     Public Sub CheckCanDLL()

@@ -209,10 +209,10 @@ AusgangFehler:
         Dim bOK, bIsOpen As Boolean
 
         Try
+            ' Resets the list. Entries start at index 1; it stays empty when the query fails.
+            ReDim sCommPort(0)
             searcher = New ManagementObjectSearcher(query)
             collection = searcher.Get()
-            ' Resets the list. Entries start at index 1.
-            ReDim sCommPort(0)
             For Each obj As ManagementObject In collection
                 For Each prop As PropertyData In obj.Properties
                     i = InStr(prop.Value, "(COM")

@@ -1,0 +1,127 @@
+Imports FenneVik
+
+''' <summary>
+''' What the program finds on a clean machine with nothing set by hand: the unit's definition in the
+''' program folder, the data folder with its sub-folders and version files (InitPath), the offline
+''' versions of Regler > Ohne Regler, and the serial ports of Options without WMI.
+''' </summary>
+Public Class CleanMachineTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oDevice As DeviceFixture
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oDevice = oFixture
+    End Sub
+
+    ''' <summary>The program folder as the README starts it: 004's build output.</summary>
+    Private Shared Function ProgramFolder() As String
+        Dim sRoot As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(sRoot, "FenneVik.sln"))
+            sRoot = Path.GetDirectoryName(sRoot.TrimEnd("/"c, "\"c))
+        Loop
+        Return Path.GetDirectoryName(Directory.GetFiles(Path.Combine(sRoot, "004_FenneVik", "src", "bin"), "FenneVik.exe", SearchOption.AllDirectories)(0))
+    End Function
+
+    ''' <summary>Runs oTest on an STA thread of its own with the language texts and frmMain, as the start has them.</summary>
+    Private Shared Sub RunInProgram(ByVal oTest As Action)
+        Dim oError As Exception = Nothing
+        Dim oThread As New Threading.Thread(
+            Sub()
+                Try
+                    sApplicationPath = ProgramFolder()
+                    wLanguageIndex = 1
+                    Files.GetLanguageText()
+                    Hardlock.InitDongle()
+                    gfrmMain = New frmMain()
+                    Try
+                        oTest()
+                    Finally
+                        gfrmMain.Dispose()
+                        gfrmMain = Nothing
+                    End Try
+                Catch ex As Exception
+                    oError = ex
+                End Try
+            End Sub)
+        oThread.SetApartmentState(Threading.ApartmentState.STA)
+        oThread.Start()
+        oThread.Join()
+        If oError IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(oError).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Regler > UDP-Verbindung with no ParFilePath and an empty data folder: the unit's .par shipped
+    ''' in the program folder gives the lists their names.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectingFindsTheUnitFileInTheProgramFolder()
+        RunInProgram(Sub()
+                         sApplicationDataPathReadOnly = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+                         wDefComm = 6
+                         bUDPComm_Remote = False
+                         sUDPLocalIP = oDevice.sIP
+                         sUDPRemoteIP = oDevice.sIP
+                         Try
+                             Assert.True(InitCommunication())
+                             Assert.Equal(Path.Combine(sApplicationPath, "025803E9.par"), sOpenConfigFile.Replace("\", "/"))
+                             Assert.Equal("Rated speed", sParams(GetParamIndexByNumber(100)).sName)
+                         Finally
+                             StopCommunication(True, False)
+                             wDefComm = 0
+                         End Try
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The start's InitPath leaves the data folder as an install would: its sub-folders and the
+    ''' shipped version file, which Regler > Ohne Regler then lists and loads (SetNewVersion).
+    ''' </summary>
+    <Fact>
+    Public Sub StartPreparesTheDataFolderAndOhneReglerLoadsTheShippedVersion()
+        RunInProgram(Sub()
+                         InitPath()
+                         Dim sVersionFile As String = sApplicationDataPath & "\025803E9._pp"
+                         File.Delete(sVersionFile)
+                         For Each sFolder As String In {"\Record Sets", "\PLCEditor"}
+                             If Directory.Exists(sApplicationDataPath & sFolder) AndAlso Not Directory.EnumerateFileSystemEntries(sApplicationDataPath & sFolder).Any() Then Directory.Delete(sApplicationDataPath & sFolder)
+                         Next
+                         InitPath()
+                         Assert.True(Directory.Exists(sApplicationDataPath & "\Record Sets"))
+                         Assert.True(Directory.Exists(sApplicationDataPath & "\PLCEditor"))
+
+                         Assert.True(GetDataBaseVersions() > 0)
+                         Dim sPaths As List(Of String) = Nothing
+                         BuildVersionLists(2, sPaths)
+                         Assert.Contains(sPaths, Function(s) s.EndsWith("\025803E9._pp"))
+
+                         Assert.True(SetNewVersion("025803E9._pp", "", False, False))
+                         Assert.Equal(&H258, sVersion.lHardwareTyp)
+                         Assert.Equal(2, sVersion.lHardware)
+                         Assert.Equal("Rated speed", sParams(GetParamIndexByNumber(100)).sName)
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Options on the serial link: the port query of WMI fails under Mono, its box is answered, and
+    ''' the port list is left empty rather than missing.
+    ''' </summary>
+    <Fact>
+    Public Sub PortCheckWithoutWmiLeavesAnEmptyPortList()
+        Dim oUser As New Timer With {.Interval = 50}
+        AddHandler oUser.Tick, Sub()
+                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                       If frm.GetType().Name.Contains("MessageBox") Then frm.Close()
+                                   Next
+                               End Sub
+        sCommPort = Nothing
+        Try
+            oUser.Start()
+            CheckForPorts()
+        Finally
+            oUser.Dispose()
+        End Try
+        Assert.Equal(0, sCommPort.GetUpperBound(0))
+    End Sub
+
+End Class
