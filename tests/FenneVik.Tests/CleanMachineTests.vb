@@ -23,7 +23,7 @@ Public Class CleanMachineTests
         Return Path.GetDirectoryName(Directory.GetFiles(Path.Combine(sRoot, "004_FenneVik", "src", "bin"), "FenneVik.exe", SearchOption.AllDirectories)(0))
     End Function
 
-    ''' <summary>Runs oTest on an STA thread of its own with the language texts and frmMain, as the start has them.</summary>
+    ''' <summary>Runs oTest on an STA thread of its own with the language texts and frmMain, and no unit version loaded, as the start has them.</summary>
     Private Shared Sub RunInProgram(ByVal oTest As Action)
         Dim oError As Exception = Nothing
         Dim oThread As New Threading.Thread(
@@ -33,12 +33,14 @@ Public Class CleanMachineTests
                     wLanguageIndex = 1
                     Files.GetLanguageText()
                     Hardlock.InitDongle()
+                    bVersionInit = False
                     gfrmMain = New frmMain()
                     Try
                         oTest()
                     Finally
                         gfrmMain.Dispose()
                         gfrmMain = Nothing
+                        bVersionInit = False
                     End Try
                 Catch ex As Exception
                     oError = ex
