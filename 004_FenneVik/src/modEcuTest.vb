@@ -1825,7 +1825,7 @@ Module modEcuTest
                         FileOpen(nFileNo, sLogFile, OpenMode.Output)
                     End If
                     ' The buffer is not cleared here, so a later save writes the same text again.
-                    PrintLine(nFileNo, sEcuLogText)
+                    PrintLine(nFileNo, sEcuLogText.ToString())
                     FileClose(nFileNo)
 
                 End If
@@ -1875,7 +1875,7 @@ Module modEcuTest
                     Else
                         FileOpen(nFileNo, sLogFile, OpenMode.Output)
                     End If
-                    PrintLine(nFileNo, sEcuLogText)
+                    PrintLine(nFileNo, sEcuLogText.ToString())
                     FileClose(nFileNo)
 
                 End If
@@ -1912,7 +1912,7 @@ Module modEcuTest
                     Else
                         FileOpen(nFileNo, sLogFile, OpenMode.Output)
                     End If
-                    PrintLine(nFileNo, sEcuLogText)
+                    PrintLine(nFileNo, sEcuLogText.ToString())
                     FileClose(nFileNo)
                 End If
                 muSaveLogFile = 0
@@ -1960,7 +1960,7 @@ Module modEcuTest
                         Else
                             FileOpen(nFileNo, sFile, OpenMode.Output)
                         End If
-                        PrintLine(nFileNo, sEcuLogText)
+                        PrintLine(nFileNo, sEcuLogText.ToString())
                         FileClose(nFileNo)
                     End If
                     muSaveLogFile = 0
