@@ -341,7 +341,7 @@ Partial Public Class frmMain
     End Sub
 
     Public Sub MenuItemCommDebug_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles MenuItemCommDebug.Click
-        gfrmCommDebug = New frmCommDebug()
+        If Not IsFormOpen(gfrmCommDebug) Then gfrmCommDebug = New frmCommDebug()
         With sCommDebug
             Try
                 Dim bAutoScroll As Boolean
