@@ -204,21 +204,19 @@ Partial Friend Class frmMVC
 
     Private Sub PaintBank(ByVal oChart As C1Chart, ByVal sPaint() As struct_banks, ByVal wCount As Integer, ByVal wBank As Integer)
         Dim oList As ChartDataSeriesCollection = oChart.ChartGroups(0).ChartData.SeriesList
-        While oList.Count < 2
-            oList.AddNewSeries()
-        End While
-        Dim fX(Math.Max(0, wCount - 1)) As Double, fBegin(Math.Max(0, wCount - 1)) As Double, fPeriod(Math.Max(0, wCount - 1)) As Double
+        If oList.Count = 0 Then oList.AddNewSeries()
+        Dim fX(Math.Max(0, wCount - 1)) As Double, fBegin(Math.Max(0, wCount - 1)) As Double, fEnd(Math.Max(0, wCount - 1)) As Double
         For i As Integer = 0 To wCount - 1
             fX(i) = i + 1
             If sPaint(i).fDeliveryBegin Is Nothing Then Continue For
             fBegin(i) = sPaint(i).fDeliveryBegin(0)
-            fPeriod(i) = If(sPaint(i).bDeliveryPeriod(0), sPaint(i).fDeliveryPeriod(0), 0)
+            fEnd(i) = fBegin(i) + If(sPaint(i).bDeliveryPeriod(0), sPaint(i).fDeliveryPeriod(0), 0)
         Next
+        ' A Gantt group draws each bar from Y (begin) to Y1 (end).
+        oChart.ChartGroups(0).ChartType = Chart2DTypeEnum.Gantt
         oList(0).X.CopyDataIn(fX)
-        oList(0).Y.CopyDataIn(fPeriod)
-        oList(1).X.CopyDataIn(fX)
-        oList(1).Y.CopyDataIn(fBegin)
-        oList(1).Display = SeriesDisplayEnum.Hide
+        oList(0).Y.CopyDataIn(fBegin)
+        oList(0).Y1.CopyDataIn(fEnd)
         oChart.ChartArea.AxisY.Min = fDegreeMin(wBank)
         If fDegreeMax(wBank) > fDegreeMin(wBank) Then oChart.ChartArea.AxisY.Max = fDegreeMax(wBank)
     End Sub

@@ -1,7 +1,8 @@
 // Stand-in for ComponentOne C1.Win.C1Chart: a plain 2-D chart renderer. C1Chart holds chart groups (Group0 on
-// AxisY, Group1 on AxisY2) of data series (X/Y arrays) and draws them as lines (XYPlot, Step), bars or polar lines,
-// with axes (min/max, major units, value labels, grid), point styles and data labels; it converts between pixel and
-// data coordinates. SaveChartToString/LoadChartFromString/PropBag use this stand-in's own XML (axes and series).
+// AxisY, Group1 on AxisY2) of data series (X/Y/Y1 arrays) and draws them as lines (XYPlot, Step), bars (Bar from the
+// origin to Y, Gantt from Y to Y1) or polar lines, with axes (min/max, major units, value labels, grid), point styles
+// and data labels; it converts between pixel and data coordinates. SaveChartToString/LoadChartFromString/PropBag use
+// this stand-in's own XML (axes and series).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -194,11 +195,12 @@ namespace C1.Win.C1Chart
 	{
 		internal ChartDataSeries(C1Chart owner)
 		{
-			X = new ChartDataArray { Owner = owner }; Y = new ChartDataArray { Owner = owner };
+			X = new ChartDataArray { Owner = owner }; Y = new ChartDataArray { Owner = owner }; Y1 = new ChartDataArray { Owner = owner };
 			PointData = new PointDataArray(this);
 		}
 		public ChartDataArray X { get; private set; }
 		public ChartDataArray Y { get; private set; }
+		public ChartDataArray Y1 { get; private set; }
 		public PointDataArray PointData { get; private set; }
 		public SeriesDisplayEnum Display { get; set; }
 		public FillStyle FillStyle { get; } = new FillStyle();
@@ -501,7 +503,7 @@ namespace C1.Win.C1Chart
 				if (s.Display != SeriesDisplayEnum.Show) continue;
 				Color c = SeriesColor(s, si + grp.Index * 5);
 				int n = s.PointData.Length;
-				if (grp.ChartType == Chart2DTypeEnum.Bar)
+				if (grp.ChartType == Chart2DTypeEnum.Bar || grp.ChartType == Chart2DTypeEnum.Gantt)
 				{
 					float zero = grp.YAxis.ToPixel(Math.Max(grp.YAxis.Lo, Math.Min(grp.YAxis.Hi, double.IsNaN(grp.YAxis.Origin) ? 0 : grp.YAxis.Origin)), plot);
 					double step = n > 1 ? Math.Abs(ChartArea.AxisX.ToPixel(s.X.Value(1), plot) - ChartArea.AxisX.ToPixel(s.X.Value(0), plot)) : plot.Width / 4.0;
@@ -512,8 +514,8 @@ namespace C1.Win.C1Chart
 						if (float.IsNaN(p.X)) continue;
 						Color cc = c;
 						foreach (PointStyle ps in grp.ChartData.PointStylesList) if (ps.Matches(si, i) && !ps.FillStyle.Color1.IsEmpty) cc = ps.FillStyle.Color1;
-						float x = p.X - wBar * nShown / 2 + wShown * wBar;
-						RectangleF r = RectangleF.FromLTRB(x, Math.Min(p.Y, zero), x + wBar, Math.Max(p.Y, zero));
+						float x = p.X - wBar * nShown / 2 + wShown * wBar, y0 = grp.ChartType == Chart2DTypeEnum.Gantt ? grp.YAxis.ToPixel(s.Y1.Value(i), plot) : zero;
+						RectangleF r = RectangleF.FromLTRB(x, Math.Min(p.Y, y0), x + wBar, Math.Max(p.Y, y0));
 						using (SolidBrush b = new SolidBrush(cc)) g.FillRectangle(b, r);
 						if (!grp.OutlineColor.IsEmpty) using (Pen op = new Pen(grp.OutlineColor)) g.DrawRectangle(op, r.X, r.Y, r.Width, r.Height);
 					}
