@@ -1,0 +1,82 @@
+Imports System.Reflection
+Imports FenneVik
+
+''' <summary>
+''' The ECU test's log file as a script run writes it, and the valve bars of Grafik > Magnetventile
+''' as PaintBank hands them to the chart.
+''' </summary>
+Public Class EcuLogMvcTests
+
+    ''' <summary>
+    ''' Options > ECU Test: a script opened and run (Run on the toolbar, then tmrEcuTest's ticks) writes its log
+    ''' buffer at EndTest into the file SetLogFile names. Boxes are off (command mode), so a failed
+    ''' write shows in the file, not in a box the test would wait on.
+    ''' </summary>
+    <Fact>
+    Public Sub ScriptRunWritesItsLogFile()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(sDir)
+        File.WriteAllLines(Path.Combine(sDir, "test.txt"), {"SetLogFile(""x.log"")", "BeginTest(""Log test"")", "EndTest()"})
+        bInCommandMode = True
+        gfrmMain = New frmMain()
+        gfrmEcuTest = New frmEcuTest()
+        Try
+            gfrmEcuTest.Show()
+            GetType(frmEcuTest).GetMethod("OpenTestFile", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gfrmEcuTest, {Path.Combine(sDir, "test.txt")})
+            ' A click on the toolbar's Run button (Mono's PerformClick does not raise ItemClicked).
+            GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gfrmEcuTest.mbrMain, {New ToolStripItemClickedEventArgs(gfrmEcuTest.btnRun)})
+            Do While bTestRunning
+                gfrmMain.tmrEcuTest.Enabled = False
+                gfrmMain.tmrEcuTesttick()
+            Loop
+            Dim sLog As String = File.ReadAllText(Path.Combine(sDir, "x.log"))
+            Assert.Contains("Test started: Log test", sLog)
+            Assert.Contains("Test finished.", sLog)
+        Finally
+            gfrmEcuTest.Close()
+            gfrmEcuTest.Dispose()
+            gfrmMain.Dispose()
+            gfrmMain = Nothing
+            bInCommandMode = False
+            Directory.Delete(sDir, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Grafik > Magnetventile with two cylinders: each bar runs from the cylinder's begin (main
+    ''' begin plus its correction) over its period (main period plus its correction), as the
+    ''' window's timer takes the values read (ReadValveValues) and paints them (PaintValves).
+    ''' </summary>
+    <Fact>
+    Public Sub ValveBarsRunFromEachCylindersBeginOverItsPeriod()
+        Dim oValues As New Dictionary(Of Integer, Double) From {{5500, -2}, {5502, 15}, {5520, 0}, {5521, 2}, {5530, 0}, {5531, -1}, {5540, 2}}
+        Dim sParFile As New List(Of String) From {"[ParameterList]"}
+        sParFile.AddRange(oValues.Keys.Select(Function(l) CStr(l) & ";Valve " & CStr(l) & ";deg;1;1;0;600;-30;30;1"))
+        sParFile.AddRange({"", "[MVCNumbers]", "lDeliveryBegin=5500", "lDeliveryPeriod=5502", "lBeginCorr=5520", "lPeriodCorr=5530", "lCylBankA=5540", ""})
+        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
+        wLanguageIndex = 1
+        Files.GetLanguageText()
+        bOnline = False
+        Params.GetParamList(sParFile.ToArray())
+        Params.GetParNumbers(sParFile.ToArray())
+        For Each oValue In oValues
+            sParams(GetParamIndexByNumber(oValue.Key)).fValue = oValue.Value
+        Next
+        gfrmMain = New frmMain()
+        Try
+            gfrmMVC = New frmMVC()
+            gfrmMVC.Show()
+            For Each sStep As String In {"ReadValveValues", "PaintValves"}
+                GetType(frmMVC).GetMethod(sStep, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gfrmMVC, Nothing)
+            Next
+            Dim oBars As C1.Win.C1Chart.ChartDataSeries = gfrmMVC.ChrtBankA.ChartGroups(0).ChartData.SeriesList(0)
+            Assert.Equal({-2.0, 0.0}, {CDbl(oBars.Y(0)), CDbl(oBars.Y(1))})
+            Assert.Equal({13.0, 14.0}, {CDbl(oBars.Y1(0)), CDbl(oBars.Y1(1))})
+        Finally
+            gfrmMVC.Close()
+            gfrmMain.Dispose()
+            gfrmMain = Nothing
+        End Try
+    End Sub
+
+End Class
