@@ -498,6 +498,11 @@ Partial Module MainModule
                 ' Adjustment menu item with its "&" removed.
                 .Items("btnConfig").Text = Replace(gfrmMain.MenuItemAdjustment.Text, "&", "")
                 .Items("btnConfig").ToolTipText = .Items("btnConfig").Text
+                ' The drop-down lists the available items of the Konfiguration menu; a click is passed on to them.
+                gfrmMain.btnConfig.DropDownItems.Clear()
+                For Each oItem As ToolStripItem In gfrmMain.MenuItemAdjustment.DropDownItems
+                    If TypeOf oItem Is ToolStripMenuItem AndAlso oItem.Available Then gfrmMain.btnConfig.DropDownItems.Add(oItem.Text, oItem.Image, AddressOf MenuItemDropDownItems_Click).Name = oItem.Name
+                Next
                 .Items("btnCurveT").ToolTipText = sLanguage(204)
                 .Items("btnCurveX").ToolTipText = sLanguage(205)
                 .Items("btnCurve").ToolTipText = sLanguage(217)
