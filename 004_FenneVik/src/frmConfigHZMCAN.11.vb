@@ -877,6 +877,8 @@ Partial Friend Class frmConfigHZMCAN
             For r As Integer = 1 To lRows.Count
                 i = lRows(r - 1)
                 CMSendParams(r).wTelOnParam = wCMTxActivParam(i)
+                CMSendParams(r).wSendRateParam = ParamNumber(wCMTxSendRateParam(i))
+                CMSendParams(r).wAssingSetParam = ParamNumber(wCMTxAssignParam(i))
                 .Rows(r).UserData = wCMGroup(i)
                 .Item(r, CMTxColsName.Tel) = If(i <= UBound(sCMTxTelName), sCMTxTelName(i), ParamName(wCMTxActivParam(i)))
             Next
@@ -913,6 +915,7 @@ Partial Friend Class frmConfigHZMCAN
             For r As Integer = 1 To flxSendCM.Rows.Count - 1
                 flxSendCM.SetCellCheck(r, CMTxColsName.Active, If(ParValue(CMSendParams(r).wTelOnParam) <> 0, CheckEnum.Checked, CheckEnum.Unchecked))
                 If CMSendParams(r).wSendRateParam > 0 Then flxSendCM(r, CMTxColsName.SendRate) = ParamText(CMSendParams(r).wSendRateParam)
+                If CMSendParams(r).wAssingSetParam > 0 Then flxSendCM(r, CMTxColsName.Number) = ParamText(CMSendParams(r).wAssingSetParam) : flxSendCM(r, CMTxColsName.Name) = ParamName(CInt(ParValue(CMSendParams(r).wAssingSetParam)))
             Next
         End If
         If bCMRxInit Then
