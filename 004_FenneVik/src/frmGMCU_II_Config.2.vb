@@ -20,7 +20,6 @@ Partial Friend Class frmGMCU_II_Config
                     .bSecondChannel = False
                     .bChannelOk = NumberExist(kGMCU_II_ConfigBase + wChannel, kMaxLevel)
                     .lConfigs = GetChannelConfigs(kGMCU_II_ConfigBase, wChannel, UBound(sGMCU_II_ChannelTypes))
-                    .lMeasParamNumber = 0
                 End With
                 .Rows.Count += 1
                 lRow = .Rows.Count - 1
@@ -44,7 +43,7 @@ Partial Friend Class frmGMCU_II_Config
             lFunction = GetChannelFunction(kGMCU_II_ConfigBase, wChannel, UBound(sGMCU_II_ChannelTypes))
             .Item(lRow, eColsName.Type) = If(lFunction = 0, "", sGMCU_II_ChannelTypes(lFunction))
             .Item(lRow, eColsName.Funktion) = GetDescription(lFunction, wChannel)
-            .Item(lRow, eColsName.Value) = GetChannelMeasValueText(sFunction(wChannel).lMeasParamNumber)
+            .Item(lRow, eColsName.Value) = GetChannelTypeValueText(kGMCU_II_ConfigBase, wChannel, UBound(sGMCU_II_ChannelTypes), lGMCU_II_ChannelTypes, lMeasOParamNo)
             If Not sFunction(wChannel).bChannelOk Then
                 Dim st As CellStyle = .Styles("Italic")
                 If st Is Nothing Then

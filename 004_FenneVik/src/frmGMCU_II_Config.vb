@@ -13,6 +13,11 @@ Partial Friend Class frmGMCU_II_Config
         Dim lConfigs As Integer()
         Dim lMeasParamNumber As Integer
     End Structure
+    ''' <summary>
+    ''' Measured value of channel n (row) for each function column of lGMCU_II_ChannelTypes; 0: none.
+    ''' </summary>
+    Private lMeasOParamNo(,) As Integer = {{3501, 3501, 0, 0, 0, 0}, {3511, 3511, 0, 0, 0, 0}, {3521, 3521, 0, 0, 0, 0}, {3531, 3531, 0, 0, 0, 0}, {3541, 3541, 0, 0, 0, 0},
+                                           {0, 3660, 3402, 3402, 0, 0}, {0, 3661, 0, 0, 0, 0}, {0, 3662, 0, 0, 0, 0}, {0, 0, 0, 0, 3681, 2851}, {0, 0, 0, 0, 0, 2852}}
     Private Const kPinAssign = "X7-C/D;X10-C;X10-F;X10-G/H;X7-K;X8-I;X8-J;X7-H/I;X7-G;X7-E/F"
     ''' <summary>
     ''' Eleven entries, index 0 to 10, picked by the channel number stored in each row's UserData.
