@@ -172,6 +172,7 @@ Partial Module Kommunikation
         Dim lIndex As Integer = GetParamIndexOfNumber(lNumber)
         If lIndex = 0 Then Return False
         Dim p As Parameter = sParams(lIndex)
+        Dim fOldValue As Double = p.fValue
         p.fValue = fValue
         UnnormValue(p)
         If bOnline Then
@@ -180,6 +181,9 @@ Partial Module Kommunikation
                 lResult = CommCommand("s", WriteParamNumber(lNumber) & WriteLong(p.lUnValue))
             End SyncLock
             If lResult <> 0 Then
+                ' A refused value is not kept: the table holds the unit's value again.
+                p.fValue = fOldValue
+                UnnormValue(p)
                 If lResult = -1 Then StopCommunication(True, True)
                 Return False
             End If
