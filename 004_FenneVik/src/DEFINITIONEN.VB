@@ -1004,6 +1004,7 @@ Module Definitionen
     Public sRTCNumber As sRTC_parnumber
     Public sTheseusNumber As sTheseus_parnumber
     Public sVCPNumber As sVCP_parnumber
+    Public sAdjustNumber As sAdjust_parnumber
     Public sClickTest As ClickTestType
     Public sClickTestExt() As ClickTestType
     Public sFeedbackChannel As FeedbackChanneType
@@ -2784,5 +2785,11 @@ Module Definitionen
         Dim lVoltageCapture As Integer
         Dim lCurrentCapture As Integer
         Dim bVCPInit As Boolean
+    End Structure
+
+    ''' <summary>The result parameters of the automatic adjust ([AdjustNumbers]): seven for each actuator, one after another.</summary>
+    Public Structure sAdjust_parnumber
+        Dim lActAdjustNumber() As Integer
+        Dim bAdjustInit As Boolean
     End Structure
 End Module

@@ -126,6 +126,7 @@ Partial Module Params
             sRTCNumber.bRTCInit = ReadParFields(vParFile, kRTCNumbersSection, sRTCNumber)
             sTheseusNumber.bTheseusInit = ReadParFields(vParFile, kTheseusNumbersSection, sTheseusNumber)
             sVCPNumber.bVCPInit = ReadParFields(vParFile, kVCPNumbersSection, sVCPNumber)
+            sAdjustNumber.bAdjustInit = ReadParFields(vParFile, "[AdjustNumbers]", sAdjustNumber)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

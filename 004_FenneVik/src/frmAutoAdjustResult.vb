@@ -179,6 +179,12 @@ Partial Friend Class frmAutoAdjustResult
 			If oLabel IsNot Nothing Then lblActuator.SetIndex(oLabel, i)
 			If oBox IsNot Nothing Then txtActuator.SetIndex(oBox, i)
 		Next
+		' The result parameters of actuator wGlobalHandOver (1, 2, ...): seven an actuator in [AdjustNumbers].
+		If sAdjustNumber.bAdjustInit AndAlso sAdjustNumber.lActAdjustNumber IsNot Nothing Then
+			For i As Integer = 0 To Math.Min(6, UBound(sAdjustNumber.lActAdjustNumber) - (wGlobalHandOver - 1) * 7)
+				lActAdjustNumber(i) = sAdjustNumber.lActAdjustNumber((wGlobalHandOver - 1) * 7 + i)
+			Next
+		End If
 		SetWinStartPos(Me)
 		SetLanguageText()
 		RefreshResult()
