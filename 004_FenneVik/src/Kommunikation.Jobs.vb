@@ -137,7 +137,7 @@ Partial Module Kommunikation
     End Function
 
     Public Function CommSetDisplayLevel() As Integer
-        Return UnitJob("u", WriteWord(wAktLevel))
+        Return UnitJob("u", WriteWord(wDisplayLevel))
     End Function
 
     Public Function CommSetSerialNumber() As Integer

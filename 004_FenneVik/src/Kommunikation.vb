@@ -100,8 +100,9 @@ Partial Module Kommunikation
     Public Structure HWConfigStruct
         Dim lValueList() As Integer
 
+        ''' <summary>The eight configuration words the identification windows fill (0 to 7).</summary>
         Sub Initialize()
-            ReDim lValueList(0)
+            ReDim lValueList(7)
         End Sub
     End Structure
 
@@ -448,6 +449,11 @@ Partial Module Kommunikation
             bNewVersionLoaded = True
         End If
         ClearAllSetsOnUnit()
+        ' The unit's serial date and number ('q') for the identification windows (sHWIdent).
+        If CommGetNORROLIXSerialNoDate() Then
+            sHWIdent.lSerialDateYearMonth = ReadWord()
+            sHWIdent.lSerialNumber = ReadWord()
+        End If
         bOnline = True
         If GetAllListValues() <> 0 Then
             bOnline = False

@@ -405,6 +405,7 @@ Partial Module MainModule
         sParams(0) = New Kommunikation.Parameter : sParams(1) = New Kommunikation.Parameter
         ' The unit's properties keep their four access types before any unit is read (the dashboard copies them offline).
         sProperties.Initialize()
+        sHWIdent.Initialize()
         ReDim sSet(0)
         ReDim sParamSet(0)
 

@@ -134,10 +134,10 @@ Partial Module Params
     ''' <summary>
     ''' The "Field=Value" lines of a section into the fields of sTable of the same name (case
     ''' ignored); lists are comma separated, an array keeps at least the size it had.
-    ''' "Array.Field=v0,v1" sets Field of each element of an array of structures (sCanCtrl). False
-    ''' when the file has no such section.
+    ''' "Array.Field=v0,v1" sets Field of each element of an array of structures (sCanCtrl,
+    ''' sSensorTab), which grows to the items like a list. False when the file has no such section.
     ''' </summary>
-    Private Function ReadParFields(Of T As Structure)(ByRef vParFile() As String, ByVal sSection As String, ByRef sTable As T) As Boolean
+    Friend Function ReadParFields(Of T As Structure)(ByRef vParFile() As String, ByVal sSection As String, ByRef sTable As T) As Boolean
         Dim lLine As Integer
         Dim sLine As String
         Dim oBoxed As ValueType = sTable
@@ -158,8 +158,14 @@ Partial Module Params
             If sKey.Length = 2 AndAlso oField.FieldType.IsArray Then
                 Dim oElements As Array = CType(oField.GetValue(oBoxed), Array)
                 Dim oSub As Reflection.FieldInfo = oField.FieldType.GetElementType().GetField(sKey(1), Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase)
-                If oElements Is Nothing OrElse oSub Is Nothing Then Continue For
+                If oSub Is Nothing Then Continue For
                 Dim sItems() As String = Split(sValue, ",")
+                If oElements Is Nothing OrElse oElements.Length < sItems.Length Then
+                    Dim oArray As Array = Array.CreateInstance(oField.FieldType.GetElementType(), sItems.Length)
+                    If oElements IsNot Nothing Then Array.Copy(oElements, oArray, oElements.Length)
+                    oElements = oArray
+                    oField.SetValue(oBoxed, oElements)
+                End If
                 For j As Integer = 0 To Math.Min(sItems.Length, oElements.Length) - 1
                     Dim oElement As ValueType = CType(oElements.GetValue(j), ValueType)
                     oSub.SetValue(oElement, Convert.ChangeType(TextToNumber(sItems(j)), oSub.FieldType))

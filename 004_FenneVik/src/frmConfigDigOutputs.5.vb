@@ -278,6 +278,10 @@ Partial Friend Class frmConfigDigOutputs
                 Next i
             Else
                 Dim iStep As Integer = fraSimple(0).Height - 8
+                ' The list and its pattern row are shown before the row is copied, so that the
+                ' copies show the parts the pattern shows.
+                fraSimpleView.Visible = True
+                fraSimple(0).Visible = True
                 For i = 1 To wNoOfOutputs - 1
                     CloneItem(fraSimple(0), fraSimpleView, i, 0, i * iStep)
                 Next i

@@ -473,11 +473,12 @@ Partial Friend Class frmConfigDigOutputs
             wGlobalReturnValue = -1
 
         Else
-            ' On failure the form is shrunk to zero size and left borderless rather than closed.
-            ' The caller gets 0 in wGlobalReturnValue and the message text in Tag, instead of -1
-            ' on success.
+            ' On failure the form is shrunk to zero size, borderless and disabled; the caller
+            ' closes a disabled form and shows the message text in Tag. wGlobalReturnValue is 0
+            ' instead of -1 on success.
             FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
             Size = New System.Drawing.Size(0, 0)
+            Enabled = False
             wGlobalReturnValue = 0
             Me.Tag = sMessegText
         End If

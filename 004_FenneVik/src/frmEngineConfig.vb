@@ -47,7 +47,7 @@ Friend Class frmEngineConfig
         Buttons
     End Enum
 
-    Private oBitmapCollection() As Bitmap
+    Private oBitmapCollection(eImessageState.ConfiguredDisabledOnline) As Bitmap
     Private wSelConf() As Short
     Private sTerminalBlockPhlox() As String
     Private sTerminalBlockPhlox16() As String

@@ -9,6 +9,8 @@ Partial Friend Class frmVCPAdjust
         Dim oNumbers As New List(Of Integer)
         Try
             If sNumber.lGenLineVoltage Is Nothing Then sNumber.Initialize()
+            ' The unit's measuring and adjust parameter numbers, from [VCPNumbers] of its definition.
+            If sOpenConfigFile <> "" Then ReadParFields(OpenParFile(sOpenConfigFile), kVCPNumbersSection, sNumber)
             sIndex.Initialize()
             sIndex.lVoltageRef = GetParamIndexOfNumber(sNumber.lVoltageRef)
             sIndex.lPhaseVoltageRef = GetParamIndexOfNumber(sNumber.lPhaseVoltageRef)

@@ -1,0 +1,187 @@
+Imports FenneVik
+
+''' <summary>
+''' Regler > Konfiguration screens that read the unit's tables from its .par definition (digital
+''' outputs, sensors and switches from [InOutList], the VCP adjust numbers from [VCPNumbers]) and
+''' the jobs that reach the unit (display level, identification).
+''' </summary>
+Public Class ConfigScreenTests
+    Implements IClassFixture(Of DeviceFixture), IDisposable
+
+    Private ReadOnly oDevice As DeviceFixture
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oDevice = oFixture
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If gfrmMain IsNot Nothing Then gfrmMain.Dispose()
+        gfrmMain = Nothing
+    End Sub
+
+    Private Shared ReadOnly sParFile() As String = {
+        "[ParameterList]",
+        "810;Switch function 810 state;;1;1;0;1;0;1;0;1",
+        "3400;Digital output 1 assignment;;2;2;0;65535;0;65535;0;0",
+        "3401;Digital output 2 assignment;;2;2;0;65535;0;65535;0;0",
+        "5720;VCP generator voltage adjust L1;;2;2;0;2000;0;2;3;1000",
+        "5721;VCP generator voltage adjust L2;;2;2;0;2000;0;2;3;1010",
+        "",
+        "[InOutList]",
+        "wMaxDigitalOut=2",
+        "lDigitalOutOutputStart=3400",
+        "",
+        "[VCPNumbers]",
+        "lGenVoltageAdjust=5720,5721",
+        ""}
+
+    ''' <summary>
+    ''' Loads the definition as the program does when it opens the unit's .par file; the windows
+    ''' open centred on the main window.
+    ''' </summary>
+    Private Shared Sub LoadDefinition(ByVal sFile() As String)
+        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
+        wLanguageIndex = 1
+        Files.GetLanguageText()
+        bOnline = False
+        sInOutChannel = Nothing
+        sGovernor.bBitCollectionAllPar = True
+        Params.GetParamList(sFile)
+        Params.GetInOutList(sFile, sInOutChannel, 7)
+        Params.ReadParFile(sFile)
+        gfrmMain = New frmMain()
+    End Sub
+
+    ''' <summary>"Array.Field=..." lines create the sensor table and the switch number ranges.</summary>
+    <Fact>
+    Public Sub InOutListCreatesTheArraysOfStructuresItNames()
+        Dim sInOut As Definitionen.InOutChannelStruct = Nothing
+        Params.GetInOutList({"[InOutList]", "sSensorTab.lSensor=4300,3", "sSensorTab.lAssign=3500,3501", "sSwitchNumberRange.X=810", "sSwitchNumberRange.Y=849", ""}, sInOut, 7)
+
+        Assert.Equal({4300, 3}, sInOut.sSensorTab.Select(Function(s) s.lSensor).ToArray())
+        Assert.Equal(3501, sInOut.sSensorTab(1).lAssign)
+        Assert.Equal(849, sInOut.sSwitchNumberRange(0).Y)
+    End Sub
+
+    ''' <summary>Every declared digital output gets its row with the parameter it follows.</summary>
+    <Fact>
+    Public Sub DigitalOutputsShowARowPerOutput()
+        LoadDefinition(sParFile)
+        sParams(Params.ParamExist(3400)).fValue = 810
+        Dim frm As New frmConfigDigOutputs()
+        Try
+            frm.Show()
+            Assert.True(frm.Enabled)
+            Assert.True(frm.cmbParamSimple(1).Visible)
+            Assert.Equal("810  Switch function 810 state", frm.cmbParamSimple(0).Text)
+            Assert.Equal("", frm.cmbParamSimple(1).Text)
+        Finally
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Without digital outputs the window disables itself, so the menu closes it and shows Tag.</summary>
+    <Fact>
+    Public Sub DigitalOutputsDisableThemselvesOnAUnitWithoutOutputs()
+        LoadDefinition({"[ParameterList]", "810;Switch function 810 state;;1;1;0;1;0;1;0;1", ""})
+        Dim frm As New frmConfigDigOutputs()
+        Try
+            frm.Show()
+            Assert.False(frm.Enabled)
+            Assert.Equal(sLanguage(1484), CStr(frm.Tag))
+        Finally
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>VCP Adjust shows the adjust factors of the parameters its [VCPNumbers] name.</summary>
+    <Fact>
+    Public Sub VcpAdjustShowsTheFactorsOfTheUnitsAdjustParameters()
+        LoadDefinition(sParFile)
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "ConfigScreenTests.par")
+        File.WriteAllText(sFile, String.Join(vbCrLf, sParFile))
+        sOpenConfigFile = sFile
+        sParams(Params.ParamExist(5721)).fValue = 1.01
+        Dim frm As New frmVCPAdjust()
+        Try
+            frm.Show()
+            Assert.Equal("1.010", frm.txtGenAdjustFactor(1).Text)
+        Finally
+            frm.Close()
+            frm.Dispose()
+            sOpenConfigFile = ""
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs oTest connected to the device stand-in on a thread of its own, as OnlineToolTests does.
+    ''' </summary>
+    Private Sub RunOnline(ByVal oTest As Action)
+        Dim oError As Exception = Nothing
+        Dim oThread As New Threading.Thread(
+            Sub()
+                Try
+                    sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
+                    wLanguageIndex = 1
+                    Files.GetLanguageText()
+                    Hardlock.InitDongle()
+                    wDefComm = 6
+                    bUDPComm_Remote = False
+                    sUDPLocalIP = oDevice.sIP
+                    sUDPRemoteIP = oDevice.sIP
+                    sApplicationDataPathReadOnly = oDevice.sParPath
+                    gfrmMain = New frmMain()
+                    Try
+                        Assert.True(InitCommunication())
+                        oTest()
+                    Finally
+                        StopCommunication(True, False)
+                        gfrmMain.Dispose()
+                        gfrmMain = Nothing
+                        wDefComm = 0
+                    End Try
+                Catch ex As Exception
+                    oError = ex
+                End Try
+            End Sub)
+        oThread.SetApartmentState(Threading.ApartmentState.STA)
+        oThread.Start()
+        oThread.Join()
+        If oError IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(oError).Throw()
+    End Sub
+
+    ''' <summary>Level Integriertes Display: the unit gets the level entered (wDisplayLevel), not the user's.</summary>
+    <Fact>
+    Public Sub DisplayLevelSendsTheEnteredLevel()
+        RunOnline(Sub()
+                      gfrmCommDebug = New frmCommDebug()
+                      Try
+                          bCommDebug = True
+                          wAktLevel = 4
+                          wDisplayLevel = 1
+                          Assert.Equal(0, CommSetDisplayLevel())
+                          Assert.Contains(gfrmCommDebug.lstCommDebug.Items.Cast(Of String)(), Function(s) s.Contains(" > 75 04 00 01 00 "))
+                      Finally
+                          bCommDebug = False
+                          gfrmCommDebug.Dispose()
+                          gfrmCommDebug = Nothing
+                      End Try
+                  End Sub)
+    End Sub
+
+    ''' <summary>The serial date and number the unit holds reach sHWIdent when the link starts.</summary>
+    <Fact>
+    Public Sub ConnectingReadsTheUnitsSerialNumberIntoTheIdentification()
+        RunOnline(Sub()
+                      Assert.Equal(0, CommSendNORROLIXSerialNoDate(4711, 2403))
+                      StopCommunication(True, False)
+                      Assert.True(InitCommunication())
+                      Assert.Equal(4711, sHWIdent.lSerialNumber)
+                      Assert.Equal(2403, sHWIdent.lSerialDateYearMonth)
+                  End Sub)
+    End Sub
+
+End Class
