@@ -134,11 +134,14 @@ Public Class ConfigScreenTests
                     sUDPRemoteIP = oDevice.sIP
                     sApplicationDataPathReadOnly = oDevice.sParPath
                     gfrmMain = New frmMain()
+                    ' The unit's own definition is loaded, whatever table an offline test left.
+                    bVersionInit = False
                     Try
                         Assert.True(InitCommunication())
                         oTest()
                     Finally
                         StopCommunication(True, False)
+                        bVersionInit = False
                         gfrmMain.Dispose()
                         gfrmMain = Nothing
                         wDefComm = 0
