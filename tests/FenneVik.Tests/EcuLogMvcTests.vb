@@ -38,6 +38,7 @@ Public Class EcuLogMvcTests
             gfrmMain.Dispose()
             gfrmMain = Nothing
             bInCommandMode = False
+            sLogFile = ""
             Directory.Delete(sDir, True)
         End Try
     End Sub
