@@ -288,6 +288,8 @@ Partial Module Kommunikation
     Public bNewError As Boolean
 
     Private ReadOnly oCommLock As New Object
+    ''' <summary>True from a data logger request ('[') until WaitForBytes hands over its data block.</summary>
+    Private bLoggerBlock As Boolean
 
 #End Region
 
@@ -504,6 +506,7 @@ Partial Module Kommunikation
     ''' </summary>
     Public Sub SendBytes(ByVal sBytes As String)
         sInBuffer = ""
+        bLoggerBlock = sBytes.StartsWith("[")
         Try
             Select Case wDefComm
                 Case 0
@@ -614,7 +617,11 @@ Partial Module Kommunikation
                 bTimeOut = True
                 Return False
             End Try
-            If LenB(sInBuffer) >= lCount Then Return True
+            If LenB(sInBuffer) >= lCount Then
+                ' A data logger block ('[') is handed over without its checksum word, as CommReadMemory does.
+                If bLoggerBlock And lCount > 2 Then sInBuffer = sInBuffer.Substring(0, lCount - 2) : bLoggerBlock = False
+                Return True
+            End If
             If GetWinMsTimer() - lStart > fTimeout * 1000 Or GetWinMsTimer() < lStart Then Exit Do
             Threading.Thread.Sleep(1)
         Loop

@@ -256,9 +256,8 @@ Partial Friend Class frmDataLogger
     End Function
 
     ''' <summary>
-    ''' Writes one block the unit sent (whole samples, then its 2 checksum bytes, as sInBuffer
-    ''' holds it after WaitForBytes) to the recording (DataLoggerWriter or sDB); nothing is left
-    ''' over, so "" is returned. A sample is: time (long, the RTC format of ConvertToDate), event
+    ''' Writes one block the unit sent (whole samples, as sInBuffer holds it after WaitForBytes)
+    ''' to the recording (DataLoggerWriter or sDB); nothing is left over, so "" is returned. A sample is: time (long, the RTC format of ConvertToDate), event
     ''' id (byte), [milliseconds (word) for a ms record], one word per parameter, [event value
     ''' (word) from protocol 4 on]; see RecordInfo.GetCountByteInSample. A time going back starts
     ''' a new recording. bLastCall closes the recording ([TotalTime]).
@@ -272,7 +271,7 @@ Partial Friend Class frmDataLogger
         If iSampleSize <= 0 Then iSampleSize = 5 + iParamsCount * 2
         Dim lNumbers() As Integer = oRecord.oNumParams.OrderBy(Function(x) x.Key).Select(Function(x) x.Value).ToArray()
         Dim wPos As Integer = 0
-        Dim wDataLen As Integer = Math.Max(0, sBuffer.Length - 2)
+        Dim wDataLen As Integer = sBuffer.Length
 
         Try
             Do While wPos + iSampleSize <= wDataLen

@@ -39,6 +39,8 @@ Partial Friend Class frmDataLogger
 
             InitCollectionButtonArays()
 
+            ' The logger's times and dates are in the unit's clock format (wRTCType), as in frmSetClock_Load.
+            InitRTC()
             CreateListDatalogers()
 
             ' CreateListDatalogers must run first; it fills oMainInfoOfDatalogers, which the tab
