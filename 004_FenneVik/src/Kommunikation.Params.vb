@@ -310,6 +310,8 @@ Partial Module Kommunikation
 
     Public Function GetSet(ByVal wSet As Integer) As Boolean
         SyncLock oCommLock
+            ' On a legacy link each sampling (the graphs') waits wGraphDelayTime ms more.
+            If wLegacySupport = 1 Then Wait(wGraphDelayTime / 1000)
             StartSet(wSet)
             Return ReadSet(wSet)
         End SyncLock

@@ -507,6 +507,8 @@ Partial Module Kommunikation
     Public Sub SendBytes(ByVal sBytes As String)
         sInBuffer = ""
         bLoggerBlock = sBytes.StartsWith("[")
+        ' A legacy link (Options: Legacy Support) waits wDelayTime ms before each request.
+        If wLegacySupport = 1 Then Wait(wDelayTime / 1000)
         Try
             Select Case wDefComm
                 Case 0

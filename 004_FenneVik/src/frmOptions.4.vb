@@ -441,6 +441,7 @@ Partial Friend Class frmOptions
 
             chkControlUnitBaudRate.CheckState = If(bDeviceBaudRate, CheckState.Checked, CheckState.Unchecked)
 
+            LMBTunnelCheckStatus()
             ShowBaudrateOpt()
 
             ' Only the value 1 counts as legacy support.

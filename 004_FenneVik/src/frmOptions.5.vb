@@ -290,9 +290,11 @@ Partial Friend Class frmOptions
 					' optBaudrate_CheckedChanged stores that index in wBaudrate, so both must stay
 					' in the same order.
 					optBaudrate(wSerialBaudRate).Checked = True
+					LMBTunnelCheckStatus()
 					ShowBaudrateOpt
 					
 				Case eCommStatus.eChangeToOffline 'Kommunikation wurde beendet
+					LMBTunnelCheckStatus()
 					ShowBaudrateOpt
 					
 				Case eCommStatus.eBitParamsShowChange 'Änderung der Anzeige von Bit-Params
