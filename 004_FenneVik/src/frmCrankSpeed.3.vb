@@ -371,6 +371,8 @@ Partial Friend Class frmCrankSpeed
         ' Starting at -1 and stepping once per pair maps order i to points 2i-2 and 2i-1, e.g.
         ' order 3 to points 4 and 5.
         Dim wOffs As Short = -1
+        ' Nothing to show before the first FFT (GetFFT sets wFourierCount).
+        If sFFT Is Nothing Then Exit Sub
         ' The highest plottable order is half the FFT length minus one, e.g. 63 for 128 points.
         ' When clamped, the box is updated and the grid rebuilt, because the X axis max follows
         ' wOrderMax.
@@ -441,8 +443,9 @@ Partial Friend Class frmCrankSpeed
         Dim fYGridDelta As Double
         ' The X grid aims at 15 divisions between 0 and wOrderMax.
         fXGridDelta = GetGridDelta(0, wOrderMax, 15) 'Fixed für X-Achse auf 15 Kästchen
-        ' A zero maximum is replaced by 10 before the grid step is derived from it, so an all-zero
-        ' spectrum still gets a nonempty Y axis.
+        ' The Y axis follows the amplitude maximum typed in txtAmplitude; a zero maximum is
+        ' replaced by 10 before the grid step is derived from it.
+        fFourierAmplitudeMax = fAmplitudeMax
         If fFourierAmplitudeMax = 0 Then fFourierAmplitudeMax = 10
         fYGridDelta = GetGridDelta(0, fFourierAmplitudeMax, 6)
         ' Rounds the maximum up to the next grid line strictly above it: with a step of 10, 37

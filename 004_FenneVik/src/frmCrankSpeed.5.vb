@@ -53,9 +53,10 @@ Partial Friend Class frmCrankSpeed
     End Sub
 
     ''' <summary>
-    ''' The tooth times of one revolution: from sData (tab separated ticks, first the timer clock)
-    ''' or, when sData is empty, from the unit's reply (count word, timer clock long, one tick long
-    ''' per tooth); the tooth speeds follow from the ticks (TicksToSpeed).
+    ''' The tooth times of one cycle (720 degrees, two revolutions of the four-stroke unit): from
+    ''' sData (tab separated ticks, first the timer clock) or, when sData is empty, from the unit's
+    ''' reply (count word, timer clock long, one tick long per tooth); the tooth speeds follow from
+    ''' the ticks (TicksToSpeed).
     ''' </summary>
     Private Sub ReadSpeedSample(ByVal sData As String)
         Dim oTicks As New List(Of Integer)
@@ -160,13 +161,13 @@ Partial Friend Class frmCrankSpeed
         End With
     End Sub
 
-    ''' <summary>Harmonic analysis of the revolution: amplitude and phase of the orders 0..wOrderMax (discrete Fourier sums).</summary>
+    ''' <summary>Harmonic analysis of the sample (wFourierCount points): amplitude and phase of the orders 0..wFourierCount/2-1 (discrete Fourier sums).</summary>
     Private Sub GetFFT()
         Dim n As Integer = sSample.wRevTeethNumber
         If n < 2 Or sSample.fInjectSpeed Is Nothing Then Exit Sub
-        Dim wMax As Integer = Math.Max(1, Math.Min(CInt(wOrderMax), n \ 2 - 1))
+        wFourierCount = CShort(n)
+        Dim wMax As Integer = n \ 2 - 1
         ReDim sFFT(wMax)
-        fFourierAmplitudeMax = 0
         For k As Integer = 0 To wMax
             Dim fRe As Double = 0, fIm As Double = 0
             For i As Integer = 0 To n - 1
@@ -176,7 +177,6 @@ Partial Friend Class frmCrankSpeed
             Next
             sFFT(k).fAmplitude = If(k = 0, 1, 2) * Math.Sqrt(fRe * fRe + fIm * fIm) / n
             sFFT(k).fPhi = Math.Atan2(fIm, fRe) * 180 / Math.PI
-            If k > 0 Then fFourierAmplitudeMax = Math.Max(fFourierAmplitudeMax, sFFT(k).fAmplitude)
         Next
     End Sub
 

@@ -71,8 +71,9 @@
 //       53 logger, record -> comment byte.  54 logger, record (0 = all), comment -> R.  43 -> empty block.
 //   'd' sampling screens (not framed): 11 cylinder, resolution (255 = stop), start, 0 -> R.  12 -> 0, potential
 //       bits 11 (words).  10 -> valve current of one injection: sample time word (20 us * (resolution + 1)),
-//       200 current words (mA; supply voltage / 1.5 ohm, 2 ms on).  13 -> timer clock (long, 1 MHz), 60 tooth
-//       times (longs) of one revolution at the engine speed with a 1 % ripple.  Others -> empty block.
+//       200 current words (mA; supply voltage / 1.5 ohm, 2 ms on).  13 -> timer clock (long, 1 MHz), 60 times
+//       (longs) of 12 degrees each, one four-stroke cycle (two revolutions), at the engine speed with a 1 % ripple.
+//       Others -> empty block.
 //   Node scan: 0x00 on port 2829 -> data block: HW type, customer (words), variant, change index,
 //   connect state (bytes), serial date, serial number (words).
 //
@@ -479,12 +480,12 @@ namespace FenneVik.Device
                         break;
                     }
                 case 13:
-                    {   // tooth times of one revolution (60 teeth, 1 MHz timer) at the engine speed, with a small ripple
+                    {   // times of 60 steps of a four-stroke cycle (720 degrees, 1 MHz timer) at the engine speed, with a small ripple
                         double rpm = ShownAt("SampleSpeed", 1, now);
                         if (rpm <= 0) break;
                         Long(d, 1000000);
                         for (int k = 0; k < 60; k++)
-                            Long(d, (int)Math.Round(1e6 / (rpm * (1 + 0.01 * Math.Sin(2 * Math.PI * k * 3 / 60)))));
+                            Long(d, (int)Math.Round(2e6 / (rpm * (1 + 0.01 * Math.Sin(2 * Math.PI * k * 3 / 60)))));
                         break;
                     }
             }
