@@ -66,7 +66,7 @@ Public Class OnlineToolTests
     ''' dongle information frmMain's Load gets from InitDongle (no key). The values of lStale are
     ''' then put out of date in the program's table, so only a read from the unit brings them back.
     ''' </summary>
-    Private Sub RunOnline(ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
+    Friend Sub RunOnline(ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
         Dim oError As Exception = Nothing
         Dim oThread As New Threading.Thread(
             Sub()
