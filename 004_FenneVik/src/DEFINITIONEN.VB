@@ -1520,7 +1520,15 @@ Module Definitionen
     Public Declare Function PtInRect Lib "user32" Alias "PtInRect" (ByRef lpRect As RECT, ByVal X As Integer, ByVal Y As Integer) As Integer
     Public Declare Function ScreenToClient Lib "user32" Alias "ScreenToClient" (ByVal hwnd As Integer, ByRef lpPoint As POINTAPI) As Integer
 
-    Public Declare Function GetFocus Lib "user32" Alias "GetFocus" () As Integer
+    Public Function GetFocus() As Integer
+        ' The handle of the control with the keyboard focus: the active controls down from the active (MDI child) form.
+        Dim oControl As System.Windows.Forms.Control = System.Windows.Forms.Form.ActiveForm
+        If oControl IsNot Nothing AndAlso CType(oControl, System.Windows.Forms.Form).ActiveMdiChild IsNot Nothing Then oControl = CType(oControl, System.Windows.Forms.Form).ActiveMdiChild
+        Do While TypeOf oControl Is System.Windows.Forms.ContainerControl AndAlso CType(oControl, System.Windows.Forms.ContainerControl).ActiveControl IsNot Nothing
+            oControl = CType(oControl, System.Windows.Forms.ContainerControl).ActiveControl
+        Loop
+        Return If(oControl Is Nothing, 0, oControl.Handle.ToInt32)
+    End Function
 
     Public bListFilterRow As Boolean
     Public bCommonListFilter As Boolean

@@ -39,7 +39,10 @@ Partial Module MainModule
             sFileDlg(0).sPath = Files.GetPath(sFileName)
             sFileDlg(0).sFileName = Files.GetFilename(sFileName)
             Cursor.Current = Cursors.WaitCursor
-            SaveParamsInFile(sFileName, IO.Path.GetExtension(sFileName).ToLower = ".hzc", eSaveMode, True)
+            If SaveParamsInFile(sFileName, IO.Path.GetExtension(sFileName).ToLower = ".hzc", eSaveMode, True) Then
+                AddToRecentNorrolixFileList(sFileDlg(0).sPath & sFileDlg(0).sFileName)
+                gfrmMain.RecentFilesToButton()
+            End If
             Cursor.Current = Cursors.Default
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
@@ -93,12 +96,6 @@ Partial Module MainModule
         If sWaiting.wReturnValue <> 0 Then
             NORROLIXMsgBox(sLanguage(1046) & ": " & CStr(sWaiting.wReturnValue), 48, sLanguage(1046), -1)
         End If
-    End Sub
-
-    ''' <summary>Grafik > GetRecordedData: reads the data the unit's logger recorded (waiting window).</summary>
-    Public Sub GetRecordedData()
-        If Not bOnline Then Exit Sub
-        ShowWaitingWindow(eWaitingRoutine.eGetDataLoggerSampleData, sLanguage(1683), sLanguage(46), eWaitingType.eMsgOnly, Nothing)
     End Sub
 
     ''' <summary>Regler > Maske ein: the rows selected in the parameter windows go into the mask.</summary>

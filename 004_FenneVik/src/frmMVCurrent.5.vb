@@ -90,6 +90,7 @@ Partial Friend Class frmMVCurrent
                 lFlyTimeParNo = .lFlyTime(0)
             End With
             If wCylinderMax(0) + wCylinderMax(1) = 0 Then wCylinderMax(0) = 1
+            udCylNo.SelectedIndex = -1   ' Mono's Items.Clear keeps the old index
             udCylNo.Items.Clear()
             For i As Integer = wCylinderMax(0) + wCylinderMax(1) To 1 Step -1
                 udCylNo.Items.Add(CStr(i))

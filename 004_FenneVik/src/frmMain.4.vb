@@ -61,6 +61,7 @@ Partial Public Class frmMain
             ' A form that is still disabled after being shown is closed, and the reason is shown
             ' to the user.
             If Not frm2DCurve(0).Enabled Then
+                frm2DCurve(0).Enabled = True   ' Mono closes no disabled form
                 frm2DCurve(0).Close()
                 NORROLIXMsgBox(sLanguage(1067), 48, sLanguage(251), -1)
             End If
@@ -81,14 +82,14 @@ Partial Public Class frmMain
             lGlobalHandOver = 0
             wGlobalHandOver = 0
             frm3DMap(0) = New frmMap()
+            frm3DMap(0).MdiParent = Me
+            ShowForm(frm3DMap(0))
 
-            ' Unlike the curve windows, the map checks Enabled before it is given a parent or
-            ' shown. A disabled map is never displayed and is not closed here.
+            ' Load leaves the map disabled when the unit has no maps: it is closed with the reason.
             If Not frm3DMap(0).Enabled Then
+                frm3DMap(0).Enabled = True   ' Mono closes no disabled form
+                frm3DMap(0).Close()
                 NORROLIXMsgBox(sLanguage(1061), 48, sLanguage(231), -1)
-            Else
-                frm3DMap(0).MdiParent = Me
-                ShowForm(frm3DMap(0))
             End If
             Return
         End If
@@ -111,6 +112,7 @@ Partial Public Class frmMain
             ShowForm(frm2DCurve(1))
 
             If Not frm2DCurve(1).Enabled Then
+                frm2DCurve(1).Enabled = True   ' Mono closes no disabled form
                 frm2DCurve(1).Close()
                 NORROLIXMsgBox(sLanguage(1065), 48, sLanguage(809), -1)
             End If
@@ -136,6 +138,7 @@ Partial Public Class frmMain
             ShowForm(frm3DMap(1))
 
             If Not frm3DMap(1).Enabled Then
+                frm3DMap(1).Enabled = True   ' Mono closes no disabled form
                 frm3DMap(1).Close()
                 NORROLIXMsgBox(sLanguage(1066), 48, sLanguage(393), -1)
             End If
@@ -248,7 +251,11 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub MenuItemGetRecordedData_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles MenuItemGetRecordedData.Click
-        GetRecordedData()
+        ' The data logger window reads the recorded data of its chosen record (its hidden
+        ' cmdGetSample): it is opened first as its menu does.
+        If Not bOnline Then Exit Sub
+        If Not bDataloggerActiv Then MenuItemDataLogger_Click(eventSender, eventArgs)
+        If bDataloggerActiv Then InvokeOnClick(gfrmDataLogger.cmdGetSample, eventArgs)
     End Sub
 
     Private Sub MenuItemMVCurrent_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles MenuItemMVCurrent.Click

@@ -1404,7 +1404,8 @@ namespace C1.Win.C1FlexGrid
 		}
 
 		protected override void OnGotFocus(EventArgs e) { base.OnGotFocus(e); base.Invalidate(); }
-		protected override void OnLostFocus(EventArgs e) { base.OnLostFocus(e); base.Invalidate(); }
+		// the grid and its cell editor hold the focus as one: the editor taking it is no loss of the grid's focus
+		protected override void OnLostFocus(EventArgs e) { if (_editor == null || !_editor.ContainsFocus) base.OnLostFocus(e); base.Invalidate(); }
 
 		// ---------------------------------------------------------------- check boxes
 
@@ -1492,6 +1493,7 @@ namespace C1.Win.C1FlexGrid
 			ed.KeyPress += Editor_KeyPress;
 			ed.KeyUp += Editor_KeyUp;
 			ed.Leave += Editor_Leave;
+			ed.LostFocus += Editor_LostFocus;
 			var cb = ed as ComboBox;
 			if (cb != null) cb.DropDown += Editor_DropDown;
 			OnSetupEditor(new RowColEventArgs(row, col));
@@ -1645,6 +1647,7 @@ namespace C1.Win.C1FlexGrid
 			ed.KeyPress -= Editor_KeyPress;
 			ed.KeyUp -= Editor_KeyUp;
 			ed.Leave -= Editor_Leave;
+			ed.LostFocus -= Editor_LostFocus;
 			var cb = ed as ComboBox;
 			if (cb != null) cb.DropDown -= Editor_DropDown;
 			if (_ownEditor)
@@ -1737,6 +1740,9 @@ namespace C1.Win.C1FlexGrid
 			OnKeyUpEdit(ke);
 			if (ke.Handled) e.Handled = true;
 		}
+
+		// the focus going from the editor out of the grid is the grid's loss of focus
+		private void Editor_LostFocus(object sender, EventArgs e) { if (!ContainsFocus && !(sender is ComboBox && ((ComboBox)sender).DroppedDown)) base.OnLostFocus(e); }
 
 		private void Editor_Leave(object sender, EventArgs e)
 		{
