@@ -26,8 +26,9 @@ Partial Module Params
 #Region "Value files"
 
     ''' <summary>
-    ''' Saves the values of sParams (all, or those in the mask for eSaveMask) with the version of
-    ''' the unit; bCoded writes the coded form (*.hzc). bWithPLC adds the PLC code of the unit.
+    ''' Saves the values of sParams (all, or those in the mask for eSaveSelection) with the version
+    ''' of the unit (for eSaveTestSW the one chosen in frmGetDestSoftwareVersion, lGlobalHandOver);
+    ''' bCoded writes the coded form (*.hzc). bWithPLC adds the PLC code of the unit.
     ''' </summary>
     Public Function SaveParamsInFile(ByVal sFileName As String, ByVal bCoded As Boolean, ByVal eSaveMode As eSaveModes, ByVal bWithPLC As Boolean) As Boolean
         Dim sText As New StringBuilder
@@ -35,14 +36,14 @@ Partial Module Params
             sText.AppendLine("[HW]")
             sText.AppendLine(CStr(sVersion.lHardware))
             sText.AppendLine("[SW]")
-            sText.AppendLine(CStr(sVersion.lSoftware))
+            sText.AppendLine(CStr(If(eSaveMode = eSaveModes.eSaveTestSW, lGlobalHandOver, sVersion.lSoftware)))
             sText.AppendLine("[UW]")
             sText.AppendLine(CStr(sVersion.lUserSoftware))
             sText.AppendLine(kParameterSection)
             For i As Integer = 1 To UBound(Kommunikation.sParams)
                 With Kommunikation.sParams(i)
                     If .lNumber <= 0 Or .wLevel > wAktLevel Then Continue For
-                    If eSaveMode <> eSaveModes.eSaveAll And Not .bParamInMask Then Continue For
+                    If eSaveMode = eSaveModes.eSaveSelection And Not .bParamInMask Then Continue For
                     sText.AppendLine(.lNumber & ";" & .fValue.ToString(Globalization.CultureInfo.InvariantCulture) & ";" & .sOriginalName & ";" & .sOriginalUnit)
                 End With
             Next

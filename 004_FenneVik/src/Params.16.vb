@@ -97,8 +97,8 @@ Partial Module Params
     End Sub
 
     ''' <summary>
-    ''' The parameter input line of the main window shows the parameter lNumber: number, name and
-    ''' value (0 or an unknown number empties the line).
+    ''' The parameter input line of the main window shows the parameter lNumber: number, name,
+    ''' value and unit (0 or an unknown number empties the line).
     ''' </summary>
     Public Sub SetParamInInputLine(ByVal lNumber As Integer)
         If gfrmMain Is Nothing Then Exit Sub
@@ -108,12 +108,14 @@ Partial Module Params
                 .txtParaNummer.Text = ""
                 .txtParaName.Text = ""
                 .txtParaValue.Text = ""
+                .txtParaUnit.Text = ""
                 Exit Sub
             End If
             lSelectedNumber = sParams(lIndex).lNumber   ' the line's Enter/Up/Down work on this parameter
             .txtParaNummer.Text = CStr(sParams(lIndex).lNumber)
             .txtParaName.Text = sParams(lIndex).sName
             .txtParaValue.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, True)
+            .txtParaUnit.Text = sParams(lIndex).sUnit
             .txtParaValue.MaxLength = GetMaxLengthParameterValue(sParams(lIndex).lNumber)
             ' List 1 holds measured values, which cannot be set.
             .txtParaValue.ReadOnly = (sParams(lIndex).wListNumber = 1)

@@ -364,8 +364,8 @@ Partial Module Params
 
 
           ' A parameter field appears only once: the entry whose number equals its field reference
-          ' number stands for the whole field. Plain parameters always pass.
-          Dim sortedParams = From p As Kommunikation.Parameter In Kommunikation.sParams
+          ' number stands for the whole field. Plain parameters always pass. Index 0 is no parameter.
+          Dim sortedParams = From p As Kommunikation.Parameter In Kommunikation.sParams.Skip(1)
                       Where Not p.bParamField Or (p.bParamField And p.lNumber = p.lFieldRefNumber)
 
           ' Each mode owns the parameter numbers from its base number to base + 999. Example: base
@@ -486,8 +486,7 @@ Partial Module Params
         End With
       Next
 
-      ' Needs an AssemblyCompanyAttribute on the executing assembly; without one, indexing (0)
-      ' throws and the function returns False.
+      ' The company of the program's assembly (My/AssemblyInfo.vb).
       ThisPrintDocument.DocumentInfo.Company = System.Reflection.Assembly.GetExecutingAssembly.GetCustomAttributes(GetType(System.Reflection.AssemblyCompanyAttribute), False)(0).Company
       ThisPrintDocument.DocumentInfo.Creator = ThisPrintDocument.DocumentInfo.Company
 

@@ -157,6 +157,8 @@ Partial Module Params
                         Else
                             ' Set only when the background load succeeds.
                             bDataSetFileOpen = True
+                            AddToRecentNorrolixFileList(sFileDlg(0).sPath & sFileDlg(0).sFileName)
+                            gfrmMain.RecentFilesToButton()
                         End If
 
                     Else
@@ -167,6 +169,8 @@ Partial Module Params
 
                     Cursor.Current = Cursors.WaitCursor
                     If LoadParamsToString(sFileDlg(0).sPath & sFileDlg(0).sFileName, sParams, vGlobalHandOver) = True Then
+                        AddToRecentNorrolixFileList(sFileDlg(0).sPath & sFileDlg(0).sFileName)
+                        gfrmMain.RecentFilesToButton()
                         'Parameter extrahieren
                         If ExtractParams(sParams, sListPar, bHWSection, bSWSection, wAktLevel) = False Then
                             Return

@@ -16,7 +16,7 @@ Partial Friend Class frmPrintParams
 
 		For wList = 0 To 3
 			If chkParamLists(wList).CheckState <> CheckState.Checked Then Continue For
-			If bFunctional And wList <= 2 And oGrids.Count > 0 And Not oGrids(0).Tag Is Nothing Then Continue For
+			If bFunctional And wList <= 2 And oGrids.Count > 0 AndAlso Not oGrids(0).Tag Is Nothing Then Continue For
 			lIndexes = New List(Of Integer)
 			For i = 1 To UBound(sParams)
 				If sParams(i) Is Nothing Then Continue For

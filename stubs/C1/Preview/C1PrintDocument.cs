@@ -4,7 +4,8 @@
 // (RenderDirect*) puts objects at fixed places of the current page. Pages are drawn with System.Drawing: on screen,
 // to images (PNG/JPEG/BMP/GIF/TIFF), to a PDF of page images, and to a printer through System.Drawing.Printing.
 // Lengths are millimetres inside; a Unit is a number in the document unit, a string with unit ("5mm", "0.25cm",
-// "100%") or a small expression of page/self/parent width and height ("page.width/2 - self.width/2").
+// "100%") or a small expression of page/self/parent width and height and the previous body object's place
+// ("page.width/2 - self.width/2", "prev.top + prev.height + 2mm").
 using System;
 using System.Collections.Generic;
 using System.Collections.ObjectModel;
@@ -88,7 +89,7 @@ namespace C1.C1Preview
 		}
 	}
 
-	/// <summary>Evaluates + - * / ( ) over numbers and page/self/parent .width/.height.</summary>
+	/// <summary>Evaluates + - * / ( ) over numbers, page/self/parent .width/.height and prev .left/.top/.width/.height.</summary>
 	sealed class ExprParser
 	{
 		readonly string _s; int _i; readonly LayoutContext _c; readonly double _parent, _self;
@@ -110,7 +111,12 @@ namespace C1.C1Preview
 				case "parent.width": return _parent;
 				case "self.width": return double.IsNaN(_self) ? 0 : _self;
 				case "self.height": return double.IsNaN(_self) ? 0 : _self;
+				case "prev.left": return _c.Prev.Left;
+				case "prev.top": return _c.Prev.Top;
+				case "prev.width": return _c.Prev.Width;
+				case "prev.height": return _c.Prev.Height;
 			}
+			if (char.IsLetter(m.Value[0])) throw new FormatException();
 			return new Unit(m.Value).Mm(_c, _parent);
 		}
 	}
@@ -200,6 +206,7 @@ namespace C1.C1Preview
 	sealed class LayoutContext
 	{
 		public double DocUnitMm = 1, ContentWidth, ContentHeight;
+		public RectangleF Prev;   // the previous body object's place (prev.*)
 		public Graphics G;
 		public int PageNo, PageCount;
 		readonly Dictionary<Font, Font> _world = new Dictionary<Font, Font>(), _world10 = new Dictionary<Font, Font>();
@@ -884,6 +891,7 @@ namespace C1.C1Preview
 					float px = (float)(double.IsNaN(ox) ? 0 : ox), py = (float)(top + (double.IsNaN(oy) ? y : oy));
 					RenderObject ro = o;
 					AddBodyItem(c2 => ro.Draw(c2, new RectangleF(Origin(c2).X + px, Origin(c2).Y + py, (float)w, (float)h)));
+					c.Prev = new RectangleF(px, py - (float)top, (float)w, (float)h);
 					y = double.IsNaN(oy) ? y + h : Math.Max(y, oy + h);
 				}
 				for (int wPage = wFirstBodyPage; wPage < Pages.Count; wPage++) AddDecorations(wPage);
