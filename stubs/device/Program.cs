@@ -13,7 +13,8 @@
 //                     ParamNameLength, RTC (Long|String), Capabilities (names of GovernorStruct flags,
 //                     comma separated), ErrorParameters (numbers of the current-error parameters),
 //                     SampleSpeed, SampleVoltage (numbers of engine speed and supply voltage for 'd';
-//                     default 1 and 3)
+//                     default 1 and 3), ResetTakes (a:b,...: after a reset 'R' measurement a shows the
+//                     value of parameter b, as the active engine configuration follows the configured one)
 //   [ParameterList]   Number;Name;Unit;Level;List;IntMin;IntMax;ParMin;ParMax;Decimals;Value
 //                     (Value is the internal value the unit starts with; list 1 = measurements, read only)
 //   [ErrorMemory]     Number;Value  (stored errors the unit starts with)
@@ -24,8 +25,12 @@
 //                     mask texts, read by the program only (Params.GetInOutList, ReadPEModules, ReadParFile)
 //   [RTCNumbers]      the numbers of the unit's clock parameters (wYear, wMonth, wDate, wWeekDay, wHour,
 //                     wMinute, wSecond): they show the clock 'T' answers, writing one sets the clock;
-//                     [MVCNumbers], [MVCurrentNumbers], [TheseusNumbers], [VCPNumbers] are read by the program
-//                     only (Params.GetParNumbers)
+//                     [MVCNumbers], [MVCurrentNumbers], [TheseusNumbers] are read by the program only
+//                     (Params.GetParNumbers)
+//   [VCPNumbers]      the capture parameters: writing lCaptureRunning not 0 takes a capture, the 64 samples from
+//                     lVoltageCapture and lCurrentCapture on get the unit file's waveform with the swing of the
+//                     measurements (below), and lCaptureRunning goes back to 0
+//   [Curve], [Map], [Configuration], [Problem], [FunctDescription]  read by the program only (ReadParFile)
 //   A section ends at an empty line.
 //
 // Protocol (bytes; words and longs low byte first):
@@ -48,7 +53,8 @@
 //   date, serial number.  'G' page (1 = reference page) -> R: the unit keeps two value pages.
 //   'u','I','j','o','l','h','H','y','z','S','B','M','K','W','b': the data is kept and acknowledged;
 //   'Y' -> the bytes last sent with 'W'; 'f' -> 0 (no configuration error).
-//   Older commands: 'Q' 0x7C -> baud index word, 'Q' n -> R; 'U' (framed) -> R.
+//   Older commands: 'Q' 0x7C -> baud index word, 'Q' n -> R; 'U' (framed) sub-command word 1 (2: DF),
+//   hours, seconds (words) -> R: sets the engine hour meters 3871, 3872 (3873, 3874).
 //   Measurements (list 1) swing 2 % around their table value (20 s period) in the samples of '[' and 'd'.
 //   '[' data logger (framed; payload: subcommand, logger/record id, snapshot/comment id, data). One logger
 //       (id 0), protocol 5, 4 records of up to 8 parameters, 4 conditions, 4 events, 4 comments of 40 chars.
@@ -108,6 +114,7 @@ namespace FenneVik.Device
         public long IntMin, IntMax;
         public double ParMin, ParMax;
         public int Value;
+        public int Start;               // the value of the unit file
     }
 
     class Unit
@@ -156,7 +163,7 @@ namespace FenneVik.Device
                 string line = raw.Trim();
                 if (line.StartsWith("[")) { section = line; continue; }
                 if (line == "") { section = ""; continue; }
-                if (section == "[Unit]" || section == "[PLCInfo]" || section == "[RTCNumbers]")
+                if (section == "[Unit]" || section == "[PLCInfo]" || section == "[RTCNumbers]" || section == "[VCPNumbers]")
                 {
                     int i = line.IndexOf('=');
                     if (i > 0) Info[line.Substring(0, i).Trim()] = line.Substring(i + 1).Trim();
@@ -168,7 +175,7 @@ namespace FenneVik.Device
                     var p = new ParamEntry
                     {
                         Number = int.Parse(f[0]), Name = f[1], Level = int.Parse(f[3]), List = int.Parse(f[4]),
-                        IntMin = long.Parse(f[5]), IntMax = long.Parse(f[6]), Value = int.Parse(f[10]),
+                        IntMin = long.Parse(f[5]), IntMax = long.Parse(f[6]), Value = int.Parse(f[10]), Start = int.Parse(f[10]),
                         ParMin = double.Parse(f[7], CultureInfo.InvariantCulture), ParMax = double.Parse(f[8], CultureInfo.InvariantCulture)
                     };
                     Table[p.Number] = p;
@@ -196,7 +203,8 @@ namespace FenneVik.Device
             bool enabled = !Table.TryGetValue(GetInt("enabledPlcCode"), out var en) || en.Value != 0;
             running.Value = plcCode.Count > 0 && enabled ? 1 : 0;
         }
-        int GetInt(string key) => int.TryParse(Get(key, "0"), out int v) ? v : 0;
+        int GetInt(string key) => GetIntOf(Get(key, "0"));
+        static int GetIntOf(string s) => int.TryParse(s.Trim(), out int v) ? v : 0;
         // The unit's clock runs from the PC clock with the offset its clock parameters were set to.
         static readonly string[] ClockKeys = { "wYear", "wMonth", "wDate", "wWeekDay", "wHour", "wMinute", "wSecond" };
         TimeSpan clockOffset;
@@ -216,6 +224,23 @@ namespace FenneVik.Device
             int[] v = ClockKeys.Select(k => Table.TryGetValue(GetInt(k), out var e) ? e.Value : 0).ToArray();
             try { clockOffset = new DateTime(v[0], v[1], Math.Min(v[2], DateTime.DaysInMonth(v[0], v[1])), v[4], v[5], v[6]) - DateTime.UtcNow; }
             catch (ArgumentOutOfRangeException) { }
+        }
+        /// <summary>
+        /// Writing [VCPNumbers] lCaptureRunning not 0 takes a capture: the 64 voltage and current samples get the
+        /// waveform of the unit file, swinging around the middle of their range as the measurements do (2 %, 20 s).
+        /// </summary>
+        void Capture(int nr)
+        {
+            if (nr != GetInt("lCaptureRunning") || !Table.TryGetValue(nr, out var running) || running.Value == 0) return;
+            double swing = 1 + 0.02 * Math.Sin(2 * Math.PI * DateTime.UtcNow.TimeOfDay.TotalSeconds / 20);
+            foreach (string key in new[] { "lVoltageCapture", "lCurrentCapture" })
+                for (int k = 0; k < 64; k++)
+                    if (Table.TryGetValue(GetInt(key) + k, out var e))
+                    {
+                        double middle = (e.IntMin + e.IntMax) / 2.0;
+                        e.Value = (int)Math.Max(e.IntMin, Math.Min(e.IntMax, Math.Round(middle + (e.Start - middle) * swing)));
+                    }
+            running.Value = 0;
         }
         bool LongNumbers => (Flags & (1 << 20)) != 0;
         public int NumberWidth => LongNumbers ? 4 : 2;
@@ -312,6 +337,7 @@ namespace FenneVik.Device
                         e.Value = value;
                         PlcRunning();
                         ParamsToClock(nr);
+                        Capture(nr);
                         return Response(0);
                     }
                 case 'm':
@@ -337,6 +363,11 @@ namespace FenneVik.Device
                     return Response(0);
                 case 'R':
                     foreach (var e in Table.Values) if (e.List != 1) e.Value = saved[e.Number];
+                    foreach (string pair in Get("ResetTakes", "").Split(','))
+                    {   // [Unit] ResetTakes=a:b: after the reset measurement a shows what parameter b holds
+                        string[] ab = pair.Split(':');
+                        if (ab.Length == 2 && Table.TryGetValue(GetIntOf(ab[0]), out var to) && Table.TryGetValue(GetIntOf(ab[1]), out var from)) to.Value = from.Value;
+                    }
                     sets.Clear(); Connected = false;
                     return Response(9);
                 case 'G':
@@ -424,7 +455,17 @@ namespace FenneVik.Device
                     Word(d, 0);
                     return Block(d);
                 case 'U':
-                    return Response(0);
+                    {   // engine operating time: sub-command 1 sets the hour meters 3871/3872, 2 the DF meters 3873/3874
+                        int sub = p.Length >= 6 ? RdWord(p, ref i) : 0;
+                        if (sub < 1 || sub > 2) return Response(3);
+                        foreach (int nr in new[] { 3869 + 2 * sub, 3870 + 2 * sub })
+                        {
+                            int value = RdWord(p, ref i);
+                            if (!Table.TryGetValue(nr, out var e) || value > e.IntMax) return Response(3);
+                            e.Value = value;
+                        }
+                        return Response(0);
+                    }
                 default:
                     // the other jobs carry data the unit only keeps (display level, calibration, ...)
                     kept[op] = p;
