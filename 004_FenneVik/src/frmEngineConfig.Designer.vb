@@ -324,7 +324,6 @@ Partial Class frmEngineConfig
         '
         'fraButtons
         '
-        Me.fraButtons.AutoSize = True
         Me.fraButtons.Controls.Add(Me.fraReset)
         Me.fraButtons.Controls.Add(Me.fraEditConf)
         Me.fraButtons.Controls.Add(Me.cmdClose)

@@ -48,7 +48,7 @@ Friend Class frmEngineConfig
     End Enum
 
     Private oBitmapCollection(eImessageState.ConfiguredDisabledOnline) As Bitmap
-    Private wSelConf() As Short
+    Private wSelConf() As Short = {-1, -1}   'row picked per slot, -1 none yet
     Private sTerminalBlockPhlox() As String
     Private sTerminalBlockPhlox16() As String
     Private sTerminalBlockPhlox24() As String
@@ -61,7 +61,7 @@ Friend Class frmEngineConfig
     Private iSelectedConfigIndex As Integer
     Private bUsageNonMeasurementData As Boolean 'Non measureement data are used and firing order empty will be shown
     Private iNumberOfVisibleRows As Integer
-    Private iMinNumberOfVisibleRows As Integer
+    Private iMinNumberOfVisibleRows As Integer = 5   'the designer's list: header and four rows
     Private sListAngleForHint As String
 
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -86,6 +86,15 @@ Friend Class frmEngineConfig
     Private Sub frmEngineConfigNew_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' The configuration object must exist first, since the view code reads it throughout.
         oDeviceMotorConfiguration = CreateDeviceConfiguration(sProperties.eHwPlatform)
+        ' The list opens on the first slot, as tabTwoConf sets it; this builds sEngineConfigs.
+        iConfigNum = GetEngineConfigNum(GetParamInfo(sParams, GetParamForCurrConf(0)).fValue, 9, 0)
+        ' The terminal blocks are the unit file's lists of the same names, one line after the header.
+        Dim sParFile As String = Join(OpenParFile(sOpenConfigFile), vbCrLf)
+        sTerminalBlockMVC = Split(GetProfileString(sParFile, "[TerminalBlockMVC]"), ",")
+        sTerminalBlockPhlox16 = Split(GetProfileString(sParFile, "[TerminalBlockPhlox16]"), ",")
+        sTerminalBlockPhlox24 = Split(GetProfileString(sParFile, "[TerminalBlockPhlox24]"), ",")
+        sTerminalBlockAriadne = Split(GetProfileString(sParFile, "[TerminalBlockAriadne]"), ",")
+        sTerminalBlockAriadne20 = Split(GetProfileString(sParFile, "[TerminalBlockAriadne20]"), ",")
         fraReset.Visible = False
         LoadIni()
         ' No option is checked in the designer, so setting one here always fires CheckedChanged
