@@ -15,6 +15,11 @@ Public Class DeviceFixture
     Private ReadOnly oDevice As Process
 
     Public Sub New()
+        Me.New("025803E9.par")
+    End Sub
+
+    ''' <summary>The stand-in playing the unit of sParFile, a unit file beside device.exe.</summary>
+    Protected Sub New(ByVal sParFile As String)
         Dim sRoot As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until File.Exists(Path.Combine(sRoot, "FenneVik.sln"))
             sRoot = Path.GetDirectoryName(sRoot.TrimEnd("/"c, "\"c))
@@ -23,7 +28,7 @@ Public Class DeviceFixture
         sParPath = Path.GetDirectoryName(sExe)
         Dim oRandom As New Random()
         sIP = Enumerable.Range(0, 50).Select(Function(i) "127.0.0." & CStr(oRandom.Next(2, 255))).First(Function(sAddress) {2828, 2829, 2830}.All(Function(lPort) PortFree(sAddress, lPort)))
-        Dim sArgs As String = """" & sExe & """ """ & Path.Combine(sParPath, "025803E9.par") & """ " & sIP
+        Dim sArgs As String = """" & sExe & """ """ & Path.Combine(sParPath, sParFile) & """ " & sIP
         oDevice = Process.Start(New ProcessStartInfo("mono", sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Assert.StartsWith("device:", oDevice.StandardOutput.ReadLine())
     End Sub
