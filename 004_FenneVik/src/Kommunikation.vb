@@ -108,6 +108,7 @@ Partial Module Kommunikation
     ''' <summary>
     ''' One parameter of the table sParams; the fields are those of HwParameters.Parameter.
     ''' </summary>
+    <Serializable>
     Public Class Parameter
         Inherits HwParameters.Parameter
     End Class

@@ -382,7 +382,7 @@ namespace WinDashboard.Dashboard
     public class GaugeObject : DashObject
     {
         /// <summary>Parameter behind one pointer of a gauge.</summary>
-        [Serializable]
+        [Serializable, TypeConverter(typeof(ExpandableObjectConverter))]
         public class ParameterGO
         {
             public string ParameterNumber { get; set; }
