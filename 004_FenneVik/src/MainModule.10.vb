@@ -171,6 +171,14 @@ Partial Module MainModule
             ' The position is saved before MdiParent changes, and the other state's position is
             ' loaded after it changes.
             IniSavePos(oForm, sSection)
+            ' Under Mono the form's MDI window manager stays on its events after MdiParent = Nothing
+            ' and throws there, so it is taken off them first (.NET has no such field).
+            Dim oManager As Object = GetType(Form).GetField("window_manager", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(oForm)
+            If oManager IsNot Nothing Then
+                For Each sEvent As String In {"Closed", "TextChanged", "SizeChanged", "LocationChanged", "VisibleChanged"}
+                    GetType(Form).GetEvent(sEvent).RemoveEventHandler(oForm, [Delegate].CreateDelegate(GetType(EventHandler), oManager, If(sEvent = "Closed", "FormClosed", "Form" & sEvent & "Handler")))
+                Next
+            End If
             oForm.MdiParent = Nothing
             IniLoadPos(oForm, sSection & "Unlock")
             hClient = 1
