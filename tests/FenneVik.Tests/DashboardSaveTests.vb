@@ -46,11 +46,12 @@ Public Class DashboardSaveTests
         sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
         wLanguageIndex = 1
         Files.GetLanguageText()
-        Files.LoadIniFile()
-        ShowMain()
-        ' The program starts in demo mode (no key); only this test clears it, as dashboard editing is
-        ' refused in demo mode.
+        ' The start as frmMain's Load makes it: in demo mode (no key), which only this test then
+        ' clears, as dashboard editing is refused in demo mode.
         Hardlock.InitDongle()
+        Files.LoadIniFile()
+        MainModule.GlobalInit()
+        ShowMain()
         Definitionen.bDemoVersion = False
         Params.GetParamList({"[ParameterList]", "1;Engine speed;rpm;1;1;0;65535;0;6553.5;1;15000", "3;Battery voltage;V;1;1;0;4000;0;40;2;2450", ""})
         ' Any message box (the save's error box) is noted and closed.
