@@ -106,6 +106,8 @@ Friend Class frmEngineConfig
         End If
         ' Captions come last because they go onto columns that SetView creates.
         Call SetLanguageText()
+        ' The menu opens no second window while this one is open.
+        bEngineConfigActiv = True
     End Sub
 
     Private Sub SetView(ByVal bUserConfigOn As Boolean)
@@ -1181,5 +1183,6 @@ Friend Class frmEngineConfig
     Private Sub frmEngineConfigNew_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         ' Saving on close lets the next opening restore the position and list height.
         SaveIni()
+        bEngineConfigActiv = False
     End Sub
 End Class
