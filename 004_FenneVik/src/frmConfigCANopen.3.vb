@@ -130,6 +130,7 @@ Partial Friend Class frmConfigCANopen
             ' If the newly shown window comes up disabled, it is closed right away and the user
             ' gets a warning instead.
             If Not gfrmConfigSwitchFunctions.Enabled Then
+                gfrmConfigSwitchFunctions.Enabled = True   ' Mono closes no disabled form
                 gfrmConfigSwitchFunctions.Close()
                 NORROLIXMsgBox(sLanguage(946) & vbNewLine & sLanguage(780), vbExclamation, sLanguage(947))
             End If

@@ -215,6 +215,7 @@ Partial Friend Class frmConfigHZMCAN
       ' empty Tag closes it without a message.
       If gfrmConfigDigOutputs.Enabled = False Then
         sTextMsg = gfrmConfigDigOutputs.Tag
+        gfrmConfigDigOutputs.Enabled = True   ' Mono closes no disabled form
         gfrmConfigDigOutputs.Close()
         If sTextMsg <> "" Then
           NORROLIXMsgBox(sTextMsg, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, sLanguage(464), -1)

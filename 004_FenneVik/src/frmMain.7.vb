@@ -534,6 +534,7 @@ Partial Public Class frmMain
             ' A disabled window after Show could not open; its Tag holds the reason.
             If gfrmConfigDigOutputs.Enabled = False Then
                 sTextMsg = gfrmConfigDigOutputs.Tag
+                gfrmConfigDigOutputs.Enabled = True   ' Mono closes no disabled form
                 gfrmConfigDigOutputs.Close()
                 If sTextMsg <> "" Then
                     NORROLIXMsgBox(sTextMsg, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, sLanguage(464), -1)
@@ -569,6 +570,7 @@ Partial Public Class frmMain
             ShowForm(gfrmConfigSwitchFunctions)
             ' A window that comes up disabled could not open: it is closed with a warning.
             If Not gfrmConfigSwitchFunctions.Enabled Then
+                gfrmConfigSwitchFunctions.Enabled = True   ' Mono closes no disabled form
                 gfrmConfigSwitchFunctions.Close()
                 NORROLIXMsgBox(sLanguage(946) & vbNewLine & sLanguage(780), vbExclamation, sLanguage(947))
             End If
