@@ -565,9 +565,9 @@ Partial Friend Class frmConfigSwitchFunctions
 
             'Schalter-Nummer Bereiche
             Dim wNumberLoop As Short
-            ' "<> Nothing" on a number compares with 0. A first range starting at 0 therefore
-            ' falls through to the fixed default range below.
-            If sInOutChannel.sSwitchNumberRange(0).X <> Nothing Then
+            ' "<> Nothing" on a number compares with 0. A first range starting at 0, or a unit
+            ' file that declares no range, falls through to the fixed default range below.
+            If sInOutChannel.sSwitchNumberRange IsNot Nothing AndAlso sInOutChannel.sSwitchNumberRange(0).X <> Nothing Then
                 For wNumberLoop = 0 To UBound(sInOutChannel.sSwitchNumberRange)
                     ReDim Preserve lSetParamStart(wNumberLoop)
                     ReDim Preserve lSetParamStop(wNumberLoop)
@@ -1059,7 +1059,7 @@ Partial Friend Class frmConfigSwitchFunctions
         If bInit = False And chkBrokenWireDetectionIntern.Enabled = True Then
             SetValue(sSwitchConf(wSwitchIndex).lBrokenWireEnableParamNum, chkBrokenWireDetectionIntern.CheckState, Me.Handle.ToInt32)
             'Alle Bedienelemente ein- bzw. ausschalten und gültigen Datensatz laden
-            ShowSwitchIn()
+            NewInitSwitchState()
             'durch Konfigurieren mögliche Konfigurationsfehler prüfen und evtl. auswerten
             CheckConfiguration(wSwitchIndex)
             ErrListShow()
@@ -1088,7 +1088,7 @@ Partial Friend Class frmConfigSwitchFunctions
                 SetValue(.lInputParamNum, If(If(Index = 0, .bInvertDI, .bInvertAI), -lValue, lValue), Me.Handle.ToInt32)
             End If
         End With
-        ItemIndexChange(wSwitchIndex)
+        NewInitSwitchState()
     End Sub
 
     ''' <summary>
@@ -1112,7 +1112,7 @@ Partial Friend Class frmConfigSwitchFunctions
                 SetValue(lNumber, If(bInvert, -fInput, fInput), Me.Handle.ToInt32)
             End If
         End With
-        ItemIndexChange(wSwitchIndex)
+        NewInitSwitchState()
     End Sub
 
     ''' <summary>
@@ -1125,13 +1125,13 @@ Partial Friend Class frmConfigSwitchFunctions
         sSwitchConf(wSwitchIndex).wCommType = CShort(lValue)
         cmbPEType.Visible = (lValue = 2)
         lblPESubType.Visible = (lValue = 2)
-        ItemIndexChange(wSwitchIndex)
+        NewInitSwitchState()
     End Sub
 
     Private Sub cmbPEType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If bInit Or cmbPEType.SelectedIndex < 0 Then Exit Sub
         SetValue(sSwitchConf(wSwitchIndex).lPESubTypeParamNum, CType(cmbPEType.SelectedItem, Comboboxstructur).lItemdata, Me.Handle.ToInt32)
-        ItemIndexChange(wSwitchIndex)
+        NewInitSwitchState()
     End Sub
 
     ''' <summary>
@@ -1140,7 +1140,7 @@ Partial Friend Class frmConfigSwitchFunctions
     Private Sub chkBrokenWireDetection_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
         If bInit = False And chkBrokenWireDetection.Enabled = True Then
             SetValue(sSwitchConf(wSwitchIndex).lBrokenWireEnableParamNum, chkBrokenWireDetection.CheckState, Me.Handle.ToInt32)
-            ItemIndexChange(wSwitchIndex)
+            NewInitSwitchState()
         End If
     End Sub
 
