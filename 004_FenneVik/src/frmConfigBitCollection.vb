@@ -79,8 +79,9 @@ Friend Class frmConfigBitCollection
     End Sub
 
     ''' <summary>
-    ''' Unlike SelectedIndexChanged this also runs during Load, so setting SelectedIndex to 0 there
-    ''' already fills the grid; on a user change both handlers run and the grid is drawn twice.
+    ''' Under Windows this also runs when Load sets SelectedIndex; Mono raises no TextChanged for a
+    ''' DropDownList's selection, so Load shows the collection itself. On a user change both
+    ''' handlers may run and the grid is drawn twice.
     ''' </summary>
     Private Sub cmbCollectionNum_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbCollectionNum.TextChanged
         ShowBitColl(cmbCollectionNum.SelectedIndex)
@@ -131,6 +132,7 @@ Friend Class frmConfigBitCollection
 
         If InitBitColl() Then
             cmbCollectionNum.SelectedIndex = 0
+            ShowBitColl(cmbCollectionNum.SelectedIndex)
             sMySystemName = sProperties.sSystemName & "_" & sVersion.lHardwareTyp & "_" & sProperties.sSoftwareVersionName
             ' Applies the current access rights to the grid once at load.
             ConnectionStatusChange(eCommStatus.eParamAccessChange)
