@@ -348,6 +348,7 @@ Module MainModule
                 ShowForm(gfrmClickTest)
                 ' The new window is closed again if it ended up disabled after ShowForm.
                 If gfrmClickTest.Enabled = False Then
+                    gfrmClickTest.Enabled = True   ' Mono closes no disabled form
                     gfrmClickTest.Close()
                 End If
             End If

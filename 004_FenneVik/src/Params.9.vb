@@ -34,6 +34,7 @@ Partial Module Params
                             ' A window that comes up disabled after Show is closed again, and a
                             ' message is shown instead.
                             If frm2DCurve(1).Enabled = False Then
+                                frm2DCurve(1).Enabled = True   ' Mono closes no disabled form
                                 frm2DCurve(1).Close()
 
                                 Call MainModule.NORROLIXMsgBox(sLanguage(1065), MsgBoxStyle.Exclamation, sLanguage(809), -1)
@@ -60,6 +61,7 @@ Partial Module Params
                             frm2DCurve(0).Show()
 
                             If frm2DCurve(0).Enabled = False Then
+                                frm2DCurve(0).Enabled = True   ' Mono closes no disabled form
                                 frm2DCurve(0).Close()
 
                                 Call MainModule.NORROLIXMsgBox(sLanguage(1067), MsgBoxStyle.Exclamation, sLanguage(251), -1)
@@ -89,6 +91,7 @@ Partial Module Params
                             frm3DMap(1).Show()
 
                             If frm3DMap(1).Enabled = False Then
+                                frm3DMap(1).Enabled = True   ' Mono closes no disabled form
                                 frm3DMap(1).Close()
 
                                 Call MainModule.NORROLIXMsgBox(sLanguage(1066), MsgBoxStyle.Exclamation, sLanguage(393), -1)
@@ -115,6 +118,7 @@ Partial Module Params
                             frm3DMap(0).Show()
 
                             If frm3DMap(0).Enabled = False Then
+                                frm3DMap(0).Enabled = True   ' Mono closes no disabled form
                                 frm3DMap(0).Close()
 
                                 Call MainModule.NORROLIXMsgBox(sLanguage(1061), MsgBoxStyle.Exclamation, sLanguage(231), -1)

@@ -467,6 +467,7 @@ Friend Class frmConfigInputs
 			frm2DCurve(0).MdiParent = gfrmMain
 			frm2DCurve(0).Show()
 			If Not frm2DCurve(0).Enabled Then
+				frm2DCurve(0).Enabled = True   ' Mono closes no disabled form
 				frm2DCurve(0).Close()
 				NORROLIXMsgBox((sLanguage(1067)), MsgBoxStyle.Exclamation, sLanguage(251), -1)
 			End If

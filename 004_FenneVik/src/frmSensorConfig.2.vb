@@ -51,6 +51,7 @@ Partial Friend Class frmSensorConfig
                 ' A window that comes up disabled after Show is closed at once and a warning is
                 ' shown instead.
                 If Not frm2DCurve(0).Enabled Then
+                    frm2DCurve(0).Enabled = True   ' Mono closes no disabled form
                     frm2DCurve(0).Close()
                     NORROLIXMsgBox((sLanguage(1067)), MsgBoxStyle.Exclamation, sLanguage(251), -1)
                 End If
