@@ -79,11 +79,11 @@ Partial Friend Class frmVCPNew
     End Sub
 
     ''' <summary>
-    ''' When the unit's capture has finished (capture flag back to 0), reads the voltage and
+    ''' When the capture StartSample asked for has finished (capture flag back to 0), reads the voltage and
     ''' current samples, works out power and the effective values.
     ''' </summary>
     Private Sub ReadSample()
-        If Not bOnline Or sVCPParamNo.lVoltage = 0 Or sVCPParamNo.lCurrent = 0 Then Exit Sub
+        If Not bOnline Or Not bSampleRunning Or sVCPParamNo.lVoltage = 0 Or sVCPParamNo.lCurrent = 0 Then Exit Sub
         If sVCPParamNo.lScanActivate <> 0 Then
             If Not GetValue(sVCPParamNo.lScanActivate) Then Exit Sub
             If sParams(GetParamIndexOfNumber(sVCPParamNo.lScanActivate)).fValue <> 0 Then Exit Sub
