@@ -294,6 +294,7 @@ Partial Friend Class frmTheseus
             panGovTime(1).Visible = False
 
             If bOnline Then
+                ConnectionStatusChange(Kommunikation.eCommStatus.eChangeToOnline)
                 ShowGovTime()
             Else
                 SetGovTime(sLanguage(1010), "", "")

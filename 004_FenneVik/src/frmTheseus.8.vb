@@ -109,7 +109,7 @@ Partial Friend Class frmTheseus
         GetSet(wTheseusSetNumber)
     End Sub
 
-    ''' <summary>Shows the values: instrument pointers and captions, the frequency bars, the load phase.</summary>
+    ''' <summary>Shows the values: instrument pointers and captions, the frequency bars, the state lamps, the load phase.</summary>
     Private Sub PaintTheseus()
         Try
             If sInstrument Is Nothing Then Exit Sub
@@ -123,6 +123,10 @@ Partial Friend Class frmTheseus
             Next
             gauGenerator.Value = Math.Max(gauGenerator.Minimum, Math.Min(gauGenerator.Maximum, sParams(sTheseusNumber.lGeneratorFrequency).fValue))
             gauMains.Value = Math.Max(gauMains.Minimum, Math.Min(gauMains.Maximum, sParams(sTheseusNumber.lMainsFrequency).fValue))
+            For i As Integer = 0 To 3
+                wLastState(i) = CShort(sParams(sTheseusNumber.lState(i)).fValue)
+            Next
+            FlxGrdStatus_State.Invalidate()
             If fraPhase IsNot Nothing Then
                 For Each oGrid As C1.Win.C1FlexGrid.C1FlexGrid In fraPhase
                     ShowPhase(oGrid, CInt(sParams(sTheseusNumber.lLoadPhase).fValue))

@@ -44,7 +44,7 @@ Partial Friend Class frmTheseus
 	Private sInstrument() As instrument_struct
 	Private sTheseusNumber As struct_parnumber
 	Private bTheseusFormInit As Boolean ' FLAG signalisiert das der Form übergeordnet initialisiert werden muß
-	Private wLastState() As Short
+	Private wLastState(3) As Short
 	Private lGenExistHigh As Integer
 	Private lGenStateHigh As Integer
 	Private lGenExistLow As Integer
@@ -74,6 +74,6 @@ Partial Friend Class frmTheseus
 	Private bFormIsLoaded As Boolean
 	Private Me_Size As Size
 	Private gridOptions() As System.Drawing.Point
-	Private fraPhase As List(Of C1FlexGrid)
+	Private fraPhase As New List(Of C1FlexGrid)
 #End Region
 End Class

@@ -349,7 +349,7 @@ namespace C1.Win.C1Chart
 		{
 			ChartArea = new Area(this);
 			ChartGroups = new ChartGroups(this);
-			SetStyle(ControlStyles.ResizeRedraw | ControlStyles.OptimizedDoubleBuffer | ControlStyles.AllPaintingInWmPaint | ControlStyles.UserPaint, true);
+			SetStyle(ControlStyles.ResizeRedraw | ControlStyles.OptimizedDoubleBuffer | ControlStyles.AllPaintingInWmPaint | ControlStyles.UserPaint | ControlStyles.SupportsTransparentBackColor, true);
 			BackColor = Color.White;
 		}
 
