@@ -3,6 +3,7 @@ Public Class FenneVikCheckBox
 
     Public Property Checked As Boolean
         Set(value As Boolean)
+            If _Checked = value Then Exit Property
             _Checked = value
             SetCheckmark()
             RaiseEvent CheckedChanged(Me, Nothing)

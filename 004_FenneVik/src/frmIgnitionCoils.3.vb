@@ -164,9 +164,9 @@ Partial Friend Class frmIgnitionCoils
     Private Sub CheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim oCheckBox As FenneVikCheckBox = CType(sender, FenneVikCheckBox)
         Dim iIndex As Integer = ChkBoxCyls.IndexOf(oCheckBox)
-        ' This also runs when ShowCylActivation assigns Checked, so each bit read from the
-        ' controller is written straight back to it. The sender's position in ChkBoxCyls is the
-        ' cylinder index.
+        ' This also runs when ShowCylActivation changes a box to the bit read from the controller;
+        ' that write gives the controller the word it already holds. The sender's position in
+        ' ChkBoxCyls is the cylinder index.
         SetStateCylActivation(iIndex, Convert.ToInt32(oCheckBox.Checked))
     End Sub
 #End Region
