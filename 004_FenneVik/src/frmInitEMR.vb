@@ -676,6 +676,7 @@ Partial Friend Class frmInitEMR
     ''' </summary>
     Private Sub tmrCoils_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If Not bOnline Then Exit Sub
+        StartSet(wCoilsSetNumber)
         If ReadSet(wCoilsSetNumber) Then
             Dim lIndex As Integer = GetParamIndexByNumber(3950)
             If lIndex >= 0 Then lblMessWert.Text = GetParamFormat(lIndex, sParams(lIndex).fValue, False)
