@@ -65,6 +65,7 @@ Public Class OnlineToolTests
     ''' UDPRemoteIP) set in this process only, the unit file found in the data path and the demo
     ''' dongle information frmMain's Load gets from InitDongle (no key). The values of lStale are
     ''' then put out of date in the program's table, so only a read from the unit brings them back.
+    ''' The next connection loads the unit's definition again (bVersionInit False).
     ''' </summary>
     Friend Sub RunOnline(ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
         Dim oError As Exception = Nothing
@@ -89,6 +90,7 @@ Public Class OnlineToolTests
                         oTest()
                     Finally
                         StopCommunication(True, False)
+                        bVersionInit = False
                         gfrmMain.Dispose()
                         gfrmMain = Nothing
                         wDefComm = 0

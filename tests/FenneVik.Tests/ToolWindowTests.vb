@@ -6,17 +6,12 @@ Imports FenneVik
 ''' as OnlineToolTests does.
 ''' </summary>
 Public Class ToolWindowTests
-    Implements IClassFixture(Of DeviceFixture), IDisposable
+    Implements IClassFixture(Of DeviceFixture)
 
     Private ReadOnly oOnline As OnlineToolTests
 
     Public Sub New(ByVal oFixture As DeviceFixture)
         oOnline = New OnlineToolTests(oFixture)
-    End Sub
-
-    ''' <summary>The next connection loads the unit's definition again.</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        bVersionInit = False
     End Sub
 
     ''' <summary>Application.DoEvents until bDone or 5 s.</summary>
