@@ -23,33 +23,9 @@ Public Class CleanMachineTests
         Return Path.GetDirectoryName(Directory.GetFiles(Path.Combine(sRoot, "004_FenneVik", "src", "bin"), "FenneVik.exe", SearchOption.AllDirectories)(0))
     End Function
 
-    ''' <summary>Runs oTest on an STA thread of its own with the language texts and frmMain, and no unit version loaded, as the start has them.</summary>
+    ''' <summary>Runs oTest in the program as the start has it (OnlineToolTests.RunInProgram), from the program folder.</summary>
     Private Shared Sub RunInProgram(ByVal oTest As Action)
-        Dim oError As Exception = Nothing
-        Dim oThread As New Threading.Thread(
-            Sub()
-                Try
-                    sApplicationPath = ProgramFolder()
-                    wLanguageIndex = 1
-                    Files.GetLanguageText()
-                    Hardlock.InitDongle()
-                    bVersionInit = False
-                    gfrmMain = New frmMain()
-                    Try
-                        oTest()
-                    Finally
-                        gfrmMain.Dispose()
-                        gfrmMain = Nothing
-                        bVersionInit = False
-                    End Try
-                Catch ex As Exception
-                    oError = ex
-                End Try
-            End Sub)
-        oThread.SetApartmentState(Threading.ApartmentState.STA)
-        oThread.Start()
-        oThread.Join()
-        If oError IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(oError).Throw()
+        OnlineToolTests.RunInProgram(ProgramFolder(), oTest)
     End Sub
 
     ''' <summary>

@@ -18,19 +18,12 @@ Public Class ConfigRefreshTests
         gfrmMain = Nothing
     End Sub
 
-    ''' <summary>Loads the definition as the program does when it opens the unit's .par file; a main window to centre on.</summary>
+    ''' <summary>Loads the definition as ModuleConfigTests does; the LEDs, the desktop font and a main window to centre on.</summary>
     Private Shared Sub LoadDefinition(ByVal ParamArray sParFile() As String)
-        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        wLanguageIndex = 1
-        Files.GetLanguageText()
+        ModuleConfigTests.LoadDefinition(sParFile)
         If myLEDs.Count = 0 Then InitLED()
         sDesktopFont.sName = sFontMSSansSerif
         sDesktopFont.wSize = 8
-        bOnline = False
-        sInOutChannel = Nothing
-        sInOutChannel.Initialize()
-        Params.GetParamList(sParFile)
-        Params.GetInOutList(sParFile, sInOutChannel, 7)
         gfrmMain = New frmMain()
     End Sub
 

@@ -8,13 +8,15 @@ Imports FenneVik
 Public Class ConfigScreenTests
     Implements IClassFixture(Of DeviceFixture), IDisposable
 
-    Private ReadOnly oDevice As DeviceFixture
+    Private ReadOnly oOnline As OnlineToolTests
 
     Public Sub New(ByVal oFixture As DeviceFixture)
-        oDevice = oFixture
+        oOnline = New OnlineToolTests(oFixture)
     End Sub
 
+    ''' <summary>Leaves the capabilities and the main window as a fresh start has them.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
+        sGovernor.bBitCollectionAllPar = False
         If gfrmMain IsNot Nothing Then gfrmMain.Dispose()
         gfrmMain = Nothing
     End Sub
@@ -36,19 +38,12 @@ Public Class ConfigScreenTests
         ""}
 
     ''' <summary>
-    ''' Loads the definition as the program does when it opens the unit's .par file; the windows
+    ''' Loads the definition as ModuleConfigTests does, all parameters for the bit lists; the windows
     ''' open centred on the main window.
     ''' </summary>
     Private Shared Sub LoadDefinition(ByVal sFile() As String)
-        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        wLanguageIndex = 1
-        Files.GetLanguageText()
-        bOnline = False
-        sInOutChannel = Nothing
+        ModuleConfigTests.LoadDefinition(sFile)
         sGovernor.bBitCollectionAllPar = True
-        Params.GetParamList(sFile)
-        Params.GetInOutList(sFile, sInOutChannel, 7)
-        Params.ReadParFile(sFile)
         gfrmMain = New frmMain()
     End Sub
 
@@ -116,75 +111,35 @@ Public Class ConfigScreenTests
         End Try
     End Sub
 
-    ''' <summary>
-    ''' Runs oTest connected to the device stand-in on a thread of its own, as OnlineToolTests does.
-    ''' </summary>
-    Private Sub RunOnline(ByVal oTest As Action)
-        Dim oError As Exception = Nothing
-        Dim oThread As New Threading.Thread(
-            Sub()
-                Try
-                    sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-                    wLanguageIndex = 1
-                    Files.GetLanguageText()
-                    Hardlock.InitDongle()
-                    wDefComm = 6
-                    bUDPComm_Remote = False
-                    sUDPLocalIP = oDevice.sIP
-                    sUDPRemoteIP = oDevice.sIP
-                    sApplicationDataPathReadOnly = oDevice.sParPath
-                    gfrmMain = New frmMain()
-                    ' The unit's own definition is loaded, whatever table an offline test left.
-                    bVersionInit = False
-                    Try
-                        Assert.True(InitCommunication())
-                        oTest()
-                    Finally
-                        StopCommunication(True, False)
-                        bVersionInit = False
-                        gfrmMain.Dispose()
-                        gfrmMain = Nothing
-                        wDefComm = 0
-                    End Try
-                Catch ex As Exception
-                    oError = ex
-                End Try
-            End Sub)
-        oThread.SetApartmentState(Threading.ApartmentState.STA)
-        oThread.Start()
-        oThread.Join()
-        If oError IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(oError).Throw()
-    End Sub
-
     ''' <summary>Level Integriertes Display: the unit gets the level entered (wDisplayLevel), not the user's.</summary>
     <Fact>
     Public Sub DisplayLevelSendsTheEnteredLevel()
-        RunOnline(Sub()
-                      gfrmCommDebug = New frmCommDebug()
-                      Try
-                          bCommDebug = True
-                          wAktLevel = 4
-                          wDisplayLevel = 1
-                          Assert.Equal(0, CommSetDisplayLevel())
-                          Assert.Contains(gfrmCommDebug.lstCommDebug.Items.Cast(Of String)(), Function(s) s.Contains(" > 75 04 00 01 00 "))
-                      Finally
-                          bCommDebug = False
-                          gfrmCommDebug.Dispose()
-                          gfrmCommDebug = Nothing
-                      End Try
-                  End Sub)
+        oOnline.RunOnline(Sub()
+                              gfrmCommDebug = New frmCommDebug()
+                              Try
+                                  bCommDebug = True
+                                  wAktLevel = 4
+                                  wDisplayLevel = 1
+                                  Assert.Equal(0, CommSetDisplayLevel())
+                                  Assert.Contains(gfrmCommDebug.lstCommDebug.Items.Cast(Of String)(), Function(s) s.Contains(" > 75 04 00 01 00 "))
+                              Finally
+                                  bCommDebug = False
+                                  gfrmCommDebug.Dispose()
+                                  gfrmCommDebug = Nothing
+                              End Try
+                          End Sub)
     End Sub
 
     ''' <summary>The serial date and number the unit holds reach sHWIdent when the link starts.</summary>
     <Fact>
     Public Sub ConnectingReadsTheUnitsSerialNumberIntoTheIdentification()
-        RunOnline(Sub()
-                      Assert.Equal(0, CommSendNORROLIXSerialNoDate(4711, 2403))
-                      StopCommunication(True, False)
-                      Assert.True(InitCommunication())
-                      Assert.Equal(4711, sHWIdent.lSerialNumber)
-                      Assert.Equal(2403, sHWIdent.lSerialDateYearMonth)
-                  End Sub)
+        oOnline.RunOnline(Sub()
+                              Assert.Equal(0, CommSendNORROLIXSerialNoDate(4711, 2403))
+                              StopCommunication(True, False)
+                              Assert.True(InitCommunication())
+                              Assert.Equal(4711, sHWIdent.lSerialNumber)
+                              Assert.Equal(2403, sHWIdent.lSerialDateYearMonth)
+                          End Sub)
     End Sub
 
 End Class

@@ -8,10 +8,10 @@ Imports FenneVik
 Public Class ConfigWriteTests
     Implements IClassFixture(Of DeviceFixture), IDisposable
 
-    Private ReadOnly oDevice As DeviceFixture
+    Private ReadOnly oOnline As OnlineToolTests
 
     Public Sub New(ByVal oFixture As DeviceFixture)
-        oDevice = oFixture
+        oOnline = New OnlineToolTests(oFixture)
     End Sub
 
     ''' <summary>The table each test leaves is not the unit's: the next connection loads the unit's definition again.</summary>
@@ -21,19 +21,9 @@ Public Class ConfigWriteTests
         gfrmMain = Nothing
     End Sub
 
-    ''' <summary>Loads the definition as the program does when it opens the unit's .par file; a main window for the captions.</summary>
+    ''' <summary>Loads the definition as ModuleConfigTests does; a main window for the captions.</summary>
     Private Shared Sub LoadDefinition(ByVal ParamArray sParFile() As String)
-        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        wLanguageIndex = 1
-        Files.GetLanguageText()
-        bOnline = False
-        bFenneVikFullAccess = True
-        wAktLevel = 4
-        sInOutChannel = Nothing
-        sInOutChannel.Initialize()
-        Params.GetParamList(sParFile)
-        Params.GetInOutList(sParFile, sInOutChannel, 7)
-        Params.GetParNumbers(sParFile)
+        ModuleConfigTests.LoadDefinition(sParFile)
         gfrmMain = New frmMain()
     End Sub
 
@@ -127,25 +117,18 @@ Public Class ConfigWriteTests
     ''' </summary>
     <Fact>
     Public Sub RefusedWriteKeepsTheUnitsValue()
-        Dim oOnline As New OnlineToolTests(oDevice)
-        Dim oTest As Action =
-            Sub()
-                Dim frm As New frmXIOSConfig()
-                Try
-                    frm.Show()
-                    EditCell(frm.flxGrd, 2, modConfigGrid.eConfigGridCols.Value, "99")
-                    Assert.Equal(2.0, Value(22001))
-                    Assert.Equal("2", CStr(frm.flxGrd(2, modConfigGrid.eConfigGridCols.Value)))
-                Finally
-                    frm.Close()
-                    frm.Dispose()
-                End Try
-            End Sub
-        Try
-            GetType(OnlineToolTests).GetMethod("RunOnline", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oOnline, {oTest, New Integer() {}})
-        Catch ex As TargetInvocationException
-            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
-        End Try
+        oOnline.RunOnline(Sub()
+                              Dim frm As New frmXIOSConfig()
+                              Try
+                                  frm.Show()
+                                  EditCell(frm.flxGrd, 2, modConfigGrid.eConfigGridCols.Value, "99")
+                                  Assert.Equal(2.0, Value(22001))
+                                  Assert.Equal("2", CStr(frm.flxGrd(2, modConfigGrid.eConfigGridCols.Value)))
+                              Finally
+                                  frm.Close()
+                                  frm.Dispose()
+                              End Try
+                          End Sub)
     End Sub
 
 End Class

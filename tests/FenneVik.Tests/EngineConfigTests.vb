@@ -27,7 +27,6 @@ Public Class EngineConfigTests
     ''' </summary>
     <Fact>
     Public Sub ScreenFillsFromTheUnitsDefinition()
-        bVersionInit = False
         oOnline.RunOnline(Sub()
                               Dim frm As New frmEngineConfig()
                               Try
@@ -40,7 +39,6 @@ Public Class EngineConfigTests
                               Finally
                                   frm.Close()
                                   frm.Dispose()
-                                  bVersionInit = False
                                   wAktLevel = 0
                               End Try
                           End Sub)

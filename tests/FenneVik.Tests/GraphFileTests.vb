@@ -13,15 +13,6 @@ Public Class GraphFileTests
         "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500",
         "101;Idle speed;rpm;2;2;0;4000;0;4000;0;800", ""}
 
-    Private Shared Sub LoadUnit()
-        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        wLanguageIndex = 1
-        Files.GetLanguageText()
-        Params.GetParamList(sParFile)
-        Params.ReadParFile(sParFile)
-        wAktLevel = 4
-    End Sub
-
     Private Shared Function SavedLines(ByVal eMode As eSaveModes) As String()
         Dim sFile As String = Path.GetTempFileName()
         Try
@@ -35,7 +26,7 @@ Public Class GraphFileTests
     ''' <summary>Testparameter speichern: every value with the chosen version; Auswahl: the mask only.</summary>
     <Fact>
     Public Sub TestParameterFileHoldsAllValuesWithTheChosenVersion()
-        LoadUnit()
+        ModuleConfigTests.LoadDefinition(sParFile)
         sParams(GetParamIndexByNumber(101)).bParamInMask = True
         lGlobalHandOver = 11008
         Dim sTest() As String = SavedLines(eSaveModes.eSaveTestSW)
@@ -50,7 +41,7 @@ Public Class GraphFileTests
     ''' <summary>Alle Parameter mit Beschreibung speichern writes the PDF (the viewer it opens after may be missing here).</summary>
     <Fact>
     Public Sub DescriptionOfAllParametersIsWrittenAsPdf()
-        LoadUnit()
+        ModuleConfigTests.LoadDefinition(sParFile)
         Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".pdf")
         sProperties.sSystemName = "Pandaros"
         Try
@@ -64,7 +55,7 @@ Public Class GraphFileTests
     ''' <summary>Drucken in functional order: lists 0 to 2 in one table, list 3 in its own.</summary>
     <Fact>
     Public Sub PrintReportInFunctionalOrderHoldsTheCheckedLists()
-        LoadUnit()
+        ModuleConfigTests.LoadDefinition(sParFile)
         Using frm As New frmPrintParams()
             frm.Show()
             frm.chkFunctionalOrder.Checked = True
@@ -78,7 +69,7 @@ Public Class GraphFileTests
     ''' <summary>A saved value file joins the recent files of the load button; the input line shows the unit.</summary>
     <Fact>
     Public Sub SavedFileGrowsTheRecentListAndTheInputLineShowsTheUnit()
-        LoadUnit()
+        ModuleConfigTests.LoadDefinition(sParFile)
         Using oMain As New frmMain()
             gfrmMain = oMain
             sFileDlg(0).sPath = Path.GetTempPath()

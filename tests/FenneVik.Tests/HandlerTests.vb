@@ -18,14 +18,6 @@ Public Class HandlerTests
         "[Map]", "1 ""Test map"" ""Testkennfeld""", "X=300,301", "Y=310,311", "Z=320,321,322,323",
         "ChangeX=1", "ChangeY=1", "ChangeZ=1", ""}
 
-    Private Shared Sub LoadUnit()
-        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        wLanguageIndex = 1
-        Files.GetLanguageText()
-        Params.GetParamList(sParFile)
-        Params.ReadParFile(sParFile)
-    End Sub
-
     Private Shared Sub Raise(ByVal oControl As Object, ByVal sOnEvent As String, ByVal e As EventArgs)
         oControl.GetType().GetMethod(sOnEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oControl, {e})
     End Sub
@@ -40,7 +32,7 @@ Public Class HandlerTests
 
     <Fact>
     Public Sub NumericFieldRefusesALetter()
-        LoadUnit()
+        ModuleConfigTests.LoadDefinition(sParFile)
         lSelectedNumber = 100
         Using oMain As New frmMain()
             Dim oLetter As New KeyPressEventArgs("a"c), oDigit As New KeyPressEventArgs("5"c)
@@ -53,7 +45,7 @@ Public Class HandlerTests
 
     <Fact>
     Public Sub ArrowKeyStepsTheValueAndEnterWritesTheTypedOne()
-        LoadUnit()
+        ModuleConfigTests.LoadDefinition(sParFile)
         lSelectedNumber = 0
         Using oMain As New frmMain()
             gfrmMain = oMain
@@ -75,7 +67,7 @@ Public Class HandlerTests
 
     ''' <summary>The map window as Kennfeld opens it, for a user with full access.</summary>
     Private Shared Function ShowMap() As frmMap
-        LoadUnit()
+        ModuleConfigTests.LoadDefinition(sParFile)
         lGlobalHandOver = 0
         wGlobalHandOver = 0
         bFenneVikFullAccess = True

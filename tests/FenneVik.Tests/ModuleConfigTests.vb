@@ -53,8 +53,12 @@ Public Class ModuleConfigTests
         "",
         "[End]"}
 
-    ''' <summary>Loads the definition as the program does when it opens the unit's .par file.</summary>
-    Private Shared Sub LoadDefinition()
+    ''' <summary>
+    ''' Loads the definition sFile as the program does when it opens the unit's .par file (its
+    ''' parameter list, [InOutList], number tables and sections), offline, with the language texts,
+    ''' for a user with full access; the other test classes load theirs through it too.
+    ''' </summary>
+    Friend Shared Sub LoadDefinition(ByVal ParamArray sFile() As String)
         sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
         wLanguageIndex = 1
         Files.GetLanguageText()
@@ -62,9 +66,11 @@ Public Class ModuleConfigTests
         bFenneVikFullAccess = True
         wAktLevel = 4
         sInOutChannel = Nothing
-        Params.GetParamList(sParFile)
-        Params.GetInOutList(sParFile, sInOutChannel, 7)
-        Params.ReadParFile(sParFile)
+        sInOutChannel.Initialize()
+        Params.GetParamList(sFile)
+        Params.GetInOutList(sFile, sInOutChannel, 7)
+        Params.GetParNumbers(sFile)
+        Params.ReadParFile(sFile)
     End Sub
 
     ''' <summary>The numbers in the grid's rows, in row order.</summary>
@@ -86,7 +92,7 @@ Public Class ModuleConfigTests
     ''' <summary>XIOS (and the other I/O modules): channel n is the parameter ConfigBase + n.</summary>
     <Fact>
     Public Sub ModuleScreenListsItsChannelParametersAndWritesAnEditedFunction()
-        LoadDefinition()
+        LoadDefinition(sParFile)
         Dim frm As New frmXIOSConfig()
         Try
             frm.Show()
@@ -104,7 +110,7 @@ Public Class ModuleConfigTests
     ''' <summary>frmDAConfig(1): the PWM outputs and their frequencies from the [InOutList] tables.</summary>
     <Fact>
     Public Sub PwmOutputScreenListsTheOutputTablesOfTheUnit()
-        LoadDefinition()
+        LoadDefinition(sParFile)
         wGlobalHandOver = eOutputsOn.ePWMOut
         Dim frm As New frmConfigOutputs()
         Try
@@ -122,7 +128,7 @@ Public Class ModuleConfigTests
     ''' <summary>Each common output has its assignment, value and destination parameter.</summary>
     <Fact>
     Public Sub CommonOutputScreenListsAssignmentValueAndDestinationPerOutput()
-        LoadDefinition()
+        LoadDefinition(sParFile)
         Dim frm As New frmConfigCommonOutputs()
         Try
             frm.Show()
@@ -138,7 +144,7 @@ Public Class ModuleConfigTests
     ''' <summary>Regler > Konfiguration > DO collection: collection k holds the entries from k * wMaxCollection on.</summary>
     <Fact>
     Public Sub DOCollectionScreenListsTheEntriesOfItsCollection()
-        LoadDefinition()
+        LoadDefinition(sParFile)
         ' The window's caption comes from the main window's menu item.
         Dim frmOldMain As frmMain = gfrmMain
         gfrmMain = New frmMain()
@@ -165,7 +171,7 @@ Public Class ModuleConfigTests
     ''' </summary>
     <Fact>
     Public Sub ErrorBitDialogHandsBackTheTickedMask()
-        LoadDefinition()
+        LoadDefinition(sParFile)
         sParams(Params.ParamExist(3300)).fValue = &HC001
         wGlobalHandOver = 1
         lGlobalHandOver = 0

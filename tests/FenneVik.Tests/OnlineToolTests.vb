@@ -63,42 +63,29 @@ Public Class OnlineToolTests
     End Sub
 
     ''' <summary>
-    ''' Runs oTest online, on a thread of its own (under Mono a quit message that an earlier test's
-    ''' window left in a pooled thread's queue would end the wait window's modal loop at once).
-    ''' Connects as Regler > UDP-Verbindung does once the unit is chosen (InitCommunication), with the
-    ''' link settings LoadIniFile reads from the registry (Options DefComm, UDPConnection UDPLocalIP /
-    ''' UDPRemoteIP) set in this process only, the unit file found in the data path and the demo
-    ''' dongle information frmMain's Load gets from InitDongle (no key). The values of lStale are
-    ''' then put out of date in the program's table, so only a read from the unit brings them back.
-    ''' The next connection loads the unit's definition again (bVersionInit False).
+    ''' Runs oTest on a thread of its own (under Mono a quit message that an earlier test's window
+    ''' left in a pooled thread's queue would end the wait window's modal loop at once), with the
+    ''' language texts of sPath, the demo dongle information frmMain's Load gets from InitDongle (no
+    ''' key), a main window and no unit version loaded, as the start has them; so the next connection
+    ''' loads the unit's definition again (bVersionInit False), whatever table a test left.
     ''' </summary>
-    Friend Sub RunOnline(ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
+    Friend Shared Sub RunInProgram(ByVal sPath As String, ByVal oTest As Action)
         Dim oError As Exception = Nothing
         Dim oThread As New Threading.Thread(
             Sub()
                 Try
-                    sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
+                    sApplicationPath = sPath
                     wLanguageIndex = 1
                     Files.GetLanguageText()
                     Hardlock.InitDongle()
-                    wDefComm = 6
-                    bUDPComm_Remote = False
-                    sUDPLocalIP = oDevice.sIP
-                    sUDPRemoteIP = oDevice.sIP
-                    sApplicationDataPathReadOnly = oDevice.sParPath
+                    bVersionInit = False
                     gfrmMain = New frmMain()
                     Try
-                        Assert.True(InitCommunication())
-                        For Each lNumber As Integer In lStale
-                            sParams(GetParamIndexByNumber(lNumber)).fValue = 0
-                        Next
                         oTest()
                     Finally
-                        StopCommunication(True, False)
-                        bVersionInit = False
                         gfrmMain.Dispose()
                         gfrmMain = Nothing
-                        wDefComm = 0
+                        bVersionInit = False
                     End Try
                 Catch ex As Exception
                     oError = ex
@@ -108,6 +95,34 @@ Public Class OnlineToolTests
         oThread.Start()
         oThread.Join()
         If oError IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(oError).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Runs oTest online (RunInProgram). Connects as Regler > UDP-Verbindung does once the unit is
+    ''' chosen (InitCommunication), with the link settings LoadIniFile reads from the registry
+    ''' (Options DefComm, UDPConnection UDPLocalIP / UDPRemoteIP) set in this process only and the
+    ''' unit file found in the data path. The values of lStale are then put out of date in the
+    ''' program's table, so only a read from the unit brings them back.
+    ''' </summary>
+    Friend Sub RunOnline(ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
+        RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                     Sub()
+                         wDefComm = 6
+                         bUDPComm_Remote = False
+                         sUDPLocalIP = oDevice.sIP
+                         sUDPRemoteIP = oDevice.sIP
+                         sApplicationDataPathReadOnly = oDevice.sParPath
+                         Try
+                             Assert.True(InitCommunication())
+                             For Each lNumber As Integer In lStale
+                                 sParams(GetParamIndexByNumber(lNumber)).fValue = 0
+                             Next
+                             oTest()
+                         Finally
+                             StopCommunication(True, False)
+                             wDefComm = 0
+                         End Try
+                     End Sub)
     End Sub
 
     Private Shared Function GridValues(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid) As Dictionary(Of Integer, String)

@@ -7,16 +7,6 @@ Imports FenneVik
 ''' </summary>
 Public Class ToolFormTests
 
-    Private Shared Sub LoadDefinition(ByVal sParFile() As String)
-        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        wLanguageIndex = 1
-        Files.GetLanguageText()
-        bOnline = False
-        bFenneVikFullAccess = True
-        wAktLevel = 4
-        Params.GetParamList(sParFile)
-    End Sub
-
     Private Shared Function CallPrivate(ByVal oObject As Object, ByVal sName As String, ParamArray oArgs() As Object) As Object
         Return oObject.GetType().GetMethod(sName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oObject, oArgs)
     End Function
@@ -27,7 +17,7 @@ Public Class ToolFormTests
     ''' </summary>
     <Fact>
     Public Sub InjectorCodeWithoutInjectorParametersClosesAgain()
-        LoadDefinition({"[ParameterList]", "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500", ""})
+        ModuleConfigTests.LoadDefinition({"[ParameterList]", "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500", ""})
         Dim frm As New frmCylinderClass()
         Try
             frm.Show()
@@ -61,7 +51,7 @@ Public Class ToolFormTests
             "1;3300;3301;0;3302;3303;3304;3305;3306;3307;3308;3309;3308;3309;0;0",
             "4;3400;3401;0;3402;3403;3404;3405;3406;3307;3308;3309;3308;3309;0;0",
             ""}
-        LoadDefinition(sParFile)
+        ModuleConfigTests.LoadDefinition(sParFile)
         GetType(Params).GetMethod("GetSensorMonitoringList", BindingFlags.Static Or BindingFlags.NonPublic).Invoke(Nothing, New Object() {sParFile})
         Dim frm As New frmSensorMonitoring()
         Try
@@ -86,7 +76,7 @@ Public Class ToolFormTests
     ''' </summary>
     <Fact>
     Public Sub EcuTestEditorStepsThroughTheScript()
-        LoadDefinition({"[ParameterList]", "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500", ""})
+        ModuleConfigTests.LoadDefinition({"[ParameterList]", "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500", ""})
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "ecutest_" & Guid.NewGuid().ToString("N") & ".txt")
         File.WriteAllText(sFile, "BeginTest(""Step"")" & vbCrLf & "Dim x" & vbCrLf & "x = 6 * 7" & vbCrLf & "TestCase(x == 42)" & vbCrLf & "EndTest()" & vbCrLf)
         Dim oMainBefore As frmMain = gfrmMain
@@ -129,7 +119,7 @@ Public Class ToolFormTests
     ''' <summary>ECU-Test > Ersetzen: Replace All in the find dialog replaces in the editor's script.</summary>
     <Fact>
     Public Sub FindReplaceReplacesAllInTheScript()
-        LoadDefinition({"[ParameterList]", "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500", ""})
+        ModuleConfigTests.LoadDefinition({"[ParameterList]", "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500", ""})
         Dim oMainBefore As frmMain = gfrmMain
         gfrmMain = New frmMain()
         Dim frm As New frmEcuTest()
@@ -190,7 +180,7 @@ Public Class ToolFormTests
     ''' <summary>Datenlogger > Kommentare: the comment ids are the data logger's slots 1 to n.</summary>
     <Fact>
     Public Sub CommentDialogListsTheCommentsById()
-        LoadDefinition({"[ParameterList]", ""})
+        ModuleConfigTests.LoadDefinition({"[ParameterList]", ""})
         Dim oComments As New List(Of frmDataLogger.ICommentSettings)
         For i As Integer = 0 To 2
             oComments.Add(New frmDataLogger.MainInfoOfDatalogers.DatalogerData.CommentSettings With {.sCommentDate = "", .sCommentText = If(i = 0, "", "Comment " & CStr(i))})

@@ -4,18 +4,12 @@ Imports FenneVik
 ''' Grafik > Theseus VCP online on the device stand-in: the window keeps asking the unit for captures.
 ''' </summary>
 Public Class VcpHpcvTests
-    Implements IClassFixture(Of DeviceFixture), IDisposable
+    Implements IClassFixture(Of DeviceFixture)
 
     Private ReadOnly oTool As OnlineToolTests
 
     Public Sub New(ByVal oFixture As DeviceFixture)
         oTool = New OnlineToolTests(oFixture)
-        bVersionInit = False
-    End Sub
-
-    ''' <summary>The next connection loads the unit's definition again.</summary>
-    Public Sub Dispose() Implements IDisposable.Dispose
-        bVersionInit = False
     End Sub
 
     ''' <summary>
