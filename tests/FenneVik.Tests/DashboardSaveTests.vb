@@ -3,19 +3,62 @@ Imports FenneVik
 
 ''' <summary>
 ''' Grafik > Dashboard, opened as the program opens it (InitDashboard): controls bound to the unit's
-''' parameters through the property grid are saved as .dsh and come back with their bindings.
+''' parameters through the property grid are saved as .dsh and come back with their bindings; in
+''' demo mode editing and saving stay off.
 ''' </summary>
 Public Class DashboardSaveTests
+    Implements IDisposable
+
+    ''' <summary>The texts of the message boxes oUser has closed.</summary>
+    Private ReadOnly oBoxes As New List(Of String)
+    Private oUser As Timer
 
     Private Shared Function Member(ByVal oObject As Object, ByVal sName As String) As Object
         Return oObject.GetType().GetField(sName, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oObject)
     End Function
 
-    ''' <summary>The main window on screen, without the program start its Load runs (once per process).</summary>
-    Private Shared Sub ShowMain()
-        gfrmMain = New frmMain()
+    ''' <summary>The main window (frm, else a new one) on screen, without the program start its Load runs (once per process).</summary>
+    Friend Shared Sub ShowMain(Optional ByVal frm As frmMain = Nothing)
+        gfrmMain = If(frm, New frmMain())
         RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
         gfrmMain.Show()
+    End Sub
+
+    ''' <summary>
+    ''' The start as frmMain's Load makes it: texts, dongle (demo mode, as no key is found), settings,
+    ''' GlobalInit; the main window (frmWindow, else a new one) on screen. Any message box is then
+    ''' noted and closed.
+    ''' </summary>
+    Private Sub StartProgram(Optional ByVal frmWindow As frmMain = Nothing)
+        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
+        wLanguageIndex = 1
+        Files.GetLanguageText()
+        Hardlock.InitDongle()
+        Files.LoadIniFile()
+        MainModule.GlobalInit()
+        ShowMain(frmWindow)
+        oUser = New Timer With {.Interval = 100}
+        AddHandler oUser.Tick, Sub()
+                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                       oBoxes.Add(CStr(Member(frm, "msgbox_text")))
+                                       frm.Close()
+                                   Next
+                               End Sub
+        oUser.Start()
+    End Sub
+
+    ''' <summary>Closes the dashboard while oUser still answers its boxes, then stops oUser.</summary>
+    Private Sub CloseDashboard()
+        If frmDash IsNot Nothing Then frmDash.Close()
+        frmDash = Nothing
+        If oUser IsNot Nothing Then oUser.Dispose()
+        oUser = Nothing
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseDashboard()
+        If gfrmMain IsNot Nothing Then gfrmMain.Dispose()
+        gfrmMain = Nothing
     End Sub
 
     Private Shared Function Child(ByVal oItem As GridItem, ByVal sLabel As String) As GridItem
@@ -43,27 +86,10 @@ Public Class DashboardSaveTests
     <Fact>
     Public Sub BoundGaugePointerAndTextBoxSaveAndOpenWithTheirBindings()
         Dim sFile As String = Path.Combine(Path.GetTempPath(), "dsh_" & Guid.NewGuid().ToString("N") & ".dsh")
-        sApplicationPath = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c)
-        wLanguageIndex = 1
-        Files.GetLanguageText()
-        ' The start as frmMain's Load makes it: in demo mode (no key), which only this test then
-        ' clears, as dashboard editing is refused in demo mode.
-        Hardlock.InitDongle()
-        Files.LoadIniFile()
-        MainModule.GlobalInit()
-        ShowMain()
+        ' The demo mode of the start only this test then clears, as dashboard editing is refused in demo mode.
+        StartProgram()
         Definitionen.bDemoVersion = False
         Params.GetParamList({"[ParameterList]", "1;Engine speed;rpm;1;1;0;65535;0;6553.5;1;15000", "3;Battery voltage;V;1;1;0;4000;0;40;2;2450", ""})
-        ' Any message box (the save's error box) is noted and closed.
-        Dim oBoxes As New List(Of String)
-        Dim oUser As New Timer With {.Interval = 100}
-        AddHandler oUser.Tick, Sub()
-                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                       oBoxes.Add(frm.Text)
-                                       frm.Close()
-                                   Next
-                               End Sub
-        oUser.Start()
         modDashboard.InitDashboard()
         Try
             Dim oGrid As PropertyGrid = CType(Member(Member(frmDash, "userPropertyGrid"), "propertyGrid1"), PropertyGrid)
@@ -85,13 +111,34 @@ Public Class DashboardSaveTests
             Assert.IsType(Of Kommunikation.Parameter)(oPage.Textboxes(0).Parameter)
             Assert.Equal(3, oPage.Textboxes(0).Parameter.lNumber)
         Finally
-            frmDash.Close()
-            frmDash = Nothing
-            gfrmMain.Dispose()
-            gfrmMain = Nothing
-            oUser.Dispose()
             File.Delete(sFile)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' In demo mode, as the start has it (InitDongle finds no key), Grafik > Dashboard opens with its
+    ''' demo notice, and its edit toggle and save button stay off. On a thread of its own (RunInProgram),
+    ''' as a quit message an earlier test left would end the notice's modal loop at once.
+    ''' </summary>
+    <Fact>
+    Public Sub DashboardInDemoModeShowsItsNoticeAndLeavesEditingAndSavingOff()
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+            Sub()
+                StartProgram(gfrmMain)
+                Try
+                    Assert.True(Definitionen.bDemoVersion)
+
+                    gfrmMain.MenuItemDashboard.PerformClick()
+
+                    Assert.True(frmDash.Visible)
+                    Assert.Equal({sLanguage(2103)}, oBoxes)
+                    Assert.False(CType(Member(frmDash, "ribbonToggleButton1"), C1.Win.Ribbon.RibbonToggleButton).Enabled)
+                    Assert.False(CType(Member(frmDash, "ribbonButton3"), C1.Win.Ribbon.RibbonButton).Enabled)
+                    Assert.False(WinDashboard.Dashboard.Global.IsEditMode)
+                Finally
+                    CloseDashboard()
+                End Try
+            End Sub)
     End Sub
 
     ''' <summary>
