@@ -1,6 +1,113 @@
 Imports FenneVik
 
+''' <summary>
+''' Regler > PLC Editor as the program opens it (MenuItemPLCEditor: the start choice, then
+''' frmPLC_Editor), online on the device stand-in.
+''' </summary>
 Public Class PlcEditorTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+    End Sub
+
+    Private Shared Function AllControls(ByVal oParent As Control) As IEnumerable(Of Control)
+        Return oParent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
+    ''' <summary>Lets the windows work for half a second: the editor builds and refreshes its toolbar while idle and every 250 ms.</summary>
+    Private Shared Sub LetWork()
+        Dim oWatch As Stopwatch = Stopwatch.StartNew()
+        Do While oWatch.ElapsedMilliseconds < 500
+            Application.DoEvents()
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Online, Regler > PLC Editor, "Diagram from a file", on a parameter file whose [PLC] code reads
+    ''' parameter lParameter, inverts it and sets binary variable 3. oTest gets the editor's Send
+    ''' button once the editor has drawn the diagram; message boxes are closed.
+    ''' </summary>
+    Private Sub OpenFromFile(ByVal lParameter As Integer, ByVal oTest As Action(Of ToolStripItem))
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "plc_" & Guid.NewGuid().ToString("N") & ".norrolix")
+        ' Header (version 1; max 20 parameters, 8 variables, 2 binary words, 4 timers, 0 governors,
+        ' 255 code bytes, stack 32), code size 5, 1 parameter, the 20 parameter slots, then the code.
+        File.WriteAllText(sFile, "[PLC]" & vbCrLf & "00010014000800020004000000FF0020" & "00050001" & lParameter.ToString("X4") _
+                          & String.Concat(Enumerable.Repeat("0000", 19)) & "0100160D03" & vbCrLf & "[PLCEnd]" & vbCrLf)
+        Try
+            oOnline.RunOnline(Sub()
+                                  ' The level and access the start gives (LoadIniFile, GlobalInit): the editor needs its
+                                  ' common parameters and, to edit and send, full access.
+                                  wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                  bFenneVikFullAccess = True
+                                  GetParameterAccess(False)
+                                  Dim oFileDlg As FileDlgStruct = sFileDlg(25)
+                                  sFileDlg(25).sPath = Path.GetDirectoryName(sFile)
+                                  sFileDlg(25).sFileName = Path.GetFileName(sFile)
+                                  Dim oUser As New Timer With {.Interval = 50}
+                                  AddHandler oUser.Tick, Sub()
+                                                             For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                                 Select Case frm.GetType().Name
+                                                                     Case "frmChoiceOptionsPreStartForm"
+                                                                         CType(frm.Controls.Find("optFromFile", True)(0), RadioButton).Checked = True
+                                                                         CType(frm.Controls.Find("cmdOk", True)(0), Button).PerformClick()
+                                                                     Case "DialogForm"
+                                                                         AllControls(frm).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                                                                     Case "MessageBoxForm"
+                                                                         frm.Close()
+                                                                 End Select
+                                                             Next
+                                                         End Sub
+                                  Try
+                                      oUser.Start()
+                                      DashboardSaveTests.ShowMain(gfrmMain)
+                                      gfrmMain.MenuItemPLCEditor.PerformClick()
+
+                                      Assert.Same(gfrmMain, gfrmPLCEditor?.MdiParent)
+                                      LetWork()
+                                      Dim sSend As String = sLanguage(2255).Replace("zzz", sLanguage(2330))
+                                      oTest(AllControls(gfrmPLCEditor).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).First(Function(i) i.Text = sSend))
+                                  Finally
+                                      oUser.Dispose()
+                                      If gfrmPLCEditor IsNot Nothing Then gfrmPLCEditor.Close()
+                                      gfrmPLCEditor = Nothing
+                                      sFileDlg(25) = oFileDlg
+                                      wAktLevel = 0
+                                      bFenneVikFullAccess = False
+                                      bFullAccess = False
+                                      sCommonPLC = New Params.PLCData
+                                  End Try
+                              End Sub, 1200)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The diagram of the file is shown and Send puts its code in the unit, which then runs it
+    ''' (PLC code running, 1200, read back from the unit).
+    ''' </summary>
+    <Fact>
+    Public Sub DiagramFromAFileIsSentToTheUnitWhichRunsIt()
+        OpenFromFile(1, Sub(oSend)
+                            Assert.True(oSend.Enabled)
+                            oSend.PerformClick()
+                            GetValue(1200, False)
+                            Assert.Equal(1.0, sParams(GetParamIndexByNumber(1200)).fValue)
+                        End Sub)
+    End Sub
+
+    ''' <summary>A diagram that reads a parameter the unit lacks lists the fault, and Send stays off online.</summary>
+    <Fact>
+    Public Sub FaultyDiagramLeavesSendDisabledOnline()
+        OpenFromFile(99, Sub(oSend)
+                             Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = CType(gfrmPLCEditor.Controls.Find("flexErrors", True)(0), C1.Win.C1FlexGrid.C1FlexGrid)
+                             Assert.True(Enumerable.Range(0, flx.Rows.Count).Any(Function(r) Enumerable.Range(0, flx.Cols.Count).Any(Function(c) CStr(flx(r, c)) = sLanguage(2198))))
+                             Assert.False(oSend.Enabled)
+                         End Sub)
+    End Sub
 
     ''' <summary>
     ''' The unit's PLC description of the .par gives the editor its limits, common parameters and the
