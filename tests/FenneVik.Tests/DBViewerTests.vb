@@ -29,9 +29,10 @@ Public Class DBViewerTests
     End Function
 
     ''' <summary>
-    ''' Recorder viewer: a record database opened through the viewer's own code lists its record and
-    ''' channels and draws each channel with the recorded points; the chart's context menu switches the
-    ''' X axis between the real date (seconds of the date) and the time stamps.
+    ''' Grafik > Rec-Datei in Datenbank wandeln, then the recorder viewer: the record database the
+    ''' converter made of a recorder file, opened through the viewer's own code, lists its record (with
+    ''' the file's comment) and channels and draws each channel with the recorded points; the chart's
+    ''' context menu switches the X axis between the real date (seconds of the date) and the time stamps.
     ''' </summary>
     <Fact>
     Public Sub RecordDatabaseShowsItsRecordAndCurves()

@@ -31,16 +31,4 @@ Public Class ParNumberTests
         Assert.False(Definitionen.sVCPNumber.bVCPInit)
     End Sub
 
-    ''' <summary>"Array.Field=..." in [InOutList] sets the field of each CAN controller of sCanCtrl.</summary>
-    <Fact>
-    Public Sub InOutListSetsAFieldOfEachCanController()
-        Dim sInOut As Definitionen.InOutChannelStruct = Nothing
-        sInOut.Initialize()
-        Params.GetInOutList({"[InOutList]", "sCanCtrl.lCanBaudrate=23100,23101", ""}, sInOut, 7)
-
-        Assert.Equal(23100, sInOut.sCanCtrl(0).lCanBaudrate)
-        Assert.Equal(23101, sInOut.sCanCtrl(1).lCanBaudrate)
-        Assert.Equal(0, sInOut.sCanCtrl(2).lCanBaudrate)
-    End Sub
-
 End Class

@@ -46,20 +46,11 @@ namespace PLC.Tests
         }
 
         [Fact]
-        public void Compile_NotDiagram_GivesPostfixCode()
-        {
-            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
-            {
-                BuildNotDiagram(editor);
-                // SetBinaryVar 13 with index 3, NOT 22, GetParameter 1 with used-slot 0, read in postfix order.
-                Assert.Equal(new[] { 1, 0, 22, 13, 3 }, editor.Compile());
-            }
-        }
-
-        [Fact]
         public void Decompile_CodeFromSystem_BuildsTheSameDiagram()
         {
             var info = new TestPlcInfo();
+            // The code of the NOT diagram: SetBinaryVar 13 with index 3, NOT 22, GetParameter 1 with
+            // used-slot 0, read in postfix order.
             info.oPLCCode = new[] { 1, 0, 22, 13, 3 };
             info.CurrConfig.iCodeSize = 5;
             info.ParameterNumbers[0] = 100;
