@@ -255,7 +255,7 @@ Partial Public Class frmMain
         ' cmdGetSample): it is opened first as its menu does.
         If Not bOnline Then Exit Sub
         If Not bDataloggerActiv Then MenuItemDataLogger_Click(eventSender, eventArgs)
-        If bDataloggerActiv Then InvokeOnClick(gfrmDataLogger.cmdGetSample, eventArgs)
+        If bDataloggerActiv AndAlso gfrmDataLogger.cmdGetSample.Enabled Then InvokeOnClick(gfrmDataLogger.cmdGetSample, eventArgs)
     End Sub
 
     Private Sub MenuItemMVCurrent_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles MenuItemMVCurrent.Click
