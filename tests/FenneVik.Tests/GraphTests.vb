@@ -1,0 +1,165 @@
+Imports System.Reflection
+Imports FenneVik
+
+''' <summary>
+''' The Grafik menu's windows on the device stand-in (connected as OnlineToolTests does), each
+''' opened by its menu item in the main window and driven by the main loop or its own timer.
+''' </summary>
+Public Class GraphTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+    End Sub
+
+    ''' <summary>
+    ''' Online on oOnline's unit (RunOnline) with the main window on screen, as its MDI children
+    ''' need: without the program start its Load runs, but with the desktop font, level and full
+    ''' access Sub Main and the Load set. The item oMenu is clicked, then oTest runs; a message box
+    ''' is noted, closed and fails the test; the windows opened are closed.
+    ''' </summary>
+    Friend Shared Sub RunMenu(ByVal oOnline As OnlineToolTests, ByVal oMenu As Func(Of ToolStripMenuItem), ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
+        oOnline.RunOnline(Sub()
+                              Dim oBoxes As New List(Of String)
+                              Dim oUser As New Timer With {.Interval = 50}
+                              AddHandler oUser.Tick, Sub()
+                                                         For Each frmBox As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                                             oBoxes.Add(CStr(frmBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frmBox)))
+                                                             frmBox.Close()
+                                                         Next
+                                                     End Sub
+                              sDesktopFont.sName = sFontMSSansSerif
+                              sDesktopFont.wSize = 8
+                              wAktLevel = GetMaxLevel(wDongleAccessMode)
+                              bFenneVikFullAccess = True
+                              GetParameterAccess(False)
+                              RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
+                              gfrmMain.Show()
+                              Try
+                                  oUser.Start()
+                                  oMenu().PerformClick()
+                                  oTest()
+                                  Assert.Empty(oBoxes)
+                              Finally
+                                  oUser.Dispose()
+                                  For Each frm As Form In gfrmMain.MdiChildren
+                                      frm.Close()
+                                  Next
+                                  sDesktopFont = Nothing
+                                  wAktLevel = 0
+                                  bFenneVikFullAccess = False
+                                  GetParameterAccess(False)
+                              End Try
+                          End Sub, lStale)
+    End Sub
+
+    ''' <summary>One tick of oTimer (frmMain.MainTimer: one pass of the program's main loop).</summary>
+    Private Shared Sub Tick(ByVal oTimer As Timer)
+        GetType(Timer).GetMethod("OnTick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oTimer, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Types the numbers into the Number column of the graph's curve rows (Enter in the grid's editor).</summary>
+    Private Shared Sub EnterNumbers(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal ParamArray lNumbers() As Integer)
+        For r As Integer = 1 To lNumbers.Length
+            Assert.True(flx.StartEditing(r, 1))
+            flx.Editor.Text = CStr(lNumbers(r - 1))
+            flx.Editor.GetType().GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(flx.Editor, {New KeyEventArgs(Keys.Enter)})
+        Next
+    End Sub
+
+    ''' <summary>Column lCol of the grid's first lRows rows.</summary>
+    Private Shared Function Column(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lCol As Integer, ByVal lRows As Integer) As String()
+        Return Enumerable.Range(1, lRows).Select(Function(r) CStr(flx(r, lCol))).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Zeitgrafik: a curve typed into the grid shows the unit's value as the graph runs. Clear
+    ''' starts a stopped graph online and keeps a running one (curves a former session saved start
+    ''' at opening).
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphShowsTheUnitsValueOfItsCurve()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                Sub()
+                    EnterNumbers(gfrmGraphT.FlxParams, 1)
+                    gfrmGraphT.cmdClear.PerformClick()
+                    Tick(gfrmMain.MainTimer)
+                    Assert.Equal({"1500.0"}, Column(gfrmGraphT.FlxParams, frmGraphT.eFlxGrid1.eValue, 1))
+                End Sub, 1)
+    End Sub
+
+    ''' <summary>X-Y-Grafik: the X and the Y curve typed in show the unit's values as the graph runs (Clear as above).</summary>
+    <Fact>
+    Public Sub XYGraphShowsTheUnitsValuesOfItsCurves()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikX,
+                Sub()
+                    EnterNumbers(gfrmGraphX.FlxParams, 1, 3)
+                    gfrmGraphX.cmdClear.PerformClick()
+                    Tick(gfrmMain.MainTimer)
+                    Assert.Equal({"1500.0", "24.50"}, Column(gfrmGraphX.FlxParams, frmGraphX.eColNameGraphParams.Value, 2))
+                End Sub, 1, 3)
+    End Sub
+
+    ''' <summary>Übersicht: its timer shows the unit's sensor inputs (from the unit's in/out list).</summary>
+    <Fact>
+    Public Sub OverviewShowsTheUnitsSensorInputs()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemOverview,
+                Sub()
+                    ' the first tick starts the read, the second shows what it read
+                    Tick(gfrmOverview.tmrOverview)
+                    Tick(gfrmOverview.tmrOverview)
+                    Assert.Equal({"Analog input 1", "2.180"}, {gfrmOverview.panSensorName(0).Caption, gfrmOverview.panSensorValue(0).Caption})
+                    Assert.Equal({"PWM input 1", "42.5"}, {gfrmOverview.panSensorName(2).Caption, gfrmOverview.panSensorValue(2).Caption})
+                End Sub, 3560, 3570)
+    End Sub
+
+    ''' <summary>The X and the Y values of the curve the window draws (series 1 of group 1).</summary>
+    Private Shared Function CurvePoints(ByVal frm As frmCurve) As Double()()
+        With frm.chaCurve.ChartGroups(1).ChartData(1)
+            Return {Enumerable.Range(0, .PointData.Length).Select(Function(i) CDbl(.X(i))).ToArray(), Enumerable.Range(0, .PointData.Length).Select(Function(i) CDbl(.Y(i))).ToArray()}
+        End With
+    End Function
+
+    ''' <summary>Kennlinie: the fuel limit curve's points are the unit's curve parameters.</summary>
+    <Fact>
+    Public Sub CurveShowsTheUnitsCurveParameters()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemCurve,
+                Sub() Assert.Equal({New Double() {800, 1000, 1200, 1500, 1800, 2100}, New Double() {30, 55, 75, 90, 95, 95}}, CurvePoints(frm2DCurve(0))),
+                4400, 4401, 4402, 4403, 4404, 4405, 4410, 4411, 4412, 4413, 4414, 4415)
+    End Sub
+
+    ''' <summary>Messkennlinie: the measured fuel curve shows the unit's measurement at each speed point.</summary>
+    <Fact>
+    Public Sub MeasuredCurveShowsTheUnitsMeasurements()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemMeasCurve,
+                Sub() Assert.Equal({18.0, 42, 61, 76, 84, 87}, CurvePoints(frm2DCurve(1))(1)),
+                3620, 3621, 3622, 3623, 3624, 3625)
+    End Sub
+
+    ''' <summary>Messkennfeld: the exhaust temperature map's grid holds the unit's measurements.</summary>
+    <Fact>
+    Public Sub MeasuredMapShowsTheUnitsMeasurements()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemMeasMap,
+                Sub()
+                    With frm3DMap(1).FlxGrd
+                        Assert.Equal({"320.0", "390.0", "460.0", "540.0"}, {.Item(1, 1), .Item(1, 2), .Item(2, 1), .Item(2, 2)}.Select(Function(o) CStr(o)).ToArray())
+                    End With
+                End Sub, 3700, 3701, 3702, 3703)
+    End Sub
+
+    ''' <summary>Ventilstrom: the main loop draws one injection's current from the unit (supply voltage over 1.5 ohm).</summary>
+    <Fact>
+    Public Sub ValveCurrentDrawsTheUnitsInjectionCurrent()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemMVCurrent,
+                Sub()
+                    Tick(gfrmMain.MainTimer)
+                    With gfrmMVCurrent.chaGraph.ChartGroups(0).ChartData(0)
+                        Assert.Equal(200, .PointData.Length)
+                        Assert.InRange(Enumerable.Range(0, 200).Max(Function(i) CDbl(.Y(i))), 15.5, 17.0)
+                    End With
+                End Sub)
+    End Sub
+
+End Class
