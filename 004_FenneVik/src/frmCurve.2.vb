@@ -147,10 +147,8 @@ Partial Friend Class frmCurve
                 wMaxIndex -= 1
             End While
             EditValuesShow()
-            If bEditValues Then
-                ShowValues()
-                GetMaxIndex()
-            End If
+            ShowValues()
+            GetMaxIndex()
             PaintGraphNew()
             SaveIniCurveIndex()
         Catch ex As Exception

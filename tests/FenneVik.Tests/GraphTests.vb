@@ -130,6 +130,20 @@ Public Class GraphTests
                 4400, 4401, 4402, 4403, 4404, 4405, 4410, 4411, 4412, 4413, 4414, 4415)
     End Sub
 
+    ''' <summary>Kennlinie after Regler > Zugriff took full access away: the points show, greyed and locked.</summary>
+    <Fact>
+    Public Sub CurveWithoutFullAccessShowsItsPointsLocked()
+        RunMenu(oOnline, Function()
+                             bFenneVikFullAccess = False
+                             GetParameterAccess(False)
+                             Return gfrmMain.MenuItemCurve
+                         End Function,
+                Sub()
+                    Assert.Equal(800.0, CurvePoints(frm2DCurve(0))(0)(0))
+                    Assert.Equal(Drawing.Color.Gray, frm2DCurve(0).FlxGrd.GetCellStyle(1, 1).ForeColor)
+                End Sub, 4400, 4410)
+    End Sub
+
     ''' <summary>Messkennlinie: the measured fuel curve shows the unit's measurement at each speed point.</summary>
     <Fact>
     Public Sub MeasuredCurveShowsTheUnitsMeasurements()
