@@ -3,7 +3,7 @@ Imports FenneVik
 
 ''' <summary>
 ''' Regler > Konfiguration: the toolbar's drop-down, the HZM-CAN CM send list, the GMCU II value
-''' column, the Autoabgleich result and a value the unit refuses (online, the device stand-in).
+''' column and a value the unit refuses (online, the device stand-in).
 ''' </summary>
 Public Class ConfigWriteTests
     Implements IClassFixture(Of DeviceFixture), IDisposable
@@ -85,26 +85,6 @@ Public Class ConfigWriteTests
         Try
             frm.Show()
             Assert.Equal("2.500 V", CStr(frm.flxConfigGrid(1, frmGMCU_II_Config.eColsName.Value)))
-        Finally
-            frm.Close()
-            frm.Dispose()
-        End Try
-    End Sub
-
-    ''' <summary>Autoabgleich: the result window shows the seven values of its actuator from the unit file's [AdjustNumbers].</summary>
-    <Fact>
-    Public Sub AutoAdjustResultShowsTheActuatorsAdjustParameters()
-        LoadDefinition("[ParameterList]", "1310;Actuator 2 frequency;Hz;2;2;0;10000;0;1000;1;1180", "1316;Actuator 2 limit;;2;2;0;65535;0;65535;0;860", "",
-                       "[AdjustNumbers]", "lActAdjustNumber=1300,1301,1302,1303,1304,1305,1306,1310,1311,1312,1313,1314,1315,1316", "")
-        wGlobalHandOver = 2
-        sParams(Params.ParamExist(1310)).fValue = 118
-        sParams(Params.ParamExist(1316)).fValue = 860
-        Dim frm As New frmAutoAdjustResult()
-        Try
-            frm.Show()
-            Assert.Equal("118.0", frm._txtActuator_0.Text)
-            Assert.Equal("860", frm._txtActuator_6.Text)
-            Assert.False(frm._txtActuator_1.Enabled)
         Finally
             frm.Close()
             frm.Dispose()

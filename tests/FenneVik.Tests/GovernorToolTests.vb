@@ -1,0 +1,149 @@
+Imports FenneVik
+
+''' <summary>
+''' Regler menu jobs on the device stand-in, each run from its menu item (connected as
+''' OnlineToolTests.RunOnline does): governor info, serial number, operating hours, Autoabgleich
+''' and the unit's clock.
+''' </summary>
+Public Class GovernorToolTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+    End Sub
+
+    ''' <summary>
+    ''' Runs oJob while a timer plays the user every 50 ms: an open message box gets its sAnswer
+    ''' button (else it is closed), otherwise oUser acts. Mono fires no tick while one runs, so
+    ''' oUser posts (BeginInvoke) a click that opens a modal window.
+    ''' </summary>
+    Friend Shared Sub RunAsUser(ByVal oUser As Action, ByVal oJob As Action, Optional ByVal sAnswer As String = "OK")
+        Dim tmrUser As New Timer With {.Interval = 50}
+        AddHandler tmrUser.Tick, Sub()
+                                     Dim frmBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                     If frmBox Is Nothing Then
+                                         oUser()
+                                     ElseIf frmBox.Controls.OfType(Of Button)().Any(Function(b) b.Text = sAnswer) Then
+                                         frmBox.Controls.OfType(Of Button)().First(Function(b) b.Text = sAnswer).PerformClick()
+                                     Else
+                                         frmBox.Close()
+                                     End If
+                                 End Sub
+        Try
+            tmrUser.Start()
+            oJob()
+        Finally
+            tmrUser.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function OpenForm(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(frm) frm.Visible)
+    End Function
+
+    ''' <summary>Clicks oItem and returns what oRead reads from the window of type T it opens, then closes that window.</summary>
+    Private Shared Function ShownBy(Of T As Form)(ByVal oItem As ToolStripMenuItem, ByVal oRead As Func(Of T, String())) As String()
+        Dim sShown() As String = Nothing
+        RunAsUser(Sub()
+                      Dim frm As T = OpenForm(Of T)()
+                      If frm Is Nothing Then Exit Sub
+                      sShown = oRead(frm)
+                      frm.Close()
+                  End Sub,
+                  Sub() oItem.PerformClick())
+        Return sShown
+    End Function
+
+    ''' <summary>Regler > Info shows the versions and the channel counts of the unit connected.</summary>
+    <Fact>
+    Public Sub GovernorInfoShowsTheConnectedUnit()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal({"Pandaros", "0-02", "01.0.01", "4"},
+                                           ShownBy(Of frmGovernorInfo)(gfrmMain.MenuItemGovernorInfo, Function(frm) {frm.lblShowGovSystem.Text, frm.lblShowHardVersion.Text, frm.lblShowSoftVersion.Text, frm.lblShowDigitalOutputs.Text}))
+                          End Sub)
+    End Sub
+
+    ''' <summary>Seriennummer: the number and date entered are stored in the unit.</summary>
+    <Fact>
+    Public Sub SerialNumberIsStoredInTheUnit()
+        oOnline.RunOnline(Sub()
+                              RunAsUser(Sub()
+                                            Dim frm As frmSerialNumber = OpenForm(Of frmSerialNumber)()
+                                            If frm Is Nothing OrElse frm.txtSerialNumber.Text = "4711" Then Exit Sub
+                                            frm.txtSerialNumber.Text = "4711"
+                                            frm.txtSerialDate.Text = "2403"
+                                            frm.BeginInvoke(Sub() frm.cmdOk.PerformClick())
+                                        End Sub,
+                                        Sub() gfrmMain.MenuItemSerialNumber.PerformClick())
+                              Assert.True(CommGetNORROLIXSerialNoDate())
+                              Assert.Equal({2403, 4711}, {ReadWord(), ReadWord()})
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Betriebsstunden anpassen: a digit raised and Adjust confirmed set the unit's hour meter
+    ''' (at the user level the start gives, so the meters are in reach).
+    ''' </summary>
+    <Fact>
+    Public Sub OperatingHoursAreSetInTheUnit()
+        oOnline.RunOnline(Sub()
+                              wAktLevel = GetMaxLevel(wDongleAccessMode)
+                              Dim bAdjusted As Boolean = False
+                              Try
+                                  RunAsUser(Sub()
+                                                Dim frm As frmAdjustEngineOpTime = OpenForm(Of frmAdjustEngineOpTime)()
+                                                If frm Is Nothing Then Exit Sub
+                                                Dim cmdAdjust As Button = CType(frm.Controls.Find("cmdAsjust", True)(0), Button)
+                                                If Not bAdjusted Then
+                                                    bAdjusted = True
+                                                    frm.upDownTimePlace4.CommonValue = 5
+                                                    frm.BeginInvoke(Sub() cmdAdjust.PerformClick())
+                                                ElseIf Not cmdAdjust.Enabled Then
+                                                    CType(frm.Controls.Find("cmdClose", True)(0), Button).PerformClick()
+                                                End If
+                                            End Sub,
+                                            Sub() gfrmMain.MenuItemAdjustEngineOperationTime.PerformClick(), "Yes")
+                              Finally
+                                  wAktLevel = 0
+                                  gfrmAdjustEngineOpTime = Nothing
+                              End Try
+                              sParams(GetParamIndexByNumber(3871)).fValue = 0
+                              GetValue(3871, False)
+                              Assert.Equal(1235.0, sParams(GetParamIndexByNumber(3871)).fValue)
+                          End Sub)
+    End Sub
+
+    ''' <summary>Autoabgleich: the unit adjusts, then the result window shows the adjust values read from it.</summary>
+    <Fact>
+    Public Sub AutoAdjustShowsTheResultReadFromTheUnit()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal({"2450.0", "2700"},
+                                           ShownBy(Of frmAutoAdjustResult)(gfrmMain.MenuItemAutoAdjust, Function(frm) {frm._txtActuator_0.Text, frm._txtActuator_6.Text}))
+                          End Sub, 1300, 1306)
+    End Sub
+
+    ''' <summary>Uhrzeit Kontrollgerät: Set puts the PC's time with the chosen offset (an hour back) into the unit's clock.</summary>
+    <Fact>
+    Public Sub SetClockSetsTheUnitsClock()
+        oOnline.RunOnline(Sub()
+                              Dim bSet As Boolean = False
+                              RunAsUser(Sub()
+                                            Dim frm As frmSetClock = OpenForm(Of frmSetClock)()
+                                            If frm Is Nothing OrElse bSet OrElse Not frm.cmdSetRTC.Enabled Then Exit Sub
+                                            bSet = True
+                                            frm.updownOffset.Value = -2
+                                            frm.BeginInvoke(Sub()
+                                                                frm.cmdSetRTC.PerformClick()
+                                                                frm.Close()
+                                                            End Sub)
+                                        End Sub,
+                                        Sub() gfrmMain.MenuItemSetClock.PerformClick())
+                              sParams(GetParamIndexByNumber(5604)).fValue = -1
+                              GetValue(5604, False)
+                              Assert.Equal(CDbl(Now.AddHours(-1).Hour), sParams(GetParamIndexByNumber(5604)).fValue)
+                          End Sub)
+    End Sub
+
+End Class
