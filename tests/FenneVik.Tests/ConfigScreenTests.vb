@@ -111,19 +111,29 @@ Public Class ConfigScreenTests
         End Try
     End Sub
 
-    ''' <summary>Level Integriertes Display: the unit gets the level entered (wDisplayLevel), not the user's.</summary>
+    ''' <summary>
+    ''' Level Integriertes Display: the level entered in its window (Enter takes it) is sent to the
+    ''' unit, not the one the window offers (the user's highest).
+    ''' </summary>
     <Fact>
     Public Sub DisplayLevelSendsTheEnteredLevel()
         oOnline.RunOnline(Sub()
                               gfrmCommDebug = New frmCommDebug()
                               Try
                                   bCommDebug = True
-                                  wAktLevel = 4
-                                  wDisplayLevel = 1
-                                  Assert.Equal(0, CommSetDisplayLevel())
+                                  GovernorToolTests.RunAsUser(Sub()
+                                                                  Dim frm As frmSetLevelID = Application.OpenForms.OfType(Of frmSetLevelID)().FirstOrDefault(Function(f) f.Visible)
+                                                                  If frm Is Nothing Then Exit Sub
+                                                                  frm.txtLevel.Text = "1"
+                                                                  GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtLevel, {New KeyPressEventArgs(vbCr)})
+                                                                  frm.cmdOk.PerformClick()
+                                                              End Sub,
+                                                              Sub() gfrmMain.MenuItemSetDisplayLevel.PerformClick())
                                   Assert.Contains(gfrmCommDebug.lstCommDebug.Items.Cast(Of String)(), Function(s) s.Contains(" > 75 04 00 01 00 "))
                               Finally
                                   bCommDebug = False
+                                  wDisplayLevel = 0
+                                  fGlobalHandOver1 = 0
                                   gfrmCommDebug.Dispose()
                                   gfrmCommDebug = Nothing
                               End Try
