@@ -1,0 +1,146 @@
+Imports System.Reflection
+Imports FenneVik
+
+''' <summary>
+''' Regler menu jobs run through their menu items online on the device stand-in (connected as
+''' OnlineToolTests.RunOnline does), their message boxes answered as the user does.
+''' </summary>
+Public Class GovernorMenuTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks oItem while each message box that opens is answered with the next of sAnswers (its
+    ''' button's text; closed when none is left); returns the texts of the boxes.
+    ''' </summary>
+    Private Shared Function Click(ByVal oItem As ToolStripMenuItem, ByVal ParamArray sAnswers() As String) As List(Of String)
+        Dim oTexts As New List(Of String)
+        Dim oSeen As New HashSet(Of Form)
+        Dim oUser As New Timer With {.Interval = 50}
+        AddHandler oUser.Tick, Sub()
+                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso oSeen.Add(f)).ToList()
+                                       oTexts.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)))
+                                       If oTexts.Count > sAnswers.Length Then
+                                           frm.Close()
+                                       Else
+                                           frm.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = sAnswers(oTexts.Count - 1)).PerformClick()
+                                       End If
+                                   Next
+                               End Sub
+        Try
+            oUser.Start()
+            oItem.PerformClick()
+        Finally
+            oUser.Dispose()
+        End Try
+        Return oTexts
+    End Function
+
+    ''' <summary>The unit's value of lNumber, read from the unit.</summary>
+    Private Shared Function UnitValue(ByVal lNumber As Integer) As Double
+        sParams(GetParamIndexByNumber(lNumber)).fValue = -1
+        GetValue(lNumber, False)
+        Return sParams(GetParamIndexByNumber(lNumber)).fValue
+    End Function
+
+    ''' <summary>Regler > Kalibrierdaten speichern: the unit saves its calibration data and the box says so.</summary>
+    <Fact>
+    Public Sub CalibrationDataIsSavedInTheUnit()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal({sLanguage(1805)}, Click(gfrmMain.MenuItemSaveConfigData, "OK"))
+                          End Sub)
+    End Sub
+
+    ''' <summary>Regler > Arbeitsdaten löschen: asked first, the unit erases its working data.</summary>
+    <Fact>
+    Public Sub WorkingDataIsClearedAfterTheQuestion()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal({sLanguage(668), sLanguage(106)}, Click(gfrmMain.MenuItemClearWorkingData, "Yes", "OK"))
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Regler > Parameter speichern: a value set online is what the unit holds after a reset (the
+    ''' automatic one other jobs run).
+    ''' </summary>
+    <Fact>
+    Public Sub SaveInUnitKeepsTheValueOverAReset()
+        oOnline.RunOnline(Sub()
+                              Dim fValue As Double = UnitValue(100) + 10
+                              Assert.True(SetValue(100, fValue))
+                              Assert.Equal({sLanguage(114)}, Click(gfrmMain.MenuItemSaveParam, "OK"))
+                              ResetControlUnit(True)
+                              wGlobalHandOver = 0
+                              Assert.Equal(fValue, UnitValue(100))
+                          End Sub)
+    End Sub
+
+    ''' <summary>Regler > Reset: asked first, the unit drops a value not saved and the link comes back.</summary>
+    <Fact>
+    Public Sub ResetBringsBackTheSavedValue()
+        oOnline.RunOnline(Sub()
+                              Dim fSaved As Double = UnitValue(101)
+                              Assert.True(SetValue(101, fSaved + 50))
+                              Assert.Equal({sLanguage(404)}, Click(gfrmMain.MenuItemResetControlUnit, "Yes"))
+                              wGlobalHandOver = 0
+                              Assert.True(bOnline)
+                              Assert.Equal(fSaved, UnitValue(101))
+                          End Sub)
+    End Sub
+
+    ''' <summary>Regler > Sollwertabgleich: the setpoints are read from the unit and, asked, saved there.</summary>
+    <Fact>
+    Public Sub SetpointAdjustReadsTheSetpointsAndSavesThem()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal({sLanguage(64), sLanguage(82), sLanguage(114)}, Click(gfrmMain.MenuItemSetpointAdjust, "OK", "Yes", "OK"))
+                              Assert.Equal(1234.0, sParams(GetParamIndexByNumber(1100)).fValue)
+                          End Sub, 1100)
+    End Sub
+
+    ''' <summary>Regler > Klicktest: a click starts the unit's click test, the next stops it; the menu item names what it will do.</summary>
+    <Fact>
+    Public Sub ClickTestStartsAndStops()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal({sLanguage(225)}, Click(gfrmMain.MenuItemClickTest, "OK"))
+                              Assert.Equal(sLanguage(224), gfrmMain.MenuItemClickTest.Text)
+                              Assert.Equal({sLanguage(226)}, Click(gfrmMain.MenuItemClickTest, "OK"))
+                              Assert.Equal(sLanguage(223), gfrmMain.MenuItemClickTest.Text)
+                          End Sub)
+    End Sub
+
+    ''' <summary>Regler > Referenz-/Arbeitsseite: a value written on the reference page leaves the working page's value as it was.</summary>
+    <Fact>
+    Public Sub ReferencePageHoldsItsOwnValues()
+        oOnline.RunOnline(Sub()
+                              Try
+                                  Dim fWork As Double = UnitValue(102)
+                                  Assert.Equal({sLanguage(1305)}, Click(gfrmMain.MenuItemRefOrWorPage, "OK"))
+                                  Assert.True(SetValue(102, fWork + 10))
+                                  Assert.Equal({sLanguage(1339)}, Click(gfrmMain.MenuItemRefOrWorPage, "OK"))
+                                  Assert.Equal(fWork, UnitValue(102))
+                              Finally
+                                  bRefOrWorkPage = False
+                                  GetParameterAccess(False)
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>Regler > PIN löschen: asked first, the packager PIN stored on this PC is removed.</summary>
+    <Fact>
+    Public Sub ClearPinRemovesTheStoredPin()
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         SetRegistry("Packager", "SecurePIN", "1234")
+                                         bPackagerSecurePIN = True
+                                         Assert.Equal({sLanguage(1618), sLanguage(1620)}, Click(gfrmMain.MenuItemClearPin, "Yes", "OK"))
+                                         Assert.Equal("", CStr(GetRegistry("Packager", "SecurePIN", "")))
+                                         Assert.False(bPackagerSecurePIN)
+                                     End Sub)
+    End Sub
+
+End Class
