@@ -147,7 +147,7 @@ Partial Module Params
             ' With bOpenForms False only the flag changes, and open forms and menus are not
             ' updated.
             If bOpenForms Then
-                Call Kommunikation.OpenFormsStatusChange(Kommunikation.eCommStatus.eflgLvlChanged, 0, 0)
+                Call Kommunikation.OpenFormsStatusChange(Kommunikation.eCommStatus.eParamAccessChange, 0, 0)
                 Call SetMenu()
                 gfrmMain.SetMenuOnOffline()
             End If

@@ -48,6 +48,74 @@ Public Class GovernorMenuTests
         Return sParams(GetParamIndexByNumber(lNumber)).fValue
     End Function
 
+    ''' <summary>
+    ''' The main window on screen with its four parameter lists, as its Load makes them, filled as
+    ''' the connection fills them; with the level, access and font the start gives.
+    ''' </summary>
+    Private Shared Sub ShowLists()
+        bFenneVikFullAccess = True
+        GetParameterAccess(False)
+        wAktLevel = GetMaxLevel(wDongleAccessMode)
+        sFont.sName = sFontCourier
+        sFont.wSize = 9
+        RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
+        gfrmMain.Show()
+        For i As Integer = 0 To 3
+            wGlobalHandOver = CShort(i)
+            frmLvwListe(i) = New frmSevList() With {.MdiParent = gfrmMain}
+            frmLvwListe(i).Show()
+        Next
+        wGlobalHandOver = 0
+        AllListsRebuild()
+    End Sub
+
+    Private Shared Sub CloseLists()
+        For i As Integer = 0 To 3
+            frmLvwListe(i).Dispose()
+            frmLvwListe(i) = Nothing
+        Next
+        bFenneVikFullAccess = True
+        GetParameterAccess(False)
+    End Sub
+
+    ''' <summary>The row of parameter lNumber in its list.</summary>
+    Private Shared Function RowOf(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lNumber As Integer) As Integer
+        Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).First(Function(r) flx.Rows(r).UserData IsNot Nothing AndAlso CInt(flx.Rows(r).UserData) = GetParamIndexByNumber(lNumber))
+    End Function
+
+    ''' <summary>Types cKey into oControl as the user does (its KeyPress).</summary>
+    Private Shared Sub Type(ByVal oControl As Control, ByVal cKey As Char)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oControl, {New KeyPressEventArgs(cKey)})
+    End Sub
+
+    ''' <summary>
+    ''' Regler > Zugriff: revoked at once, a digit typed into a list's value cell opens no editor;
+    ''' granted after the question, it goes to the input line, whose value Enter writes to the unit.
+    ''' </summary>
+    <Fact>
+    Public Sub AccessRevokedLeavesTheListsReadOnlyAndGrantedLetsTheUserWrite()
+        oOnline.RunOnline(Sub()
+                              ShowLists()
+                              Try
+                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
+                                  flx.Focus()
+                                  flx.Select(RowOf(flx, 100), flx.Cols("Value").Index)
+                                  Assert.Empty(Click(gfrmMain.MenuItemAccess))
+                                  Type(flx, "1"c)
+                                  Assert.Null(flx.Editor)
+                                  Assert.False(gfrmMain.txtParaValue.Enabled)
+                                  Assert.Equal({sLanguage(627) & vbNewLine & vbNewLine & sLanguage(635)}, Click(gfrmMain.MenuItemAccess, "OK"))
+                                  Type(flx, "1"c)
+                                  Assert.Equal("1", gfrmMain.txtParaValue.Text)
+                                  gfrmMain.txtParaValue.Text = "1520"
+                                  GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gfrmMain.txtParaValue, {New KeyEventArgs(Keys.Enter)})
+                                  Assert.Equal(1520.0, UnitValue(100))
+                              Finally
+                                  CloseLists()
+                              End Try
+                          End Sub)
+    End Sub
+
     ''' <summary>Regler > Kalibrierdaten speichern: the unit saves its calibration data and the box says so.</summary>
     <Fact>
     Public Sub CalibrationDataIsSavedInTheUnit()
