@@ -304,6 +304,7 @@ Partial Module Params
                         .ListTopRow = sevList.TopRow
                     End If
 
+                    sevList.ApplyFilters()
                     RowsCountChange(sevList, True, False, True)
 
                     .SetFormCaption()

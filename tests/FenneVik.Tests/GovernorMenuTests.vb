@@ -116,6 +116,43 @@ Public Class GovernorMenuTests
                           End Sub)
     End Sub
 
+    ''' <summary>The numbers of the parameters the list shows.</summary>
+    Private Shared Function Shown(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid) As Integer()
+        Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).Where(Function(r) flx.Rows(r).Visible AndAlso flx.Rows(r).UserData IsNot Nothing).Select(Function(r) sParams(CInt(flx.Rows(r).UserData)).lNumber).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' Regler > Suchen/Filter: the filter leaves in the lists only the parameters whose names hold
+    ''' the pattern, and off, all again; the search puts the parameter it finds into the input line.
+    ''' </summary>
+    <Fact>
+    Public Sub FindAndFilterWindowFiltersTheListsAndFindsAParameter()
+        oOnline.RunOnline(Sub()
+                              ShowLists()
+                              Try
+                                  gfrmMain.MenuItemFilter.PerformClick()
+                                  gfrmListFilter.tabFindAndFilter.SelectedIndex = 1
+                                  gfrmListFilter._cmbSearchForText_1.Text = "speed"
+                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
+                                  Dim lAll As Integer = Shown(flx).Length
+                                  gfrmListFilter.chkFilterOn.CheckState = CheckState.Checked
+                                  Assert.Equal({1, 100, 101, 102}, Shown(flx))
+                                  gfrmListFilter.chkFilterOn.CheckState = CheckState.Unchecked
+                                  Assert.Equal(lAll, Shown(flx).Length)
+                                  gfrmListFilter.tabFindAndFilter.SelectedIndex = 0
+                                  gfrmListFilter._cmbSearchForText_0.Text = "idle speed"
+                                  gfrmListFilter.cmdSearch.PerformClick()
+                                  Assert.Equal(101, lSelectedNumber)
+                              Finally
+                                  If gfrmListFilter IsNot Nothing Then gfrmListFilter.Close()
+                                  gfrmListFilter = Nothing
+                                  ToggleFilter(False)
+                                  sParamFilterPattern = Nothing
+                                  CloseLists()
+                              End Try
+                          End Sub)
+    End Sub
+
     ''' <summary>Regler > Kalibrierdaten speichern: the unit saves its calibration data and the box says so.</summary>
     <Fact>
     Public Sub CalibrationDataIsSavedInTheUnit()
