@@ -98,7 +98,7 @@ Partial Module MainModule
         End If
     End Sub
 
-    ''' <summary>Regler > Maske ein: the rows selected in the parameter windows go into the mask.</summary>
+    ''' <summary>Regler > Maske ein: the rows selected in the parameter windows go into the mask, which the lists then show.</summary>
     Public Sub SetSelectedParamsToMask()
         Dim oGrids As New List(Of C1.Win.C1FlexGrid.C1FlexGrid)
         For i As Integer = 0 To 3
@@ -113,6 +113,7 @@ Partial Module MainModule
                 End If
             Next
         Next
+        SetParamsToMask()
     End Sub
 
     ''' <summary>Characters the value of the parameter can take in the input line.</summary>

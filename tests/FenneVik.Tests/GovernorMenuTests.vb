@@ -116,10 +116,44 @@ Public Class GovernorMenuTests
                           End Sub)
     End Sub
 
+    ''' <summary>The numbers of the parameters in the mask.</summary>
+    Private Shared Function MaskNumbers() As Integer()
+        Return sParams.Where(Function(p) p IsNot Nothing AndAlso p.bParamInMask).Select(Function(p) p.lNumber).ToArray()
+    End Function
+
     ''' <summary>The numbers of the parameters the list shows.</summary>
     Private Shared Function Shown(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid) As Integer()
         Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).Where(Function(r) flx.Rows(r).Visible AndAlso flx.Rows(r).UserData IsNot Nothing).Select(Function(r) sParams(CInt(flx.Rows(r).UserData)).lNumber).ToArray()
     End Function
+
+    ''' <summary>
+    ''' Regler > Maske ein/aus and Maske löschen: the rows selected in the lists go into the mask,
+    ''' which the lists then show alone, the menu checked; clearing empties the mask and switches
+    ''' it off, the lists show all again.
+    ''' </summary>
+    <Fact>
+    Public Sub MaskShowsTheSelectedRowsAndClearingEmptiesIt()
+        oOnline.RunOnline(Sub()
+                              ShowLists()
+                              Try
+                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
+                                  Dim lAll As Integer = Shown(flx).Length
+                                  flx.Rows(RowOf(flx, 100)).Selected = True
+                                  flx.Rows(RowOf(flx, 102)).Selected = True
+                                  Click(gfrmMain.MenuItemToggleMask)
+                                  Assert.Equal({100, 102}, MaskNumbers())
+                                  Assert.Equal({100, 102}, Shown(flx))
+                                  Assert.True(gfrmMain.MenuItemToggleMask.Checked)
+                                  Click(gfrmMain.MenuItemClearMask)
+                                  Assert.Empty(MaskNumbers())
+                                  Assert.Equal(lAll, Shown(flx).Length)
+                                  Assert.False(gfrmMain.MenuItemToggleMask.Checked)
+                              Finally
+                                  If bMaskOn Then ToggleMask(False)
+                                  CloseLists()
+                              End Try
+                          End Sub)
+    End Sub
 
     ''' <summary>
     ''' Regler > Suchen/Filter: the filter leaves in the lists only the parameters whose names hold
