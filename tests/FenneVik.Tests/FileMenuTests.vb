@@ -1,0 +1,292 @@
+Imports FenneVik
+
+''' <summary>
+''' Datei: the jobs of the file menu run through their menu items, a Timer acting as the user in
+''' the file dialogs and boxes they open; online on the device stand-in (OnlineToolTests.RunOnline),
+''' offline on a definition of the test (ModuleConfigTests.LoadDefinition).
+''' </summary>
+Public Class FileMenuTests
+    Implements IClassFixture(Of DeviceFixture), IDisposable
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+        ReadStartSettings()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ClearStartSettings()
+    End Sub
+
+    ''' <summary>
+    ''' The font of the lists and the file slots of the jobs (name or pattern) as the start reads
+    ''' them the first time (LoadIniFile).
+    ''' </summary>
+    Friend Shared Sub ReadStartSettings()
+        sFont.sName = sFontCourier
+        sFont.wSize = 9
+        For Each oSlot In {(0, "*.norrolix"), (1, "*.cfg"), (2, "*.dwn"), (18, "*.txt"), (27, "*.txt"), (28, "*.rec")}
+            sFileDlg(oSlot.Item1).sPath = Path.GetTempPath()
+            sFileDlg(oSlot.Item1).sFileName = oSlot.Item2
+        Next
+    End Sub
+
+    ''' <summary>Font, file slots and level as a fresh test process has them.</summary>
+    Friend Shared Sub ClearStartSettings()
+        sFont = Nothing
+        wAktLevel = 0
+        Array.Clear(sFileDlg, 0, sFileDlg.Length)
+    End Sub
+
+    ''' <summary>
+    ''' Runs oJob with a Timer acting as the user: every 50 ms oAnswer (if any) sees each visible
+    ''' window (the dialogs the job opens) and may answer it; a message box left open is confirmed with its
+    ''' default button. Returns the captions of those boxes. After 20 s the user gives up and closes
+    ''' the dialogs still open, so a job that does not go on fails its test rather than hang.
+    ''' </summary>
+    Friend Shared Function AsUser(ByVal oAnswer As Action(Of Form), ByVal oJob As Action) As List(Of String)
+        Dim sBoxes As New List(Of String)
+        Dim oWatch As Stopwatch = Stopwatch.StartNew()
+        Dim oUser As New Timer With {.Interval = 50}
+        AddHandler oUser.Tick, Sub()
+                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Visible).ToList()
+                                       If oWatch.ElapsedMilliseconds > 20000 Then
+                                           If frm.Modal Then frm.Close()
+                                           Continue For
+                                       End If
+                                       oAnswer?.Invoke(frm)
+                                       If frm.Visible AndAlso frm.GetType().Name = "MessageBoxForm" Then
+                                           sBoxes.Add(frm.Text)
+                                           CType(frm.AcceptButton, Button).PerformClick()
+                                       End If
+                                   Next
+                               End Sub
+        Try
+            oUser.Start()
+            oJob()
+        Finally
+            oUser.Dispose()
+        End Try
+        Return sBoxes
+    End Function
+
+    ''' <summary>The user of a file dialog: types sFile into its name box and confirms.</summary>
+    Friend Shared Sub EnterFileName(ByVal frm As Form, ByVal sFile As String)
+        If frm.GetType().Name <> "DialogForm" Then Exit Sub
+        Dim oControls As New List(Of Control)
+        Dim oAdd As Action(Of Control) = Nothing
+        oAdd = Sub(c)
+                   oControls.Add(c)
+                   For Each oChild As Control In c.Controls
+                       oAdd(oChild)
+                   Next
+               End Sub
+        oAdd(frm)
+        oControls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+        CType(frm.AcceptButton, Button).PerformClick()
+    End Sub
+
+    ''' <summary>A file of the lines sLines in the temp folder with the extension sExtension.</summary>
+    Friend Shared Function TempFile(ByVal sExtension As String, ByVal ParamArray sLines() As String) As String
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & sExtension)
+        File.WriteAllText(sFile, String.Join(vbCrLf, sLines) & vbCrLf)
+        Return sFile
+    End Function
+
+    ''' <summary>The value the unit gives for lNumber (read again from the unit).</summary>
+    Private Shared Function UnitValue(ByVal lNumber As Integer) As Double
+        sParams(GetParamIndexByNumber(lNumber)).fValue = -1
+        Assert.True(GetValue(lNumber))
+        Return sParams(GetParamIndexByNumber(lNumber)).fValue
+    End Function
+
+    ''' <summary>Runs oJob in the program (OnlineToolTests.RunInProgram) offline on a definition of three parameters.</summary>
+    Private Shared Sub RunOffline(ByVal oJob As Action)
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         ModuleConfigTests.LoadDefinition("[ParameterList]", "1;Engine speed;rpm;1;1;0;65535;0;6553.5;1;15000",
+                                                                          "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500", "2100;Droop;%;2;2;0;1000;0;100;1;40", "")
+                                         oJob()
+                                     End Sub)
+    End Sub
+
+    ''' <summary>The unit's answer to the next block of a program download at lOffset: 0 when its program has exactly lOffset bytes.</summary>
+    Private Shared Function ProgramBlockAnswer(ByVal lOffset As Integer) As Integer
+        Assert.True(InitCommunication())
+        Return CommCommand("D", ChrW(0) & WriteLong(lOffset))
+    End Function
+
+    ''' <summary>
+    ''' Datei > Parameterwerte laden online: the chosen value file goes to the unit (Load all in the
+    ''' load window); a file of another type is refused with a box and leaves the unit as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub LoadParamsWritesTheFileToTheUnitAndRefusesAnotherFileType()
+        Dim sValues As String = TempFile(".norrolix", "[Parameter]", "100;1450;Rated speed;rpm")
+        Dim sOther As String = TempFile(".txt", "[Parameter]", "100;1400;Rated speed;rpm")
+        Dim sFile As String = sValues
+        Try
+            oOnline.RunOnline(Sub()
+                                  wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                  Dim sBoxes = AsUser(Sub(frm)
+                                                          EnterFileName(frm, sFile)
+                                                          If TypeOf frm Is frmParamLoad Then CType(frm, frmParamLoad).cmdLoadAll.PerformClick()
+                                                      End Sub,
+                                                      Sub()
+                                                          gfrmMain.MenuItemLoadParam_Click(Nothing, Nothing)
+                                                          Assert.Equal(1450.0, UnitValue(100))
+                                                          sFile = sOther
+                                                          gfrmMain.MenuItemLoadParam_Click(Nothing, Nothing)
+                                                      End Sub)
+                                  Assert.Contains(sLanguage(99), sBoxes)
+                                  Assert.Equal(1450.0, UnitValue(100))
+                              End Sub)
+        Finally
+            File.Delete(sValues)
+            File.Delete(sOther)
+        End Try
+    End Sub
+
+    ''' <summary>Datei > Konfiguration speichern: the file holds the numbers of the parameters in the mask, one a line.</summary>
+    <Fact>
+    Public Sub SaveConfigWritesTheNumbersOfTheMask()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".cfg")
+        RunOffline(Sub()
+                       sParams(ParamExist(100)).bParamInMask = True
+                       sParams(ParamExist(2100)).bParamInMask = True
+                       Assert.Empty(AsUser(Sub(frm) EnterFileName(frm, sFile), Sub() gfrmMain.MenuItemSaveConfig.PerformClick()))
+                   End Sub)
+        Try
+            Assert.Equal({"100", "2100"}, File.ReadAllLines(sFile).Select(Function(s) s.Trim()))
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>Datei > Parameteradressen speichern (no mask on): a line for each parameter with its number, name and address.</summary>
+    <Fact>
+    Public Sub SaveParamAddressWritesEachParametersAddress()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+        RunOffline(Sub() Assert.Empty(AsUser(Sub(frm) EnterFileName(frm, sFile), Sub() gfrmMain.MenuItemSaveParamAddress.PerformClick())))
+        Try
+            Assert.Equal({"1" & vbTab & "Engine speed" & vbTab & "0x4", "100" & vbTab & "Rated speed" & vbTab & "0x190", "2100" & vbTab & "Droop" & vbTab & "0x20D0"},
+                         File.ReadAllLines(sFile).Where(Function(s) s <> ""))
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>Datei > Dateiformat konvertieren: a .norrolix file gets its coded .hzc twin holding the same text.</summary>
+    <Fact>
+    Public Sub ConvertFileFormatWritesTheCodedTwin()
+        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1450;Rated speed;rpm")
+        Dim sCoded As String = Path.ChangeExtension(sFile, ".hzc")
+        Try
+            RunOffline(Sub()
+                           Assert.Equal({"FenneVik"}, AsUser(Sub(frm) EnterFileName(frm, sFile), Sub() gfrmMain.MenuItemConvertFileFormat.PerformClick()))
+                           Assert.Equal(File.ReadAllText(sFile), GetContentFromFile(sCoded))
+                       End Sub)
+        Finally
+            File.Delete(sFile)
+            File.Delete(sCoded)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Datei > CSS-Datalogger konvertieren: the logger's columns of parameter numbers become the
+    ''' parameters of a recorder file, its rows the samples from the first time on.
+    ''' </summary>
+    <Fact>
+    Public Sub CssDataloggerConverterWritesARecorderFile()
+        Dim sLogger As String = TempFile(".csv", "Time;1;100", "1700000000;1500;1450", "1700000002;1510;1450")
+        Dim sRecord As String = Path.ChangeExtension(sLogger, ".rec")
+        Try
+            RunOffline(Sub()
+                           bVersionInit = True
+                           ' The main window has its window, as the start shows it: the result opens in the record viewer through it.
+                           Dim h As IntPtr = gfrmMain.Handle
+                           Assert.Equal({sLanguage(40)}, AsUser(Sub(frm) EnterFileName(frm, If(frm.Text = sLanguage(2053), sRecord, sLogger)), Sub() gfrmMain.MenuItemCSSDataloggerConverter.PerformClick()))
+                           gfrmDBViewer.Close()   ' the viewer, given the result, asked to make a record database of it (sLanguage(40))
+                           Dim sLines() As String = File.ReadAllLines(sRecord)
+                           Assert.Contains("1,""Engine speed"",""rpm"",0,6553.5,0,6553.5,""0.0""", sLines)
+                           Assert.Equal({"0.000" & vbTab & "1500" & vbTab & "1450", "2.000" & vbTab & "1510" & vbTab & "1450"}, sLines.SkipWhile(Function(s) s <> "[Data]").Skip(1).Take(2))
+                       End Sub)
+        Finally
+            File.Delete(sLogger)
+            File.Delete(sRecord)
+            File.Delete(sRecord & "db")
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Datei > Programm laden and Anwenderprogramm laden: the chosen file goes to the unit, which
+    ''' restarts with it; it then holds all the file's bytes (takes a next block only at their end).
+    ''' </summary>
+    <Fact>
+    Public Sub LoadProgramAndUserProgramDownloadTheFileToTheUnit()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".dwn")
+        Try
+            oOnline.RunOnline(Sub()
+                                  For Each oJob In {(gfrmMain.MenuItemLoadProg, 300), (gfrmMain.MenuItemLoadUserProg, 200)}
+                                      File.WriteAllBytes(sFile, Enumerable.Range(0, oJob.Item2).Select(Function(i) CByte(i Mod 256)).ToArray())
+                                      Assert.Empty(AsUser(Sub(frm) EnterFileName(frm, sFile), Sub() oJob.Item1.PerformClick()))
+                                      Assert.False(bOnline)
+                                      Assert.Equal(0, ProgramBlockAnswer(oJob.Item2))
+                                  Next
+                              End Sub)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>Datei > Programm im Regler loeschen, answered Yes: the unit's program is gone (it takes a program from offset 0 again).</summary>
+    <Fact>
+    Public Sub EraseProgramInGovEmptiesTheUnitsProgram()
+        oOnline.RunOnline(Sub()
+                              ' a program of three bytes in the unit
+                              Assert.Equal(0, CommCommand("X", ChrW(0)))
+                              Assert.Equal(0, CommCommand("D", ChrW(0) & WriteLong(0) & "abc"))
+                              AsUser(Sub(frm)
+                                         If frm.GetType().Name = "MessageBoxForm" Then frm.Controls.OfType(Of Button)().First(Function(b) b.Text = "Yes").PerformClick()
+                                     End Sub,
+                                     Sub() gfrmMain.MenuItemEraseProgInGov_Click(Nothing, Nothing))
+                              Assert.False(bOnline)
+                              Assert.Equal(0, ProgramBlockAnswer(0))
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A value typed into a parameter list online goes to the unit (the four lists as the main
+    ''' window makes them, filled as a connection fills them).
+    ''' </summary>
+    <Fact>
+    Public Sub EditingAValueInAParameterListWritesItToTheUnit()
+        oOnline.RunOnline(Sub()
+                              wAktLevel = GetMaxLevel(wDongleAccessMode)
+                              Try
+                                  Assert.Empty(AsUser(Nothing,
+                                                      Sub()
+                                                          For i As Short = 0 To 3
+                                                              wGlobalHandOver = i
+                                                              frmLvwListe(i) = New frmSevList()
+                                                              frmLvwListe(i).Show()
+                                                          Next
+                                                          AllListsRebuild()
+                                                          Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(sParams(GetParamIndexByNumber(100)).wListNumber)._sevList_0
+                                                          Dim lRow As Integer = Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).First(Function(r) Equals(flx.Rows(r).UserData, GetParamIndexByNumber(100)))
+                                                          Assert.True(flx.StartEditing(lRow, flx.Cols("Value").Index))
+                                                          flx.Editor.Text = "1480"
+                                                          flx.FinishEditing()
+                                                      End Sub))
+                                  Assert.Equal(1480.0, UnitValue(100))
+                              Finally
+                                  For i As Integer = 0 To 3
+                                      If frmLvwListe(i) IsNot Nothing Then frmLvwListe(i).Dispose()
+                                      frmLvwListe(i) = Nothing
+                                  Next
+                              End Try
+                          End Sub)
+    End Sub
+
+End Class
