@@ -53,10 +53,10 @@ Public Class CleanMachineTests
 
     ''' <summary>
     ''' The start's InitPath leaves the data folder as an install would: its sub-folders and the
-    ''' shipped version file, which Regler > Ohne Regler then lists and loads (SetNewVersion).
+    ''' shipped version file (Regler > Ohne Regler picking it: ConnectTests).
     ''' </summary>
     <Fact>
-    Public Sub StartPreparesTheDataFolderAndOhneReglerLoadsTheShippedVersion()
+    Public Sub StartPreparesTheDataFolderWithTheShippedVersion()
         RunInProgram(Sub()
                          InitPath()
                          Dim sVersionFile As String = sApplicationDataPath & "\025803E9._pp"
@@ -67,16 +67,7 @@ Public Class CleanMachineTests
                          InitPath()
                          Assert.True(Directory.Exists(sApplicationDataPath & "\Record Sets"))
                          Assert.True(Directory.Exists(sApplicationDataPath & "\PLCEditor"))
-
-                         Assert.True(GetDataBaseVersions() > 0)
-                         Dim sPaths As List(Of String) = Nothing
-                         BuildVersionLists(2, sPaths)
-                         Assert.Contains(sPaths, Function(s) s.EndsWith("\025803E9._pp"))
-
-                         Assert.True(SetNewVersion("025803E9._pp", "", False, False))
-                         Assert.Equal(&H258, sVersion.lHardwareTyp)
-                         Assert.Equal(2, sVersion.lHardware)
-                         Assert.Equal("Rated speed", sParams(GetParamIndexByNumber(100)).sName)
+                         Assert.True(File.Exists(sVersionFile))
                      End Sub)
     End Sub
 
