@@ -168,8 +168,12 @@ Public Class GraphTests
     Public Sub ValveCurrentDrawsTheUnitsInjectionCurrent()
         RunMenu(oOnline, Function() gfrmMain.MenuItemMVCurrent,
                 Sub()
-                    Tick(gfrmMain.MainTimer)
                     With gfrmMVCurrent.chaGraph.ChartGroups(0).ChartData(0)
+                        ' a pass may find the unit's answer not yet there: the next pass reads it
+                        For i As Integer = 1 To 20
+                            Tick(gfrmMain.MainTimer)
+                            If .PointData.Length = 200 Then Exit For
+                        Next
                         Assert.Equal(200, .PointData.Length)
                         Assert.InRange(Enumerable.Range(0, 200).Max(Function(i) CDbl(.Y(i))), 15.5, 17.0)
                     End With
