@@ -1,0 +1,140 @@
+Imports FenneVik
+
+''' <summary>
+''' Menu Fehler on the device stand-in, through frmMain's menu items: the unit (025803E9.par) holds a
+''' current error in parameter 20 and two stored errors. Each test has a unit of its own, as clearing
+''' and erasing change it.
+''' </summary>
+Public Class ErrorWindowTests
+    Implements IDisposable
+
+    Private ReadOnly oDevice As New DeviceFixture()
+    Private ReadOnly oOnline As New OnlineToolTests(oDevice)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        oDevice.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Runs oTest online (OnlineToolTests.RunOnline) with the main window on screen, as its child
+    ''' windows load only then (without the program start its Load runs), and the list font its
+    ''' Load reads (LoadIniFile's default size).
+    ''' </summary>
+    Friend Shared Sub RunShown(ByVal oOnline As OnlineToolTests, ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
+        oOnline.RunOnline(Sub()
+                              sFont.sName = Drawing.SystemFonts.DefaultFont.Name
+                              sFont.wSize = 9
+                              RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
+                              gfrmMain.Show()
+                              Try
+                                  oTest()
+                              Finally
+                                  sFont = Nothing
+                              End Try
+                          End Sub, lStale)
+    End Sub
+
+    ''' <summary>Runs oAction with a Timer that answers each message box with eAnswer.</summary>
+    Friend Shared Sub AnswerBoxes(ByVal eAnswer As DialogResult, ByVal oAction As Action)
+        Dim oUser As New Timer With {.Interval = 50}
+        AddHandler oUser.Tick, Sub()
+                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).ToList()
+                                       frm.DialogResult = eAnswer
+                                   Next
+                               End Sub
+        Try
+            oUser.Start()
+            oAction()
+        Finally
+            oUser.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>A Timer that answers the program's file dialog: sFile typed as the file name, then Save (or Open).</summary>
+    Friend Shared Function SaveAsTimer(ByVal sFile As String) As Timer
+        Dim oUser As New Timer With {.Interval = 50}
+        AddHandler oUser.Tick, Sub()
+                                   Dim frm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name.Contains("DialogForm") AndAlso f.Visible)
+                                   If frm Is Nothing Then Exit Sub
+                                   Dim oAll As New List(Of Control)
+                                   Dim oWalk As Action(Of Control) = Sub(c)
+                                                                         oAll.Add(c)
+                                                                         For Each ch As Control In c.Controls
+                                                                             oWalk(ch)
+                                                                         Next
+                                                                     End Sub
+                                   oWalk(frm)
+                                   oAll.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = sFile
+                                   oAll.OfType(Of Button)().First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                               End Sub
+        Return oUser
+    End Function
+
+    ''' <summary>Fehler > Aktuelle Fehler: the window's main loop reads the error parameters from the unit and lists the one set.</summary>
+    <Fact>
+    Public Sub CurrentErrorsListTheUnitsErrorParameter()
+        RunShown(oOnline, Sub()
+                              gfrmMain.MenuItemCurrentErrors.PerformClick()
+                              Try
+                                  Assert.Equal(1, gfrmCurrentErrors.flxGrgCurrentErrors.Rows.Count)
+                                  gfrmCurrentErrors.MainLoop()
+                                  Assert.Equal("20", CStr(gfrmCurrentErrors.flxGrgCurrentErrors(1, 0)))
+                                  Assert.Equal("Current errors", CStr(gfrmCurrentErrors.flxGrgCurrentErrors(1, 1)))
+                              Finally
+                                  gfrmCurrentErrors.Close()
+                                  gfrmCurrentErrors.Dispose()
+                              End Try
+                          End Sub, 20)
+    End Sub
+
+    ''' <summary>
+    ''' Fehler > Fehlerspeicher: the window reads the unit's error memory when it opens, Speichern
+    ''' writes the list to the file chosen, and Aktualisieren reads the memory again.
+    ''' </summary>
+    <Fact>
+    Public Sub StoredErrorsListSaveAndRefreshTheUnitsMemory()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "stored_" & Guid.NewGuid().ToString("N") & ".txt")
+        Dim oUser As Timer = SaveAsTimer(sFile)
+        RunShown(oOnline, Sub()
+                              gfrmMain.MenuItemStoredErrors.PerformClick()
+                              Try
+                                  Assert.Equal({"20", "21"}, {CStr(gfrmStoredErrors.flxStoreErrors(1, 0)), CStr(gfrmStoredErrors.flxStoreErrors(2, 0))})
+                                  oUser.Start()
+                                  gfrmStoredErrors.cmdSave.PerformClick()
+                                  Dim sLines() As String = File.ReadAllLines(sFile)
+                                  Assert.Equal(3, sLines.Length)
+                                  Assert.StartsWith("20" & vbTab & "0x2" & vbTab & "[1]  Actuator", sLines(1))
+                                  Assert.Equal(0, CommEraseError())
+                                  gfrmStoredErrors.cmdActualize.PerformClick()
+                                  Assert.Equal(1, gfrmStoredErrors.flxStoreErrors.Rows.Count)
+                              Finally
+                                  oUser.Dispose()
+                                  gfrmStoredErrors.Close()
+                                  gfrmStoredErrors.Dispose()
+                                  File.Delete(sFile)
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>Fehler > Aktuelle Fehler quittieren: the unit's error parameters are 0 afterwards.</summary>
+    <Fact>
+    Public Sub ClearErrorsSetsTheUnitsErrorParameterToZero()
+        oOnline.RunOnline(Sub()
+                              AnswerBoxes(DialogResult.OK, Sub() gfrmMain.MenuItemClearError.PerformClick())
+                              sParams(GetParamIndexByNumber(20)).fValue = -1
+                              GetValue(20, False)
+                              Assert.Equal(0.0, CDbl(sParams(GetParamIndexByNumber(20)).fValue))
+                          End Sub)
+    End Sub
+
+    ''' <summary>Fehler > Fehlerspeicher löschen, answered Yes: the unit's error memory is empty afterwards.</summary>
+    <Fact>
+    Public Sub EraseErrorMemoryEmptiesTheUnitsMemory()
+        oOnline.RunOnline(Sub()
+                              AnswerBoxes(DialogResult.Yes, Sub() gfrmMain.MenuItemEraseError.PerformClick())
+                              Assert.Equal(0, CommGetErrorMemory())
+                              Assert.Equal(0, CInt(wErrorCount))
+                          End Sub)
+    End Sub
+
+End Class
