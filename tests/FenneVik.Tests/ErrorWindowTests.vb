@@ -1,7 +1,7 @@
 Imports FenneVik
 
 ''' <summary>
-''' Menu Fehler on the device stand-in, through frmMain's menu items: the unit (025803E9.par) holds a
+''' Menu Error on the device stand-in, through frmMain's menu items: the unit (025803E9.par) holds a
 ''' current error in parameter 20 and two stored errors. Each test has a unit of its own, as clearing
 ''' and erasing change it.
 ''' </summary>
@@ -17,28 +17,33 @@ Public Class ErrorWindowTests
 
     ''' <summary>
     ''' Runs oTest online (OnlineToolTests.RunOnline) with the main window on screen, as its child
-    ''' windows load only then (without the program start its Load runs), and the list font its
-    ''' Load reads (LoadIniFile's default size).
+    ''' windows load only then (without the program start its Load runs), and the list and desktop
+    ''' fonts its Load reads (LoadIniFile's default sizes).
     ''' </summary>
     Friend Shared Sub RunShown(ByVal oOnline As OnlineToolTests, ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
         oOnline.RunOnline(Sub()
                               sFont.sName = Drawing.SystemFonts.DefaultFont.Name
                               sFont.wSize = 9
+                              sDesktopFont.sName = sFont.sName
+                              sDesktopFont.wSize = 8
                               RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
                               gfrmMain.Show()
                               Try
                                   oTest()
                               Finally
                                   sFont = Nothing
+                                  sDesktopFont = Nothing
                               End Try
                           End Sub, lStale)
     End Sub
 
-    ''' <summary>Runs oAction with a Timer that answers each message box with eAnswer.</summary>
-    Friend Shared Sub AnswerBoxes(ByVal eAnswer As DialogResult, ByVal oAction As Action)
+    ''' <summary>Runs oAction with a Timer that answers each message box with eAnswer; returns the boxes' texts.</summary>
+    Friend Shared Function AnswerBoxes(ByVal eAnswer As DialogResult, ByVal oAction As Action) As List(Of String)
+        Dim sTexts As New List(Of String)
         Dim oUser As New Timer With {.Interval = 50}
         AddHandler oUser.Tick, Sub()
                                    For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).ToList()
+                                       sTexts.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm)))
                                        frm.DialogResult = eAnswer
                                    Next
                                End Sub
@@ -48,7 +53,8 @@ Public Class ErrorWindowTests
         Finally
             oUser.Dispose()
         End Try
-    End Sub
+        Return sTexts
+    End Function
 
     ''' <summary>A Timer that answers the program's file dialog: sFile typed as the file name, then Save (or Open).</summary>
     Friend Shared Function SaveAsTimer(ByVal sFile As String) As Timer
@@ -70,7 +76,7 @@ Public Class ErrorWindowTests
         Return oUser
     End Function
 
-    ''' <summary>Fehler > Aktuelle Fehler: the window's main loop reads the error parameters from the unit and lists the one set.</summary>
+    ''' <summary>Error > Aktuelle Fehler: the window's main loop reads the error parameters from the unit and lists the one set.</summary>
     <Fact>
     Public Sub CurrentErrorsListTheUnitsErrorParameter()
         RunShown(oOnline, Sub()
@@ -83,12 +89,13 @@ Public Class ErrorWindowTests
                               Finally
                                   gfrmCurrentErrors.Close()
                                   gfrmCurrentErrors.Dispose()
+                                  gfrmCurrentErrors = Nothing
                               End Try
                           End Sub, 20)
     End Sub
 
     ''' <summary>
-    ''' Fehler > Fehlerspeicher: the window reads the unit's error memory when it opens, Speichern
+    ''' Error > Fehlerspeicher: the window reads the unit's error memory when it opens, Speichern
     ''' writes the list to the file chosen, and Aktualisieren reads the memory again.
     ''' </summary>
     <Fact>
@@ -111,12 +118,13 @@ Public Class ErrorWindowTests
                                   oUser.Dispose()
                                   gfrmStoredErrors.Close()
                                   gfrmStoredErrors.Dispose()
+                                  gfrmStoredErrors = Nothing
                                   File.Delete(sFile)
                               End Try
                           End Sub)
     End Sub
 
-    ''' <summary>Fehler > Aktuelle Fehler quittieren: the unit's error parameters are 0 afterwards.</summary>
+    ''' <summary>Error > Aktuelle Fehler löschen: the unit's error parameters are 0 afterwards.</summary>
     <Fact>
     Public Sub ClearErrorsSetsTheUnitsErrorParameterToZero()
         oOnline.RunOnline(Sub()
@@ -127,7 +135,7 @@ Public Class ErrorWindowTests
                           End Sub)
     End Sub
 
-    ''' <summary>Fehler > Fehlerspeicher löschen, answered Yes: the unit's error memory is empty afterwards.</summary>
+    ''' <summary>Error > Fehlerspeicher löschen, answered Yes: the unit's error memory is empty afterwards.</summary>
     <Fact>
     Public Sub EraseErrorMemoryEmptiesTheUnitsMemory()
         oOnline.RunOnline(Sub()

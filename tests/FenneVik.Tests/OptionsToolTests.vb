@@ -1,0 +1,235 @@
+Imports System.Reflection
+Imports FenneVik
+
+''' <summary>
+''' Menus Options and Info through frmMain's menu items, online on the device stand-in where the
+''' job needs the unit. What a test's windows save goes to a registry key of its own (an instance
+''' key, as a second program instance has), removed after the test.
+''' </summary>
+Public Class OptionsToolTests
+    Implements IClassFixture(Of DeviceFixture), IDisposable
+
+    Private ReadOnly oOnline As OnlineToolTests
+    Private ReadOnly sOldInstanceKey As String = sInstanceRegKey
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+        sInstanceRegKey = "FenneVik 2000\Instance Tests " & Guid.NewGuid().ToString("N")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\" & sInstanceRegKey, False)
+        sInstanceRegKey = sOldInstanceKey
+    End Sub
+
+    Private Shared Sub RunInProgram(ByVal oTest As Action)
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c), oTest)
+    End Sub
+
+    ''' <summary>Clicks oItem and answers the modal window of type T it opens with oUser, from a Timer as a user would.</summary>
+    Private Shared Sub ClickAndAnswer(Of T As Form)(ByVal oItem As ToolStripItem, ByVal oUser As Action(Of T))
+        Dim oTimer As New Timer With {.Interval = 50}
+        AddHandler oTimer.Tick, Sub()
+                                    Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                    If frm Is Nothing Then Exit Sub
+                                    oTimer.Stop()
+                                    oUser(frm)
+                                End Sub
+        Try
+            oTimer.Start()
+            oItem.PerformClick()
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>In the program, clicks the menu item oItem names and returns what oRead reads from the modal window of type T it opens, which then closes.</summary>
+    Private Shared Function ReadDialog(Of T As Form)(ByVal oItem As Func(Of ToolStripItem), ByVal oRead As Func(Of T, String())) As String()
+        Dim sRead() As String = Nothing
+        RunInProgram(Sub() ClickAndAnswer(Of T)(oItem(), Sub(frm)
+                                                              sRead = oRead(frm)
+                                                              frm.Close()
+                                                          End Sub))
+        Return sRead
+    End Function
+
+    ''' <summary>
+    ''' Online with the main window shown (ErrorWindowTests.RunShown): clicks the menu item oItem
+    ''' names, runs oCheck on the child window of type T it opened, then closes that window.
+    ''' </summary>
+    Private Sub CheckChild(Of T As Form)(ByVal oItem As Func(Of ToolStripItem), ByVal oCheck As Action(Of T), ByVal ParamArray lStale() As Integer)
+        ErrorWindowTests.RunShown(oOnline, Sub()
+                                               oItem().PerformClick()
+                                               Dim frm As T = gfrmMain.MdiChildren.OfType(Of T)().Single()
+                                               Try
+                                                   oCheck(frm)
+                                               Finally
+                                                   frm.Close()
+                                                   frm.Dispose()
+                                               End Try
+                                           End Sub, lStale)
+    End Sub
+
+    ''' <summary>
+    ''' Options > Einstellungen on the UDP link (on the serial link the port list asks WMI): the
+    ''' delay typed for the legacy protocol is the program's delay after OK and is kept for the
+    ''' next start.
+    ''' </summary>
+    <Fact>
+    Public Sub OptionsKeepTheDelayTyped()
+        Dim wOldDelay As Short = wDelayTime, wOldLegacy As Short = wLegacySupport
+        RunInProgram(Sub()
+                         wDefComm = 6
+                         Try
+                             ClickAndAnswer(Of frmOptions)(gfrmMain.MenuItemOptions, Sub(frm)
+                                                                                         frm.chkCommLegacySupport.Checked = True
+                                                                                         frm.txtDelay.Text = "17"
+                                                                                         GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtDelay, {New KeyPressEventArgs(ChrW(13))})
+                                                                                         frm.cmdOk.PerformClick()
+                                                                                     End Sub)
+                             Assert.Equal(17, CInt(wDelayTime))
+                             Assert.Equal(17, CInt(GetRegistry("Options", "DelayTime", 0)))
+                         Finally
+                             wDefComm = 0
+                             wDelayTime = wOldDelay
+                             wLegacySupport = wOldLegacy
+                         End Try
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Options > Kurve-Aufzeichnung: engine speed entered, a file chosen (Durchsuchen), Start and
+    ''' Stop; the file holds the samples the window's main loop read from the unit.
+    ''' </summary>
+    <Fact>
+    Public Sub RecorderRecordsTheUnitsValuesIntoTheFileChosen()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "rec_" & Guid.NewGuid().ToString("N") & ".rec")
+        Dim oUser As Timer = ErrorWindowTests.SaveAsTimer(sFile)
+        Try
+            CheckChild(Of frmRecorder)(Function() gfrmMain.MenuItemRecorder,
+                                       Sub(frm)
+                                           Assert.True(frm.FlxGrd.StartEditing(1, 1))
+                                           frm.FlxGrd.Editor.Text = "1"
+                                           frm.FlxGrd.FinishEditing()
+                                           oUser.Start()
+                                           frm.cmdRecBrowse.PerformClick()
+                                           oUser.Stop()
+                                           frm.cmdRecorder.PerformClick()
+                                           For i As Integer = 1 To 5
+                                               Threading.Thread.Sleep(20)
+                                               frm.MainLoop()
+                                           Next
+                                           frm.cmdRecorder.PerformClick()
+                                           frm.MainLoop()
+                                           Dim sLines() As String = File.ReadAllLines(sFile)
+                                           Assert.True(sLines.Count(Function(s) s.EndsWith(vbTab & "1500")) >= 5, String.Join(vbLf, sLines))
+                                       End Sub, 1)
+        Finally
+            oUser.Dispose()
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>Options > Comm Data Logger: switched on from its menu it lists the requests to the unit and the answers, switched off it says so.</summary>
+    <Fact>
+    Public Sub CommDataLoggerListsTheRequestsWhileOn()
+        CheckChild(Of frmCommDebug)(Function() gfrmMain.MenuItemCommDebug,
+                                    Sub(frm)
+                                        GetValue(100, False)
+                                        gfrmMain.MenuItemCommDebug.PerformClick()
+                                        Dim sItems As List(Of String) = frm.lstCommDebug.Items.Cast(Of String)().ToList()
+                                        Assert.False(bCommDebug)
+                                        Assert.Contains(sItems, Function(s) s.Contains(" > 70 04 00 64 00 "))
+                                        Assert.Contains(sItems, Function(s) s.Contains(" < 06 00 DC 05 00 00 "))
+                                        Assert.Contains("Logging Stopped", sItems.Last())
+                                    End Sub)
+    End Sub
+
+    ''' <summary>Options > Show Memory: the window shows the unit's memory from address 0 (its table's values as longs).</summary>
+    <Fact>
+    Public Sub ShowMemoryListsTheUnitsMemory()
+        CheckChild(Of frmMemory)(Function() gfrmMain.MenuItemMemory,
+                                 Sub(frm)
+                                     Assert.Equal(64, frm.lstMemory.Items.Count)
+                                     Assert.StartsWith("  0x00000000   98 3A 00 00", CStr(frm.lstMemory.Items(0)))
+                                 End Sub)
+    End Sub
+
+    ''' <summary>Info > Sitzung Info: the link, its state and the unit's system as connected.</summary>
+    <Fact>
+    Public Sub SessionInfoShowsTheLinkAndTheUnit()
+        CheckChild(Of frmSessionInfo)(Function() gfrmMain.MenuItemSessionInfo,
+                                      Sub(frm)
+                                          Dim oText As Func(Of String, String) = Function(sName) frm.Controls.Find(sName, True)(0).Text
+                                          Assert.Equal("UDP", oText("lblShowPort"))
+                                          Assert.Equal(sLanguage(134), oText("lblShowState"))
+                                          Assert.Equal(sProperties.sSystemName, oText("lblShowGovSystem"))
+                                          Assert.NotEqual("", sProperties.sSystemName)
+                                      End Sub)
+    End Sub
+
+    ''' <summary>Info > Info: the program's version and the key the start found (demo: its identifier, level 4 for all software).</summary>
+    <Fact>
+    Public Sub InfoShowsTheVersionAndTheKeysAccess()
+        Dim sShown() As String = ReadDialog(Of frmInfo)(Function() gfrmMain.MenuItemInfo, Function(frm) {frm.lblShowVersion.Text, frm.lblShowIdentifier.Text, CStr(frm.flxListInfo(1, 0)), CStr(frm.flxListInfo(1, 1))})
+        Dim oVersion As Version = GetType(frmMain).Assembly.GetName().Version
+        Assert.Equal({oVersion.Major & "." & oVersion.Minor & "." & oVersion.Build, CStr(Hardlock.GetIdentifier), "4", " " & sLanguage(343)}, sShown)
+    End Sub
+
+    ''' <summary>Info > Was ist neu?: the release notes, one line a line of the resource.</summary>
+    <Fact>
+    Public Sub NewsShowsTheReleaseNotes()
+        Dim sLines() As String = ReadDialog(Of frmAnnounce)(Function() gfrmMain.MenuItemNews, Function(frm) frm.txtNews.Lines)
+        Assert.Equal(FenneVik.My.Resources.news_en.Split(ChrW(10)).Select(Function(s) s.TrimEnd(ChrW(13))).ToArray(), sLines)
+    End Sub
+
+    ''' <summary>Info > Check for Update with no network (as here): the box says the update server cannot be reached.</summary>
+    <Fact>
+    Public Sub UpdateCheckWithoutNetworkSaysSo()
+        RunInProgram(Sub()
+                         Dim sOldURL As String = sUpdateURL
+                         Try
+                             LookForUpdate(gfrmMain, True)
+                             Assert.Equal({sLanguage(1674)}, ErrorWindowTests.AnswerBoxes(DialogResult.OK, Sub() gfrmMain.MenuItemCheckForUpdate.PerformClick()))
+                         Finally
+                             MyUpdater.ParentForm = Nothing
+                             sUpdateURL = sOldURL
+                         End Try
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Options > CSS Datalogger Timestamp Adjust on the CAN link (the adapter stand-in): five frames of
+    ''' identifier 1FFFFFFF with marker 1 and the milliseconds since 2020 less an hour, as another
+    ''' client on the net receives them. The net goes again, so the adapter is as a fresh start finds it.
+    ''' </summary>
+    <Fact>
+    Public Sub CssTimestampAdjustSendsTheTimeOnTheCanNet()
+        RunInProgram(Sub()
+                         InitCAN(False, 0, 255, False)
+                         Dim cListener, cNet As Byte
+                         Try
+                             Assert.True(bCannInit)
+                             Assert.Equal(0, CanApi2.RegisterClient("Tests", 0, cListener))
+                             Assert.Equal(0, CanApi2.ConnectToNet(cListener, sCanNetName, cNet))
+                             Dim sRange As New CanApi2.TCANMsg With {.lIdentifier = &H1FFFFFFF, .cMsgType = 2}
+                             Assert.Equal(0, CanApi2.RegisterMsg(cListener, cNet, sRange, sRange))
+                             Dim lNow As Long = (DateDiff("s", DateSerial(2020, 1, 1), Now) - 3600) * 1000
+                             ErrorWindowTests.AnswerBoxes(DialogResult.OK, Sub() gfrmMain.MenuItemCSSTimeStampAdjust.PerformClick())
+                             Dim lTimes As New List(Of Long)
+                             Dim sMsg As CanApi2.TCANMsg, cRcvNet As Byte, sTime As CanApi2.TCANTimestamp
+                             Do While CanApi2.Read(cListener, sMsg, cRcvNet, sTime) = 0
+                                 Assert.Equal({&H1FFFFFFF, 6, 1}, {sMsg.lIdentifier, sMsg.cDataLength, sMsg.cData(0)})
+                                 lTimes.Add(BitConverter.ToInt64(sMsg.cData.Skip(1).Take(5).Concat({0, 0, 0}).ToArray(), 0))
+                             Loop
+                             Assert.Equal(5, lTimes.Count)
+                             Assert.InRange(lTimes(0) - lNow, 0, 5000)
+                         Finally
+                             CanApi2.RemoveClient(cListener)
+                             CanDisconnect()
+                             CanApi2.RemoveNet(cCanNet)
+                         End Try
+                     End Sub)
+    End Sub
+
+End Class
