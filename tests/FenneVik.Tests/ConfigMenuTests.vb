@@ -1,0 +1,226 @@
+Imports System.Drawing
+Imports System.Reflection
+Imports C1.Win.C1FlexGrid
+Imports FenneVik
+
+''' <summary>
+''' Regler > Konfiguration, each screen opened by its menu item online on the device stand-in
+''' (025803E9.par): the screen shows the unit's parameters and an edited value reaches the unit.
+''' </summary>
+Public Class ConfigMenuTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+    End Sub
+
+    ''' <summary>Runs oJob while a user closes each message box and otherwise does oUser (every 50 ms).</summary>
+    Private Shared Sub RunWithUser(ByVal oJob As Action, Optional ByVal oUser As Action = Nothing)
+        Dim oTimer As New Timer With {.Interval = 50}
+        AddHandler oTimer.Tick, Sub()
+                                    Dim oBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
+                                    If oBox IsNot Nothing Then
+                                        oBox.Close()
+                                    ElseIf oUser IsNot Nothing Then
+                                        oUser()
+                                    End If
+                                End Sub
+        Try
+            oTimer.Start()
+            oJob()
+        Finally
+            oTimer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the Konfiguration menu's item sItem in the main window on screen (shown without the
+    ''' program start its Load runs), a box it shows closed (RunWithUser); the child window it opened.
+    ''' </summary>
+    Private Shared Function OpenByMenu(ByVal sItem As String, Optional ByVal oUser As Action = Nothing) As Form
+        If Not gfrmMain.Visible Then
+            RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
+            gfrmMain.Show()
+        End If
+        RunWithUser(AddressOf gfrmMain.MenuItemAdjustment.DropDownItems(sItem).PerformClick, oUser)
+        Return gfrmMain.MdiChildren.LastOrDefault()
+    End Function
+
+    ''' <summary>The value parameter lNumber has in the unit, read from it (the table's value put out of date first).</summary>
+    Private Shared Function UnitValue(ByVal lNumber As Integer) As Double
+        sParams(GetParamIndexByNumber(lNumber)).fValue = -1
+        Assert.True(GetValue(lNumber))
+        Return sParams(GetParamIndexByNumber(lNumber)).fValue
+    End Function
+
+    ''' <summary>
+    ''' Opens the screen of sItem, lets oCheck look at what it shows, types sText into its box sBox
+    ''' and presses Enter, as the user does; the value lNumber then has in the unit.
+    ''' </summary>
+    Private Shared Function EnterInScreen(ByVal sItem As String, ByVal oCheck As Action(Of Form), ByVal sBox As String, ByVal sText As String, ByVal lNumber As Integer) As Double
+        Dim frm As Form = OpenByMenu(sItem)
+        Try
+            oCheck(frm)
+            Dim oBox As Control = frm.Controls.Find(sBox, True)(0)
+            oBox.Text = sText
+            GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oBox, {New KeyPressEventArgs(ChrW(Keys.Enter))})
+            Return UnitValue(lNumber)
+        Finally
+            frm.Close()
+        End Try
+    End Function
+
+    ''' <summary>The texts of column lCol in the first lRows rows under the grid's fixed rows.</summary>
+    Private Shared Function Column(ByVal flx As C1FlexGrid, ByVal lCol As Integer, ByVal lRows As Integer) As String()
+        Return Enumerable.Range(flx.Rows.Fixed, lRows).Select(Function(r) CStr(flx(r, lCol))).ToArray()
+    End Function
+
+    ''' <summary>
+    ''' The module screens on modConfigGrid and Analoge Ausgaenge: a row per parameter of the
+    ''' module's number range (the outputs' table) that the unit file has, with the unit's value; a
+    ''' value typed into a row is written to the unit.
+    ''' </summary>
+    <Theory>
+    <InlineData("MenuItemMVC01_3G_Config", 32000, 4, 32002, "1", "5")>
+    <InlineData("MenuItemDC10_4Q_Config", 22000, 7, 22006, "9", "4")>
+    <InlineData("MenuItemStG_EC_Config", 22000, 8, 22007, "0", "6")>
+    <InlineData("MenuItemeBike_Config", 22000, 8, 22003, "3", "2")>
+    <InlineData("MenuItemAnalogOutConfig", 3000, 2, 3001, "2", "7")>
+    Public Sub ModuleScreenShowsTheUnitsParametersAndWritesAnEditedValue(ByVal sItem As String, ByVal lFirst As Integer, ByVal lRows As Integer, ByVal lEdit As Integer, ByVal sShown As String, ByVal sValue As String)
+        oOnline.RunOnline(Sub()
+                              Dim frm As Form = OpenByMenu(sItem)
+                              Try
+                                  Dim flx As C1FlexGrid = CType(frm.Controls.Find("flxGrd", True)(0), C1FlexGrid)
+                                  Assert.Equal(Enumerable.Range(lFirst, lRows), Enumerable.Range(1, flx.Rows.Count - 1).Select(Function(r) CInt(flx.Rows(r).UserData)))
+                                  Dim lRow As Integer = lEdit - lFirst + 1
+                                  Assert.Equal(sShown, CStr(flx(lRow, eConfigGridCols.Value)))
+                                  Assert.True(flx.StartEditing(lRow, eConfigGridCols.Value))
+                                  flx.Editor.Text = sValue
+                                  flx.FinishEditing()
+                                  Assert.Equal(CDbl(sValue), UnitValue(lEdit))
+                              Finally
+                                  frm.Close()
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Sensoren: the list holds the unit's sensors, the first sensor's boxes its values read from
+    ''' the unit; a substitute value entered is written to the unit.
+    ''' </summary>
+    <Fact>
+    Public Sub SensorScreenListsTheUnitsSensorsAndWritesAnEnteredValue()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal(4.5, EnterInScreen("MenuItemSensorConfig",
+                                                              Sub(frm)
+                                                                  Dim flx As C1FlexGrid = CType(frm.Controls.Find("flxSensors", True)(0), C1FlexGrid)
+                                                                  Assert.Equal({"Oil pressure sensor", "Fuel pressure sensor"}, Column(flx, frmSensorConfig.ColsName.Name, 2))
+                                                                  Assert.Equal("3.00", CType(frm, frmSensorConfig).txtSubstituteValue.Text)
+                                                              End Sub, "txtSubstituteValue", "4.5", 4548))
+                          End Sub, 4548)
+    End Sub
+
+    ''' <summary>
+    ''' Eingaenge: a list entry per input of the unit (its channel value parameter in Tag), the
+    ''' first shown with its linearisation curve; a curve number entered is written to the unit.
+    ''' </summary>
+    <Fact>
+    Public Sub InputScreenListsTheUnitsInputsAndWritesAnEnteredCurve()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal(1.0, EnterInScreen("MenuItemConfigInputs",
+                                                              Sub(frm)
+                                                                  Assert.Equal({3560, 3561, 3570}, CType(frm, frmConfigInputs).lvwInputs.Items.Cast(Of ListViewItem)().Select(Function(o) CInt(o.Tag)))
+                                                                  Assert.Equal("2", CType(frm, frmConfigInputs).txtTempLine.Text)
+                                                              End Sub, "txtTempLine", "1", 4520))
+                          End Sub)
+    End Sub
+
+    ''' <summary>CANopen: the boxes show the unit's CANopen parameters; a time-out delay entered is written to the unit.</summary>
+    <Fact>
+    Public Sub CanOpenScreenShowsTheUnitsSettingsAndWritesAnEnteredDelay()
+        oOnline.RunOnline(Sub()
+                              Assert.Equal(1500.0, EnterInScreen("MenuItemCANopen",
+                                                                 Sub(frm) Assert.Equal({"5", "2000"}, {CType(frm, frmConfigCANopen).txtCanOpenConfig(0).Text, CType(frm, frmConfigCANopen).txtCanOpenConfig(1).Text}),
+                                                                 "_txtCanOpenConfig_1", "1500", 23763))
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Hardware-Identifikation: the dialog shows the unit's serial number; OK with a new serial
+    ''' date and number sends them (its result box closed), so the next connection reads them from
+    ''' the unit.
+    ''' </summary>
+    <Fact>
+    Public Sub HardwareIdentSendsTheEnteredSerialNumberToTheUnit()
+        oOnline.RunOnline(Sub()
+                              Dim sShown As String = Nothing
+                              Dim wWait As Integer = 0
+                              ' The identification's number tables, as GlobalInit makes them at the start.
+                              sHWIdent.Initialize()
+                              Try
+                                  OpenByMenu("MenuItemHardwareIdent",
+                                             Sub()
+                                                 Dim frm As frmHardwareIdentification = Application.OpenForms.OfType(Of frmHardwareIdentification)().FirstOrDefault()
+                                                 If frm Is Nothing OrElse Not frm.Visible Then Exit Sub
+                                                 If sShown Is Nothing Then
+                                                     sShown = frm.txtSerialNumber.Text
+                                                     frm.txtSerialDate(0).Text = "24"
+                                                     frm.txtSerialDate(1).Text = "03"
+                                                     frm.txtSerialNumber.Text = "4712"
+                                                     ' Posted, so that the timer goes on ticking for the box the click opens.
+                                                     frm.BeginInvoke(New Action(AddressOf frm.cmdOk.PerformClick))
+                                                 Else
+                                                     ' A dialog that refused the entries is closed after 5 s: the test fails rather than waits.
+                                                     wWait += 1
+                                                     If wWait > 100 Then frm.Close()
+                                                 End If
+                                             End Sub)
+                                  Assert.Equal("00000", sShown)
+                                  StopCommunication(True, False)
+                                  Assert.True(InitCommunication())
+                                  Assert.Equal(4712, sHWIdent.lSerialNumber)
+                                  Assert.Equal(2403, sHWIdent.lSerialDateYearMonth)
+                              Finally
+                                  sHWIdent = Nothing
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' HPCV and DC11-II: a row per I/O channel with the function the unit has set and the value
+    ''' measured for it, read from the unit; a function picked in a row's list (a double click on
+    ''' the cell, the mouse on it) is written to the unit. Closing then asks whether to save and
+    ''' reset the unit: the box is closed, so no.
+    ''' </summary>
+    <Theory>
+    <InlineData("MenuItemHPCV_Config", 17, "Analogue Input (0..5 V)|Analogue Input (4..20 mA)", "2.350 V|12.400 mA", 3, "Binary Output", 22002, 9)>
+    <InlineData("MenuItemDC11_II_Config", 7, "Analogue Input (0..5 V)|Analogue Input (4..20 mA)", "12.400 mA|", 6, "Binary Output", 22005, 8)>
+    Public Sub IoChannelScreenShowsTheUnitsFunctionsAndWritesAPickedFunction(ByVal sItem As String, ByVal lRows As Integer, ByVal sFunctions As String, ByVal sValues As String, ByVal lRow As Integer, ByVal sFunction As String, ByVal lNumber As Integer, ByVal lFunction As Integer)
+        oOnline.RunOnline(Sub()
+                              ' The grid font, as LoadIniFile sets it at the start.
+                              sFont.sName = sFontCourier
+                              sFont.wSize = 9
+                              Dim frm As Form = Nothing
+                              Try
+                                  frm = OpenByMenu(sItem)
+                                  Dim flx As C1FlexGrid = CType(frm.Controls.Find("flxGrd", True)(0), C1FlexGrid)
+                                  Assert.Equal(Enumerable.Range(1, lRows).Select(Function(i) "IO " & CStr(i)), Column(flx, 0, lRows))
+                                  Assert.Equal(sFunctions.Split("|"c), Column(flx, 5, 2))
+                                  Assert.Equal(sValues.Split("|"c), Column(flx, 3, 2))
+                                  flx.Select(lRow, 5)
+                                  Dim oCell As Rectangle = flx.GetCellRect(lRow, 5)
+                                  Cursor.Position = flx.PointToScreen(New Point(oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2))
+                                  GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(flx, {EventArgs.Empty})
+                                  flx.Editor.Text = sFunction
+                                  flx.FinishEditing()
+                                  Assert.Equal(CDbl(lFunction), UnitValue(lNumber))
+                              Finally
+                                  If frm IsNot Nothing Then RunWithUser(AddressOf frm.Close)
+                                  sFont = Nothing
+                              End Try
+                          End Sub, 3501, 3511)
+    End Sub
+
+End Class
