@@ -264,6 +264,10 @@ Public Class FileMenuTests
     Public Sub EditingAValueInAParameterListWritesItToTheUnit()
         oOnline.RunOnline(Sub()
                               wAktLevel = GetMaxLevel(wDongleAccessMode)
+                              ' The access the start gives (GlobalInit): without it the list refuses the edit
+                              ' whenever the mouse pointer happens to rest on the cell (StartEditInGrid).
+                              bFenneVikFullAccess = True
+                              GetParameterAccess(False)
                               Try
                                   Assert.Empty(AsUser(Nothing,
                                                       Sub()
@@ -285,6 +289,8 @@ Public Class FileMenuTests
                                       If frmLvwListe(i) IsNot Nothing Then frmLvwListe(i).Dispose()
                                       frmLvwListe(i) = Nothing
                                   Next
+                                  bFenneVikFullAccess = False
+                                  GetParameterAccess(False)
                               End Try
                           End Sub)
     End Sub

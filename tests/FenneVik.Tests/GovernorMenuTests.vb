@@ -1,4 +1,4 @@
-Imports System.Reflection
+﻿Imports System.Reflection
 Imports FenneVik
 
 ''' <summary>
@@ -25,11 +25,10 @@ Public Class GovernorMenuTests
         AddHandler oUser.Tick, Sub()
                                    For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso oSeen.Add(f)).ToList()
                                        oTexts.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)))
-                                       If oTexts.Count > sAnswers.Length Then
-                                           frm.Close()
-                                       Else
-                                           frm.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = sAnswers(oTexts.Count - 1)).PerformClick()
-                                       End If
+                                       ' A box not expected (none left, or without the answer's button) is closed: the
+                                       ' texts then fail the test, where a throw here would leave the box open.
+                                       Dim btnAnswer As Button = If(oTexts.Count > sAnswers.Length, Nothing, frm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = sAnswers(oTexts.Count - 1)))
+                                       If btnAnswer Is Nothing Then frm.Close() Else btnAnswer.PerformClick()
                                    Next
                                End Sub
         Try

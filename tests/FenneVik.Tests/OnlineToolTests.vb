@@ -1,4 +1,4 @@
-Imports System.Drawing
+﻿Imports System.Drawing
 Imports System.Net
 Imports System.Net.Sockets
 Imports FenneVik
@@ -86,6 +86,9 @@ Public Class OnlineToolTests
                         gfrmMain.Dispose()
                         gfrmMain = Nothing
                         bVersionInit = False
+                        ' A PLC code sent marks the parameters changed online; the start has them
+                        ' unchanged, else the next reset or page switch asks to save them first.
+                        bParamsOnlineChanged = False
                     End Try
                 Catch ex As Exception
                     oError = ex
