@@ -41,8 +41,7 @@ Public Class ConfigMenuTests
     ''' </summary>
     Private Shared Function OpenByMenu(ByVal sItem As String, Optional ByVal oUser As Action = Nothing) As Form
         If Not gfrmMain.Visible Then
-            RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
-            gfrmMain.Show()
+            DashboardSaveTests.ShowMain(gfrmMain)
         End If
         RunWithUser(AddressOf gfrmMain.MenuItemAdjustment.DropDownItems(sItem).PerformClick, oUser)
         Return gfrmMain.MdiChildren.LastOrDefault()

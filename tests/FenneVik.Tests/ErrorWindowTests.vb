@@ -26,8 +26,7 @@ Public Class ErrorWindowTests
                               sFont.wSize = 9
                               sDesktopFont.sName = sFont.sName
                               sDesktopFont.wSize = 8
-                              RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
-                              gfrmMain.Show()
+                              DashboardSaveTests.ShowMain(gfrmMain)
                               Try
                                   oTest()
                               Finally

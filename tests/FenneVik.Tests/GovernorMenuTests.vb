@@ -57,8 +57,7 @@ Public Class GovernorMenuTests
         wAktLevel = GetMaxLevel(wDongleAccessMode)
         sFont.sName = sFontCourier
         sFont.wSize = 9
-        RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
-        gfrmMain.Show()
+        DashboardSaveTests.ShowMain(gfrmMain)
         For i As Integer = 0 To 3
             wGlobalHandOver = CShort(i)
             frmLvwListe(i) = New frmSevList() With {.MdiParent = gfrmMain}

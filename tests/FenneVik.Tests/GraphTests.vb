@@ -35,8 +35,7 @@ Public Class GraphTests
                               wAktLevel = GetMaxLevel(wDongleAccessMode)
                               bFenneVikFullAccess = True
                               GetParameterAccess(False)
-                              RemoveHandler gfrmMain.Load, AddressOf gfrmMain.frmMain_Load
-                              gfrmMain.Show()
+                              DashboardSaveTests.ShowMain(gfrmMain)
                               Try
                                   oUser.Start()
                                   oMenu().PerformClick()
