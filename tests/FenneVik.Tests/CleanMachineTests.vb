@@ -77,19 +77,8 @@ Public Class CleanMachineTests
     ''' </summary>
     <Fact>
     Public Sub PortCheckWithoutWmiLeavesAnEmptyPortList()
-        Dim oUser As New Timer With {.Interval = 50}
-        AddHandler oUser.Tick, Sub()
-                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If frm.GetType().Name.Contains("MessageBox") Then frm.Close()
-                                   Next
-                               End Sub
         sCommPort = Nothing
-        Try
-            oUser.Start()
-            CheckForPorts()
-        Finally
-            oUser.Dispose()
-        End Try
+        OnlineToolTests.AnswerBoxes(Nothing, AddressOf CheckForPorts)
         Assert.Equal(0, sCommPort.GetUpperBound(0))
     End Sub
 

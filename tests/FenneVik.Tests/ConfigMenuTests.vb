@@ -16,34 +16,15 @@ Public Class ConfigMenuTests
         oOnline = New OnlineToolTests(oFixture)
     End Sub
 
-    ''' <summary>Runs oJob while a user closes each message box and otherwise does oUser (every 50 ms).</summary>
-    Private Shared Sub RunWithUser(ByVal oJob As Action, Optional ByVal oUser As Action = Nothing)
-        Dim oTimer As New Timer With {.Interval = 50}
-        AddHandler oTimer.Tick, Sub()
-                                    Dim oBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                                    If oBox IsNot Nothing Then
-                                        oBox.Close()
-                                    ElseIf oUser IsNot Nothing Then
-                                        oUser()
-                                    End If
-                                End Sub
-        Try
-            oTimer.Start()
-            oJob()
-        Finally
-            oTimer.Dispose()
-        End Try
-    End Sub
-
     ''' <summary>
     ''' Clicks the Konfiguration menu's item sItem in the main window on screen (shown without the
-    ''' program start its Load runs), a box it shows closed (RunWithUser); the child window it opened.
+    ''' program start its Load runs), a box it shows closed (OnlineToolTests.AnswerBoxes); the child window it opened.
     ''' </summary>
     Private Shared Function OpenByMenu(ByVal sItem As String, Optional ByVal oUser As Action = Nothing) As Form
         If Not gfrmMain.Visible Then
             DashboardSaveTests.ShowMain(gfrmMain)
         End If
-        RunWithUser(AddressOf gfrmMain.MenuItemAdjustment.DropDownItems(sItem).PerformClick, oUser)
+        OnlineToolTests.AnswerBoxes(oUser, AddressOf gfrmMain.MenuItemAdjustment.DropDownItems(sItem).PerformClick)
         Return gfrmMain.MdiChildren.LastOrDefault()
     End Function
 
@@ -216,7 +197,7 @@ Public Class ConfigMenuTests
                                   flx.FinishEditing()
                                   Assert.Equal(CDbl(lFunction), UnitValue(lNumber))
                               Finally
-                                  If frm IsNot Nothing Then RunWithUser(AddressOf frm.Close)
+                                  If frm IsNot Nothing Then OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.Close)
                                   sFont = Nothing
                               End Try
                           End Sub, 3501, 3511)

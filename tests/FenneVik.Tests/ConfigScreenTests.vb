@@ -121,7 +121,7 @@ Public Class ConfigScreenTests
                               gfrmCommDebug = New frmCommDebug()
                               Try
                                   bCommDebug = True
-                                  GovernorToolTests.RunAsUser(Sub()
+                                  OnlineToolTests.AnswerBoxes(Sub()
                                                                   Dim frm As frmSetLevelID = Application.OpenForms.OfType(Of frmSetLevelID)().FirstOrDefault(Function(f) f.Visible)
                                                                   If frm Is Nothing Then Exit Sub
                                                                   frm.txtLevel.Text = "1"

@@ -37,13 +37,7 @@ Public Class DashboardSaveTests
         Files.LoadIniFile()
         MainModule.GlobalInit()
         ShowMain(frmWindow)
-        oUser = New Timer With {.Interval = 100}
-        AddHandler oUser.Tick, Sub()
-                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                       oBoxes.Add(CStr(Member(frm, "msgbox_text")))
-                                       frm.Close()
-                                   Next
-                               End Sub
+        oUser = OnlineToolTests.BoxUser(oBoxes, Nothing)
         oUser.Start()
     End Sub
 

@@ -36,25 +36,6 @@ Public Class ErrorWindowTests
                           End Sub, lStale)
     End Sub
 
-    ''' <summary>Runs oAction with a Timer that answers each message box with eAnswer; returns the boxes' texts.</summary>
-    Friend Shared Function AnswerBoxes(ByVal eAnswer As DialogResult, ByVal oAction As Action) As List(Of String)
-        Dim sTexts As New List(Of String)
-        Dim oUser As New Timer With {.Interval = 50}
-        AddHandler oUser.Tick, Sub()
-                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible).ToList()
-                                       sTexts.Add(CStr(frm.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frm)))
-                                       frm.DialogResult = eAnswer
-                                   Next
-                               End Sub
-        Try
-            oUser.Start()
-            oAction()
-        Finally
-            oUser.Dispose()
-        End Try
-        Return sTexts
-    End Function
-
     ''' <summary>A Timer that answers the program's file dialog: sFile typed as the file name, then Save (or Open).</summary>
     Friend Shared Function SaveAsTimer(ByVal sFile As String) As Timer
         Dim oUser As New Timer With {.Interval = 50}
@@ -127,7 +108,7 @@ Public Class ErrorWindowTests
     <Fact>
     Public Sub ClearErrorsSetsTheUnitsErrorParameterToZero()
         oOnline.RunOnline(Sub()
-                              AnswerBoxes(DialogResult.OK, Sub() gfrmMain.MenuItemClearError.PerformClick())
+                              OnlineToolTests.AnswerBoxes(Nothing, Sub() gfrmMain.MenuItemClearError.PerformClick(), "OK")
                               sParams(GetParamIndexByNumber(20)).fValue = -1
                               GetValue(20, False)
                               Assert.Equal(0.0, CDbl(sParams(GetParamIndexByNumber(20)).fValue))
@@ -138,7 +119,7 @@ Public Class ErrorWindowTests
     <Fact>
     Public Sub EraseErrorMemoryEmptiesTheUnitsMemory()
         oOnline.RunOnline(Sub()
-                              AnswerBoxes(DialogResult.Yes, Sub() gfrmMain.MenuItemEraseError.PerformClick())
+                              OnlineToolTests.AnswerBoxes(Nothing, Sub() gfrmMain.MenuItemEraseError.PerformClick(), "Yes")
                               Assert.Equal(0, CommGetErrorMemory())
                               Assert.Equal(0, CInt(wErrorCount))
                           End Sub)

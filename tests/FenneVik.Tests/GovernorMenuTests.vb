@@ -14,30 +14,9 @@ Public Class GovernorMenuTests
         oOnline = New OnlineToolTests(oFixture)
     End Sub
 
-    ''' <summary>
-    ''' Clicks oItem while each message box that opens is answered with the next of sAnswers (its
-    ''' button's text; closed when none is left); returns the texts of the boxes.
-    ''' </summary>
+    ''' <summary>Clicks oItem while each message box is answered with the next of sAnswers (OnlineToolTests.AnswerBoxes); returns the boxes' texts.</summary>
     Private Shared Function Click(ByVal oItem As ToolStripMenuItem, ByVal ParamArray sAnswers() As String) As List(Of String)
-        Dim oTexts As New List(Of String)
-        Dim oSeen As New HashSet(Of Form)
-        Dim oUser As New Timer With {.Interval = 50}
-        AddHandler oUser.Tick, Sub()
-                                   For Each frm As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso oSeen.Add(f)).ToList()
-                                       oTexts.Add(CStr(frm.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)))
-                                       ' A box not expected (none left, or without the answer's button) is closed: the
-                                       ' texts then fail the test, where a throw here would leave the box open.
-                                       Dim btnAnswer As Button = If(oTexts.Count > sAnswers.Length, Nothing, frm.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = sAnswers(oTexts.Count - 1)))
-                                       If btnAnswer Is Nothing Then frm.Close() Else btnAnswer.PerformClick()
-                                   Next
-                               End Sub
-        Try
-            oUser.Start()
-            oItem.PerformClick()
-        Finally
-            oUser.Dispose()
-        End Try
-        Return oTexts
+        Return OnlineToolTests.AnswerBoxes(Nothing, AddressOf oItem.PerformClick, sAnswers)
     End Function
 
     ''' <summary>The unit's value of lNumber, read from the unit.</summary>

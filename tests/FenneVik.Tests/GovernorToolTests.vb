@@ -14,31 +14,6 @@ Public Class GovernorToolTests
         oOnline = New OnlineToolTests(oFixture)
     End Sub
 
-    ''' <summary>
-    ''' Runs oJob while a timer plays the user every 50 ms: an open message box gets its sAnswer
-    ''' button (else it is closed), otherwise oUser acts. Mono fires no tick while one runs, so
-    ''' oUser posts (BeginInvoke) a click that opens a modal window.
-    ''' </summary>
-    Friend Shared Sub RunAsUser(ByVal oUser As Action, ByVal oJob As Action, Optional ByVal sAnswer As String = "OK")
-        Dim tmrUser As New Timer With {.Interval = 50}
-        AddHandler tmrUser.Tick, Sub()
-                                     Dim frmBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm")
-                                     If frmBox Is Nothing Then
-                                         oUser()
-                                     ElseIf frmBox.Controls.OfType(Of Button)().Any(Function(b) b.Text = sAnswer) Then
-                                         frmBox.Controls.OfType(Of Button)().First(Function(b) b.Text = sAnswer).PerformClick()
-                                     Else
-                                         frmBox.Close()
-                                     End If
-                                 End Sub
-        Try
-            tmrUser.Start()
-            oJob()
-        Finally
-            tmrUser.Dispose()
-        End Try
-    End Sub
-
     Private Shared Function OpenForm(Of T As Form)() As T
         Return Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(frm) frm.Visible)
     End Function
@@ -46,7 +21,7 @@ Public Class GovernorToolTests
     ''' <summary>Clicks oItem and returns what oRead reads from the window of type T it opens, then closes that window.</summary>
     Private Shared Function ShownBy(Of T As Form)(ByVal oItem As ToolStripMenuItem, ByVal oRead As Func(Of T, String())) As String()
         Dim sShown() As String = Nothing
-        RunAsUser(Sub()
+        OnlineToolTests.AnswerBoxes(Sub()
                       Dim frm As T = OpenForm(Of T)()
                       If frm Is Nothing Then Exit Sub
                       sShown = oRead(frm)
@@ -69,7 +44,7 @@ Public Class GovernorToolTests
     <Fact>
     Public Sub SerialNumberIsStoredInTheUnit()
         oOnline.RunOnline(Sub()
-                              RunAsUser(Sub()
+                              OnlineToolTests.AnswerBoxes(Sub()
                                             Dim frm As frmSerialNumber = OpenForm(Of frmSerialNumber)()
                                             If frm Is Nothing OrElse frm.txtSerialNumber.Text = "4711" Then Exit Sub
                                             frm.txtSerialNumber.Text = "4711"
@@ -92,7 +67,7 @@ Public Class GovernorToolTests
                               wAktLevel = GetMaxLevel(wDongleAccessMode)
                               Dim bAdjusted As Boolean = False
                               Try
-                                  RunAsUser(Sub()
+                                  OnlineToolTests.AnswerBoxes(Sub()
                                                 Dim frm As frmAdjustEngineOpTime = OpenForm(Of frmAdjustEngineOpTime)()
                                                 If frm Is Nothing Then Exit Sub
                                                 Dim cmdAdjust As Button = CType(frm.Controls.Find("cmdAsjust", True)(0), Button)
@@ -129,7 +104,7 @@ Public Class GovernorToolTests
     Public Sub SetClockSetsTheUnitsClock()
         oOnline.RunOnline(Sub()
                               Dim bSet As Boolean = False
-                              RunAsUser(Sub()
+                              OnlineToolTests.AnswerBoxes(Sub()
                                             Dim frm As frmSetClock = OpenForm(Of frmSetClock)()
                                             If frm Is Nothing OrElse bSet OrElse Not frm.cmdSetRTC.Enabled Then Exit Sub
                                             bSet = True

@@ -22,14 +22,6 @@ Public Class GraphTests
     ''' </summary>
     Friend Shared Sub RunMenu(ByVal oOnline As OnlineToolTests, ByVal oMenu As Func(Of ToolStripMenuItem), ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
         oOnline.RunOnline(Sub()
-                              Dim oBoxes As New List(Of String)
-                              Dim oUser As New Timer With {.Interval = 50}
-                              AddHandler oUser.Tick, Sub()
-                                                         For Each frmBox As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                                             oBoxes.Add(CStr(frmBox.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frmBox)))
-                                                             frmBox.Close()
-                                                         Next
-                                                     End Sub
                               sDesktopFont.sName = sFontMSSansSerif
                               sDesktopFont.wSize = 8
                               wAktLevel = GetMaxLevel(wDongleAccessMode)
@@ -37,12 +29,11 @@ Public Class GraphTests
                               GetParameterAccess(False)
                               DashboardSaveTests.ShowMain(gfrmMain)
                               Try
-                                  oUser.Start()
-                                  oMenu().PerformClick()
-                                  oTest()
-                                  Assert.Empty(oBoxes)
+                                  Assert.Empty(OnlineToolTests.AnswerBoxes(Nothing, Sub()
+                                                                                        oMenu().PerformClick()
+                                                                                        oTest()
+                                                                                    End Sub))
                               Finally
-                                  oUser.Dispose()
                                   For Each frm As Form In gfrmMain.MdiChildren
                                       frm.Close()
                                   Next

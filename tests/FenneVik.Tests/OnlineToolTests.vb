@@ -128,6 +128,47 @@ Public Class OnlineToolTests
                      End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A Timer (not started) playing the user every 50 ms: the text of each message box that opens is
+    ''' added to sTexts and the box answered with the next of sAnswers (its button's text), else closed;
+    ''' with no box open oUser (if any) acts. A throw in a tick is noted in sTexts and closes the box,
+    ''' so the test fails on the texts rather than hang. Mono fires no tick while one runs, so oUser
+    ''' posts (BeginInvoke) a click that opens a modal window.
+    ''' </summary>
+    Friend Shared Function BoxUser(ByVal sTexts As List(Of String), ByVal oUser As Action, ByVal ParamArray sAnswers() As String) As Timer
+        Dim oSeen As New HashSet(Of Form)
+        Dim tmrUser As New Timer With {.Interval = 50}
+        AddHandler tmrUser.Tick, Sub()
+                                     Dim frmBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso oSeen.Add(f))
+                                     Try
+                                         If frmBox Is Nothing Then
+                                             oUser?.Invoke()
+                                             Exit Sub
+                                         End If
+                                         sTexts.Add(CStr(frmBox.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(frmBox)))
+                                         Dim btnAnswer As Button = If(sTexts.Count > sAnswers.Length, Nothing, frmBox.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = sAnswers(sTexts.Count - 1)))
+                                         If btnAnswer Is Nothing Then frmBox.Close() Else btnAnswer.PerformClick()
+                                     Catch ex As Exception
+                                         sTexts.Add(ex.Message)
+                                         frmBox?.Close()
+                                     End Try
+                                 End Sub
+        Return tmrUser
+    End Function
+
+    ''' <summary>Runs oJob with BoxUser playing the user (oUser, sAnswers); returns the texts of the boxes.</summary>
+    Friend Shared Function AnswerBoxes(ByVal oUser As Action, ByVal oJob As Action, ByVal ParamArray sAnswers() As String) As List(Of String)
+        Dim sTexts As New List(Of String)
+        Dim tmrUser As Timer = BoxUser(sTexts, oUser, sAnswers)
+        Try
+            tmrUser.Start()
+            oJob()
+        Finally
+            tmrUser.Dispose()
+        End Try
+        Return sTexts
+    End Function
+
     Private Shared Function GridValues(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid) As Dictionary(Of Integer, String)
         Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).ToDictionary(Function(r) CInt(flx.Rows(r).UserData), Function(r) CStr(flx(r, eConfigGridCols.Value)))
     End Function

@@ -26,21 +26,12 @@ Public Class OptionsToolTests
         OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c), oTest)
     End Sub
 
-    ''' <summary>Clicks oItem and answers the modal window of type T it opens with oUser, from a Timer as a user would.</summary>
+    ''' <summary>Clicks oItem and answers the modal window of type T it opens with oUser, as a user would (OnlineToolTests.AnswerBoxes).</summary>
     Private Shared Sub ClickAndAnswer(Of T As Form)(ByVal oItem As ToolStripItem, ByVal oUser As Action(Of T))
-        Dim oTimer As New Timer With {.Interval = 50}
-        AddHandler oTimer.Tick, Sub()
-                                    Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-                                    If frm Is Nothing Then Exit Sub
-                                    oTimer.Stop()
-                                    oUser(frm)
-                                End Sub
-        Try
-            oTimer.Start()
-            oItem.PerformClick()
-        Finally
-            oTimer.Dispose()
-        End Try
+        OnlineToolTests.AnswerBoxes(Sub()
+                                        Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                        If frm IsNot Nothing Then oUser(frm)
+                                    End Sub, AddressOf oItem.PerformClick)
     End Sub
 
     ''' <summary>In the program, clicks the menu item oItem names and returns what oRead reads from the modal window of type T it opens, which then closes.</summary>
@@ -190,7 +181,7 @@ Public Class OptionsToolTests
                          Dim sOldURL As String = sUpdateURL
                          Try
                              LookForUpdate(gfrmMain, True)
-                             Assert.Equal({sLanguage(1674)}, ErrorWindowTests.AnswerBoxes(DialogResult.OK, Sub() gfrmMain.MenuItemCheckForUpdate.PerformClick()))
+                             Assert.Equal({sLanguage(1674)}, OnlineToolTests.AnswerBoxes(Nothing, Sub() gfrmMain.MenuItemCheckForUpdate.PerformClick(), "OK"))
                          Finally
                              MyUpdater.ParentForm = Nothing
                              sUpdateURL = sOldURL
@@ -215,7 +206,7 @@ Public Class OptionsToolTests
                              Dim sRange As New CanApi2.TCANMsg With {.lIdentifier = &H1FFFFFFF, .cMsgType = 2}
                              Assert.Equal(0, CanApi2.RegisterMsg(cListener, cNet, sRange, sRange))
                              Dim lNow As Long = (DateDiff("s", DateSerial(2020, 1, 1), Now) - 3600) * 1000
-                             ErrorWindowTests.AnswerBoxes(DialogResult.OK, Sub() gfrmMain.MenuItemCSSTimeStampAdjust.PerformClick())
+                             OnlineToolTests.AnswerBoxes(Nothing, Sub() gfrmMain.MenuItemCSSTimeStampAdjust.PerformClick(), "OK")
                              Dim lTimes As New List(Of Long)
                              Dim sMsg As CanApi2.TCANMsg, cRcvNet As Byte, sTime As CanApi2.TCANTimestamp
                              Do While CanApi2.Read(cListener, sMsg, cRcvNet, sTime) = 0

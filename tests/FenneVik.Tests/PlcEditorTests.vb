@@ -46,31 +46,27 @@ Public Class PlcEditorTests
                                   Dim oFileDlg As FileDlgStruct = sFileDlg(25)
                                   sFileDlg(25).sPath = Path.GetDirectoryName(sFile)
                                   sFileDlg(25).sFileName = Path.GetFileName(sFile)
-                                  Dim oUser As New Timer With {.Interval = 50}
-                                  AddHandler oUser.Tick, Sub()
-                                                             For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                                                 Select Case frm.GetType().Name
-                                                                     Case "frmChoiceOptionsPreStartForm"
-                                                                         CType(frm.Controls.Find("optFromFile", True)(0), RadioButton).Checked = True
-                                                                         CType(frm.Controls.Find("cmdOk", True)(0), Button).PerformClick()
-                                                                     Case "DialogForm"
-                                                                         AllControls(frm).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
-                                                                     Case "MessageBoxForm"
-                                                                         frm.Close()
-                                                                 End Select
-                                                             Next
-                                                         End Sub
+                                  Dim oUser As Action = Sub()
+                                                            For Each frm As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                                                Select Case frm.GetType().Name
+                                                                    Case "frmChoiceOptionsPreStartForm"
+                                                                        CType(frm.Controls.Find("optFromFile", True)(0), RadioButton).Checked = True
+                                                                        CType(frm.Controls.Find("cmdOk", True)(0), Button).PerformClick()
+                                                                    Case "DialogForm"
+                                                                        AllControls(frm).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                                                                End Select
+                                                            Next
+                                                        End Sub
                                   Try
-                                      oUser.Start()
-                                      DashboardSaveTests.ShowMain(gfrmMain)
-                                      gfrmMain.MenuItemPLCEditor.PerformClick()
-
-                                      Assert.Same(gfrmMain, gfrmPLCEditor?.MdiParent)
-                                      LetWork()
-                                      Dim sSend As String = sLanguage(2255).Replace("zzz", sLanguage(2330))
-                                      oTest(AllControls(gfrmPLCEditor).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).First(Function(i) i.Text = sSend))
+                                      OnlineToolTests.AnswerBoxes(oUser, Sub()
+                                                                             DashboardSaveTests.ShowMain(gfrmMain)
+                                                                             gfrmMain.MenuItemPLCEditor.PerformClick()
+                                                                             Assert.Same(gfrmMain, gfrmPLCEditor?.MdiParent)
+                                                                             LetWork()
+                                                                             Dim sSend As String = sLanguage(2255).Replace("zzz", sLanguage(2330))
+                                                                             oTest(AllControls(gfrmPLCEditor).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).First(Function(i) i.Text = sSend))
+                                                                         End Sub)
                                   Finally
-                                      oUser.Dispose()
                                       If gfrmPLCEditor IsNot Nothing Then gfrmPLCEditor.Close()
                                       gfrmPLCEditor = Nothing
                                       sFileDlg(25) = oFileDlg
