@@ -27,6 +27,9 @@ Public Class GraphTests
                               wAktLevel = GetMaxLevel(wDongleAccessMode)
                               bFenneVikFullAccess = True
                               GetParameterAccess(False)
+                              ' No parameter lists here, so the main loop updates none of their measurements
+                              ' (a test that read the settings with LoadIniFile left that on).
+                              bUpdateMeasurements = False
                               DashboardSaveTests.ShowMain(gfrmMain)
                               Try
                                   Assert.Empty(OnlineToolTests.AnswerBoxes(Nothing, Sub()
