@@ -62,18 +62,11 @@ Public Class FileMenuTests
                                        End If
                                    Next
                                End Sub
-        ' The start keeps running on an exception in a window's message (its ThreadException handler,
-        ' MainModule.Main); without a handler Mono calls Application.Exit, which closes the open dialog at
-        ' once (seen: a file dialog returned Cancel before the user saw it, after an X error painting
-        ' its background: GDI+ GenericError). The exception is noted on the error output.
-        Dim oNote As Threading.ThreadExceptionEventHandler = Sub(s, e) Console.Error.WriteLine("AsUser: " & e.Exception.ToString())
-        AddHandler Application.ThreadException, oNote
         Try
             oUser.Start()
             oJob()
         Finally
             oUser.Dispose()
-            RemoveHandler Application.ThreadException, oNote
         End Try
         Return sBoxes
     End Function

@@ -73,6 +73,12 @@ Public Class OnlineToolTests
         Dim oError As Exception = Nothing
         Dim oThread As New Threading.Thread(
             Sub()
+                ' The start keeps running on an exception in a window's message (its ThreadException handler,
+                ' MainModule.Main); without a handler Mono calls Application.Exit, which closes the open windows at
+                ' once (seen: a file dialog returned Cancel before the user saw it, after an X error painting
+                ' its background: GDI+ GenericError). The exception is noted on the error output.
+                Dim oNote As Threading.ThreadExceptionEventHandler = Sub(s, e) Console.Error.WriteLine("RunInProgram: " & e.Exception.ToString())
+                AddHandler Application.ThreadException, oNote
                 Try
                     sApplicationPath = sPath
                     wLanguageIndex = 1
@@ -93,6 +99,7 @@ Public Class OnlineToolTests
                 Catch ex As Exception
                     oError = ex
                 End Try
+                RemoveHandler Application.ThreadException, oNote
             End Sub)
         oThread.SetApartmentState(Threading.ApartmentState.STA)
         oThread.Start()
