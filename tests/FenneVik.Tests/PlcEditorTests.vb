@@ -17,13 +17,22 @@ Public Class PlcEditorTests
         Return oParent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
     End Function
 
-    ''' <summary>Lets the windows work for half a second: the editor builds and refreshes its toolbar while idle and every 250 ms.</summary>
-    Private Shared Sub LetWork()
+    ''' <summary>
+    ''' The editor's Send button once its toolbar shows what the editor's send rule (IsReadyToSendCode)
+    ''' says now: the toolbar is built and refreshed while idle and every 250 ms, so the windows work
+    ''' until then, at most 10 s; Nothing if no Send button comes.
+    ''' </summary>
+    Private Shared Function SendButton() As ToolStripItem
+        Dim sSend As String = sLanguage(2255).Replace("zzz", sLanguage(2330))
+        Dim oReady As Reflection.MethodInfo = GetType(PLC.MainPlcEditor).GetMethod("IsReadyToSendCode", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim oSend As ToolStripItem
         Dim oWatch As Stopwatch = Stopwatch.StartNew()
-        Do While oWatch.ElapsedMilliseconds < 500
+        Do
             Application.DoEvents()
-        Loop
-    End Sub
+            oSend = AllControls(gfrmPLCEditor).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).FirstOrDefault(Function(i) i.Text = sSend)
+        Loop Until (oSend IsNot Nothing AndAlso oSend.Enabled = CBool(oReady.Invoke(gfrmPLCEditor, Nothing))) OrElse oWatch.ElapsedMilliseconds > 10000
+        Return oSend
+    End Function
 
     ''' <summary>
     ''' Online, Regler > PLC Editor, "Diagram from a file", on a parameter file whose [PLC] code reads
@@ -62,9 +71,9 @@ Public Class PlcEditorTests
                                                                              DashboardSaveTests.ShowMain(gfrmMain)
                                                                              gfrmMain.MenuItemPLCEditor.PerformClick()
                                                                              Assert.Same(gfrmMain, gfrmPLCEditor?.MdiParent)
-                                                                             LetWork()
-                                                                             Dim sSend As String = sLanguage(2255).Replace("zzz", sLanguage(2330))
-                                                                             oTest(AllControls(gfrmPLCEditor).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).First(Function(i) i.Text = sSend))
+                                                                             Dim oSend As ToolStripItem = SendButton()
+                                                                             Assert.NotNull(oSend)
+                                                                             oTest(oSend)
                                                                          End Sub)
                                   Finally
                                       If gfrmPLCEditor IsNot Nothing Then gfrmPLCEditor.Close()
