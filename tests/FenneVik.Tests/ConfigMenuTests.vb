@@ -28,13 +28,6 @@ Public Class ConfigMenuTests
         Return gfrmMain.MdiChildren.LastOrDefault()
     End Function
 
-    ''' <summary>The value parameter lNumber has in the unit, read from it (the table's value put out of date first).</summary>
-    Private Shared Function UnitValue(ByVal lNumber As Integer) As Double
-        sParams(GetParamIndexByNumber(lNumber)).fValue = -1
-        Assert.True(GetValue(lNumber))
-        Return sParams(GetParamIndexByNumber(lNumber)).fValue
-    End Function
-
     ''' <summary>
     ''' Opens the screen of sItem, lets oCheck look at what it shows, types sText into its box sBox
     ''' and presses Enter, as the user does; the value lNumber then has in the unit.
@@ -46,7 +39,7 @@ Public Class ConfigMenuTests
             Dim oBox As Control = frm.Controls.Find(sBox, True)(0)
             oBox.Text = sText
             GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oBox, {New KeyPressEventArgs(ChrW(Keys.Enter))})
-            Return UnitValue(lNumber)
+            Return OnlineToolTests.UnitValue(lNumber)
         Finally
             frm.Close()
         End Try
@@ -79,7 +72,7 @@ Public Class ConfigMenuTests
                                   Assert.True(flx.StartEditing(lRow, eConfigGridCols.Value))
                                   flx.Editor.Text = sValue
                                   flx.FinishEditing()
-                                  Assert.Equal(CDbl(sValue), UnitValue(lEdit))
+                                  Assert.Equal(CDbl(sValue), OnlineToolTests.UnitValue(lEdit))
                               Finally
                                   frm.Close()
                               End Try
@@ -195,7 +188,7 @@ Public Class ConfigMenuTests
                                   GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(flx, {EventArgs.Empty})
                                   flx.Editor.Text = sFunction
                                   flx.FinishEditing()
-                                  Assert.Equal(CDbl(lFunction), UnitValue(lNumber))
+                                  Assert.Equal(CDbl(lFunction), OnlineToolTests.UnitValue(lNumber))
                               Finally
                                   If frm IsNot Nothing Then OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.Close)
                                   sFont = Nothing

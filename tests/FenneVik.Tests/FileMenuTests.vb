@@ -94,13 +94,6 @@ Public Class FileMenuTests
         Return sFile
     End Function
 
-    ''' <summary>The value the unit gives for lNumber (read again from the unit).</summary>
-    Private Shared Function UnitValue(ByVal lNumber As Integer) As Double
-        sParams(GetParamIndexByNumber(lNumber)).fValue = -1
-        Assert.True(GetValue(lNumber))
-        Return sParams(GetParamIndexByNumber(lNumber)).fValue
-    End Function
-
     ''' <summary>Runs oJob in the program (OnlineToolTests.RunInProgram) offline on a definition of three parameters.</summary>
     Private Shared Sub RunOffline(ByVal oJob As Action)
         OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
@@ -135,12 +128,12 @@ Public Class FileMenuTests
                                                       End Sub,
                                                       Sub()
                                                           gfrmMain.MenuItemLoadParam_Click(Nothing, Nothing)
-                                                          Assert.Equal(1450.0, UnitValue(100))
+                                                          Assert.Equal(1450.0, OnlineToolTests.UnitValue(100))
                                                           sFile = sOther
                                                           gfrmMain.MenuItemLoadParam_Click(Nothing, Nothing)
                                                       End Sub)
                                   Assert.Contains(sLanguage(99), sBoxes)
-                                  Assert.Equal(1450.0, UnitValue(100))
+                                  Assert.Equal(1450.0, OnlineToolTests.UnitValue(100))
                               End Sub)
         Finally
             File.Delete(sValues)
@@ -283,7 +276,7 @@ Public Class FileMenuTests
                                                           flx.Editor.Text = "1480"
                                                           flx.FinishEditing()
                                                       End Sub))
-                                  Assert.Equal(1480.0, UnitValue(100))
+                                  Assert.Equal(1480.0, OnlineToolTests.UnitValue(100))
                               Finally
                                   For i As Integer = 0 To 3
                                       If frmLvwListe(i) IsNot Nothing Then frmLvwListe(i).Dispose()

@@ -176,6 +176,13 @@ Public Class OnlineToolTests
         Return sTexts
     End Function
 
+    ''' <summary>The value parameter lNumber has in the unit, read from it (the table's value put out of date first).</summary>
+    Friend Shared Function UnitValue(ByVal lNumber As Integer) As Double
+        sParams(GetParamIndexByNumber(lNumber)).fValue = -1
+        Assert.True(GetValue(lNumber))
+        Return sParams(GetParamIndexByNumber(lNumber)).fValue
+    End Function
+
     Private Shared Function GridValues(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid) As Dictionary(Of Integer, String)
         Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).ToDictionary(Function(r) CInt(flx.Rows(r).UserData), Function(r) CStr(flx(r, eConfigGridCols.Value)))
     End Function
