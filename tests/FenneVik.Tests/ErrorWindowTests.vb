@@ -40,18 +40,8 @@ Public Class ErrorWindowTests
     Friend Shared Function SaveAsTimer(ByVal sFile As String) As Timer
         Dim oUser As New Timer With {.Interval = 50}
         AddHandler oUser.Tick, Sub()
-                                   Dim frm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name.Contains("DialogForm") AndAlso f.Visible)
-                                   If frm Is Nothing Then Exit Sub
-                                   Dim oAll As New List(Of Control)
-                                   Dim oWalk As Action(Of Control) = Sub(c)
-                                                                         oAll.Add(c)
-                                                                         For Each ch As Control In c.Controls
-                                                                             oWalk(ch)
-                                                                         Next
-                                                                     End Sub
-                                   oWalk(frm)
-                                   oAll.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("(*.")).Text = sFile
-                                   oAll.OfType(Of Button)().First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                                   Dim frm As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
+                                   If frm IsNot Nothing Then FileMenuTests.EnterFileName(frm, sFile)
                                End Sub
         Return oUser
     End Function

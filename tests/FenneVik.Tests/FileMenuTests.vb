@@ -74,16 +74,7 @@ Public Class FileMenuTests
     ''' <summary>The user of a file dialog: types sFile into its name box and confirms.</summary>
     Friend Shared Sub EnterFileName(ByVal frm As Form, ByVal sFile As String)
         If frm.GetType().Name <> "DialogForm" Then Exit Sub
-        Dim oControls As New List(Of Control)
-        Dim oAdd As Action(Of Control) = Nothing
-        oAdd = Sub(c)
-                   oControls.Add(c)
-                   For Each oChild As Control In c.Controls
-                       oAdd(oChild)
-                   Next
-               End Sub
-        oAdd(frm)
-        oControls.OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
+        OnlineToolTests.AllControls(frm).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = sFile
         CType(frm.AcceptButton, Button).PerformClick()
     End Sub
 

@@ -176,6 +176,11 @@ Public Class OnlineToolTests
         Return sTexts
     End Function
 
+    ''' <summary>The controls of oParent and of all its children, as a user finds them in a window.</summary>
+    Friend Shared Function AllControls(ByVal oParent As Control) As IEnumerable(Of Control)
+        Return oParent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
+    End Function
+
     ''' <summary>The value parameter lNumber has in the unit, read from it (the table's value put out of date first).</summary>
     Friend Shared Function UnitValue(ByVal lNumber As Integer) As Double
         sParams(GetParamIndexByNumber(lNumber)).fValue = -1

@@ -13,10 +13,6 @@ Public Class PlcEditorTests
         oOnline = New OnlineToolTests(oFixture)
     End Sub
 
-    Private Shared Function AllControls(ByVal oParent As Control) As IEnumerable(Of Control)
-        Return oParent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(AllControls(c)))
-    End Function
-
     ''' <summary>
     ''' The editor's Send button once its toolbar shows what the editor's send rule (IsReadyToSendCode)
     ''' says now: the toolbar is built and refreshed while idle and every 250 ms, so the windows work
@@ -29,7 +25,7 @@ Public Class PlcEditorTests
         Dim oWatch As Stopwatch = Stopwatch.StartNew()
         Do
             Application.DoEvents()
-            oSend = AllControls(gfrmPLCEditor).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).FirstOrDefault(Function(i) i.Text = sSend)
+            oSend = OnlineToolTests.AllControls(gfrmPLCEditor).OfType(Of ToolStrip)().SelectMany(Function(t) t.Items.Cast(Of ToolStripItem)()).FirstOrDefault(Function(i) i.Text = sSend)
         Loop Until (oSend IsNot Nothing AndAlso oSend.Enabled = CBool(oReady.Invoke(gfrmPLCEditor, Nothing))) OrElse oWatch.ElapsedMilliseconds > 10000
         Return oSend
     End Function
@@ -62,7 +58,7 @@ Public Class PlcEditorTests
                                                                         CType(frm.Controls.Find("optFromFile", True)(0), RadioButton).Checked = True
                                                                         CType(frm.Controls.Find("cmdOk", True)(0), Button).PerformClick()
                                                                     Case "DialogForm"
-                                                                        AllControls(frm).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                                                                        OnlineToolTests.AllControls(frm).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
                                                                 End Select
                                                             Next
                                                         End Sub
