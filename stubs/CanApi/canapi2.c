@@ -5,8 +5,12 @@
  * stand-in (stubs/device), one frame per datagram of 14 bytes: identifier (Int32, low byte first),
  * message type, data length, 8 data bytes. The device answers to the sender; the answered frames go to
  * every client on the adapter's net whose RegisterMsg ranges accept them, and Read hands them out.
+ * A second adapter, hardware handle 1 under the driver name "pcan_usb", is present while
+ * CANAPI2_DEVICE2 is set. SetDeviceName chooses the driver the other calls go to; each driver keeps
+ * its own adapter, nets and clients.
  *
- * Target: 127.0.0.1:2830, or CANAPI2_DEVICE=host[:port] from the environment.
+ * Target: 127.0.0.1:2830, or CANAPI2_DEVICE=host[:port] from the environment; the second adapter's
+ * CANAPI2_DEVICE2=host[:port] (port 2830 when left out).
  *
  * Only the entry points the program calls (CAN.vb, Kommunikation.vb, MainModule.11.vb, frmSelectCanHW.vb):
  * SetDeviceName, Get/SetHwParam, GetNetParam, GetClientParam, RegisterClient, RemoveClient, RegisterNet,
@@ -76,7 +80,6 @@
 #define MAX_RANGES 64
 #define QUEUE_LEN 4096
 
-#define ADAPTER_DRIVER "pcan_lan"
 #define ADAPTER_HW 1
 #define ADAPTER_TYPE 1
 #define DEFAULT_PORT "2830"
@@ -124,12 +127,22 @@ typedef struct {
     int head, count;
 } Client;
 
+/* A driver with its adapter (hardware 1) and the nets and clients it keeps. */
+typedef struct {
+    const char *name, *dsc, *env;     /* driver name, adapter description, setting that names its bus */
+    Net *nets;                        /* MAX_NET + 1 */
+    Client *clients;                  /* MAX_CLIENT + 1 */
+    unsigned char hwNet;              /* net the adapter is on, 0 = none */
+    int hwBtr, hwNoAutoReset, hwListenOnly, hwDeviceNr, hwStatus;
+    int sock;
+} Driver;
+
 static pthread_mutex_t lock = PTHREAD_MUTEX_INITIALIZER;
-static unsigned char hwNet;           /* net the adapter is on, 0 = none */
-static int hwBtr, hwNoAutoReset, hwListenOnly, hwDeviceNr, hwStatus;
-static int sock = -1;
-static Net nets[MAX_NET + 1];
-static Client clients[MAX_CLIENT + 1];
+static Net nets[2][MAX_NET + 1];
+static Client clients[2][MAX_CLIENT + 1];
+static Driver drivers[2] = { { "pcan_lan", "CAN over UDP", "CANAPI2_DEVICE", nets[0], clients[0], .sock = -1 },
+                             { "pcan_usb", "CAN over UDP 2", "CANAPI2_DEVICE2", nets[1], clients[1], .sock = -1 } };
+static Driver *D = &drivers[0];       /* the driver SetDeviceName chose */
 static struct timespec started;
 
 static void stamp(TCANTimestamp *t)
@@ -147,17 +160,17 @@ static void stamp(TCANTimestamp *t)
     t->micros = (short)(us % 1000);
 }
 
-/* Opens the adapter's socket, connected to the device stand-in (host[:port] from CANAPI2_DEVICE). */
+/* Opens the adapter's socket, connected to the device stand-in (host[:port] from its setting). */
 static int openSocket(void)
 {
     struct addrinfo hints, *res = NULL;
     char host[256] = "127.0.0.1";
     const char *port = DEFAULT_PORT;
-    const char *env = getenv("CANAPI2_DEVICE");
+    const char *env = getenv(D->env);
     char *colon;
     int s;
 
-    if (sock >= 0)
+    if (D->sock >= 0)
         return 0;
     if (env != NULL && *env != 0) {
         strncpy(host, env, sizeof(host) - 1);
@@ -181,15 +194,15 @@ static int openSocket(void)
     }
     freeaddrinfo(res);
     fcntl(s, F_SETFL, fcntl(s, F_GETFL) | O_NONBLOCK);
-    sock = s;
+    D->sock = s;
     return 0;
 }
 
 static void closeSocket(void)
 {
-    if (sock >= 0)
-        close(sock);
-    sock = -1;
+    if (D->sock >= 0)
+        close(D->sock);
+    D->sock = -1;
 }
 
 static int accepts(const Client *c, unsigned char net, const TCANMsg *m)
@@ -210,7 +223,7 @@ static void deliver(unsigned char net, const TCANMsg *m, int skip)
     TCANTimestamp t;
     stamp(&t);
     for (i = 1; i <= MAX_CLIENT; i++) {
-        Client *c = &clients[i];
+        Client *c = &D->clients[i];
         Received *r;
         if (!c->used || i == skip || !c->nets[net] || !accepts(c, net, m) || c->count == QUEUE_LEN)
             continue;
@@ -228,13 +241,13 @@ static void drain(int keep)
     unsigned char f[64];
     TCANMsg m;
     ssize_t n;
-    if (sock < 0)
+    if (D->sock < 0)
         return;
     for (;;) {
-        n = recv(sock, f, sizeof(f), 0);
+        n = recv(D->sock, f, sizeof(f), 0);
         if (n < 0) {
             if (errno == ECONNREFUSED) {
-                hwStatus |= ERR_BUSHEAVY;
+                D->hwStatus |= ERR_BUSHEAVY;
                 continue;
             }
             if (errno == EINTR)
@@ -243,12 +256,12 @@ static void drain(int keep)
         }
         if (n != 14 || f[5] > 8)
             continue;
-        hwStatus &= ~ERR_BUSHEAVY;
-        if (!keep || hwNet == 0)
+        D->hwStatus &= ~ERR_BUSHEAVY;
+        if (!keep || D->hwNet == 0)
             continue;
         memcpy(&m, f, 14);
         m.lIdentifier = f[0] | f[1] << 8 | f[2] << 16 | (int)((unsigned int)f[3] << 24);
-        deliver(hwNet, &m, 0);
+        deliver(D->hwNet, &m, 0);
     }
 }
 
@@ -259,16 +272,16 @@ static int hwValid(unsigned char hHw)
 
 static Client *client(unsigned char hClient)
 {
-    if (hClient < 1 || hClient > MAX_CLIENT || !clients[hClient].used)
+    if (hClient < 1 || hClient > MAX_CLIENT || !D->clients[hClient].used)
         return NULL;
-    return &clients[hClient];
+    return &D->clients[hClient];
 }
 
 static Net *net(unsigned char hNet)
 {
-    if (hNet < 1 || hNet > MAX_NET || !nets[hNet].used)
+    if (hNet < 1 || hNet > MAX_NET || !D->nets[hNet].used)
         return NULL;
-    return &nets[hNet];
+    return &D->nets[hNet];
 }
 
 static int putInt(void *pBuff, short wBuffLen, int value)
@@ -307,10 +320,16 @@ static int validId(const TCANMsg *m)
 
 int CAN_SetDeviceName(const char *DeviceName)
 {
-    int result = ERR_NODRIVER;
+    int i, result = ERR_NODRIVER;
+    const char *bus;
     pthread_mutex_lock(&lock);
-    if (DeviceName != NULL && strcmp(DeviceName, ADAPTER_DRIVER) == 0)
-        result = ERR_OK;
+    for (i = 0; i < 2; i++) {
+        bus = getenv(drivers[i].env);
+        if (DeviceName != NULL && strcmp(DeviceName, drivers[i].name) == 0 && (i == 0 || (bus != NULL && *bus != 0))) {
+            D = &drivers[i];
+            result = ERR_OK;
+        }
+    }
     pthread_mutex_unlock(&lock);
     return result;
 }
@@ -324,12 +343,12 @@ int CAN_GetHwParam(unsigned char hHw, short wParam, void *pBuff, short wBuffLen)
     else
         switch (wParam) {
         case HW_GET_TYP: result = putInt(pBuff, wBuffLen, ADAPTER_TYPE); break;
-        case HW_NAME: result = putText(pBuff, wBuffLen, "CAN over UDP"); break;
-        case HW_NET: result = putInt(pBuff, wBuffLen, hwNet); break;
-        case HW_BTR0BTR1: result = putInt(pBuff, wBuffLen, hwBtr); break;
-        case HW_NO_AUTO_RESET: result = putInt(pBuff, wBuffLen, hwNoAutoReset); break;
-        case HW_LISTEN_ONLY: result = putInt(pBuff, wBuffLen, hwListenOnly); break;
-        case HW_DEVICENR: result = putInt(pBuff, wBuffLen, hwDeviceNr); break;
+        case HW_NAME: result = putText(pBuff, wBuffLen, D->dsc); break;
+        case HW_NET: result = putInt(pBuff, wBuffLen, D->hwNet); break;
+        case HW_BTR0BTR1: result = putInt(pBuff, wBuffLen, D->hwBtr); break;
+        case HW_NO_AUTO_RESET: result = putInt(pBuff, wBuffLen, D->hwNoAutoReset); break;
+        case HW_LISTEN_ONLY: result = putInt(pBuff, wBuffLen, D->hwListenOnly); break;
+        case HW_DEVICENR: result = putInt(pBuff, wBuffLen, D->hwDeviceNr); break;
         default: result = ERR_ILLPARAMTYPE; break;
         }
     pthread_mutex_unlock(&lock);
@@ -344,10 +363,10 @@ int CAN_SetHwParam(unsigned char hHw, short wParam, int Value)
         result = ERR_ILLHW;
     else
         switch (wParam) {
-        case HW_BTR0BTR1: hwBtr = Value & 0xFFFF; break;
-        case HW_NO_AUTO_RESET: hwNoAutoReset = Value != 0; break;
-        case HW_LISTEN_ONLY: hwListenOnly = Value != 0; break;
-        case HW_DEVICENR: hwDeviceNr = Value; break;
+        case HW_BTR0BTR1: D->hwBtr = Value & 0xFFFF; break;
+        case HW_NO_AUTO_RESET: D->hwNoAutoReset = Value != 0; break;
+        case HW_LISTEN_ONLY: D->hwListenOnly = Value != 0; break;
+        case HW_DEVICENR: D->hwDeviceNr = Value; break;
         default: result = ERR_ILLPARAMTYPE; break;
         }
     pthread_mutex_unlock(&lock);
@@ -366,14 +385,14 @@ int CAN_GetNetParam(unsigned char hNet, short wParam, void *pBuff, short wBuffLe
         switch (wParam) {
         case NET_NAME: result = putText(pBuff, wBuffLen, n->name); break;
         case NET_HW: result = putInt(pBuff, wBuffLen, n->hw); break;
-        case NET_BAUDRATE: result = putInt(pBuff, wBuffLen, hwBtr); break;
+        case NET_BAUDRATE: result = putInt(pBuff, wBuffLen, D->hwBtr); break;
         case NET_CLIENTS:
             if (pBuff == NULL || wBuffLen < 1) {
                 result = ERR_ILLPARAMVAL;
                 break;
             }
             for (i = 0; i < wBuffLen; i++)
-                ((unsigned char *)pBuff)[i] = (i >= 1 && i <= MAX_CLIENT && clients[i].used && clients[i].nets[hNet]) ? NETCLIENT_EXISTENT : 0;
+                ((unsigned char *)pBuff)[i] = (i >= 1 && i <= MAX_CLIENT && D->clients[i].used && D->clients[i].nets[hNet]) ? NETCLIENT_EXISTENT : 0;
             result = ERR_OK;
             break;
         default: result = ERR_ILLPARAMTYPE; break;
@@ -403,10 +422,10 @@ int CAN_RegisterClient(const char *Name, int hWnd, unsigned char *hClient)
     int i, result = ERR_RESOURCE;
     pthread_mutex_lock(&lock);
     for (i = 1; i <= MAX_CLIENT; i++)
-        if (!clients[i].used) {
-            memset(&clients[i], 0, sizeof(Client));
-            clients[i].used = 1;
-            strncpy(clients[i].name, Name != NULL ? Name : "", MAX_CLIENTNAMELEN);
+        if (!D->clients[i].used) {
+            memset(&D->clients[i], 0, sizeof(Client));
+            D->clients[i].used = 1;
+            strncpy(D->clients[i].name, Name != NULL ? Name : "", MAX_CLIENTNAMELEN);
             *hClient = (unsigned char)i;
             result = ERR_OK;
             break;
@@ -425,7 +444,7 @@ int CAN_ConnectToNet(unsigned char hClient, const char *lpszNetName, unsigned ch
         result = ERR_ILLCLIENT;
     else
         for (i = 1; i <= MAX_NET; i++)
-            if (nets[i].used && lpszNetName != NULL && strcmp(nets[i].name, lpszNetName) == 0) {
+            if (D->nets[i].used && lpszNetName != NULL && strcmp(D->nets[i].name, lpszNetName) == 0) {
                 c->nets[i] = 1;
                 *hNet = (unsigned char)i;
                 result = ERR_OK;
@@ -441,27 +460,27 @@ int CAN_RegisterNet(unsigned char hNet, const char *lpszName, unsigned char hHw,
     pthread_mutex_lock(&lock);
     if (hNet < 1 || hNet > MAX_NET)
         result = ERR_ILLNET;
-    else if (nets[hNet].used)
+    else if (D->nets[hNet].used)
         result = ERR_NETINUSE;
     else if (!hwValid(hHw))
         result = ERR_ILLHW;
-    else if (hwNet != 0)
+    else if (D->hwNet != 0)
         result = ERR_HWINUSE;
     else if (lpszName == NULL || *lpszName == 0 || strlen(lpszName) > MAX_NAMELEN)
         result = ERR_ILLPARAMVAL;
     else {
         for (i = 1; i <= MAX_NET; i++)
-            if (nets[i].used && strcmp(nets[i].name, lpszName) == 0)
+            if (D->nets[i].used && strcmp(D->nets[i].name, lpszName) == 0)
                 result = ERR_NETINUSE;
         if (result == ERR_OK)
             result = openSocket();
         if (result == ERR_OK) {
-            nets[hNet].used = 1;
-            strcpy(nets[hNet].name, lpszName);
-            nets[hNet].hw = hHw;
-            hwNet = hNet;
-            hwBtr = wBTR0BTR1;
-            hwStatus = 0;
+            D->nets[hNet].used = 1;
+            strcpy(D->nets[hNet].name, lpszName);
+            D->nets[hNet].hw = hHw;
+            D->hwNet = hNet;
+            D->hwBtr = wBTR0BTR1;
+            D->hwStatus = 0;
         }
     }
     pthread_mutex_unlock(&lock);
@@ -476,14 +495,14 @@ int CAN_RemoveNet(unsigned char hNet)
         result = ERR_ILLNET;
     else {
         for (i = 1; i <= MAX_CLIENT; i++)
-            if (clients[i].used && clients[i].nets[hNet])
+            if (D->clients[i].used && D->clients[i].nets[hNet])
                 result = ERR_NETINUSE;
         if (result == ERR_OK) {
-            if (hwNet == hNet) {
-                hwNet = 0;
+            if (D->hwNet == hNet) {
+                D->hwNet = 0;
                 closeSocket();
             }
-            memset(&nets[hNet], 0, sizeof(Net));
+            memset(&D->nets[hNet], 0, sizeof(Net));
         }
     }
     pthread_mutex_unlock(&lock);
@@ -592,7 +611,7 @@ int CAN_ResetHardware(unsigned char hHw)
         result = ERR_ILLHW;
     else {
         drain(0);
-        hwStatus = 0;
+        D->hwStatus = 0;
     }
     pthread_mutex_unlock(&lock);
     return result;
@@ -606,7 +625,7 @@ int CAN_Status(unsigned char hHw)
         result = ERR_ILLHW;
     else {
         drain(1);
-        result = hwStatus;
+        result = D->hwStatus;
     }
     pthread_mutex_unlock(&lock);
     return result;
@@ -628,7 +647,7 @@ int CAN_Write(unsigned char hClient, unsigned char hNet, const TCANMsg *msgbuff,
         if (SendTime != NULL)
             stamp(SendTime);
         deliver(hNet, msgbuff, hClient);
-        if (n->hw == ADAPTER_HW && !hwListenOnly) {
+        if (n->hw == ADAPTER_HW && !D->hwListenOnly) {
             result = openSocket();
             if (result == ERR_OK) {
                 f[0] = (unsigned char)msgbuff->lIdentifier;
@@ -639,9 +658,9 @@ int CAN_Write(unsigned char hClient, unsigned char hNet, const TCANMsg *msgbuff,
                 f[5] = msgbuff->cDataLength;
                 memcpy(f + 6, msgbuff->cData, 8);
                 /* a refusal reported here belongs to an earlier frame; the frame is sent once more */
-                for (tries = 0; tries < 3 && send(sock, f, sizeof(f), 0) < 0; tries++) {
+                for (tries = 0; tries < 3 && send(D->sock, f, sizeof(f), 0) < 0; tries++) {
                     if (errno == ECONNREFUSED)
-                        hwStatus |= ERR_BUSHEAVY;
+                        D->hwStatus |= ERR_BUSHEAVY;
                     else if (errno != EINTR)
                         break;
                 }
@@ -682,7 +701,7 @@ int CAN_Read(unsigned char hClient, TCANMsg *msgbuff, unsigned char *hRcvNet, TC
 
 int CAN_VersionInfo(char *lpszTextBuff)
 {
-    const char *host = getenv("CANAPI2_DEVICE");
+    const char *host = getenv(D->env);
     if (lpszTextBuff == NULL)
         return ERR_ILLPARAMVAL;
     snprintf(lpszTextBuff, 128, "CAN-API2 stand-in 1.0, CAN frames over UDP to %.60s",

@@ -99,6 +99,55 @@ Public Class ConnectTests
     End Sub
 
     ''' <summary>
+    ''' Two CAN adapters (the driver stand-in's second, CANAPI2_DEVICE2, on a bus without the unit): the
+    ''' adapter window opens, the second one gets the number typed into the box (cmdNewNumber), and the
+    ''' node scan over the adapter picked then connects the unit.
+    ''' </summary>
+    <Fact>
+    Public Sub CanAdapterWindowRenumbersAnAdapterAndScansOverThePickedOne()
+        Environment.SetEnvironmentVariable("CANAPI2_DEVICE", oDevice.sIP & ":2830")
+        Environment.SetEnvironmentVariable("CANAPI2_DEVICE2", oDevice.sIP & ":2831")
+        Dim bRenumbered As Boolean = False
+        Dim lNumber As Integer = 0
+        oOnline.RunOnline(Sub()
+                              EndTheLink()
+                              wDefComm = 1
+                              Try
+                                  Assert.Empty(FileMenuTests.AsUser(
+                                      Sub(frm)
+                                          If TypeOf frm Is frmSelectCanHW Then
+                                              With CType(frm, frmSelectCanHW)
+                                                  If Not bRenumbered Then
+                                                      bRenumbered = True
+                                                      .lvwCanHW.Items(0).Selected = True
+                                                      .lvwCanHW.Items(0).Focused = True
+                                                      .BeginInvoke(New Action(AddressOf .cmdNewNumber.PerformClick))
+                                                  ElseIf .lvwCanHW.Items(0).SubItems(2).Text = "1Ah" Then
+                                                      CanApi2.GetHwParam(1, CanApi2.HwParam.DEV_NR, lNumber, 0)
+                                                      .lvwCanHW.Items(1).Selected = True
+                                                      .cmdOk.PerformClick()
+                                                  End If
+                                              End With
+                                          ElseIf frm.GetType() Is GetType(Form) Then
+                                              OnlineToolTests.AllControls(frm).OfType(Of TextBox)().Single().Text = "1A"
+                                              CType(frm.AcceptButton, Button).PerformClick()
+                                          ElseIf TypeOf frm Is frmConnect Then
+                                              CType(frm, frmConnect).cmdChangeConnection.PerformClick()
+                                          End If
+                                      End Sub,
+                                      Sub() gfrmMain.MenuItemCanComm_Click(Nothing, Nothing)))
+                                  AssertOnlineWithTheUnitsValues()
+                                  Assert.Equal(&H1A, lNumber)
+                              Finally
+                                  StopCommunication(True, False)
+                                  CanDisconnect()
+                                  Environment.SetEnvironmentVariable("CANAPI2_DEVICE", Nothing)
+                                  Environment.SetEnvironmentVariable("CANAPI2_DEVICE2", Nothing)
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Regler > Ohne Regler, then Datei > Parameterwerte laden: the version picked in the version
     ''' window gives the table (no version before, as at the start), the chosen value file its values.
     ''' </summary>
