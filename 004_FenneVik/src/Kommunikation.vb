@@ -44,7 +44,8 @@ Option Explicit On
 '''   -> R.   'f' configuration errors -> D: index word (0 = none).   'N' serial number word, date
 '''   word -> R.   'q' -> D: serial date word, serial number word.   'S' PPS number longs -> R.
 '''   'B' board year, week, number words -> R.   'M' MAC address bytes -> R.   'K' LMB ident long
-'''   -> R.   'W' hardware configuration longs -> R.   'Y' -> D: hardware configuration bytes.
+'''   -> R; 'K' without payload -> D: LMB ident long.   'W' hardware configuration longs -> R.
+'''   'Y' -> D: hardware configuration bytes.
 '''   A unit without the job answers 2.
 ''' - Node scan: 0x00 to each CAN type (CAN.vb) or as a UDP datagram to port 2829; a UDP unit answers
 '''   with a data block: HW type word, customer word, variant byte, change index byte, connect
@@ -457,6 +458,8 @@ Partial Module Kommunikation
             sHWIdent.lSerialDateYearMonth = ReadWord()
             sHWIdent.lSerialNumber = ReadWord()
         End If
+        sHWIdent.bLMBIdentAvailable = (sVersion.lHardwareTyp = 2301 Or sVersion.lHardwareTyp = 2302) AndAlso CommRequest("K", "")
+        If sHWIdent.bLMBIdentAvailable Then sHWIdent.llLMBIdentNumber = ReadLong()
         bOnline = True
         If GetAllListValues() <> 0 Then
             bOnline = False

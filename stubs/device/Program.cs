@@ -53,6 +53,7 @@
 //   date, serial number.  'G' page (1 = reference page) -> R: the unit keeps two value pages.
 //   'u','I','j','o','l','h','H','y','z','S','B','M','K','W','b': the data is kept and acknowledged;
 //   'Y' -> the bytes last sent with 'W'; 'f' -> 0 (no configuration error).
+//   'K' without data -> the LMB ident number (long) last sent with 'K', before that [Unit] LMBIdent.
 //   Older commands: 'Q' 0x7C -> baud index word, 'Q' n -> R; 'U' (framed) sub-command word 1 (2: DF),
 //   hours, seconds (words) -> R: sets the engine hour meters 3871, 3872 (3873, 3874).
 //   Measurements (list 1) swing 2 % around their table value (20 s period) in the samples of '[' and 'd'.
@@ -451,6 +452,10 @@ namespace FenneVik.Device
                     return Block(d);
                 case 'Y':
                     if (kept.TryGetValue('W', out var hw)) d.AddRange(hw);
+                    return Block(d);
+                case 'K':
+                    if (p.Length > 0) goto default;
+                    Long(d, kept.TryGetValue('K', out var ident) ? RdLong(ident, ref i) : GetInt("LMBIdent"));
                     return Block(d);
                 case 'f':
                     Word(d, 0);

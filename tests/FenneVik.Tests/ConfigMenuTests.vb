@@ -3,17 +3,29 @@ Imports System.Reflection
 Imports C1.Win.C1FlexGrid
 Imports FenneVik
 
+''' <summary>The device stand-in playing a LIDEC1 unit (08FD0065.par), the unit with an LMB ident number.</summary>
+Public Class LidecDeviceFixture
+    Inherits DeviceFixture
+
+    Public Sub New()
+        MyBase.New("08FD0065.par")
+    End Sub
+
+End Class
+
 ''' <summary>
 ''' Regler > Konfiguration, each screen opened by its menu item online on the device stand-in
-''' (025803E9.par): the screen shows the unit's parameters and an edited value reaches the unit.
+''' (025803E9.par; Hardware-Identifikation on the LIDEC1 unit): the screen shows the unit's
+''' parameters and an edited value reaches the unit.
 ''' </summary>
 Public Class ConfigMenuTests
-    Implements IClassFixture(Of DeviceFixture)
+    Implements IClassFixture(Of DeviceFixture), IClassFixture(Of LidecDeviceFixture)
 
-    Private ReadOnly oOnline As OnlineToolTests
+    Private ReadOnly oOnline, oLidecOnline As OnlineToolTests
 
-    Public Sub New(ByVal oFixture As DeviceFixture)
+    Public Sub New(ByVal oFixture As DeviceFixture, ByVal oLidec As LidecDeviceFixture)
         oOnline = New OnlineToolTests(oFixture)
+        oLidecOnline = New OnlineToolTests(oLidec)
     End Sub
 
     ''' <summary>
@@ -121,13 +133,13 @@ Public Class ConfigMenuTests
     End Sub
 
     ''' <summary>
-    ''' Hardware-Identifikation: the dialog shows the unit's serial number; OK with a new serial
-    ''' date and number sends them (its result box closed), so the next connection reads them from
-    ''' the unit.
+    ''' Hardware-Identifikation on the LIDEC1 unit: the dialog shows the unit's serial number and LMB
+    ''' ident number; OK with a new serial date, number and LMB ident number sends them (its result
+    ''' box closed), so the next connection reads them from the unit.
     ''' </summary>
     <Fact>
     Public Sub HardwareIdentSendsTheEnteredSerialNumberToTheUnit()
-        oOnline.RunOnline(Sub()
+        oLidecOnline.RunOnline(Sub()
                               Dim sShown As String = Nothing
                               Dim wWait As Integer = 0
                               ' The identification's number tables, as GlobalInit makes them at the start.
@@ -138,10 +150,11 @@ Public Class ConfigMenuTests
                                                  Dim frm As frmHardwareIdentification = Application.OpenForms.OfType(Of frmHardwareIdentification)().FirstOrDefault()
                                                  If frm Is Nothing OrElse Not frm.Visible Then Exit Sub
                                                  If sShown Is Nothing Then
-                                                     sShown = frm.txtSerialNumber.Text
+                                                     sShown = frm.txtSerialNumber.Text & " " & frm.txtLMBIdentNumber.Text
                                                      frm.txtSerialDate(0).Text = "24"
                                                      frm.txtSerialDate(1).Text = "03"
                                                      frm.txtSerialNumber.Text = "4712"
+                                                     frm.txtLMBIdentNumber.Text = "87654321"
                                                      ' Posted, so that the timer goes on ticking for the box the click opens.
                                                      frm.BeginInvoke(New Action(AddressOf frm.cmdOk.PerformClick))
                                                  Else
@@ -150,11 +163,13 @@ Public Class ConfigMenuTests
                                                      If wWait > 100 Then frm.Close()
                                                  End If
                                              End Sub)
-                                  Assert.Equal("00000", sShown)
+                                  Assert.Equal("00000 12345678", sShown)
                                   StopCommunication(True, False)
+                                  sHWIdent = Nothing
                                   Assert.True(InitCommunication())
                                   Assert.Equal(4712, sHWIdent.lSerialNumber)
                                   Assert.Equal(2403, sHWIdent.lSerialDateYearMonth)
+                                  Assert.Equal(87654321L, sHWIdent.llLMBIdentNumber)
                               Finally
                                   sHWIdent = Nothing
                               End Try
