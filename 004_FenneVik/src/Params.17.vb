@@ -48,12 +48,13 @@ Partial Module Params
 
     ''' <summary>
     ''' Sets unit and limits of every parameter to the unit system chosen (bParamUnitAngloAmerican:
-    ''' MakeNewUnit, else the original unit and limits), recomputes the shown values and, with
-    ''' bRebuildLists, shows them in the lists again.
+    ''' MakeNewUnit, else the original unit and limits), recomputes the shown values and range
+    ''' texts and, with bRebuildLists, shows them in the lists again (rebuilt where a unit changed).
     ''' </summary>
     Public Sub ChangeParamRangeAndUnit(ByVal bRebuildLists As Boolean, ByVal bNoRound As Boolean)
         Dim i As Integer
         Dim bNewDescription As Boolean
+        Dim bUnitChanged As Boolean
 
         If sParams Is Nothing Then Exit Sub
         For i = 1 To UBound(sParams)
@@ -61,16 +62,23 @@ Partial Module Params
                 With sParams(i)
                     If bParamUnitAngloAmerican Then
                         MakeNewUnit(sParams(i), bNewDescription)
+                        bUnitChanged = bUnitChanged Or bNewDescription
                     ElseIf .sOriginalUnit <> "" And .sUnit <> .sOriginalUnit Then
                         .sUnit = .sOriginalUnit
                         .fParMin = .fOriginalParMin
                         .fParMax = .fOriginalParMax
+                        bUnitChanged = True
                     End If
                 End With
                 Kommunikation.NormValue(sParams(i), bNoRound)
+                MakeParamDescription(i)
             End If
         Next i
-        If bRebuildLists Then AllValuesRebuild()
+        If bRebuildLists And bUnitChanged Then
+            AllListsRebuild(False, False)
+        ElseIf bRebuildLists Then
+            AllValuesRebuild()
+        End If
     End Sub
 
 End Module

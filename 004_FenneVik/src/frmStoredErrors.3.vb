@@ -7,7 +7,7 @@ Partial Friend Class frmStoredErrors
     ''' <summary>
     ''' Sets up the stored error list for the connected unit: the columns (number, value, error
     ''' text, acknowledged) with their saved widths, and the error memory information of the unit
-    ''' ('i': entry count, RTC flag).
+    ''' ('i': entry count, RTC flag, rating slots, count and numbers of the rating parameters).
     ''' </summary>
     Private Sub InitErrorMemory()
         Try
@@ -21,6 +21,12 @@ Partial Friend Class frmStoredErrors
                 If CommGetErrorMemoryInfo() Then
                     wErrorMemoryType = CShort(ReadWord())
                     bOperatingValuesRTC = (ReadWord() <> 0)
+                    wRatingParNoSize = CShort(ReadWord())
+                    wRatingParNoCount = CShort(ReadWord())
+                    ReDim lRatingParNo(wRatingParNoCount)
+                    For i As Integer = 1 To wRatingParNoCount
+                        lRatingParNo(i) = If(sGovernor.bControlHasLongParamNumbers, ReadLong(), ReadWord())
+                    Next i
                 End If
             End If
             With flxStoreErrors

@@ -14,7 +14,8 @@
 //                     comma separated), ErrorParameters (numbers of the current-error parameters),
 //                     SampleSpeed, SampleVoltage (numbers of engine speed and supply voltage for 'd';
 //                     default 1 and 3), ResetTakes (a:b,...: after a reset 'R' measurement a shows the
-//                     value of parameter b, as the active engine configuration follows the configured one)
+//                     value of parameter b, as the active engine configuration follows the configured one),
+//                     ErrorRatings (numbers of the error memory's rating parameters, comma separated, 0 = empty slot)
 //   [ParameterList]   Number;Name;Unit;Level;List;IntMin;IntMax;ParMin;ParMax;Decimals;Value
 //                     (Value is the internal value the unit starts with; list 1 = measurements, read only)
 //   [ErrorMemory]     Number;Value  (stored errors the unit starts with)
@@ -44,14 +45,16 @@
 //       parameter number (words).        'k' parameter definition checksum (word: byte sum of the .par).
 //   'x' PC leaves.  'p' nr -> value (long).  'n' count, nrs -> values.  's' nr, value -> R.
 //   'm' set, count, nrs -> R.  'g' set -> values.  'c' set -> R.  'w' save -> R (the saved table is
-//   what a reset 'R' brings back).  'e' error memory -> count, (nr, value) words.  'i' -> count, RTC flag.
+//   what a reset 'R' brings back).  'e' error memory -> count, (nr, value) words.  'i' -> count, RTC flag,
+//   rating slots, rating count (words), the rating parameter numbers ([Unit] ErrorRatings: slots, 0 = empty).
 //   'E' erase error memory, 'C' clear current errors (error parameters to 0), 'a' nr, value acknowledge
-//   (removes that stored error), 'b' environment bytes -> R.  't' -> RTC type.  'T' -> clock.
+//   (removes that stored error), 'b' rating parameter numbers -> R (the new ErrorRatings).  't' -> RTC
+//   type.  'T' -> clock.
 //   'r' address long, length word, mode -> bytes of the unit memory (the table's internal values as
 //   longs in number order).  'L' offset, code words -> R.  'X' mode -> R (erase program).  'D' mode,
 //   offset, bytes -> R (empty block ends).  'R' reset -> 9.  'N' serial number, date -> R.  'q' -> serial
 //   date, serial number.  'G' page (1 = reference page) -> R: the unit keeps two value pages.
-//   'u','I','j','o','l','h','H','y','z','S','B','M','K','W','b': the data is kept and acknowledged;
+//   'u','I','j','o','l','h','H','y','z','S','B','M','K','W': the data is kept and acknowledged;
 //   'Y' -> the bytes last sent with 'W'; 'f' -> 0 (no configuration error).
 //   Older commands: 'Q' 0x7C -> baud index word, 'Q' n -> R; 'U' (framed) sub-command word 1 (2: DF),
 //   hours, seconds (words) -> R: sets the engine hour meters 3871, 3872 (3873, 3874).
@@ -388,8 +391,19 @@ namespace FenneVik.Device
                     foreach (var e in ErrorMemory) { Word(d, e[0]); Word(d, e[1]); }
                     return Block(d);
                 case 'i':
-                    Word(d, ErrorMemory.Count); Word(d, (Flags & (1 << 14)) != 0 ? 1 : 0);
-                    return Block(d);
+                    {   // [Unit] ErrorRatings: the rating parameters' slots (0 = empty), replaced by what 'b' sends
+                        int[] ratings = Get("ErrorRatings", "").Split(',').Where(s => s.Trim() != "").Select(GetIntOf).ToArray();
+                        Word(d, ErrorMemory.Count); Word(d, (Flags & (1 << 14)) != 0 ? 1 : 0); Word(d, ratings.Length); Word(d, ratings.Count(n => n != 0));
+                        foreach (int nr in ratings.Where(n => n != 0)) if (LongNumbers) Long(d, nr); else Word(d, nr);
+                        return Block(d);
+                    }
+                case 'b':
+                    {
+                        var ratings = new List<int>();
+                        while (i < p.Length) ratings.Add(RdNumber(p, ref i));
+                        Info["ErrorRatings"] = string.Join(",", ratings);
+                        return Response(0);
+                    }
                 case 'E':
                     ErrorMemory.Clear();
                     return Response(0);

@@ -94,6 +94,48 @@ Public Class ErrorWindowTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Error > Fehlerspeicher, Bewertungen ändern: the rating window lists the unit's rating
+    ''' parameters (its error memory information); a number stepped up with the arrow key is undone
+    ''' by Rückgängig, stepped again and confirmed it is the unit's rating afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub ChangeRatingsShowsTheUnitsRatingsAndWritesTheChange()
+        Dim sShown As New List(Of String)
+        RunShown(oOnline, Sub()
+                              wAktLevel = GetMaxLevel(wDongleAccessMode)
+                              gfrmMain.MenuItemStoredErrors.PerformClick()
+                              Try
+                                  Dim sTexts As List(Of String) = OnlineToolTests.AnswerBoxes(
+                                      Sub()
+                                          Dim frm As frmChangeErrorRatings = Application.OpenForms.OfType(Of frmChangeErrorRatings)().FirstOrDefault(Function(f) f.Visible)
+                                          If frm Is Nothing OrElse sShown.Count > 0 Then Exit Sub
+                                          Dim oRows As Func(Of String) = Function() String.Join(",", frm.lvwErrorRatings.Items.Cast(Of ListViewItem)().Select(Function(o) o.Text))
+                                          Dim oStepUp As Action = Sub()
+                                                                      frm.lvwErrorRatings.Items(0).Selected = True
+                                                                      GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtNumber, {New KeyEventArgs(Keys.Up)})
+                                                                  End Sub
+                                          sShown.Add(oRows())
+                                          oStepUp()
+                                          sShown.Add(oRows())
+                                          frm.cmdUndo.PerformClick()
+                                          sShown.Add(oRows())
+                                          oStepUp()
+                                          frm.BeginInvoke(Sub() frm.cmdOk.PerformClick())
+                                      End Sub, Sub() gfrmStoredErrors.cmdChangeRatings.PerformClick(), "Yes", "OK")
+                                  Assert.Equal({"1100,1,,", "1200,1,,", "1100,1,,"}, sShown)
+                                  Assert.Equal({sLanguage(583), sLanguage(2475)}, sTexts)
+                                  Assert.True(CommGetErrorMemoryInfo())
+                                  Assert.Equal({2, 1, 4, 2, 1200, 1}, Enumerable.Range(0, 6).Select(Function(i) ReadWord()).ToArray())
+                              Finally
+                                  wAktLevel = 0
+                                  gfrmStoredErrors.Close()
+                                  gfrmStoredErrors.Dispose()
+                                  gfrmStoredErrors = Nothing
+                              End Try
+                          End Sub)
+    End Sub
+
     ''' <summary>Error > Aktuelle Fehler löschen: the unit's error parameters are 0 afterwards.</summary>
     <Fact>
     Public Sub ClearErrorsSetsTheUnitsErrorParameterToZero()

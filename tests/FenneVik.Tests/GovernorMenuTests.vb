@@ -30,7 +30,7 @@ Public Class GovernorMenuTests
     ''' The main window on screen with its four parameter lists, as its Load makes them, filled as
     ''' the connection fills them; with the level, access and font the start gives.
     ''' </summary>
-    Private Shared Sub ShowLists()
+    Friend Shared Sub ShowLists()
         bFenneVikFullAccess = True
         GetParameterAccess(False)
         wAktLevel = GetMaxLevel(wDongleAccessMode)
@@ -46,7 +46,7 @@ Public Class GovernorMenuTests
         AllListsRebuild()
     End Sub
 
-    Private Shared Sub CloseLists()
+    Friend Shared Sub CloseLists()
         For i As Integer = 0 To 3
             frmLvwListe(i).Dispose()
             frmLvwListe(i) = Nothing
@@ -56,7 +56,7 @@ Public Class GovernorMenuTests
     End Sub
 
     ''' <summary>The row of parameter lNumber in its list.</summary>
-    Private Shared Function RowOf(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lNumber As Integer) As Integer
+    Friend Shared Function RowOf(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lNumber As Integer) As Integer
         Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).First(Function(r) flx.Rows(r).UserData IsNot Nothing AndAlso CInt(flx.Rows(r).UserData) = GetParamIndexByNumber(lNumber))
     End Function
 

@@ -89,6 +89,33 @@ Public Class OptionsToolTests
     End Sub
 
     ''' <summary>
+    ''' Options > Einstellungen, Anglo-American units, online with the parameter lists shown
+    ''' (GovernorMenuTests.ShowLists): ticked, the lists show value, unit and range of a pressure in
+    ''' psi; unticked, in bar again.
+    ''' </summary>
+    <Fact>
+    Public Sub AngloAmericanUnitsShowValueUnitAndRangeAlike()
+        Dim sShown As New List(Of String)
+        oOnline.RunOnline(Sub()
+                              GovernorMenuTests.ShowLists()
+                              Try
+                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(1)._sevList_0
+                                  Dim oRow As Func(Of String) = Function() String.Join(" | ", {"Value", "Unit", "Range"}.Select(Function(sCol) CStr(flx(GovernorMenuTests.RowOf(flx, 3580), sCol))))
+                                  ClickAndAnswer(Of frmOptions)(gfrmMain.MenuItemOptions, Sub(frm)
+                                                                                              frm.chkParamUnitAngloAmerican.Checked = True
+                                                                                              sShown.Add(oRow())
+                                                                                              frm.chkParamUnitAngloAmerican.Checked = False
+                                                                                              sShown.Add(oRow())
+                                                                                              frm.cmdOk.PerformClick()
+                                                                                          End Sub)
+                              Finally
+                                  GovernorMenuTests.CloseLists()
+                              End Try
+                          End Sub)
+        Assert.Equal({"60.92 | psi | Oil pressure sensor [0.00 .. 145.04 psi]", "4.20 | bar | Oil pressure sensor [0.00 .. 10.00 bar]"}, sShown)
+    End Sub
+
+    ''' <summary>
     ''' Options > Kurve-Aufzeichnung: engine speed entered, a file chosen (Durchsuchen), Start and
     ''' Stop; the file holds the samples the window's main loop read from the unit.
     ''' </summary>
