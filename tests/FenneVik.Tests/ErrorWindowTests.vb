@@ -46,7 +46,10 @@ Public Class ErrorWindowTests
         Return oUser
     End Function
 
-    ''' <summary>Error > Aktuelle Fehler: the window's main loop reads the error parameters from the unit and lists the one set.</summary>
+    ''' <summary>
+    ''' Error > Aktuelle Fehler: the window's main loop reads the error parameters from the unit and
+    ''' lists the one set, with its time in the time list, which Zurücksetzen empties.
+    ''' </summary>
     <Fact>
     Public Sub CurrentErrorsListTheUnitsErrorParameter()
         RunShown(oOnline, Sub()
@@ -56,12 +59,31 @@ Public Class ErrorWindowTests
                                   gfrmCurrentErrors.MainLoop()
                                   Assert.Equal("20", CStr(gfrmCurrentErrors.flxGrgCurrentErrors(1, 0)))
                                   Assert.Equal("Current errors", CStr(gfrmCurrentErrors.flxGrgCurrentErrors(1, 1)))
+                                  Assert.Equal("20", CStr(gfrmCurrentErrors.flxGrdCurrentErrorsTime(1, 0)))
+                                  gfrmCurrentErrors.cmdReset.PerformClick()
+                                  Assert.Equal(1, gfrmCurrentErrors.flxGrdCurrentErrorsTime.Rows.Count)
                               Finally
                                   gfrmCurrentErrors.Close()
                                   gfrmCurrentErrors.Dispose()
                                   gfrmCurrentErrors = Nothing
                               End Try
                           End Sub, 20)
+    End Sub
+
+    ''' <summary>The main window's error label, double-clicked: the current errors window opens.</summary>
+    <Fact>
+    Public Sub ErrorLabelOpensTheCurrentErrors()
+        RunShown(oOnline, Sub()
+                              GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gfrmMain.lblError, {EventArgs.Empty})
+                              Try
+                                  Assert.Contains(gfrmCurrentErrors, gfrmMain.MdiChildren)
+                                  Assert.True(gfrmCurrentErrors.Visible)
+                              Finally
+                                  gfrmCurrentErrors?.Close()
+                                  gfrmCurrentErrors?.Dispose()
+                                  gfrmCurrentErrors = Nothing
+                              End Try
+                          End Sub)
     End Sub
 
     ''' <summary>

@@ -164,6 +164,53 @@ Public Class GovernorMenuTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Regler > Suchen/Filter with the mask on: the filter leaves the mask's rows as they are until
+    ''' the mask filter is on, which filters them too.
+    ''' </summary>
+    <Fact>
+    Public Sub MaskFilterFiltersTheMasksRows()
+        oOnline.RunOnline(Sub()
+                              ShowLists()
+                              Try
+                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
+                                  flx.Rows(RowOf(flx, 100)).Selected = True
+                                  flx.Rows(RowOf(flx, 102)).Selected = True
+                                  Click(gfrmMain.MenuItemToggleMask)
+                                  gfrmMain.MenuItemFilter.PerformClick()
+                                  gfrmListFilter.tabFindAndFilter.SelectedIndex = 1
+                                  gfrmListFilter._cmbSearchForText_1.Text = "ramp"
+                                  gfrmListFilter.chkFilterOn.CheckState = CheckState.Checked
+                                  Assert.Equal({100, 102}, Shown(flx))
+                                  gfrmListFilter.chkMaskFilterOn.CheckState = CheckState.Checked
+                                  Assert.Equal({102}, Shown(flx))
+                              Finally
+                                  If gfrmListFilter IsNot Nothing Then gfrmListFilter.Close()
+                                  gfrmListFilter = Nothing
+                                  ToggleFilter(False)
+                                  sParamFilterPattern = Nothing
+                                  bMaskParamFilterOn = False
+                                  If bMaskOn Then ToggleMask(False)
+                                  CloseLists()
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Regler > Gemeinsamer Filter: each click switches the lists' common filter, checks the menu
+    ''' item as it is and keeps it for the next start.
+    ''' </summary>
+    <Fact>
+    Public Sub CommonFilterToggleSwitchesAndKeepsTheSetting()
+        oOnline.RunOnline(Sub()
+                              Dim bOld As Boolean = bCommonListFilter
+                              For Each bNew As Boolean In {Not bOld, bOld}
+                                  Click(gfrmMain.MenuItemCommonFilterOnOff)
+                                  Assert.Equal({bNew, bNew, bNew}, {bCommonListFilter, gfrmMain.MenuItemCommonFilterOnOff.Checked, CBool(GetRegistry("Options", "CommonFilterActive", Not bNew))})
+                              Next
+                          End Sub)
+    End Sub
+
     ''' <summary>Regler > Kalibrierdaten speichern: the unit saves its calibration data and the box says so.</summary>
     <Fact>
     Public Sub CalibrationDataIsSavedInTheUnit()

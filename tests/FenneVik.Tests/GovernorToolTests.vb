@@ -40,6 +40,19 @@ Public Class GovernorToolTests
                           End Sub)
     End Sub
 
+    ''' <summary>Regler > Info: each tab picked brings the window its page's help (F1) and shows that page alone.</summary>
+    <Fact>
+    Public Sub GovernorInfoTabsShowTheirPage()
+        oOnline.RunOnline(Sub()
+                              Dim sShown() As String = ShownBy(Of frmGovernorInfo)(gfrmMain.MenuItemGovernorInfo,
+                                  Function(frm) Enumerable.Range(0, frm.tabControlUnit.TabCount).Reverse().Select(Function(i)
+                                                                                                                      frm.tabControlUnit.SelectedIndex = i
+                                                                                                                      Return frm.HelpProvider1.GetHelpKeyword(frm) & If(frm.tabControlUnit.TabPages(i).Visible, "", "hidden")
+                                                                                                                  End Function).ToArray())
+                              Assert.Equal({"15128", "15127", "15126", "15125", "15124", "15123", "15122", "15121"}, sShown)
+                          End Sub)
+    End Sub
+
     ''' <summary>Seriennummer: the number and date entered are stored in the unit.</summary>
     <Fact>
     Public Sub SerialNumberIsStoredInTheUnit()

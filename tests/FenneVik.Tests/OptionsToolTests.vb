@@ -116,6 +116,86 @@ Public Class OptionsToolTests
     End Sub
 
     ''' <summary>
+    ''' Options > Einstellungen, display, online with the parameter lists shown (GovernorMenuTests.ShowLists):
+    ''' each check box clicked and clicked back switches its display and back: the lists' column
+    ''' headers, filter row and zebra colour, the menu bar's big icons, and the bit parameters in
+    ''' clear text (kept for the next start, given to the dashboard).
+    ''' </summary>
+    <Fact>
+    Public Sub OptionsDisplayChecksSwitchTheListsAndTheMenuBar()
+        Dim sShown As New List(Of String)
+        oOnline.RunOnline(Sub()
+                              GovernorMenuTests.ShowLists()
+                              Try
+                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
+                                  Dim oDisplay As Func(Of String) = Function() String.Join(" ", flx.Rows(0).Visible, flx.Rows(1).Visible, frmLvwListe(0).ZebraColor.HasValue, gfrmMain.mbrMain.ImageScalingSize.Width,
+                                                                                           GetRegistry("Options", "BitParamsInClearText", "none"), WinDashboard.Dashboard.[Global].bBitParamsInClearText)
+                                  Dim oClick As MethodInfo = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+                                  ClickAndAnswer(Of frmOptions)(gfrmMain.MenuItemOptions, Sub(frm)
+                                                                                              sShown.Add(oDisplay())
+                                                                                              For Each chk As CheckBox In {frm.chkColumnHeaders, frm.chkFilterRow, frm.chkListZebra, frm.chkMenuBarBigIcon, frm.chkBitParamsInClearText}
+                                                                                                  oClick.Invoke(chk, {EventArgs.Empty})
+                                                                                                  sShown.Add(oDisplay())
+                                                                                                  oClick.Invoke(chk, {EventArgs.Empty})
+                                                                                              Next
+                                                                                              sShown.Add(oDisplay())
+                                                                                              frm.cmdCancel.PerformClick()
+                                                                                          End Sub)
+                              Finally
+                                  GovernorMenuTests.CloseLists()
+                              End Try
+                          End Sub)
+        Assert.Equal({"False False False 20 none False", "True False False 20 none False", "False True False 20 none False", "False False True 20 none False",
+                      "False False False 24 none False", "False False False 16 1 True", "False False False 16 0 False"}, sShown)
+    End Sub
+
+    ''' <summary>
+    ''' Options > Einstellungen, fonts, online with the parameter lists shown (GovernorMenuTests.ShowLists):
+    ''' 12 points picked in the font dialog of the list font (Liste page) and of the desktop font
+    ''' (Allgemein page) become the lists' and the windows' font; OK keeps them.
+    ''' </summary>
+    <Fact>
+    Public Sub OptionsFontsPickedBecomeTheListAndDesktopFonts()
+        Dim sShown As New List(Of String)
+        Dim wStep As Integer = 0
+        oOnline.RunOnline(Sub()
+                              GovernorMenuTests.ShowLists()
+                              Dim oOldFont As FontStruct = sFont, oOldDesktop As FontStruct = sDesktopFont
+                              sDesktopFont = sFont
+                              Try
+                                  OnlineToolTests.AnswerBoxes(Sub()
+                                                                  Dim frmDialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
+                                                                  Dim frm As frmOptions = Application.OpenForms.OfType(Of frmOptions)().FirstOrDefault(Function(f) f.Visible)
+                                                                  If frmDialog IsNot Nothing Then
+                                                                      Dim lstSize As ListBox = OnlineToolTests.AllControls(frmDialog).OfType(Of ListBox)().First(Function(l) l.Items.Cast(Of Object)().Any(Function(o) CStr(o) = "72"))
+                                                                      lstSize.SelectedIndex = lstSize.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToList().IndexOf("12")
+                                                                      OnlineToolTests.AllControls(frmDialog).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                                                      Exit Sub
+                                                                  End If
+                                                                  If frm Is Nothing Then Exit Sub
+                                                                  wStep += 1
+                                                                  If wStep = 1 Then
+                                                                      frm.tabOptions.SelectedTab = frm.tpList
+                                                                      frm.BeginInvoke(Sub() frm.cmdParamFont.PerformClick())
+                                                                  ElseIf wStep = 2 Then
+                                                                      sShown.Add(sFont.wSize & " " & frmLvwListe(0)._sevList_0.Font.Size)
+                                                                      frm.tabOptions.SelectedTab = frm.tpAllgemein
+                                                                      frm.BeginInvoke(Sub() frm.cmdDesktopFont.PerformClick())
+                                                                  ElseIf wStep = 3 Then
+                                                                      sShown.Add(sDesktopFont.wSize & " " & frm.Font.Size & " " & gfrmMain.Font.Size)
+                                                                      frm.BeginInvoke(Sub() frm.cmdOk.PerformClick())
+                                                                  End If
+                                                              End Sub, AddressOf gfrmMain.MenuItemOptions.PerformClick)
+                              Finally
+                                  sFont = oOldFont
+                                  sDesktopFont = oOldDesktop
+                                  GovernorMenuTests.CloseLists()
+                              End Try
+                          End Sub)
+        Assert.Equal({"12 12", "12 12 12"}, sShown)
+    End Sub
+
+    ''' <summary>
     ''' Options > Kurve-Aufzeichnung: engine speed entered, a file chosen (Durchsuchen), Start and
     ''' Stop; the file holds the samples the window's main loop read from the unit.
     ''' </summary>
@@ -163,17 +243,28 @@ Public Class OptionsToolTests
                                     End Sub)
     End Sub
 
-    ''' <summary>Options > Show Memory: the window shows the unit's memory from address 0 (its table's values as longs).</summary>
+    ''' <summary>
+    ''' Options > Show Memory: the window shows the unit's memory from address 0 (its table's values
+    ''' as longs); Aktualisieren reads it again, Kopieren puts the lines on the clipboard.
+    ''' </summary>
     <Fact>
     Public Sub ShowMemoryListsTheUnitsMemory()
         CheckChild(Of frmMemory)(Function() gfrmMain.MenuItemMemory,
                                  Sub(frm)
                                      Assert.Equal(64, frm.lstMemory.Items.Count)
                                      Assert.StartsWith("  0x00000000   98 3A 00 00", CStr(frm.lstMemory.Items(0)))
+                                     frm.lstMemory.Items.Clear()
+                                     frm.cmdUpdate.PerformClick()
+                                     Assert.Equal(64, frm.lstMemory.Items.Count)
+                                     frm.cmdCopy.PerformClick()
+                                     Assert.Equal(frm.lstMemory.Items.Cast(Of String)().ToArray(), Clipboard.GetText().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
                                  End Sub)
     End Sub
 
-    ''' <summary>Info > Sitzung Info: the link, its state and the unit's system as connected.</summary>
+    ''' <summary>
+    ''' Info > Sitzung Info: the link, its state and the unit's system as connected; Dateien in die
+    ''' Zwischenablage puts the unit file and the parameters saved as .norrolix and .hzc on the clipboard.
+    ''' </summary>
     <Fact>
     Public Sub SessionInfoShowsTheLinkAndTheUnit()
         CheckChild(Of frmSessionInfo)(Function() gfrmMain.MenuItemSessionInfo,
@@ -183,6 +274,12 @@ Public Class OptionsToolTests
                                           Assert.Equal(sLanguage(134), oText("lblShowState"))
                                           Assert.Equal(sProperties.sSystemName, oText("lblShowGovSystem"))
                                           Assert.NotEqual("", sProperties.sSystemName)
+                                          wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                          CType(frm.Controls.Find("cmdFilesInClipboard", True)(0), Button).PerformClick()
+                                          wAktLevel = 0
+                                          Dim sFiles() As String = CType(Clipboard.GetData(DataFormats.FileDrop), String())
+                                          Assert.Equal({sOpenConfigFile, ".norrolix", ".hzc"}, {sFiles(0), Path.GetExtension(sFiles(1)), Path.GetExtension(sFiles(2))})
+                                          Assert.Contains(vbLf & "100;1500", File.ReadAllText(sFiles(1)))
                                       End Sub)
     End Sub
 
