@@ -61,6 +61,18 @@ Public Class OptionsToolTests
                                            End Sub, lStale)
     End Sub
 
+    ''' <summary>Online with the parameter lists shown (GovernorMenuTests.ShowLists): Options > Einstellungen, answered by oUser.</summary>
+    Private Sub OptionsWithLists(ByVal oUser As Action(Of frmOptions))
+        oOnline.RunOnline(Sub()
+                              GovernorMenuTests.ShowLists()
+                              Try
+                                  ClickAndAnswer(Of frmOptions)(gfrmMain.MenuItemOptions, oUser)
+                              Finally
+                                  GovernorMenuTests.CloseLists()
+                              End Try
+                          End Sub)
+    End Sub
+
     ''' <summary>
     ''' Options > Einstellungen on the UDP link (on the serial link the port list asks WMI): the
     ''' delay typed for the legacy protocol is the program's delay after OK and is kept for the
@@ -96,22 +108,15 @@ Public Class OptionsToolTests
     <Fact>
     Public Sub AngloAmericanUnitsShowValueUnitAndRangeAlike()
         Dim sShown As New List(Of String)
-        oOnline.RunOnline(Sub()
-                              GovernorMenuTests.ShowLists()
-                              Try
-                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(1)._sevList_0
-                                  Dim oRow As Func(Of String) = Function() String.Join(" | ", {"Value", "Unit", "Range"}.Select(Function(sCol) CStr(flx(GovernorMenuTests.RowOf(flx, 3580), sCol))))
-                                  ClickAndAnswer(Of frmOptions)(gfrmMain.MenuItemOptions, Sub(frm)
-                                                                                              frm.chkParamUnitAngloAmerican.Checked = True
-                                                                                              sShown.Add(oRow())
-                                                                                              frm.chkParamUnitAngloAmerican.Checked = False
-                                                                                              sShown.Add(oRow())
-                                                                                              frm.cmdOk.PerformClick()
-                                                                                          End Sub)
-                              Finally
-                                  GovernorMenuTests.CloseLists()
-                              End Try
-                          End Sub)
+        OptionsWithLists(Sub(frm)
+                             Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(1)._sevList_0
+                             Dim oRow As Func(Of String) = Function() String.Join(" | ", {"Value", "Unit", "Range"}.Select(Function(sCol) CStr(flx(GovernorMenuTests.RowOf(flx, 3580), sCol))))
+                             frm.chkParamUnitAngloAmerican.Checked = True
+                             sShown.Add(oRow())
+                             frm.chkParamUnitAngloAmerican.Checked = False
+                             sShown.Add(oRow())
+                             frm.cmdOk.PerformClick()
+                         End Sub)
         Assert.Equal({"60.92 | psi | Oil pressure sensor [0.00 .. 145.04 psi]", "4.20 | bar | Oil pressure sensor [0.00 .. 10.00 bar]"}, sShown)
     End Sub
 
@@ -124,27 +129,20 @@ Public Class OptionsToolTests
     <Fact>
     Public Sub OptionsDisplayChecksSwitchTheListsAndTheMenuBar()
         Dim sShown As New List(Of String)
-        oOnline.RunOnline(Sub()
-                              GovernorMenuTests.ShowLists()
-                              Try
-                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
-                                  Dim oDisplay As Func(Of String) = Function() String.Join(" ", flx.Rows(0).Visible, flx.Rows(1).Visible, frmLvwListe(0).ZebraColor.HasValue, gfrmMain.mbrMain.ImageScalingSize.Width,
-                                                                                           GetRegistry("Options", "BitParamsInClearText", "none"), WinDashboard.Dashboard.[Global].bBitParamsInClearText)
-                                  Dim oClick As MethodInfo = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
-                                  ClickAndAnswer(Of frmOptions)(gfrmMain.MenuItemOptions, Sub(frm)
-                                                                                              sShown.Add(oDisplay())
-                                                                                              For Each chk As CheckBox In {frm.chkColumnHeaders, frm.chkFilterRow, frm.chkListZebra, frm.chkMenuBarBigIcon, frm.chkBitParamsInClearText}
-                                                                                                  oClick.Invoke(chk, {EventArgs.Empty})
-                                                                                                  sShown.Add(oDisplay())
-                                                                                                  oClick.Invoke(chk, {EventArgs.Empty})
-                                                                                              Next
-                                                                                              sShown.Add(oDisplay())
-                                                                                              frm.cmdCancel.PerformClick()
-                                                                                          End Sub)
-                              Finally
-                                  GovernorMenuTests.CloseLists()
-                              End Try
-                          End Sub)
+        OptionsWithLists(Sub(frm)
+                             Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
+                             Dim oDisplay As Func(Of String) = Function() String.Join(" ", flx.Rows(0).Visible, flx.Rows(1).Visible, frmLvwListe(0).ZebraColor.HasValue, gfrmMain.mbrMain.ImageScalingSize.Width,
+                                                                                      GetRegistry("Options", "BitParamsInClearText", "none"), WinDashboard.Dashboard.[Global].bBitParamsInClearText)
+                             Dim oClick As MethodInfo = GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic)
+                             sShown.Add(oDisplay())
+                             For Each chk As CheckBox In {frm.chkColumnHeaders, frm.chkFilterRow, frm.chkListZebra, frm.chkMenuBarBigIcon, frm.chkBitParamsInClearText}
+                                 oClick.Invoke(chk, {EventArgs.Empty})
+                                 sShown.Add(oDisplay())
+                                 oClick.Invoke(chk, {EventArgs.Empty})
+                             Next
+                             sShown.Add(oDisplay())
+                             frm.cmdCancel.PerformClick()
+                         End Sub)
         Assert.Equal({"False False False 20 none False", "True False False 20 none False", "False True False 20 none False", "False False True 20 none False",
                       "False False False 24 none False", "False False False 16 1 True", "False False False 16 0 False"}, sShown)
     End Sub
