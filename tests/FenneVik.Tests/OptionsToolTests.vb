@@ -129,6 +129,13 @@ Public Class OptionsToolTests
     <Fact>
     Public Sub OptionsDisplayChecksSwitchTheListsAndTheMenuBar()
         Dim sShown As New List(Of String)
+        ' All off before the lists are built (an earlier test's settings may have left them on).
+        bListColumnHeaders = False
+        bListFilterRow = False
+        bBackColorZebra = False
+        bMenuBar24Or16 = False
+        bBitParamsInClearText = False
+        WinDashboard.Dashboard.[Global].bBitParamsInClearText = False
         OptionsWithLists(Sub(frm)
                              Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
                              Dim oDisplay As Func(Of String) = Function() String.Join(" ", flx.Rows(0).Visible, flx.Rows(1).Visible, frmLvwListe(0).ZebraColor.HasValue, gfrmMain.mbrMain.ImageScalingSize.Width,
@@ -276,8 +283,9 @@ Public Class OptionsToolTests
                                           CType(frm.Controls.Find("cmdFilesInClipboard", True)(0), Button).PerformClick()
                                           wAktLevel = 0
                                           Dim sFiles() As String = CType(Clipboard.GetData(DataFormats.FileDrop), String())
-                                          Assert.Equal({sOpenConfigFile, ".norrolix", ".hzc"}, {sFiles(0), Path.GetExtension(sFiles(1)), Path.GetExtension(sFiles(2))})
-                                          Assert.Contains(vbLf & "100;1500", File.ReadAllText(sFiles(1)))
+                                          Assert.Contains(sOpenConfigFile, sFiles)
+                                          Assert.Single(sFiles, Function(sFile) sFile.EndsWith(".hzc"))
+                                          Assert.Contains(vbLf & "100;1500", File.ReadAllText(sFiles.Single(Function(sFile) sFile.EndsWith(".norrolix"))))
                                       End Sub)
     End Sub
 
