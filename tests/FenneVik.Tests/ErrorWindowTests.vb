@@ -46,7 +46,10 @@ Public Class ErrorWindowTests
         Return oUser
     End Function
 
-    ''' <summary>Error > Aktuelle Fehler: the window's main loop reads the error parameters from the unit and lists the one set.</summary>
+    ''' <summary>
+    ''' Error > Aktuelle Fehler: the window's main loop reads the error parameters from the unit and
+    ''' lists the one set, with its time in the time list, which Zurücksetzen empties.
+    ''' </summary>
     <Fact>
     Public Sub CurrentErrorsListTheUnitsErrorParameter()
         RunShown(oOnline, Sub()
@@ -56,12 +59,31 @@ Public Class ErrorWindowTests
                                   gfrmCurrentErrors.MainLoop()
                                   Assert.Equal("20", CStr(gfrmCurrentErrors.flxGrgCurrentErrors(1, 0)))
                                   Assert.Equal("Current errors", CStr(gfrmCurrentErrors.flxGrgCurrentErrors(1, 1)))
+                                  Assert.Equal("20", CStr(gfrmCurrentErrors.flxGrdCurrentErrorsTime(1, 0)))
+                                  gfrmCurrentErrors.cmdReset.PerformClick()
+                                  Assert.Equal(1, gfrmCurrentErrors.flxGrdCurrentErrorsTime.Rows.Count)
                               Finally
                                   gfrmCurrentErrors.Close()
                                   gfrmCurrentErrors.Dispose()
                                   gfrmCurrentErrors = Nothing
                               End Try
                           End Sub, 20)
+    End Sub
+
+    ''' <summary>The main window's error label, double-clicked: the current errors window opens.</summary>
+    <Fact>
+    Public Sub ErrorLabelOpensTheCurrentErrors()
+        RunShown(oOnline, Sub()
+                              GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gfrmMain.lblError, {EventArgs.Empty})
+                              Try
+                                  Assert.Contains(gfrmCurrentErrors, gfrmMain.MdiChildren)
+                                  Assert.True(gfrmCurrentErrors.Visible)
+                              Finally
+                                  gfrmCurrentErrors?.Close()
+                                  gfrmCurrentErrors?.Dispose()
+                                  gfrmCurrentErrors = Nothing
+                              End Try
+                          End Sub)
     End Sub
 
     ''' <summary>
@@ -90,6 +112,48 @@ Public Class ErrorWindowTests
                                   gfrmStoredErrors.Dispose()
                                   gfrmStoredErrors = Nothing
                                   File.Delete(sFile)
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Error > Fehlerspeicher, Bewertungen ändern: the rating window lists the unit's rating
+    ''' parameters (its error memory information); a number stepped up with the arrow key is undone
+    ''' by Rückgängig, stepped again and confirmed it is the unit's rating afterwards.
+    ''' </summary>
+    <Fact>
+    Public Sub ChangeRatingsShowsTheUnitsRatingsAndWritesTheChange()
+        Dim sShown As New List(Of String)
+        RunShown(oOnline, Sub()
+                              wAktLevel = GetMaxLevel(wDongleAccessMode)
+                              gfrmMain.MenuItemStoredErrors.PerformClick()
+                              Try
+                                  Dim sTexts As List(Of String) = OnlineToolTests.AnswerBoxes(
+                                      Sub()
+                                          Dim frm As frmChangeErrorRatings = Application.OpenForms.OfType(Of frmChangeErrorRatings)().FirstOrDefault(Function(f) f.Visible)
+                                          If frm Is Nothing OrElse sShown.Count > 0 Then Exit Sub
+                                          Dim oRows As Func(Of String) = Function() String.Join(",", frm.lvwErrorRatings.Items.Cast(Of ListViewItem)().Select(Function(o) o.Text))
+                                          Dim oStepUp As Action = Sub()
+                                                                      frm.lvwErrorRatings.Items(0).Selected = True
+                                                                      GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm.txtNumber, {New KeyEventArgs(Keys.Up)})
+                                                                  End Sub
+                                          sShown.Add(oRows())
+                                          oStepUp()
+                                          sShown.Add(oRows())
+                                          frm.cmdUndo.PerformClick()
+                                          sShown.Add(oRows())
+                                          oStepUp()
+                                          frm.BeginInvoke(Sub() frm.cmdOk.PerformClick())
+                                      End Sub, Sub() gfrmStoredErrors.cmdChangeRatings.PerformClick(), "Yes", "OK")
+                                  Assert.Equal({"1100,1,,", "1200,1,,", "1100,1,,"}, sShown)
+                                  Assert.Equal({sLanguage(583), sLanguage(2475)}, sTexts)
+                                  Assert.True(CommGetErrorMemoryInfo())
+                                  Assert.Equal({2, 1, 4, 2, 1200, 1}, Enumerable.Range(0, 6).Select(Function(i) ReadWord()).ToArray())
+                              Finally
+                                  wAktLevel = 0
+                                  gfrmStoredErrors.Close()
+                                  gfrmStoredErrors.Dispose()
+                                  gfrmStoredErrors = Nothing
                               End Try
                           End Sub)
     End Sub

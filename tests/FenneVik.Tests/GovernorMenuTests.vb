@@ -30,7 +30,7 @@ Public Class GovernorMenuTests
     ''' The main window on screen with its four parameter lists, as its Load makes them, filled as
     ''' the connection fills them; with the level, access and font the start gives.
     ''' </summary>
-    Private Shared Sub ShowLists()
+    Friend Shared Sub ShowLists()
         bFenneVikFullAccess = True
         GetParameterAccess(False)
         wAktLevel = GetMaxLevel(wDongleAccessMode)
@@ -46,7 +46,7 @@ Public Class GovernorMenuTests
         AllListsRebuild()
     End Sub
 
-    Private Shared Sub CloseLists()
+    Friend Shared Sub CloseLists()
         For i As Integer = 0 To 3
             frmLvwListe(i).Dispose()
             frmLvwListe(i) = Nothing
@@ -56,7 +56,7 @@ Public Class GovernorMenuTests
     End Sub
 
     ''' <summary>The row of parameter lNumber in its list.</summary>
-    Private Shared Function RowOf(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lNumber As Integer) As Integer
+    Friend Shared Function RowOf(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lNumber As Integer) As Integer
         Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).First(Function(r) flx.Rows(r).UserData IsNot Nothing AndAlso CInt(flx.Rows(r).UserData) = GetParamIndexByNumber(lNumber))
     End Function
 
@@ -161,6 +161,53 @@ Public Class GovernorMenuTests
                                   sParamFilterPattern = Nothing
                                   CloseLists()
                               End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Regler > Suchen/Filter with the mask on: the filter leaves the mask's rows as they are until
+    ''' the mask filter is on, which filters them too.
+    ''' </summary>
+    <Fact>
+    Public Sub MaskFilterFiltersTheMasksRows()
+        oOnline.RunOnline(Sub()
+                              ShowLists()
+                              Try
+                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
+                                  flx.Rows(RowOf(flx, 100)).Selected = True
+                                  flx.Rows(RowOf(flx, 102)).Selected = True
+                                  Click(gfrmMain.MenuItemToggleMask)
+                                  gfrmMain.MenuItemFilter.PerformClick()
+                                  gfrmListFilter.tabFindAndFilter.SelectedIndex = 1
+                                  gfrmListFilter._cmbSearchForText_1.Text = "ramp"
+                                  gfrmListFilter.chkFilterOn.CheckState = CheckState.Checked
+                                  Assert.Equal({100, 102}, Shown(flx))
+                                  gfrmListFilter.chkMaskFilterOn.CheckState = CheckState.Checked
+                                  Assert.Equal({102}, Shown(flx))
+                              Finally
+                                  If gfrmListFilter IsNot Nothing Then gfrmListFilter.Close()
+                                  gfrmListFilter = Nothing
+                                  ToggleFilter(False)
+                                  sParamFilterPattern = Nothing
+                                  bMaskParamFilterOn = False
+                                  If bMaskOn Then ToggleMask(False)
+                                  CloseLists()
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Regler > Gemeinsamer Filter: each click switches the lists' common filter, checks the menu
+    ''' item as it is and keeps it for the next start.
+    ''' </summary>
+    <Fact>
+    Public Sub CommonFilterToggleSwitchesAndKeepsTheSetting()
+        oOnline.RunOnline(Sub()
+                              Dim bOld As Boolean = bCommonListFilter
+                              For Each bNew As Boolean In {Not bOld, bOld}
+                                  Click(gfrmMain.MenuItemCommonFilterOnOff)
+                                  Assert.Equal({bNew, bNew, bNew}, {bCommonListFilter, gfrmMain.MenuItemCommonFilterOnOff.Checked, CBool(GetRegistry("Options", "CommonFilterActive", Not bNew))})
+                              Next
                           End Sub)
     End Sub
 
