@@ -401,12 +401,14 @@ Module Definitionen
            (ByVal hwnd As Integer, ByRef attr As Integer, ByVal lVal As WindowProcListViewDelegate) As Integer
     Public Function GetWindowLong(ByVal hwnd As Integer, ByVal wIndx As Integer) As Integer
         ' GWL_STYLE only: WS_CHILD, WS_VISIBLE, WS_DISABLED and, for a form with a title bar, WS_CAPTION.
+        ' WS_DISABLED is the window's own state, as in Windows: not a disabled parent's (Mono's modal
+        ' dialog disables the MDI children with the main window, Windows the top-level windows only).
         Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
         Dim lStyle As Integer = 0
         If oControl Is Nothing Or wIndx <> GWL_STYLE Then Return 0
         If oControl.Parent IsNot Nothing Then lStyle = lStyle Or &H40000000
         If oControl.Visible Then lStyle = lStyle Or &H10000000
-        If Not oControl.Enabled Then lStyle = lStyle Or &H8000000
+        If Not oControl.Enabled And (oControl.Parent Is Nothing OrElse oControl.Parent.Enabled) Then lStyle = lStyle Or &H8000000
         If TypeOf oControl Is System.Windows.Forms.Form AndAlso CType(oControl, System.Windows.Forms.Form).FormBorderStyle <> System.Windows.Forms.FormBorderStyle.None Then
             lStyle = lStyle Or WS_CAPTION
         End If

@@ -324,10 +324,47 @@ Partial Friend Class frmGraphT
 #Region "RecorderFunctions"
     Private Sub LoadRecorderDataAnimation()
         Try
-
+            ' The recording is read and set up as LoadRecorderData does; its samples then appear
+            ' from the first on at fRealTimeFactor times the recorded speed (AnimateRecorderData).
+            LoadRecorderData()
+            If Not bRecorderDataShow Or lAktSavePos < 0 Then Exit Sub
+            lAnimationLast = lAktSavePos
+            lAktSavePos = 0
+            fGraphTime -= fSaveTime / 1000
+            fSaveTime = 0
+            fAnimationStart = fGraphTime
+            lAnimationTick = Environment.TickCount
+            HScrollGraph.Visible = False
+            picHScrollGraph.Visible = False
+            fDeltaScroll = 0
+            fPaintTimeOffset = Int(fGraphTime / wTimeBase) * wTimeBase
+            PaintSavedGrafik()
+            For i As Short = 0 To wMaxGraph - 1
+                sGraph(i).fValue = sSavePos(0).Y(i)
+            Next
+            bGraphInit = True
+            PaintSample()
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
+    End Sub
+    ''' <summary>One pass of a replay (from MainLoop): the samples up to its time appear; after the last one the recording shows as loaded.</summary>
+    Private Sub AnimateRecorderData()
+        If Not bRecorderDataShow Then lAnimationLast = -1 : Exit Sub
+        Dim fTime As Double = fAnimationStart + (Environment.TickCount - lAnimationTick) / 1000 * fRealTimeFactor
+        Do While lAktSavePos < lAnimationLast AndAlso fGraphTime + sSavePos(lAktSavePos + 1).X / 1000 <= fTime
+            lAktSavePos += 1
+            fSaveTime += sSavePos(lAktSavePos).X
+            fGraphTime += sSavePos(lAktSavePos).X / 1000
+            For i As Short = 0 To wMaxGraph - 1
+                sGraph(i).fValue = sSavePos(lAktSavePos).Y(i)
+            Next
+            PaintSample()
+        Loop
+        If lAktSavePos >= lAnimationLast Then
+            lAnimationLast = -1
+            ShowRecorderWindow()
+        End If
     End Sub
     Private Sub ReLoadRecorderDataAnimation()
         Try

@@ -733,7 +733,8 @@ Partial Friend Class frmGraphT
 
 	''' <summary>
 	''' Digits only; Enter (and leaving the box) takes the time base in seconds (1 to 32000, as the
-	''' stored value is checked) and draws the graph again.
+	''' stored value is checked), sets its time per pixel and grid as a resize does and draws the
+	''' graph again.
 	''' </summary>
 	Private Sub txtTimeBase_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtTimeBase.KeyPress
 		If Not NumericKeyPress(txtTimeBase, eventArgs, False, False) Then Exit Sub
@@ -742,7 +743,7 @@ Partial Friend Class frmGraphT
 		If lValue <> wTimeBase Then
 			wTimeBaseOld = wTimeBase
 			wTimeBase = CShort(lValue)
-			bGraphInit = True
+			ResizeGraph()
 			PicGraphPaint()
 		End If
 		txtTimeBase.Text = CStr(wTimeBase)

@@ -53,9 +53,10 @@ Partial Friend Class frmGraphT
 
   Private Sub MenuItemCopy_Click(ByVal sender As System.Object, _
                                  ByVal e As System.EventArgs) Handles MenuItemCopy.Click
-    ' Uses the grid the context menu was opened on, or the focused control when there is none. IIf
-    ' evaluates both arguments.
-    Dim oFlxGrid As C1FlexGrid = IIf(cmGrid.SourceControl Is Nothing, Me.ActiveControl, cmGrid.SourceControl)
+    ' Uses the grid the context menu was opened on; Mono leaves SourceControl empty after
+    ' Show(grid, point), so the grid MakeContextMenuList kept in Tag stands in. IIf evaluates both
+    ' arguments.
+    Dim oFlxGrid As C1FlexGrid = IIf(cmGrid.SourceControl Is Nothing, cmGrid.Tag, cmGrid.SourceControl)
 
     CopyToClipboard(oFlxGrid)
   End Sub
@@ -63,7 +64,7 @@ Partial Friend Class frmGraphT
 
   Private Sub MenuItemSelectAll_Click(ByVal sender As System.Object, _
                                       ByVal e As System.EventArgs) Handles MenuItemSelectAll.Click
-    Dim oFlxGrid As C1FlexGrid = IIf(cmGrid.SourceControl Is Nothing, Me.ActiveControl, cmGrid.SourceControl)
+    Dim oFlxGrid As C1FlexGrid = IIf(cmGrid.SourceControl Is Nothing, cmGrid.Tag, cmGrid.SourceControl)
 
     For Each zeile As C1.Win.C1FlexGrid.Row In oFlxGrid.Rows
       ' Row 0 is the header row.
@@ -96,6 +97,7 @@ Partial Friend Class frmGraphT
     ToolStripSeparator1.Visible = False
     ToolStripSeparator2.Visible = False
     MenuItemDel.Visible = False
+    cmGrid.Tag = sObj
 
     'the first empty row
     With sObj
@@ -148,7 +150,7 @@ Partial Friend Class frmGraphT
 
   Private Sub MenuItemDel_Click(ByVal sender As System.Object, _
                                 ByVal e As System.EventArgs) Handles MenuItemDel.Click
-    Dim oFlxGrid As C1FlexGrid = IIf(cmGrid.SourceControl Is Nothing, Me.ActiveControl, cmGrid.SourceControl)
+    Dim oFlxGrid As C1FlexGrid = IIf(cmGrid.SourceControl Is Nothing, cmGrid.Tag, cmGrid.SourceControl)
     Dim wIndex As Integer
 
     With oFlxGrid
@@ -174,7 +176,7 @@ Partial Friend Class frmGraphT
 
   Private Sub MenuItemPaste_Click(ByVal sender As System.Object, _
                                   ByVal e As System.EventArgs) Handles MenuItemPaste.Click
-    Dim oFlxGrid As C1FlexGrid = IIf(cmGrid.SourceControl Is Nothing, Me.ActiveControl, cmGrid.SourceControl)
+    Dim oFlxGrid As C1FlexGrid = IIf(cmGrid.SourceControl Is Nothing, cmGrid.Tag, cmGrid.SourceControl)
     Dim wRow As Integer = oFlxGrid.Row
     Dim wZeile As Integer
     Dim wCount As Integer

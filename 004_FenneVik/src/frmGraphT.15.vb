@@ -31,6 +31,7 @@ Partial Friend Class frmGraphT
                 Me.Close()
                 Exit Sub
             End If
+            If lAnimationLast >= 0 Then AnimateRecorderData()
             GraphTask()
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

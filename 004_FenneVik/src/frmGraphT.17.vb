@@ -71,6 +71,7 @@ Partial Friend Class frmGraphT
                             FlxParams(i + 1, wCol) = ""
                         Next
                     End If
+                    CheckCurveOpt(i)
                 End If
 
                 With sGraphNo(i)

@@ -7,6 +7,10 @@ Partial Friend Class frmGraphT
 
     ''' <summary>The first record of the recording that sSavePos holds (recorder view).</summary>
     Dim lRecLoadFirst As Integer
+    ''' <summary>A replay (LoadRecorderDataAnimation): its last sample (-1: none runs), its start (tick count) and the recording's time then (s).</summary>
+    Dim lAnimationLast As Integer = -1
+    Dim lAnimationTick As Integer
+    Dim fAnimationStart As Double
 
     ''' <summary>
     ''' Loads the recording chosen in the options (sRecorderT.wRecSelect of sFileDlg(3)) into the

@@ -20,7 +20,7 @@ Partial Friend Class frmGraphX
     Private Sub CheckParamSets()
         Try
             For i As Integer = 0 To wMaxGraph - 1
-                If i + 1 < FlxParams.Rows.Count Then SetGraphParam(i, sGraph(i).lNumber)
+                If i + 1 < FlxParams.Rows.Count Then SetGraphParam(i, sGraph(i).lNumber) : CheckCurveOpt(i)
                 If i + 1 < FlxParams2.Rows.Count Then SetIndicateParam(i, sGraphNo(i).lNumber)
             Next
             If sGraph(0).lNumber <> 0 And sGraph(0).fGraphMax > sGraph(0).fGraphMin Then

@@ -6,12 +6,20 @@ Imports FenneVik
 ''' opened by its menu item in the main window and driven by the main loop or its own timer.
 ''' </summary>
 Public Class GraphTests
-    Implements IClassFixture(Of DeviceFixture)
+    Implements IClassFixture(Of DeviceFixture), IDisposable
 
     Private ReadOnly oOnline As OnlineToolTests
+    Private ReadOnly sOldInstanceKey As String = sInstanceRegKey
 
+    ''' <summary>What a test's windows save (time base, colours, recorder settings) goes to a registry key of its own, removed after the test.</summary>
     Public Sub New(ByVal oFixture As DeviceFixture)
         oOnline = New OnlineToolTests(oFixture)
+        sInstanceRegKey = "FenneVik 2000\Instance Tests " & Guid.NewGuid().ToString("N")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\" & sInstanceRegKey, False)
+        sInstanceRegKey = sOldInstanceKey
     End Sub
 
     ''' <summary>
@@ -30,6 +38,11 @@ Public Class GraphTests
                               ' No parameter lists here, so the main loop updates none of their measurements
                               ' (a test that read the settings with LoadIniFile left that on).
                               bUpdateMeasurements = False
+                              ' The graphs' sample stores and recorder rate as the start reads them on a fresh machine (LoadIniFile).
+                              sGraphOptionsT.lMaxSavePoints = 200000
+                              sGraphOptionsT.lRecScanRate = 1
+                              sGraphOptionsX.lMaxSavePoints = 200000
+                              sGraphOptionsX.lRecScanRate = 1
                               DashboardSaveTests.ShowMain(gfrmMain)
                               Try
                                   Assert.Empty(OnlineToolTests.AnswerBoxes(Nothing, Sub()
@@ -41,6 +54,8 @@ Public Class GraphTests
                                       frm.Close()
                                   Next
                                   sDesktopFont = Nothing
+                                  sGraphOptionsT = Nothing
+                                  sGraphOptionsX = Nothing
                                   wAktLevel = 0
                                   bFenneVikFullAccess = False
                                   GetParameterAccess(False)
@@ -67,6 +82,46 @@ Public Class GraphTests
         Return Enumerable.Range(1, lRows).Select(Function(r) CStr(flx(r, lCol))).ToArray()
     End Function
 
+    ''' <summary>A press of oButton on the middle of the grid's cell (lRow, lCol).</summary>
+    Private Shared Sub PressCell(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lRow As Integer, ByVal lCol As Integer, ByVal oButton As MouseButtons)
+        Dim oCell As Drawing.Rectangle = flx.GetCellRect(lRow, lCol)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(flx, {New MouseEventArgs(oButton, 1, oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2, 0)})
+    End Sub
+
+    ''' <summary>
+    ''' A recorder file as the time graph's recorder writes it: engine speed (1) at 750 rpm and
+    ''' battery voltage (3) at 20 V, a sample every 0.5 s for 10 s.
+    ''' </summary>
+    Private Shared Function RecFile() As String
+        Dim sData = Enumerable.Range(0, 21).Select(Function(i) (i / 2).ToString("0.000", Globalization.CultureInfo.InvariantCulture) & vbTab & "750" & vbTab & "20")
+        Return FileMenuTests.TempFile(".rec", {"[RecordingTime]", "#2024-01-02#, #10:00:00#", "[Comment]", "replay", "[RecordingStart]", Space(12), "[Parameter]",
+                                               "1,""Engine speed"",""rpm"",0,3000,0,3000,""0.0""", "3,""Battery voltage"",""V"",0,40,0,40,""0.00""", "[Data]"}.Concat(sData).Concat({"[TotalTime]", "10.000"}).ToArray())
+    End Function
+
+    ''' <summary>
+    ''' Options of the time graph (its button, carried out by the next pass of the main loop):
+    ''' Durchsuchen chooses sFile in the file dialog, then oUser acts in the dialog; no box may show.
+    ''' </summary>
+    Private Shared Sub OptionsOnFile(ByVal sFile As String, ByVal oUser As Action(Of frmGraphOptions))
+        Dim wStep As Integer = 0
+        Assert.Empty(FileMenuTests.AsUser(Sub(frm)
+                                              FileMenuTests.EnterFileName(frm, sFile)
+                                              Dim frmOptions As frmGraphOptions = TryCast(frm, frmGraphOptions)
+                                              If frmOptions Is Nothing OrElse Not frmOptions.Enabled Then Exit Sub
+                                              If wStep = 0 Then
+                                                  wStep = 1
+                                                  frmOptions.BeginInvoke(New Action(AddressOf frmOptions.cmdRecBrowse.PerformClick))
+                                              ElseIf wStep = 1 And frmOptions.txtRecFileName.Text.EndsWith(Path.GetFileName(sFile)) Then
+                                                  wStep = 2
+                                                  frmOptions.BeginInvoke(New Action(Sub() oUser(frmOptions)))
+                                              End If
+                                          End Sub,
+                                          Sub()
+                                              gfrmGraphT.cmdOptions.PerformClick()
+                                              Tick(gfrmMain.MainTimer)
+                                          End Sub))
+    End Sub
+
     ''' <summary>
     ''' Zeitgrafik: a curve typed into the grid shows the unit's value as the graph runs. Clear
     ''' starts a stopped graph online and keeps a running one (curves a former session saved start
@@ -81,6 +136,130 @@ Public Class GraphTests
                     Tick(gfrmMain.MainTimer)
                     Assert.Equal({"1500.0"}, Column(gfrmGraphT.FlxParams, frmGraphT.eFlxGrid1.eValue, 1))
                 End Sub, 1)
+    End Sub
+
+    ''' <summary>Zeitgrafik and X-Y-Grafik: a click on the pen of a (Y) curve typed in opens the curve menu.</summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub CurvePenOpensTheCurveMenu(ByVal bTimeGraph As Boolean)
+        RunMenu(oOnline, Function() If(bTimeGraph, gfrmMain.MenuItemGrafikT, gfrmMain.MenuItemGrafikX),
+                Sub()
+                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(bTimeGraph, gfrmGraphT.FlxParams, gfrmGraphX.FlxParams)
+                    Dim oMenu As ContextMenuStrip = If(bTimeGraph, gfrmGraphT.ContextMenuCurve, gfrmGraphX.ContextMenuCurve)
+                    EnterNumbers(flx, 1, 3)
+                    PressCell(flx, 2, 0, MouseButtons.Left)
+                    Assert.True(oMenu.Visible)
+                    oMenu.Close()
+                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik, the list's context menu (right click on a curve): Copy puts the curve's row on
+    ''' the clipboard, Select all selects the rows, Delete empties them, Paste puts in the numbers
+    ''' copied from a parameter list.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphListMenuActsOnTheList()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                Sub()
+                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = gfrmGraphT.FlxParams
+                    EnterNumbers(flx, 1, 3)
+                    PressCell(flx, 2, 2, MouseButtons.Right)
+                    Assert.True(gfrmGraphT.cmGrid.Visible)
+                    gfrmGraphT.MenuItemCopy.PerformClick()
+                    Assert.StartsWith("3" & vbTab & "Battery voltage", Clipboard.GetText())
+                    PressCell(flx, 1, 2, MouseButtons.Right)
+                    gfrmGraphT.MenuItemSelectAll.PerformClick()
+                    Assert.All(Enumerable.Range(1, flx.Rows.Count - 1), Sub(r) Assert.True(flx.Rows(r).Selected))
+                    PressCell(flx, 1, 2, MouseButtons.Right)
+                    gfrmGraphT.MenuItemDel.PerformClick()
+                    Assert.Equal(New String() {Nothing, Nothing}, Column(flx, frmGraphT.eFlxGrid1.eNumber, 2))
+                    sListBuffer = "100" & vbCrLf & "101"
+                    PressCell(flx, 1, 2, MouseButtons.Right)
+                    gfrmGraphT.MenuItemPaste.PerformClick()
+                    Assert.Equal({"100", "101"}, Column(flx, frmGraphT.eFlxGrid1.eNumber, 2))
+                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik: a time base typed before the recording (1 s) scrolls a recording of over a
+    ''' second in steps of its grid (0.1 s), the scroll bar at the recording's last whole second.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphTypedTimeBaseScrollsTheRecording()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                Sub()
+                    EnterNumbers(gfrmGraphT.FlxParams, 1)
+                    gfrmGraphT.txtTimeBase.Text = "1"
+                    GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gfrmGraphT.txtTimeBase, {New KeyPressEventArgs(ChrW(13))})
+                    gfrmGraphT.cmdClear.PerformClick()
+                    Dim oWatch As Stopwatch = Stopwatch.StartNew()
+                    Do
+                        Tick(gfrmMain.MainTimer)
+                        Threading.Thread.Sleep(20)
+                    Loop Until oWatch.ElapsedMilliseconds > 1500
+                    gfrmGraphT.cmdStart.PerformClick()
+                    Tick(gfrmMain.MainTimer)
+                    Assert.True(gfrmGraphT.HScrollGraph.Visible)
+                    Assert.Equal({10, 14}, {gfrmGraphT.HScrollGraph.Value, gfrmGraphT.HScrollGraph.Maximum})
+                End Sub, 1)
+    End Sub
+
+    ''' <summary>Zeitgrafik > Options: a record database chosen, "show in viewer" opens the record viewer on it.</summary>
+    <Fact>
+    Public Sub TimeGraphOptionsShowTheChosenRecordDatabaseInTheViewer()
+        Dim sRec As String = RecFile()
+        Dim sDB As String = Path.ChangeExtension(sRec, ".recdb")
+        sFileDlg(30).sPath = Path.GetDirectoryName(sRec) & Path.DirectorySeparatorChar : sFileDlg(30).sFileName = Path.GetFileName(sRec)
+        sFileDlg(31).sPath = sFileDlg(30).sPath : sFileDlg(31).sFileName = Path.GetFileName(sDB)
+        Try
+            Assert.Equal(-1S, modWait.DoConvertRecToDB())
+            RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                    Sub()
+                        OptionsOnFile(sDB, Sub(frm) frm.cmdRecLoadData2.PerformClick())
+                        Assert.True(gfrmDBViewer IsNot Nothing AndAlso gfrmDBViewer.Visible)
+                        Assert.Equal("replay", gfrmDBViewer.flxInfo(gfrmDBViewer.flxInfo.Rows.Count - 1, "Comment"))
+                    End Sub)
+        Finally
+            Data.SQLite.SQLiteConnection.ClearAllPools()
+            File.Delete(sRec)
+            File.Delete(sDB)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik > Options: a recorder file chosen, Animation at ten times real speed, Load: the
+    ''' samples appear over time (the 10 s recording in about a second), the voltage curve's line
+    ''' at 8.5 s only after a while.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphOptionsReplayTheChosenRecording()
+        Dim sRec As String = RecFile()
+        Try
+            RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                    Sub()
+                        Dim oWatch As Stopwatch = Nothing
+                        OptionsOnFile(sRec, Sub(frm)
+                                                frm.chkRecAnimation.Checked = True
+                                                frm.udRealTimeFactor.Value = 10
+                                                oWatch = Stopwatch.StartNew()
+                                                frm.cmdRecLoadData.PerformClick()
+                                            End Sub)
+                        Dim lColor As Integer = gfrmGraphT.FlxParams.Rows(2).Style.ForeColor.ToArgb()
+                        Dim oDrawn As Func(Of Boolean) = Function()
+                                                             Dim bmp As Drawing.Bitmap = gfrmGraphT.picGraph2.Image
+                                                             Return Enumerable.Range(0, bmp.Height).Any(Function(y) bmp.GetPixel(CInt(bmp.Width * 0.85), y).ToArgb() = lColor)
+                                                         End Function
+                        Assert.False(oDrawn())
+                        Do Until oDrawn() Or oWatch.ElapsedMilliseconds > 10000
+                            Tick(gfrmMain.MainTimer)
+                        Loop
+                        Assert.InRange(oWatch.ElapsedMilliseconds, 800, 5000)
+                    End Sub)
+        Finally
+            File.Delete(sRec)
+        End Try
     End Sub
 
     ''' <summary>X-Y-Grafik: the X and the Y curve typed in show the unit's values as the graph runs (Clear as above).</summary>
