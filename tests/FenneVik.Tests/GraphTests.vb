@@ -82,10 +82,25 @@ Public Class GraphTests
         Return Enumerable.Range(1, lRows).Select(Function(r) CStr(flx(r, lCol))).ToArray()
     End Function
 
+    ''' <summary>The mouse event sEvent (OnMouseDown, OnMouseUp) of oButton at (lX, lY) on oControl.</summary>
+    Private Shared Sub Mouse(ByVal oControl As Control, ByVal sEvent As String, ByVal oButton As MouseButtons, ByVal lX As Integer, ByVal lY As Integer)
+        GetType(Control).GetMethod(sEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oControl, {New MouseEventArgs(oButton, 1, lX, lY, 0)})
+    End Sub
+
     ''' <summary>A press of oButton on the middle of the grid's cell (lRow, lCol).</summary>
     Private Shared Sub PressCell(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lRow As Integer, ByVal lCol As Integer, ByVal oButton As MouseButtons)
         Dim oCell As Drawing.Rectangle = flx.GetCellRect(lRow, lCol)
-        GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(flx, {New MouseEventArgs(oButton, 1, oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2, 0)})
+        Mouse(flx, "OnMouseDown", oButton, oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2)
+    End Sub
+
+    ''' <summary>The event sEvent (OnClick: a click, which also switches a check box; OnDoubleClick) on oControl.</summary>
+    Friend Shared Sub Raise(ByVal oControl As Control, ByVal sEvent As String)
+        GetType(Control).GetMethod(sEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oControl, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The key cKey typed into oBox (its KeyPress).</summary>
+    Private Shared Sub TypeKey(ByVal oBox As Control, ByVal cKey As Char)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oBox, {New KeyPressEventArgs(cKey)})
     End Sub
 
     ''' <summary>
@@ -99,27 +114,45 @@ Public Class GraphTests
     End Function
 
     ''' <summary>
-    ''' Options of the time graph (its button, carried out by the next pass of the main loop):
-    ''' Durchsuchen chooses sFile in the file dialog, then oUser acts in the dialog; no box may show.
+    ''' Clicks oButton of the time graph, whose job the next pass of the main loop does, and plays the
+    ''' user in the modal window of type T it opens: oUser acts in it, posted as a click is (it may
+    ''' open further dialogs); oAnswer (if any) answers each other window showing meanwhile (a file or
+    ''' colour dialog). No message box may show.
     ''' </summary>
-    Private Shared Sub OptionsOnFile(ByVal sFile As String, ByVal oUser As Action(Of frmGraphOptions))
-        Dim wStep As Integer = 0
+    Private Shared Sub InDialog(Of T As Form)(ByVal oButton As Button, ByVal oUser As Action(Of T), Optional ByVal oAnswer As Action(Of Form) = Nothing)
+        Dim bDone As Boolean = False
         Assert.Empty(FileMenuTests.AsUser(Sub(frm)
-                                              FileMenuTests.EnterFileName(frm, sFile)
-                                              Dim frmOptions As frmGraphOptions = TryCast(frm, frmGraphOptions)
-                                              If frmOptions Is Nothing OrElse Not frmOptions.Enabled Then Exit Sub
-                                              If wStep = 0 Then
-                                                  wStep = 1
-                                                  frmOptions.BeginInvoke(New Action(AddressOf frmOptions.cmdRecBrowse.PerformClick))
-                                              ElseIf wStep = 1 And frmOptions.txtRecFileName.Text.EndsWith(Path.GetFileName(sFile)) Then
-                                                  wStep = 2
-                                                  frmOptions.BeginInvoke(New Action(Sub() oUser(frmOptions)))
+                                              If TypeOf frm IsNot T Then
+                                                  oAnswer?.Invoke(frm)
+                                              ElseIf Not bDone Then
+                                                  bDone = True
+                                                  frm.BeginInvoke(New Action(Sub() oUser(CType(frm, T))))
                                               End If
                                           End Sub,
                                           Sub()
-                                              gfrmGraphT.cmdOptions.PerformClick()
+                                              oButton.PerformClick()
                                               Tick(gfrmMain.MainTimer)
                                           End Sub))
+    End Sub
+
+    ''' <summary>Zeitgrafik > Options: Durchsuchen chooses sFile in the file dialog, then oUser acts in the options.</summary>
+    Private Shared Sub OptionsOnFile(ByVal sFile As String, ByVal oUser As Action(Of frmGraphOptions))
+        InDialog(Of frmGraphOptions)(gfrmGraphT.cmdOptions, Sub(frm)
+                                                              frm.cmdRecBrowse.PerformClick()
+                                                              oUser(frm)
+                                                          End Sub, Sub(frm) FileMenuTests.EnterFileName(frm, sFile))
+    End Sub
+
+    ''' <summary>The user of a colour dialog: types the red, green and blue of oColor (as keys, then the text) and takes it.</summary>
+    Private Shared Sub ChooseColor(ByVal frm As Form, ByVal oColor As Drawing.Color)
+        ' Mono's colour dialog: hue, saturation and brightness, then red, green and blue.
+        Dim txtBoxes As List(Of TextBox) = OnlineToolTests.AllControls(frm).OfType(Of TextBox)().ToList()
+        If frm.GetType().Name <> "DialogForm" Or txtBoxes.Count <> 6 Then Exit Sub
+        For Each oPart In {(txtBoxes(3), oColor.R), (txtBoxes(4), oColor.G), (txtBoxes(5), oColor.B)}
+            TypeKey(oPart.Item1, CStr(oPart.Item2)(0))
+            oPart.Item1.Text = CStr(oPart.Item2)
+        Next
+        OnlineToolTests.AllControls(frm).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
     End Sub
 
     ''' <summary>
@@ -192,7 +225,7 @@ Public Class GraphTests
                 Sub()
                     EnterNumbers(gfrmGraphT.FlxParams, 1)
                     gfrmGraphT.txtTimeBase.Text = "1"
-                    GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gfrmGraphT.txtTimeBase, {New KeyPressEventArgs(ChrW(13))})
+                    TypeKey(gfrmGraphT.txtTimeBase, ChrW(13))
                     gfrmGraphT.cmdClear.PerformClick()
                     Dim oWatch As Stopwatch = Stopwatch.StartNew()
                     Do
@@ -241,7 +274,7 @@ Public Class GraphTests
                     Sub()
                         Dim oWatch As Stopwatch = Nothing
                         OptionsOnFile(sRec, Sub(frm)
-                                                frm.chkRecAnimation.Checked = True
+                                                Raise(frm.chkRecAnimation, "OnClick")
                                                 frm.udRealTimeFactor.Value = 10
                                                 oWatch = Stopwatch.StartNew()
                                                 frm.cmdRecLoadData.PerformClick()
@@ -260,6 +293,210 @@ Public Class GraphTests
         Finally
             File.Delete(sRec)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik > Trigger: a level that is no number is refused (the box shows the level before),
+    ''' a number is taken: the trigger window opened again shows it.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphTriggerTakesANumberAsLevel()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                Sub()
+                    Dim sShown As New List(Of String)
+                    EnterNumbers(gfrmGraphT.FlxParams, 1)
+                    InDialog(Of frmSetTrigger)(gfrmGraphT.cmdTrigger, Sub(frm)
+                                                                         For Each sLevel As String In {"-", "1200"}
+                                                                             frm.txtLevel.Text = sLevel
+                                                                             TypeKey(frm.txtLevel, ChrW(13))
+                                                                             sShown.Add(frm.txtLevel.Text)
+                                                                         Next
+                                                                         frm.cmdClose.PerformClick()
+                                                                     End Sub)
+                    InDialog(Of frmSetTrigger)(gfrmGraphT.cmdTrigger, Sub(frm)
+                                                                         sShown.Add(frm.txtLevel.Text)
+                                                                         frm.cmdClose.PerformClick()
+                                                                     End Sub)
+                    Assert.Equal({"0", "1200", "1200"}, sShown)
+                End Sub)
+    End Sub
+
+    ''' <summary>Zeitgrafik and X-Y-Grafik: Unlock frees the window from the main window, Lock puts it back.</summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub GraphWindowUnlocksAndLocksAgain(ByVal bTimeGraph As Boolean)
+        RunMenu(oOnline, Function() If(bTimeGraph, gfrmMain.MenuItemGrafikT, gfrmMain.MenuItemGrafikX),
+                Sub()
+                    Dim frm As Form = If(bTimeGraph, CType(gfrmGraphT, Form), gfrmGraphX)
+                    Dim cmdLock As Button = If(bTimeGraph, gfrmGraphT.cmdLock, gfrmGraphX.cmdlock)
+                    Try
+                        cmdLock.PerformClick()
+                        Assert.False(frm.IsMdiChild)
+                        Assert.True(frm.Visible)
+                        cmdLock.PerformClick()
+                        Assert.Same(gfrmMain, frm.MdiParent)
+                    Finally
+                        If Not frm.IsMdiChild Then frm.Close()
+                    End Try
+                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik, a recording loaded (Options > Load): "save recording" of the graph's menu (right
+    ''' click) writes its samples into the file chosen.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphSavesTheLoadedRecording()
+        Dim sRec As String = RecFile()
+        Dim sSaved As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".rec")
+        Try
+            RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                    Sub()
+                        OptionsOnFile(sRec, Sub(frm) frm.cmdRecLoadData.PerformClick())
+                        Mouse(gfrmGraphT.picGraph2, "OnMouseDown", MouseButtons.Right, 50, 50)
+                        Mouse(gfrmGraphT.picGraph2, "OnMouseUp", MouseButtons.Right, 50, 50)
+                        Assert.True(gfrmGraphT.SaveRec.Visible)
+                        Assert.Empty(FileMenuTests.AsUser(Sub(frm) FileMenuTests.EnterFileName(frm, sSaved), AddressOf gfrmGraphT.SaveRec.PerformClick))
+                        Dim sLines() As String = File.ReadAllLines(sSaved)
+                        Assert.Equal(21, sLines.Count(Function(s) s.Trim().EndsWith("750" & vbTab & "20")))
+                    End Sub)
+        Finally
+            File.Delete(sRec)
+            File.Delete(sSaved)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik > Options, "save curve parameters" writes the curves into the file chosen; after
+    ''' other curves were typed in, "load curve parameters" of that file brings them back.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphOptionsSaveAndLoadTheCurveParameters()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".crv")
+        Try
+            RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                    Sub()
+                        Dim oCurveParams = Sub(cmdCurveParams As Func(Of frmGraphOptions, Button)) InDialog(Of frmGraphOptions)(gfrmGraphT.cmdOptions,
+                                                                                                                                 Sub(frm)
+                                                                                                                                     frm.tabGraphOptions.SelectedIndex = 1
+                                                                                                                                     cmdCurveParams(frm).PerformClick()
+                                                                                                                                 End Sub, Sub(frm) FileMenuTests.EnterFileName(frm, sFile))
+                        EnterNumbers(gfrmGraphT.FlxParams, 1, 3)
+                        oCurveParams(Function(frm) frm.cmdCurveParamSave)
+                        EnterNumbers(gfrmGraphT.FlxParams, 100, 101)
+                        oCurveParams(Function(frm) frm.cmdCurveParamLoad)
+                        Tick(gfrmMain.MainTimer)
+                        Assert.Equal({"1", "3"}, Column(gfrmGraphT.FlxParams, frmGraphT.eFlxGrid1.eNumber, 2))
+                    End Sub)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik > Options after a short run: a new recorder file chosen, "save current data" writes
+    ''' the graph's samples into it; "file info" then shows the file's curves.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphOptionsSaveTheCurrentDataAndShowTheFileInfo()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".rec")
+        Try
+            RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                    Sub()
+                        Dim bInfoShown() As Boolean = Nothing
+                        Dim sCurves() As String = Nothing
+                        EnterNumbers(gfrmGraphT.FlxParams, 1)
+                        gfrmGraphT.cmdClear.PerformClick()
+                        For i As Integer = 1 To 5
+                            Tick(gfrmMain.MainTimer)
+                        Next
+                        gfrmGraphT.cmdStart.PerformClick()
+                        Tick(gfrmMain.MainTimer)
+                        OptionsOnFile(sFile, Sub(frm)
+                                                 frm.cmdSaveCurrentData.PerformClick()
+                                                 bInfoShown = {frm.fraRecInfo.Visible, False}
+                                                 frm.cmdGetFileInfo.PerformClick()
+                                                 bInfoShown(1) = frm.fraRecInfo.Visible
+                                                 sCurves = frm.lvwRecords.Items.Cast(Of ListViewItem)().Select(Function(o) o.SubItems(1).Text).ToArray()
+                                                 frm.Close()
+                                             End Sub)
+                        Assert.True(File.ReadAllLines(sFile).Count(Function(s) s.Trim().EndsWith(vbTab & "1500")) >= 5)
+                        Assert.Equal({False, True}, bInfoShown)
+                        Assert.Equal({"1"}, sCurves)
+                    End Sub, 1)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik > Options, curves: a curve colour chosen in the colour dialog colours its curve, the
+    ''' curve colours copied as print colours and a print colour chosen are kept; the default colours
+    ''' and default print colours bring back the program's colours.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphOptionsSetTheCurveAndPrintColours()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                Sub()
+                    Dim oGreen As Drawing.Color = Drawing.Color.FromArgb(0, 128, 0), oNavy As Drawing.Color = Drawing.Color.FromArgb(0, 0, 128)
+                    Dim oColor As Drawing.Color = oGreen
+                    Dim oShown As New List(Of Integer)
+                    EnterNumbers(gfrmGraphT.FlxParams, 1, 3)
+                    InDialog(Of frmGraphOptions)(gfrmGraphT.cmdOptions, Sub(frm)
+                                                                          frm.tabGraphOptions.SelectedIndex = 1
+                                                                          Raise(frm.lblColor(1), "OnDoubleClick")
+                                                                          frm.cmdPrintColorCopy.PerformClick()
+                                                                          oColor = oNavy
+                                                                          Raise(frm.lblPrintColor(2), "OnDoubleClick")
+                                                                          frm.Close()
+                                                                      End Sub, Sub(frm) ChooseColor(frm, oColor))
+                    oShown.Add(gfrmGraphT.FlxParams.Rows(2).Style.ForeColor.ToArgb())
+                    InDialog(Of frmGraphOptions)(gfrmGraphT.cmdOptions, Sub(frm)
+                                                                          frm.tabGraphOptions.SelectedIndex = 1
+                                                                          oShown.AddRange({frm.lblPrintColor(1).BackColor.ToArgb(), frm.lblPrintColor(2).BackColor.ToArgb()})
+                                                                          frm.cmdDefaultColor.PerformClick()
+                                                                          frm.cmdDefaultPrintColor.PerformClick()
+                                                                          oShown.Add(frm.lblPrintColor(1).BackColor.ToArgb())
+                                                                          frm.Close()
+                                                                      End Sub)
+                    oShown.Add(gfrmGraphT.FlxParams.Rows(2).Style.ForeColor.ToArgb())
+                    Assert.Equal({oGreen.ToArgb(), oGreen.ToArgb(), oNavy.ToArgb(), kPrintColor1.ToArgb(), kBrightColor1.ToArgb()}, oShown)
+                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik > Options, recorder: ring recording and automatic file names exclude each other;
+    ''' binary recording, a buffer of 2 minutes, interval recording and a recording window with its
+    ''' start go to the graph's recorder.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphOptionsSetTheRecorderFlags()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                Sub()
+                    Dim bExcluded As New List(Of Boolean)
+                    Dim dStart As Date = Date.Today.AddDays(2)
+                    InDialog(Of frmGraphOptions)(gfrmGraphT.cmdOptions, Sub(frm)
+                                                                          Raise(frm.chkRingRec, "OnClick")
+                                                                          Raise(frm.chkAutoFileName, "OnClick")
+                                                                          bExcluded.Add(frm.chkRingRec.Checked)
+                                                                          Raise(frm.chkRingRec, "OnClick")
+                                                                          bExcluded.Add(frm.chkAutoFileName.Checked)
+                                                                          Raise(frm.chkBinRec, "OnClick")
+                                                                          frm.txtRecTimeBuffer.Text = "2"
+                                                                          frm.cmbBufferUnit.SelectedIndex = 1
+                                                                          Raise(frm.chkRecordingIntervall, "OnClick")
+                                                                          Raise(frm.chkRecordingWindow, "OnClick")
+                                                                          frm.dtPickerWindowStart.Value = dStart
+                                                                          frm.Close()
+                                                                      End Sub)
+                    Assert.Equal({False, False}, bExcluded)
+                    With sGraphOptionsT
+                        Assert.Equal({True, False, True, True, True}, {.bRingRec, .bAutoFileName, .bBinRecActiv, .bRecorderIntervallOn, .bRecorderWindowOn})
+                        Assert.Equal(120, .lRecTimeBuffer)
+                        Assert.Equal(dStart, .sRecordingStartDate)
+                    End With
+                End Sub)
     End Sub
 
     ''' <summary>X-Y-Grafik: the X and the Y curve typed in show the unit's values as the graph runs (Clear as above).</summary>

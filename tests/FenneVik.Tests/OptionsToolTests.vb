@@ -121,6 +121,29 @@ Public Class OptionsToolTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Options > Kurve-Aufzeichnung: ring recording and automatic file names exclude each other; with
+    ''' binary recording and a buffer of 2 minutes they are kept for the next start.
+    ''' </summary>
+    <Fact>
+    Public Sub RecorderFlagsAreKeptForTheNextStart()
+        Dim bExcluded As New List(Of Boolean)
+        CheckChild(Of frmRecorder)(Function() gfrmMain.MenuItemRecorder,
+                                   Sub(frm)
+                                       GraphTests.Raise(frm.chkRingRec, "OnClick")
+                                       bExcluded.Add(frm.chkAutoFileName.Checked)
+                                       GraphTests.Raise(frm.chkAutoFileName, "OnClick")
+                                       bExcluded.Add(frm.chkRingRec.Checked)
+                                       GraphTests.Raise(frm.chkRingRec, "OnClick")
+                                       GraphTests.Raise(frm.chkBinRec, "OnClick")
+                                       frm.txtRecTimeBuffer.Text = "2"
+                                       frm.cmbBufferUnit.SelectedIndex = 1
+                                   End Sub)
+        Assert.Equal({False, False}, bExcluded)
+        Assert.Equal({True, False, True}, {"Ringaufzeichnung0", "AutoFileName0", "Compression0"}.Select(Function(s) CBool(GetRegistry("CurveRec", s, False))).ToArray())
+        Assert.Equal(120, CInt(GetRegistry("CurveRec", "RecTimeBuffer0", 0)))
+    End Sub
+
     ''' <summary>Options > Comm Data Logger: switched on from its menu it lists the requests to the unit and the answers, switched off it says so.</summary>
     <Fact>
     Public Sub CommDataLoggerListsTheRequestsWhileOn()
