@@ -164,6 +164,12 @@ Partial Module MainModule
     ''' own position, under sSection and sSection &amp; "Unlock".
     ''' </summary>
     Public Sub LockUnlockWindow(ByVal oForm As Form, ByRef hClient As Long, ByVal sSection As String)
+        ' Mono raises Load again when the new MdiParent gives the window a new handle (Windows raises it
+        ' once), which would set the window up anew: its Load handlers are off while it changes.
+        Dim oLoadKey As Object = GetType(Form).GetField("LoadEvent", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)?.GetValue(Nothing)
+        Dim oEvents As System.ComponentModel.EventHandlerList = GetType(System.ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(oForm)
+        Dim oLoad As [Delegate] = If(oLoadKey Is Nothing, Nothing, oEvents(oLoadKey))
+        If oLoad IsNot Nothing Then oEvents(oLoadKey) = Nothing
 
         If hClient = 0 Then
             'Window is locked
@@ -192,6 +198,7 @@ Partial Module MainModule
             hClient = 0
             IniLoadPos(oForm, sSection)
         End If
+        If oLoad IsNot Nothing Then oEvents(oLoadKey) = oLoad
 
     End Sub
 

@@ -321,7 +321,10 @@ Public Class GraphTests
                 End Sub)
     End Sub
 
-    ''' <summary>Zeitgrafik and X-Y-Grafik: Unlock frees the window from the main window, Lock puts it back.</summary>
+    ''' <summary>
+    ''' Zeitgrafik and X-Y-Grafik: Unlock frees the window from the main window, Lock puts it back;
+    ''' the curve typed in stays in both.
+    ''' </summary>
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
@@ -330,12 +333,16 @@ Public Class GraphTests
                 Sub()
                     Dim frm As Form = If(bTimeGraph, CType(gfrmGraphT, Form), gfrmGraphX)
                     Dim cmdLock As Button = If(bTimeGraph, gfrmGraphT.cmdLock, gfrmGraphX.cmdlock)
+                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(bTimeGraph, gfrmGraphT.FlxParams, gfrmGraphX.FlxParams)
                     Try
+                        EnterNumbers(flx, 1)
                         cmdLock.PerformClick()
                         Assert.False(frm.IsMdiChild)
                         Assert.True(frm.Visible)
+                        Assert.Equal({"1"}, Column(flx, 1, 1))
                         cmdLock.PerformClick()
                         Assert.Same(gfrmMain, frm.MdiParent)
+                        Assert.Equal({"1"}, Column(flx, 1, 1))
                     Finally
                         If Not frm.IsMdiChild Then frm.Close()
                     End Try
