@@ -109,7 +109,7 @@ Partial Module MainModule
             For lRow As Integer = oGrid.Rows.Fixed To oGrid.Rows.Count - 1
                 If oGrid.Rows(lRow).Selected AndAlso oGrid.Rows(lRow).UserData IsNot Nothing Then
                     Dim lIndex As Integer = CInt(oGrid.Rows(lRow).UserData)
-                    If lIndex > 0 And lIndex <= UBound(sParams) Then sParams(lIndex).bParamInMask = True
+                    If lIndex > 0 And lIndex <= UBound(sParams) Then sParams(lIndex).bParamInMask = True : bMaskSelect = True
                 End If
             Next
         Next

@@ -105,13 +105,16 @@ Public Class GovernorMenuTests
 
     ''' <summary>
     ''' Regler > Maske ein/aus and Maske löschen: the rows selected in the lists go into the mask,
-    ''' which the lists then show alone, the menu checked; clearing empties the mask and switches
-    ''' it off, the lists show all again.
+    ''' which the lists then show alone, the menu checked, and Datei > Parameteradressen speichern
+    ''' saves the mask's parameters alone; clearing empties the mask and switches it off, the lists
+    ''' show all again.
     ''' </summary>
     <Fact>
     Public Sub MaskShowsTheSelectedRowsAndClearingEmptiesIt()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
         oOnline.RunOnline(Sub()
                               ShowLists()
+                              FileMenuTests.ReadStartSettings()
                               Try
                                   Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
                                   Dim lAll As Integer = Shown(flx).Length
@@ -121,6 +124,8 @@ Public Class GovernorMenuTests
                                   Assert.Equal({100, 102}, MaskNumbers())
                                   Assert.Equal({100, 102}, Shown(flx))
                                   Assert.True(gfrmMain.MenuItemToggleMask.Checked)
+                                  Assert.Empty(FileMenuTests.AsUser(Sub(frm) FileMenuTests.EnterFileName(frm, sFile), AddressOf gfrmMain.MenuItemSaveParamAddress.PerformClick))
+                                  Assert.Equal({"100", "102"}, File.ReadAllLines(sFile).Where(Function(s) s <> "").Select(Function(s) s.Split(vbTab(0))(0)))
                                   Click(gfrmMain.MenuItemClearMask)
                                   Assert.Empty(MaskNumbers())
                                   Assert.Equal(lAll, Shown(flx).Length)
@@ -128,6 +133,8 @@ Public Class GovernorMenuTests
                               Finally
                                   If bMaskOn Then ToggleMask(False)
                                   CloseLists()
+                                  FileMenuTests.ClearStartSettings()
+                                  File.Delete(sFile)
                               End Try
                           End Sub)
     End Sub
