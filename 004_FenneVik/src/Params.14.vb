@@ -84,8 +84,7 @@ Partial Module Params
                 If sField.Length < 2 Then Continue For
                 oEntry = New ListParStruct
                 oEntry.lNumber = CInt(Val(sField(0)))
-                oEntry.sExtractValue = sField(1).Trim
-                oEntry.fValue = Val(oEntry.sExtractValue.Replace(",", "."))
+                oEntry.fValue = Val(sField(1).Trim.Replace(",", "."))
                 oEntry.sName = If(sField.Length > 2, sField(2), "")
                 oEntry.sUnit = If(sField.Length > 3, sField(3), "")
                 oEntry.lIndex = GetParamIndexOfNumber(oEntry.lNumber)

@@ -132,6 +132,73 @@ Public Class FileMenuTests
         End Try
     End Sub
 
+    ''' <summary>The user's click (left button down and up) in the middle of the cell lRow, lCol of flx.</summary>
+    Friend Shared Sub ClickCell(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lRow As Integer, ByVal lCol As Integer)
+        Dim oCell As Drawing.Rectangle = flx.GetCellRect(lRow, lCol)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2, 0)
+        For Each sEvent As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(sEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(flx, {e})
+        Next
+    End Sub
+
+    ''' <summary>The row of the load window's list 0 that shows parameter lNumber.</summary>
+    Private Shared Function LoadRow(ByVal lNumber As Integer) As Integer
+        Return gfrmParamLoad.FlxGrid_0.FindRow(RightString(Space(wParamNumberDisplayDigits) & lNumber, wParamNumberDisplayDigits), 1, 0, False)
+    End Function
+
+    ''' <summary>
+    ''' Datei > Parameterwerte laden online, Vergleichen: Compare all lists the parameters whose file
+    ''' value or unit differs (also after chk3's unit compare); a row clicked in the compare window
+    ''' enables Apply, which writes that row's file value to the unit; Compare selected of a row that
+    ''' does not differ gives the box "no differences".
+    ''' </summary>
+    <Fact>
+    Public Sub CompareListsTheDifferencesAndApplyWritesTheClickedRow()
+        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1600;Rated speed;rpm", "101;900;Idle speed;rpm", "102;50;Speed ramp;rpm?s", "110;25;Gain P;")
+        Dim sListed As New List(Of String())
+        Dim bApply As Boolean
+        Dim wStep As Integer
+        Try
+            oOnline.RunOnline(Sub()
+                                  wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                  Dim oListed As Func(Of String()) = Function() Enumerable.Range(1, gfrmCompareParams.flxCompare.Rows.Count - 1).Select(Function(r) CStr(gfrmCompareParams.flxCompare.Rows(r).UserData)).ToArray()
+                                  Dim sBoxes = AsUser(Sub(frm)
+                                                          EnterFileName(frm, sFile)
+                                                          If TypeOf frm Is frmCompareParams Then
+                                                              sListed.Add(oListed())
+                                                              gfrmCompareParams.chk3.Checked = True
+                                                              sListed.Add(oListed())
+                                                              ClickCell(gfrmCompareParams.flxCompare, Array.IndexOf(oListed(), "101") + 1, 1)
+                                                              bApply = gfrmCompareParams.cmdSelApply.Enabled
+                                                              gfrmCompareParams.cmdSelApply.PerformClick()
+                                                              gfrmCompareParams.cmdClose.PerformClick()
+                                                          ElseIf frm Is gfrmParamLoad AndAlso frm.Enabled AndAlso frm.Opacity = 1 Then
+                                                              ' the load window, with no compare window or box over it
+                                                              wStep += 1
+                                                              Select Case wStep
+                                                                  Case 1
+                                                                      frm.BeginInvoke(New Action(AddressOf gfrmParamLoad.cmdCompare.PerformClick))
+                                                                  Case 2
+                                                                      ClickCell(gfrmParamLoad.FlxGrid_0, LoadRow(110), 1)
+                                                                      frm.BeginInvoke(New Action(AddressOf gfrmParamLoad.cmdCompareSel.PerformClick))
+                                                                  Case 3
+                                                                      gfrmParamLoad.cmdCancel.PerformClick()
+                                                              End Select
+                                                          End If
+                                                      End Sub,
+                                                      Sub() gfrmMain.MenuItemLoadParam_Click(Nothing, Nothing))
+                                  Assert.Equal({({"100", "101", "102"}), ({"100", "101", "102"})}, sListed)
+                                  Assert.True(bApply)
+                                  Assert.Equal(900.0, OnlineToolTests.UnitValue(101))
+                                  Assert.Equal(1500.0, OnlineToolTests.UnitValue(100))
+                                  ' the box of Compare selected: no differences (sLanguage(523))
+                                  Assert.Equal(sLanguage(522), sBoxes.Last())
+                              End Sub)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
     ''' <summary>Datei > Konfiguration speichern: the file holds the numbers of the parameters in the mask, one a line.</summary>
     <Fact>
     Public Sub SaveConfigWritesTheNumbersOfTheMask()

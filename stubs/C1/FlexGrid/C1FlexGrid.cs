@@ -1320,8 +1320,8 @@ namespace C1.Win.C1FlexGrid
 					bool bRange = _selectionMode == SelectionModeEnum.Default || _selectionMode == SelectionModeEnum.CellRange || _selectionMode == SelectionModeEnum.RowRange;
 					if (_selectionMode == SelectionModeEnum.ListBox)
 					{
-						SetSelection(hti.Row, hti.Column, hti.Row, hti.Column, true);
 						ListBoxSelect(hti.Row, bCtrl, bShift);
+						SetSelection(hti.Row, hti.Column, hti.Row, hti.Column, true);
 					}
 					else if (bShift && bRange) SetSelection(_row, _col, hti.Row, hti.Column, true);
 					else SetSelection(hti.Row, hti.Column, hti.Row, hti.Column, true);
