@@ -448,6 +448,8 @@ Partial Module Kommunikation
         If bChanged Then
             GetProblems()
             BuildParamIndex()
+            GetCustomerTree(True)
+            SortTreeviewOfParametrizing()
             bVersionInit = True
             bNewVersionLoaded = True
         End If

@@ -126,7 +126,7 @@ Partial Friend Class frmParametrizing
             If sParams(lIndex).bParamField And sParams(lIndex).lFieldRefNumber <> sParams(lIndex).lNumber Then lIndex = GetParamIndexOfNumber(sParams(lIndex).lFieldRefNumber)
             If lIndex = 0 OrElse sParams(lIndex).bParamInList Then Continue For
             sParams(lIndex).bParamInList = True
-            Params.NewParamInList(_sevList_0, lIndex, True, False, False, False, True)
+            Params.NewParamInList(_sevList_0, lIndex, True, False, False, True, True)
         Next
         Params.RowsCountChange(_sevList_0, True, False, True)
     End Sub

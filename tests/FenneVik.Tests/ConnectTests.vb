@@ -136,4 +136,48 @@ Public Class ConnectTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Connected (OnlineToolTests.Connect) with the parametrizing window open from the start (as
+    ''' frmMain's Load opens it, no version loaded): the window shows its customer tree; a list node
+    ''' clicked, its list shows the node's parameters from the top row with the unit's values; of the
+    ''' list's context menu Cut takes the selected row out of the list and its file, Copy and Paste
+    ''' put the selected row into another node's list, and under the mask (Regler > Maske an/aus) the
+    ''' tree's Save writes that list to its file (its question answered Yes).
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectingShowsTheParametrizingTreeWhoseListsCutCopyPasteAndSave()
+        FileMenuTests.InCustomerFolder(
+            Sub(sFolder)
+                OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                             Sub()
+                                                 Dim frm As frmParametrizing = FileMenuTests.OpenParametrizing()
+                                                 Try
+                                                     oOnline.Connect()
+                                                     AssertOnlineWithTheUnitsValues()
+                                                     Assert.Equal({"Set1\List.cfg", "Set1\Other.cfg"}, frm.treeParametrizing(1).Nodes.Find("Set1", False).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Select(Function(n) n.Name))
+                                                     FileMenuTests.ClickNode(frm, "Set1\List.cfg")
+                                                     Assert.Equal({"100 1500", "101 800", "102 50.0"}, FileMenuTests.ListRows(frm))
+                                                     FileMenuTests.ListMenu(frm, 101, frm.MenuItemCut)
+                                                     Assert.Equal({"100 1500", "102 50.0"}, FileMenuTests.ListRows(frm))
+                                                     Assert.Equal({"100", "102"}, File.ReadAllLines(Path.Combine(sFolder, "Set1", "List.cfg")))
+                                                     FileMenuTests.ListMenu(frm, 102, frm.MenuItemCopy)
+                                                     FileMenuTests.ClickNode(frm, "Set1\Other.cfg")
+                                                     FileMenuTests.ListMenu(frm, 110, frm.MenuItemPaste)
+                                                     Assert.Equal({"110 25.0", "102 50.0"}, FileMenuTests.ListRows(frm))
+                                                     gfrmMain.MenuItemToggleMask.PerformClick()
+                                                     FileMenuTests.ClickNode(frm, "Set1\Other.cfg", MouseButtons.Right)
+                                                     Assert.Equal({sLanguage(191) & "?"}, OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.MenuItemSaveFolder.PerformClick, "Yes"))
+                                                     Assert.Equal({"110", "102"}, File.ReadAllLines(Path.Combine(sFolder, "Set1", "Other.cfg")))
+                                                 Finally
+                                                     ClearMask()
+                                                     If bMaskOn Then ToggleMask(False)
+                                                     frm.Close()
+                                                     GovernorMenuTests.CloseLists()
+                                                     StopCommunication(True, False)
+                                                     wDefComm = 0
+                                                 End Try
+                                             End Sub)
+            End Sub)
+    End Sub
+
 End Class

@@ -132,10 +132,10 @@ Public Class FileMenuTests
         End Try
     End Sub
 
-    ''' <summary>The user's click (left button down and up) in the middle of the cell lRow, lCol of flx.</summary>
-    Friend Shared Sub ClickCell(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lRow As Integer, ByVal lCol As Integer)
+    ''' <summary>The user's click (eButton down and up) in the middle of the cell lRow, lCol of flx.</summary>
+    Friend Shared Sub ClickCell(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lRow As Integer, ByVal lCol As Integer, Optional ByVal eButton As MouseButtons = MouseButtons.Left)
         Dim oCell As Drawing.Rectangle = flx.GetCellRect(lRow, lCol)
-        Dim e As New MouseEventArgs(MouseButtons.Left, 1, oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2, 0)
+        Dim e As New MouseEventArgs(eButton, 1, oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2, 0)
         For Each sEvent As String In {"OnMouseDown", "OnMouseUp"}
             GetType(Control).GetMethod(sEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(flx, {e})
         Next
@@ -161,6 +161,7 @@ Public Class FileMenuTests
         Try
             oOnline.RunOnline(Sub()
                                   wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                  Dim fRated As Double = OnlineToolTests.UnitValue(100)
                                   Dim oListed As Func(Of String()) = Function() Enumerable.Range(1, gfrmCompareParams.flxCompare.Rows.Count - 1).Select(Function(r) CStr(gfrmCompareParams.flxCompare.Rows(r).UserData)).ToArray()
                                   Dim sBoxes = AsUser(Sub(frm)
                                                           EnterFileName(frm, sFile)
@@ -190,13 +191,77 @@ Public Class FileMenuTests
                                   Assert.Equal({({"100", "101", "102"}), ({"100", "101", "102"})}, sListed)
                                   Assert.True(bApply)
                                   Assert.Equal(900.0, OnlineToolTests.UnitValue(101))
-                                  Assert.Equal(1500.0, OnlineToolTests.UnitValue(100))
+                                  Assert.Equal(fRated, OnlineToolTests.UnitValue(100))
                                   ' the box of Compare selected: no differences (sLanguage(523))
                                   Assert.Equal(sLanguage(522), sBoxes.Last())
                               End Sub)
         Finally
             File.Delete(sFile)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs oTest(sFolder) with a customer folder sFolder of the parametrizing window: the lists
+    ''' Set1\List.cfg (100, 101, 102) and Set1\Other.cfg (110), named by the registry's ParamList
+    ''' with the list shown, in a registry key of the test's own (an instance key, as a second
+    ''' program instance has); folder and key are removed after.
+    ''' </summary>
+    Friend Shared Sub InCustomerFolder(ByVal oTest As Action(Of String))
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim sOldKey As String = sInstanceRegKey
+        sInstanceRegKey = "FenneVik 2000\Instance Tests " & Guid.NewGuid().ToString("N")
+        Try
+            Directory.CreateDirectory(Path.Combine(sFolder, "Set1"))
+            File.WriteAllLines(Path.Combine(sFolder, "Set1", "List.cfg"), {"100", "101", "102"})
+            File.WriteAllLines(Path.Combine(sFolder, "Set1", "Other.cfg"), {"110"})
+            For Each oValue In {("ParamList0", sFolder), ("ParamList", sFolder), ("ParamListState", "True"), ("ParametrizingTree", "2")}
+                SetRegistry("Parametrizing", oValue.Item1, oValue.Item2)
+            Next
+            oTest(sFolder)
+        Finally
+            bParamList = False
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\" & sInstanceRegKey, False)
+            sInstanceRegKey = sOldKey
+            Directory.Delete(sFolder, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The main window on screen with its four lists (GovernorMenuTests.ShowLists; CloseLists closes
+    ''' them) and in it the parametrizing window, opened by its menu item (Window > Extrafenster).
+    ''' </summary>
+    Friend Shared Function OpenParametrizing() As frmParametrizing
+        GovernorMenuTests.ShowLists()
+        gfrmMain.MenuItemParametrizing.PerformClick()
+        Return gfrmParametrizing
+    End Function
+
+    ''' <summary>The user's click with eButton on the node sName of the customer tree: the node is selected, then clicked.</summary>
+    Friend Shared Sub ClickNode(ByVal frm As frmParametrizing, ByVal sName As String, Optional ByVal eButton As MouseButtons = MouseButtons.Left)
+        Dim tree As TreeView = frm.treeParametrizing(1)
+        Dim oNode As TreeNode = tree.Nodes.Find(sName, True)(0)
+        oNode.EnsureVisible()
+        tree.SelectedNode = oNode
+        Dim e As New TreeNodeMouseClickEventArgs(oNode, eButton, 1, oNode.Bounds.X + 5, oNode.Bounds.Y + oNode.Bounds.Height \ 2)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New MouseEventArgs(eButton, 1, e.X, e.Y, 0)})
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {e})
+        frm.cmTree1.Close()
+    End Sub
+
+    ''' <summary>The numbers and values the parametrizing window's list shows from its top row down to its last filled row.</summary>
+    Friend Shared Function ListRows(ByVal frm As frmParametrizing) As String()
+        Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm._sevList_0
+        Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).TakeWhile(Function(r) flx.Rows(r).UserData IsNot Nothing).Select(Function(r) CStr(flx(r, 0)) & " " & CStr(flx(r, 2))).ToArray()
+    End Function
+
+    ''' <summary>Selects the list row of lNumber with a click, then chooses oItem from the list's context menu (a right click on that row).</summary>
+    Friend Shared Sub ListMenu(ByVal frm As frmParametrizing, ByVal lNumber As Integer, ByVal oItem As ToolStripMenuItem)
+        Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm._sevList_0
+        Dim lRow As Integer = Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).First(Function(r) CStr(flx(r, 0)) = CStr(lNumber))
+        ClickCell(flx, lRow, 0)
+        ClickCell(flx, lRow, 0, MouseButtons.Right)
+        oItem.PerformClick()
+        frm.cmGrid.Close()
     End Sub
 
     ''' <summary>Datei > Konfiguration speichern: the file holds the numbers of the parameters in the mask, one a line.</summary>

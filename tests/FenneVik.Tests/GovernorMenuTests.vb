@@ -30,7 +30,7 @@ Public Class GovernorMenuTests
     ''' The main window on screen with its four parameter lists, as its Load makes them, filled as
     ''' the connection fills them; with the level, access and font the start gives.
     ''' </summary>
-    Private Shared Sub ShowLists()
+    Friend Shared Sub ShowLists()
         bFenneVikFullAccess = True
         GetParameterAccess(False)
         wAktLevel = GetMaxLevel(wDongleAccessMode)
@@ -46,7 +46,7 @@ Public Class GovernorMenuTests
         AllListsRebuild()
     End Sub
 
-    Private Shared Sub CloseLists()
+    Friend Shared Sub CloseLists()
         For i As Integer = 0 To 3
             frmLvwListe(i).Dispose()
             frmLvwListe(i) = Nothing

@@ -108,22 +108,14 @@ Public Class OnlineToolTests
     End Sub
 
     ''' <summary>
-    ''' Runs oTest online (RunInProgram). Connects as Regler > UDP-Verbindung does once the unit is
-    ''' chosen (InitCommunication), with the link settings LoadIniFile reads from the registry
-    ''' (Options DefComm, UDPConnection UDPLocalIP / UDPRemoteIP) set in this process only and the
-    ''' unit file found in the data path. The values of lStale are then put out of date in the
-    ''' program's table, so only a read from the unit brings them back.
+    ''' Runs oTest online (RunInProgram, then Connect). The values of lStale are then put out of date
+    ''' in the program's table, so only a read from the unit brings them back.
     ''' </summary>
     Friend Sub RunOnline(ByVal oTest As Action, ByVal ParamArray lStale() As Integer)
         RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
                      Sub()
-                         wDefComm = 6
-                         bUDPComm_Remote = False
-                         sUDPLocalIP = oDevice.sIP
-                         sUDPRemoteIP = oDevice.sIP
-                         sApplicationDataPathReadOnly = oDevice.sParPath
                          Try
-                             Assert.True(InitCommunication())
+                             Connect()
                              For Each lNumber As Integer In lStale
                                  sParams(GetParamIndexByNumber(lNumber)).fValue = 0
                              Next
@@ -133,6 +125,20 @@ Public Class OnlineToolTests
                              wDefComm = 0
                          End Try
                      End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Connects as Regler > UDP-Verbindung does once the unit is chosen (InitCommunication), with the
+    ''' link settings LoadIniFile reads from the registry (Options DefComm, UDPConnection UDPLocalIP /
+    ''' UDPRemoteIP) set in this process only and the unit file found in the data path.
+    ''' </summary>
+    Friend Sub Connect()
+        wDefComm = 6
+        bUDPComm_Remote = False
+        sUDPLocalIP = oDevice.sIP
+        sUDPRemoteIP = oDevice.sIP
+        sApplicationDataPathReadOnly = oDevice.sParPath
+        Assert.True(InitCommunication())
     End Sub
 
     ''' <summary>
