@@ -98,6 +98,54 @@ Public Class ConnectTests
                           End Sub)
     End Sub
 
+    ''' <summary>The node of the version window's tree (or its branches) whose version file is sFile.</summary>
+    Private Shared Function VersionNode(ByVal oNodes As IEnumerable(Of C1.Win.TreeView.C1TreeNode), ByVal sFile As String) As C1.Win.TreeView.C1TreeNode
+        Return oNodes.Select(Function(n) If(CStr(n.Tag) = sFile, n, VersionNode(n.Nodes, sFile))).FirstOrDefault(Function(n) n IsNot Nothing)
+    End Function
+
+    ''' <summary>The version files the version window's tree (or its branches) shows.</summary>
+    Private Shared Function VersionFiles(ByVal oNodes As IEnumerable(Of C1.Win.TreeView.C1TreeNode)) As IEnumerable(Of String)
+        Return oNodes.SelectMany(Function(n) If(CStr(n.Tag) = "", VersionFiles(n.Nodes), {CStr(n.Tag)}))
+    End Function
+
+    ''' <summary>
+    ''' Regler > Ohne Regler, a version's context menu (right click) in the version window, Delete:
+    ''' the version file goes from the data folder and the version from the window's tree.
+    ''' </summary>
+    <Fact>
+    Public Sub OhneReglerDeleteRemovesTheVersionAndItsFile()
+        Dim sData As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim sOldData As String = sApplicationDataPath
+        Dim sShown() As String = Nothing
+        Try
+            OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                         Sub()
+                                             InitPath()
+                                             ' the data folder as InitPath makes it from the registry's DataPath, with the versions beside the program
+                                             sApplicationDataPath = sData
+                                             Directory.CreateDirectory(sData)
+                                             For Each sVersion As String In Directory.GetFiles(sApplicationPath, "*._pp")
+                                                 File.Copy(sVersion, Path.Combine(sData, Path.GetFileName(sVersion)))
+                                             Next
+                                             FileMenuTests.AsUser(Sub(frm)
+                                                                      If Not TypeOf frm Is frmVersions Then Exit Sub
+                                                                      Dim frmVersion As frmVersions = CType(frm, frmVersions)
+                                                                      VersionNode(frmVersion.treeVersion.Nodes, "07D003E9._pp").Selected = True
+                                                                      GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmVersion.treeVersion, {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+                                                                      frmVersion.MenuItemDelete.PerformClick()
+                                                                      sShown = VersionFiles(frmVersion.treeVersion.Nodes).ToArray()
+                                                                      frmVersion.cmdCancel.PerformClick()
+                                                                  End Sub,
+                                                                  Sub() gfrmMain.MenuItemOffline_Click(Nothing, Nothing))
+                                         End Sub)
+            Assert.Equal({"025803E9._pp"}, sShown)
+            Assert.Equal({"025803E9._pp"}, Directory.GetFiles(sData, "*._pp").Select(Function(s) Path.GetFileName(s)))
+        Finally
+            sApplicationDataPath = sOldData
+            Directory.Delete(sData, True)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Regler > Ohne Regler, then Datei > Parameterwerte laden: the version picked in the version
     ''' window gives the table (no version before, as at the start), the chosen value file its values.
@@ -105,8 +153,6 @@ Public Class ConnectTests
     <Fact>
     Public Sub OhneReglerThenLoadParamsFillsThePickedVersionsTable()
         Dim sFile As String = FileMenuTests.TempFile(".norrolix", "[Parameter]", "100;1450;Rated speed;rpm")
-        Dim oFind As Func(Of IEnumerable(Of C1.Win.TreeView.C1TreeNode), C1.Win.TreeView.C1TreeNode) = Nothing
-        oFind = Function(oNodes) oNodes.Select(Function(n) If(CStr(n.Tag) = "025803E9._pp", n, oFind(n.Nodes))).FirstOrDefault(Function(n) n IsNot Nothing)
         Try
             OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
                                          Sub()
@@ -117,7 +163,7 @@ Public Class ConnectTests
                                                  Sub(frm)
                                                      If TypeOf frm Is frmVersions Then
                                                          Dim tree As C1.Win.TreeView.C1TreeView = CType(frm, frmVersions).treeVersion
-                                                         oFind(tree.Nodes).Selected = True
+                                                         VersionNode(tree.Nodes, "025803E9._pp").Selected = True
                                                          GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {EventArgs.Empty})
                                                      End If
                                                      FileMenuTests.EnterFileName(frm, sFile)
@@ -154,7 +200,7 @@ Public Class ConnectTests
                                                  Try
                                                      oOnline.Connect()
                                                      AssertOnlineWithTheUnitsValues()
-                                                     Assert.Equal({"Set1\List.cfg", "Set1\Other.cfg"}, frm.treeParametrizing(1).Nodes.Find("Set1", False).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Select(Function(n) n.Name))
+                                                     Assert.Equal({"Set1\List.cfg", "Set1\Other.cfg", "Set1\Values.norrolix"}, frm.treeParametrizing(1).Nodes.Find("Set1", False).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Select(Function(n) n.Name))
                                                      FileMenuTests.ClickNode(frm, "Set1\List.cfg")
                                                      Assert.Equal({"100 1500", "101 800", "102 50.0"}, FileMenuTests.ListRows(frm))
                                                      FileMenuTests.ListMenu(frm, 101, frm.MenuItemCut)

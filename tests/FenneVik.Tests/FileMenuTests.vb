@@ -201,10 +201,44 @@ Public Class FileMenuTests
     End Sub
 
     ''' <summary>
+    ''' Datei > Parameterwerte laden online, the load window's pages and selection: a page shows the
+    ''' grid of its list; Invert selection turns a clicked row into the other rows of the lists, which
+    ''' Load selected writes to the unit, the clicked row's parameter stays as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub LoadSelectedWritesTheInvertedSelectionAndAPageShowsItsList()
+        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1600;Rated speed;rpm", "101;850;Idle speed;rpm", "25960;0;CM telegram 20 on;")
+        Dim bShown() As Boolean = Nothing
+        Try
+            oOnline.RunOnline(Sub()
+                                  wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                  Dim fRated As Double = OnlineToolTests.UnitValue(100)
+                                  AsUser(Sub(frm)
+                                             EnterFileName(frm, sFile)
+                                             If frm IsNot gfrmParamLoad OrElse Not frm.Enabled Then Exit Sub
+                                             gfrmParamLoad.tabParamLoad.SelectedIndex = 2
+                                             bShown = {gfrmParamLoad.FlxGrid_0.Visible, gfrmParamLoad.FlxGrid_2.Visible}
+                                             gfrmParamLoad.tabParamLoad.SelectedIndex = 0
+                                             ClickCell(gfrmParamLoad.FlxGrid_0, LoadRow(100), 1)
+                                             gfrmParamLoad.cmdInvert.PerformClick()
+                                             gfrmParamLoad.cmdLoadSel.PerformClick()
+                                         End Sub, Sub() gfrmMain.MenuItemLoadParam_Click(Nothing, Nothing))
+                                  Assert.Equal({False, True}, bShown)
+                                  Assert.Equal(850.0, OnlineToolTests.UnitValue(101))
+                                  Assert.Equal(0.0, OnlineToolTests.UnitValue(25960))
+                                  Assert.Equal(fRated, OnlineToolTests.UnitValue(100))
+                              End Sub)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Runs oTest(sFolder) with a customer folder sFolder of the parametrizing window: the lists
-    ''' Set1\List.cfg (100, 101, 102) and Set1\Other.cfg (110), named by the registry's ParamList
-    ''' with the list shown, in a registry key of the test's own (an instance key, as a second
-    ''' program instance has); folder and key are removed after.
+    ''' Set1\List.cfg (100, 101, 102) and Set1\Other.cfg (110) and the value set Set1\Values.norrolix
+    ''' (101 = 777), named by the registry's ParamList with the list shown, in a registry key of the
+    ''' test's own (an instance key, as a second program instance has); folder and key are removed
+    ''' after.
     ''' </summary>
     Friend Shared Sub InCustomerFolder(ByVal oTest As Action(Of String))
         Dim sFolder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
@@ -214,6 +248,7 @@ Public Class FileMenuTests
             Directory.CreateDirectory(Path.Combine(sFolder, "Set1"))
             File.WriteAllLines(Path.Combine(sFolder, "Set1", "List.cfg"), {"100", "101", "102"})
             File.WriteAllLines(Path.Combine(sFolder, "Set1", "Other.cfg"), {"110"})
+            File.WriteAllLines(Path.Combine(sFolder, "Set1", "Values.norrolix"), {"[Parameter]", "101;777;Idle speed;rpm"})
             For Each oValue In {("ParamList0", sFolder), ("ParamList", sFolder), ("ParamListState", "True"), ("ParametrizingTree", "2")}
                 SetRegistry("Parametrizing", oValue.Item1, oValue.Item2)
             Next
@@ -235,6 +270,28 @@ Public Class FileMenuTests
         gfrmMain.MenuItemParametrizing.PerformClick()
         Return gfrmParametrizing
     End Function
+
+    ''' <summary>
+    ''' Runs oTest(frm, sFolder) online (OnlineToolTests.RunOnline) on the parametrizing window frm
+    ''' (OpenParametrizing) of a customer folder sFolder (InCustomerFolder), sMoreFolders the next
+    ''' folders of its folder list (registry ParamList1, ...).
+    ''' </summary>
+    Private Sub RunParametrizing(ByVal oTest As Action(Of frmParametrizing, String), ByVal ParamArray sMoreFolders() As String)
+        InCustomerFolder(Sub(sFolder)
+                             For i As Integer = 0 To sMoreFolders.Length - 1
+                                 SetRegistry("Parametrizing", "ParamList" & (i + 1), sMoreFolders(i))
+                             Next
+                             oOnline.RunOnline(Sub()
+                                                   Dim frm As frmParametrizing = OpenParametrizing()
+                                                   Try
+                                                       oTest(frm, sFolder)
+                                                   Finally
+                                                       frm.Close()
+                                                       GovernorMenuTests.CloseLists()
+                                                   End Try
+                                               End Sub)
+                         End Sub)
+    End Sub
 
     ''' <summary>The user's click with eButton on the node sName of the customer tree: the node is selected, then clicked.</summary>
     Friend Shared Sub ClickNode(ByVal frm As frmParametrizing, ByVal sName As String, Optional ByVal eButton As MouseButtons = MouseButtons.Left)
@@ -262,6 +319,89 @@ Public Class FileMenuTests
         ClickCell(flx, lRow, 0, MouseButtons.Right)
         oItem.PerformClick()
         frm.cmGrid.Close()
+    End Sub
+
+    ''' <summary>The user types sName into the label box of the customer tree's node being edited and ends the edit.</summary>
+    Private Shared Sub TypeLabel(ByVal frm As frmParametrizing, ByVal sName As String)
+        Dim tree As TreeView = frm.treeParametrizing(1)
+        OnlineToolTests.AllControls(tree).OfType(Of TextBox)().First(Function(t) t.Visible).Text = sName
+        tree.SelectedNode.EndEdit(False)
+    End Sub
+
+    ''' <summary>
+    ''' The parametrizing window's customer tree, its context menu online: New folder makes a folder
+    ''' that takes the name typed into its label, New subfolder a list file of the name typed in that
+    ''' folder, Rename gives a list file the name typed, Delete (answered Yes) removes a list file.
+    ''' </summary>
+    <Fact>
+    Public Sub ParametrizingTreeNewFolderSubfolderRenameAndDelete()
+        RunParametrizing(Sub(frm, sFolder)
+                             ClickNode(frm, "Set1", MouseButtons.Right)
+                             frm.MenuItemNewFolder.PerformClick()
+                             TypeLabel(frm, "Motor")
+                             ClickNode(frm, "Motor", MouseButtons.Right)
+                             frm.MenuItemNewSubfolder.PerformClick()
+                             TypeLabel(frm, "Idle")
+                             ClickNode(frm, "Set1\List.cfg", MouseButtons.Right)
+                             frm.MenuItemRenameFolder.PerformClick()
+                             TypeLabel(frm, "Speeds")
+                             ClickNode(frm, "Set1\Other.cfg", MouseButtons.Right)
+                             Assert.Single(OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.MenuItemDeleteFolder.PerformClick, "Yes"))
+                             Assert.Equal({"Motor", "Motor/Idle.cfg", "Set1", "Set1/Speeds.cfg", "Set1/Values.norrolix"}, Directory.GetFileSystemEntries(sFolder, "*", SearchOption.AllDirectories).Select(Function(s) s.Substring(sFolder.Length + 1)).OrderBy(Function(s) s, StringComparer.Ordinal))
+                         End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The value set (.norrolix) in the parametrizing window's customer tree, its context menu
+    ''' online: Copy file puts a copy of the set beside it, Load opens the set in the load window,
+    ''' whose Load all writes it to the unit.
+    ''' </summary>
+    <Fact>
+    Public Sub ParametrizingSetIsCopiedAndLoadedToTheUnit()
+        RunParametrizing(Sub(frm, sFolder)
+                             Dim sSet As String = Path.Combine(sFolder, "Set1", "Values.norrolix")
+                             ClickNode(frm, "Set1\Values.norrolix", MouseButtons.Right)
+                             frm.MenuItemCopyFile.PerformClick()
+                             Assert.Equal(File.ReadAllText(sSet), File.ReadAllText(Path.Combine(sFolder, "Set1", "Values - Kopie.norrolix")))
+                             ClickNode(frm, "Set1\Values.norrolix", MouseButtons.Right)
+                             AsUser(Sub(f)
+                                        If f Is gfrmParamLoad AndAlso f.Enabled Then gfrmParamLoad.cmdLoadAll.PerformClick()
+                                    End Sub, AddressOf frm.MenuItemParamLoad.PerformClick)
+                             Assert.Equal(777.0, OnlineToolTests.UnitValue(101))
+                         End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The parametrizing window's folders of customer lists online: the second folder of the folder
+    ''' list chosen, the customer tree shows its lists; a folder chosen through Browse (in the folder
+    ''' dialog) shows its lists and joins the folder list.
+    ''' </summary>
+    <Fact>
+    Public Sub ParametrizingFolderChoiceAndBrowseShowTheChosenFoldersLists()
+        Dim sOthers() As String = {Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")), Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), Guid.NewGuid().ToString("N"))}
+        For i As Integer = 0 To 1
+            Directory.CreateDirectory(Path.Combine(sOthers(i), "Set" & (i + 2)))
+        Next
+        Try
+            RunParametrizing(Sub(frm, sFolder)
+                                 Dim oTopNodes As Func(Of String()) = Function() frm.treeParametrizing(1).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Name).ToArray()
+                                 frm.cmbParamList.SelectedIndex = 1
+                                 Assert.Equal({"Set2"}, oTopNodes())
+                                 AsUser(Sub(f)
+                                            ' the folder dialog: the user goes to the folder and confirms
+                                            Dim oTree As Control = OnlineToolTests.AllControls(f).FirstOrDefault(Function(c) c.GetType().Name = "FolderBrowserTreeView")
+                                            If oTree Is Nothing Then Exit Sub
+                                            oTree.GetType().GetProperty("SelectedPath").SetValue(oTree, sOthers(1))
+                                            f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                        End Sub, AddressOf frm.cmdBrowser.PerformClick)
+                                 Assert.Equal({"Set3"}, oTopNodes())
+                                 Assert.Equal({sFolder, sOthers(0), sOthers(1)}, frm.cmbParamList.Items.Cast(Of Object)().Select(Function(o) CStr(o)))
+                             End Sub, sOthers(0))
+        Finally
+            For Each sOther As String In sOthers
+                Directory.Delete(sOther, True)
+            Next
+        End Try
     End Sub
 
     ''' <summary>Datei > Konfiguration speichern: the file holds the numbers of the parameters in the mask, one a line.</summary>
