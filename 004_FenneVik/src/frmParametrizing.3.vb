@@ -123,7 +123,7 @@ Partial Friend Class frmParametrizing
                 Else
                     strErr = s & vbNewLine & sLanguage(864)
                     My.Computer.FileSystem.DeleteFile(s)
-                    treeParametrizing(1).Nodes.Remove(nNode)
+                    nNode.Remove()
 
                     If treeParametrizing(1).SelectedNode Is Nothing Then
                         nNodeClicked = Nothing

@@ -331,7 +331,8 @@ Public Class FileMenuTests
     ''' <summary>
     ''' The parametrizing window's customer tree, its context menu online: New folder makes a folder
     ''' that takes the name typed into its label, New subfolder a list file of the name typed in that
-    ''' folder, Rename gives a list file the name typed, Delete (answered Yes) removes a list file.
+    ''' folder, Rename gives a list file the name typed, Delete (answered Yes) removes a list file and
+    ''' its node.
     ''' </summary>
     <Fact>
     Public Sub ParametrizingTreeNewFolderSubfolderRenameAndDelete()
@@ -347,6 +348,7 @@ Public Class FileMenuTests
                              TypeLabel(frm, "Speeds")
                              ClickNode(frm, "Set1\Other.cfg", MouseButtons.Right)
                              Assert.Single(OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.MenuItemDeleteFolder.PerformClick, "Yes"))
+                             Assert.Empty(frm.treeParametrizing(1).Nodes.Find("Set1\Other.cfg", True))
                              Assert.Equal({"Motor", "Motor/Idle.cfg", "Set1", "Set1/Speeds.cfg", "Set1/Values.norrolix"}, Directory.GetFileSystemEntries(sFolder, "*", SearchOption.AllDirectories).Select(Function(s) s.Substring(sFolder.Length + 1)).OrderBy(Function(s) s, StringComparer.Ordinal))
                          End Sub)
     End Sub
