@@ -132,6 +132,280 @@ Public Class FileMenuTests
         End Try
     End Sub
 
+    ''' <summary>The user's click (eButton down and up) in the middle of the cell lRow, lCol of flx.</summary>
+    Friend Shared Sub ClickCell(ByVal flx As C1.Win.C1FlexGrid.C1FlexGrid, ByVal lRow As Integer, ByVal lCol As Integer, Optional ByVal eButton As MouseButtons = MouseButtons.Left)
+        Dim oCell As Drawing.Rectangle = flx.GetCellRect(lRow, lCol)
+        Dim e As New MouseEventArgs(eButton, 1, oCell.X + oCell.Width \ 2, oCell.Y + oCell.Height \ 2, 0)
+        For Each sEvent As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(sEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(flx, {e})
+        Next
+    End Sub
+
+    ''' <summary>The row of the load window's list 0 that shows parameter lNumber.</summary>
+    Private Shared Function LoadRow(ByVal lNumber As Integer) As Integer
+        Return gfrmParamLoad.FlxGrid_0.FindRow(RightString(Space(wParamNumberDisplayDigits) & lNumber, wParamNumberDisplayDigits), 1, 0, False)
+    End Function
+
+    ''' <summary>
+    ''' Datei > Parameterwerte laden online, Vergleichen: Compare all lists the parameters whose file
+    ''' value or unit differs (also after chk3's unit compare); a row clicked in the compare window
+    ''' enables Apply, which writes that row's file value to the unit; Compare selected of a row that
+    ''' does not differ gives the box "no differences".
+    ''' </summary>
+    <Fact>
+    Public Sub CompareListsTheDifferencesAndApplyWritesTheClickedRow()
+        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1600;Rated speed;rpm", "101;900;Idle speed;rpm", "102;50;Speed ramp;rpm?s", "110;25;Gain P;")
+        Dim sListed As New List(Of String())
+        Dim bApply As Boolean
+        Dim wStep As Integer
+        Try
+            oOnline.RunOnline(Sub()
+                                  wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                  Dim fRated As Double = OnlineToolTests.UnitValue(100)
+                                  Dim oListed As Func(Of String()) = Function() Enumerable.Range(1, gfrmCompareParams.flxCompare.Rows.Count - 1).Select(Function(r) CStr(gfrmCompareParams.flxCompare.Rows(r).UserData)).ToArray()
+                                  Dim sBoxes = AsUser(Sub(frm)
+                                                          EnterFileName(frm, sFile)
+                                                          If TypeOf frm Is frmCompareParams Then
+                                                              sListed.Add(oListed())
+                                                              gfrmCompareParams.chk3.Checked = True
+                                                              sListed.Add(oListed())
+                                                              ClickCell(gfrmCompareParams.flxCompare, Array.IndexOf(oListed(), "101") + 1, 1)
+                                                              bApply = gfrmCompareParams.cmdSelApply.Enabled
+                                                              gfrmCompareParams.cmdSelApply.PerformClick()
+                                                              gfrmCompareParams.cmdClose.PerformClick()
+                                                          ElseIf frm Is gfrmParamLoad AndAlso frm.Enabled AndAlso frm.Opacity = 1 Then
+                                                              ' the load window, with no compare window or box over it
+                                                              wStep += 1
+                                                              Select Case wStep
+                                                                  Case 1
+                                                                      frm.BeginInvoke(New Action(AddressOf gfrmParamLoad.cmdCompare.PerformClick))
+                                                                  Case 2
+                                                                      ClickCell(gfrmParamLoad.FlxGrid_0, LoadRow(110), 1)
+                                                                      frm.BeginInvoke(New Action(AddressOf gfrmParamLoad.cmdCompareSel.PerformClick))
+                                                                  Case 3
+                                                                      gfrmParamLoad.cmdCancel.PerformClick()
+                                                              End Select
+                                                          End If
+                                                      End Sub,
+                                                      Sub() gfrmMain.MenuItemLoadParam_Click(Nothing, Nothing))
+                                  Assert.Equal({({"100", "101", "102"}), ({"100", "101", "102"})}, sListed)
+                                  Assert.True(bApply)
+                                  Assert.Equal(900.0, OnlineToolTests.UnitValue(101))
+                                  Assert.Equal(fRated, OnlineToolTests.UnitValue(100))
+                                  ' the box of Compare selected: no differences (sLanguage(523))
+                                  Assert.Equal(sLanguage(522), sBoxes.Last())
+                              End Sub)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Datei > Parameterwerte laden online, the load window's pages and selection: a page shows the
+    ''' grid of its list; Invert selection turns a clicked row into the other rows of the lists, which
+    ''' Load selected writes to the unit, the clicked row's parameter stays as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub LoadSelectedWritesTheInvertedSelectionAndAPageShowsItsList()
+        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1600;Rated speed;rpm", "101;850;Idle speed;rpm", "25960;0;CM telegram 20 on;")
+        Dim bShown() As Boolean = Nothing
+        Try
+            oOnline.RunOnline(Sub()
+                                  wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                  Dim fRated As Double = OnlineToolTests.UnitValue(100)
+                                  AsUser(Sub(frm)
+                                             EnterFileName(frm, sFile)
+                                             If frm IsNot gfrmParamLoad OrElse Not frm.Enabled Then Exit Sub
+                                             gfrmParamLoad.tabParamLoad.SelectedIndex = 2
+                                             bShown = {gfrmParamLoad.FlxGrid_0.Visible, gfrmParamLoad.FlxGrid_2.Visible}
+                                             gfrmParamLoad.tabParamLoad.SelectedIndex = 0
+                                             ClickCell(gfrmParamLoad.FlxGrid_0, LoadRow(100), 1)
+                                             gfrmParamLoad.cmdInvert.PerformClick()
+                                             gfrmParamLoad.cmdLoadSel.PerformClick()
+                                         End Sub, Sub() gfrmMain.MenuItemLoadParam_Click(Nothing, Nothing))
+                                  Assert.Equal({False, True}, bShown)
+                                  Assert.Equal(850.0, OnlineToolTests.UnitValue(101))
+                                  Assert.Equal(0.0, OnlineToolTests.UnitValue(25960))
+                                  Assert.Equal(fRated, OnlineToolTests.UnitValue(100))
+                              End Sub)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs oTest(sFolder) with a customer folder sFolder of the parametrizing window: the lists
+    ''' Set1\List.cfg (100, 101, 102) and Set1\Other.cfg (110) and the value set Set1\Values.norrolix
+    ''' (101 = 777), named by the registry's ParamList with the list shown, in a registry key of the
+    ''' test's own (an instance key, as a second program instance has); folder and key are removed
+    ''' after.
+    ''' </summary>
+    Friend Shared Sub InCustomerFolder(ByVal oTest As Action(Of String))
+        Dim sFolder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim sOldKey As String = sInstanceRegKey
+        sInstanceRegKey = "FenneVik 2000\Instance Tests " & Guid.NewGuid().ToString("N")
+        Try
+            Directory.CreateDirectory(Path.Combine(sFolder, "Set1"))
+            File.WriteAllLines(Path.Combine(sFolder, "Set1", "List.cfg"), {"100", "101", "102"})
+            File.WriteAllLines(Path.Combine(sFolder, "Set1", "Other.cfg"), {"110"})
+            File.WriteAllLines(Path.Combine(sFolder, "Set1", "Values.norrolix"), {"[Parameter]", "101;777;Idle speed;rpm"})
+            For Each oValue In {("ParamList0", sFolder), ("ParamList", sFolder), ("ParamListState", "True"), ("ParametrizingTree", "2")}
+                SetRegistry("Parametrizing", oValue.Item1, oValue.Item2)
+            Next
+            oTest(sFolder)
+        Finally
+            bParamList = False
+            Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\" & sInstanceRegKey, False)
+            sInstanceRegKey = sOldKey
+            Directory.Delete(sFolder, True)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The main window on screen with its four lists (GovernorMenuTests.ShowLists; CloseLists closes
+    ''' them) and in it the parametrizing window, opened by its menu item (Window > Extrafenster).
+    ''' </summary>
+    Friend Shared Function OpenParametrizing() As frmParametrizing
+        GovernorMenuTests.ShowLists()
+        gfrmMain.MenuItemParametrizing.PerformClick()
+        Return gfrmParametrizing
+    End Function
+
+    ''' <summary>
+    ''' Runs oTest(frm, sFolder) online (OnlineToolTests.RunOnline) on the parametrizing window frm
+    ''' (OpenParametrizing) of a customer folder sFolder (InCustomerFolder), sMoreFolders the next
+    ''' folders of its folder list (registry ParamList1, ...).
+    ''' </summary>
+    Private Sub RunParametrizing(ByVal oTest As Action(Of frmParametrizing, String), ByVal ParamArray sMoreFolders() As String)
+        InCustomerFolder(Sub(sFolder)
+                             For i As Integer = 0 To sMoreFolders.Length - 1
+                                 SetRegistry("Parametrizing", "ParamList" & (i + 1), sMoreFolders(i))
+                             Next
+                             oOnline.RunOnline(Sub()
+                                                   Dim frm As frmParametrizing = OpenParametrizing()
+                                                   Try
+                                                       oTest(frm, sFolder)
+                                                   Finally
+                                                       frm.Close()
+                                                       GovernorMenuTests.CloseLists()
+                                                   End Try
+                                               End Sub)
+                         End Sub)
+    End Sub
+
+    ''' <summary>The user's click with eButton on the node sName of the customer tree: the node is selected, then clicked.</summary>
+    Friend Shared Sub ClickNode(ByVal frm As frmParametrizing, ByVal sName As String, Optional ByVal eButton As MouseButtons = MouseButtons.Left)
+        Dim tree As TreeView = frm.treeParametrizing(1)
+        Dim oNode As TreeNode = tree.Nodes.Find(sName, True)(0)
+        oNode.EnsureVisible()
+        tree.SelectedNode = oNode
+        Dim e As New TreeNodeMouseClickEventArgs(oNode, eButton, 1, oNode.Bounds.X + 5, oNode.Bounds.Y + oNode.Bounds.Height \ 2)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New MouseEventArgs(eButton, 1, e.X, e.Y, 0)})
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {e})
+        frm.cmTree1.Close()
+    End Sub
+
+    ''' <summary>The numbers and values the parametrizing window's list shows from its top row down to its last filled row.</summary>
+    Friend Shared Function ListRows(ByVal frm As frmParametrizing) As String()
+        Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm._sevList_0
+        Return Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).TakeWhile(Function(r) flx.Rows(r).UserData IsNot Nothing).Select(Function(r) CStr(flx(r, 0)) & " " & CStr(flx(r, 2))).ToArray()
+    End Function
+
+    ''' <summary>Selects the list row of lNumber with a click, then chooses oItem from the list's context menu (a right click on that row).</summary>
+    Friend Shared Sub ListMenu(ByVal frm As frmParametrizing, ByVal lNumber As Integer, ByVal oItem As ToolStripMenuItem)
+        Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frm._sevList_0
+        Dim lRow As Integer = Enumerable.Range(flx.Rows.Fixed, flx.Rows.Count - flx.Rows.Fixed).First(Function(r) CStr(flx(r, 0)) = CStr(lNumber))
+        ClickCell(flx, lRow, 0)
+        ClickCell(flx, lRow, 0, MouseButtons.Right)
+        oItem.PerformClick()
+        frm.cmGrid.Close()
+    End Sub
+
+    ''' <summary>The user types sName into the label box of the customer tree's node being edited and ends the edit.</summary>
+    Private Shared Sub TypeLabel(ByVal frm As frmParametrizing, ByVal sName As String)
+        Dim tree As TreeView = frm.treeParametrizing(1)
+        OnlineToolTests.AllControls(tree).OfType(Of TextBox)().First(Function(t) t.Visible).Text = sName
+        tree.SelectedNode.EndEdit(False)
+    End Sub
+
+    ''' <summary>
+    ''' The parametrizing window's customer tree, its context menu online: New folder makes a folder
+    ''' that takes the name typed into its label, New subfolder a list file of the name typed in that
+    ''' folder, Rename gives a list file the name typed, Delete (answered Yes) removes a list file and
+    ''' its node.
+    ''' </summary>
+    <Fact>
+    Public Sub ParametrizingTreeNewFolderSubfolderRenameAndDelete()
+        RunParametrizing(Sub(frm, sFolder)
+                             ClickNode(frm, "Set1", MouseButtons.Right)
+                             frm.MenuItemNewFolder.PerformClick()
+                             TypeLabel(frm, "Motor")
+                             ClickNode(frm, "Motor", MouseButtons.Right)
+                             frm.MenuItemNewSubfolder.PerformClick()
+                             TypeLabel(frm, "Idle")
+                             ClickNode(frm, "Set1\List.cfg", MouseButtons.Right)
+                             frm.MenuItemRenameFolder.PerformClick()
+                             TypeLabel(frm, "Speeds")
+                             ClickNode(frm, "Set1\Other.cfg", MouseButtons.Right)
+                             Assert.Single(OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.MenuItemDeleteFolder.PerformClick, "Yes"))
+                             Assert.Empty(frm.treeParametrizing(1).Nodes.Find("Set1\Other.cfg", True))
+                             Assert.Equal({"Motor", "Motor/Idle.cfg", "Set1", "Set1/Speeds.cfg", "Set1/Values.norrolix"}, Directory.GetFileSystemEntries(sFolder, "*", SearchOption.AllDirectories).Select(Function(s) s.Substring(sFolder.Length + 1)).OrderBy(Function(s) s, StringComparer.Ordinal))
+                         End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The value set (.norrolix) in the parametrizing window's customer tree, its context menu
+    ''' online: Copy file puts a copy of the set beside it, Load opens the set in the load window,
+    ''' whose Load all writes it to the unit.
+    ''' </summary>
+    <Fact>
+    Public Sub ParametrizingSetIsCopiedAndLoadedToTheUnit()
+        RunParametrizing(Sub(frm, sFolder)
+                             Dim sSet As String = Path.Combine(sFolder, "Set1", "Values.norrolix")
+                             ClickNode(frm, "Set1\Values.norrolix", MouseButtons.Right)
+                             frm.MenuItemCopyFile.PerformClick()
+                             Assert.Equal(File.ReadAllText(sSet), File.ReadAllText(Path.Combine(sFolder, "Set1", "Values - Kopie.norrolix")))
+                             ClickNode(frm, "Set1\Values.norrolix", MouseButtons.Right)
+                             AsUser(Sub(f)
+                                        If f Is gfrmParamLoad AndAlso f.Enabled Then gfrmParamLoad.cmdLoadAll.PerformClick()
+                                    End Sub, AddressOf frm.MenuItemParamLoad.PerformClick)
+                             Assert.Equal(777.0, OnlineToolTests.UnitValue(101))
+                         End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The parametrizing window's folders of customer lists online: the second folder of the folder
+    ''' list chosen, the customer tree shows its lists; a folder chosen through Browse (in the folder
+    ''' dialog) shows its lists and joins the folder list.
+    ''' </summary>
+    <Fact>
+    Public Sub ParametrizingFolderChoiceAndBrowseShowTheChosenFoldersLists()
+        Dim sOthers() As String = {Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")), Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), Guid.NewGuid().ToString("N"))}
+        For i As Integer = 0 To 1
+            Directory.CreateDirectory(Path.Combine(sOthers(i), "Set" & (i + 2)))
+        Next
+        Try
+            RunParametrizing(Sub(frm, sFolder)
+                                 Dim oTopNodes As Func(Of String()) = Function() frm.treeParametrizing(1).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Name).ToArray()
+                                 frm.cmbParamList.SelectedIndex = 1
+                                 Assert.Equal({"Set2"}, oTopNodes())
+                                 AsUser(Sub(f)
+                                            ' the folder dialog: the user goes to the folder and confirms
+                                            Dim oTree As Control = OnlineToolTests.AllControls(f).FirstOrDefault(Function(c) c.GetType().Name = "FolderBrowserTreeView")
+                                            If oTree Is Nothing Then Exit Sub
+                                            oTree.GetType().GetProperty("SelectedPath").SetValue(oTree, sOthers(1))
+                                            f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                        End Sub, AddressOf frm.cmdBrowser.PerformClick)
+                                 Assert.Equal({"Set3"}, oTopNodes())
+                                 Assert.Equal({sFolder, sOthers(0), sOthers(1)}, frm.cmbParamList.Items.Cast(Of Object)().Select(Function(o) CStr(o)))
+                             End Sub, sOthers(0))
+        Finally
+            For Each sOther As String In sOthers
+                Directory.Delete(sOther, True)
+            Next
+        End Try
+    End Sub
+
     ''' <summary>Datei > Konfiguration speichern: the file holds the numbers of the parameters in the mask, one a line.</summary>
     <Fact>
     Public Sub SaveConfigWritesTheNumbersOfTheMask()
