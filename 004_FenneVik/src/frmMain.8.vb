@@ -71,7 +71,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Enables the menu items by the link state: the jobs that talk to the control unit only
-    ''' online, the link set-up (CAN/UDP connection, without control unit) only offline.
+    ''' online, the link set-up (CAN/UDP connection, without control unit) only offline. The
+    ''' common filter item shows its setting by its check mark.
     ''' </summary>
     Public Sub SetMenuOnOffline()
         Try
@@ -85,6 +86,7 @@ Partial Public Class frmMain
             For Each oItem As ToolStripItem In New ToolStripItem() {MenuItemCanComm, MenuItemUDPComm, MenuItemOffline}
                 oItem.Enabled = Not bOnline
             Next
+            MenuItemCommonFilterOnOff.Checked = bCommonListFilter
             ' Items hidden for this unit stay disabled.
             SetToolStripItems(mnuMain.Items)
             SetMenuBarOnOffline()

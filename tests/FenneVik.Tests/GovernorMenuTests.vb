@@ -197,13 +197,17 @@ Public Class GovernorMenuTests
     End Sub
 
     ''' <summary>
-    ''' Regler > Gemeinsamer Filter: each click switches the lists' common filter, checks the menu
-    ''' item as it is and keeps it for the next start.
+    ''' Regler > Gemeinsamer Filter: the menu item shows the setting from the start; each click
+    ''' switches the lists' common filter, checks the menu item as it is and keeps it for the next
+    ''' start.
     ''' </summary>
     <Fact>
     Public Sub CommonFilterToggleSwitchesAndKeepsTheSetting()
+        ' The setting as the start reads it on a fresh machine (LoadIniFile): on.
+        bCommonListFilter = True
         oOnline.RunOnline(Sub()
                               Dim bOld As Boolean = bCommonListFilter
+                              Assert.Equal(bOld, gfrmMain.MenuItemCommonFilterOnOff.Checked)
                               For Each bNew As Boolean In {Not bOld, bOld}
                                   Click(gfrmMain.MenuItemCommonFilterOnOff)
                                   Assert.Equal({bNew, bNew, bNew}, {bCommonListFilter, gfrmMain.MenuItemCommonFilterOnOff.Checked, CBool(GetRegistry("Options", "CommonFilterActive", Not bNew))})
