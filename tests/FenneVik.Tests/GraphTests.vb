@@ -188,30 +188,33 @@ Public Class GraphTests
     End Sub
 
     ''' <summary>
-    ''' Zeitgrafik, the list's context menu (right click on a curve): Copy puts the curve's row on
-    ''' the clipboard, Select all selects the rows, Delete empties them, Paste puts in the numbers
-    ''' copied from a parameter list.
+    ''' Zeitgrafik and X-Y-Grafik, the list's context menu (right click on a curve): Copy puts the
+    ''' curve's row on the clipboard, Select all selects the rows, Delete empties them, Paste puts in
+    ''' the numbers copied from a parameter list.
     ''' </summary>
-    <Fact>
-    Public Sub TimeGraphListMenuActsOnTheList()
-        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub GraphListMenuActsOnTheList(ByVal bTimeGraph As Boolean)
+        RunMenu(oOnline, Function() If(bTimeGraph, gfrmMain.MenuItemGrafikT, gfrmMain.MenuItemGrafikX),
                 Sub()
-                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = gfrmGraphT.FlxParams
+                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(bTimeGraph, gfrmGraphT.FlxParams, gfrmGraphX.FlxParams)
+                    Dim oMenu As ContextMenuStrip = If(bTimeGraph, gfrmGraphT.cmGrid, gfrmGraphX.cmGrid)
                     EnterNumbers(flx, 1, 3)
                     PressCell(flx, 2, 2, MouseButtons.Right)
-                    Assert.True(gfrmGraphT.cmGrid.Visible)
-                    gfrmGraphT.MenuItemCopy.PerformClick()
+                    Assert.True(oMenu.Visible)
+                    oMenu.Items("MenuItemCopy").PerformClick()
                     Assert.StartsWith("3" & vbTab & "Battery voltage", Clipboard.GetText())
                     PressCell(flx, 1, 2, MouseButtons.Right)
-                    gfrmGraphT.MenuItemSelectAll.PerformClick()
+                    oMenu.Items("MenuItemSelectAll").PerformClick()
                     Assert.All(Enumerable.Range(1, flx.Rows.Count - 1), Sub(r) Assert.True(flx.Rows(r).Selected))
                     PressCell(flx, 1, 2, MouseButtons.Right)
-                    gfrmGraphT.MenuItemDel.PerformClick()
-                    Assert.Equal(New String() {Nothing, Nothing}, Column(flx, frmGraphT.eFlxGrid1.eNumber, 2))
+                    oMenu.Items("MenuItemDel").PerformClick()
+                    Assert.Equal(New String() {Nothing, Nothing}, Column(flx, flx.Cols("Number").Index, 2))
                     sListBuffer = "100" & vbCrLf & "101"
                     PressCell(flx, 1, 2, MouseButtons.Right)
-                    gfrmGraphT.MenuItemPaste.PerformClick()
-                    Assert.Equal({"100", "101"}, Column(flx, frmGraphT.eFlxGrid1.eNumber, 2))
+                    oMenu.Items("MenuItemPaste").PerformClick()
+                    Assert.Equal({"100", "101"}, Column(flx, flx.Cols("Number").Index, 2))
                 End Sub)
     End Sub
 
