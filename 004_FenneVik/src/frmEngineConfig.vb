@@ -108,6 +108,7 @@ Friend Class frmEngineConfig
         Call SetLanguageText()
         ' The menu opens no second window while this one is open.
         bEngineConfigActiv = True
+        AddHandler AfterResetControlUnit, AddressOf AfterResetUnit
     End Sub
 
     Private Sub SetView(ByVal bUserConfigOn As Boolean)
@@ -830,6 +831,18 @@ Friend Class frmEngineConfig
         End If
     End Sub
 
+    Private Sub AfterResetUnit(ByVal sender As Object, ByVal e As EventArgs)
+        ' Once the unit is back from a reset this window asked for, the flag is cleared and the
+        ' window shows the unit's configuration: option, list and details.
+        If oDeviceMotorConfiguration.NeedInternalReset And bOnline Then
+            oDeviceMotorConfiguration.NeedInternalReset = False
+            iConfigNum = GetEngineConfigNum(GetParamInfo(sParams, GetParamForCurrConf(iSelectedConfigIndex)).fValue, 9, 0)
+            If IsUserConfigActive() Then optUserConfig.Checked = True Else optPredefConfig.Checked = True
+            SetView(IsUserConfigActive())
+            Call SetLanguageText()
+        End If
+    End Sub
+
     Private Sub optUserConfig_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles optUserConfig.MouseDown
         ' The switch is queried on MouseDown, before the radio changes its Checked state; clicking
         ' the option that is already checked asks nothing. The value written is 1 for the user
@@ -1184,5 +1197,6 @@ Friend Class frmEngineConfig
         ' Saving on close lets the next opening restore the position and list height.
         SaveIni()
         bEngineConfigActiv = False
+        RemoveHandler AfterResetControlUnit, AddressOf AfterResetUnit
     End Sub
 End Class

@@ -446,7 +446,8 @@ Friend Class frmUserEngineConfiguration
 
                     'Set parameters for not used cylinders
                     For i As Integer = CurrentCylsCount + 1 To CInt(GetParamInfo(sParams, _maxCylinder).fParMax)
-
+                        ' A unit holds angles only for the cylinders it can configure (GetMaxCylCountForOldSoftware).
+                        If Not NumberExist(.iParConfFirstTDCAngle + i) Then Exit For
                         Kommunikation.SetValue(.iParConfFirstTDCAngle + i + 12 * iConfIndex, GetParamInfo(sParams, .iParConfFirstTDCAngle + i).fParMin, Me.Handle.ToInt32)
                         If {frmEngineConfig.eView.Phlox, frmEngineConfig.eView.Ariadne}.Contains(oCurrView) Then
                             If flxNewConfig.Cols.Count > 1 Then Kommunikation.SetValue(.iParConfFirstSensor + i, GetParamInfo(sParams, .iParConfFirstSensor + i).fParMin, Me.Handle.ToInt32)

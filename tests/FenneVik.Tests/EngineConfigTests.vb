@@ -22,26 +22,152 @@ Public Class EngineConfigTests
     End Sub
 
     ''' <summary>
+    ''' Runs oTest online on the window shown, the user as the start leaves them (highest level, full
+    ''' access, the grid font LoadIniFile sets); oSetup (if any) writes to the unit first.
+    ''' </summary>
+    Private Sub RunShown(ByVal oSetup As Action, ByVal oTest As Action(Of frmEngineConfig))
+        oOnline.RunOnline(Sub()
+                              Dim frm As New frmEngineConfig()
+                              Try
+                                  wAktLevel = GetMaxLevel(wDongleAccessMode)
+                                  bFenneVikFullAccess = True
+                                  GetParameterAccess(False)
+                                  sFont.sName = sFontCourier
+                                  sFont.wSize = 9
+                                  oSetup?.Invoke()
+                                  frm.Show()
+                                  oTest(frm)
+                              Finally
+                                  frm.Close()
+                                  frm.Dispose()
+                                  wAktLevel = 0
+                                  sFont = Nothing
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>Presses the mouse at X, Y on oControl, as a click does first (the window acts on MouseDown).</summary>
+    Private Shared Sub MouseDown(ByVal oControl As Control, Optional ByVal X As Integer = 2, Optional ByVal Y As Integer = 2)
+        GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oControl, {New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)})
+    End Sub
+
+    ''' <summary>Runs oJob, its question answered Yes; the hand-over the reset leaves for the main window's timer (which the test has not) is cleared.</summary>
+    Private Shared Sub AnswerYes(ByVal oJob As Action)
+        OnlineToolTests.AnswerBoxes(Nothing, oJob, "Yes")
+        wGlobalHandOver = 0
+    End Sub
+
+    ''' <summary>The angles the details show, cylinder by cylinder.</summary>
+    Private Shared Function Angles(ByVal frm As frmEngineConfig) As IEnumerable(Of String)
+        Return {1, 2, 3, 4}.Select(Function(r) CStr(frm.flxConfigDetails(r, 1)).Trim())
+    End Function
+
+    ''' <summary>
     ''' The list holds the configurations of parameter 9 with the active one (2252) checked; the
     ''' details show its angles by cylinder and the terminal of each cylinder's output.
     ''' </summary>
     <Fact>
     Public Sub ScreenFillsFromTheUnitsDefinition()
-        oOnline.RunOnline(Sub()
-                              Dim frm As New frmEngineConfig()
-                              Try
-                                  wAktLevel = GetMaxLevel(wDongleAccessMode)
-                                  frm.Show()
-                                  Assert.Equal({"1 - 3 - 4 - 2", "1 - 2 - 4 - 3", "1 - 4 - 3 - 2"}, {1, 2, 3}.Select(Function(r) CStr(frm.flxCurrConfig(r, 3))))
-                                  Assert.Equal(CheckEnum.Checked, frm.flxCurrConfig.GetCellCheck(1, 0))
-                                  Assert.Equal({"0", "540", "180", "360"}, {1, 2, 3, 4}.Select(Function(r) CStr(frm.flxConfigDetails(r, 1)).Trim()))
-                                  Assert.Equal({"X1-1", "X1-2", "X1-3", "X1-4"}, {1, 2, 3, 4}.Select(Function(r) CStr(frm.flxConfigDetails(r, 3))))
-                              Finally
-                                  frm.Close()
-                                  frm.Dispose()
-                                  wAktLevel = 0
-                              End Try
-                          End Sub)
+        RunShown(Nothing,
+                 Sub(frm)
+                     Assert.Equal({"1 - 3 - 4 - 2", "1 - 2 - 4 - 3", "1 - 4 - 3 - 2"}, {1, 2, 3}.Select(Function(r) CStr(frm.flxCurrConfig(r, 3))))
+                     Assert.Equal(CheckEnum.Checked, frm.flxCurrConfig.GetCellCheck(1, 0))
+                     Assert.Equal({"0", "540", "180", "360"}, Angles(frm))
+                     Assert.Equal({"X1-1", "X1-2", "X1-3", "X1-4"}, {1, 2, 3, 4}.Select(Function(r) CStr(frm.flxConfigDetails(r, 3))))
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' User configuration, answered Yes: the unit takes it (4009 = 1) and resets, and the window then
+    ''' shows the unit's user configuration (option, one list row, the edit button) without reopening;
+    ''' the predefined configuration comes back the same way with the unit's list of configurations.
+    ''' </summary>
+    <Fact>
+    Public Sub ConfigurationSwitchShowsTheUnitsConfigurationAfterItsReset()
+        RunShown(Nothing,
+                 Sub(frm)
+                     AnswerYes(Sub() MouseDown(frm.optUserConfig))
+                     Assert.Equal(1.0, OnlineToolTests.UnitValue(4009))
+                     Assert.Equal(New Object() {True, True, 2}, {frm.optUserConfig.Checked, frm.cmdEditConf.Visible, frm.flxCurrConfig.Rows.Count})
+                     AnswerYes(Sub() MouseDown(frm.optPredefConfig))
+                     Assert.Equal(0.0, OnlineToolTests.UnitValue(4009))
+                     Assert.Equal(New Object() {True, False, 4}, {frm.optPredefConfig.Checked, frm.cmdEditConf.Visible, frm.flxCurrConfig.Rows.Count})
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Configured 3 while the unit runs 1 (a value written in a parameter list), the window offers
+    ''' the reset: configuration 3 picked and the reset button, or configuration 1 picked and OK
+    ''' answered Yes: the unit takes it and resets, and the details then show the angles of the
+    ''' unit's new configuration, the reset no longer offered.
+    ''' </summary>
+    <Fact>
+    Public Sub PickedConfigurationShowsInTheDetailsAfterTheReset()
+        RunShown(Sub() Assert.True(SetValue(9, 3)),
+                 Sub(frm)
+                     Dim Pick = Sub(lRow As Integer)
+                                    ' The list shows the checked row first: scrolled up as the user does.
+                                    frm.flxCurrConfig.TopRow = 1
+                                    Dim oCell As Drawing.Rectangle = frm.flxCurrConfig.GetCellRect(lRow, 0)
+                                    MouseDown(frm.flxCurrConfig, oCell.X + 5, oCell.Y + 5)
+                                End Sub
+                     Pick(3)
+                     AnswerYes(AddressOf frm.cmdReset.PerformClick)
+                     Assert.Equal(3.0, OnlineToolTests.UnitValue(2252))
+                     Assert.Equal({"0", "540", "360", "180"}, Angles(frm))
+                     Assert.False(frm.fraReset.Visible)
+                     Pick(1)
+                     AnswerYes(AddressOf frm.cmdOk.PerformClick)
+                     Assert.Equal(1.0, OnlineToolTests.UnitValue(2252))
+                     Assert.Equal({"0", "540", "180", "360"}, Angles(frm))
+                 End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' User configuration, Bearbeiten: the dialog shows the unit's mapping type and angles; a mapping
+    ''' type picked offers Back and Send, Back shows the unit's again; a new angle and mapping type
+    ''' sent, answered Yes, reach the unit (then put back).
+    ''' </summary>
+    <Fact>
+    Public Sub UserConfigurationDialogSendsTheEnteredConfiguration()
+        RunShown(Sub() Assert.True(SetValue(4009, 1)),
+                 Sub(frm)
+                     Dim sSeen As New List(Of String)
+                     Dim wWait As Integer = 0
+                     Try
+                         OnlineToolTests.AnswerBoxes(Sub()
+                                                         Dim dlg As frmUserEngineConfiguration = Application.OpenForms.OfType(Of frmUserEngineConfiguration)().FirstOrDefault(Function(f) f.Visible)
+                                                         If dlg Is Nothing Then Exit Sub
+                                                         If sSeen.Count > 0 Then
+                                                             ' A dialog that refused the send is closed after 5 s: the test fails rather than waits.
+                                                             wWait += 1
+                                                             If wWait > 100 Then
+                                                                 sSeen.Add("not sent")
+                                                                 dlg.Close()
+                                                             End If
+                                                             Exit Sub
+                                                         End If
+                                                         sSeen.Add(String.Join("|", dlg.optMappingTypeNumber.Checked, dlg.flxNewConfig(2, 1), dlg.cmdSendConf.Enabled))
+                                                         dlg.optMappingTypeAngle.PerformClick()
+                                                         sSeen.Add(String.Join("|", dlg.cmdBack.Enabled, dlg.cmdSendConf.Enabled))
+                                                         dlg.cmdBack.PerformClick()
+                                                         sSeen.Add(String.Join("|", dlg.optMappingTypeNumber.Checked, dlg.cmdSendConf.Enabled))
+                                                         dlg.optMappingTypeAngle.PerformClick()
+                                                         dlg.flxNewConfig.StartEditing(2, 1)
+                                                         dlg.flxNewConfig.Editor.Text = "60"
+                                                         dlg.flxNewConfig.FinishEditing()
+                                                         dlg.BeginInvoke(New Action(AddressOf dlg.cmdSendConf.PerformClick))
+                                                     End Sub, AddressOf frm.cmdEditConf.PerformClick, "Yes")
+                         wGlobalHandOver = 0
+                         Assert.Equal({"True|540|False", "True|True", "True|False"}, sSeen)
+                         Assert.Equal({1.0, 60.0}, {OnlineToolTests.UnitValue(11951), OnlineToolTests.UnitValue(11961)})
+                     Finally
+                         SetValue(4009, 0)
+                         SetValue(11951, 0)
+                         SetValue(11961, 540)
+                         SaveParameter(False)
+                     End Try
+                 End Sub)
     End Sub
 
 End Class
