@@ -716,7 +716,7 @@ Partial Friend Class frmSensorConfig
 	''' </summary>
 	Private Sub cmbPENodeNum_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbPENodeNum.SelectedIndexChanged
 		If Not bFormIsLoaded Or bInit Or cmbPENodeNum.SelectedIndex < 0 Then Exit Sub
-		SetValue(sInOutChannel.sSensorTab(wSensorListIndex).lModulIndex, CType(cmbPENodeNum.SelectedItem, Comboboxstructur).lItemdata, Handle.ToInt32)
+		SetValue(sInOutChannel.sSensorTab(wSensorListIndex).lModulIndex, CType(cmbPENodeNum.SelectedItem, Comboboxstructur).lItemdata)
 	End Sub
 
 	''' <summary>

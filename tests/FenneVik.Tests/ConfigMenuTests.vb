@@ -45,6 +45,13 @@ Public Class ConfigMenuTests
         End Try
     End Function
 
+    ''' <summary>Shows the tab page sPage of frm, as the user picks it, and clicks its button sButton.</summary>
+    Private Shared Sub ClickOnPage(ByVal frm As Form, ByVal sPage As String, ByVal sButton As String)
+        Dim tpPage As C1.Win.C1Command.C1DockingTabPage = CType(frm.Controls.Find(sPage, True)(0), C1.Win.C1Command.C1DockingTabPage)
+        CType(tpPage.Parent, C1.Win.C1Command.C1DockingTab).SelectedTab = tpPage
+        CType(frm.Controls.Find(sButton, True)(0), Button).PerformClick()
+    End Sub
+
     ''' <summary>The texts of column lCol in the first lRows rows under the grid's fixed rows.</summary>
     Private Shared Function Column(ByVal flx As C1FlexGrid, ByVal lCol As Integer, ByVal lRows As Integer) As String()
         Return Enumerable.Range(flx.Rows.Fixed, lRows).Select(Function(r) CStr(flx(r, lCol))).ToArray()
@@ -81,7 +88,7 @@ Public Class ConfigMenuTests
 
     ''' <summary>
     ''' Sensoren: the list holds the unit's sensors, the first sensor's boxes its values read from
-    ''' the unit; a substitute value entered is written to the unit.
+    ''' the unit; an input channel picked for it and a substitute value entered are written to the unit.
     ''' </summary>
     <Fact>
     Public Sub SensorScreenListsTheUnitsSensorsAndWritesAnEnteredValue()
@@ -91,8 +98,54 @@ Public Class ConfigMenuTests
                                                                   Dim flx As C1FlexGrid = CType(frm.Controls.Find("flxSensors", True)(0), C1FlexGrid)
                                                                   Assert.Equal({"Oil pressure sensor", "Fuel pressure sensor"}, Column(flx, frmSensorConfig.ColsName.Name, 2))
                                                                   Assert.Equal("3.00", CType(frm, frmSensorConfig).txtSubstituteValue.Text)
+                                                                  CType(frm, frmSensorConfig).cmbSensorChannel.SelectedIndex = 2
+                                                                  Assert.Equal(2.0, OnlineToolTests.UnitValue(4540))
                                                               End Sub, "txtSubstituteValue", "4.5", 4548))
                           End Sub, 4548)
+    End Sub
+
+    ''' <summary>
+    ''' Sensoren on a unit with PE modules (offline): a node picked for the sensor is written and
+    ''' shown in the list's node column; the sensor's and the channel's linearisation buttons open
+    ''' the curve window on the sensor's curve and on the channel's curve number.
+    ''' </summary>
+    <Fact>
+    Public Sub SensorScreenShowsThePickedNodeAndOpensTheLinearisationCurves()
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         ModuleConfigTests.LoadDefinition("[ParameterList]", "3580;Oil pressure sensor;bar;1;1;0;1000;0;10;2;350",
+                                                                          "4540;Sensor 1 channel;;2;2;0;3;0;3;0;1", "4542;Sensor 1 type;;2;2;0;3;0;3;0;0",
+                                                                          "4554;Sensor 1 PE node;;2;2;0;3;0;3;0;1", "4556;Sensor 1 curve;;2;2;0;2;0;2;0;2", "4520;Channel 1 curve;;2;2;0;2;0;2;0;2",
+                                                                          "4400;Curve 1 X1;V;2;2;0;5000;0;5;3;500", "4401;Curve 1 X2;V;2;2;0;5000;0;5;3;4500",
+                                                                          "4410;Curve 1 Y1;bar;2;2;0;1000;0;10;2;0", "4411;Curve 1 Y2;bar;2;2;0;1000;0;10;2;1000",
+                                                                          "4420;Curve 2 X1;V;2;2;0;5000;0;5;3;1000", "4421;Curve 2 X2;V;2;2;0;5000;0;5;3;4000",
+                                                                          "4430;Curve 2 Y1;bar;2;2;0;1000;0;10;2;100", "4431;Curve 2 Y2;bar;2;2;0;1000;0;10;2;900", "",
+                                                                          "[InOutList]", "wMaxAnalogIn=2", "lADCLinearCurveAssign=4520", "bAssignChannelToSensor=1", "wMaxSensorCount=1", "lCanPEModulesMax=3",
+                                                                          "sSensorTab.lSensor=3580", "sSensorTab.lAssign=4540", "sSensorTab.lSensorTyp=4542", "sSensorTab.lModulIndex=4554",
+                                                                          "sSensorTab.lLinearCurveAssign=4556", "sSensorTab.wLinearCurveNr=1", "",
+                                                                          "[Curve]", "1 ""Sensorkennlinie"" ""Sensor curve""", "Params=4400,4410,4401,4411", "[End_Curve]", "",
+                                                                          "[Curve]", "2 ""Kanalkennlinie"" ""Channel curve""", "Params=4420,4430,4421,4431", "[End_Curve]", "")
+                                         ' The access the start gives (GlobalInit): without it the channel page is locked.
+                                         GetParameterAccess(False)
+                                         ' The sensor on channel 1, its linearisation on with curve number 2, the channel linearised by curve 2.
+                                         For Each lNumber As Integer In {4540, 4556, 4520}
+                                             sParams(Params.ParamExist(lNumber)).fValue = If(lNumber = 4540, 1, 2)
+                                         Next
+                                         Dim frm As Form = OpenByMenu("MenuItemSensorConfig")
+                                         Dim ShownCurve = Function() CType(frm2DCurve(0).cmbCurve.SelectedItem, Definitionen.Comboboxstructur).lItemdata
+                                         Try
+                                             CType(frm, frmSensorConfig).cmbPENodeNum.SelectedIndex = 3
+                                             Assert.Equal(3.0, sParams(Params.ParamExist(4554)).fValue)
+                                             Assert.Equal("3", CStr(CType(frm.Controls.Find("flxSensors", True)(0), C1FlexGrid)(2, frmSensorConfig.ColsName.Number)))
+                                             ClickOnPage(frm, "tpRange", "cmdSensorLinCurve")
+                                             Assert.Equal(1, ShownCurve())
+                                             ClickOnPage(frm, "tpChannel", "cmdChannelLinCurve")
+                                             Assert.Equal(2, ShownCurve())
+                                         Finally
+                                             frm2DCurve(0)?.Close()
+                                             frm.Close()
+                                         End Try
+                                     End Sub)
     End Sub
 
     ''' <summary>
