@@ -18,12 +18,16 @@ Public Class ConfigMenuTests
 
     ''' <summary>
     ''' Clicks the Konfiguration menu's item sItem in the main window on screen (shown without the
-    ''' program start its Load runs), a box it shows closed (OnlineToolTests.AnswerBoxes); the child window it opened.
+    ''' program start its Load runs, with the access the start gives), a box it shows closed
+    ''' (OnlineToolTests.AnswerBoxes); the child window it opened.
     ''' </summary>
     Private Shared Function OpenByMenu(ByVal sItem As String, Optional ByVal oUser As Action = Nothing) As Form
         If Not gfrmMain.Visible Then
             DashboardSaveTests.ShowMain(gfrmMain)
         End If
+        ' The access the start gives (GlobalInit): without it the screens' pages are locked.
+        bFenneVikFullAccess = True
+        GetParameterAccess(False)
         OnlineToolTests.AnswerBoxes(oUser, AddressOf gfrmMain.MenuItemAdjustment.DropDownItems(sItem).PerformClick)
         Return gfrmMain.MdiChildren.LastOrDefault()
     End Function
@@ -125,8 +129,6 @@ Public Class ConfigMenuTests
                                                                           "sSensorTab.lLinearCurveAssign=4556", "sSensorTab.wLinearCurveNr=1", "",
                                                                           "[Curve]", "1 ""Sensorkennlinie"" ""Sensor curve""", "Params=4400,4410,4401,4411", "[End_Curve]", "",
                                                                           "[Curve]", "2 ""Kanalkennlinie"" ""Channel curve""", "Params=4420,4430,4421,4431", "[End_Curve]", "")
-                                         ' The access the start gives (GlobalInit): without it the channel page is locked.
-                                         GetParameterAccess(False)
                                          ' The sensor on channel 1, its linearisation on with curve number 2, the channel linearised by curve 2.
                                          For Each lNumber As Integer In {4540, 4556, 4520}
                                              sParams(Params.ParamExist(lNumber)).fValue = If(lNumber = 4540, 1, 2)
@@ -171,6 +173,128 @@ Public Class ConfigMenuTests
                                                                  Sub(frm) Assert.Equal({"5", "2000"}, {CType(frm, frmConfigCANopen).txtCanOpenConfig(0).Text, CType(frm, frmConfigCANopen).txtCanOpenConfig(1).Text}),
                                                                  "_txtCanOpenConfig_1", "1500", 23763))
                           End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' CANopen, EDS file of the settings: the communication objects with the unit's values (the
+    ''' heartbeat time 100 ms) and no parameters. EDS file of the parameters (no mask): asked first,
+    ''' No writes nothing, Yes adds every parameter as a manufacturer object with its value.
+    ''' </summary>
+    <Fact>
+    Public Sub CanOpenEdsFilesHoldTheSettingsAndOnAskingTheParameters()
+        Dim sSettings As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".eds")
+        Dim sParameters As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".eds")
+        Try
+            oOnline.RunOnline(Sub()
+                                  Dim frm As Form = OpenByMenu("MenuItemCANopen")
+                                  Dim sFile As String = sSettings
+                                  Dim sBoxes As New List(Of String)
+                                  Try
+                                      Dim tmrUser As Timer = OnlineToolTests.BoxUser(sBoxes, Sub() FileMenuTests.EnterFileName(Application.OpenForms.Cast(Of Form)().Last(), sFile), "No", "Yes")
+                                      Try
+                                          tmrUser.Start()
+                                          CType(frm.Controls.Find("_cmdEDSFile_0", True)(0), Button).PerformClick()
+                                          sFile = sParameters
+                                          CType(frm.Controls.Find("_cmdEDSFile_1", True)(0), Button).PerformClick()
+                                          Assert.False(File.Exists(sParameters))
+                                          CType(frm.Controls.Find("_cmdEDSFile_1", True)(0), Button).PerformClick()
+                                      Finally
+                                          tmrUser.Dispose()
+                                      End Try
+                                      Assert.Equal({sLanguage(1264), sLanguage(1264)}, sBoxes)
+                                  Finally
+                                      frm.Close()
+                                  End Try
+                              End Sub)
+            ' The lines of section sName of the file sEds.
+            Dim Section = Function(sEds As String, sName As String) File.ReadAllLines(sEds).SkipWhile(Function(s) s <> sName).TakeWhile(Function(s) s <> "").ToArray()
+            Assert.Contains("DefaultValue=100", Section(sSettings, "[1017]"))
+            Assert.Empty(Section(sSettings, "[ManufacturerObjects]"))
+            Assert.Contains("ParameterName=Engine speed", Section(sParameters, "[2001]"))
+            Assert.Contains("DefaultValue=15000", Section(sParameters, "[2001]"))
+        Finally
+            File.Delete(sSettings)
+            File.Delete(sParameters)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' CANopen: the CANopen and emergency switches write the unit's switches (emergency off locks
+    ''' its inhibit time); the receive page's buttons hand over to the bit collection, sensor and
+    ''' switch windows.
+    ''' </summary>
+    <Fact>
+    Public Sub CanOpenSwitchesReachTheUnitAndItsButtonsOpenTheWindows()
+        oOnline.RunOnline(Sub()
+                              Dim frm As frmConfigCANopen = CType(OpenByMenu("MenuItemCANopen"), frmConfigCANopen)
+                              Try
+                                  HandlerTests.Raise(frm.chkCanOpenOn, "OnClick", EventArgs.Empty)
+                                  HandlerTests.Raise(frm.chkEMCYOn, "OnClick", EventArgs.Empty)
+                                  Assert.Equal({0.0, 0.0}, {OnlineToolTests.UnitValue(23760), OnlineToolTests.UnitValue(23765)})
+                                  Assert.False(frm.txtEMCYInhibitTime.Enabled)
+                                  HandlerTests.Raise(frm.chkCanOpenOn, "OnClick", EventArgs.Empty)
+                                  HandlerTests.Raise(frm.chkEMCYOn, "OnClick", EventArgs.Empty)
+                                  Assert.Equal({1.0, 1.0}, {OnlineToolTests.UnitValue(23760), OnlineToolTests.UnitValue(23765)})
+                                  frm.tabCanOpenConfig.SelectedIndex = 1
+                                  ' The LEDs of the windows' lists and the desktop font, as the start makes them.
+                                  If myLEDs.Count = 0 Then InitLED()
+                                  sDesktopFont.sName = sFontMSSansSerif
+                                  sDesktopFont.wSize = 8
+                                  OnlineToolTests.AnswerBoxes(Nothing, Sub()
+                                                                           frm.cmdBitColl.PerformClick()
+                                                                           frm.cmdSensor.PerformClick()
+                                                                           frm.cmdSwitch.PerformClick()
+                                                                       End Sub)
+                                  Assert.Equal({"frmConfigBitCollection", "frmSensorConfig", "frmConfigSwitchFunctions"}, gfrmMain.MdiChildren.Skip(1).Select(Function(f) f.GetType().Name))
+                              Finally
+                                  For Each frmChild As Form In gfrmMain.MdiChildren
+                                      frmChild.Close()
+                                  Next
+                                  sDesktopFont = Nothing
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' CANopen on a unit with transmit PDOs and node number parameters (offline): the PDO file
+    ''' lists the PDO switched on with its COB-ID, length and assigned parameter; the node number
+    ''' dialog writes a node number entered and, closed, asks to reset the unit (No).
+    ''' </summary>
+    <Fact>
+    Public Sub CanOpenPdoFileAndNodeNumberDialog()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                         Sub()
+                                             ModuleConfigTests.LoadDefinition("[ParameterList]", "1;Engine speed;rpm;1;1;0;65535;0;6553.5;1;15000",
+                                                                              "21766;CANopen node number 0;;2;2;1;127;1;127;0;5", "21767;CANopen node number 1;;2;2;1;127;1;127;0;6",
+                                                                              "23767;CANopen extended node number;;2;2;0;127;0;127;0;0", "24000;TPDO 1 on;;2;2;0;1;0;1;0;1",
+                                                                              "24020;TPDO 1 COB-ID;;2;2;0;2047;0;2047;0;384", "24040;TPDO 1 length;;2;2;0;8;0;8;0;2",
+                                                                              "24100;TPDO 1 parameter 1;;2;2;0;65535;0;65535;0;1", "",
+                                                                              "[InOutList]", "lCANopenTPDOOn=24000", "lCANopenTPDOID=24020", "lCANopenTPDOTelLen=24040", "lCANopenTPDOAssign=24100", "")
+                                             For Each oValue In {(24000, 1), (24020, 384), (24040, 2), (24100, 1), (21766, 5)}
+                                                 sParams(Params.ParamExist(oValue.Item1)).fValue = oValue.Item2
+                                             Next
+                                             Dim frm As frmConfigCANopen = CType(OpenByMenu("MenuItemCANopen"), frmConfigCANopen)
+                                             Try
+                                                 Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sFile), AddressOf frm.cmdExplPDOsFile.PerformClick))
+                                                 Assert.Equal({sLanguage(1358) & sLanguage(404)},
+                                                              OnlineToolTests.AnswerBoxes(Sub()
+                                                                                              Dim dlg As frmSetCanNodeNumber = Application.OpenForms.OfType(Of frmSetCanNodeNumber)().FirstOrDefault(Function(f) f.Visible)
+                                                                                              If dlg Is Nothing Then Exit Sub
+                                                                                              dlg._txtCanOpenConfig_0.Text = "12"
+                                                                                              HandlerTests.Raise(dlg._txtCanOpenConfig_0, "OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Enter)))
+                                                                                              dlg.BeginInvoke(New Action(AddressOf dlg.cmdClose.PerformClick))
+                                                                                          End Sub, AddressOf frm.cmdSetNodeNumber.PerformClick, "No"))
+                                                 Assert.Equal(12.0, sParams(Params.ParamExist(21766)).fValue)
+                                             Finally
+                                                 frm.Close()
+                                             End Try
+                                         End Sub)
+            Assert.Equal({"TPDO 1", "COB-ID 0x180$NODEID", "Len 2", "", "1", "1", "Engine speed"}, File.ReadAllLines(sFile).Skip(1).SelectMany(Function(s) s.Split(ChrW(9))))
+        Finally
+            File.Delete(sFile)
+        End Try
     End Sub
 
     ''' <summary>

@@ -18,7 +18,8 @@ Public Class HandlerTests
         "[Map]", "1 ""Test map"" ""Testkennfeld""", "X=300,301", "Y=310,311", "Z=320,321,322,323",
         "ChangeX=1", "ChangeY=1", "ChangeZ=1", ""}
 
-    Private Shared Sub Raise(ByVal oControl As Object, ByVal sOnEvent As String, ByVal e As EventArgs)
+    ''' <summary>Raises an event of oControl through its protected On... method sOnEvent (OnClick: as the user's click does).</summary>
+    Friend Shared Sub Raise(ByVal oControl As Object, ByVal sOnEvent As String, ByVal e As EventArgs)
         oControl.GetType().GetMethod(sOnEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(oControl, {e})
     End Sub
 
