@@ -49,11 +49,13 @@ Public Class ConfigMenuTests
         End Try
     End Function
 
-    ''' <summary>Shows the tab page sPage of frm, as the user picks it, and clicks its button sButton.</summary>
-    Private Shared Sub ClickOnPage(ByVal frm As Form, ByVal sPage As String, ByVal sButton As String)
-        Dim tpPage As C1.Win.C1Command.C1DockingTabPage = CType(frm.Controls.Find(sPage, True)(0), C1.Win.C1Command.C1DockingTabPage)
-        CType(tpPage.Parent, C1.Win.C1Command.C1DockingTab).SelectedTab = tpPage
-        CType(frm.Controls.Find(sButton, True)(0), Button).PerformClick()
+    ''' <summary>Brings the tab pages holding oControl to the front, as the user picks them (a control on a hidden page takes no click).</summary>
+    Friend Shared Sub ShowPageOf(ByVal oControl As Control)
+        Dim oParent As Control = oControl
+        Do Until oParent Is Nothing
+            If TypeOf oParent Is C1.Win.C1Command.C1DockingTabPage Then CType(oParent.Parent, C1.Win.C1Command.C1DockingTab).SelectedTab = CType(oParent, C1.Win.C1Command.C1DockingTabPage)
+            oParent = oParent.Parent
+        Loop
     End Sub
 
     ''' <summary>The texts of column lCol in the first lRows rows under the grid's fixed rows.</summary>
@@ -139,9 +141,11 @@ Public Class ConfigMenuTests
                                              CType(frm, frmSensorConfig).cmbPENodeNum.SelectedIndex = 3
                                              Assert.Equal(3.0, sParams(Params.ParamExist(4554)).fValue)
                                              Assert.Equal("3", CStr(CType(frm.Controls.Find("flxSensors", True)(0), C1FlexGrid)(2, frmSensorConfig.ColsName.Number)))
-                                             ClickOnPage(frm, "tpRange", "cmdSensorLinCurve")
+                                             ShowPageOf(frm.Controls.Find("cmdSensorLinCurve", True)(0))
+                                             CType(frm.Controls.Find("cmdSensorLinCurve", True)(0), Button).PerformClick()
                                              Assert.Equal(1, ShownCurve())
-                                             ClickOnPage(frm, "tpChannel", "cmdChannelLinCurve")
+                                             ShowPageOf(frm.Controls.Find("cmdChannelLinCurve", True)(0))
+                                             CType(frm.Controls.Find("cmdChannelLinCurve", True)(0), Button).PerformClick()
                                              Assert.Equal(2, ShownCurve())
                                          Finally
                                              frm2DCurve(0)?.Close()
