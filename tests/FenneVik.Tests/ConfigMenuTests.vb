@@ -283,13 +283,12 @@ Public Class ConfigMenuTests
                                              Try
                                                  Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sFile), AddressOf frm.cmdExplPDOsFile.PerformClick))
                                                  Assert.Equal({sLanguage(1358) & sLanguage(404)},
-                                                              OnlineToolTests.AnswerBoxes(Sub()
-                                                                                              Dim dlg As frmSetCanNodeNumber = Application.OpenForms.OfType(Of frmSetCanNodeNumber)().FirstOrDefault(Function(f) f.Visible)
-                                                                                              If dlg Is Nothing Then Exit Sub
-                                                                                              dlg._txtCanOpenConfig_0.Text = "12"
-                                                                                              HandlerTests.Raise(dlg._txtCanOpenConfig_0, "OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Enter)))
-                                                                                              dlg.BeginInvoke(New Action(AddressOf dlg.cmdClose.PerformClick))
-                                                                                          End Sub, AddressOf frm.cmdSetNodeNumber.PerformClick, "No"))
+                                                              OptionsToolTests.ClickAndAnswer(Of frmSetCanNodeNumber)(AddressOf frm.cmdSetNodeNumber.PerformClick,
+                                                                                                                      Sub(dlg)
+                                                                                                                          dlg._txtCanOpenConfig_0.Text = "12"
+                                                                                                                          HandlerTests.Raise(dlg._txtCanOpenConfig_0, "OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Enter)))
+                                                                                                                          dlg.BeginInvoke(New Action(AddressOf dlg.cmdClose.PerformClick))
+                                                                                                                      End Sub, "No"))
                                                  Assert.Equal(12.0, sParams(Params.ParamExist(21766)).fValue)
                                              Finally
                                                  frm.Close()

@@ -111,12 +111,10 @@ Public Class ConfigWriteTests
             ClickItem(frm.tsCANControl, 1)
             Assert.Equal({"5", "4", "500"}, {frm.txtHZMCANConfig(8).Text, frm.txtHZMCANConfig(13).Text, frm.cmbBaudrate.Text})
             ConfigMenuTests.ShowPageOf(frm.cmdActuatorError)
-            OnlineToolTests.AnswerBoxes(Sub()
-                                            Dim dlg As frmErrorBit = Application.OpenForms.OfType(Of frmErrorBit)().FirstOrDefault(Function(f) f.Visible)
-                                            If dlg Is Nothing Then Exit Sub
-                                            dlg.lstBits.SetItemChecked(2, True)
-                                            dlg.cmdOk.PerformClick()
-                                        End Sub, AddressOf frm.cmdActuatorError.PerformClick)
+            OptionsToolTests.ClickAndAnswer(Of frmErrorBit)(AddressOf frm.cmdActuatorError.PerformClick, Sub(dlg)
+                                                                                                     dlg.lstBits.SetItemChecked(2, True)
+                                                                                                     dlg.cmdOk.PerformClick()
+                                                                                                 End Sub)
             frm.cmbPEType.SelectedIndex = 0
             frm.cmbACType.SelectedIndex = 3
             ConfigMenuTests.ShowPageOf(frm.chkPEFatalError)

@@ -135,9 +135,8 @@ Public Class EngineConfigTests
                      Dim sSeen As New List(Of String)
                      Dim wWait As Integer = 0
                      Try
-                         OnlineToolTests.AnswerBoxes(Sub()
-                                                         Dim dlg As frmUserEngineConfiguration = Application.OpenForms.OfType(Of frmUserEngineConfiguration)().FirstOrDefault(Function(f) f.Visible)
-                                                         If dlg Is Nothing Then Exit Sub
+                         OptionsToolTests.ClickAndAnswer(Of frmUserEngineConfiguration)(AddressOf frm.cmdEditConf.PerformClick,
+                                                     Sub(dlg)
                                                          If sSeen.Count > 0 Then
                                                              ' A dialog that refused the send is closed after 5 s: the test fails rather than waits.
                                                              wWait += 1
@@ -157,7 +156,7 @@ Public Class EngineConfigTests
                                                          dlg.flxNewConfig.Editor.Text = "60"
                                                          dlg.flxNewConfig.FinishEditing()
                                                          dlg.BeginInvoke(New Action(AddressOf dlg.cmdSendConf.PerformClick))
-                                                     End Sub, AddressOf frm.cmdEditConf.PerformClick, "Yes")
+                                                     End Sub, "Yes")
                          wGlobalHandOver = 0
                          Assert.Equal({"True|540|False", "True|True", "True|False"}, sSeen)
                          Assert.Equal({1.0, 60.0}, {OnlineToolTests.UnitValue(11951), OnlineToolTests.UnitValue(11961)})

@@ -26,18 +26,21 @@ Public Class OptionsToolTests
         OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c), oTest)
     End Sub
 
-    ''' <summary>Clicks oItem and answers the modal window of type T it opens with oUser, as a user would (OnlineToolTests.AnswerBoxes).</summary>
-    Private Shared Sub ClickAndAnswer(Of T As Form)(ByVal oItem As ToolStripItem, ByVal oUser As Action(Of T))
-        OnlineToolTests.AnswerBoxes(Sub()
-                                        Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
-                                        If frm IsNot Nothing Then oUser(frm)
-                                    End Sub, AddressOf oItem.PerformClick)
-    End Sub
+    ''' <summary>
+    ''' Runs oClick (a click) and answers the modal window of type T it opens with oUser and its
+    ''' message boxes with sAnswers, as a user would (OnlineToolTests.AnswerBoxes); the boxes' texts.
+    ''' </summary>
+    Friend Shared Function ClickAndAnswer(Of T As Form)(ByVal oClick As Action, ByVal oUser As Action(Of T), ByVal ParamArray sAnswers() As String) As List(Of String)
+        Return OnlineToolTests.AnswerBoxes(Sub()
+                                               Dim frm As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                               If frm IsNot Nothing Then oUser(frm)
+                                           End Sub, oClick, sAnswers)
+    End Function
 
     ''' <summary>In the program, clicks the menu item oItem names and returns what oRead reads from the modal window of type T it opens, which then closes.</summary>
     Private Shared Function ReadDialog(Of T As Form)(ByVal oItem As Func(Of ToolStripItem), ByVal oRead As Func(Of T, String())) As String()
         Dim sRead() As String = Nothing
-        RunInProgram(Sub() ClickAndAnswer(Of T)(oItem(), Sub(frm)
+        RunInProgram(Sub() ClickAndAnswer(Of T)(AddressOf oItem().PerformClick, Sub(frm)
                                                               sRead = oRead(frm)
                                                               frm.Close()
                                                           End Sub))
@@ -72,7 +75,7 @@ Public Class OptionsToolTests
         RunInProgram(Sub()
                          wDefComm = 6
                          Try
-                             ClickAndAnswer(Of frmOptions)(gfrmMain.MenuItemOptions, Sub(frm)
+                             ClickAndAnswer(Of frmOptions)(AddressOf gfrmMain.MenuItemOptions.PerformClick, Sub(frm)
                                                                                          frm.chkCommLegacySupport.Checked = True
                                                                                          frm.txtDelay.Text = "17"
                                                                                          GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtDelay, {New KeyPressEventArgs(ChrW(13))})
