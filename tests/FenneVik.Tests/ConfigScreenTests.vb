@@ -38,12 +38,13 @@ Public Class ConfigScreenTests
         ""}
 
     ''' <summary>
-    ''' Loads the definition as ModuleConfigTests does, all parameters for the bit lists; the windows
-    ''' open centred on the main window.
+    ''' Loads the definition as ModuleConfigTests does, all parameters for the bit lists, with the
+    ''' access the start gives; the windows open centred on the main window.
     ''' </summary>
     Private Shared Sub LoadDefinition(ByVal sFile() As String)
         ModuleConfigTests.LoadDefinition(sFile)
         sGovernor.bBitCollectionAllPar = True
+        GetParameterAccess(False)
         gfrmMain = New frmMain()
     End Sub
 
@@ -58,7 +59,10 @@ Public Class ConfigScreenTests
         Assert.Equal(849, sInOut.sSwitchNumberRange(0).Y)
     End Sub
 
-    ''' <summary>Every declared digital output gets its row with the parameter it follows.</summary>
+    ''' <summary>
+    ''' Every declared digital output gets its row with the parameter it follows; test mode shows each
+    ''' output's test box and locks its parameter, and switched off again the other way round.
+    ''' </summary>
     <Fact>
     Public Sub DigitalOutputsShowARowPerOutput()
         LoadDefinition(sParFile)
@@ -70,6 +74,10 @@ Public Class ConfigScreenTests
             Assert.True(frm.cmbParamSimple(1).Visible)
             Assert.Equal("810  Switch function 810 state", frm.cmbParamSimple(0).Text)
             Assert.Equal("", frm.cmbParamSimple(1).Text)
+            HandlerTests.Raise(frm.chkTestActiv, "OnClick", EventArgs.Empty)
+            Assert.Equal({True, False}, {frm.chkTestSimple(0).Visible, frm.cmbParamSimple(0).Enabled})
+            HandlerTests.Raise(frm.chkTestActiv, "OnClick", EventArgs.Empty)
+            Assert.Equal({False, True}, {frm.chkTestSimple(0).Visible, frm.cmbParamSimple(0).Enabled})
         Finally
             frm.Close()
             frm.Dispose()

@@ -90,6 +90,42 @@ Public Class GovernorToolTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Betriebsstunden anpassen, DF page: it shows the unit's DF meters; a digit stepped up and one
+    ''' down with their arrows and Adjust (Yes) set the DF meters, Clear (Yes) sets them to zero.
+    ''' </summary>
+    <Fact>
+    Public Sub OperatingHoursDfPageStepsAndClearsTheDfMeters()
+        oOnline.RunOnline(Sub()
+                              wAktLevel = GetMaxLevel(wDongleAccessMode)
+                              Dim sSeen As New List(Of String)
+                              Try
+                                  OptionsToolTests.ClickAndAnswer(Of frmAdjustEngineOpTime)(AddressOf gfrmMain.MenuItemAdjustEngineOperationTime.PerformClick,
+                                      Sub(frm)
+                                          Dim ClickOn = Sub(sButton As String) frm.BeginInvoke(New Action(AddressOf CType(frm.Controls.Find(sButton, True)(0), Button).PerformClick))
+                                          Select Case sSeen.Count
+                                              Case 0
+                                                  frm.tabOperationHours.SelectedIndex = 1
+                                                  sSeen.Add(CStr(frm.upDownTimePlace5.CommonValue * 10 + frm.upDownTimePlace4.CommonValue))
+                                                  CType(frm.upDownTimePlace4.Controls.Find("cmdUp", True)(0), Button).PerformClick()
+                                                  CType(frm.upDownTimePlace2.Controls.Find("cmdDown", True)(0), Button).PerformClick()
+                                                  ClickOn("cmdAsjust")
+                                              Case 1
+                                                  sSeen.Add(String.Join("|", OnlineToolTests.UnitValue(3873), OnlineToolTests.UnitValue(3874)))
+                                                  ClickOn("cmdCurrHoursClear")
+                                              Case 2
+                                                  sSeen.Add(String.Join("|", OnlineToolTests.UnitValue(3873), OnlineToolTests.UnitValue(3874)))
+                                                  ClickOn("cmdClose")
+                                          End Select
+                                      End Sub, "Yes", "Yes")
+                              Finally
+                                  wAktLevel = 0
+                                  gfrmAdjustEngineOpTime = Nothing
+                              End Try
+                              Assert.Equal({"87", "88|200", "0|0"}, sSeen)
+                          End Sub)
+    End Sub
+
     ''' <summary>Autoabgleich: the unit adjusts, then the result window shows the adjust values read from it.</summary>
     <Fact>
     Public Sub AutoAdjustShowsTheResultReadFromTheUnit()
