@@ -78,6 +78,47 @@ Public Class EngineConfigTests
     End Sub
 
     ''' <summary>
+    ''' An MVC 01-24 (3G) unit with CoAmp mode (offline): the CoAmp tab shows the unit's second
+    ''' configuration (2253) checked and named, the first tab the first one (2252).
+    ''' </summary>
+    <Fact>
+    Public Sub CoAmpTabShowsTheSecondConfiguration()
+        Dim sFile As String = FileMenuTests.TempFile(".par", "[ParameterList]", "9;Engine configuration;;2;2;0;3;0;3;0;1", "2252;Active engine configuration;;1;1;0;3;0;3;0;1",
+                                                     "2253;Active CoAmp configuration;;1;1;0;3;0;3;0;3", "11909;EngineConfigCoAmp;;2;2;0;3;0;3;0;3",
+                                                     "13950;Output cylinder 1;;2;2;0;12;0;12;0;1", "33900;Number of cylinders;;1;1;0;12;0;12;0;4",
+                                                     "33903;CoAmp number of cylinders;;1;1;0;12;0;12;0;4", "",
+                                                     "[FunctDescription]", "9", "Engine configuration", "1,1-3-4-2 t/0-540-180-360,2,1-2-4-3 t/0-180-540-360,3,1-4-3-2 t/0-540-360-180", "")
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         ModuleConfigTests.LoadDefinition(File.ReadAllLines(sFile))
+                                         For Each oValue In {(2252, 1), (2253, 3), (33900, 4), (33903, 4)}
+                                             sParams(Params.ParamExist(oValue.Item1)).fValue = oValue.Item2
+                                         Next
+                                         sOpenConfigFile = sFile
+                                         sProperties.eHwPlatform = ePlatformTypes.eMVC01_3G
+                                         sGovernor.bEngineConfigCommand = True
+                                         Dim frm As New frmEngineConfig()
+                                         Try
+                                             frm.Show()
+                                             Dim Checked = Function() {1, 2, 3}.Where(Function(r) frm.flxCurrConfig.GetCellCheck(r, 0) = CheckEnum.Checked).Single()
+                                             frm.tabTwoConf.SelectedIndex = 1
+                                             Assert.Equal(3, Checked())
+                                             Assert.EndsWith("# 3", frm.fraActiveConfDetails.Text)
+                                             frm.tabTwoConf.SelectedIndex = 0
+                                             Assert.Equal(1, Checked())
+                                             Assert.EndsWith("# 1", frm.fraActiveConfDetails.Text)
+                                         Finally
+                                             frm.Close()
+                                             frm.Dispose()
+                                             sProperties = Nothing
+                                             sGovernor.bEngineConfigCommand = False
+                                             sOpenConfigFile = ""
+                                         End Try
+                                     End Sub)
+        File.Delete(sFile)
+    End Sub
+
+    ''' <summary>
     ''' User configuration, answered Yes: the unit takes it (4009 = 1) and resets, and the window then
     ''' shows the unit's user configuration (option, one list row, the edit button) without reopening;
     ''' the predefined configuration comes back the same way with the unit's list of configurations.
