@@ -76,7 +76,8 @@ Public Class ConnectTests
 
     ''' <summary>
     ''' CAN node scan: the CAN driver stand-in carries the frames to the unit's address
-    ''' (CANAPI2_DEVICE); the node chosen in the list is connected.
+    ''' (CANAPI2_DEVICE). The unit taken by another service tool meanwhile, Rescan lists it as held
+    ''' (nothing to connect); free again after the next Rescan, the node chosen in the list is connected.
     ''' </summary>
     <Fact>
     Public Sub CanNodeScanConnectsTheChosenUnit()
@@ -84,18 +85,48 @@ Public Class ConnectTests
         oOnline.RunOnline(Sub()
                               EndTheLink()
                               wDefComm = 1
+                              ' Connect's state on the list after each scan; the step: 0 and 2 rescan, 1 and 3 wait for it, 4 connect.
+                              Dim bConnectOffered As New List(Of Boolean)
+                              Dim wStep As Integer = 0
                               Try
                                   Assert.Empty(FileMenuTests.AsUser(Sub(frm)
-                                                                        If TypeOf frm Is frmConnect Then CType(frm, frmConnect).cmdChangeConnection.PerformClick()
+                                                                        If Not TypeOf frm Is frmConnect OrElse wStep Mod 2 = 1 Then Exit Sub
+                                                                        Dim frmNodes As frmConnect = CType(frm, frmConnect)
+                                                                        bConnectOffered.Add(frmNodes.cmdChangeConnection.Enabled)
+                                                                        wStep += 1
+                                                                        If wStep = 5 Then
+                                                                            frmNodes.cmdChangeConnection.PerformClick()
+                                                                        Else
+                                                                            SendFromOtherPc(If(wStep = 1, "v"c, "x"c))
+                                                                            frmNodes.BeginInvoke(Sub()
+                                                                                                     frmNodes.cmdRescan.PerformClick()
+                                                                                                     wStep += 1
+                                                                                                 End Sub)
+                                                                        End If
                                                                     End Sub,
                                                                     Sub() gfrmMain.MenuItemCanComm_Click(Nothing, Nothing)))
+                                  Assert.Equal({True, False, True}, bConnectOffered)
                                   AssertOnlineWithTheUnitsValues()
                               Finally
+                                  SendFromOtherPc("x"c)
                                   StopCommunication(True, False)
                                   CanDisconnect()
                                   Environment.SetEnvironmentVariable("CANAPI2_DEVICE", Nothing)
                               End Try
                           End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Another service tool (PC node 5) on the CAN net sends the unit the request cCommand without
+    ''' payload ('v' connects it, 'x' leaves): one CAN frame of the driver stand-in's protocol, its
+    ''' data the request's length word and checksum.
+    ''' </summary>
+    Private Sub SendFromOtherPc(ByVal cCommand As Char)
+        Using oOtherPc As New Net.Sockets.UdpClient()
+            Dim lIdentifier As Integer = (1 << 23) Or (1 << 18) Or (7 << 13) Or (5 << 8) Or AscW(cCommand)
+            Dim bFrame() As Byte = BitConverter.GetBytes(lIdentifier).Concat(New Byte() {2, 4, 2, 0, 2, 0, 0, 0, 0, 0}).ToArray()
+            oOtherPc.Send(bFrame, bFrame.Length, oDevice.sIP, 2830)
+        End Using
     End Sub
 
     ''' <summary>
