@@ -131,6 +131,8 @@ Public Class ConfigMenuTests
                                                                           "sSensorTab.lLinearCurveAssign=4556", "sSensorTab.wLinearCurveNr=1", "",
                                                                           "[Curve]", "1 ""Sensorkennlinie"" ""Sensor curve""", "Params=4400,4410,4401,4411", "[End_Curve]", "",
                                                                           "[Curve]", "2 ""Kanalkennlinie"" ""Channel curve""", "Params=4420,4430,4421,4431", "[End_Curve]", "")
+                                         ' No unit's system (a test before may have connected one): the curve window keeps its last curve under it.
+                                         sProperties = Nothing
                                          ' The sensor on channel 1, its linearisation on with curve number 2, the channel linearised by curve 2.
                                          For Each lNumber As Integer In {4540, 4556, 4520}
                                              sParams(Params.ParamExist(lNumber)).fValue = If(lNumber = 4540, 1, 2)

@@ -81,59 +81,63 @@ Public Class ConfigWriteTests
     ''' </summary>
     <Fact>
     Public Sub HzmCanModulePagesWriteWhatIsPickedAndOpenTheOutputs()
-        LoadDefinition("[ParameterList]", "3000;Analog output 1 assignment;;2;2;0;65535;0;65535;0;0", "3010;PWM output 1 assignment;;2;2;0;65535;0;65535;0;0",
-                       "3300;PE module error mask;;2;2;0;65535;0;65535;0;0", "3310;Actuator 1 error mask;;2;2;0;65535;0;65535;0;0", "3311;Actuator 2 error mask;;2;2;0;65535;0;65535;0;0",
-                       "3320;PE module 1 type;;2;2;0;255;0;255;0;1", "3321;PE module 2 type;;2;2;0;255;0;255;0;2",
-                       "3330;PE actuators on;;2;2;0;1;0;1;0;1", "3331;PE digital outputs on;;2;2;0;1;0;1;0;1", "3332;PE analog outputs on;;2;2;0;1;0;1;0;1", "3333;PE PWM outputs on;;2;2;0;1;0;1;0;1",
-                       "3400;Digital output 1 assignment;;2;2;0;65535;0;65535;0;0", "23100;CAN 1 baud rate;;2;2;0;1000;0;1000;0;250", "23101;CAN 2 baud rate;;2;2;0;1000;0;1000;0;500",
-                       "23800;PE module 1 node number;;2;2;0;31;0;31;0;2", "23801;PE module 2 node number;;2;2;0;31;0;31;0;5", "23802;PE communication on;;2;2;0;1;0;1;0;1",
-                       "23805;AC communication on;;2;2;0;1;0;1;0;1", "23810;AC module 1 type;;2;2;0;3;0;3;0;1", "23811;AC module 2 type;;2;2;0;3;0;3;0;2",
-                       "23815;AC module 1 node number;;2;2;0;31;0;31;0;3", "23816;AC module 2 node number;;2;2;0;31;0;31;0;4",
-                       "23830;PE errors fatal;;2;2;0;1;0;1;0;0", "23831;AC errors fatal;;2;2;0;1;0;1;0;0", "",
-                       "[InOutList]", "lCanActiveNumber=0,0,23802,0,0,23805", "lCanPENumber=23800", "lCanPEType=3320", "lCanACType=23810", "lCanACNumber=23815",
-                       "lCanErrorMaskPEModul=3300", "lCanActuatorErrorMask=3310", "lCanEcyParPEModul=23830", "lCanEcyParACModul=23831", "lPEOutOn=3330,3331,3332,3333",
-                       "sCanCtrl.lCanBaudrate=23100,23101", "wMaxAnalogOut=1", "lAnalogOutTab=3000", "wMaxPWMOut=1", "lPWMOutTab=3010", "wMaxDigitalOut=1", "lDigitalOutOutputStart=3400", "",
-                       "[PEModules]", "1;1;1;1;1;0;0", "2;1;1;1;1;0;0", "")
-        For Each oValue In {(3320, 1), (3321, 2), (23100, 250), (23101, 500), (23800, 2), (23801, 5), (23802, 1), (23805, 1), (23810, 1), (23811, 2), (23815, 3), (23816, 4)}
-            sParams(Params.ParamExist(oValue.Item1)).fValue = oValue.Item2
-        Next
-        ' The menu, the access and the LEDs as the start gives them.
-        SetMenuBar()
-        GetParameterAccess(False)
-        If myLEDs.Count = 0 Then InitLED()
-        DashboardSaveTests.ShowMain(gfrmMain)
-        Dim frm As New frmConfigHZMCAN() With {.MdiParent = gfrmMain}
-        Dim ClickItem = Sub(ts As ToolStrip, i As Integer) HandlerTests.Raise(ts, "OnItemClicked", New ToolStripItemClickedEventArgs(ts.Items(i)))
-        Try
-            frm.Show()
-            ClickItem(frm.tsPEModule, 1)
-            ClickItem(frm.tsACModule, 1)
-            ClickItem(frm.tsCANControl, 1)
-            Assert.Equal({"5", "4", "500"}, {frm.txtHZMCANConfig(8).Text, frm.txtHZMCANConfig(13).Text, frm.cmbBaudrate.Text})
-            ConfigMenuTests.ShowPageOf(frm.cmdActuatorError)
-            OptionsToolTests.ClickAndAnswer(Of frmErrorBit)(AddressOf frm.cmdActuatorError.PerformClick, Sub(dlg)
-                                                                                                     dlg.lstBits.SetItemChecked(2, True)
-                                                                                                     dlg.cmdOk.PerformClick()
-                                                                                                 End Sub)
-            frm.cmbPEType.SelectedIndex = 0
-            frm.cmbACType.SelectedIndex = 3
-            ConfigMenuTests.ShowPageOf(frm.chkPEFatalError)
-            HandlerTests.Raise(frm.chkPEFatalError, "OnClick", EventArgs.Empty)
-            ConfigMenuTests.ShowPageOf(frm.chkACFatalError)
-            HandlerTests.Raise(frm.chkACFatalError, "OnClick", EventArgs.Empty)
-            Assert.Equal({4.0, 1.0, 3.0, 1.0, 1.0}, {Value(3311), Value(3321), Value(23811), Value(23830), Value(23831)})
-            ConfigMenuTests.ShowPageOf(frm.cmdAnalogOut)
-            OnlineToolTests.AnswerBoxes(Nothing, Sub()
-                                                     frm.cmdAnalogOut.PerformClick()
-                                                     frm.cmdDigOut.PerformClick()
-                                                     frm.cmdPWMOut.PerformClick()
-                                                 End Sub)
-            Assert.Equal({"frmConfigOutputs", "frmConfigDigOutputs", "frmConfigOutputs"}, gfrmMain.MdiChildren.Skip(1).Select(Function(f) f.GetType().Name))
-        Finally
-            For Each frmChild As Form In gfrmMain.MdiChildren
-                frmChild.Close()
-            Next
-        End Try
+        ' A thread of the program's own: the actuator error dialog is modal (OnlineToolTests.RunInProgram).
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         ModuleConfigTests.LoadDefinition("[ParameterList]", "3000;Analog output 1 assignment;;2;2;0;65535;0;65535;0;0", "3010;PWM output 1 assignment;;2;2;0;65535;0;65535;0;0",
+                                                                          "3300;PE module error mask;;2;2;0;65535;0;65535;0;0", "3310;Actuator 1 error mask;;2;2;0;65535;0;65535;0;0", "3311;Actuator 2 error mask;;2;2;0;65535;0;65535;0;0",
+                                                                          "3320;PE module 1 type;;2;2;0;255;0;255;0;1", "3321;PE module 2 type;;2;2;0;255;0;255;0;2",
+                                                                          "3330;PE actuators on;;2;2;0;1;0;1;0;1", "3331;PE digital outputs on;;2;2;0;1;0;1;0;1", "3332;PE analog outputs on;;2;2;0;1;0;1;0;1", "3333;PE PWM outputs on;;2;2;0;1;0;1;0;1",
+                                                                          "3400;Digital output 1 assignment;;2;2;0;65535;0;65535;0;0", "23100;CAN 1 baud rate;;2;2;0;1000;0;1000;0;250", "23101;CAN 2 baud rate;;2;2;0;1000;0;1000;0;500",
+                                                                          "23800;PE module 1 node number;;2;2;0;31;0;31;0;2", "23801;PE module 2 node number;;2;2;0;31;0;31;0;5", "23802;PE communication on;;2;2;0;1;0;1;0;1",
+                                                                          "23805;AC communication on;;2;2;0;1;0;1;0;1", "23810;AC module 1 type;;2;2;0;3;0;3;0;1", "23811;AC module 2 type;;2;2;0;3;0;3;0;2",
+                                                                          "23815;AC module 1 node number;;2;2;0;31;0;31;0;3", "23816;AC module 2 node number;;2;2;0;31;0;31;0;4",
+                                                                          "23830;PE errors fatal;;2;2;0;1;0;1;0;0", "23831;AC errors fatal;;2;2;0;1;0;1;0;0", "",
+                                                                          "[InOutList]", "lCanActiveNumber=0,0,23802,0,0,23805", "lCanPENumber=23800", "lCanPEType=3320", "lCanACType=23810", "lCanACNumber=23815",
+                                                                          "lCanErrorMaskPEModul=3300", "lCanActuatorErrorMask=3310", "lCanEcyParPEModul=23830", "lCanEcyParACModul=23831", "lPEOutOn=3330,3331,3332,3333",
+                                                                          "sCanCtrl.lCanBaudrate=23100,23101", "wMaxAnalogOut=1", "lAnalogOutTab=3000", "wMaxPWMOut=1", "lPWMOutTab=3010", "wMaxDigitalOut=1", "lDigitalOutOutputStart=3400", "",
+                                                                          "[PEModules]", "1;1;1;1;1;0;0", "2;1;1;1;1;0;0", "")
+                                         For Each oValue In {(3320, 1), (3321, 2), (23100, 250), (23101, 500), (23800, 2), (23801, 5), (23802, 1), (23805, 1), (23810, 1), (23811, 2), (23815, 3), (23816, 4)}
+                                             sParams(Params.ParamExist(oValue.Item1)).fValue = oValue.Item2
+                                         Next
+                                         ' The menu, the access and the LEDs as the start gives them.
+                                         SetMenuBar()
+                                         GetParameterAccess(False)
+                                         If myLEDs.Count = 0 Then InitLED()
+                                         DashboardSaveTests.ShowMain(gfrmMain)
+                                         Dim frm As New frmConfigHZMCAN() With {.MdiParent = gfrmMain}
+                                         Dim ClickItem = Sub(ts As ToolStrip, i As Integer) HandlerTests.Raise(ts, "OnItemClicked", New ToolStripItemClickedEventArgs(ts.Items(i)))
+                                         Try
+                                             frm.Show()
+                                             ClickItem(frm.tsPEModule, 1)
+                                             ClickItem(frm.tsACModule, 1)
+                                             ClickItem(frm.tsCANControl, 1)
+                                             Assert.Equal({"5", "4", "500"}, {frm.txtHZMCANConfig(8).Text, frm.txtHZMCANConfig(13).Text, frm.cmbBaudrate.Text})
+                                             ConfigMenuTests.ShowPageOf(frm.cmdActuatorError)
+                                             OptionsToolTests.ClickAndAnswer(Of frmErrorBit)(AddressOf frm.cmdActuatorError.PerformClick, Sub(dlg)
+                                                                                                                                      dlg.lstBits.SetItemChecked(2, True)
+                                                                                                                                      dlg.cmdOk.PerformClick()
+                                                                                                                                  End Sub)
+                                             frm.cmbPEType.SelectedIndex = 0
+                                             frm.cmbACType.SelectedIndex = 3
+                                             ConfigMenuTests.ShowPageOf(frm.chkPEFatalError)
+                                             HandlerTests.Raise(frm.chkPEFatalError, "OnClick", EventArgs.Empty)
+                                             ConfigMenuTests.ShowPageOf(frm.chkACFatalError)
+                                             HandlerTests.Raise(frm.chkACFatalError, "OnClick", EventArgs.Empty)
+                                             Assert.Equal({4.0, 1.0, 3.0, 1.0, 1.0}, {Value(3311), Value(3321), Value(23811), Value(23830), Value(23831)})
+                                             ConfigMenuTests.ShowPageOf(frm.cmdAnalogOut)
+                                             OnlineToolTests.AnswerBoxes(Nothing, Sub()
+                                                                                      frm.cmdAnalogOut.PerformClick()
+                                                                                      frm.cmdDigOut.PerformClick()
+                                                                                      frm.cmdPWMOut.PerformClick()
+                                                                                  End Sub)
+                                             Assert.Equal({"frmConfigOutputs", "frmConfigDigOutputs", "frmConfigOutputs"}, gfrmMain.MdiChildren.Skip(1).Select(Function(f) f.GetType().Name))
+                                         Finally
+                                             For Each frmChild As Form In gfrmMain.MdiChildren
+                                                 frmChild.Close()
+                                             Next
+                                         End Try
+                                     End Sub)
     End Sub
 
     ''' <summary>GMCU II: the value column shows the measured value of the function a channel has.</summary>

@@ -99,10 +99,16 @@ Public Class GovernorToolTests
         oOnline.RunOnline(Sub()
                               wAktLevel = GetMaxLevel(wDongleAccessMode)
                               Dim sSeen As New List(Of String)
+                              ' The user's step: the click of the last one is posted (it opens a question), so the next waits for it to end.
+                              Dim wStep As Integer = 0
                               Try
                                   OptionsToolTests.ClickAndAnswer(Of frmAdjustEngineOpTime)(AddressOf gfrmMain.MenuItemAdjustEngineOperationTime.PerformClick,
                                       Sub(frm)
-                                          Dim ClickOn = Sub(sButton As String) frm.BeginInvoke(New Action(AddressOf CType(frm.Controls.Find(sButton, True)(0), Button).PerformClick))
+                                          Dim ClickOn = Sub(sButton As String) frm.BeginInvoke(Sub()
+                                                                                                   CType(frm.Controls.Find(sButton, True)(0), Button).PerformClick()
+                                                                                                   wStep = sSeen.Count
+                                                                                               End Sub)
+                                          If wStep < sSeen.Count Then Exit Sub
                                           Select Case sSeen.Count
                                               Case 0
                                                   frm.tabOperationHours.SelectedIndex = 1
