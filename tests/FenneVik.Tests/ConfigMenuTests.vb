@@ -58,6 +58,12 @@ Public Class ConfigMenuTests
         Loop
     End Sub
 
+    ''' <summary>Clicks each of a window's hand-over buttons (a box it shows closed); the kinds of the windows then open in the main window after the first.</summary>
+    Friend Shared Function WindowsOpenedBy(ByVal ParamArray cmdButtons() As Button) As String()
+        OnlineToolTests.AnswerBoxes(Nothing, Sub() Array.ForEach(cmdButtons, Sub(cmd) cmd.PerformClick()))
+        Return gfrmMain.MdiChildren.Skip(1).Select(Function(f) f.GetType().Name).ToArray()
+    End Function
+
     ''' <summary>The texts of column lCol in the first lRows rows under the grid's fixed rows.</summary>
     Private Shared Function Column(ByVal flx As C1FlexGrid, ByVal lCol As Integer, ByVal lRows As Integer) As String()
         Return Enumerable.Range(flx.Rows.Fixed, lRows).Select(Function(r) CStr(flx(r, lCol))).ToArray()
@@ -246,12 +252,7 @@ Public Class ConfigMenuTests
                                   If myLEDs.Count = 0 Then InitLED()
                                   sDesktopFont.sName = sFontMSSansSerif
                                   sDesktopFont.wSize = 8
-                                  OnlineToolTests.AnswerBoxes(Nothing, Sub()
-                                                                           frm.cmdBitColl.PerformClick()
-                                                                           frm.cmdSensor.PerformClick()
-                                                                           frm.cmdSwitch.PerformClick()
-                                                                       End Sub)
-                                  Assert.Equal({"frmConfigBitCollection", "frmSensorConfig", "frmConfigSwitchFunctions"}, gfrmMain.MdiChildren.Skip(1).Select(Function(f) f.GetType().Name))
+                                  Assert.Equal({"frmConfigBitCollection", "frmSensorConfig", "frmConfigSwitchFunctions"}, WindowsOpenedBy(frm.cmdBitColl, frm.cmdSensor, frm.cmdSwitch))
                               Finally
                                   For Each frmChild As Form In gfrmMain.MdiChildren
                                       frmChild.Close()

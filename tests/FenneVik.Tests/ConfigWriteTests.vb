@@ -126,12 +126,7 @@ Public Class ConfigWriteTests
                                              HandlerTests.Raise(frm.chkACFatalError, "OnClick", EventArgs.Empty)
                                              Assert.Equal({4.0, 1.0, 3.0, 1.0, 1.0}, {Value(3311), Value(3321), Value(23811), Value(23830), Value(23831)})
                                              ConfigMenuTests.ShowPageOf(frm.cmdAnalogOut)
-                                             OnlineToolTests.AnswerBoxes(Nothing, Sub()
-                                                                                      frm.cmdAnalogOut.PerformClick()
-                                                                                      frm.cmdDigOut.PerformClick()
-                                                                                      frm.cmdPWMOut.PerformClick()
-                                                                                  End Sub)
-                                             Assert.Equal({"frmConfigOutputs", "frmConfigDigOutputs", "frmConfigOutputs"}, gfrmMain.MdiChildren.Skip(1).Select(Function(f) f.GetType().Name))
+                                             Assert.Equal({"frmConfigOutputs", "frmConfigDigOutputs", "frmConfigOutputs"}, ConfigMenuTests.WindowsOpenedBy(frm.cmdAnalogOut, frm.cmdDigOut, frm.cmdPWMOut))
                                          Finally
                                              For Each frmChild As Form In gfrmMain.MdiChildren
                                                  frmChild.Close()
