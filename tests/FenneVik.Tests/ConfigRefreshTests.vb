@@ -50,14 +50,15 @@ Public Class ConfigRefreshTests
     End Sub
 
     ''' <summary>
-    ''' Schalterfunktionen, broken-wire detection: the switch's box writes its detection parameter,
-    ''' on a unit that detects broken wires on board the box of the unit's own detection.
+    ''' Schalterfunktionen, broken-wire detection: on a unit with switches over analog inputs the box
+    ''' of that frame writes the switch's detection parameter, on a unit that detects broken wires on
+    ''' board the box of the digital inputs' frame.
     ''' </summary>
     <Fact>
     Public Sub SwitchFunctionsWriteTheBrokenWireDetection()
         LoadDefinition("[ParameterList]", "810;Switch start;;1;1;0;1;0;1;0;0", "2810;Switch start input;;2;2;0;8;0;8;0;1",
                        "7810;Switch start broken-wire detection;;2;2;0;1;0;1;0;0", "",
-                       "[InOutList]", "wMaxDigitalIn=4", "sSwitchNumberRange.X=810", "sSwitchNumberRange.Y=810", "")
+                       "[InOutList]", "wMaxDigitalIn=4", "bSwitchOverAI=1", "sSwitchNumberRange.X=810", "sSwitchNumberRange.Y=810", "")
         For Each bOnBoard As Boolean In {False, True}
             sGovernor.bBrokenWireDetectionOnBoard = bOnBoard
             Dim frm As New frmConfigSwitchFunctions()
@@ -65,7 +66,9 @@ Public Class ConfigRefreshTests
                 frm.Show()
                 ' As the window's first timer tick does once it has loaded.
                 GetType(frmConfigSwitchFunctions).GetField("bInit", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, False)
-                HandlerTests.Raise(If(bOnBoard, frm.chkBrokenWireDetectionIntern, frm.chkBrokenWireDetection), "OnClick", EventArgs.Empty)
+                Dim chkBox As CheckBox = If(bOnBoard, frm.chkBrokenWireDetectionIntern, frm.chkBrokenWireDetection)
+                Assert.True(chkBox.Visible)
+                HandlerTests.Raise(chkBox, "OnClick", EventArgs.Empty)
                 Assert.Equal(If(bOnBoard, 0.0, 1.0), sParams(Params.ParamExist(7810)).fValue)
             Finally
                 frm.Close()
