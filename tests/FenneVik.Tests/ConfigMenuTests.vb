@@ -30,12 +30,16 @@ Public Class ConfigMenuTests
 
     ''' <summary>
     ''' Clicks the Konfiguration menu's item sItem in the main window on screen (shown without the
-    ''' program start its Load runs), a box it shows closed (OnlineToolTests.AnswerBoxes); the child window it opened.
+    ''' program start its Load runs, with the access the start gives), a box it shows closed
+    ''' (OnlineToolTests.AnswerBoxes); the child window it opened.
     ''' </summary>
     Private Shared Function OpenByMenu(ByVal sItem As String, Optional ByVal oUser As Action = Nothing) As Form
         If Not gfrmMain.Visible Then
             DashboardSaveTests.ShowMain(gfrmMain)
         End If
+        ' The access the start gives (GlobalInit): without it the screens' pages are locked.
+        bFenneVikFullAccess = True
+        GetParameterAccess(False)
         OnlineToolTests.AnswerBoxes(oUser, AddressOf gfrmMain.MenuItemAdjustment.DropDownItems(sItem).PerformClick)
         Return gfrmMain.MdiChildren.LastOrDefault()
     End Function
@@ -55,6 +59,21 @@ Public Class ConfigMenuTests
         Finally
             frm.Close()
         End Try
+    End Function
+
+    ''' <summary>Brings the tab pages holding oControl to the front, as the user picks them (a control on a hidden page takes no click).</summary>
+    Friend Shared Sub ShowPageOf(ByVal oControl As Control)
+        Dim oParent As Control = oControl
+        Do Until oParent Is Nothing
+            If TypeOf oParent Is C1.Win.C1Command.C1DockingTabPage Then CType(oParent.Parent, C1.Win.C1Command.C1DockingTab).SelectedTab = CType(oParent, C1.Win.C1Command.C1DockingTabPage)
+            oParent = oParent.Parent
+        Loop
+    End Sub
+
+    ''' <summary>Clicks each of a window's hand-over buttons (a box it shows closed); the kinds of the windows then open in the main window after the first.</summary>
+    Friend Shared Function WindowsOpenedBy(ByVal ParamArray cmdButtons() As Button) As String()
+        OnlineToolTests.AnswerBoxes(Nothing, Sub() Array.ForEach(cmdButtons, Sub(cmd) cmd.PerformClick()))
+        Return gfrmMain.MdiChildren.Skip(1).Select(Function(f) f.GetType().Name).ToArray()
     End Function
 
     ''' <summary>The texts of column lCol in the first lRows rows under the grid's fixed rows.</summary>
@@ -93,7 +112,7 @@ Public Class ConfigMenuTests
 
     ''' <summary>
     ''' Sensoren: the list holds the unit's sensors, the first sensor's boxes its values read from
-    ''' the unit; a substitute value entered is written to the unit.
+    ''' the unit; an input channel picked for it and a substitute value entered are written to the unit.
     ''' </summary>
     <Fact>
     Public Sub SensorScreenListsTheUnitsSensorsAndWritesAnEnteredValue()
@@ -103,8 +122,56 @@ Public Class ConfigMenuTests
                                                                   Dim flx As C1FlexGrid = CType(frm.Controls.Find("flxSensors", True)(0), C1FlexGrid)
                                                                   Assert.Equal({"Oil pressure sensor", "Fuel pressure sensor"}, Column(flx, frmSensorConfig.ColsName.Name, 2))
                                                                   Assert.Equal("3.00", CType(frm, frmSensorConfig).txtSubstituteValue.Text)
+                                                                  CType(frm, frmSensorConfig).cmbSensorChannel.SelectedIndex = 2
+                                                                  Assert.Equal(2.0, OnlineToolTests.UnitValue(4540))
                                                               End Sub, "txtSubstituteValue", "4.5", 4548))
                           End Sub, 4548)
+    End Sub
+
+    ''' <summary>
+    ''' Sensoren on a unit with PE modules (offline): a node picked for the sensor is written and
+    ''' shown in the list's node column; the sensor's and the channel's linearisation buttons open
+    ''' the curve window on the sensor's curve and on the channel's curve number.
+    ''' </summary>
+    <Fact>
+    Public Sub SensorScreenShowsThePickedNodeAndOpensTheLinearisationCurves()
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         ModuleConfigTests.LoadDefinition("[ParameterList]", "3580;Oil pressure sensor;bar;1;1;0;1000;0;10;2;350",
+                                                                          "4540;Sensor 1 channel;;2;2;0;3;0;3;0;1", "4542;Sensor 1 type;;2;2;0;3;0;3;0;0",
+                                                                          "4554;Sensor 1 PE node;;2;2;0;3;0;3;0;1", "4556;Sensor 1 curve;;2;2;0;2;0;2;0;2", "4520;Channel 1 curve;;2;2;0;2;0;2;0;2",
+                                                                          "4400;Curve 1 X1;V;2;2;0;5000;0;5;3;500", "4401;Curve 1 X2;V;2;2;0;5000;0;5;3;4500",
+                                                                          "4410;Curve 1 Y1;bar;2;2;0;1000;0;10;2;0", "4411;Curve 1 Y2;bar;2;2;0;1000;0;10;2;1000",
+                                                                          "4420;Curve 2 X1;V;2;2;0;5000;0;5;3;1000", "4421;Curve 2 X2;V;2;2;0;5000;0;5;3;4000",
+                                                                          "4430;Curve 2 Y1;bar;2;2;0;1000;0;10;2;100", "4431;Curve 2 Y2;bar;2;2;0;1000;0;10;2;900", "",
+                                                                          "[InOutList]", "wMaxAnalogIn=2", "lADCLinearCurveAssign=4520", "bAssignChannelToSensor=1", "wMaxSensorCount=1", "lCanPEModulesMax=3",
+                                                                          "sSensorTab.lSensor=3580", "sSensorTab.lAssign=4540", "sSensorTab.lSensorTyp=4542", "sSensorTab.lModulIndex=4554",
+                                                                          "sSensorTab.lLinearCurveAssign=4556", "sSensorTab.wLinearCurveNr=1", "",
+                                                                          "[Curve]", "1 ""Sensorkennlinie"" ""Sensor curve""", "Params=4400,4410,4401,4411", "[End_Curve]", "",
+                                                                          "[Curve]", "2 ""Kanalkennlinie"" ""Channel curve""", "Params=4420,4430,4421,4431", "[End_Curve]", "")
+                                         ' No unit's system (a test before may have connected one): the curve window keeps its last curve under it.
+                                         sProperties = Nothing
+                                         ' The sensor on channel 1, its linearisation on with curve number 2, the channel linearised by curve 2.
+                                         For Each lNumber As Integer In {4540, 4556, 4520}
+                                             sParams(Params.ParamExist(lNumber)).fValue = If(lNumber = 4540, 1, 2)
+                                         Next
+                                         Dim frm As Form = OpenByMenu("MenuItemSensorConfig")
+                                         Dim ShownCurve = Function() CType(frm2DCurve(0).cmbCurve.SelectedItem, Definitionen.Comboboxstructur).lItemdata
+                                         Try
+                                             CType(frm, frmSensorConfig).cmbPENodeNum.SelectedIndex = 3
+                                             Assert.Equal(3.0, sParams(Params.ParamExist(4554)).fValue)
+                                             Assert.Equal("3", CStr(CType(frm.Controls.Find("flxSensors", True)(0), C1FlexGrid)(2, frmSensorConfig.ColsName.Number)))
+                                             ShowPageOf(frm.Controls.Find("cmdSensorLinCurve", True)(0))
+                                             CType(frm.Controls.Find("cmdSensorLinCurve", True)(0), Button).PerformClick()
+                                             Assert.Equal(1, ShownCurve())
+                                             ShowPageOf(frm.Controls.Find("cmdChannelLinCurve", True)(0))
+                                             CType(frm.Controls.Find("cmdChannelLinCurve", True)(0), Button).PerformClick()
+                                             Assert.Equal(2, ShownCurve())
+                                         Finally
+                                             frm2DCurve(0)?.Close()
+                                             frm.Close()
+                                         End Try
+                                     End Sub)
     End Sub
 
     ''' <summary>
@@ -130,6 +197,122 @@ Public Class ConfigMenuTests
                                                                  Sub(frm) Assert.Equal({"5", "2000"}, {CType(frm, frmConfigCANopen).txtCanOpenConfig(0).Text, CType(frm, frmConfigCANopen).txtCanOpenConfig(1).Text}),
                                                                  "_txtCanOpenConfig_1", "1500", 23763))
                           End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' CANopen, EDS file of the settings: the communication objects with the unit's values (the
+    ''' heartbeat time 100 ms) and no parameters. EDS file of the parameters (no mask): asked first,
+    ''' No writes nothing, Yes adds every parameter as a manufacturer object with its value.
+    ''' </summary>
+    <Fact>
+    Public Sub CanOpenEdsFilesHoldTheSettingsAndOnAskingTheParameters()
+        Dim sSettings As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".eds")
+        Dim sParameters As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".eds")
+        Try
+            oOnline.RunOnline(Sub()
+                                  Dim frm As Form = OpenByMenu("MenuItemCANopen")
+                                  Dim sFile As String = sSettings
+                                  Dim sBoxes As New List(Of String)
+                                  Try
+                                      Dim tmrUser As Timer = OnlineToolTests.BoxUser(sBoxes, Sub() FileMenuTests.EnterFileName(Application.OpenForms.Cast(Of Form)().Last(), sFile), "No", "Yes")
+                                      Try
+                                          tmrUser.Start()
+                                          CType(frm.Controls.Find("_cmdEDSFile_0", True)(0), Button).PerformClick()
+                                          sFile = sParameters
+                                          CType(frm.Controls.Find("_cmdEDSFile_1", True)(0), Button).PerformClick()
+                                          Assert.False(File.Exists(sParameters))
+                                          CType(frm.Controls.Find("_cmdEDSFile_1", True)(0), Button).PerformClick()
+                                      Finally
+                                          tmrUser.Dispose()
+                                      End Try
+                                      Assert.Equal({sLanguage(1264), sLanguage(1264)}, sBoxes)
+                                  Finally
+                                      frm.Close()
+                                  End Try
+                              End Sub)
+            ' The lines of section sName of the file sEds.
+            Dim Section = Function(sEds As String, sName As String) File.ReadAllLines(sEds).SkipWhile(Function(s) s <> sName).TakeWhile(Function(s) s <> "").ToArray()
+            Assert.Contains("DefaultValue=100", Section(sSettings, "[1017]"))
+            Assert.Empty(Section(sSettings, "[ManufacturerObjects]"))
+            Assert.Contains("ParameterName=Engine speed", Section(sParameters, "[2001]"))
+            Assert.Contains("DefaultValue=15000", Section(sParameters, "[2001]"))
+        Finally
+            File.Delete(sSettings)
+            File.Delete(sParameters)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' CANopen: the CANopen and emergency switches write the unit's switches (emergency off locks
+    ''' its inhibit time); the receive page's buttons hand over to the bit collection, sensor and
+    ''' switch windows.
+    ''' </summary>
+    <Fact>
+    Public Sub CanOpenSwitchesReachTheUnitAndItsButtonsOpenTheWindows()
+        oOnline.RunOnline(Sub()
+                              Dim frm As frmConfigCANopen = CType(OpenByMenu("MenuItemCANopen"), frmConfigCANopen)
+                              Try
+                                  HandlerTests.Raise(frm.chkCanOpenOn, "OnClick", EventArgs.Empty)
+                                  HandlerTests.Raise(frm.chkEMCYOn, "OnClick", EventArgs.Empty)
+                                  Assert.Equal({0.0, 0.0}, {OnlineToolTests.UnitValue(23760), OnlineToolTests.UnitValue(23765)})
+                                  Assert.False(frm.txtEMCYInhibitTime.Enabled)
+                                  HandlerTests.Raise(frm.chkCanOpenOn, "OnClick", EventArgs.Empty)
+                                  HandlerTests.Raise(frm.chkEMCYOn, "OnClick", EventArgs.Empty)
+                                  Assert.Equal({1.0, 1.0}, {OnlineToolTests.UnitValue(23760), OnlineToolTests.UnitValue(23765)})
+                                  frm.tabCanOpenConfig.SelectedIndex = 1
+                                  ' The LEDs of the windows' lists and the desktop font, as the start makes them.
+                                  If myLEDs.Count = 0 Then InitLED()
+                                  sDesktopFont.sName = sFontMSSansSerif
+                                  sDesktopFont.wSize = 8
+                                  Assert.Equal({"frmConfigBitCollection", "frmSensorConfig", "frmConfigSwitchFunctions"}, WindowsOpenedBy(frm.cmdBitColl, frm.cmdSensor, frm.cmdSwitch))
+                              Finally
+                                  For Each frmChild As Form In gfrmMain.MdiChildren
+                                      frmChild.Close()
+                                  Next
+                                  sDesktopFont = Nothing
+                              End Try
+                          End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' CANopen on a unit with transmit PDOs and node number parameters (offline): the PDO file
+    ''' lists the PDO switched on with its COB-ID, length and assigned parameter; the node number
+    ''' dialog writes a node number entered and, closed, asks to reset the unit (No).
+    ''' </summary>
+    <Fact>
+    Public Sub CanOpenPdoFileAndNodeNumberDialog()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".txt")
+        Try
+            OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                         Sub()
+                                             ModuleConfigTests.LoadDefinition("[ParameterList]", "1;Engine speed;rpm;1;1;0;65535;0;6553.5;1;15000",
+                                                                              "21766;CANopen node number 0;;2;2;1;127;1;127;0;5", "21767;CANopen node number 1;;2;2;1;127;1;127;0;6",
+                                                                              "23767;CANopen extended node number;;2;2;0;127;0;127;0;0", "24000;TPDO 1 on;;2;2;0;1;0;1;0;1",
+                                                                              "24020;TPDO 1 COB-ID;;2;2;0;2047;0;2047;0;384", "24040;TPDO 1 length;;2;2;0;8;0;8;0;2",
+                                                                              "24100;TPDO 1 parameter 1;;2;2;0;65535;0;65535;0;1", "",
+                                                                              "[InOutList]", "lCANopenTPDOOn=24000", "lCANopenTPDOID=24020", "lCANopenTPDOTelLen=24040", "lCANopenTPDOAssign=24100", "")
+                                             For Each oValue In {(24000, 1), (24020, 384), (24040, 2), (24100, 1), (21766, 5)}
+                                                 sParams(Params.ParamExist(oValue.Item1)).fValue = oValue.Item2
+                                             Next
+                                             Dim frm As frmConfigCANopen = CType(OpenByMenu("MenuItemCANopen"), frmConfigCANopen)
+                                             Try
+                                                 Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sFile), AddressOf frm.cmdExplPDOsFile.PerformClick))
+                                                 Assert.Equal({sLanguage(1358) & sLanguage(404)},
+                                                              OptionsToolTests.ClickAndAnswer(Of frmSetCanNodeNumber)(AddressOf frm.cmdSetNodeNumber.PerformClick,
+                                                                                                                      Sub(dlg)
+                                                                                                                          dlg._txtCanOpenConfig_0.Text = "12"
+                                                                                                                          HandlerTests.Raise(dlg._txtCanOpenConfig_0, "OnKeyPress", New KeyPressEventArgs(ChrW(Keys.Enter)))
+                                                                                                                          dlg.BeginInvoke(New Action(AddressOf dlg.cmdClose.PerformClick))
+                                                                                                                      End Sub, "No"))
+                                                 Assert.Equal(12.0, sParams(Params.ParamExist(21766)).fValue)
+                                             Finally
+                                                 frm.Close()
+                                             End Try
+                                         End Sub)
+            Assert.Equal({"TPDO 1", "COB-ID 0x180$NODEID", "Len 2", "", "1", "1", "Engine speed"}, File.ReadAllLines(sFile).Skip(1).SelectMany(Function(s) s.Split(ChrW(9))))
+        Finally
+            File.Delete(sFile)
+        End Try
     End Sub
 
     ''' <summary>
