@@ -69,7 +69,7 @@ Public Class OptionsToolTests
         oOnline.RunOnline(Sub()
                               GovernorMenuTests.ShowLists()
                               Try
-                                  ClickAndAnswer(Of frmOptions)(gfrmMain.MenuItemOptions, oUser)
+                                  ClickAndAnswer(Of frmOptions)(AddressOf gfrmMain.MenuItemOptions.PerformClick, oUser)
                               Finally
                                   GovernorMenuTests.CloseLists()
                               End Try
