@@ -156,8 +156,10 @@ Public Class ConnectTests
                                                                   End Sub,
                                                                   Sub() gfrmMain.MenuItemOffline_Click(Nothing, Nothing))
                                          End Sub)
-            Assert.Equal({"025803E9._pp"}, sShown)
-            Assert.Equal({"025803E9._pp"}, Directory.GetFiles(sData, "*._pp").Select(Function(s) Path.GetFileName(s)))
+            ' every version beside the program but the deleted one
+            Dim sLeft() As String = Directory.GetFiles(sApplicationPath, "*._pp").Select(Function(s) Path.GetFileName(s)).Where(Function(s) s <> "07D003E9._pp").OrderBy(Function(s) s).ToArray()
+            Assert.Equal(sLeft, sShown.OrderBy(Function(s) s))
+            Assert.Equal(sLeft, Directory.GetFiles(sData, "*._pp").Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s))
         Finally
             sApplicationDataPath = sOldData
             Directory.Delete(sData, True)
