@@ -468,6 +468,7 @@ Partial Friend Class frmCrankSpeed
 			GetFFT()
 			bFFTSample = True
 			PaintFourierAmplitude()
+			PaintFourierCurve()
 		End If
 	End Sub
 

@@ -525,6 +525,9 @@ Partial Friend Class frmCrankSpeed
             If oMin IsNot Nothing Then txtMin.SetIndex(oMin, i)
         Next
         wInjectExamineSetNumber = Kommunikation.GetNewSetNumber()
+        ' The unit's cylinders of both banks (timing marks, speed analysis)
+        wCylinder(0) = CShort(ParValue(sMVCNumber.lCylBankA))
+        wCylinder(1) = CShort(ParValue(sMVCNumber.lCylBankB))
 
         sGraphOut.fGraphMin(0) = GetRegistry(sSection, "LimitCrankMin", 0.0#)
         sGraphOut.fGraphMax(0) = GetRegistry(sSection, "LimitCrankMax", 720.0#)
@@ -535,6 +538,7 @@ Partial Friend Class frmCrankSpeed
         chkFourierCurve.CheckState = CType(CInt(GetRegistry(sSection, "FourierCurve", "0")), CheckState)
         chkShowTiming.CheckState = CType(CInt(GetRegistry(sSection, "ShowTiming", "0")), CheckState)
         sSpeed.wSampleSize = CShort(GetRegistry(sSection, "SampleSize", "1"))
+        InitSpeedExamination(sSpeed.wSampleSize)
         wAverageFilterSize = CShort(GetRegistry(sSection, "AverageFilter", "1"))
 
         txtSpeedRange.Text = CStr(fSpeedRange)

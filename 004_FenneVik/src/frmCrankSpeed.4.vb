@@ -229,11 +229,11 @@ Partial Friend Class frmCrankSpeed
 			sSample.fToothFilterSpeed(i) = sSample.fInjectSpeed(i) + fOffset
 			sSample.fToothFilterSpeed((sSample.wRevTeethNumber / 2) + i) = sSample.fInjectSpeed(i + (sSample.wRevTeethNumber / 2)) + fOffset
 			
-			fchaToothFilterSpeed(i) = sSample.fToothFilterSpeed(i) - fAverageSpeed
-			fchaToothFilterSpeed((sSample.wRevTeethNumber / 2) + i) = sSample.fInjectSpeed(i + (sSample.wRevTeethNumber / 2)) + fOffset - fAverageSpeed
+			fchaToothFilterSpeed(i) = sSample.fToothFilterSpeed(i)
+			fchaToothFilterSpeed((sSample.wRevTeethNumber / 2) + i) = sSample.fInjectSpeed(i + (sSample.wRevTeethNumber / 2)) + fOffset
 		Next i
 		sSample.fToothFilterSpeed((sSample.wRevTeethNumber)) = sSample.fToothFilterSpeed(0)
-		fchaToothFilterSpeed((sSample.wRevTeethNumber)) = sSample.fToothFilterSpeed(0) - fAverageSpeed
+		fchaToothFilterSpeed((sSample.wRevTeethNumber)) = sSample.fToothFilterSpeed(0)
 		
 		chaGraph.ChartGroups(0).ChartData(4).X.CopyDataIn((fCrankAngle))
 		chaGraph.ChartGroups(0).ChartData(4).Y.CopyDataIn((fchaToothFilterSpeed))
@@ -262,10 +262,10 @@ Partial Friend Class frmCrankSpeed
 			Next i
 			' wFilterSize must be at least 1. The text box clamps it to 1..n-1.
 			sSample.fAverageSpeed(y) = fSum / wFilterSize
-			fchaAverageSpeed(y) = sSample.fAverageSpeed(y) - fAverageSpeed
+			fchaAverageSpeed(y) = sSample.fAverageSpeed(y)
 		Next y
 		sSample.fAverageSpeed(sSample.wRevTeethNumber) = sSample.fAverageSpeed(0)
-		fchaAverageSpeed(sSample.wRevTeethNumber) = sSample.fAverageSpeed(0) - fAverageSpeed
+		fchaAverageSpeed(sSample.wRevTeethNumber) = sSample.fAverageSpeed(0)
 		
 		chaGraph.ChartGroups(0).ChartData(3).X.CopyDataIn((fCrankAngle))
 		chaGraph.ChartGroups(0).ChartData(3).Y.CopyDataIn((fchaAverageSpeed))

@@ -41,9 +41,8 @@ Partial Friend Class frmCrankSpeed
         Return True
     End Function
 
-    ''' <summary>Switches the unit's speed sampling off.</summary>
+    ''' <summary>Switches the unit's speed sampling off; the last sample stays, to be saved.</summary>
     Private Function DisableSpeedSample() As Boolean
-        bSpeedSample = False
         Return True
     End Function
 
@@ -56,7 +55,8 @@ Partial Friend Class frmCrankSpeed
     ''' The tooth times of one cycle (720 degrees, two revolutions of the four-stroke unit): from
     ''' sData (tab separated ticks, first the timer clock) or, when sData is empty, from the unit's
     ''' reply (count word, timer clock long, one tick long per tooth); the tooth speeds follow from
-    ''' the ticks (TicksToSpeed).
+    ''' the ticks (TicksToSpeed); the filters and the speed analysis follow, as in LoadSample, and while
+    ''' recording (Rec Off shown) the sample is appended to the file.
     ''' </summary>
     Private Sub ReadSpeedSample(ByVal sData As String)
         Dim oTicks As New List(Of Integer)
@@ -98,6 +98,10 @@ Partial Friend Class frmCrankSpeed
         sGraphOut.fGraphMax(1) = fAverageSpeed + fSpeedRange
         sGraphOut.fGraphMin(1) = fAverageSpeed - fSpeedRange
         bSpeedSample = True
+        If chkToothFilter.CheckState = CheckState.Checked Then ToothFilter()
+        If chkAverageFilter.CheckState = CheckState.Checked Then AverageFilter(wAverageFilterSize)
+        If chkMisfire.CheckState = CheckState.Checked Then SpeedAnalysis()
+        If bRecordingOn Then SaveSample()
     End Sub
 
     ''' <summary>
@@ -129,24 +133,20 @@ Partial Friend Class frmCrankSpeed
         sSpeed.wEvalSize = CShort(wCyl)
     End Sub
 
-    ''' <summary>The revolution in the chart: tooth speeds over the crank angle, the mean speed, the cylinder speeds.</summary>
+    ''' <summary>The revolution in the chart: tooth speeds over the crank angle and the cylinder speeds (the filters draw their own).</summary>
     Private Sub PaintSpeedAnalysis()
         Dim n As Integer = sSample.wRevTeethNumber
         If n < 1 Or sSample.fInjectSpeed Is Nothing Then Exit Sub
         With chaGraph
             .ChartArea.AxisY.Min = sGraphOut.fGraphMin(1)
             .ChartArea.AxisY.Max = sGraphOut.fGraphMax(1)
-            Dim fX(n) As Double, fY(n) As Double, fAv(n) As Double
+            Dim fX(n) As Double, fY(n) As Double
             For i As Integer = 0 To n
                 fX(i) = fCrankAngle(i)
                 fY(i) = sSample.fInjectSpeed(i)
-                fAv(i) = fAverageSpeed
             Next
             With .ChartGroups(0).ChartData(kchaOriginalIndex)
                 .X.CopyDataIn(fX) : .Y.CopyDataIn(fY) : .PointData.Length = n + 1
-            End With
-            With .ChartGroups(0).ChartData(kchaAverageIndex)
-                .X.CopyDataIn(fX) : .Y.CopyDataIn(fAv) : .PointData.Length = n + 1
             End With
             If sSpeed.wEvalSize > 0 Then
                 Dim fCX(sSpeed.wEvalSize - 1) As Double, fCY(sSpeed.wEvalSize - 1) As Double
@@ -180,13 +180,28 @@ Partial Friend Class frmCrankSpeed
         Next
     End Sub
 
-    ''' <summary>Begin of injection of each cylinder (set wInjectExamineSetNumber) as vertical lines over the revolution.</summary>
+    ''' <summary>The Fourier curve: the speed rebuilt from the orders 0 to wOrderMax of the spectrum (sFFT) over the crank angle.</summary>
+    Private Sub PaintFourierCurve()
+        Dim n As Integer = sSample.wRevTeethNumber
+        If sFFT Is Nothing Then Exit Sub
+        ReDim fCrankSpeedFourier(n)
+        For i As Integer = 0 To n
+            For k As Integer = 0 To Math.Min(wOrderMax, UBound(sFFT))
+                fCrankSpeedFourier(i) += sFFT(k).fAmplitude * Math.Cos(2 * Math.PI * k * i / n + sFFT(k).fPhi * Math.PI / 180)
+            Next
+        Next
+        With chaGraph.ChartGroups(0).ChartData(kchaCrankSpeedFourierIndex)
+            .X.CopyDataIn(fCrankAngle) : .Y.CopyDataIn(fCrankSpeedFourier) : .PointData.Length = n + 1
+        End With
+    End Sub
+
+    ''' <summary>Begin of injection of each cylinder, bank A then bank B (set wInjectExamineSetNumber), as vertical lines over the revolution.</summary>
     Private Sub UpdateInjectionTiming()
-        Dim wCyl As Integer = wCylinder(0)
+        Dim wCyl As Integer = wCylinder(0) + wCylinder(1)
         If wCyl < 1 Or sMVCNumber.lBeginCorr Is Nothing Then Exit Sub
         Dim fX(3 * wCyl - 1) As Double, fY(3 * wCyl - 1) As Double
         For c As Integer = 0 To wCyl - 1
-            Dim lIndex As Integer = GetParamIndexOfNumber(sMVCNumber.lBeginCorr(0) + c)
+            Dim lIndex As Integer = GetParamIndexOfNumber(If(c < wCylinder(0), sMVCNumber.lBeginCorr(0) + c, sMVCNumber.lBeginCorr(1) + c - wCylinder(0)))
             Dim fAngle As Double = c * If(bTwoOrFourStroke, 360, 720) / wCyl + If(lIndex > 0, sParams(lIndex).fValue, 0)
             fX(3 * c) = fAngle : fY(3 * c) = chaGraph.ChartArea.AxisY.Min
             fX(3 * c + 1) = fAngle : fY(3 * c + 1) = chaGraph.ChartArea.AxisY.Max

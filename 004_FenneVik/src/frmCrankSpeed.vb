@@ -151,9 +151,9 @@ Partial Friend Class frmCrankSpeed
 
             ' The window is kept between 1 and one less than the teeth per revolution. With 60
             ' teeth the largest window is 59.
-            If wAverageFilterSize < 1 Then wAverageFilterSize = 1
             If wAverageFilterSize > sSample.wRevTeethNumber - 1 Then _
                 wAverageFilterSize = CShort(sSample.wRevTeethNumber - 1)
+            If wAverageFilterSize < 1 Then wAverageFilterSize = 1
             txtAverageFilter.Text = wAverageFilterSize
             AverageFilter(wAverageFilterSize)
             ' Series indexes are fixed: 0 original, 1 injection timing, 3 average filter, 4 tooth

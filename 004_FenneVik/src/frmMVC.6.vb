@@ -100,11 +100,13 @@ Partial Friend Class frmMVC
         CylMaskShow()
     End Sub
 
-    ''' <summary>The corrections of cylinder wCyl (over both banks) in the correction boxes; it becomes the selected one.</summary>
+    ''' <summary>The corrections of cylinder wCyl (over both banks, within bank B with bSelectBankBOrA) in the correction boxes; it becomes the selected one.</summary>
     Private Sub SetCorrection(ByVal wCyl As Short)
         Dim sCyl As struct_cyl_param
         If wCyl < 0 Then Exit Sub
-        If wCyl < wCylinderBankA And sCylParamsBankA IsNot Nothing Then
+        If bSelectBankBOrA AndAlso sCylParamsBankB IsNot Nothing AndAlso wCyl <= UBound(sCylParamsBankB) Then
+            sCyl = sCylParamsBankB(wCyl)
+        ElseIf wCyl < wCylinderBankA And sCylParamsBankA IsNot Nothing Then
             sCyl = sCylParamsBankA(wCyl)
         ElseIf sCylParamsBankB IsNot Nothing AndAlso wCyl - wCylinderBankA <= UBound(sCylParamsBankB) AndAlso wCyl >= wCylinderBankA Then
             sCyl = sCylParamsBankB(wCyl - wCylinderBankA)

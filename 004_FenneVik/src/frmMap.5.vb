@@ -754,6 +754,16 @@ Partial Friend Class frmMap
 	Private Sub Chrt3D_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Chrt3D.Paint
 		If bMapFormInit Or bRotate Then Exit Sub
 		Paint3DCursor()
+		If Not chkCornerPoints.Checked Then Exit Sub
+		' The map's points marked on the chart
+		Dim px, py As Integer
+		With fMapValue(wMapIndex)
+			For ix As Integer = 0 To wUsedPointsX - 1
+				For iy As Integer = 0 To wUsedPointsY - 1
+					If Chrt3D.ChartGroups(0).ChartData.DataCoordToCoord(.X(ix), .Y(iy), .z(ix, iy), px, py) Then e.Graphics.FillRectangle(Brushes.Black, px - 3, py - 3, 7, 7)
+				Next
+			Next
+		End With
 	End Sub
 
 	''' <summary>

@@ -85,6 +85,7 @@ Partial Friend Class frmMap
                     oUnits(a).Text = If(lIndex > 0, sParams(lIndex).sUnit, "")
                 Next
                 chkGridMode.CheckState = CType(CInt(GetRegistry(sSection, "Grid", CInt(chkGridMode.CheckState))), CheckState)
+                wMapMode = If(chkGridMode.Checked, kCornerMode, kGridMode)
                 chkCornerPoints.CheckState = CType(CInt(GetRegistry(sSection, "Points", CInt(chkCornerPoints.CheckState))), CheckState)
                 chkInterpol.CheckState = CType(CInt(GetRegistry(sSection, "Intpol", CInt(chkInterpol.CheckState))), CheckState)
                 chkActivateMap.Visible = (.lActivateParam <> 0)
@@ -187,7 +188,8 @@ Partial Friend Class frmMap
 
     ''' <summary>
     ''' The map over a regular grid between the X/Y limits (txtMin/txtMax), interpolated between
-    ''' the used points (Intpol3D), for the chart.
+    ''' the used points (Intpol3D), for the chart: a mesh of its grid lines in the mode of chkGridMode,
+    ''' else the filled surface.
     ''' </summary>
     Private Sub CalculateMap()
         Try
@@ -205,6 +207,8 @@ Partial Friend Class frmMap
                     fMapGrid(ix, iy) = MapValueAt(fX, fY)
                 Next
             Next
+            Chrt3D.ChartGroups(0).Elevation.IsMeshed = (wMapMode = kCornerMode)
+            Chrt3D.ChartGroups(0).Elevation.IsShaded = (wMapMode <> kCornerMode)
             Chrt3D.ChartGroups(0).ChartData.SetGrid = New C1.Win.C1Chart3D.Chart3DDataSetGrid(Graph(0).g_min, Graph(1).g_min, (Graph(0).g_max - Graph(0).g_min) / kSteps, (Graph(1).g_max - Graph(1).g_min) / kSteps, fMapGrid)
         Catch ex As Exception
             MessageBox.Show(ex.ToString)

@@ -386,7 +386,7 @@ Partial Friend Class frmTheseus
             End If
 
 
-            If bPowerInkW Then
+            If bShowPowerInkW Then
 
                 For wCount = 1 To wGenCount
                     ' The rated kW parameters lie one per node in consecutive numbers, starting

@@ -2,10 +2,17 @@ Imports System.Reflection
 Imports FenneVik
 
 ''' <summary>
-''' The ECU test's log file as a script run writes it, and the valve bars of Grafik > Magnetventile
-''' as PaintBank hands them to the chart.
+''' The ECU test's log file as a script run writes it, and Grafik > Magnetventile: the valve bars
+''' as PaintBank hands them to the chart, and online on the device stand-in (as OnlineToolTests).
 ''' </summary>
 Public Class EcuLogMvcTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+    End Sub
 
     ''' <summary>
     ''' Options > ECU Test: a script opened and run (Run on the toolbar, then tmrEcuTest's ticks) writes its log
@@ -41,6 +48,21 @@ Public Class EcuLogMvcTests
             sLogFile = ""
             Directory.Delete(sDir, True)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Grafik > Magnetventile online: a bank B cylinder button shows that cylinder's begin and
+    ''' period corrections as the unit holds them (bank B cylinder 3: 5526, 5536).
+    ''' </summary>
+    <Fact>
+    Public Sub MvcBankBButtonShowsThatCylindersCorrections()
+        GraphTests.RunMenu(oOnline, Function() gfrmMain.MenuItemMVC,
+                           Sub()
+                               ' the buttons take their place when the window is drawn (cmdPos)
+                               Application.DoEvents()
+                               gfrmMVC.cmdBankB(2).PerformClick()
+                               Assert.Equal({"1.5", "-1.0"}, {gfrmMVC.txtBeginCorrZ(0).Text, gfrmMVC.txtPeriodCorrZ(0).Text})
+                           End Sub, 5526, 5536)
     End Sub
 
     ''' <summary>

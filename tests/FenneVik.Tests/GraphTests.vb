@@ -123,6 +123,68 @@ Public Class GraphTests
                 4400, 4401, 4402, 4403, 4404, 4405, 4410, 4411, 4412, 4413, 4414, 4415)
     End Sub
 
+    ''' <summary>
+    ''' Kennlinie > Einfügen, the 800 rpm column selected: the new point lies halfway to the next
+    ''' one (the questions of the linked curve and of the last point lost taken as Yes, as in
+    ''' command mode), and Send writes it to the unit (which gets its curve back after).
+    ''' </summary>
+    <Fact>
+    Public Sub CurveInsertPutsThePointHalfwayToTheNextAndSendsIt()
+        Dim lNumbers() As Integer = {4401, 4402, 4403, 4404, 4405, 4411, 4412, 4413, 4414, 4415}
+        RunMenu(oOnline, Function() gfrmMain.MenuItemCurve,
+                Sub()
+                    Dim fOld() As Double = lNumbers.Select(Function(l) OnlineToolTests.UnitValue(l)).ToArray()
+                    bInCommandMode = True
+                    Try
+                        With frm2DCurve(0)
+                            .cmdEditValues.PerformClick()
+                            .FlxGrd.Select(1, 1)
+                            .cmdInsert.PerformClick()
+                            .cmdSendData.PerformClick()
+                        End With
+                        Assert.Equal({New Double() {800, 900, 1000, 1200, 1500, 1800}, New Double() {30, 42.5, 55, 75, 90, 95}}, CurvePoints(frm2DCurve(0)))
+                        Assert.Equal({900.0, 1000.0, 42.5, 55.0}, {4401, 4402, 4411, 4412}.Select(Function(l) OnlineToolTests.UnitValue(l)))
+                    Finally
+                        bInCommandMode = False
+                        For i As Integer = 0 To lNumbers.Length - 1
+                            SetValue(lNumbers(i), fOld(i))
+                        Next
+                    End Try
+                End Sub)
+    End Sub
+
+    ''' <summary>The pixels of oControl as it draws itself, counted where bCount holds.</summary>
+    Private Shared Function Pixels(ByVal oControl As Control, ByVal bCount As Func(Of Drawing.Color, Boolean)) As Integer
+        Using oBitmap As New Drawing.Bitmap(oControl.Width, oControl.Height)
+            oControl.DrawToBitmap(oBitmap, New Drawing.Rectangle(0, 0, oBitmap.Width, oBitmap.Height))
+            Return (From x In Enumerable.Range(0, oBitmap.Width) From y In Enumerable.Range(0, oBitmap.Height) Where bCount(oBitmap.GetPixel(x, y))).Count()
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Kennfeld: Gittermodus draws the map as the mesh of its grid lines instead of the filled
+    ''' surface; Eckpunkte marks its used points (7 x 7 pixels each): 3 x 2, as the row at the
+    ''' load's largest value counts as free (GetUsedPointsY).
+    ''' </summary>
+    <Fact>
+    Public Sub MapGridModeDrawsTheMeshAndCornerPointsMarkThePoints()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemMap,
+                Sub()
+                    Dim frm As frmMap = frm3DMap(0)
+                    Dim oChart As Control = frm.Controls.Find("Chrt3D", True)(0)
+                    Dim bWhite As Func(Of Drawing.Color, Boolean) = Function(c) c.ToArgb() = Drawing.Color.White.ToArgb()
+                    Dim bBlack As Func(Of Drawing.Color, Boolean) = Function(c) c.ToArgb() = Drawing.Color.Black.ToArgb()
+                    Dim lFilled As Integer = Pixels(oChart, bWhite)
+                    frm.chkGridMode.CheckState = CheckState.Checked
+                    Assert.InRange(Pixels(oChart, bWhite) - lFilled, oChart.Width * oChart.Height \ 3, Integer.MaxValue)
+                    frm.chkGridMode.CheckState = CheckState.Unchecked
+                    Assert.Equal(0, Pixels(oChart, bBlack))
+                    frm.chkCornerPoints.CheckState = CheckState.Checked
+                    Assert.Equal(6 * 49, Pixels(oChart, bBlack))
+                    frm.chkCornerPoints.CheckState = CheckState.Unchecked
+                End Sub)
+    End Sub
+
     ''' <summary>Kennlinie after Regler > Zugriff took full access away: the points show, greyed and locked.</summary>
     <Fact>
     Public Sub CurveWithoutFullAccessShowsItsPointsLocked()

@@ -58,6 +58,28 @@ Public Class ToolWindowTests
     End Sub
 
     ''' <summary>
+    ''' Theseus, Leistung in kW checked: when the generator list is read anew (the unit's list of
+    ''' generators changed), the rated kW of each generator comes from the unit (generator 1: 2131).
+    ''' </summary>
+    <Fact>
+    Public Sub TheseusPowerInkWReadsEachGeneratorsRatedkW()
+        oOnline.RunOnline(Sub()
+                              Dim frm As New frmTheseus()
+                              Try
+                                  frm.Show()
+                                  frm.chkPowerInkW.CheckState = CheckState.Checked
+                                  Assert.True(SetValue(4501, 2))
+                                  frm.MainLoop()
+                                  Assert.Equal(450.0, sParams(GetParamIndexByNumber(2131)).fValue)
+                              Finally
+                                  SetValue(4501, 7)
+                                  frm.Close()
+                                  frm.Dispose()
+                              End Try
+                          End Sub, 2131)
+    End Sub
+
+    ''' <summary>
     ''' Zuendspulen: the cylinder boxes follow a changed activation word, and a box clicked writes
     ''' its cylinder's bit to the unit.
     ''' </summary>

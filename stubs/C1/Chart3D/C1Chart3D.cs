@@ -1,6 +1,7 @@
 // Stand-in for ComponentOne C1.Win.C1Chart3D: a plain renderer for the 3-D map chart. It holds the view, style and
 // contour settings the parts set and a grid of Z values per group (ChartData.SetGrid); it draws its frame
-// and, when a grid is present, a zoned colour map of it seen from above. SaveChartToString/PropBag keep the text.
+// and, when a grid is present, a zoned colour map of it seen from above: its cells filled (Elevation.IsShaded)
+// and/or outlined as a mesh (Elevation.IsMeshed). SaveChartToString/PropBag keep the text.
 using System;
 using System.Collections.Generic;
 using System.ComponentModel;
@@ -42,6 +43,8 @@ namespace C1.Win.C1Chart3D
 		public Chart3DStyle Style { get; } = new Chart3DStyle();
 	}
 	public class Chart3DContour { public bool IsZoned { get; set; } public int NumLevels { get; set; } = 10; public bool IsContoured { get; set; } }
+	/// <summary>How the surface is drawn: its cells filled (shaded) and/or its grid lines (meshed).</summary>
+	public class Chart3DElevation { public bool IsMeshed { get; set; } public bool IsShaded { get; set; } = true; }
 	public class Chart3DContourStylesCollection { public ColorSetEnum ColorSet { get; set; } }
 
 	/// <summary>A grid of Z values over X and Y ranges.</summary>
@@ -64,6 +67,15 @@ namespace C1.Win.C1Chart3D
 			x = X0 + ix * DX; y = Y0 + iy * DY; z = Z[ix, iy];
 			return true;
 		}
+		/// <summary>The pixel of the chart where the data point x, y lies, on the map seen from above (z is not needed there).</summary>
+		public bool DataCoordToCoord(double x, double y, double z, ref int px, ref int py)
+		{
+			if (Z == null || Owner == null) return false;
+			Rectangle r = Owner.PlotRect;
+			int nx = Z.GetLength(0), ny = Z.GetLength(1);
+			px = r.Left + (int)(((x - X0) / DX + 0.5) * r.Width / nx); py = r.Bottom - (int)(((y - Y0) / DY + 0.5) * r.Height / ny);
+			return true;
+		}
 	}
 	/// <summary>Z values over an even grid: X from x0 in steps of dx, Y from y0 in steps of dy.</summary>
 	public class Chart3DDataSetGrid
@@ -71,7 +83,7 @@ namespace C1.Win.C1Chart3D
 		internal double X0, Y0, DX, DY; internal double[,] Z;
 		public Chart3DDataSetGrid(double x0, double y0, double dx, double dy, double[,] z) { X0 = x0; Y0 = y0; DX = dx; DY = dy; Z = z; }
 	}
-	public class Chart3DGroup { public Chart3DContour Contour { get; } = new Chart3DContour(); public Chart3DData ChartData { get; } = new Chart3DData(); }
+	public class Chart3DGroup { public Chart3DContour Contour { get; } = new Chart3DContour(); public Chart3DElevation Elevation { get; } = new Chart3DElevation(); public Chart3DData ChartData { get; } = new Chart3DData(); }
 	public class Chart3DGroups
 	{
 		readonly List<Chart3DGroup> _groups = new List<Chart3DGroup>();
@@ -118,8 +130,9 @@ namespace C1.Win.C1Chart3D
 					{
 						double f = hi > lo ? (z[ix, iy] - lo) / (hi - lo) : 0;
 						Color c = ChartGroups.ContourStyles.ColorSet == ColorSetEnum.GrayScale ? Color.FromArgb((int)(255 * f), (int)(255 * f), (int)(255 * f)) : HueColor(f);
-						using (SolidBrush b = new SolidBrush(c))
-							g.FillRectangle(b, r.Left + ix * r.Width / nx, r.Bottom - (iy + 1) * r.Height / ny, r.Width / nx + 1, r.Height / ny + 1);
+						Rectangle rCell = new Rectangle(r.Left + ix * r.Width / nx, r.Bottom - (iy + 1) * r.Height / ny, r.Width / nx + 1, r.Height / ny + 1);
+						if (ChartGroups[0].Elevation.IsShaded) using (SolidBrush b = new SolidBrush(c)) g.FillRectangle(b, rCell);
+						if (ChartGroups[0].Elevation.IsMeshed) using (Pen p = new Pen(ChartGroups[0].Elevation.IsShaded ? Color.Black : c)) g.DrawRectangle(p, rCell);
 					}
 			}
 			if (ChartArea.Style.Border.BorderStyle != BorderStyleEnum.None) g.DrawRectangle(Pens.Gray, r);
