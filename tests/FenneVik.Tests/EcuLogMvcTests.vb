@@ -66,6 +66,29 @@ Public Class EcuLogMvcTests
     End Sub
 
     ''' <summary>
+    ''' Grafik > Magnetventile online, masks: the mask box writes the unit's mask switch and shows
+    ''' the cylinder boxes; a cylinder box checked writes its bit into its bank's mask (bank A
+    ''' cylinder 2: bit 1 of 5542, bank B cylinder 3: bit 2 of 5543), unchecked takes it out.
+    ''' </summary>
+    <Fact>
+    Public Sub MvcMasksWriteTheCylinderBitsToTheUnit()
+        GraphTests.RunMenu(oOnline, Function() gfrmMain.MenuItemMVC,
+                           Sub()
+                               Application.DoEvents()
+                               gfrmMVC.chkMask(0).CheckState = CheckState.Checked
+                               Assert.Equal(1.0, OnlineToolTests.UnitValue(5546))
+                               Assert.True(gfrmMVC.chkBankA(1).Visible)
+                               gfrmMVC.chkBankA(1).CheckState = CheckState.Checked
+                               gfrmMVC.chkBankB(2).CheckState = CheckState.Checked
+                               Assert.Equal({2.0, 4.0}, {OnlineToolTests.UnitValue(5542), OnlineToolTests.UnitValue(5543)})
+                               For Each oBox As CheckBox In {gfrmMVC.chkBankA(1), gfrmMVC.chkBankB(2), gfrmMVC.chkMask(0)}
+                                   oBox.CheckState = CheckState.Unchecked
+                               Next
+                               Assert.Equal({0.0, 0.0, 0.0}, {OnlineToolTests.UnitValue(5542), OnlineToolTests.UnitValue(5543), OnlineToolTests.UnitValue(5546)})
+                           End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Grafik > Magnetventile with two cylinders: each bar runs from the cylinder's begin (main
     ''' begin plus its correction) over its period (main period plus its correction), as the
     ''' window's timer takes the values read (ReadValveValues) and paints them (PaintValves).

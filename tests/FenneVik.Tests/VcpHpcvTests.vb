@@ -1,7 +1,8 @@
 Imports FenneVik
 
 ''' <summary>
-''' Grafik > Theseus VCP online on the device stand-in: the window keeps asking the unit for captures.
+''' Grafik > Theseus VCP online on the device stand-in: the window keeps asking the unit for captures
+''' and shows the curves chosen.
 ''' </summary>
 Public Class VcpHpcvTests
     Implements IClassFixture(Of DeviceFixture)
@@ -10,6 +11,32 @@ Public Class VcpHpcvTests
 
     Public Sub New(ByVal oFixture As DeviceFixture)
         oTool = New OnlineToolTests(oFixture)
+    End Sub
+
+    ''' <summary>
+    ''' With a capture drawn and the sampling stopped, the voltage, current and power boxes hide
+    ''' their curves when unchecked and show them again when checked.
+    ''' </summary>
+    <Fact>
+    Public Sub VcpBoxesHideAndShowTheirCurves()
+        oTool.RunOnline(Sub()
+                            Using frm As New frmVCPNew()
+                                frm.Show()
+                                Dim oWatch As Stopwatch = Stopwatch.StartNew()
+                                Do
+                                    frm.MainLoop()
+                                Loop Until frm.chaGraph.ChartGroups(0).ChartData(0).PointData.Length > 0 Or oWatch.ElapsedMilliseconds > 5000
+                                If frm.cmdStartStop.Text = sLanguage(14) Then frm.cmdStartStop.PerformClick()
+                                Dim oCurves() As C1.Win.C1Chart.ChartDataSeries = {frm.chaGraph.ChartGroups(0).ChartData(0), frm.chaGraph.ChartGroups(1).ChartData(0), frm.chaGraph.ChartGroups(1).ChartData(1)}
+                                Dim oBoxes() As CheckBox = {frm.chkVoltage, frm.chkCurrent, frm.chkPower}
+                                For Each oState In {(CheckState.Unchecked, C1.Win.C1Chart.SeriesDisplayEnum.Hide), (CheckState.Checked, C1.Win.C1Chart.SeriesDisplayEnum.Show)}
+                                    For i As Integer = 0 To 2
+                                        oBoxes(i).CheckState = oState.Item1
+                                        Assert.Equal(oState.Item2, oCurves(i).Display)
+                                    Next
+                                Next
+                            End Using
+                        End Sub)
     End Sub
 
     ''' <summary>
