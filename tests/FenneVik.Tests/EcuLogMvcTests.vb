@@ -2,10 +2,17 @@ Imports System.Reflection
 Imports FenneVik
 
 ''' <summary>
-''' The ECU test's log file as a script run writes it, and the valve bars of Grafik > Magnetventile
-''' as PaintBank hands them to the chart.
+''' The ECU test's log file as a script run writes it, and Grafik > Magnetventile: the valve bars
+''' as PaintBank hands them to the chart, and online on the device stand-in (as OnlineToolTests).
 ''' </summary>
 Public Class EcuLogMvcTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+    End Sub
 
     ''' <summary>
     ''' Options > ECU Test: a script opened and run (Run on the toolbar, then tmrEcuTest's ticks) writes its log
@@ -41,6 +48,44 @@ Public Class EcuLogMvcTests
             sLogFile = ""
             Directory.Delete(sDir, True)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Grafik > Magnetventile online: a bank B cylinder button shows that cylinder's begin and
+    ''' period corrections as the unit holds them (bank B cylinder 3: 5526, 5536).
+    ''' </summary>
+    <Fact>
+    Public Sub MvcBankBButtonShowsThatCylindersCorrections()
+        GraphTests.RunMenu(oOnline, Function() gfrmMain.MenuItemMVC,
+                           Sub()
+                               ' the buttons take their place when the window is drawn (cmdPos)
+                               Application.DoEvents()
+                               gfrmMVC.cmdBankB(2).PerformClick()
+                               Assert.Equal({"1.5", "-1.0"}, {gfrmMVC.txtBeginCorrZ(0).Text, gfrmMVC.txtPeriodCorrZ(0).Text})
+                           End Sub, 5526, 5536)
+    End Sub
+
+    ''' <summary>
+    ''' Grafik > Magnetventile online, masks: the mask box writes the unit's mask switch and shows
+    ''' the cylinder boxes; a cylinder box checked writes its bit into its bank's mask (bank A
+    ''' cylinder 2: bit 1 of 5542, bank B cylinder 3: bit 2 of 5543), unchecked takes it out.
+    ''' </summary>
+    <Fact>
+    Public Sub MvcMasksWriteTheCylinderBitsToTheUnit()
+        GraphTests.RunMenu(oOnline, Function() gfrmMain.MenuItemMVC,
+                           Sub()
+                               Application.DoEvents()
+                               gfrmMVC.chkMask(0).CheckState = CheckState.Checked
+                               Assert.Equal(1.0, OnlineToolTests.UnitValue(5546))
+                               Assert.True(gfrmMVC.chkBankA(1).Visible)
+                               gfrmMVC.chkBankA(1).CheckState = CheckState.Checked
+                               gfrmMVC.chkBankB(2).CheckState = CheckState.Checked
+                               Assert.Equal({2.0, 4.0}, {OnlineToolTests.UnitValue(5542), OnlineToolTests.UnitValue(5543)})
+                               For Each oBox As CheckBox In {gfrmMVC.chkBankA(1), gfrmMVC.chkBankB(2), gfrmMVC.chkMask(0)}
+                                   oBox.CheckState = CheckState.Unchecked
+                               Next
+                               Assert.Equal({0.0, 0.0, 0.0}, {OnlineToolTests.UnitValue(5542), OnlineToolTests.UnitValue(5543), OnlineToolTests.UnitValue(5546)})
+                           End Sub)
     End Sub
 
     ''' <summary>
