@@ -68,11 +68,15 @@
 //       14/15 id conditions (12 bytes each), 16/17 id events (6 bytes each): set -> R / read back.  3 id -> R,
 //       restarts.  A record samples its parameters from its start at its period (config bits 3-4: ms, s, h, d)
 //       into record size (0: RAM) / sample size samples; bit 0 ring keeps the newest, else it stops when full.
-//       1/8/21 id snap -> one block per request of whole samples: time (long, RTC), event (byte, 0), [ms word
-//       when the unit is ms], one word per parameter, event value word (0); an empty block ends the download.
-//       20 id -> flags byte (0), fill word (65535 = full), [events word, protocol byte when bits 9-10 = 1];
-//       9 id -> fill % word, 2 id -> fill % byte, [cycles word, events byte].  7 id snap -> start, state 4 (data)
-//       or 0 (empty).  6 -> R: 0 a record holds data, 1 none.  50 -> comment count byte, length word.
+//       A snapshot record (bits 9-10 = 1) fills its snapshot buffers in order from its start, each over its
+//       before + after seconds; the later buffers stay empty until then.
+//       1/8/21 id snap -> one block per request of whole samples (of snapshot snap of a snapshot record, else
+//       of the record): time (long, RTC), event (byte, 0), [ms word when the unit is ms], one word per
+//       parameter, event value word (0); an empty block ends the download.
+//       20 id -> flags byte (0), fill word (65535 = full), [events word (snapshots taken), protocol byte when
+//       bits 9-10 = 1];  9 id -> fill % word, 2 id -> fill % byte, [cycles word, events byte].  7 id snap ->
+//       the snapshot's start, state 4 (data) or 0 (empty).  6 -> R: 0 a record holds data, 1 none.
+//       50 -> comment count byte, length word.
 //       52 logger, comment, text -> R.  51 logger, comment -> date (long), record byte, byte sum word, text.
 //       53 logger, record -> comment byte.  54 logger, record (0 = all), comment -> R.  43 -> empty block.
 //   'd' sampling screens (not framed): 11 cylinder, resolution (255 = stop), start, 0 -> R.  12 -> 0, potential
@@ -561,6 +565,15 @@ namespace FenneVik.Device
                 count = Math.Min(total, Capacity);
                 if ((Bits & 1) != 0) first = total - count;
             }
+            // a snapshot record (bits 9-10 = 1) takes its snapshots one after the other from its start, each of
+            // time before + after (s); Taken counts the filled ones, Snapshot gives the samples of snapshot k
+            long SnapSamples => Math.Max(1, (long)((W(Info, 7) + W(Info, 9)) * 1000 / PeriodMs));
+            public long Taken(DateTime now) => PeriodMs <= 0 || now < Start ? 0 : Math.Min(Info[11], (long)((now - Start).TotalMilliseconds / PeriodMs + 1) / SnapSamples);
+            public void Snapshot(int k, DateTime now, out long first, out long count)
+            {
+                first = (k - 1) * SnapSamples;
+                count = k >= 1 && k <= Taken(now) && Params.Length > 0 ? SnapSamples : 0;
+            }
         }
         readonly SortedDictionary<int, LogRecord> records = new SortedDictionary<int, LogRecord>();
         readonly Dictionary<int, byte[]> comments = new Dictionary<int, byte[]>();
@@ -568,10 +581,11 @@ namespace FenneVik.Device
         int systemCode = 1;
         DateTime lastLoad;
 
-        byte[] Samples(LogRecord r, DateTime now)
+        byte[] Samples(LogRecord r, DateTime now, int snap)
         {
             var d = new List<byte>();
-            r.Window(now, out long first, out long count);
+            long first, count;
+            if (((r.Bits >> 9) & 3) == 1 && snap > 0) r.Snapshot(snap, now, out first, out count); else r.Window(now, out first, out count);
             for (long k = first; k < first + count; k++)
             {
                 DateTime t = r.Start.AddMilliseconds(k * r.PeriodMs);
@@ -642,7 +656,7 @@ namespace FenneVik.Device
                         r.Window(now, out long first, out long count);
                         double fill = (double)count / r.Capacity;
                         bool snap = ((r.Bits >> 9) & 3) == 1;
-                        if (sub == 20) { d.Add(0); Word(d, (int)(fill * 65535)); if (snap) { Word(d, 0); d.Add(LogVersion); } }
+                        if (sub == 20) { d.Add(0); Word(d, (int)(fill * 65535)); if (snap) { Word(d, (int)r.Taken(now)); d.Add(LogVersion); } }
                         else
                         {
                             if (sub == 9) Word(d, (int)(fill * 100)); else d.Add((byte)(fill * 100));
@@ -653,14 +667,14 @@ namespace FenneVik.Device
                 case 7:
                     {
                         if (r == null) break;
-                        r.Window(now, out long first, out long count);
-                        Long(d, Rtc(r.Start)); d.Add((byte)(count > 0 ? 4 : 0));
+                        r.Snapshot(p.Length > 2 ? p[2] : 0, now, out long first, out long count);
+                        Long(d, Rtc(r.Start.AddMilliseconds(first * r.PeriodMs))); d.Add((byte)(count > 0 ? 4 : 0));
                         break;
                     }
                 case 1: case 8: case 21:
                     {
                         if (r == null) break;
-                        if (r.Pending == null || (now - r.LastRead).TotalSeconds > 10) { r.Pending = Samples(r, now); r.ReadPos = 0; }
+                        if (r.Pending == null || (now - r.LastRead).TotalSeconds > 10) { r.Pending = Samples(r, now, p.Length > 2 ? p[2] : 0); r.ReadPos = 0; }
                         r.LastRead = now;
                         int take = Math.Min(Math.Max(1, 1000 / r.SampleSize) * r.SampleSize, r.Pending.Length - r.ReadPos);
                         if (take == 0) { r.Pending = null; lastLoad = now; break; }
