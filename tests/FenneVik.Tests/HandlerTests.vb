@@ -80,6 +80,8 @@ Public Class HandlerTests
     End Function
 
     Private Shared Sub CloseMap(ByVal oMap As frmMap)
+        ' Closed first, as the user closes it: its FormClosed clears bEditMapActive (Dispose alone doesn't under Mono).
+        oMap.Close()
         oMap.Dispose()
         gfrmMain.Dispose()
         gfrmMain = Nothing
