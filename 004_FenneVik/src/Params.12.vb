@@ -24,16 +24,21 @@ Partial Module Params
 
     ''' <summary>
     ''' Builds sParams from the [ParameterList] section: one entry per line, index 0 stays empty,
-    ''' the device values (ParMin..ParMax) are the normed image of IntMin..IntMax.
+    ''' the device values (ParMin..ParMax) are the normed image of IntMin..IntMax. A parameter starts
+    ''' at ParMin, or keeps its value when the same .par file is read again (the parametrizing window
+    ''' reloads the definition).
     ''' </summary>
     Public Sub GetParamList(ByRef vParFile() As String)
+        Static sListFile As String
         Dim lLine As Integer
         Dim sLine As String
         Dim sField() As String
         Dim i As Integer
         Dim lDecimals As Integer
+        Dim sOld() As Kommunikation.Parameter = If(sListFile = sOpenConfigFile, Kommunikation.sParams, {})
 
         Try
+            sListFile = sOpenConfigFile
             ReDim Kommunikation.sParams(0)
             Kommunikation.sParams(0) = New Kommunikation.Parameter
             lAktMaxNumber = 0
@@ -71,7 +76,7 @@ Partial Module Params
                     lDecimals = CInt(Val(sField(9)))
                     .fNk = 10 ^ lDecimals
                     .sFormat = If(lDecimals > 0, "0." & New String("0"c, lDecimals), "0")
-                    .fValue = .fParMin
+                    .fValue = If(i <= UBound(sOld) AndAlso sOld(i).lNumber = .lNumber, sOld(i).fValue, .fParMin)
                     If .lNumber > lAktMaxNumber Then lAktMaxNumber = .lNumber
                 End With
                 MakeParamDescription(i)

@@ -233,8 +233,9 @@ Public Class ConnectTests
 
     ''' <summary>
     ''' Connected (OnlineToolTests.Connect) with the parametrizing window open from the start (as
-    ''' frmMain's Load opens it, no version loaded): the window shows its customer tree; a list node
-    ''' clicked, its list shows the node's parameters from the top row with the unit's values; of the
+    ''' frmMain's Load opens it, no version loaded): the window shows its customer tree; closed and
+    ''' opened again online, the unit's values stay and a list node clicked, its list shows the
+    ''' node's parameters from the top row with the unit's values; of the
     ''' list's context menu Cut takes the selected row out of the list and its file, Copy and Paste
     ''' put the selected row into another node's list, and under the mask (Regler > Maske an/aus) the
     ''' tree's Save writes that list to its file (its question answered Yes).
@@ -250,6 +251,11 @@ Public Class ConnectTests
                                                      oOnline.Connect()
                                                      AssertOnlineWithTheUnitsValues()
                                                      Assert.Equal({"Set1\List.cfg", "Set1\Other.cfg", "Set1\Values.norrolix"}, frm.treeParametrizing(1).Nodes.Find("Set1", False).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Select(Function(n) n.Name))
+                                                     ' Fenster > Parametrierung closes the window and opens it again online
+                                                     gfrmMain.MenuItemParametrizing.PerformClick()
+                                                     gfrmMain.MenuItemParametrizing.PerformClick()
+                                                     frm = gfrmParametrizing
+                                                     AssertOnlineWithTheUnitsValues()
                                                      FileMenuTests.ClickNode(frm, "Set1\List.cfg")
                                                      Assert.Equal({"100 1500", "101 800", "102 50.0"}, FileMenuTests.ListRows(frm))
                                                      FileMenuTests.ListMenu(frm, 101, frm.MenuItemCut)
