@@ -516,8 +516,8 @@ NextPos:
 
     Public Function StartsWithOfAny(findValue As String, ParamArray arrayString As String()) As Boolean
         If String.IsNullOrEmpty(findValue) Then Return False
-        ' Elements must not be Nothing, because StartsWith is called on each.
-        Return Array.Exists(arrayString, Function(element) element.StartsWith(findValue))
+        ' Elements must not be Nothing, because each is passed to StartsWith.
+        Return Array.Exists(arrayString, Function(element) findValue.StartsWith(element))
     End Function
 
     Public Function GetExceptionInfo(ex As Exception) As String

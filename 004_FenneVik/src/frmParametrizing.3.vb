@@ -115,7 +115,7 @@ Partial Friend Class frmParametrizing
                 ' the parent is selected and loaded, and only then SaveFile runs.
                 If nNode.Tag IsNot Nothing AndAlso StartsWithOfAny(nNode.Tag.ToString, {"map", "curve", "sensor"}) Then
                     nParent = nNode.Parent
-                    treeParametrizing(1).Nodes.Remove(nNode)
+                    nNode.Remove()
                     nNodeClicked = nParent
                     treeParametrizing(1).SelectedNode = nNodeClicked
                     NodeClick(wParamTree, nNodeClicked)

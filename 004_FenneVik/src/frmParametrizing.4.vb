@@ -218,7 +218,7 @@ Partial Friend Class frmParametrizing
                     ' children, such as links, are kept.
                     If EquallyOfAny(nUnterNode.Tag.ToString, {"cfg", "norrolix", "crv", "crvT"}) Then
                         If Not File.Exists(sCustomerParamPath & "\" & nUnterNode.Name) Then
-                            treeParametrizing(1).Nodes.Remove(nUnterNode)
+                            nUnterNode.Remove()
                         End If
                     End If
                 End If

@@ -331,8 +331,9 @@ Public Class FileMenuTests
     ''' <summary>
     ''' The parametrizing window's customer tree, its context menu online: New folder makes a folder
     ''' that takes the name typed into its label, New subfolder a list file of the name typed in that
-    ''' folder, Rename gives a list file the name typed, Delete (answered Yes) removes a list file and
-    ''' its node.
+    ''' folder, Delete (answered Yes) of a sensor monitoring link made on that list removes the link's
+    ''' node, Rename gives a list file the name typed, Delete (answered Yes) removes a list file and
+    ''' its node; a list file deleted on disk leaves the tree.
     ''' </summary>
     <Fact>
     Public Sub ParametrizingTreeNewFolderSubfolderRenameAndDelete()
@@ -343,6 +344,12 @@ Public Class FileMenuTests
                              ClickNode(frm, "Motor", MouseButtons.Right)
                              frm.MenuItemNewSubfolder.PerformClick()
                              TypeLabel(frm, "Idle")
+                             ClickNode(frm, "Motor\Idle.cfg", MouseButtons.Right)
+                             frm.MenuItemSensorMonitoring.DropDownItems(0).PerformClick()
+                             Dim sLink As String = "Motor\Idle.cfg\" & frm.MenuItemSensorMonitoring.DropDownItems(0).Text
+                             ClickNode(frm, sLink, MouseButtons.Right)
+                             Assert.Single(OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.MenuItemDeleteFolder.PerformClick, "Yes"))
+                             Assert.Empty(frm.treeParametrizing(1).Nodes.Find(sLink, True))
                              ClickNode(frm, "Set1\List.cfg", MouseButtons.Right)
                              frm.MenuItemRenameFolder.PerformClick()
                              TypeLabel(frm, "Speeds")
@@ -350,6 +357,9 @@ Public Class FileMenuTests
                              Assert.Single(OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.MenuItemDeleteFolder.PerformClick, "Yes"))
                              Assert.Empty(frm.treeParametrizing(1).Nodes.Find("Set1\Other.cfg", True))
                              Assert.Equal({"Motor", "Motor/Idle.cfg", "Set1", "Set1/Speeds.cfg", "Set1/Values.norrolix"}, Directory.GetFileSystemEntries(sFolder, "*", SearchOption.AllDirectories).Select(Function(s) s.Substring(sFolder.Length + 1)).OrderBy(Function(s) s, StringComparer.Ordinal))
+                             File.Delete(Path.Combine(sFolder, "Motor", "Idle.cfg"))
+                             ToolWindowTests.WaitFor(Function() frm.treeParametrizing(1).Nodes.Find("Motor\Idle.cfg", True).Length = 0)
+                             Assert.Empty(frm.treeParametrizing(1).Nodes.Find("Motor\Idle.cfg", True))
                          End Sub)
     End Sub
 

@@ -15,7 +15,7 @@ Public Class ToolWindowTests
     End Sub
 
     ''' <summary>Application.DoEvents until bDone or 5 s.</summary>
-    Private Shared Sub WaitFor(ByVal bDone As Func(Of Boolean))
+    Friend Shared Sub WaitFor(ByVal bDone As Func(Of Boolean))
         Dim oWatch As Stopwatch = Stopwatch.StartNew()
         Do Until bDone() Or oWatch.ElapsedMilliseconds > 5000
             Application.DoEvents()
