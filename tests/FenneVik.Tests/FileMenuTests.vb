@@ -149,12 +149,13 @@ Public Class FileMenuTests
     ''' <summary>
     ''' Datei > Parameterwerte laden online, Vergleichen: Compare all lists the parameters whose file
     ''' value or unit differs (also after chk3's unit compare); a row clicked in the compare window
-    ''' enables Apply, which writes that row's file value to the unit; Compare selected of a row that
+    ''' enables Apply, which writes that row's file value to the unit, as does a row then selected
+    ''' with the arrow key; Compare selected of a row that
     ''' does not differ gives the box "no differences".
     ''' </summary>
     <Fact>
     Public Sub CompareListsTheDifferencesAndApplyWritesTheClickedRow()
-        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1600;Rated speed;rpm", "101;900;Idle speed;rpm", "102;50;Speed ramp;rpm?s", "110;25;Gain P;")
+        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1600;Rated speed;rpm", "101;900;Idle speed;rpm", "102;60;Speed ramp;rpm?s", "110;25;Gain P;")
         Dim sListed As New List(Of String())
         Dim bApply As Boolean
         Dim wStep As Integer
@@ -171,6 +172,9 @@ Public Class FileMenuTests
                                                               sListed.Add(oListed())
                                                               ClickCell(gfrmCompareParams.flxCompare, Array.IndexOf(oListed(), "101") + 1, 1)
                                                               bApply = gfrmCompareParams.cmdSelApply.Enabled
+                                                              gfrmCompareParams.cmdSelApply.PerformClick()
+                                                              ' the arrow key selects the next row (102) from the cursor on the first
+                                                              GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gfrmCompareParams.flxCompare, {New KeyEventArgs(Keys.Down)})
                                                               gfrmCompareParams.cmdSelApply.PerformClick()
                                                               gfrmCompareParams.cmdClose.PerformClick()
                                                           ElseIf frm Is gfrmParamLoad AndAlso frm.Enabled AndAlso frm.Opacity = 1 Then
@@ -191,6 +195,7 @@ Public Class FileMenuTests
                                   Assert.Equal({({"100", "101", "102"}), ({"100", "101", "102"})}, sListed)
                                   Assert.True(bApply)
                                   Assert.Equal(900.0, OnlineToolTests.UnitValue(101))
+                                  Assert.Equal(60.0, OnlineToolTests.UnitValue(102))
                                   Assert.Equal(fRated, OnlineToolTests.UnitValue(100))
                                   ' the box of Compare selected: no differences (sLanguage(523))
                                   Assert.Equal(sLanguage(522), sBoxes.Last())

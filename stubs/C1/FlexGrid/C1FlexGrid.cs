@@ -1166,8 +1166,8 @@ namespace C1.Win.C1FlexGrid
 			if (bExtend && bRange) SetSelection(_row, _col, row, col, true);
 			else
 			{
-				SetSelection(row, col, row, col, true);
 				if (_selectionMode == SelectionModeEnum.ListBox) ListBoxSelect(row, false, bExtend);
+				SetSelection(row, col, row, col, true);
 			}
 		}
 
