@@ -391,7 +391,8 @@ Public Class FileMenuTests
     ''' <summary>
     ''' The parametrizing window's folders of customer lists online: the second folder of the folder
     ''' list chosen, the customer tree shows its lists; a folder chosen through Browse (in the folder
-    ''' dialog) shows its lists and joins the folder list.
+    ''' dialog) shows its lists and joins the folder list; the second folder chosen again shows its
+    ''' lists again.
     ''' </summary>
     <Fact>
     Public Sub ParametrizingFolderChoiceAndBrowseShowTheChosenFoldersLists()
@@ -413,6 +414,8 @@ Public Class FileMenuTests
                                         End Sub, AddressOf frm.cmdBrowser.PerformClick)
                                  Assert.Equal({"Set3"}, oTopNodes())
                                  Assert.Equal({sFolder, sOthers(0), sOthers(1)}, frm.cmbParamList.Items.Cast(Of Object)().Select(Function(o) CStr(o)))
+                                 frm.cmbParamList.SelectedIndex = 1
+                                 Assert.Equal({"Set2"}, oTopNodes())
                              End Sub, sOthers(0))
         Finally
             For Each sOther As String In sOthers

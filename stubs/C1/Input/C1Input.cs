@@ -309,7 +309,7 @@ namespace C1.Win.C1Input
 		{
 			int wIndex = -1;
 			for (int i = 0; i < Items.Count; i++) if (ItemText(Items[i]) == Convert.ToString(Value)) { wIndex = i; break; }
-			if (wIndex >= 0 && wIndex != _wSelectedIndex) { _wSelectedIndex = wIndex; SelectedIndexChanged?.Invoke(this, EventArgs.Empty); SelectedItemChanged?.Invoke(this, EventArgs.Empty); }
+			if (wIndex != _wSelectedIndex) { _wSelectedIndex = wIndex; SelectedIndexChanged?.Invoke(this, EventArgs.Empty); SelectedItemChanged?.Invoke(this, EventArgs.Empty); }
 			base.OnValueChanged(e);
 		}
 
