@@ -149,12 +149,13 @@ Public Class FileMenuTests
     ''' <summary>
     ''' Datei > Parameterwerte laden online, Vergleichen: Compare all lists the parameters whose file
     ''' value or unit differs (also after chk3's unit compare); a row clicked in the compare window
-    ''' enables Apply, which writes that row's file value to the unit; Compare selected of a row that
+    ''' enables Apply, which writes that row's file value to the unit, as does a row then selected
+    ''' with the arrow key; Compare selected of a row that
     ''' does not differ gives the box "no differences".
     ''' </summary>
     <Fact>
     Public Sub CompareListsTheDifferencesAndApplyWritesTheClickedRow()
-        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1600;Rated speed;rpm", "101;900;Idle speed;rpm", "102;50;Speed ramp;rpm?s", "110;25;Gain P;")
+        Dim sFile As String = TempFile(".norrolix", "[Parameter]", "100;1600;Rated speed;rpm", "101;900;Idle speed;rpm", "102;60;Speed ramp;rpm?s", "110;25;Gain P;")
         Dim sListed As New List(Of String())
         Dim bApply As Boolean
         Dim wStep As Integer
@@ -171,6 +172,9 @@ Public Class FileMenuTests
                                                               sListed.Add(oListed())
                                                               ClickCell(gfrmCompareParams.flxCompare, Array.IndexOf(oListed(), "101") + 1, 1)
                                                               bApply = gfrmCompareParams.cmdSelApply.Enabled
+                                                              gfrmCompareParams.cmdSelApply.PerformClick()
+                                                              ' the arrow key selects the next row (102) from the cursor on the first
+                                                              GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(gfrmCompareParams.flxCompare, {New KeyEventArgs(Keys.Down)})
                                                               gfrmCompareParams.cmdSelApply.PerformClick()
                                                               gfrmCompareParams.cmdClose.PerformClick()
                                                           ElseIf frm Is gfrmParamLoad AndAlso frm.Enabled AndAlso frm.Opacity = 1 Then
@@ -191,6 +195,7 @@ Public Class FileMenuTests
                                   Assert.Equal({({"100", "101", "102"}), ({"100", "101", "102"})}, sListed)
                                   Assert.True(bApply)
                                   Assert.Equal(900.0, OnlineToolTests.UnitValue(101))
+                                  Assert.Equal(60.0, OnlineToolTests.UnitValue(102))
                                   Assert.Equal(fRated, OnlineToolTests.UnitValue(100))
                                   ' the box of Compare selected: no differences (sLanguage(523))
                                   Assert.Equal(sLanguage(522), sBoxes.Last())
@@ -331,8 +336,9 @@ Public Class FileMenuTests
     ''' <summary>
     ''' The parametrizing window's customer tree, its context menu online: New folder makes a folder
     ''' that takes the name typed into its label, New subfolder a list file of the name typed in that
-    ''' folder, Rename gives a list file the name typed, Delete (answered Yes) removes a list file and
-    ''' its node.
+    ''' folder, Delete (answered Yes) of a sensor monitoring link made on that list removes the link's
+    ''' node, Rename gives a list file the name typed, Delete (answered Yes) removes a list file and
+    ''' its node; a list file deleted on disk leaves the tree.
     ''' </summary>
     <Fact>
     Public Sub ParametrizingTreeNewFolderSubfolderRenameAndDelete()
@@ -343,6 +349,12 @@ Public Class FileMenuTests
                              ClickNode(frm, "Motor", MouseButtons.Right)
                              frm.MenuItemNewSubfolder.PerformClick()
                              TypeLabel(frm, "Idle")
+                             ClickNode(frm, "Motor\Idle.cfg", MouseButtons.Right)
+                             frm.MenuItemSensorMonitoring.DropDownItems(0).PerformClick()
+                             Dim sLink As String = "Motor\Idle.cfg\" & frm.MenuItemSensorMonitoring.DropDownItems(0).Text
+                             ClickNode(frm, sLink, MouseButtons.Right)
+                             Assert.Single(OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.MenuItemDeleteFolder.PerformClick, "Yes"))
+                             Assert.Empty(frm.treeParametrizing(1).Nodes.Find(sLink, True))
                              ClickNode(frm, "Set1\List.cfg", MouseButtons.Right)
                              frm.MenuItemRenameFolder.PerformClick()
                              TypeLabel(frm, "Speeds")
@@ -350,6 +362,9 @@ Public Class FileMenuTests
                              Assert.Single(OnlineToolTests.AnswerBoxes(Nothing, AddressOf frm.MenuItemDeleteFolder.PerformClick, "Yes"))
                              Assert.Empty(frm.treeParametrizing(1).Nodes.Find("Set1\Other.cfg", True))
                              Assert.Equal({"Motor", "Motor/Idle.cfg", "Set1", "Set1/Speeds.cfg", "Set1/Values.norrolix"}, Directory.GetFileSystemEntries(sFolder, "*", SearchOption.AllDirectories).Select(Function(s) s.Substring(sFolder.Length + 1)).OrderBy(Function(s) s, StringComparer.Ordinal))
+                             File.Delete(Path.Combine(sFolder, "Motor", "Idle.cfg"))
+                             ToolWindowTests.WaitFor(Function() frm.treeParametrizing(1).Nodes.Find("Motor\Idle.cfg", True).Length = 0)
+                             Assert.Empty(frm.treeParametrizing(1).Nodes.Find("Motor\Idle.cfg", True))
                          End Sub)
     End Sub
 
@@ -376,7 +391,8 @@ Public Class FileMenuTests
     ''' <summary>
     ''' The parametrizing window's folders of customer lists online: the second folder of the folder
     ''' list chosen, the customer tree shows its lists; a folder chosen through Browse (in the folder
-    ''' dialog) shows its lists and joins the folder list.
+    ''' dialog) shows its lists and joins the folder list; the second folder chosen again shows its
+    ''' lists again.
     ''' </summary>
     <Fact>
     Public Sub ParametrizingFolderChoiceAndBrowseShowTheChosenFoldersLists()
@@ -398,6 +414,8 @@ Public Class FileMenuTests
                                         End Sub, AddressOf frm.cmdBrowser.PerformClick)
                                  Assert.Equal({"Set3"}, oTopNodes())
                                  Assert.Equal({sFolder, sOthers(0), sOthers(1)}, frm.cmbParamList.Items.Cast(Of Object)().Select(Function(o) CStr(o)))
+                                 frm.cmbParamList.SelectedIndex = 1
+                                 Assert.Equal({"Set2"}, oTopNodes())
                              End Sub, sOthers(0))
         Finally
             For Each sOther As String In sOthers
