@@ -174,14 +174,16 @@ Partial Public Class frmMain
 
             If TypeOf (item) Is ToolStripMenuItem Then
                 If CType(item, ToolStripMenuItem).IsMdiWindowListEntry Then
-                    item.Image = TryCast((item.GetType.GetProperty("MdiForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.GetProperty).GetValue(item, Nothing)), Form).Icon.ToBitmap
-                    item.Text = TryCast((item.GetType.GetProperty("MdiForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.GetProperty).GetValue(item, Nothing)), Form).Text
+                    ' MdiClientForm is the internal property that holds the entry's form in Mono's WinForms.
+                    item.Image = TryCast((item.GetType.GetProperty("MdiClientForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.GetProperty).GetValue(item, Nothing)), Form).Icon.ToBitmap
+                    item.Text = TryCast((item.GetType.GetProperty("MdiClientForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.GetProperty).GetValue(item, Nothing)), Form).Text
                     ' oMenu_Clicked reads the form back from this Tag.
-                    item.Tag = TryCast(item.GetType.GetProperty("MdiForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.GetProperty).GetValue(item, Nothing), Form)
+                    item.Tag = TryCast(item.GetType.GetProperty("MdiClientForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.IgnoreCase Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.GetProperty).GetValue(item, Nothing), Form)
                     ' Removing the handler before adding it keeps exactly one handler per entry,
-                    ' even though this runs on every opening.
-                    RemoveHandler item.Click, AddressOf oMenu_Clicked
-                    AddHandler item.Click, AddressOf oMenu_Clicked
+                    ' even though this runs on every opening. MouseUp, as Mono raises no Click for a window
+                    ' list entry (it only activates the form).
+                    RemoveHandler item.MouseUp, AddressOf oMenu_Clicked
+                    AddHandler item.MouseUp, AddressOf oMenu_Clicked
                 End If
             End If
         Next

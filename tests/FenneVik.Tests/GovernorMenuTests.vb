@@ -93,6 +93,35 @@ Public Class GovernorMenuTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Fenster opened (its drop-down shown, as a click on it shows it) with the four lists open, one
+    ''' of them minimized: the menu lists each list under its title with its icon; a click on the
+    ''' minimized list's entry brings that list back.
+    ''' </summary>
+    <Fact>
+    Public Sub WindowMenuListsTheWindowsAndBringsBackAMinimizedOne()
+        oOnline.RunOnline(Sub()
+                              ShowLists()
+                              Try
+                                  frmLvwListe(1).WindowState = FormWindowState.Minimized
+                                  gfrmMain.MenuWindow.ShowDropDown()
+                                  Dim oEntries = gfrmMain.MenuWindow.DropDownItems.OfType(Of ToolStripMenuItem)().Where(Function(m) m.IsMdiWindowListEntry).ToList()
+                                  Assert.Equal(frmLvwListe.Take(4).Select(Function(f) f.Text), oEntries.Select(Function(m) m.Text))
+                                  Assert.All(oEntries, Sub(m) Assert.NotNull(m.Image))
+                                  ' the user's click on the minimized list's entry
+                                  Dim oBounds As Drawing.Rectangle = oEntries(1).Bounds
+                                  Dim e As New MouseEventArgs(MouseButtons.Left, 1, oBounds.X + oBounds.Width \ 2, oBounds.Y + oBounds.Height \ 2, 0)
+                                  For Each sEvent As String In {"OnMouseMove", "OnMouseDown", "OnMouseUp"}
+                                      GetType(Control).GetMethod(sEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gfrmMain.MenuWindow.DropDown, {e})
+                                  Next
+                                  Assert.Equal(FormWindowState.Normal, frmLvwListe(1).WindowState)
+                              Finally
+                                  gfrmMain.MenuWindow.HideDropDown()
+                                  CloseLists()
+                              End Try
+                          End Sub)
+    End Sub
+
     ''' <summary>The numbers of the parameters in the mask.</summary>
     Private Shared Function MaskNumbers() As Integer()
         Return sParams.Where(Function(p) p IsNot Nothing AndAlso p.bParamInMask).Select(Function(p) p.lNumber).ToArray()
