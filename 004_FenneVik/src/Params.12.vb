@@ -374,6 +374,7 @@ Partial Module Params
                     lParFileIndex += 1
                 End While
             End With
+            InsertLinkInList(sText, Index, True)
         Catch ex As Exception
             sCurve(Index).sName = ""
         End Try
@@ -419,6 +420,7 @@ Partial Module Params
                     lParFileIndex += 1
                 End While
             End With
+            InsertLinkInList(sText, Index, False)
         Catch ex As Exception
             sMap(Index).sName = ""
         End Try
