@@ -133,7 +133,7 @@ Partial Friend Class frmParametrizing
 
     ''' <summary>
     ''' Writes the list of a customer file node (tree 1, "cfg") back to its file: one parameter
-    ''' number a line, as ConfigSaveMenu writes a selection. bAsk asks first.
+    ''' number a line, as ConfigSaveMenu writes a selection, then the node's links. bAsk asks first.
     ''' </summary>
     Public Sub SaveFile(ByVal bAsk As Boolean)
         If nNodeClicked Is Nothing OrElse CStr(nNodeClicked.Tag & "") <> "cfg" Then Exit Sub
@@ -143,6 +143,12 @@ Partial Friend Class frmParametrizing
             Dim sLines As New List(Of String)
             For lRow As Integer = _sevList_0.Rows.Fixed To _sevList_0.Rows.Count - 1
                 If _sevList_0.Rows(lRow).UserData IsNot Nothing Then sLines.Add(CStr(sParams(CInt(_sevList_0.Rows(lRow).UserData)).lNumber))
+            Next
+            ' The curve, map and sensor links under the list's node, one line a kind as GetCustomerTree
+            ' reads them: "[Link <hardware type> Curves 1 3]".
+            For Each oKind In {("curve", "Curves"), ("map", "Maps"), ("sensor", "Sensors")}
+                Dim sIndexes = nNodeClicked.Nodes.Cast(Of TreeNode)().Where(Function(n) CStr(n.Tag & "").StartsWith(oKind.Item1)).Select(Function(n) CStr(Val(CStr(n.Tag).Substring(oKind.Item1.Length))))
+                If sIndexes.Any() Then sLines.Add("[Link " & sVersion.lHardwareTyp & " " & oKind.Item2 & " " & String.Join(" ", sIndexes) & "]")
             Next
             File.WriteAllLines(sFile, sLines)
         Catch ex As Exception

@@ -369,6 +369,30 @@ Public Class FileMenuTests
     End Sub
 
     ''' <summary>
+    ''' The parametrizing window's customer tree online: on a list file, Link curve, Link map and
+    ''' Sensor monitoring (the first entry of each) put their links under the list, and the list file
+    ''' holds them after its numbers; the window opened again (Fenster > Parametrierung twice) shows
+    ''' them under the list, read back from the file.
+    ''' </summary>
+    <Fact>
+    Public Sub ParametrizingListLinksACurveAMapAndASensorAndKeepsThemInItsFile()
+        RunParametrizing(Sub(frm, sFolder)
+                             For Each oItem As ToolStripMenuItem In {frm.MenuItemLinkCurve, frm.MenuItemLinkMap, frm.MenuItemSensorMonitoring}
+                                 ClickNode(frm, "Set1\List.cfg", MouseButtons.Right)
+                                 oItem.DropDownItems(0).PerformClick()
+                             Next
+                             Assert.Equal({"100", "101", "102", "[Link 600 Curves 1]", "[Link 600 Maps 1]", "[Link 600 Sensors 1]"}, File.ReadAllLines(Path.Combine(sFolder, "Set1", "List.cfg")))
+                             gfrmMain.MenuItemParametrizing.PerformClick()
+                             gfrmMain.MenuItemParametrizing.PerformClick()
+                             Try
+                                 Assert.Equal({"Fuel limit curve", "Injection timing map", "Speed governor"}, gfrmParametrizing.treeParametrizing(1).Nodes.Find("Set1\List.cfg", True)(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).OrderBy(Function(sText) sText))
+                             Finally
+                                 gfrmParametrizing.Close()
+                             End Try
+                         End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The value set (.norrolix) in the parametrizing window's customer tree, its context menu
     ''' online: Copy file puts a copy of the set beside it, Load opens the set in the load window,
     ''' whose Load all writes it to the unit.
