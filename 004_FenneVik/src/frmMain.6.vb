@@ -152,6 +152,8 @@ Partial Public Class frmMain
                     ' The entry is named after the form so ContainsKey and RemoveByKey can find
                     ' it.
                     _Mnu.DropDownItems(_Mnu.DropDownItems.Count - 1).Name = _form.Name
+                    ' oMenu_Clicked reads the form back from this Tag.
+                    _Mnu.DropDownItems(_Mnu.DropDownItems.Count - 1).Tag = _form
                 End If
             Next
 

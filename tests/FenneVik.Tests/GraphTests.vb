@@ -336,8 +336,8 @@ Public Class GraphTests
     End Sub
 
     ''' <summary>
-    ''' Zeitgrafik and X-Y-Grafik: Unlock frees the window from the main window, Lock puts it back;
-    ''' the curve typed in stays in both.
+    ''' Zeitgrafik and X-Y-Grafik: Unlock frees the window from the main window (Fenster lists it and
+    ''' brings it back when minimized), Lock puts it back; the curve typed in stays in both.
     ''' </summary>
     <Theory>
     <InlineData(True)>
@@ -354,6 +354,12 @@ Public Class GraphTests
                         Assert.False(frm.IsMdiChild)
                         Assert.True(frm.Visible)
                         Assert.Equal({"1"}, Column(flx, 1, 1))
+                        ' Fenster lists the free window; its entry brings it back once minimized
+                        frm.WindowState = FormWindowState.Minimized
+                        gfrmMain.MenuWindow.ShowDropDown()
+                        gfrmMain.MenuWindow.DropDownItems(frm.Name).PerformClick()
+                        gfrmMain.MenuWindow.HideDropDown()
+                        Assert.Equal(FormWindowState.Normal, frm.WindowState)
                         cmdLock.PerformClick()
                         Assert.Same(gfrmMain, frm.MdiParent)
                         Assert.Equal({"1"}, Column(flx, 1, 1))
