@@ -599,7 +599,7 @@ namespace C1.Win.C1FlexGrid
 			for (int c = 0; c < nCols; c++)
 			{
 				Column col = Cols[c];
-				_colWidth[c] = !col.Visible ? 0 : col._size < 0 ? Cols.DefaultSize : col._size;
+				_colWidth[c] = !col.Visible || !string.IsNullOrEmpty(col.StarWidth) ? 0 : col._size < 0 ? Cols.DefaultSize : col._size;
 			}
 			// scroll bars: shown when needed (or always, with ScrollFlags.AlwaysVisible)
 			Rectangle rcAll = ClientRectangle;
@@ -613,6 +613,9 @@ namespace C1.Win.C1FlexGrid
 			_vs.Visible = bV;
 			_hs.Visible = bH;
 			Rectangle rc = ViewRect;
+			// star columns ("*") share the width the other columns leave
+			int nStars = Cols.Cast<Column>().Count(k => k.Visible && !string.IsNullOrEmpty(k.StarWidth)), wStar = nStars == 0 ? 0 : Math.Max(0, rc.Width - wAll) / nStars;
+			for (int c = 0; c < nCols; c++) if (Cols[c].Visible && !string.IsNullOrEmpty(Cols[c].StarWidth)) { _colWidth[c] = wStar; wAll += wStar; }
 			if (_extendLastCol)
 			{
 				int last = -1;

@@ -97,11 +97,12 @@ namespace C1.Win.C1FlexGrid
 		internal Column(C1FlexGrid grid) : base(grid) { }
 
 		public string Name { get; set; }
-		public int Width { get { return _size; } set { _size = value; _grid.LayoutChanged(); } }
+		public int Width { get { return string.IsNullOrEmpty(StarWidth) ? _size : WidthDisplay; } set { _size = value; _grid.LayoutChanged(); } }
 		public int WidthDisplay { get { return _grid.ColWidthDisplay(this); } set { Width = value; } }
 		public int Left { get { return _grid.ColLeft(_index); } }
 		public int Right { get { return Left + WidthDisplay; } }
-		public string StarWidth { get; set; }
+		private string _starWidth;
+		public string StarWidth { get { return _starWidth; } set { _starWidth = value; _grid.LayoutChanged(); } }
 		public bool ImageAndText { get; set; }
 		public int MaxLength { get; set; }
 		public AllowFiltering AllowFiltering { get; set; }
