@@ -222,6 +222,37 @@ Public Class GovernorMenuTests
                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A list's filter row, the menu of its editor (a right click in it): filter off switches the
+    ''' lists' common filter off and unchecks Regler > Gemeinsamer Filter.
+    ''' </summary>
+    <Fact>
+    Public Sub FilterRowMenuSwitchesTheCommonFilterOff()
+        ' The settings as the start reads them on a fresh machine (LoadIniFile): filter row shown, common filter on.
+        Dim bOldFilterRow As Boolean = bListFilterRow
+        bListFilterRow = True
+        bCommonListFilter = True
+        oOnline.RunOnline(Sub()
+                              ShowLists()
+                              Try
+                                  Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = frmLvwListe(0)._sevList_0
+                                  FileMenuTests.ClickCell(flx, frmLvwListe(0).FilterRowIndex, 1)
+                                  Dim ed As Control = flx.Editor
+                                  ' The right click as Mono's X11 driver passes it on (WM_CONTEXTMENU). A text box menu of Mono's own,
+                                  ' shown instead, holds the input until it is closed: it is closed after 5 s, so the test fails.
+                                  Using oClose As New Threading.Timer(Sub() ed.BeginInvoke(Sub() GetType(ContextMenu).GetMethod("Hide", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(GetType(Control).GetField("context_menu", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ed), Nothing)), Nothing, 5000, Threading.Timeout.Infinite)
+                                      GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ed, {Message.Create(ed.Handle, &H7B, ed.Handle, New IntPtr(-1))})
+                                  End Using
+                                  Assert.True(ed.ContextMenuStrip.Visible)
+                                  ed.ContextMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(i) i.Text = sLanguage(2101)).PerformClick()
+                                  Assert.Equal({False, False}, {bCommonListFilter, gfrmMain.MenuItemCommonFilterOnOff.Checked})
+                              Finally
+                                  CloseLists()
+                                  bListFilterRow = bOldFilterRow
+                              End Try
+                          End Sub)
+    End Sub
+
     ''' <summary>Regler > Kalibrierdaten speichern: the unit saves its calibration data and the box says so.</summary>
     <Fact>
     Public Sub CalibrationDataIsSavedInTheUnit()

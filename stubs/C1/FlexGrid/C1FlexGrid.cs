@@ -1575,6 +1575,8 @@ namespace C1.Win.C1FlexGrid
 		private sealed class EditorTextBox : TextBox
 		{
 			protected override bool IsInputKey(Keys keyData) { return IsEditorKey(keyData) || base.IsInputKey(keyData); }
+			// Mono's TextBox keeps its own menu, which a right click shows before an assigned ContextMenuStrip; on Windows the strip shows
+			protected override void OnContextMenuStripChanged(EventArgs e) { ContextMenu = null; base.OnContextMenuStripChanged(e); }
 		}
 
 		private sealed class EditorComboBox : ComboBox
