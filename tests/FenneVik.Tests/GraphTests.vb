@@ -643,8 +643,9 @@ Public Class GraphTests
 
     ''' <summary>
     ''' Kennlinie: the curve chosen in the list shows the unit's points; Delete Line (the second
-    ''' point selected in the table) takes that point out, Back to Old Value brings the unit's
-    ''' points back. The first curve is chosen again after (the window keeps it for its next start).
+    ''' point selected in the table, its editor open there) takes that point out of the chart and the
+    ''' table, Back to Old Value brings the unit's points back. The first curve is chosen again after
+    ''' (the window keeps it for its next start).
     ''' </summary>
     <Fact>
     Public Sub CurveSelectDeleteAndReloadShowTheChosenCurve()
@@ -656,8 +657,12 @@ Public Class GraphTests
                         Assert.Equal(fPoints, CurvePoints(frm2DCurve(0)))
                         .cmdEditValues.PerformClick()
                         .FlxGrd.Select(1, 2)
+                        Assert.NotNull(.FlxGrd.Editor)
+                        ' the mouse pressed on Delete Line takes the focus from the editor, its release clicks
+                        .cmdDelete.Focus()
                         .cmdDelete.PerformClick()
                         Assert.Equal({New Double() {0.5, 3.167, 4.5}, New Double() {0, 6.67, 10}}, CurvePoints(frm2DCurve(0)))
+                        Assert.Equal({"0.500", "3.167", "4.500"}, Enumerable.Range(1, 3).Select(Function(c) CStr(.FlxGrd(1, c))))
                         .cmdReload.PerformClick()
                         Assert.Equal(fPoints, CurvePoints(frm2DCurve(0)))
                         .cmbCurve.SelectedIndex = .cmbCurve.FindStringExact("Fuel limit curve")

@@ -1746,8 +1746,16 @@ namespace C1.Win.C1FlexGrid
 			if (ke.Handled) e.Handled = true;
 		}
 
-		// the focus going from the editor out of the grid is the grid's loss of focus
-		private void Editor_LostFocus(object sender, EventArgs e) { if (!ContainsFocus && !(sender is ComboBox && ((ComboBox)sender).DroppedDown)) base.OnLostFocus(e); }
+		// the focus going from the editor out of the grid is the grid's loss of focus; gone to another control of the window
+		// (Mono makes it the active one before it moves) it ends the edit at once, as on Windows, before that control's click
+		private void Editor_LostFocus(object sender, EventArgs e)
+		{
+			if (ContainsFocus || sender is ComboBox && ((ComboBox)sender).DroppedDown) return;
+			base.OnLostFocus(e);
+			Control a = FindForm();
+			while (a is ContainerControl && ((ContainerControl)a).ActiveControl != null) a = ((ContainerControl)a).ActiveControl;
+			if (_editor != null && a != null && a != this && !Contains(a)) FinishEditing(false);
+		}
 
 		private void Editor_Leave(object sender, EventArgs e)
 		{
