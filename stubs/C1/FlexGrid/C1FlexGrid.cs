@@ -599,7 +599,7 @@ namespace C1.Win.C1FlexGrid
 			for (int c = 0; c < nCols; c++)
 			{
 				Column col = Cols[c];
-				_colWidth[c] = !col.Visible ? 0 : col._size < 0 ? Cols.DefaultSize : col._size;
+				_colWidth[c] = !col.Visible || !string.IsNullOrEmpty(col.StarWidth) ? 0 : col._size < 0 ? Cols.DefaultSize : col._size;
 			}
 			// scroll bars: shown when needed (or always, with ScrollFlags.AlwaysVisible)
 			Rectangle rcAll = ClientRectangle;
@@ -613,6 +613,9 @@ namespace C1.Win.C1FlexGrid
 			_vs.Visible = bV;
 			_hs.Visible = bH;
 			Rectangle rc = ViewRect;
+			// star columns ("*") share the width the other columns leave
+			int nStars = Cols.Cast<Column>().Count(k => k.Visible && !string.IsNullOrEmpty(k.StarWidth)), wStar = nStars == 0 ? 0 : Math.Max(0, rc.Width - wAll) / nStars;
+			for (int c = 0; c < nCols; c++) if (Cols[c].Visible && !string.IsNullOrEmpty(Cols[c].StarWidth)) { _colWidth[c] = wStar; wAll += wStar; }
 			if (_extendLastCol)
 			{
 				int last = -1;
@@ -1572,6 +1575,8 @@ namespace C1.Win.C1FlexGrid
 		private sealed class EditorTextBox : TextBox
 		{
 			protected override bool IsInputKey(Keys keyData) { return IsEditorKey(keyData) || base.IsInputKey(keyData); }
+			// Mono's TextBox keeps its own menu, which a right click shows before an assigned ContextMenuStrip; on Windows the strip shows
+			protected override void OnContextMenuStripChanged(EventArgs e) { ContextMenu = null; base.OnContextMenuStripChanged(e); }
 		}
 
 		private sealed class EditorComboBox : ComboBox
@@ -1741,8 +1746,16 @@ namespace C1.Win.C1FlexGrid
 			if (ke.Handled) e.Handled = true;
 		}
 
-		// the focus going from the editor out of the grid is the grid's loss of focus
-		private void Editor_LostFocus(object sender, EventArgs e) { if (!ContainsFocus && !(sender is ComboBox && ((ComboBox)sender).DroppedDown)) base.OnLostFocus(e); }
+		// the focus going from the editor out of the grid is the grid's loss of focus; gone to another control of the window
+		// (Mono makes it the active one before it moves) it ends the edit at once, as on Windows, before that control's click
+		private void Editor_LostFocus(object sender, EventArgs e)
+		{
+			if (ContainsFocus || sender is ComboBox && ((ComboBox)sender).DroppedDown) return;
+			base.OnLostFocus(e);
+			Control a = FindForm();
+			while (a is ContainerControl && ((ContainerControl)a).ActiveControl != null) a = ((ContainerControl)a).ActiveControl;
+			if (_editor != null && a != null && a != this && !Contains(a)) FinishEditing(false);
+		}
 
 		private void Editor_Leave(object sender, EventArgs e)
 		{
