@@ -77,11 +77,11 @@ Partial Friend Class frmMVC
         End With
     End Sub
 
-    ''' <summary>Reads the cylinder masks of both banks from the unit and shows them.</summary>
+    ''' <summary>Reads the mask switches and the cylinder masks of both banks from the unit and shows them.</summary>
     Private Sub GetMask()
         With sMVCNumber
             If bOnline Then
-                For Each lNumber As Integer In New Integer() {.lMaskBankA, .lMaskBankB, .lMaskCyl17to20, .lActiveCylBankA, .lActiveCylBankB}
+                For Each lNumber As Integer In New Integer() {.lMaskBankA, .lMaskBankB, .lMaskCyl17to20, .lActiveCylBankA, .lActiveCylBankB, .lMaskOn(0), .lMaskOn(1)}
                     If lNumber <> 0 Then GetValue(lNumber)
                 Next
             End If
@@ -90,6 +90,9 @@ Partial Friend Class frmMVC
             lMaskCyl17to20 = CInt(ParValue(.lMaskCyl17to20))
         End With
         bMVCFormInit = True
+        For i As Integer = 0 To chkMask.Count - 1
+            chkMask(i).CheckState = CType(ParValue(sMVCNumber.lMaskOn(i)), CheckState)
+        Next
         For i As Integer = 0 To Math.Min(wCylinderBankA - 1, chkBankA.Count - 1)
             chkBankA(i).CheckState = If((lMaskValueBankA And (1 << i)) <> 0, CheckState.Checked, CheckState.Unchecked)
         Next

@@ -68,7 +68,8 @@ Public Class EcuLogMvcTests
     ''' <summary>
     ''' Grafik > Magnetventile online, masks: the mask box writes the unit's mask switch and shows
     ''' the cylinder boxes; a cylinder box checked writes its bit into its bank's mask (bank A
-    ''' cylinder 2: bit 1 of 5542, bank B cylinder 3: bit 2 of 5543), unchecked takes it out.
+    ''' cylinder 2: bit 1 of 5542, bank B cylinder 3: bit 2 of 5543), unchecked takes it out;
+    ''' the window reopened shows the mask switch as the unit holds it.
     ''' </summary>
     <Fact>
     Public Sub MvcMasksWriteTheCylinderBitsToTheUnit()
@@ -81,6 +82,12 @@ Public Class EcuLogMvcTests
                                gfrmMVC.chkBankA(1).CheckState = CheckState.Checked
                                gfrmMVC.chkBankB(2).CheckState = CheckState.Checked
                                Assert.Equal({2.0, 4.0}, {OnlineToolTests.UnitValue(5542), OnlineToolTests.UnitValue(5543)})
+                               ' reopened, the window shows the unit's mask switch and so the cylinder boxes
+                               gfrmMVC.Close()
+                               gfrmMain.MenuItemMVC.PerformClick()
+                               Application.DoEvents()
+                               Assert.Equal(CheckState.Checked, gfrmMVC.chkMask(0).CheckState)
+                               Assert.True(gfrmMVC.chkBankA(1).Visible)
                                For Each oBox As CheckBox In {gfrmMVC.chkBankA(1), gfrmMVC.chkBankB(2), gfrmMVC.chkMask(0)}
                                    oBox.CheckState = CheckState.Unchecked
                                Next
