@@ -292,7 +292,8 @@ Partial Friend Class frmCrankSpeed
 				' Non-numeric text gives 0 from Val, which clamps to 1.
 				If iTemp > sSample.wRevTeethNumber - 1 Then
 					iTemp = sSample.wRevTeethNumber - 1
-				ElseIf iTemp <= 1 Then
+				End If
+				If iTemp <= 1 Then
 					iTemp = 1
 				End If
 				wAverageFilterSize = iTemp
