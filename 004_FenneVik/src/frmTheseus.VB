@@ -73,7 +73,7 @@ Partial Friend Class frmTheseus
 #Region "Create and Destroy of Form"
 	Private bFormIsLoaded As Boolean
 	Private Me_Size As Size
-	Private gridOptions() As System.Drawing.Point
+	Private gridOptions(2) As System.Drawing.Point
 	Private fraPhase As New List(Of C1FlexGrid)
 #End Region
 End Class

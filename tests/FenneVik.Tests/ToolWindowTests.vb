@@ -58,8 +58,9 @@ Public Class ToolWindowTests
     End Sub
 
     ''' <summary>
-    ''' Theseus, Leistung in kW checked: when the generator list is read anew (the unit's list of
-    ''' generators changed), the rated kW of each generator comes from the unit (generator 1: 2131).
+    ''' Theseus, Leistung in kW checked on its page (Load_Sharing, whose generator charts draw):
+    ''' when the generator list is read anew (the unit's list of generators changed), the rated kW
+    ''' of each generator comes from the unit (generator 1: 2131).
     ''' </summary>
     <Fact>
     Public Sub TheseusPowerInkWReadsEachGeneratorsRatedkW()
@@ -67,7 +68,11 @@ Public Class ToolWindowTests
                               Dim frm As New frmTheseus()
                               Try
                                   frm.Show()
+                                  frm.tabTheseuState.SelectedTab = frm.Load_Sharing
                                   frm.chkPowerInkW.CheckState = CheckState.Checked
+                                  Using oBitmap As New Drawing.Bitmap(frm._ChrtGensShare_0.Width, frm._ChrtGensShare_0.Height)
+                                      frm._ChrtGensShare_0.DrawToBitmap(oBitmap, New Drawing.Rectangle(Drawing.Point.Empty, oBitmap.Size))
+                                  End Using
                                   Assert.True(SetValue(4501, 2))
                                   frm.MainLoop()
                                   Assert.Equal(450.0, sParams(GetParamIndexByNumber(2131)).fValue)
