@@ -127,7 +127,7 @@ Friend Class frmEngineConfig
 
     Private Function CreateDeviceConfiguration(ByVal eHwPlatform As ePlatformTypes) As oBaseConfiguration
         Select Case sProperties.eHwPlatform
-            Case ePlatformTypes.eMVC01, ePlatformTypes.eMVC01Ariadne
+            Case ePlatformTypes.eMVC01, ePlatformTypes.eMVC01_3G, ePlatformTypes.eMVC01Ariadne
                 ' Each platform passes its own parameter numbers; Phlox and Ariadne differ only in
                 ' the sixth.
                 Return New oMVCConfiguration(13950, 11950, 11960, 11951, 11952, 11953, 33904)

@@ -78,20 +78,18 @@ Public Class EngineConfigTests
     End Sub
 
     ''' <summary>
-    ''' An MVC 01-24 (3G) unit with CoAmp mode (offline): the CoAmp tab shows the unit's second
-    ''' configuration (2253) checked and named, the first tab the first one (2252).
+    ''' An MVC 01-24 (3G) unit with CoAmp mode (its unit file 0A8C0065.par, offline): the CoAmp tab
+    ''' shows the unit's second configuration (2253) checked and named, the first tab the first one
+    ''' (2252); the details show each configuration's angles by cylinder and the terminal of each
+    ''' cylinder's output (from the outputs' value description: 13950.. for the first, 13962.. for the second).
     ''' </summary>
     <Fact>
     Public Sub CoAmpTabShowsTheSecondConfiguration()
-        Dim sFile As String = FileMenuTests.TempFile(".par", "[ParameterList]", "9;Engine configuration;;2;2;0;3;0;3;0;1", "2252;Active engine configuration;;1;1;0;3;0;3;0;1",
-                                                     "2253;Active CoAmp configuration;;1;1;0;3;0;3;0;3", "11909;EngineConfigCoAmp;;2;2;0;3;0;3;0;3",
-                                                     "13950;Output cylinder 1;;2;2;0;12;0;12;0;1", "33900;Number of cylinders;;1;1;0;12;0;12;0;4",
-                                                     "33903;CoAmp number of cylinders;;1;1;0;12;0;12;0;4", "",
-                                                     "[FunctDescription]", "9", "Engine configuration", "1,1-3-4-2 t/0-540-180-360,2,1-2-4-3 t/0-180-540-360,3,1-4-3-2 t/0-540-360-180", "")
+        Dim sFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "0A8C0065.par")
         OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
                                      Sub()
                                          ModuleConfigTests.LoadDefinition(File.ReadAllLines(sFile))
-                                         For Each oValue In {(2252, 1), (2253, 3), (33900, 4), (33903, 4)}
+                                         For Each oValue In {(2252, 1), (2253, 3), (33900, 4), (33903, 4), (13950, 1), (13951, 2), (13952, 3), (13953, 4), (13962, 5), (13963, 6), (13964, 7), (13965, 8)}
                                              sParams(Params.ParamExist(oValue.Item1)).fValue = oValue.Item2
                                          Next
                                          sOpenConfigFile = sFile
@@ -101,12 +99,15 @@ Public Class EngineConfigTests
                                          Try
                                              frm.Show()
                                              Dim Checked = Function() {1, 2, 3}.Where(Function(r) frm.flxCurrConfig.GetCellCheck(r, 0) = CheckEnum.Checked).Single()
+                                             Dim Details = Function() String.Join("|", Angles(frm).Concat({1, 2, 3, 4}.Select(Function(r) CStr(frm.flxConfigDetails(r, 3)))))
                                              frm.tabTwoConf.SelectedIndex = 1
                                              Assert.Equal(3, Checked())
                                              Assert.EndsWith("# 3", frm.fraActiveConfDetails.Text)
+                                             Assert.Equal("0|540|360|180|X3-5|X3-6|X3-7|X3-8", Details())
                                              frm.tabTwoConf.SelectedIndex = 0
                                              Assert.Equal(1, Checked())
                                              Assert.EndsWith("# 1", frm.fraActiveConfDetails.Text)
+                                             Assert.Equal("0|540|180|360|X3-1|X3-2|X3-3|X3-4", Details())
                                          Finally
                                              frm.Close()
                                              frm.Dispose()
@@ -115,7 +116,6 @@ Public Class EngineConfigTests
                                              sOpenConfigFile = ""
                                          End Try
                                      End Sub)
-        File.Delete(sFile)
     End Sub
 
     ''' <summary>
