@@ -432,7 +432,7 @@ Friend Class frmUserEngineConfiguration
                         If flxNewConfig.Cols.Count > 2 Then Kommunikation.SetValue(.iParConfFirstDgSensor, CDbl(flxNewConfig.GetData(1, 3)), Me.Handle.ToInt32)
                     End If
 
-                    For i As Integer = 1 To CurrentCylsCount
+                    For i As Integer = 1 To CurrentCylsCount - 1
                         'Es werden schreibend auf die Geräteparameter zugegriffen
                         Kommunikation.SetValue(.iParConfFirstTDCAngle + i + 12 * iConfIndex, CDbl(flxNewConfig.GetData(i + 1, 1)), Me.Handle.ToInt32)
                         If {frmEngineConfig.eView.Phlox, frmEngineConfig.eView.Ariadne}.Contains(oCurrView) Then
@@ -445,7 +445,7 @@ Friend Class frmUserEngineConfiguration
                     Next
 
                     'Set parameters for not used cylinders
-                    For i As Integer = CurrentCylsCount + 1 To CInt(GetParamInfo(sParams, _maxCylinder).fParMax)
+                    For i As Integer = CurrentCylsCount To CInt(GetParamInfo(sParams, _maxCylinder).fParMax)
                         ' A unit holds angles only for the cylinders it can configure (GetMaxCylCountForOldSoftware).
                         If Not NumberExist(.iParConfFirstTDCAngle + i) Then Exit For
                         Kommunikation.SetValue(.iParConfFirstTDCAngle + i + 12 * iConfIndex, GetParamInfo(sParams, .iParConfFirstTDCAngle + i).fParMin, Me.Handle.ToInt32)

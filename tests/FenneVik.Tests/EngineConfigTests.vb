@@ -167,7 +167,8 @@ Public Class EngineConfigTests
     ''' <summary>
     ''' User configuration, Bearbeiten: the dialog shows the unit's mapping type and angles; a mapping
     ''' type picked offers Back and Send, Back shows the unit's again; a new angle and mapping type
-    ''' sent, answered Yes, reach the unit (then put back).
+    ''' sent with one cylinder less, answered Yes, reach the unit, and the cylinder no longer used gets
+    ''' its lowest angle (then put back).
     ''' </summary>
     <Fact>
     Public Sub UserConfigurationDialogSendsTheEnteredConfiguration()
@@ -196,15 +197,18 @@ Public Class EngineConfigTests
                                                          dlg.flxNewConfig.StartEditing(2, 1)
                                                          dlg.flxNewConfig.Editor.Text = "60"
                                                          dlg.flxNewConfig.FinishEditing()
+                                                         dlg.upDownCylsCount.Value = 3
                                                          dlg.BeginInvoke(New Action(AddressOf dlg.cmdSendConf.PerformClick))
                                                      End Sub, "Yes")
                          wGlobalHandOver = 0
                          Assert.Equal({"True|540|False", "True|True", "True|False"}, sSeen)
-                         Assert.Equal({1.0, 60.0}, {OnlineToolTests.UnitValue(11951), OnlineToolTests.UnitValue(11961)})
+                         Assert.Equal({1.0, 60.0, 3.0, 0.0}, {OnlineToolTests.UnitValue(11951), OnlineToolTests.UnitValue(11961), OnlineToolTests.UnitValue(11950), OnlineToolTests.UnitValue(11963)})
                      Finally
                          SetValue(4009, 0)
                          SetValue(11951, 0)
                          SetValue(11961, 540)
+                         SetValue(11950, 4)
+                         SetValue(11963, 360)
                          SaveParameter(False)
                      End Try
                  End Sub)
