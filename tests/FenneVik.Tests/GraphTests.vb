@@ -695,7 +695,8 @@ Public Class GraphTests
 
     ''' <summary>
     ''' Kennlinie and Kennfeld, Daten direkt an Regler: a value typed into the table reaches the unit
-    ''' at once, without Send (the unit gets its value back after).
+    ''' at once, without Send, whether Enter takes it or the focus leaves the cell for Edit Values
+    ''' (the unit gets its value back after).
     ''' </summary>
     <Fact>
     Public Sub CurveAndMapDirectToUnitSendEachTypedValue()
@@ -703,12 +704,22 @@ Public Class GraphTests
             RunMenu(oOnline, oCase.Item1,
                     Sub()
                         Dim frm As Form = gfrmMain.MdiChildren.First(Function(f) TypeOf f Is frmCurve Or TypeOf f Is frmMap)
+                        Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = CType(frm.Controls.Find("FlxGrd", True)(0), C1.Win.C1FlexGrid.C1FlexGrid)
+                        Dim cmdEditValues As Button = CType(frm.Controls.Find("cmdEditValues", True)(0), Button)
                         Dim fOld As Double = OnlineToolTests.UnitValue(oCase.Item2)
                         Try
-                            CType(frm.Controls.Find("cmdEditValues", True)(0), Button).PerformClick()
+                            cmdEditValues.PerformClick()
                             CType(frm.Controls.Find("chkDirectToGovernor", True)(0), CheckBox).CheckState = CheckState.Checked
-                            EnterCell(CType(frm.Controls.Find("FlxGrd", True)(0), C1.Win.C1FlexGrid.C1FlexGrid), oCase.Item3, oCase.Item4, "12.5")
+                            EnterCell(flx, oCase.Item3, oCase.Item4, "12.5")
                             Assert.Equal(12.5, OnlineToolTests.UnitValue(oCase.Item2))
+                            Assert.True(flx.StartEditing(oCase.Item3, oCase.Item4))
+                            For Each cKey As Char In "7.5"
+                                TypeKey(flx.Editor, cKey)
+                            Next
+                            flx.Editor.Text = "7.5"
+                            ' the mouse pressed on Edit Values takes the focus from the editor
+                            cmdEditValues.Focus()
+                            Assert.Equal(7.5, OnlineToolTests.UnitValue(oCase.Item2))
                         Finally
                             SetValue(oCase.Item2, fOld)
                         End Try

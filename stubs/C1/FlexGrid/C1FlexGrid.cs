@@ -1619,11 +1619,14 @@ namespace C1.Win.C1FlexGrid
 				object v = EditorValue(_editor);
 				SetData(row, col, v);
 			}
+			_validating = true;   // LeaveEdit while the editor is still there (its handler ends no edit), then AfterEdit
+			try { OnLeaveEdit(new RowColEventArgs(row, col)); }
+			finally { _validating = false; }
+			if (_editor == null) return true;
 			bool bFocus = _editor.ContainsFocus;
 			DropEditor();
 			if (bFocus && CanFocus) Focus();
 			if (!cancel) OnAfterEdit(new RowColEventArgs(row, col));
-			OnLeaveEdit(new RowColEventArgs(row, col));
 			base.Invalidate();
 			return true;
 		}
