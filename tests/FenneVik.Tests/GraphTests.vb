@@ -695,8 +695,8 @@ Public Class GraphTests
 
     ''' <summary>
     ''' Kennlinie and Kennfeld, Daten direkt an Regler: a value typed into the table reaches the unit
-    ''' at once, without Send, whether Enter takes it or the focus leaves the cell for Edit Values
-    ''' (the unit gets its value back after).
+    ''' at once, without Send, whether Enter takes it or a click on the next cell leaves it; the
+    ''' table shows all its columns, so a click reaches each cell (the unit gets its value back after).
     ''' </summary>
     <Fact>
     Public Sub CurveAndMapDirectToUnitSendEachTypedValue()
@@ -709,16 +709,20 @@ Public Class GraphTests
                         Dim fOld As Double = OnlineToolTests.UnitValue(oCase.Item2)
                         Try
                             cmdEditValues.PerformClick()
+                            ' the table holds its columns at their width, within its frame, so a click reaches each cell
+                            Dim lRight As Integer = flx.Cols.Cast(Of C1.Win.C1FlexGrid.Column)().Sum(Function(c) c.Width)
+                            Assert.Equal(lRight, flx.Cols(flx.Cols.Count - 1).Right)
+                            Assert.InRange(flx.Left + lRight, flx.Left + 1, Math.Min(flx.Left + flx.ClientSize.Width, flx.Parent.ClientSize.Width))
                             CType(frm.Controls.Find("chkDirectToGovernor", True)(0), CheckBox).CheckState = CheckState.Checked
                             EnterCell(flx, oCase.Item3, oCase.Item4, "12.5")
                             Assert.Equal(12.5, OnlineToolTests.UnitValue(oCase.Item2))
-                            Assert.True(flx.StartEditing(oCase.Item3, oCase.Item4))
+                            ' a click on the cell opens its editor, a click on the next cell leaves it
+                            PressCell(flx, oCase.Item3, oCase.Item4, MouseButtons.Left)
                             For Each cKey As Char In "7.5"
                                 TypeKey(flx.Editor, cKey)
                             Next
                             flx.Editor.Text = "7.5"
-                            ' the mouse pressed on Edit Values takes the focus from the editor
-                            cmdEditValues.Focus()
+                            PressCell(flx, oCase.Item3, oCase.Item4 + 1, MouseButtons.Left)
                             Assert.Equal(7.5, OnlineToolTests.UnitValue(oCase.Item2))
                         Finally
                             SetValue(oCase.Item2, fOld)

@@ -2085,6 +2085,7 @@ namespace C1.Win.C1FlexGrid
 			int n;
 			if (head.Length > 0 && int.TryParse(head[0], out n)) Cols.Count = n;
 			if (head.Length > 1 && int.TryParse(head[1], out n)) Cols.Fixed = Math.Min(n, Cols.Count);
+			if (head.Length > 5 && int.TryParse(head[5], out n) && n >= 0) Cols.DefaultSize = n;
 			if (iCols < 0) return;
 			foreach (string sEntry in sInfo.Substring(iCols + 8).Split('\t'))
 			{

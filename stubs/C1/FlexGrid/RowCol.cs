@@ -97,7 +97,7 @@ namespace C1.Win.C1FlexGrid
 		internal Column(C1FlexGrid grid) : base(grid) { }
 
 		public string Name { get; set; }
-		public int Width { get { return string.IsNullOrEmpty(StarWidth) ? _size : WidthDisplay; } set { _size = value; _grid.LayoutChanged(); } }
+		public int Width { get { return string.IsNullOrEmpty(StarWidth) ? (_size < 0 ? _grid.Cols.DefaultSize : _size) : WidthDisplay; } set { _size = value; _grid.LayoutChanged(); } }
 		public int WidthDisplay { get { return _grid.ColWidthDisplay(this); } set { Width = value; } }
 		public int Left { get { return _grid.ColLeft(_index); } }
 		public int Right { get { return Left + WidthDisplay; } }
