@@ -68,6 +68,8 @@ Public Class HandlerTests
 
     ''' <summary>The map window as Kennfeld opens it, for a user with full access.</summary>
     Private Shared Function ShowMap() As frmMap
+        ' The map link list, as the program prepares it (GetProblems) before it reads a unit's file: without it GetMapDefinition drops the map.
+        ReDim sMapLink(0)
         ModuleConfigTests.LoadDefinition(sParFile)
         lGlobalHandOver = 0
         wGlobalHandOver = 0
