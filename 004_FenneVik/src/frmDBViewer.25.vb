@@ -380,6 +380,7 @@ Partial Friend Class frmDBViewer
                 ' The grid grows by one row before the new row is filled.
                 flxViews.Rows.Count = lViewCount + lRowOffset
                 flxViews.Rows(lViewIndex + lRowOffset).UserData = lViewIndex
+                flxViews.Item(lViewIndex + lRowOffset, "Index") = lViewIndex
                 flxViews.Item(lViewIndex + lRowOffset, "Id") = sViewInfo(lViewIndex).lID
 
                 flxViews.Rows(lViewIndex + lRowOffset).StyleNew.WordWrap = True
