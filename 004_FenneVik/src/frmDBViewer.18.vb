@@ -106,7 +106,7 @@ Partial Friend Class frmDBViewer
                             ' Target tables are addressed as db1.<table> from here on. Source
                             ' tables stay unqualified, so they are still read from the main sDB
                             ' file.
-                            sqSQLCmd.CommandText = ("attach database  """ & sRecorderFileName.ToString & """" & " as db1")
+                            sqSQLCmd.CommandText = ("attach database  """ & Replace(sRecorderFileName, "\", "/") & """" & " as db1")
                             sqSQLCmd.ExecuteNonQuery()
                         Else
                             ''ParDB erstellen, falls noch nicht vorhanden ---------------------------------------

@@ -407,4 +407,250 @@ Public Class DBViewerTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The chart menu locks the layout (the panes can no longer float) and unlocks it, undocks the
+    ''' viewer from the main window and docks it back, and restores the default layout over the one
+    ''' a former session left (a narrower pane).
+    ''' </summary>
+    <Fact>
+    Public Sub LayoutIsLockedUndockedAndRestored()
+        SetRegistry("DBViewer", "DockLayout", "<DockLayout><Tab Name=""dtDockingTab"" SelectedIndex=""4"" Width=""500"" Height=""370"" AutoHiding=""false"" /></DockLayout>")
+        RunViewer(Sub(frm)
+                      ChartMenu(frm)
+                      Choose(frm.mnuLockLayout)
+                      Assert.False(frm.dtDock.AllowFloat)
+                      ChartMenu(frm)
+                      Assert.True(frm.mnuLockLayout.Checked)
+                      Choose(frm.mnuLockLayout)
+                      Assert.True(frm.dtDock.AllowFloat)
+                      ChartMenu(frm)
+                      Choose(frm.mnuUnlock)
+                      Assert.Null(frm.MdiParent)
+                      ChartMenu(frm)
+                      Choose(frm.mnuUnlock)
+                      Assert.Same(gfrmMain, frm.MdiParent)
+                      Assert.Equal(500, frm.dtDockingTab.Width)
+                      ChartMenu(frm)
+                      Choose(frm.mnuRestoreDefaultLayout)
+                      Assert.Equal(686, frm.dtDockingTab.Width)
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' On the real date axis the date picker sets the start of the shown range, and the time base
+    ''' unit shows the time base typed (2 s) in minutes.
+    ''' </summary>
+    <Fact>
+    Public Sub DatePickerAndTimeBaseUnitSetTheShownRange()
+        RunViewer(Sub(frm)
+                      Enter(frm.txtTimeBase, "2")
+                      frm.dtPicker.Value = New Date(2024, 1, 2, 10, 0, 1)
+                      Dim oAxis = MainChart(frm).ViewXY.XAxes(0)
+                      Assert.Equal(New Date(2024, 1, 2, 10, 0, 1).ToOADate() * 86400.0, oAxis.Minimum, 3)
+                      Assert.Equal(2.0, oAxis.Maximum - oAxis.Minimum, 3)
+                      frm.cmbTimeBaseUnit.SelectedIndex = 1
+                      Assert.Equal((2 / 60.0).ToString("0.000"), frm.txtTimeBase.Text)
+                      Assert.Equal("min", frm.lblTBUnit.Text)
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The record number box shows the second recording; the recordings grid's menu deletes the
+    ''' first (after the question) from the file, and the second stays shown.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordSwitchShowsTheOtherRecordingAndDeleteRemovesOne()
+        RunViewer(Sub(frm)
+                      frm.udSelectCurve.Value = 2
+                      Assert.Equal({500.0, 520.0}, Ys(frm, 0).Take(2).ToArray())
+                      Assert.Equal("second run", frm.txtComment.Text)
+                      Dim sBoxes = OnlineToolTests.AnswerBoxes(Nothing, Sub()
+                                                                            OptionMenu(frm, frm.flxInfo, 2)
+                                                                            Choose(frm.mnuDeleteCurveInfo)
+                                                                        End Sub, "Yes")
+                      Assert.Single(sBoxes)
+                      Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM RecordInfo"))
+                      Assert.Equal("second run", CStr(frm.flxInfo(2, "Comment")))
+                      Assert.Equal(3, frm.flxInfo.Rows.Count)
+                      Assert.Equal({500.0, 520.0}, Ys(frm, 0).Take(2).ToArray())
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' On the time stamp axis the recordings grid's menu loads the second recording, overlays it (its
+    ''' time offset, stored by a former session, shifting it) and with the first recording ticked
+    ''' both are drawn; the parameter grid's menu resets all recording offsets.
+    ''' </summary>
+    <Fact>
+    Public Sub RecordingsAreLoadedOverlaidAndTheirOffsetsReset()
+        Scalar("UPDATE RecordInfo SET TimeOffset = 5 WHERE ID = 2")
+        RunViewer(Sub(frm)
+                      ChartMenu(frm)
+                      Choose(frm.mnuRealDateOrTimeStamp)
+                      OptionMenu(frm, frm.flxInfo, 3)
+                      Choose(frm.mnuLoadChart)
+                      Assert.Equal("second run", frm.txtComment.Text)
+                      Assert.Equal(500.0, Ys(frm, 0)(0))
+                      Assert.Equal(0.0, MainChart(frm).ViewXY.PointLineSeries(0).Points(0).X)
+                      OptionMenu(frm, frm.flxInfo, 0)
+                      Choose(frm.mnuOverlayRecordings)
+                      Dim oWhole = Function(i As Integer) CType(Member(frm, "lnChartRange"), LightningChart).ViewXY.PointLineSeries(i)
+                      Assert.Equal(5.0, oWhole(0).Points(0).X)
+                      Dim rc As Rectangle = frm.flxInfo.GetCellRect(2, frm.flxInfo.Cols("Visible").Index)
+                      Mouse(frm.flxInfo, "OnMouseDown", MouseButtons.Left, New Point(rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2))
+                      Assert.Equal({"Engine speed", "Switch", "Oil temp", "Engine speed", "Switch", "Oil temp"}, frm.sGraph.Select(Function(g) g.sName).ToArray())
+                      Assert.Equal({1390.0, 1400.0}, Ys(frm, 0).Where(Function(f) Not Double.IsNaN(f)).ToArray())
+                      Assert.Equal(500.0, Ys(frm, 3)(0))
+                      Assert.Equal(5.0, oWhole(3).Points(0).X)
+                      OptionMenu(frm, Params(frm), 0)
+                      Choose(frm.mnuResetAllRecordingOffsets)
+                      Assert.Equal(0.0, oWhole(3).Points(0).X)
+                  End Sub)
+    End Sub
+
+    ''' <summary>The parameter grid's menu saves the curves' settings into the curve file chosen.</summary>
+    <Fact>
+    Public Sub CurveFileHoldsTheCurvesSettings()
+        Dim sCurves As String = Path.ChangeExtension(sFile, ".crv")
+        RunViewer(Sub(frm)
+                      OptionMenu(frm, Params(frm), 0)
+                      Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sCurves), Sub() Choose(frm.mnuSaveCurveFile)))
+                  End Sub)
+        Dim sLines() As String = File.ReadAllLines(sCurves)
+        Assert.Equal({"[Curve0]", "[Curve1]", "[Curve2]"}, sLines.Where(Function(s) s.StartsWith("[")).ToArray())
+        Assert.Contains("Number=3", sLines)
+        Assert.Contains("GraphMin=20", sLines)
+    End Sub
+
+    ''' <summary>The mouse moved to (and then right-clicked at) the X axis value fX on the Y value fY of Y axis lAxis in the main chart.</summary>
+    Private Shared Function PointAt(frm As frmDBViewer, fX As Double, fY As Double, lAxis As Integer) As Point
+        Dim pt As New Point(MainChart(frm).ViewXY.XAxes(0).ValueToCoord(fX, False), MainChart(frm).ViewXY.YAxes(lAxis).ValueToCoord(fY, False))
+        Mouse(MainChart(frm), "OnMouseMove", MouseButtons.None, pt)
+        Return pt
+    End Function
+
+    ''' <summary>The menu of what lies under the mouse at pt on the main chart (a curve or an annotation): a right click there.</summary>
+    Private Shared Sub RightClick(frm As frmDBViewer, pt As Point)
+        Mouse(MainChart(frm), "OnMouseUp", MouseButtons.Right, pt)
+    End Sub
+
+    ''' <summary>The mouse moved onto the box of the main chart's annotation lIndex, then a right click there.</summary>
+    Private Shared Sub AnnotationMenu(frm As frmDBViewer, lIndex As Integer)
+        Dim oAnno = MainChart(frm).ViewXY.Annotations(lIndex)
+        Dim pt As Point = PointAt(frm, oAnno.TargetAxisValues.X, oAnno.TargetAxisValues.Y, oAnno.AssignYAxisIndex)
+        pt.Offset(CInt(oAnno.LocationRelativeOffset.X), CInt(oAnno.LocationRelativeOffset.Y))
+        Mouse(MainChart(frm), "OnMouseMove", MouseButtons.None, pt)
+        RightClick(frm, pt)
+    End Sub
+
+    ''' <summary>
+    ''' Annotations: the curve's menu (right click on the engine speed curve) adds one at the cursor
+    ''' with the curve's value, the chart menu a data indicator listing every curve's value there;
+    ''' the annotation's menu edits its text (the text window) and deletes it, and the indicator.
+    ''' </summary>
+    <Fact>
+    Public Sub AnnotationsAreAddedEditedAndDeleted()
+        RunViewer(Sub(frm)
+                      Dim oAnnos = MainChart(frm).ViewXY.Annotations
+                      Dim fX As Double = New Date(2024, 1, 2, 10, 0, 1).ToOADate() * 86400.0
+                      RightClick(frm, PointAt(frm, fX, 1100, 0))
+                      Choose(frm.mnuAddAnnotation)
+                      Assert.Equal(2, oAnnos.Count)
+                      Assert.Contains("1 Engine speed", oAnnos(1).Text)
+                      Assert.InRange(Double.Parse(oAnnos(1).Text.Split("/"c).Last(), Globalization.CultureInfo.InvariantCulture), 1099.0, 1101.0)
+                      PointAt(frm, fX, 1100, 0)
+                      ChartMenu(frm)
+                      Choose(frm.mnuInsertDataIndicator)
+                      Assert.Equal(3, oAnnos.Count)
+                      Assert.Contains("3 Oil temp", oAnnos(2).Text)
+                      Assert.Matches("3 Oil temp *= *85\.0", oAnnos(2).Text)
+
+                      Assert.Empty(FileMenuTests.AsUser(Sub(f)
+                                                            If Not TypeOf f Is frmTextInput Then Exit Sub
+                                                            CType(f, frmTextInput).txtComment.Text = "pump check"
+                                                            CType(f, frmTextInput).cmdOk.PerformClick()
+                                                        End Sub, Sub()
+                                                                     AnnotationMenu(frm, 1)
+                                                                     Choose(frm.mnuEditAnnotation)
+                                                                 End Sub))
+                      Assert.Equal("pump check", oAnnos(1).Text)
+                      AnnotationMenu(frm, 1)
+                      Choose(frm.mnuDeleteAnnotation)
+                      Assert.Equal(2, oAnnos.Count)
+                      AnnotationMenu(frm, 1)
+                      Choose(frm.mnuDeleteAnnotation)
+                      Assert.Equal(1, oAnnos.Count)
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The chart menu's export of the shown data: at full resolution as .csv (a line per sample) and
+    ''' as .recdb (a record database of the samples), in 1 s intervals as .rec (a line per second).
+    ''' </summary>
+    <Fact>
+    Public Sub ExportWritesTheShownDataAsCsvRecAndRecdb()
+        Dim sDir As String = Path.GetDirectoryName(sFile)
+        RunViewer(Sub(frm)
+                      For Each oExport In {(frm.mnuExportFullResolution, "export.csv"), (frm.mnuExportInterval1S, "export.rec"), (frm.mnuExportFullResolution, "export.recdb")}
+                          ChartMenu(frm)
+                          Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, Path.Combine(sDir, oExport.Item2)), Sub() Choose(oExport.Item1)))
+                      Next
+                  End Sub)
+        Dim sCsv() As String = File.ReadAllLines(Path.Combine(sDir, "export.csv"))
+        Assert.Equal("Time;Date;1 Engine speed;2 Switch;3 Oil temp", sCsv(0))
+        Assert.Equal(83, sCsv.Count(Function(s) s <> ""))
+        Assert.StartsWith("0.100;", sCsv(3))
+        Assert.EndsWith(";1010;0;80.5", sCsv(3))
+        Dim sRec() As String = File.ReadAllLines(Path.Combine(sDir, "export.rec"))
+        Dim lData As Integer = Array.IndexOf(sRec, "[Data]")
+        Assert.Equal({"0.000", "1.000", "2.000", "3.000", "20.000", "21.000", "22.000", "23.000"}, sRec.Skip(lData + 1).Take(8).Select(Function(s) s.Split(ControlChars.Tab)(0)).ToArray())
+        Assert.Equal("[TotalTime]", sRec(lData + 9))
+        Assert.Equal(81L, Scalar("SELECT COUNT(*) FROM RecordData1", Path.Combine(sDir, "export.recdb")))
+        Assert.Equal("bench run", Scalar("SELECT Comment FROM RecordInfo", Path.Combine(sDir, "export.recdb")))
+    End Sub
+
+    ''' <summary>
+    ''' The chart menu's save section copies the shown range as a new recording into the open file,
+    ''' and into a new file chosen (issue 34 item 4), which the viewer then shows.
+    ''' </summary>
+    <Fact>
+    Public Sub SectionIsSavedIntoTheOpenFileAndIntoANewFile()
+        Dim sNew As String = Path.Combine(Path.GetDirectoryName(sFile), "section.recdb")
+        RunViewer(Sub(frm)
+                      For Each sTarget As String In {sFile, sNew}
+                          ChartMenu(frm)
+                          Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sTarget), Sub() Choose(frm.mnuSaveSection)))
+                      Next
+                      Assert.Equal(sNew, CStr(Member(frm, "sRecorderFileName")).Replace("\", "/"))
+                      Assert.Equal("bench run", CStr(frm.flxInfo(2, "Comment")))
+                  End Sub)
+        Assert.Equal(3L, Scalar("SELECT COUNT(*) FROM RecordInfo"))
+        Assert.InRange(CLng(Scalar("SELECT COUNT(*) FROM RecordData3")), 75L, 81L)
+        Assert.Equal("bench run", Scalar("SELECT Comment FROM RecordInfo", sNew))
+        Assert.InRange(CLng(Scalar("SELECT COUNT(*) FROM RecordData1", sNew)), 75L, 81L)
+    End Sub
+
+    ''' <summary>The chart menu copies the report of the chart to the clipboard and shows it in the print window.</summary>
+    <Fact>
+    Public Sub ChartIsCopiedToTheClipboardAndPrinted()
+        RunViewer(Sub(frm)
+                      Clipboard.Clear()
+                      ChartMenu(frm)
+                      Choose(frm.mnuCopyToClipboard)
+                      Assert.True(Clipboard.ContainsImage())
+                      Dim sTexts As New List(Of String)
+                      Assert.Empty(FileMenuTests.AsUser(Sub(f)
+                                                            If Not TypeOf f Is frmPrint Then Exit Sub
+                                                            Dim oDoc As C1.C1Preview.C1PrintDocument = GetType(frmPrint).GetField("oPrnDoc", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)
+                                                            sTexts.AddRange(oDoc.Body.Children.OfType(Of C1.C1Preview.RenderTable)().Select(Function(t) t.Cells(0, 0).Text))
+                                                            f.Close()
+                                                        End Sub, Sub()
+                                                                     ChartMenu(frm)
+                                                                     Choose(frm.mnuPrintCurve)
+                                                                 End Sub))
+                      Assert.Contains("bench run", sTexts)
+                      Assert.Contains("1 Engine speed", sTexts)
+                  End Sub)
+    End Sub
+
 End Class
