@@ -99,13 +99,15 @@ Public Class DBViewerTests
     ''' <summary>
     ''' Runs oTest in the program with its main window on screen: the toolbar's Recorder Viewer button
     ''' opens the viewer, whose Browse button (on its recording page) loads this test's recording, the
-    ''' file dialog answered as a user does; the viewer is closed after.
+    ''' file dialog (in the recording's folder, the viewer's file slot as the start reads it) answered
+    ''' as a user does; the viewer is closed after and the file slots are as a fresh start has them.
     ''' </summary>
     Private Sub RunViewer(oTest As Action(Of frmDBViewer))
         OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
                                      Sub()
                                          sDesktopFont.sName = SystemFonts.DefaultFont.Name
                                          sDesktopFont.wSize = 8
+                                         sFileDlg(frmDBViewer.DIALOG_INDEX.DBViewer).sPath = Path.GetDirectoryName(sFile) & Path.DirectorySeparatorChar
                                          DashboardSaveTests.ShowMain(gfrmMain)
                                          Try
                                              GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(gfrmMain.mbrMain, {New ToolStripItemClickedEventArgs(gfrmMain.btnDBViewer)})
@@ -117,6 +119,7 @@ Public Class DBViewerTests
                                          Finally
                                              If bDBViewerActive Then gfrmDBViewer.Close()
                                              sDesktopFont = Nothing
+                                             FileMenuTests.ClearStartSettings()
                                          End Try
                                      End Sub)
     End Sub
@@ -650,6 +653,73 @@ Public Class DBViewerTests
                                                                  End Sub))
                       Assert.Contains("bench run", sTexts)
                       Assert.Contains("1 Engine speed", sTexts)
+                  End Sub)
+    End Sub
+
+    ''' <summary>Runs oOpen, oUser acting in the virtual data series window it opens (and closing it with OK).</summary>
+    Private Shared Sub InSeriesWindow(oOpen As Action, oUser As Action(Of frmVirtualDataSeries))
+        Assert.Empty(FileMenuTests.AsUser(Sub(f)
+                                              If Not TypeOf f Is frmVirtualDataSeries Then Exit Sub
+                                              oUser(CType(f, frmVirtualDataSeries))
+                                              CType(f, frmVirtualDataSeries).cmdOk.PerformClick()
+                                          End Sub, oOpen))
+    End Sub
+
+    ''' <summary>Clicks oItem of the formula box's menu (a right click in the box opens it).</summary>
+    Private Shared Sub FormulaMenu(frm As frmVirtualDataSeries, oItem As ToolStripItem)
+        Mouse(frm.txtFormula, "OnMouseDown", MouseButtons.Right, New Point(3, 3))
+        Choose(CType(oItem, ToolStripMenuItem))
+    End Sub
+
+    ''' <summary>
+    ''' Virtual data series: the parameter grid's menu adds one whose formula the user builds with
+    ''' the formula menu (a condition on engine speed, the series itself, else not a number), so it
+    ''' shows engine speed above 1200 rpm only; its menu renames it (edit), copies and deletes the copy.
+    ''' </summary>
+    <Fact>
+    Public Sub VirtualDataSeriesAreAddedEditedCopiedAndDeleted()
+        RunViewer(Sub(frm)
+                      InSeriesWindow(Sub()
+                                         OptionMenu(frm, Params(frm), 0)
+                                         Choose(frm.mnuAddVirtualDataSeries)
+                                     End Sub,
+                                     Sub(f)
+                                         f.txtFormula.Text = "[1 Engine speed]>1200"
+                                         f.txtFormula.SelectAll()
+                                         FormulaMenu(f, f.mnuInsertCondition)
+                                         FormulaMenu(f, f.mnuInsertDataSeries.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "1 Engine speed"))
+                                         f.txtFormula.SelectionStart = f.txtFormula.Text.Length - 2
+                                         FormulaMenu(f, f.mnuNotANumber)
+                                         Assert.Equal("(([1 Engine speed]>1200) ? ([1 Engine speed]) : (nan()))", f.txtFormula.Text)
+                                     End Sub)
+                      Assert.Equal(4, frm.sGraph.Length)
+                      Assert.True(frm.sGraph(3).bIsVirtualSeries)
+                      Dim fSpeed() As Double = Ys(frm, 0)
+                      Assert.Equal(fSpeed.Select(Function(f) If(f > 1200, f, Double.NaN)).ToArray(), Ys(frm, 3))
+
+                      InSeriesWindow(Sub()
+                                         OptionMenu(frm, Params(frm), 5)
+                                         Choose(frm.mnuEditVirtualDataSeries)
+                                     End Sub,
+                                     Sub(f)
+                                         Enter(f.txtParName, "Speed high")
+                                     End Sub)
+                      Assert.Equal("Speed high", frm.sGraph(3).sName)
+                      Assert.Equal("Speed high", Scalar("SELECT ParName FROM RecordParams1 WHERE ID = 4"))
+
+                      InSeriesWindow(Sub()
+                                         OptionMenu(frm, Params(frm), 5)
+                                         Choose(frm.mnuCopyVirtualDataSeries)
+                                     End Sub, Sub(f)
+                                              End Sub)
+                      Assert.Equal("Speed high-Copy", frm.sGraph(4).sName)
+                      Assert.Equal(Ys(frm, 3), Ys(frm, 4))
+
+                      Assert.Single(OnlineToolTests.AnswerBoxes(Nothing, Sub()
+                                                                            OptionMenu(frm, Params(frm), 6)
+                                                                            Choose(frm.mnuDeleteVirtualDataSeries)
+                                                                        End Sub, "Yes"))
+                      Assert.Equal({"Engine speed", "Switch", "Oil temp", "Speed high"}, frm.sGraph.Select(Function(g) g.sName).ToArray())
                   End Sub)
     End Sub
 
