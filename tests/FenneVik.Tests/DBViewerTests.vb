@@ -23,10 +23,9 @@ Public Class DBViewerTests
     Public Class Recording
         Implements IDisposable
 
-        Public ReadOnly sDir As String = Path.Combine(Path.GetTempPath(), "dbv_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Public ReadOnly sName As String = "dbv_" & Guid.NewGuid().ToString("N")
 
         Public Sub New()
-            Directory.CreateDirectory(sDir)
             Dim sLines As New List(Of String)
             Dim oRecord = Sub(sTime As String, sComment As String, oRows As IEnumerable(Of Double()))
                               sLines.AddRange({"[RecordingTime]", sTime, "[Comment]", sComment, "[RecordingStart]", Space(12), "[Parameter]",
@@ -44,28 +43,31 @@ Public Class DBViewerTests
             Next
             oRecord("#2024-01-02#, #10:00:00#", "bench run", oFirst)
             oRecord("#2024-01-03#, #09:30:00#", "second run", Enumerable.Range(0, 11).Select(Function(i) New Double() {i / 2, 500 + 20 * i, i Mod 2, 60 + i}))
-            File.WriteAllText(sDir & "bench.rec", String.Join(vbCrLf, sLines) & vbCrLf)
-            sFileDlg(30).sPath = sDir : sFileDlg(30).sFileName = "bench.rec"
-            sFileDlg(31).sPath = sDir : sFileDlg(31).sFileName = "bench.recdb"
+            File.WriteAllText(Path.Combine(Path.GetTempPath(), sName & ".rec"), String.Join(vbCrLf, sLines) & vbCrLf)
+            sFileDlg(30).sPath = Path.GetTempPath() : sFileDlg(30).sFileName = sName & ".rec"
+            sFileDlg(31).sPath = Path.GetTempPath() : sFileDlg(31).sFileName = sName & ".recdb"
             Assert.Equal(-1S, modWait.DoConvertRecToDB())
             Array.Clear(sFileDlg, 30, 2)
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
             SQLiteConnection.ClearAllPools()
-            Directory.Delete(sDir, True)
+            File.Delete(Path.Combine(Path.GetTempPath(), sName & ".rec"))
+            File.Delete(Path.Combine(Path.GetTempPath(), sName & ".recdb"))
         End Sub
     End Class
 
-    ''' <summary>This test's copy of the recording, in a folder of its own.</summary>
+    ''' <summary>
+    ''' This test's copy of the recording in the temp folder; the files the test writes lie beside it,
+    ''' named after it. (A folder of its own, removed after the test, would be the folder a later
+    ''' file dialog of any test starts in, which Mono then refuses with a box.)
+    ''' </summary>
     Private ReadOnly sFile As String
     Private ReadOnly sOldInstanceKey As String = sInstanceRegKey
 
     Public Sub New(ByVal oRecording As Recording)
-        Dim sDir As String = Path.Combine(Path.GetTempPath(), "dbv_" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(sDir)
-        sFile = Path.Combine(sDir, "bench.recdb")
-        File.Copy(oRecording.sDir & "bench.recdb", sFile)
+        sFile = Path.Combine(Path.GetTempPath(), "dbv_" & Guid.NewGuid().ToString("N") & ".recdb")
+        File.Copy(Path.Combine(Path.GetTempPath(), oRecording.sName & ".recdb"), sFile)
         sInstanceRegKey = "FenneVik 2000\Instance Tests " & Guid.NewGuid().ToString("N")
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & sInstanceRegKey & "\DBViewer").Close()
     End Sub
@@ -74,7 +76,9 @@ Public Class DBViewerTests
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\" & sInstanceRegKey, False)
         sInstanceRegKey = sOldInstanceKey
         SQLiteConnection.ClearAllPools()
-        Directory.Delete(Path.GetDirectoryName(sFile), True)
+        For Each sWritten As String In Directory.GetFiles(Path.GetTempPath(), Path.GetFileNameWithoutExtension(sFile) & "*")
+            File.Delete(sWritten)
+        Next
     End Sub
 
     Private Shared Function Member(oForm As Object, sName As String) As Object
@@ -560,7 +564,7 @@ Public Class DBViewerTests
                       Choose(frm.mnuAddAnnotation)
                       Assert.Equal(2, oAnnos.Count)
                       Assert.Contains("1 Engine speed", oAnnos(1).Text)
-                      Assert.InRange(Double.Parse(oAnnos(1).Text.Split("/"c).Last(), Globalization.CultureInfo.InvariantCulture), 1099.0, 1101.0)
+                      Assert.InRange(Double.Parse(oAnnos(1).Text.Split("/"c).Last().Trim().Split(" "c)(0), Globalization.CultureInfo.InvariantCulture), 1099.0, 1101.0)
                       PointAt(frm, fX, 1100, 0)
                       ChartMenu(frm)
                       Choose(frm.mnuInsertDataIndicator)
@@ -592,24 +596,23 @@ Public Class DBViewerTests
     ''' </summary>
     <Fact>
     Public Sub ExportWritesTheShownDataAsCsvRecAndRecdb()
-        Dim sDir As String = Path.GetDirectoryName(sFile)
         RunViewer(Sub(frm)
-                      For Each oExport In {(frm.mnuExportFullResolution, "export.csv"), (frm.mnuExportInterval1S, "export.rec"), (frm.mnuExportFullResolution, "export.recdb")}
+                      For Each oExport In {(frm.mnuExportFullResolution, ".csv"), (frm.mnuExportInterval1S, ".rec"), (frm.mnuExportFullResolution, ".export.recdb")}
                           ChartMenu(frm)
-                          Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, Path.Combine(sDir, oExport.Item2)), Sub() Choose(oExport.Item1)))
+                          Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, Path.ChangeExtension(sFile, oExport.Item2)), Sub() Choose(oExport.Item1)))
                       Next
                   End Sub)
-        Dim sCsv() As String = File.ReadAllLines(Path.Combine(sDir, "export.csv"))
+        Dim sCsv() As String = File.ReadAllLines(Path.ChangeExtension(sFile, ".csv"))
         Assert.Equal("Time;Date;1 Engine speed;2 Switch;3 Oil temp", sCsv(0))
         Assert.Equal(83, sCsv.Count(Function(s) s <> ""))
         Assert.StartsWith("0.100;", sCsv(3))
         Assert.EndsWith(";1010;0;80.5", sCsv(3))
-        Dim sRec() As String = File.ReadAllLines(Path.Combine(sDir, "export.rec"))
+        Dim sRec() As String = File.ReadAllLines(Path.ChangeExtension(sFile, ".rec"))
         Dim lData As Integer = Array.IndexOf(sRec, "[Data]")
         Assert.Equal({"0.000", "1.000", "2.000", "3.000", "20.000", "21.000", "22.000", "23.000"}, sRec.Skip(lData + 1).Take(8).Select(Function(s) s.Split(ControlChars.Tab)(0)).ToArray())
         Assert.Equal("[TotalTime]", sRec(lData + 9))
-        Assert.Equal(81L, Scalar("SELECT COUNT(*) FROM RecordData1", Path.Combine(sDir, "export.recdb")))
-        Assert.Equal("bench run", Scalar("SELECT Comment FROM RecordInfo", Path.Combine(sDir, "export.recdb")))
+        Assert.Equal(81L, Scalar("SELECT COUNT(*) FROM RecordData1", Path.ChangeExtension(sFile, ".export.recdb")))
+        Assert.Equal("bench run", Scalar("SELECT Comment FROM RecordInfo", Path.ChangeExtension(sFile, ".export.recdb")))
     End Sub
 
     ''' <summary>
@@ -618,7 +621,7 @@ Public Class DBViewerTests
     ''' </summary>
     <Fact>
     Public Sub SectionIsSavedIntoTheOpenFileAndIntoANewFile()
-        Dim sNew As String = Path.Combine(Path.GetDirectoryName(sFile), "section.recdb")
+        Dim sNew As String = Path.ChangeExtension(sFile, ".section.recdb")
         RunViewer(Sub(frm)
                       For Each sTarget As String In {sFile, sNew}
                           ChartMenu(frm)
@@ -652,7 +655,7 @@ Public Class DBViewerTests
                                                                      Choose(frm.mnuPrintCurve)
                                                                  End Sub))
                       Assert.Contains("bench run", sTexts)
-                      Assert.Contains("1 Engine speed", sTexts)
+                      Assert.Contains(sTexts, Function(s) s.StartsWith("1 Engine speed"))
                   End Sub)
     End Sub
 
