@@ -18,7 +18,8 @@ Public Class DBViewerTests
     ''' A recorder file (as frmRecorder writes it) of two recordings made into a record database by
     ''' the program's converter. Recording 1 "bench run": engine speed, a switch (0..1, a binary
     ''' series) and oil temperature every 0.1 s from 0 to 3.9 s (one time stamp twice) and from 20
-    ''' to 23.9 s; recording 2 "second run": the same series every 0.5 s for 5 s.
+    ''' to 23.9 s; recording 2 "second run": the same series every 0.5 s for 5 s. (The converter takes
+    ''' the units from the definition the program holds, so the tests read no unit.)
     ''' </summary>
     Public Class Recording
         Implements IDisposable
