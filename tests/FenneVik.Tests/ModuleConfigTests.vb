@@ -70,6 +70,9 @@ Public Class ModuleConfigTests
         Params.GetParamList(sFile)
         Params.GetInOutList(sFile, sInOutChannel, 7)
         Params.GetParNumbers(sFile)
+        ' The link lists ReadParFile adds the curves and maps to, emptied first as GetProblems does.
+        ReDim sCurveLink(0)
+        ReDim sMapLink(0)
         Params.ReadParFile(sFile)
     End Sub
 
