@@ -35,7 +35,10 @@ Public Class DeviceFixture
 
     Private Shared Function PortFree(ByVal sAddress As String, ByVal lPort As Integer) As Boolean
         Try
-            Using oClient As New UdpClient(New IPEndPoint(IPAddress.Parse(sAddress), lPort))
+            ' Mono binds with SO_REUSEADDR, so a plain bind succeeds beside a unit already listening
+            ' there (of another fixture or test run, which then takes its requests); this one fails.
+            Using oClient As New UdpClient() With {.ExclusiveAddressUse = True}
+                oClient.Client.Bind(New IPEndPoint(IPAddress.Parse(sAddress), lPort))
             End Using
             Return True
         Catch ex As SocketException
