@@ -61,6 +61,8 @@ Public Class DBViewerTests
             Assert.Equal(If(bRealDate, 0.0, fRealDate), FirstX(frm), 3)
             Assert.Equal(3, CType(Member(frm, "lnChartMain"), LightningChart).ViewXY.PointLineSeries(0).PointCount)
         Finally
+            ' Closed first, as the user closes it: its FormClosed clears bDBViewerActive (Dispose alone doesn't under Mono).
+            frm.Close()
             frm.Dispose()
             SQLiteConnection.ClearAllPools()
             Directory.Delete(sDir, True)

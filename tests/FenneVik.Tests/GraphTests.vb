@@ -261,9 +261,6 @@ Public Class GraphTests
             Assert.Equal(-1S, modWait.DoConvertRecToDB())
             RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
                     Sub()
-                        ' No record viewer open, as at the start (a viewer disposed unclosed, as DBViewerTests
-                        ' leaves it, keeps the flag on: Mono raises no FormClosed on Dispose).
-                        bDBViewerActive = False
                         OptionsOnFile(sDB, Sub(frm) frm.cmdRecLoadData2.PerformClick())
                         Assert.True(gfrmDBViewer IsNot Nothing AndAlso gfrmDBViewer.Visible)
                         Assert.Equal("replay", gfrmDBViewer.flxInfo(gfrmDBViewer.flxInfo.Rows.Count - 1, "Comment"))
