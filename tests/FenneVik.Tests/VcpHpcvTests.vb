@@ -20,7 +20,8 @@ Public Class VcpHpcvTests
     <Fact>
     Public Sub VcpBoxesHideAndShowTheirCurves()
         oTool.RunOnline(Sub()
-                            Using frm As New frmVCPNew()
+                            Dim frm As New frmVCPNew()
+                            Try
                                 frm.Show()
                                 Dim oWatch As Stopwatch = Stopwatch.StartNew()
                                 Do
@@ -35,7 +36,11 @@ Public Class VcpHpcvTests
                                         Assert.Equal(oState.Item2, oCurves(i).Display)
                                     Next
                                 Next
-                            End Using
+                            Finally
+                                ' Closed first, as the user closes it: its FormClosed clears bVCPActive (Dispose alone doesn't under Mono).
+                                frm.Close()
+                                frm.Dispose()
+                            End Try
                         End Sub)
     End Sub
 
