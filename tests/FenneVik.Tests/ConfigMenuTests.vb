@@ -37,8 +37,10 @@ Public Class ConfigMenuTests
         If Not gfrmMain.Visible Then
             DashboardSaveTests.ShowMain(gfrmMain)
         End If
-        ' The access the start gives (GlobalInit): without it the screens' pages are locked.
+        ' The access and level the start gives (LoadIniFile, GlobalInit): without them the screens' pages
+        ' are locked and the parameters above level 0 left out.
         bFenneVikFullAccess = True
+        wAktLevel = GetMaxLevel(wDongleAccessMode)
         GetParameterAccess(False)
         OnlineToolTests.AnswerBoxes(oUser, AddressOf gfrmMain.MenuItemAdjustment.DropDownItems(sItem).PerformClick)
         Return gfrmMain.MdiChildren.LastOrDefault()
