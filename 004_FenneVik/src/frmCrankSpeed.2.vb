@@ -559,6 +559,9 @@ Partial Friend Class frmCrankSpeed
 
 				bLastPictureUpdate = False
 				bInjectExamineHighSpeed = False
+				' The last sample read is drawn with the filters and analysis it ran (each pass draws
+				' the sample before it reads the next).
+				PaintCurve()
 
 				bRecordingOn = False
 				If bSpeedSample Then
