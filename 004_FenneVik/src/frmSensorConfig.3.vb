@@ -694,10 +694,11 @@ Partial Friend Class frmSensorConfig
 	End Sub
 
 	''' <summary>
-	''' A changed channel type redraws the channel picture and its texts.
+	''' The chosen channel type is written as the sensor's type; the channel picture and its texts follow it.
 	''' </summary>
 	Private Sub cmbChanType_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbChanType.SelectedIndexChanged
-		If Not bFormIsLoaded Or bInit Then Exit Sub
+		If Not bFormIsLoaded Or bInit Or cmbChanType.SelectedIndex < 0 Then Exit Sub
+		SetValue(sInOutChannel.sSensorTab(wSensorListIndex).lSensorTyp, CType(cmbChanType.SelectedItem, Comboboxstructur).lItemdata)
 		SetLngTxtForElementsWithChannelType()
 		PicSensorChannel_Refresh()
 	End Sub

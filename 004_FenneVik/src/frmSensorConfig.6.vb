@@ -46,7 +46,8 @@ Partial Friend Class frmSensorConfig
     ''' <summary>
     ''' Lists the sensors of the unit (sInOutChannel.sSensorTab, read online from the unit): name,
     ''' type and in/out module number, with the sensor index in the hidden Index column. Fills the
-    ''' channel and module selections and shows the selected sensor.
+    ''' type (the channel types 0..18 the unit allows), channel and module selections and shows the
+    ''' selected sensor.
     ''' </summary>
     Private Sub InitSensors()
         Dim i, wCount As Integer
@@ -62,11 +63,9 @@ Partial Friend Class frmSensorConfig
             ReDim bSensorErr(Math.Max(wCount - 1, 0))
 
             cmbChanType.Items.Clear()
-            For i = 0 To wCount - 1
-                Dim wType As Short = CShort(ParValue(sInOutChannel.sSensorTab(i).lSensorTyp))
-                If Not cmbChanType.Items.Cast(Of Comboboxstructur).Any(Function(c) c.lItemdata = wType) Then
-                    cmbChanType.Items.Add(New Comboboxstructur With {.sListName = GetChannelTypeText(wType, True, 0), .lItemdata = wType})
-                End If
+            For i = 0 To 18
+                Dim sTypeName As String = GetChannelTypeText(CShort(i), True, 0)
+                If sChannelTypeInfo.bChannelTypeAllowed Then cmbChanType.Items.Add(New Comboboxstructur With {.sListName = sTypeName, .lItemdata = i})
             Next i
 
             cmbSensorChannel.Items.Clear()

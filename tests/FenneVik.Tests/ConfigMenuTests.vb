@@ -114,7 +114,9 @@ Public Class ConfigMenuTests
 
     ''' <summary>
     ''' Sensoren: the list holds the unit's sensors, the first sensor's boxes its values read from
-    ''' the unit; an input channel picked for it and a substitute value entered are written to the unit.
+    ''' the unit; an input channel picked for it and a substitute value entered are written to the unit;
+    ''' the type list holds the channel types the unit allows, a type picked is written to the unit and
+    ''' shown in the list's type column and the channel's caption.
     ''' </summary>
     <Fact>
     Public Sub SensorScreenListsTheUnitsSensorsAndWritesAnEnteredValue()
@@ -126,6 +128,11 @@ Public Class ConfigMenuTests
                                                                   Assert.Equal("3.00", CType(frm, frmSensorConfig).txtSubstituteValue.Text)
                                                                   CType(frm, frmSensorConfig).cmbSensorChannel.SelectedIndex = 2
                                                                   Assert.Equal(2.0, OnlineToolTests.UnitValue(4540))
+                                                                  Dim cmbChanType As ComboBox = CType(frm.Controls.Find("cmbChanType", True)(0), ComboBox)
+                                                                  Assert.Equal({0, 1, 2, 4, 8, 18}, cmbChanType.Items.Cast(Of Definitionen.Comboboxstructur).Select(Function(c) c.lItemdata))
+                                                                  cmbChanType.SelectedIndex = 1
+                                                                  Assert.Equal(1.0, OnlineToolTests.UnitValue(4542))
+                                                                  Assert.Equal({GetChannelTypeText(1), sLanguage(frmSensorConfig.eLngText.ePedal)}, {CStr(flx(2, frmSensorConfig.ColsName.Typ)), frm.Controls.Find("_lblSensorChannel_1", True)(0).Text})
                                                               End Sub, "txtSubstituteValue", "4.5", 4548))
                           End Sub, 4548)
     End Sub
