@@ -274,6 +274,7 @@ Partial Friend Class frmDBViewer
         End If
         'update cells
         For i As Integer = lRowOffset To flxParams.Rows.Count - 1
+            If flxParams.Rows(i).IsNode Then Continue For
             Dim lSeriesNo As Integer = CInt(flxParams.Rows(i).UserData)
             If bMinOffsetOrMinMax Then
                 ' In offset mode the Max column shows the span (max − min) instead of the maximum.

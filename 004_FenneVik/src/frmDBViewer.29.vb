@@ -382,13 +382,22 @@ Partial Friend Class frmDBViewer
         End Try
     End Sub
 
-    ''' <summary>One grid row per channel in sGraph; UserData and the Index column hold the sGraph index.</summary>
+    ''' <summary>
+    ''' One grid row per channel in sGraph; UserData and the Index column hold the sGraph index. In
+    ''' overlay mode a node row (recording number and comment) heads each recording's channels.
+    ''' </summary>
     Private Sub FillParamsGrid()
         Dim lRow As Integer
         With flxParams
-            .Rows.Count = lRowOffset + lParamsCount
+            .Rows.Count = lRowOffset
             For i As Integer = 0 To lParamsCount - 1
-                lRow = lRowOffset + i
+                If bCombineRecordings AndAlso i = sRecordInfo(sGraph(i).lRecIndex).lParamsStart Then
+                    lRow = .Rows.Add().Index
+                    .Rows(lRow).IsNode = True
+                    .Item(lRow, "Name") = sGraph(i).lRecIndex & " " & sRecordInfo(sGraph(i).lRecIndex).sComment
+                    ShowParamsIcon(lRow)
+                End If
+                lRow = .Rows.Add().Index
                 .Rows(lRow).UserData = i
                 .Rows(lRow).StyleNew.Font = New Font(.Font, FontStyle.Regular)
                 .Item(lRow, "Visible") = sGraph(i).bVisible

@@ -487,11 +487,13 @@ Public Class DBViewerTests
     ''' <summary>
     ''' On the time stamp axis the recordings grid's menu loads the second recording, overlays it (its
     ''' time offset, stored by a former session, shifting it) and with the first recording ticked
-    ''' both are drawn; the parameter grid's menu resets all recording offsets.
+    ''' both are drawn; the menu of the second recording's node row in the parameter grid hides and
+    ''' shows its curves and resets its offset alone, the parameter grid's menu then all offsets.
     ''' </summary>
     <Fact>
     Public Sub RecordingsAreLoadedOverlaidAndTheirOffsetsReset()
         Scalar("UPDATE RecordInfo SET TimeOffset = 5 WHERE ID = 2")
+        Scalar("UPDATE RecordInfo SET TimeOffset = 1 WHERE ID = 1")
         RunViewer(Sub(frm)
                       ChartMenu(frm)
                       Choose(frm.mnuRealDateOrTimeStamp)
@@ -510,9 +512,19 @@ Public Class DBViewerTests
                       Assert.Equal({1390.0, 1400.0}, Ys(frm, 0).Where(Function(f) Not Double.IsNaN(f)).ToArray())
                       Assert.Equal(500.0, Ys(frm, 3)(0))
                       Assert.Equal(5.0, oWhole(3).Points(0).X)
+                      Dim bShown = Function() Enumerable.Range(0, 6).Select(Function(i) MainChart(frm).ViewXY.PointLineSeries(i).Visible).ToArray()
+                      OptionMenu(frm, Params(frm), 6)
+                      Choose(frm.mnuHideAllGroupCurves)
+                      Assert.Equal({True, True, True, False, False, False}, bShown())
+                      OptionMenu(frm, Params(frm), 6)
+                      Choose(frm.mnuShowAllGroupCurves)
+                      Assert.Equal({True, True, True, True, True, True}, bShown())
+                      OptionMenu(frm, Params(frm), 6)
+                      Choose(frm.mnuResetRecordingOffset)
+                      Assert.Equal({1.0, 0.0}, {oWhole(0).Points(0).X, oWhole(3).Points(0).X})
                       OptionMenu(frm, Params(frm), 0)
                       Choose(frm.mnuResetAllRecordingOffsets)
-                      Assert.Equal(0.0, oWhole(3).Points(0).X)
+                      Assert.Equal(0.0, oWhole(0).Points(0).X)
                   End Sub)
     End Sub
 

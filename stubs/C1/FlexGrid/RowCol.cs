@@ -73,7 +73,7 @@ namespace C1.Win.C1FlexGrid
 		public int Top { get { return _grid.RowTop(_index); } }
 		public int Bottom { get { return Top + HeightDisplay; } }
 		public bool IsVisible { get { return Visible; } }
-		public bool IsNode { get { return false; } }
+		public bool IsNode { get; set; }
 		public object DataSource { get { return _dataItem; } }
 		public string Caption { get { return Convert.ToString(_grid.GetData(_index, 0)); } set { _grid.SetData(_index, 0, value); } }
 		public bool Selected { get { return _selected; } set { if (_selected != value) { _selected = value; _grid.Invalidate(); } } }
