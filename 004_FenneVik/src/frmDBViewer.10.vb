@@ -163,7 +163,8 @@ Partial Friend Class frmDBViewer
                 ' The flag is set before the dialog opens and recomputed in Finally, even when the
                 ' dialog throws.
                 bModalWindowActive = True
-                If .ShowDialog(gfrmParametrizing) = Windows.Forms.DialogResult.OK Then
+                ' A closed parameter window (disposed, still in gfrmParametrizing) owns no dialog.
+                If .ShowDialog(If(bParametrizingActive, gfrmParametrizing, Nothing)) = Windows.Forms.DialogResult.OK Then
                     If bDarkOrBrightBackground Then
                         ' Only the colour for the current background is changed. The function
                         ' returns True only when OK was pressed and the value actually differs.
