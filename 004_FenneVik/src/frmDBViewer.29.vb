@@ -394,6 +394,7 @@ Partial Friend Class frmDBViewer
                 If bCombineRecordings AndAlso i = sRecordInfo(sGraph(i).lRecIndex).lParamsStart Then
                     lRow = .Rows.Add().Index
                     .Rows(lRow).IsNode = True
+                    .Rows(lRow).AllowEditing = False
                     .Item(lRow, "Name") = sGraph(i).lRecIndex & " " & sRecordInfo(sGraph(i).lRecIndex).sComment
                     ShowParamsIcon(lRow)
                 End If
