@@ -163,7 +163,8 @@ Partial Friend Class frmDBViewer
                 ' The flag is set before the dialog opens and recomputed in Finally, even when the
                 ' dialog throws.
                 bModalWindowActive = True
-                If .ShowDialog(gfrmParametrizing) = Windows.Forms.DialogResult.OK Then
+                ' A closed parameter window (disposed, still in gfrmParametrizing) owns no dialog.
+                If .ShowDialog(If(bParametrizingActive, gfrmParametrizing, Nothing)) = Windows.Forms.DialogResult.OK Then
                     If bDarkOrBrightBackground Then
                         ' Only the colour for the current background is changed. The function
                         ' returns True only when OK was pressed and the value actually differs.
@@ -274,6 +275,7 @@ Partial Friend Class frmDBViewer
         End If
         'update cells
         For i As Integer = lRowOffset To flxParams.Rows.Count - 1
+            If flxParams.Rows(i).IsNode Then Continue For
             Dim lSeriesNo As Integer = CInt(flxParams.Rows(i).UserData)
             If bMinOffsetOrMinMax Then
                 ' In offset mode the Max column shows the span (max − min) instead of the maximum.
