@@ -183,7 +183,8 @@ Partial Friend Class frmGraphT
 
 				bModalWindowActive = True
 
-				If .ShowDialog(gfrmParametrizing) = Windows.Forms.DialogResult.OK Then
+				' A closed parameter window (disposed, still in gfrmParametrizing) owns no dialog.
+				If .ShowDialog(If(bParametrizingActive, gfrmParametrizing, Nothing)) = Windows.Forms.DialogResult.OK Then
 					' Returns True only when the colour really changed. Cancel or the same colour
 					' returns False.
 					If sGraph(Index).lColor <> System.Drawing.ColorTranslator.ToOle(.Color) Then

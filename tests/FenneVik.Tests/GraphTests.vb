@@ -179,7 +179,11 @@ Public Class GraphTests
                 End Sub, 1)
     End Sub
 
-    ''' <summary>Zeitgrafik and X-Y-Grafik: a click on the pen of a (Y) curve typed in opens the curve menu.</summary>
+    ''' <summary>
+    ''' Zeitgrafik and X-Y-Grafik: a click on the pen of a (Y) curve typed in opens the curve menu;
+    ''' its Colour item colours the curve with the colour chosen, also after the parameter window was
+    ''' closed (its form disposed, as Close leaves gfrmParametrizing).
+    ''' </summary>
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
@@ -191,7 +195,10 @@ Public Class GraphTests
                     EnterNumbers(flx, 1, 3)
                     PressCell(flx, 2, 0, MouseButtons.Left)
                     Assert.True(oMenu.Visible)
-                    oMenu.Close()
+                    gfrmParametrizing = New frmParametrizing()
+                    gfrmParametrizing.Dispose()
+                    Assert.Empty(FileMenuTests.AsUser(Sub(frm) ChooseColor(frm, Drawing.Color.FromArgb(0, 128, 0)), AddressOf oMenu.Items("MnuCurveColor").PerformClick))
+                    Assert.Equal(Drawing.Color.FromArgb(0, 128, 0).ToArgb(), flx.Rows(2).Style.ForeColor.ToArgb())
                 End Sub)
     End Sub
 
