@@ -269,8 +269,7 @@ Public Class ConfigMenuTests
                                   HandlerTests.Raise(frm.chkEMCYOn, "OnClick", EventArgs.Empty)
                                   Assert.Equal({1.0, 1.0}, {OnlineToolTests.UnitValue(23760), OnlineToolTests.UnitValue(23765)})
                                   frm.tabCanOpenConfig.SelectedIndex = 1
-                                  ' The LEDs of the windows' lists and the desktop font, as the start makes them.
-                                  If myLEDs.Count = 0 Then InitLED()
+                                  ' The desktop font, as the start makes it.
                                   sDesktopFont.sName = sFontMSSansSerif
                                   sDesktopFont.wSize = 8
                                   Assert.Equal({"frmConfigBitCollection", "frmSensorConfig", "frmConfigSwitchFunctions"}, WindowsOpenedBy(frm.cmdBitColl, frm.cmdSensor, frm.cmdSwitch))

@@ -100,10 +100,9 @@ Public Class ConfigWriteTests
                                          For Each oValue In {(3320, 1), (3321, 2), (23100, 250), (23101, 500), (23800, 2), (23801, 5), (23802, 1), (23805, 1), (23810, 1), (23811, 2), (23815, 3), (23816, 4)}
                                              sParams(Params.ParamExist(oValue.Item1)).fValue = oValue.Item2
                                          Next
-                                         ' The menu, the access and the LEDs as the start gives them.
+                                         ' The menu and the access as the start gives them.
                                          SetMenuBar()
                                          GetParameterAccess(False)
-                                         If myLEDs.Count = 0 Then InitLED()
                                          DashboardSaveTests.ShowMain(gfrmMain)
                                          Dim frm As New frmConfigHZMCAN() With {.MdiParent = gfrmMain}
                                          Dim ClickItem = Sub(ts As ToolStrip, i As Integer) HandlerTests.Raise(ts, "OnItemClicked", New ToolStripItemClickedEventArgs(ts.Items(i)))

@@ -87,6 +87,8 @@ Public Class OnlineToolTests
                     wLanguageIndex = 1
                     Files.GetLanguageText()
                     Hardlock.InitDongle()
+                    ' The LEDs frmMain's Load makes (the windows' lists and status grids draw them).
+                    If myLEDs.Count = 0 Then InitLED()
                     bVersionInit = False
                     gfrmMain = New frmMain()
                     Try

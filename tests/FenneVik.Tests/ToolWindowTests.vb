@@ -30,8 +30,6 @@ Public Class ToolWindowTests
     <Fact>
     Public Sub TheseusShowsTheUnitsValuesAndSetsItsClock()
         oOnline.RunOnline(Sub()
-                              ' The LEDs frmMain's Load loads, which the status grid draws.
-                              If myLEDs.Count = 0 Then InitLED()
                               Dim frm As New frmTheseus()
                               Dim oUser As New Timer With {.Interval = 50}
                               AddHandler oUser.Tick, Sub()
@@ -67,8 +65,6 @@ Public Class ToolWindowTests
     <Fact>
     Public Sub TheseusPowerInkWReadsEachGeneratorsRatedkW()
         oOnline.RunOnline(Sub()
-                              ' The LEDs frmMain's Load loads, which the status grid draws.
-                              If myLEDs.Count = 0 Then InitLED()
                               Dim frm As New frmTheseus()
                               Try
                                   frm.Show()
