@@ -289,10 +289,10 @@ Partial Friend Class frmCurve
         End If
     End Sub
 
-    ''' <summary>Y of curve wIndex at the newly inserted point wSelectIndex + 1, between its neighbours along X.</summary>
+    ''' <summary>Y of curve wIndex at the newly inserted point wSelectIndex, between its neighbours along X.</summary>
     Private Function YBetweenValue(ByVal wIndex As Integer) As Double
         With fCurveValue(wIndex)
-            Dim i As Integer = wSelectIndex + 1
+            Dim i As Integer = wSelectIndex
             If i <= 0 Then Return .Y(1)
             If i >= sCurve(wIndex).wMaxParCount OrElse .X(i + 1) = .fXDefaultValue Then Return .Y(i - 1)
             If .X(i + 1) = .X(i - 1) Then Return .Y(i - 1)
@@ -300,13 +300,13 @@ Partial Friend Class frmCurve
         End With
     End Function
 
-    ''' <summary>A point can be inserted after the selected one when X may change and a used point follows: the point halfway to that one.</summary>
+    ''' <summary>A point can be inserted before the selected one when X may change, a point precedes it and the selection lies on a used point: the point halfway to the one before.</summary>
     Private Function CheckInsert() As Boolean
-        If wSelectIndex >= 0 And wSelectIndex < wMaxIndex Then
-            fXNewValue = (fCurveValue(wCurveIndex).X(wSelectIndex) + fCurveValue(wCurveIndex).X(wSelectIndex + 1)) / 2
-            fYNewValue = (fCurveValue(wCurveIndex).Y(wSelectIndex) + fCurveValue(wCurveIndex).Y(wSelectIndex + 1)) / 2
+        If wSelectIndex >= 1 And wSelectIndex <= wMaxIndex Then
+            fXNewValue = (fCurveValue(wCurveIndex).X(wSelectIndex - 1) + fCurveValue(wCurveIndex).X(wSelectIndex)) / 2
+            fYNewValue = (fCurveValue(wCurveIndex).Y(wSelectIndex - 1) + fCurveValue(wCurveIndex).Y(wSelectIndex)) / 2
         End If
-        Return bEditValues And bFullAccess And sCurve(wCurveIndex).bChangeXAllowed And wSelectIndex >= 0 And wSelectIndex < wMaxIndex
+        Return bEditValues And bFullAccess And sCurve(wCurveIndex).bChangeXAllowed And wSelectIndex >= 1 And wSelectIndex <= wMaxIndex
     End Function
 
     ''' <summary>The curve for printing: name, chart picture and the table of its points.</summary>

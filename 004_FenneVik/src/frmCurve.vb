@@ -1502,8 +1502,8 @@ Friend Class frmCurve
     Try
 
       ' FlxGrd_RowColChange sets wSelectIndex to the selected grid column - 1. In polar view it is
-      ' replaced there by the point's position among the drawn points. The new point follows it.
-      Dim lInsertIndex As Integer = wSelectIndex + 1
+      ' replaced there by the point's position among the drawn points.
+      Dim lInsertIndex As Integer = wSelectIndex
       'If not at least one free
       If fCurveValue(wCurveIndex).X(sCurve(wCurveIndex).wMaxParCount) <> fCurveValue(wCurveIndex).fXDefaultValue Then
         sRes = CurveMsgBox(sLanguage(252), vbExclamation + vbYesNo, sMsgBoxTitle) 'Daten gehen verloren, fortfahren?

@@ -571,12 +571,13 @@ Public Class GraphTests
     End Sub
 
     ''' <summary>
-    ''' Kennlinie > Einfügen, the 800 rpm column selected: the new point lies halfway to the next
-    ''' one (the questions of the linked curve and of the last point lost taken as Yes, as in
-    ''' command mode), and Send writes it to the unit (which gets its curve back after).
+    ''' Kennlinie > Einfügen: not offered on the first point; with the 1000 rpm column selected the
+    ''' new point goes before it, halfway to the point before (the questions of the linked curve and
+    ''' of the last point lost taken as Yes, as in command mode), and Send writes it to the unit
+    ''' (which gets its curve back after).
     ''' </summary>
     <Fact>
-    Public Sub CurveInsertPutsThePointHalfwayToTheNextAndSendsIt()
+    Public Sub CurveInsertPutsThePointHalfwayToThePreviousBeforeTheSelectedAndSendsIt()
         Dim lNumbers() As Integer = {4401, 4402, 4403, 4404, 4405, 4411, 4412, 4413, 4414, 4415}
         RunMenu(oOnline, Function() gfrmMain.MenuItemCurve,
                 Sub()
@@ -586,6 +587,8 @@ Public Class GraphTests
                         With frm2DCurve(0)
                             .cmdEditValues.PerformClick()
                             .FlxGrd.Select(1, 1)
+                            Assert.False(.cmdInsert.Enabled)
+                            .FlxGrd.Select(1, 2)
                             .cmdInsert.PerformClick()
                             .cmdSendData.PerformClick()
                         End With
