@@ -302,11 +302,12 @@ Partial Friend Class frmCurve
 
     ''' <summary>A point can be inserted before the selected one when X may change, a point precedes it and the selection lies on a used point: the point halfway to the one before.</summary>
     Private Function CheckInsert() As Boolean
-        If wSelectIndex >= 1 And wSelectIndex <= wMaxIndex Then
+        Dim bPointBefore As Boolean = wSelectIndex >= 1 And wSelectIndex <= wMaxIndex
+        If bPointBefore Then
             fXNewValue = (fCurveValue(wCurveIndex).X(wSelectIndex - 1) + fCurveValue(wCurveIndex).X(wSelectIndex)) / 2
             fYNewValue = (fCurveValue(wCurveIndex).Y(wSelectIndex - 1) + fCurveValue(wCurveIndex).Y(wSelectIndex)) / 2
         End If
-        Return bEditValues And bFullAccess And sCurve(wCurveIndex).bChangeXAllowed And wSelectIndex >= 1 And wSelectIndex <= wMaxIndex
+        Return bEditValues And bFullAccess And sCurve(wCurveIndex).bChangeXAllowed And bPointBefore
     End Function
 
     ''' <summary>The curve for printing: name, chart picture and the table of its points.</summary>
