@@ -4,6 +4,7 @@ using System.IO;
 using System.Xml.Serialization;
 using C1.Zip;
 using System.Runtime.InteropServices;
+using System.Runtime.Serialization;
 using System.Runtime.Serialization.Formatters.Binary;
 
 namespace HwParameters
@@ -105,7 +106,7 @@ namespace HwParameters
 		public static ConfigPackager LoadConfigFile(String iniFileName)
 		{
             Stream openFileStream;
-            BinaryFormatter deserializer = new BinaryFormatter();
+            BinaryFormatter deserializer = new BinaryFormatter { Binder = new ConfigBinder() };
             ConfigPackager configPackager = null;
 
             byte[] src = File.ReadAllBytes(iniFileName);
@@ -142,6 +143,49 @@ namespace HwParameters
         }
 		#endregion
 	
+		// restricts the types that may be read from a config or dashboard file: base types, enums, generic collections and the types of this assembly, System.Drawing and the given one
+		public sealed class ConfigBinder : SerializationBinder
+		{
+			private readonly System.Reflection.Assembly oOwnAssembly;
+
+			public ConfigBinder(System.Reflection.Assembly ownAssembly = null)
+			{
+				oOwnAssembly = ownAssembly;
+			}
+
+			public override Type BindToType(string assemblyName, string typeName)
+			{
+				Type t = Type.GetType(typeName + ", " + assemblyName);
+				if (t == null || !IsAllowed(t))
+					throw new SerializationException("Type not allowed: " + typeName);
+				return t;
+			}
+
+			private bool IsAllowed(Type t)
+			{
+				if (t.IsArray)
+					return IsAllowed(t.GetElementType());
+				if (t.IsGenericType && !t.IsGenericTypeDefinition)
+				{
+					foreach (Type arg in t.GetGenericArguments())
+						if (!IsAllowed(arg))
+							return false;
+					t = t.GetGenericTypeDefinition();
+				}
+				if (t.Assembly == typeof(ConfigPackager).Assembly || t.Assembly == typeof(System.Drawing.Image).Assembly || t.Assembly == oOwnAssembly)
+					return true;
+				if (typeof(Parameter).IsAssignableFrom(t)) // the host's parameter class (004's Kommunikation.Parameter) that dashboard elements hold
+					return true;
+				if (t.IsPrimitive || t.IsEnum || t == typeof(string) || t == typeof(decimal) || t == typeof(DateTime)
+					|| t == typeof(TimeSpan) || t == typeof(Guid) || t == typeof(Nullable<>))
+					return true;
+				if (t == typeof(List<>) || t == typeof(Dictionary<,>) || t == typeof(KeyValuePair<,>) || t == typeof(System.Collections.ObjectModel.Collection<>))
+					return true;
+				return t.Namespace == "System.Collections.Generic" && t.Assembly == typeof(List<>).Assembly
+					&& t.Name.EndsWith("EqualityComparer`1", StringComparison.Ordinal);
+			}
+		}
+
 		#region Comparator
 		public static ConfigPackager.VersionStatus checkVersions(int oldHW, int newHW, String oldSW, String newSW, String oldSWFrom)
 		{

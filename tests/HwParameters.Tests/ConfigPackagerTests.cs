@@ -67,6 +67,27 @@ namespace HwParameters.Tests
 		}
 
 		[Fact]
+		public void LoadConfigFile_ReadsAPackageWithItsIcon()
+		{
+			Parameters.PutText = Xor;
+			ConfigPackager oConfig = Sample();
+			oConfig.IconOfFile = new System.Drawing.Bitmap(16, 16);
+			oConfig.sSwVersion = new SW_VersionStruct(1, 2, 5);
+			byte[] plain = Serialize(oConfig);
+			byte[] coded = new byte[plain.Length];
+			Xor(ref plain, ref coded, plain.Length);
+			string sIni = Path.GetTempFileName();
+			File.WriteAllBytes(sIni, coded);
+
+			ConfigPackager oRead = ConfigPackager.LoadConfigFile(sIni);
+
+			Assert.Equal(16, oRead.IconOfFile.Width);
+			Assert.Equal(5, oRead.sSwVersion.lChangeIndex);
+			Assert.Equal("Speed", oRead.MenuItems[0].Name);
+			File.Delete(sIni);
+		}
+
+		[Fact]
 		public void LoadConfigDBFile_ReturnsNullForAMissingArchive()
 		{
 			Assert.Null(ConfigPackager.LoadConfigDBFile(Path.Combine(Path.GetTempPath(), "no_such_file.dsh")));

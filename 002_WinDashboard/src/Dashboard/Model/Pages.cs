@@ -298,7 +298,7 @@ namespace WinDashboard.Dashboard
         }
     }
 
-    /// <summary>Binds saved type names to this assembly's types, so files of older builds load.</summary>
+    /// <summary>Binds saved type names to this assembly's types, so files of older builds load; other types only as ConfigPackager.ConfigBinder allows.</summary>
     public sealed class MyBinder : System.Runtime.Serialization.SerializationBinder
     {
         public override Type BindToType(string assemblyName, string typeName)
@@ -306,7 +306,7 @@ namespace WinDashboard.Dashboard
             Type t = null;
             if (assemblyName != null && assemblyName.StartsWith("WinDashboard", StringComparison.Ordinal))
                 t = typeof(MyBinder).Assembly.GetType(typeName);
-            return t ?? Type.GetType(typeName + ", " + assemblyName);
+            return t ?? new ConfigPackager.ConfigBinder(typeof(MyBinder).Assembly).BindToType(assemblyName, typeName);
         }
     }
 
