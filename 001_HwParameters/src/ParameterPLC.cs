@@ -27,9 +27,9 @@ namespace HwParameters
 								if (this.fParMax.Equals(other.fParMax))
 									if (this.fParMin.Equals(other.fParMin))
 										if (this.lNumber.Equals(other.lNumber))
-											if (this.sFormat != null && this.sFormat.Equals(other.sFormat))
-												if (this.sName != null && this.sName.Equals(other.sName))
-													if (this.sUnit != null && this.sUnit.Equals (other.sUnit))
+											if (string.Equals(this.sFormat, other.sFormat))
+												if (string.Equals(this.sName, other.sName))
+													if (string.Equals(this.sUnit, other.sUnit))
 														if (this.wLevel.Equals(other.wLevel))
 															if (this.wListNumber.Equals(other.wListNumber))
 																return true;
