@@ -123,6 +123,20 @@ namespace WinDashboard.Tests
 		}
 
 		[Fact]
+		public void ElementRenamedToTheNameOfASlider_IsRefused()
+		{
+			using (var host = new DashboardHost())
+			{
+				new SetControls.Gauge10().Create(host.Form.Helper);
+				new SetControls.Label().Create(host.Form.Helper);
+				var page = Global.ActivePage;
+				page.Gauge10s.Single().Selected = false;
+
+				Assert.True(Functions.CheckEqualControlName(page.Labels.Single(), page.Gauge10s.Single().ControlName, page));
+			}
+		}
+
+		[Fact]
 		public void SwitchedOnOff_SendsTheValueToTheHost()
 		{
 			using (var host = new DashboardHost())

@@ -1232,6 +1232,8 @@ namespace WinDashboard.Dashboard
                 if (existObject == null)
                     existObject = currentPage.Gauge9s.Where(n => n.ControlName == (controlName) && n.Selected == false).FirstOrDefault();
                 if (existObject == null)
+                    existObject = currentPage.Gauge10s.Where(n => n.ControlName == (controlName) && n.Selected == false).FirstOrDefault();
+                if (existObject == null)
                     existObject = currentPage.Images.Where(n => n.ControlName == (controlName) && n.Selected == false).FirstOrDefault();
                 if (existObject == null)
                     existObject = currentPage.Labels.Where(n => n.ControlName == (controlName) && n.Selected == false).FirstOrDefault();
@@ -1252,6 +1254,8 @@ namespace WinDashboard.Dashboard
                 if (existObject == null)
                     existObject = currentPage.Textboxes.Where(n => n.ControlName == (controlName) && n.Selected == false).FirstOrDefault();
                 if (existObject == null)
+                    existObject = currentPage.BulbImages.Where(n => n.ControlName == (controlName) && n.Selected == false).FirstOrDefault();
+                if (existObject == null && currentPage.Rhombuses != null)
                     existObject = currentPage.Rhombuses.Where(n => n.ControlName == (controlName) && n.Selected == false).FirstOrDefault();
             }
             if (existObject != null)
