@@ -53,6 +53,10 @@ namespace WinDashboard.Dashboard
 
                   // Defaultグループの位置にページを挿入
                   int i = Global.MainDashboard.PageList.IndexOf(Global.MainDashboard.PageList.Where(x => x.GroupName == "Default").FirstOrDefault());
+                  if (i < 0)
+                  {
+                     i = 0;
+                  }
                   // Each page goes just before the first Default page, so moved pages lead the
                   // Default block in reverse of their original order.
                   pg.GroupName = "Default";
