@@ -35,10 +35,10 @@ namespace WinDashboard
                 string fileName = page.Id;
                 G = o.FindPanelofPage(fileName);
 
-                // A page with no panel, or with no entry in ActivePageParameters, ends the whole
-                // pass with return, so pages after it in PageList are not updated.
-                if (G == null) return;
-                if (!Global.MainParameters.ActivePageParameters.ContainsKey(fileName)) return;
+                // A page with no panel, or with no entry in ActivePageParameters, is skipped and
+                // the loop goes on with the next page in PageList.
+                if (G == null) continue;
+                if (!Global.MainParameters.ActivePageParameters.ContainsKey(fileName)) continue;
 
                 // An empty parameter list skips only this page and the loop goes on.
                 if (Global.MainParameters.ActivePageParameters[fileName].Count != 0)
@@ -85,11 +85,11 @@ namespace WinDashboard
 
                                     if (usercontrol != null)
                                     {
-                                        // When the flag is off or the value has no entry, the
+                                        // With the flag off, no table or no entry for the value, the
                                         // plain number is shown instead. If fValue is fractional,
                                         // Convert.ToInt32 rounds to nearest with halves to even,
                                         // so 2.5 looks up key 2 and 3.5 looks up key 4.
-                                        if (Global.bBitParamsInClearText && t.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(t.Parameter.fValue)))
+                                        if (Global.bBitParamsInClearText && t.Parameter.ClearTextValues != null && t.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(t.Parameter.fValue)))
                                         {
                                             usercontrol.TextUC = t.Parameter.ClearTextValues[Convert.ToInt32(t.Parameter.fValue)].ToString();
                                         }
@@ -130,7 +130,7 @@ namespace WinDashboard
 
                                         if (usercontrol != null)
                                         {
-                                            if (Global.bBitParamsInClearText && l.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(l.Parameter.fValue)))
+                                            if (Global.bBitParamsInClearText && l.Parameter.ClearTextValues != null && l.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(l.Parameter.fValue)))
                                             {
                                                 usercontrol.TextUC = l.Parameter.ClearTextValues[Convert.ToInt32(l.Parameter.fValue)].ToString();
                                             }
@@ -152,7 +152,7 @@ namespace WinDashboard
 
                                     if (usercontrol != null)
                                     {
-                                        if (Global.bBitParamsInClearText && n.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(n.Parameter.fValue)))
+                                        if (Global.bBitParamsInClearText && n.Parameter.ClearTextValues != null && n.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(n.Parameter.fValue)))
                                         {
                                             // NumericEdit takes its text through Text rather than
                                             // TextUC.
@@ -174,7 +174,7 @@ namespace WinDashboard
 
                                     if (usercontrol != null)
                                     {
-                                        if (Global.bBitParamsInClearText && l.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(l.Parameter.fValue)))
+                                        if (Global.bBitParamsInClearText && l.Parameter.ClearTextValues != null && l.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(l.Parameter.fValue)))
                                         {
                                             usercontrol.TextUC = l.Parameter.ClearTextValues[Convert.ToInt32(l.Parameter.fValue)].ToString();
                                         }
@@ -193,7 +193,7 @@ namespace WinDashboard
 
                                     if (usercontrol != null)
                                     {
-                                        if (Global.bBitParamsInClearText && lnl.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(lnl.Parameter.fValue)))
+                                        if (Global.bBitParamsInClearText && lnl.Parameter.ClearTextValues != null && lnl.Parameter.ClearTextValues.ContainsKey(Convert.ToInt32(lnl.Parameter.fValue)))
                                         {
                                             usercontrol.TextUC = lnl.Parameter.ClearTextValues[Convert.ToInt32(lnl.Parameter.fValue)].ToString();
                                         }

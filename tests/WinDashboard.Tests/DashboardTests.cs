@@ -137,6 +137,58 @@ namespace WinDashboard.Tests
 		}
 
 		[Fact]
+		public void ClearText_ReachesPagesAfterAPageWithoutPanel()
+		{
+			using (var host = new DashboardHost())
+			{
+				var txt = new SetControls.Textbox().Create(host.Form.Helper);
+				var textbox = Global.ActivePage.Textboxes.Single();
+				Bind(textbox, 20);
+				textbox.Parameter.fValue = 1;
+				// a page of another group, not drawn (no panel), ahead of the shown page
+				Global.MainDashboard.TabGroups.Add(new Group { ControlName = "Group2", Name = "Group2", English = "Group2", Id = "Group2" });
+				var other = new Pages { PageType = Dashboard.Enums.PageType.Standard, GroupName = "Group2" };
+				other.CreateNew(Global.MainDashboard, 2);
+				Global.MainDashboard.PageList.Insert(0, other);
+				Global.bBitParamsInClearText = true;
+				try
+				{
+					host.Form.ClearText();
+
+					Assert.Equal("On", txt.TextUC);
+				}
+				finally
+				{
+					Global.bBitParamsInClearText = false;
+				}
+			}
+		}
+
+		[Fact]
+		public void ClearText_BitParameterWithoutTable_ShowsTheNumber()
+		{
+			using (var host = new DashboardHost())
+			{
+				Global.MainParameters.Get(20).ClearTextValues = null;
+				var txt = new SetControls.Textbox().Create(host.Form.Helper);
+				var textbox = Global.ActivePage.Textboxes.Single();
+				Bind(textbox, 20);
+				textbox.Parameter.fValue = 1;
+				Global.bBitParamsInClearText = true;
+				try
+				{
+					host.Form.ClearText();
+
+					Assert.Equal("1", txt.TextUC);
+				}
+				finally
+				{
+					Global.bBitParamsInClearText = false;
+				}
+			}
+		}
+
+		[Fact]
 		public void SwitchedOnOff_SendsTheValueToTheHost()
 		{
 			using (var host = new DashboardHost())
