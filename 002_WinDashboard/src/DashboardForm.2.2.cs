@@ -38,12 +38,12 @@ namespace WinDashboard
                 // pages without a panel.
                 c1DockingTab1.Focus();
                 // A page without a panel is skipped and the loop goes on. A missing
-                // ActivePageParameters entry ends the whole pass with return.
+                // ActivePageParameters entry skips only that page.
                 if (G != null)
                 {
 
 
-                    if (!Global.MainParameters.ActivePageParameters.ContainsKey(fileName)) return;
+                    if (!Global.MainParameters.ActivePageParameters.ContainsKey(fileName)) continue;
 
                     // An empty parameter list skips only this page.
                     if (Global.MainParameters.ActivePageParameters[fileName].Count != 0)
