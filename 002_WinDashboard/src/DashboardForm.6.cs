@@ -479,9 +479,12 @@ namespace WinDashboard
                 UserControls.ParameterTextBox txt = t.Controls.OfType<UserControls.ParameterTextBox>().Where(u => u.Tag.ToString() == h.Id).FirstOrDefault();
                 // The control builds its text from its own parameter copy, so fValue must be set
                 // before SetControlText. The model then takes the same text.
-                txt.DashObject.Parameter.fValue = par.fValue;
-                txt.SetControlText();
-                h.Text = txt.TextUC;
+                if (txt != null)
+                {
+                    txt.DashObject.Parameter.fValue = par.fValue;
+                    txt.SetControlText();
+                    h.Text = txt.TextUC;
+                }
 			}
             foreach (WinDashboard.Dashboard.Label l1 in lab)
 			{
