@@ -270,11 +270,11 @@ namespace WinDashboard
                             {
                                 Pages page = Global.MainDashboard.PageList.Where(x => x.Id == strpg).FirstOrDefault();
                                 DBPanel pl = l.Where(x => x.Tag != null && (x.Tag.ToString() == strpg)).FirstOrDefault();
-                                // A current page id with no entry here ends the method, so later
-                                // pages and the ActiveParametersToHost callback below are skipped.
+                                // A current page id with no entry here is skipped; later pages and
+                                // the ActiveParametersToHost callback below still run.
                                 if (!Global.MainParameters.ActivePageParameters.ContainsKey(strpg))
                                 {
-                                    return;
+                                    continue;
                                 }
 
                                 if (Global.MainParameters.ActivePageParameters[strpg].Count != 0)
