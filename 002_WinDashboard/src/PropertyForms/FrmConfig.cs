@@ -29,8 +29,8 @@ namespace WinDashboard.PropertyForms
 		internal DashboardForm form;
 
 		/// <summary>
-		/// Set only when Save reaches its end without an exception. c1Button2 closes the dialog
-		/// only then.
+		/// Set only when Save reaches its end without an exception. The Ok buttons (c1Button2 and
+		/// c1Button6) close the dialog only then.
 		/// </summary>
 		private bool formSave;
 		private bool bInit;
@@ -52,7 +52,8 @@ namespace WinDashboard.PropertyForms
 		/// </summary>
 		internal bool bOnlyVersion;
 		/// <summary>
-		/// Panel size as read at Init. Cancel writes it back into the configuration.
+		/// Panel size as read at Init. Cancel puts it back into the configuration, the box and the
+		/// dock.
 		/// </summary>
 		private int panelWidth;
 
@@ -312,17 +313,18 @@ namespace WinDashboard.PropertyForms
 					checkBox3.Checked = Global.MainDashboard.Configuration.ShowOvewView;
 					checkBox4.Checked = Global.MainDashboard.Configuration.ShowGroups;
 					Global.MainDashboard.Configuration.LeftPanelWidth = panelWidth;
+					c1TextBox1.Value = panelWidth.ToString();
 					switch (Global.MainDashboard.Configuration.PanelDock)
 					{
 						case PanelDock.Left:
 							radioButton1.Checked = true;
 							groupBox4.Text = "Overview width";
-							form.c1CommandDock1.Width = Convert.ToInt16(c1TextBox1.Text);
+							form.c1CommandDock1.Width = panelWidth;
 							break;
 						case PanelDock.Bottom:
 							radioButton2.Checked = true;
 							groupBox4.Text = "Overview height";
-							form.c1CommandDock1.Height = Convert.ToInt16(c1TextBox1.Text);
+							form.c1CommandDock1.Height = panelWidth;
 							break;
 					}
 				}
@@ -476,7 +478,9 @@ namespace WinDashboard.PropertyForms
 			// After that, the dashboard moves at once.
 			if (radioButton1.Checked && bInit)
 			{
-				form.LeftPanelWidth = Convert.ToInt16(c1TextBox1.Text);
+				Int16 width;
+				if (Int16.TryParse(c1TextBox1.Text, out width))
+					form.LeftPanelWidth = width;
 				groupBox4.Text = "Overview width";
 				form.SetPanelDock(PanelDock.Left);
 			}
@@ -486,7 +490,9 @@ namespace WinDashboard.PropertyForms
 		{
 			if (radioButton2.Checked && bInit)
 			{
-				form.LeftPanelWidth = Convert.ToInt16(c1TextBox1.Text);
+				Int16 width;
+				if (Int16.TryParse(c1TextBox1.Text, out width))
+					form.LeftPanelWidth = width;
 				groupBox4.Text = "Overview height";
 				form.SetPanelDock(PanelDock.Bottom);
 			}
@@ -524,7 +530,9 @@ namespace WinDashboard.PropertyForms
 		{
 			if (e.KeyChar == '\r')
 			{
-				Int16 length = Convert.ToInt16(c1TextBox1.Text);
+				Int16 length;
+				if (!Int16.TryParse(c1TextBox1.Text, out length))
+					return;
 				if (radioButton1.Checked)
 				{
 					form.c1CommandDock1.Width = length;
@@ -1179,7 +1187,8 @@ namespace WinDashboard.PropertyForms
 			else
 			{
 				Save();
-				Close();
+				if (formSave)
+					Close();
 			}
 		}
 

@@ -1,0 +1,106 @@
+using System;
+using System.Collections.Generic;
+using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
+using HwParameters;
+using WinDashboard.Dashboard;
+using WinDashboard.PropertyForms;
+using Xunit;
+
+namespace WinDashboard.Tests
+{
+	/// <summary>The dashboard's settings dialog and its property grid, as a user works them.</summary>
+	[Collection("Dashboard window")]
+	public class PropertyTests
+	{
+		/// <summary>
+		/// Runs oJob while a timer acts as the user, who confirms each message box with its default
+		/// button. Returns the captions of the boxes.
+		/// </summary>
+		private static List<string> AsUser(Action oJob)
+		{
+			var sBoxes = new List<string>();
+			using (var oUser = new Timer { Interval = 50 })
+			{
+				oUser.Tick += (s, e) =>
+				{
+					foreach (Form frm in Application.OpenForms.Cast<Form>().Where(f => f.Visible && f.GetType().Name == "MessageBoxForm").ToList())
+					{
+						sBoxes.Add(frm.Text);
+						((System.Windows.Forms.Button)frm.AcceptButton).PerformClick();
+					}
+				};
+				oUser.Start();
+				oJob();
+			}
+			return sBoxes;
+		}
+
+		private static T Field<T>(object o, string sName)
+		{
+			return (T)o.GetType().GetField(sName, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).GetValue(o);
+		}
+
+		/// <summary>Opens the settings dialog on the dashboard as the ribbon button does, without waiting for it.</summary>
+		private static FrmConfig OpenConfig(DashboardHost host, bool bOnlyVersion)
+		{
+			Global.AllMenu = new List<DBMenuItemFull>();
+			Global.MainParameters.FillMenuForDB = () => { };
+			Global.MainParameters.RenameMenu = () => { };
+			var frm = new FrmConfig { form = host.Form, bOnlyVersion = bOnlyVersion, ShowInTaskbar = false };
+			AsUser(() => { frm.Show(host.Form); Application.DoEvents(); });
+			return frm;
+		}
+
+		[Fact]
+		public void Config_CancelAfterEnterPreview_PutsTheDockSizeBack()
+		{
+			using (var host = new DashboardHost())
+			{
+				int iWidth = Global.MainDashboard.Configuration.LeftPanelWidth;
+				var frm = OpenConfig(host, false);
+				var box = Field<TextBox>(frm, "c1TextBox1");
+				box.Text = (iWidth + 100).ToString();
+				typeof(Control).GetMethod("OnKeyPress", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(box, new object[] { new KeyPressEventArgs('\r') });
+				Assert.Equal(iWidth + 100, host.Form.c1CommandDock1.Width);
+
+				Field<System.Windows.Forms.Button>(frm, "c1Button1").PerformClick();
+
+				Assert.Equal(iWidth, host.Form.c1CommandDock1.Width);
+			}
+		}
+
+		[Fact]
+		public void Config_EmptySizeAndOtherDockSide_Redocks()
+		{
+			using (var host = new DashboardHost())
+			{
+				var frm = OpenConfig(host, false);
+				Field<TextBox>(frm, "c1TextBox1").Text = "";
+
+				Field<RadioButton>(frm, "radioButton2").PerformClick();
+
+				Assert.Equal(DockStyle.Bottom, host.Form.c1CommandDock1.Dock);
+				frm.Close();
+			}
+		}
+
+		[Fact]
+		public void Config_VersionOkWhenTheSaveFails_KeepsTheDialogOpen()
+		{
+			using (var host = new DashboardHost())
+			{
+				var frm = OpenConfig(host, true);
+				Field<TextBox>(frm, "c1TextBox6").Text = "Title";
+				Field<TextBox>(frm, "c1TextBox3").Text = "01.00.";
+
+				var sBoxes = AsUser(() => Field<System.Windows.Forms.Button>(frm, "c1Button6").PerformClick());
+
+				Assert.Single(sBoxes);
+				Assert.True(frm.Visible);
+				frm.Close();
+			}
+		}
+	}
+}
