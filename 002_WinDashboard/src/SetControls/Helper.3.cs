@@ -258,19 +258,18 @@ namespace WinDashboard.SetControls
             else
                 minPoint = new Point(0, 0);
 
-            // Narrows minPoint to the top-left corner of the selection. The comparison subtracts
-            // the scroll offset, but the value assigned is the raw Location. For example, with
-            // AutoScrollPosition (0,-40) a control at panel Y 100 is compared as 140, and 100 is
-            // stored.
+            // Narrows minPoint to the top-left corner of the selection. Both the comparison and
+            // the value assigned subtract the scroll offset. For example, with
+            // AutoScrollPosition (0,-40) a control at panel Y 100 is compared and stored as 140.
             foreach (Control c in WinDashboard.Dashboard.Global.SelectedControls)
             {
                 if (index != 0)
                 {
                     if (WinDashboard.Dashboard.Functions.GetLocation(c).X - autoscrollPosition.X < minPoint.X)
-                        minPoint.X = c.Location.X;
+                        minPoint.X = WinDashboard.Dashboard.Functions.GetLocation(c).X - autoscrollPosition.X;
 
                     if (WinDashboard.Dashboard.Functions.GetLocation(c).Y - autoscrollPosition.Y < minPoint.Y)
-                        minPoint.Y = c.Location.Y;
+                        minPoint.Y = WinDashboard.Dashboard.Functions.GetLocation(c).Y - autoscrollPosition.Y;
                 }
                 index++;
             }
@@ -354,8 +353,8 @@ namespace WinDashboard.SetControls
                         // condition heads and conditions bound to its ControlName are captured now
                         // so they can be recreated with a new name on paste.
                         DashObjectWithConditions additionDashObject = new DashObjectWithConditions(WinDashboard.Dashboard.Functions.GetDashObjectbyId(c.Tag.ToString(), tpage));
-                        additionDashObject.lstConditionHeads = spage.ConditionHeads.Where(x => x.ControlName == additionDashObject.CommonDashObject.ControlName).ToList();
-                        additionDashObject.lstConditions = spage.Conditions.Where(x => x.ControlName == additionDashObject.CommonDashObject.ControlName).ToList();
+                        additionDashObject.lstConditionHeads = tpage.ConditionHeads.Where(x => x.ControlName == additionDashObject.CommonDashObject.ControlName).ToList();
+                        additionDashObject.lstConditions = tpage.Conditions.Where(x => x.ControlName == additionDashObject.CommonDashObject.ControlName).ToList();
 
                         // Button parameter values are stored with the object so they can be
                         // restored onto the pasted Button.
@@ -565,9 +564,10 @@ namespace WinDashboard.SetControls
 
         private void copyConditions(List<ConditionHead> lstConditionHeads, List<Condition> lstConditions, Pages tpage, string newControlName)
         {
-            // Each condition takes the Hid of the last head created. With several heads, every
-            // condition links to the last one. With no heads, every condition gets Hid 0.
+            // Each condition takes the new Hid of the head it belonged to, or of the last head
+            // created when none matches. With no heads, every condition gets Hid 0.
             int hid = 0;
+            List<ConditionHead> newHeads = new List<ConditionHead>();
 
             foreach (var conditionHead in lstConditionHeads)
             {
@@ -579,9 +579,11 @@ namespace WinDashboard.SetControls
                 chd.ControlName = newControlName;
                 chd.ControlProperty = conditionHead.ControlProperty;
                 tpage.ConditionHeads.Add(chd);
+                newHeads.Add(chd);
             }
             foreach (var cnd in lstConditions)
             {
+                int headIndex = lstConditionHeads.FindIndex(h => h.Hid == cnd.Hid);
                 Condition cd = new Condition
                 {
                     Cid = cnd.Cid,
@@ -594,7 +596,7 @@ namespace WinDashboard.SetControls
                     ControlProperty = cnd.ControlProperty,
                     AndOr = cnd.AndOr,
                     BoundId = cnd.BoundId,
-                    Hid = hid
+                    Hid = headIndex >= 0 ? newHeads[headIndex].Hid : hid
                 };
                 // The parameter a condition refers to is added to the target page as a light copy,
                 // so the condition can be evaluated there. An unknown parameter number is skipped,
