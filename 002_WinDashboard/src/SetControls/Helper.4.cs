@@ -394,7 +394,9 @@ namespace WinDashboard.SetControls
                         }
                     }
                     catch
-                    { }
+                    {
+                        MessageBox.Show(Global.sLanguage[1647], Global.sLanguage[75], MessageBoxButtons.OK, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1);
+                    }
                 }
                 else
                     MessageBox.Show(Resources.ParameterNotSet, Global.sLanguage[75], MessageBoxButtons.OK, MessageBoxIcon.Asterisk, MessageBoxDefaultButton.Button1);
