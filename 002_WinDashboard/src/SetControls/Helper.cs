@@ -77,9 +77,9 @@ namespace WinDashboard.SetControls
                 }
                 else
                 {
-                    // Unlike the first area, a null Tag here throws. The catch then returns null
-                    // for the whole list.
-                    lstPanels.Add(CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Controls.OfType<DBPanel>().Where(x => x.Tag.ToString() == CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Tag.ToString()).FirstOrDefault());
+                    // As in the first area, a tab page with no Tag is matched to a panel that also
+                    // has no Tag.
+                    lstPanels.Add(CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Controls.OfType<DBPanel>().Where(x => (x.Tag == null ? null : x.Tag.ToString()) == (CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Tag == null ? null : CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Tag.ToString())).FirstOrDefault());
                 }
 
                 return lstPanels;
@@ -118,24 +118,24 @@ namespace WinDashboard.SetControls
             try
             {
                 DBPanel db = null;
-                // When the second area has no pages, a new untagged panel is returned without
-                // searching the first area.
+                // The first area is searched before the second, so the first match wins if an
+                // id appears in both.
+                foreach (C1DockingTabPage tab in CurrentForm.c1DockingTab1.TabPages)
+                {
+                    db = tab.Controls.OfType<DBPanel>().Where(x => x.Tag != null && x.Tag.ToString() == id).FirstOrDefault();
+                    if (db != null)
+                    {
+                        return db;
+                    }
+                }
+                // When the second area has no pages and the first area has no match, a new
+                // untagged panel is returned.
                 if (CurrentForm.c1DockingTab2.TabPages.Count == 0)
                 {
                     db = new DBPanel();
                 }
                 else
                 {
-                    // The first area is searched before the second, so the first match wins if an
-                    // id appears in both.
-                    foreach (C1DockingTabPage tab in CurrentForm.c1DockingTab1.TabPages)
-                    {
-                        db = tab.Controls.OfType<DBPanel>().Where(x => x.Tag.ToString() == id).FirstOrDefault();
-                        if (db != null)
-                        {
-                            return db;
-                        }
-                    }
                     foreach (C1DockingTabPage tab in CurrentForm.c1DockingTab2.TabPages)
                     {
                         db = tab.Controls.OfType<DBPanel>().Where(x => x.Tag.ToString() == id).FirstOrDefault();
