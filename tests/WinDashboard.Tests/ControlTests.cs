@@ -1,15 +1,84 @@
+using System.Collections.Generic;
 using System.Drawing;
 using System.Linq;
 using System.Reflection;
+using System.Windows.Forms;
+using HwParameters;
 using WinDashboard.Dashboard;
+using WinDashboard.UserControls;
 using Xunit;
 
 namespace WinDashboard.Tests
 {
-	/// <summary>Elements of a page as the user copies and pastes them.</summary>
+	/// <summary>Elements of a page as the user edits, copies and pastes them, and value boxes as they show and take values.</summary>
 	[Collection("Dashboard window")]
 	public class ControlTests
 	{
+		/// <summary>A text box on the page, bound to parameter lNumber.</summary>
+		private static ParameterTextBox BoundTextbox(DashboardHost host, int lNumber)
+		{
+			var box = new SetControls.Textbox().Create(host.Form.Helper);
+			var d = Global.ActivePage.Textboxes.Single();
+			d.Parameter = Global.MainParameters.Get(lNumber).Copy();
+			d.UpdateParamterLabels(null);
+			Global.ActivePage.AddParams(lNumber);
+			d.AddParametersToPage(Global.ActivePage.Id, priorityType.Normal);
+			return box;
+		}
+
+		/// <summary>An error word (hex, 4 digits) of the unit with value fValue.</summary>
+		private static void AddErrorWord(double fValue)
+		{
+			((List<Parameter>)Global.MainParameters.ParameterCollection).Add(new Parameter { lNumber = 30, sName = "Error", sUnit = "", sFormat = "0", fParMin = 0, fParMax = 65535, fIntMax = 65535, fNk = 1, bHexValue = true, fValue = fValue, ParPossibleValues = new System.Collections.ObjectModel.Collection<KeyValuePair<int, string>>(), ClearTextValues = new Dictionary<int, string>() });
+			Global.MainParameters.IsErrorNumber = n => n == 30;
+		}
+
+		[Fact]
+		public void ErrorWordWithErrorBit_ShowsRedWithoutTheFlagBits()
+		{
+			using (var host = new DashboardHost(false))
+			{
+				AddErrorWord(0x8012);
+				var box = BoundTextbox(host, 30);
+
+				box.SetControlText();
+
+				Assert.Equal("0012", box.TextUC);
+				Assert.Equal(Color.Red, box.ForeColorUC);
+			}
+		}
+
+		[Fact]
+		public void ErrorWordWithWarningBit_ShowsMagenta()
+		{
+			using (var host = new DashboardHost(false))
+			{
+				AddErrorWord(0x4012);
+				var box = BoundTextbox(host, 30);
+
+				box.SetControlText();
+
+				Assert.Equal("0012", box.TextUC);
+				Assert.Equal(Color.Magenta, box.ForeColorUC);
+			}
+		}
+
+		[Fact]
+		public void ValueTypedWithEnter_StaysInTheBoxAndIsSent()
+		{
+			using (var host = new DashboardHost(false))
+			{
+				var box = BoundTextbox(host, 10);
+				box.SetControlText();
+				box.TextUC = "2000";
+
+				host.Form.Helper.TextBoxKeyDown(box.textBox1, new KeyEventArgs(Keys.Enter));
+
+				Assert.Equal("2000", box.TextUC);
+				Assert.Contains((10, 2000.0), host.SentToHost);
+			}
+		}
+
 		[Fact]
 		public void PasteWithConditions_KeepsEachConditionOnItsOwnProperty()
 		{

@@ -416,7 +416,7 @@ internal partial class ParameterTextBox : UserControl, IEnabled
 	{
 		if (_dashObject.Parameter.bHexValue)
 		{
-			int i = int.Parse(sValue.ToString(), NumberStyles.HexNumber);
+			int i = Convert.ToInt32(sValue);
 
 			if (Global.MainParameters.IsErrorNumber.Invoke(_dashObject.Parameter.lNumber))
 			{
@@ -437,8 +437,10 @@ internal partial class ParameterTextBox : UserControl, IEnabled
 						this.ForeColorUC = Color.Magenta;
 						i = i & ~16384;
 					}
-
-					this.ForeColorUC = Color.Black;
+					else
+					{
+						this.ForeColorUC = Color.Black;
+					}
 				}
 			}
 
@@ -448,12 +450,12 @@ internal partial class ParameterTextBox : UserControl, IEnabled
 			if (_dashObject.Parameter.fIntMax > 255)
 			{
 				textBox1.MaxLength = 4;
-				TextUC = string.Format("{0:X4}", Convert.ToInt32(sValue));
+				TextUC = string.Format("{0:X4}", i);
 			}
 			else
 			{
 				textBox1.MaxLength = 2;
-				TextUC = string.Format("{0:X2}", Convert.ToInt32(sValue));
+				TextUC = string.Format("{0:X2}", i);
 			}
 		}
 		else
@@ -608,8 +610,8 @@ internal partial class ParameterTextBox : UserControl, IEnabled
 						DashObject.Parameter.fValue = Convert.ToDouble(Value);
 					}
 
-					setFormat(Value.ToString());
 					DashObject.Parameter.fValue = Convert.ToDouble(Value);
+					setFormat(Value.ToString());
 				}
 
 				// The host receives Value as a string. It is the clamped or matched value, not the
