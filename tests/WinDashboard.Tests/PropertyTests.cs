@@ -102,5 +102,86 @@ namespace WinDashboard.Tests
 				frm.Close();
 			}
 		}
+
+		/// <summary>A gauge on the page, selected so that the property grid shows it; the host's number search as 004 gives it.</summary>
+		private static GaugeObject SelectGauge(DashboardHost host)
+		{
+			Global.MainParameters.SearchNextNumber = (int lNumber, bool bForward, out bool bSearchBack, short wSearchMask) =>
+			{
+				bSearchBack = false;
+				var lNumbers = Global.MainParameters.ParameterCollection.Select(p => p.lNumber);
+				return bForward ? lNumbers.Where(x => x > lNumber).DefaultIfEmpty(lNumber).Min() : lNumbers.Where(x => x < lNumber).DefaultIfEmpty(lNumber).Max();
+			};
+			var ctrl = new SetControls.Gauge1().Create(host.Form.Helper, Dashboard.Enums.GaugeTypes.Round);
+			host.Form.Helper.SetSelection(ctrl);
+			return Global.ActivePage.Gauge1s.Single();
+		}
+
+		/// <summary>The grid row reached through the labels of sPath, from the grid's root.</summary>
+		private static GridItem Row(PropertyGrid pg, params string[] sPath)
+		{
+			GridItem row = pg.SelectedGridItem;
+			while (row.Parent != null)
+				row = row.Parent;
+			foreach (string sLabel in sPath)
+				row = Find(row, sLabel);
+			return row;
+		}
+
+		private static GridItem Find(GridItem item, string sLabel)
+		{
+			foreach (GridItem child in item.GridItems)
+			{
+				if (child.Label == sLabel)
+					return child;
+				var found = child.GridItemType == GridItemType.Category ? Find(child, sLabel) : null;
+				if (found != null)
+					return found;
+			}
+			return null;
+		}
+
+		/// <summary>Types sText into the row of owner's property, as the grid's edit box does: the value is set and PropertyValueChanged raised.</summary>
+		private static void Enter(PropertyGrid pg, object owner, string[] sPath, string sText)
+		{
+			var row = Row(pg, sPath);
+			row.Select();
+			object oOld = row.PropertyDescriptor.GetValue(owner);
+			row.PropertyDescriptor.SetValue(owner, sText);
+			typeof(PropertyGrid).GetMethod("OnPropertyValueChanged", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(pg, new object[] { new PropertyValueChangedEventArgs(pg.SelectedGridItem, oOld) });
+		}
+
+		[Fact]
+		public void PointerNumberNotANumber_LeavesTheGaugeNumber()
+		{
+			using (var host = new DashboardHost())
+			{
+				var gauge = SelectGauge(host);
+				var pg = host.Form.userPropertyGrid.propertyGrid1;
+				Enter(pg, gauge, new[] { "ParameterNumber" }, "10");
+
+				Enter(pg, gauge.Pointer.pointer1.ParameterPointer, new[] { "Pointer", "pointer1", "ParameterPointer", "ParameterNumber" }, "abc");
+
+				Assert.Equal("10", gauge.ParameterNumber);
+			}
+		}
+
+		[Fact]
+		public void SecondScaleNumberWithoutParameter_LeavesTheMainScale()
+		{
+			using (var host = new DashboardHost())
+			{
+				var gauge = SelectGauge(host);
+				var pg = host.Form.userPropertyGrid.propertyGrid1;
+				Enter(pg, gauge, new[] { "ParameterNumber" }, "10");
+				gauge.AddScale = true;
+				Enter(pg, gauge, new[] { "Parameter2Number" }, "10");
+
+				Enter(pg, gauge, new[] { "Parameter2Number" }, "0");
+
+				Assert.Equal(3000, gauge.MaxValue);
+				Assert.Equal(100, gauge.MaxValue2);
+			}
+		}
 	}
 }

@@ -467,6 +467,7 @@ namespace WinDashboard.UserControls
 												((GaugeObject)selectedControl).Pointer.pointer2.ParameterPointer.Clear();
 												o.CurrentForm.DeleteNode(selectedControl.Name);
 
+												iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, false, out bSearchBack);
 												if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 												{
 													if (((GaugeObject)selectedControl).AddScale && ((GaugeObject)selectedControl).IsAddScaleHasParameters() || !((GaugeObject)selectedControl).AddScale)
@@ -996,7 +997,7 @@ namespace WinDashboard.UserControls
 				{
 					if (propertyGrid1.SelectedGridItem.Value.ToString().Trim().Length == 0)
 					{
-						pInfo = propertyGrid1.SelectedObject.GetType().GetProperty("English");
+						pInfo = propertyGrid1.SelectedObject.GetType().GetProperty("Right");
 						if (pInfo != null)
 						{
 							pInfo.SetValue(propertyGrid1.SelectedObject, "(NoName)", null);
@@ -1108,10 +1109,10 @@ namespace WinDashboard.UserControls
 			{
 				if (!Int32.TryParse(propertyGrid1.SelectedGridItem.Value.ToString(), out iNewValue))
 				{
-					selectedControl.ParameterNumber = oldValue == null ? null : oldValue.ToString();
+					propertyGrid1.SelectedGridItem.PropertyDescriptor.SetValue(propertyGrid1.SelectedGridItem.Parent.Value ?? propertyGrid1.SelectedObject, oldValue == null ? null : oldValue.ToString());
 					RefreshPG();
 					propertyGrid1.Focus();
-					return Convert.ToInt32(selectedControl.ParameterNumber);
+					return Convert.ToInt32(oldValue);
 				}
 				
 			}
@@ -1437,8 +1438,8 @@ namespace WinDashboard.UserControls
 				selectedControl.IntervalMarks1_2 = m1;
 				selectedControl.IntervalMarks2_2 = 1;
 				selectedControl.IntervalLabel2 = m1;
-				selectedControl.MinValue = cv;
-				selectedControl.MaxValue = px;
+				selectedControl.MinValue2 = cv;
+				selectedControl.MaxValue2 = px;
 				selectedControl.Parameter2Number = null;
 				selectedControl.Parameter2Name = null;
 				selectedControl.Parameter2Min = null;
