@@ -91,7 +91,8 @@ namespace PLC.Controls.Command
 
                     // Only the first plug of the first port is inspected. If the shape has no
                     // ports, indexing [0] throws before the null-conditional checks apply.
-                    NPlug plug = (NPlug)((NPort)selectedCompositionShape.Ports.Children(NFilters.TypeNPort)[0])?.Plugs?[0];
+                    NPort firstPort = (NPort)selectedCompositionShape.Ports.Children(NFilters.TypeNPort)[0];
+                    NPlug plug = (firstPort?.Plugs != null && firstPort.Plugs.Count > 0) ? (NPlug)firstPort.Plugs[0] : null;
                     NShape shape = plug?.Shape;
                     if (shape == null)
                     {
