@@ -201,6 +201,10 @@ namespace PLC.Controls
             {
                 flxGrid.Rows[nRow].UserData = issue;
             }
+            else
+            {
+                flxGrid.Rows[nRow].UserData = null;
+            }
         }
 
         internal int AddText(IssuesItem issue)
