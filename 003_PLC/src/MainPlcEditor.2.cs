@@ -450,7 +450,10 @@ namespace PLC
                     if (secondShape != null)
                     {
                         if (((PlcCompositeShape)secondShape).Operation.IsForTimer())
-                            param = sLanguage(550) + ": " + op.ConstValue.ToString(PlcParameters[op.ParamIndex].sFormat) + PlcParameters[op.ParamIndex].sUnit;
+                        {
+                            if (PlcParameters.ContainsKey(GetParamNumber(op)))
+                                param = sLanguage(550) + ": " + op.ConstValue.ToString(PlcParameters[GetParamNumber(op)].sFormat) + PlcParameters[GetParamNumber(op)].sUnit;
+                        }
                         else
                         {
                             IPlcParameter item;

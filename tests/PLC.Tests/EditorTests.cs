@@ -119,6 +119,27 @@ namespace PLC.Tests
         }
 
         [Fact]
+        public void Properties_ParameterForATimersInputBlock_IsSet()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var input = Host.Place(editor, OperatorType.GetParameter, 20, 20);
+                // An unset parameter block wired to the delay input becomes the delay constant.
+                var delay = Host.Place(editor, OperatorType.GetParameter, 20, 120);
+                var timer = Host.Place(editor, OperatorType.TimerOnDelay, 150, 20);
+                var output = Host.Place(editor, OperatorType.SetBinaryVar, 300, 20);
+                Assert.True(Host.Connect(editor, Host.Port(input, "Output"), Host.Port(timer, "Input0")));
+                Assert.True(Host.Connect(editor, Host.Port(delay, "Output"), Host.Port(timer, "Input1")));
+                Assert.True(Host.Connect(editor, Host.Port(timer, "Output"), Host.Port(output, "Input0")));
+                Assert.Equal(OperatorType.GetConstant, delay.Operation);
+                editor.View.Selection.SingleSelect(input);
+                Host.AnswerProperties("cboParameter", i => i.StartsWith("101 "));
+                editor.Run(172);
+                Assert.Equal(101, editor.EditorPLCInfo.ParameterNumbers[FunctionsScheme.GetOperatorByGuid(input.UniqueId).ParamIndex]);
+            }
+        }
+
+        [Fact]
         public void ErrorList_UnconnectedBlock_IsReportedAndSelectable()
         {
             using (var editor = Host.Open(Global.LoadingMode.NewDiagram))

@@ -167,6 +167,22 @@ namespace PLC.Tests
             throw new InvalidOperationException("no library block " + type);
         }
 
+        /// <summary>Answers the next block properties dialog: picks the first entry of the list that matches, then OK.</summary>
+        internal static void AnswerProperties(string comboName, Func<string, bool> match)
+        {
+            EventHandler answer = null;
+            answer = (s, e) =>
+            {
+                var dialog = Application.OpenForms.OfType<PLC.Forms.FrmContextMenuItem>().FirstOrDefault();
+                if (dialog == null) return;
+                Application.Idle -= answer;
+                var combo = dialog.Controls.Find(comboName, true).OfType<ComboBox>().First();
+                combo.SelectedIndex = combo.Items.Cast<object>().ToList().FindIndex(i => match(i.ToString()));
+                dialog.Controls.Find("cmdOk", true).OfType<Button>().First().PerformClick();
+            };
+            Application.Idle += answer;
+        }
+
         internal static NPort Port(NShape shape, string name) =>
             shape.Ports.Children(Nevron.Diagram.Filters.NFilters.TypeNPort).OfType<NPort>().First(p => p.Name == name);
 
