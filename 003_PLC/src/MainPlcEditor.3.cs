@@ -98,7 +98,10 @@ namespace PLC
                     
                 }
 
-                functionScheme.UpdateTestOperatorAction(targetShape.UniqueId);
+                if (targetShape != null)
+                {
+                    functionScheme.UpdateTestOperatorAction(targetShape.UniqueId);
+                }
             }
             functionScheme.RefreshUI();
             Shapes.IsConnectorActive(drwgView.Document);
@@ -151,24 +154,17 @@ namespace PLC
             else
             if (targetShape != null && targetShape is PlcCompositeShape && sourceShape != null && sourceShape is PlcCompositeShape)
             {
-                // The roles are swapped a second time only when the target is customised, undoing
-                // the earlier swap for that case.
-                if (connectorB.Name.Contains("Output") && Extensions.IsCustomised(((PlcCompositeShape)targetShape).Operation))
-                {
-                    var tempShape = sourceShape;
-                    sourceShape = targetShape;
-                    targetShape = tempShape;
-                }
-
                 if (Extensions.IsForOuput(((PlcCompositeShape)sourceShape).Operation))
                 {
                     functionScheme.Connection0TestInfoUpdate(sourceShape.UniqueId, targetShape.UniqueId);
                 }
                 else
                 {
-                   // A port whose name contains "1" feeds the second input slot of the test data;
-                   // every other port feeds slot 0.
-                   if (connectorB.Name.Contains("1"))
+                   // The input port of the link (the other end when this end is an output) picks
+                   // the slot: a name containing "1" feeds the second input slot of the test data,
+                   // every other port slot 0.
+                   NPort inputPort = connectorB.Name.Contains("Output") ? (connectorA == connectorA.Shape.StartPlug ? connectorA.Shape.EndPlug : connectorA.Shape.StartPlug).InwardPort : connectorB;
+                   if (inputPort != null && inputPort.Name.Contains("1"))
                    {
                       functionScheme.Connection1TestInfoUpdate(sourceShape.UniqueId, targetShape.UniqueId);
                    }
@@ -526,6 +522,7 @@ namespace PLC
 
                     drwgView.EndInit();
                     drwgView.Document.RefreshAllViews();
+                    _guid[0] = newOperatorType.UniqueId;
                 }
 
                 var oldParameterNumberInLocalDevice = EditorPLCInfo.GetParamNumber(previousOperator.Type, cm.previousParamIndex);
@@ -581,7 +578,7 @@ namespace PLC
                         {
                             if (updatedInfo.OperatorInfo.Type == OperatorType.GetParameter)
                             {
-                                TryAssignParameterIndex(updatedInfo);
+                                if (!TryAssignParameterIndex(updatedInfo)) return;
                             }
 
                             ApplyUpdateForElement(_guid[0], updatedInfo);
@@ -591,7 +588,7 @@ namespace PLC
                     {
                         if (updatedInfo.OperatorInfo.Type == OperatorType.GetParameter)
                         {
-                            TryAssignParameterIndex(updatedInfo);
+                            if (!TryAssignParameterIndex(updatedInfo)) return;
                         }
                         ApplyUpdateForElement(_guid[0], updatedInfo);
                     }

@@ -209,6 +209,38 @@ namespace PLC.Tests
         }
 
         [Fact]
+        public void DebugMode_WireDrawnFromASecondInputToAnOutput_FeedsThatInput()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var first = Host.Place(editor, OperatorType.GetParameter, 20, 20);
+                var second = Host.Place(editor, OperatorType.GetParameter, 20, 120);
+                var and = Host.Place(editor, OperatorType.And, 150, 20);
+                var output = Host.Place(editor, OperatorType.SetBinaryVar, 300, 20);
+                editor.EditorPLCInfo.ParameterNumbers[0] = 100;
+                editor.EditorPLCInfo.ParameterNumbers[1] = 101;
+                FunctionsScheme.GetOperatorByGuid(first.UniqueId).ParamIndex = first.ParamIndex = 0;
+                FunctionsScheme.GetOperatorByGuid(second.UniqueId).ParamIndex = second.ParamIndex = 1;
+                FunctionsScheme.GetOperatorByGuid(output.UniqueId).ParamIndex = output.ParamIndex = 3;
+                Assert.True(Host.Connect(editor, Host.Port(first, "Output"), Host.Port(and, "Input0")));
+                // Drawn from the AND's second input, ending on the parameter block's output.
+                Assert.True(Host.Connect(editor, Host.Port(and, "Input1"), Host.Port(second, "Output")));
+                Assert.True(Host.Connect(editor, Host.Port(and, "Output"), Host.Port(output, "Input0")));
+                Global.PlcParameters[100].fValue = 1;
+                Global.PlcParameters[101].fValue = 1;
+                editor.Run(174);
+                try
+                {
+                    Assert.Equal(1, FunctionsScheme.GetOperatorByGuid(and.UniqueId).testOperator.Result);
+                }
+                finally
+                {
+                    editor.Run(174);
+                }
+            }
+        }
+
+        [Fact]
         public void SendToDevice_Online_SendsTheCompiledCode()
         {
             using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
