@@ -343,11 +343,13 @@ namespace PLC
                         {
                             var others = Models.FunctionsScheme.GetOperatorByGuid(shape3.UniqueId);
                             constant.ParamIndex = others.ParamIndex;
-                            var parameter = PlcParameters[GetParamNumber(others)];
-                            // The doubling here is the reverse of the halving in ShapesBrowse, so
-                            // a save and reload keeps the same displayed value.
-                            var constValue = parameter.IsConstValueBeDivided ? Global.NormValue(parameter.lNumber, ((int)constant.ConstValue) * 2) : Global.NormValue(parameter.lNumber, (int)constant.ConstValue);
-                            constant.ConstValue = constValue;
+                            if (PlcParameters.TryGetValue(GetParamNumber(others), out var parameter))
+                            {
+                                // The doubling here is the reverse of the halving in ShapesBrowse, so
+                                // a save and reload keeps the same displayed value.
+                                var constValue = parameter.IsConstValueBeDivided ? Global.NormValue(parameter.lNumber, ((int)constant.ConstValue) * 2) : Global.NormValue(parameter.lNumber, (int)constant.ConstValue);
+                                constant.ConstValue = constValue;
+                            }
                             PlcShape.ParamIndex = constant.ParamIndex;
                             PlcShape.ConstValue = constant.ConstValue;
                         }

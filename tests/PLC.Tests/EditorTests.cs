@@ -66,6 +66,26 @@ namespace PLC.Tests
         }
 
         [Fact]
+        public void Decompile_ConstantComparedWithAnUndefinedParameter_LoadsTheDiagram()
+        {
+            var info = new TestPlcInfo();
+            // P999 > 5 -> binary variable 3, with 999 on slot 0 a number the unit does not define.
+            info.oPLCCode = new[] { 1, 0, 2, 5, 0, 33, 13, 3 };
+            info.CurrConfig.iCodeSize = 8;
+            info.ParameterNumbers[0] = 999;
+            Assert.True(info.LoadPlcCode(info.PrepareDataForSaveInFile()));
+
+            using (var editor = Host.Open(Global.LoadingMode.SystemDiagram, info))
+            {
+                var blocks = editor.View.Document.ActiveLayer.Children(NFilters.Shape2D).OfType<PlcCompositeShape>().ToList();
+                Assert.Equal(4, blocks.Count);
+                Assert.Equal(5, FunctionsScheme.GetOperatorByGuid(blocks.Single(b => b.Operation == OperatorType.GetConstant).UniqueId).ConstValue);
+                // A finished load leaves the rebuilt diagram unmodified.
+                Assert.False(editor.View.Document.IsModified);
+            }
+        }
+
+        [Fact]
         public void Connect_InputBlockStraightToOutputBlock_IsRefused()
         {
             using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
