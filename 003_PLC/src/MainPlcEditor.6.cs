@@ -45,8 +45,11 @@ namespace PLC
                     {
                         var oldParamIndex = FunctionsScheme.GetOperatorByGuid(idOperand).ParamIndex;
                         // The new position counts the valid entries before the old one: with
-                        // [5,0,7] an operator at index 2 moves to 1.
-                        var newParamIndex = EditorPLCInfo.ParameterNumbers.Take(oldParamIndex).Count(x => x > 0 && PlcParameters.TryGetValue(x, out _));
+                        // [5,0,7] an operator at index 2 moves to 1, one at index 1 is unset (-1).
+                        var oldParameter = EditorPLCInfo.ParameterNumbers.ElementAtOrDefault(oldParamIndex);
+                        var newParamIndex = oldParameter > 0 && PlcParameters.TryGetValue(oldParameter, out _)
+                            ? EditorPLCInfo.ParameterNumbers.Take(oldParamIndex).Count(x => x > 0 && PlcParameters.TryGetValue(x, out _))
+                            : -1;
 
                         FunctionsScheme.GetOperatorByGuid(idOperand).ParamIndex = newParamIndex;
                     }
