@@ -155,4 +155,27 @@ namespace PLC.Tests
             }
         }
     }
+
+    /// <summary>The diagram figures the editor shows beside the diagram.</summary>
+    [Collection("editor")]
+    public class DiagramInfoTests
+    {
+        [Fact]
+        public void CodeSize_BlocksSharingABinaryIndex_EqualsTheCompiledCode()
+        {
+            // Binary variable 3 read, inverted and written back: GetBinaryVar 12 with index 3, NOT 22,
+            // SetBinaryVar 13 with index 3.
+            var info = new TestPlcInfo();
+            info.oPLCCode = new[] { 12, 3, 22, 13, 3 };
+            info.CurrConfig.iCodeSize = 5;
+            Assert.True(info.LoadPlcCode(info.PrepareDataForSaveInFile()));
+
+            using (var editor = Host.Open(Global.LoadingMode.SystemDiagram, info))
+            {
+                Assert.Equal(new[] { 12, 3, 22, 13, 3 }, editor.Compile());
+                // The info grid's code size row, diagram column.
+                Assert.Equal(5, editor.Field<C1.Win.C1FlexGrid.C1FlexGrid>("flxPLCInfo").GetData(7, 2));
+            }
+        }
+    }
 }

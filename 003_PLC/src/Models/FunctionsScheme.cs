@@ -305,13 +305,14 @@ namespace PLC.Models
                     case OperatorType.SetVar: // Single variable
                         {
                             // A variable index is counted once, however many get and set blocks
-                            // use it; negative indexes are unassigned and skipped.
+                            // use it; negative indexes are unassigned and skipped. Every block
+                            // adds its code bytes.
                             if (diagramElement.ParamIndex > -1 && !_varId.Contains(diagramElement.ParamIndex))
                             {
                                 _varId.Add(diagramElement.ParamIndex);
                                 AddInfoToColl(Global.StatisticDiagram.Variables, 1);
-                                AddInfoToColl(Global.StatisticDiagram.Codesize, diagramElement.OperatorDetails().postOperatorByteCount + 1);
                             }
+                            AddInfoToColl(Global.StatisticDiagram.Codesize, diagramElement.OperatorDetails().postOperatorByteCount + 1);
                             break;
                         }
                     case OperatorType.GetBinaryVar: // Single binary
@@ -321,8 +322,8 @@ namespace PLC.Models
                             {
                                 _binId.Add(diagramElement.ParamIndex);
                                 AddInfoToColl(Global.StatisticDiagram.Binaries, 1);
-                                AddInfoToColl(Global.StatisticDiagram.Codesize, diagramElement.OperatorDetails().postOperatorByteCount + 1);
                             }
+                            AddInfoToColl(Global.StatisticDiagram.Codesize, diagramElement.OperatorDetails().postOperatorByteCount + 1);
                             break;
                         }
                     case OperatorType.Governor:
