@@ -141,9 +141,10 @@ namespace PLC.Models
         /// </summary>
         internal bool CheckInputOutputCompatibility(OperatorType endOperator, int inputIndex)
         {
-            // Throws if inputIndex is outside 0..1, and the slot is null for inputs this operator
-            // lacks.
-            OperatorType[] allowedOperatorTypes = GetInfo(Type).AllowedInputTypes[inputIndex];
+            // An input index this operator has no allowed-type list for accepts nothing.
+            OperatorType[] allowedOperatorTypes = GetInfo(Type).AllowedInputTypes.ElementAtOrDefault(inputIndex);
+            if (allowedOperatorTypes == null)
+                return false;
 
             // This is the array just built by GetInfo, not a shared table, so rewriting its
             // entries below changes nothing else.
