@@ -18,6 +18,7 @@ namespace PLC
                 Operator operator1 = FunctionsScheme.GetOperatorByGuid(Input1ShapeId);
                 if (operator0.testOperator.Result == 1)
                 {
+                    _timer.Stop();
                     this.Result = 1;
                     return;
                 }

@@ -17,9 +17,10 @@ namespace PLC
                 Operator operator0 = FunctionsScheme.GetOperatorByGuid(Input0ShapeId);
                 Operator operator1 = FunctionsScheme.GetOperatorByGuid(Input1ShapeId);
                 // Input 0 at 0 sets the output to 0 at once. A timer that is already running is
-                // not stopped here.
+                // stopped here.
                 if (operator0.testOperator.Result == 0) 
                 {
+                    _timer.Stop();
                     this.Result = 0;
                     return;
                 }

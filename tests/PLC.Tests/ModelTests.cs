@@ -154,6 +154,52 @@ namespace PLC.Tests
                 DebugModeTest.IsReadyToRunTest = false;
             }
         }
+
+        [Fact]
+        public void TimerOn_InputDropsBeforeTheDelay_StaysOffUntilItRisesAgain()
+        {
+            try
+            {
+                var (input0, timer) = Run(OperatorType.TimerOnDelay, 1, 0.2);
+                SetInput(input0, 0);
+                Thread.Sleep(500);
+                Assert.Equal(0, timer.testOperator.Result);
+                SetInput(input0, 1);
+                Thread.Sleep(500);
+                Assert.Equal(1, timer.testOperator.Result);
+            }
+            finally
+            {
+                DebugModeTest.IsReadyToRunTest = false;
+            }
+        }
+
+        [Fact]
+        public void TimerOff_InputReturnsBeforeTheDelay_StaysOnUntilItDropsAgain()
+        {
+            try
+            {
+                var (input0, timer) = Run(OperatorType.TimerOffDelay, 1, 0.2);
+                SetInput(input0, 0);
+                SetInput(input0, 1);
+                Thread.Sleep(500);
+                Assert.Equal(1, timer.testOperator.Result);
+                SetInput(input0, 0);
+                Thread.Sleep(500);
+                Assert.Equal(0, timer.testOperator.Result);
+            }
+            finally
+            {
+                DebugModeTest.IsReadyToRunTest = false;
+            }
+        }
+
+        /// <summary>Changes the constant on input 0 as a changed value reaches the block in a test run.</summary>
+        static void SetInput(Operator input0, double value)
+        {
+            input0.ConstValue = value;
+            input0.testOperator.Operator_ResultChanged(null, input0.ShapeiD);
+        }
     }
 
     /// <summary>The diagram figures the editor shows beside the diagram.</summary>
