@@ -2066,8 +2066,8 @@ Module Files
         Return Await Task.Factory.StartNew(Function() File.Exists(path)).ConfigureAwait(False)
     End Function
 
-    ' #2971: Related to: CR#102	Folders Transfer from old to new directories automatically
-    ' #2973: Related to: CR#104	All messages about directory transfer.
+    ' Folders Transfer from old to new directories automatically
+    ' All messages about directory transfer.
     ' Summary:
     '     Checks the Path exist.
     '
@@ -2098,7 +2098,7 @@ Module Files
         Return Regex.Replace(sFilename, "[\\/:?*^""<>|]", sChar)
     End Function
 
-    ' #2972: Related to: CR# 103: Copy files if already exist
+    ' Copy files if already exist
     ' A79WN-20150924: Function to generate file name for copy files.
     ' The new file name format is eg.: xxxxxxx - Kopie(nn) 
     ' This function checks in the file system the last copy of the file and create a

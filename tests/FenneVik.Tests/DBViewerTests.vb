@@ -630,7 +630,7 @@ Public Class DBViewerTests
 
     ''' <summary>
     ''' The chart menu's save section copies the shown range as a new recording into the open file,
-    ''' and into a new file chosen (issue 34 item 4), which the viewer then shows.
+    ''' and into a new file chosen, which the viewer then shows.
     ''' </summary>
     <Fact>
     Public Sub SectionIsSavedIntoTheOpenFileAndIntoANewFile()
