@@ -358,8 +358,8 @@ namespace WinDashboard
 					c1FlexGrid1.Rows.Remove(rowSel);
 					// After the removal, RowSel points to a neighbouring row, and that group
 					// becomes the one that is shown and selected.
-					Dashboard.Group group2 = Global.MainDashboard.TabGroups[c1FlexGrid1.RowSel];
-					Global.MainDashboard.DrawPagesGroup(o, group2.ControlName);
+					Dashboard.Group selectedGroup = Global.MainDashboard.TabGroups[c1FlexGrid1.RowSel];
+					Global.MainDashboard.DrawPagesGroup(o, selectedGroup.ControlName);
 					Dashboard.Selection.SetSelectionGroups(Global.MainDashboard.TabGroups[c1FlexGrid1.RowSel].ControlName);
 					userPropertyGrid.SelectedObject = Global.MainDashboard.TabGroups[c1FlexGrid1.RowSel];
 					userPropertyGrid.TagPG = null;
@@ -372,10 +372,10 @@ namespace WinDashboard
 				}
 				else if (MessageBox.Show(Global.sLanguage[1847], Global.sLanguage[847], MessageBoxButtons.YesNo) == DialogResult.Yes)
 				{
-					Dashboard.Group group3 = (from x in Global.MainDashboard.TabGroups
+					Dashboard.Group defaultGroup = (from x in Global.MainDashboard.TabGroups
 						where x.ControlName == "Default"
 						select x).FirstOrDefault();
-					int rowSel2 = c1FlexGrid1.RowSel;
+					int rowSel = c1FlexGrid1.RowSel;
 					if (oldIndex != 0)
 					{
 						oldIndex--;
@@ -383,7 +383,7 @@ namespace WinDashboard
 					// The row-change handler is detached while the row is removed and reattached
 					// afterwards, so it does not run on an intermediate selection.
 					c1FlexGrid1.BeforeRowColChange -= C1FlexGrid1_BeforeRowColChange;
-					c1FlexGrid1.Rows.Remove(rowSel2);
+					c1FlexGrid1.Rows.Remove(rowSel);
 					c1FlexGrid1.BeforeRowColChange += C1FlexGrid1_BeforeRowColChange;
 					// Each page is inserted before the current first Default page, so walking the
 					// list in reverse keeps the original order. Example: P1,P2,P3 and D1 give
@@ -391,7 +391,7 @@ namespace WinDashboard
 					list.Reverse();
 					// After the reverse, the last entry is the original first page, which ends up
 					// heading the Default group.
-					group3.FirstPageId = list[list.Count - 1].Id;
+					defaultGroup.FirstPageId = list[list.Count - 1].Id;
 					foreach (Pages pg in list)
 					{
 						// The page is taken out before the index lookup, so the index is correct
@@ -400,15 +400,15 @@ namespace WinDashboard
 						Pages firstPage = (from x in Global.MainDashboard.PageList
 							where x.GroupName == "Default"
 							select x).FirstOrDefault();
-						int num = Global.MainDashboard.PageList.IndexOf(firstPage);
+						int firstPageIndex = Global.MainDashboard.PageList.IndexOf(firstPage);
 						pg.GroupName = "Default";
-						if (num == -1)
+						if (firstPageIndex == -1)
 						{
 							Global.MainDashboard.PageList.Add(pg);
 						}
 						else
 						{
-							Global.MainDashboard.PageList.Insert(num, pg);
+							Global.MainDashboard.PageList.Insert(firstPageIndex, pg);
 						}
 						// The tab pages are reordered the same way: each goes before the tab of
 						// the current first Default page, or to the end when there is none.
@@ -416,29 +416,29 @@ namespace WinDashboard
 							where x.Tag.ToString() == pg.Id
 							select x).FirstOrDefault();
 						form.c1DockingTab1.TabPages.Remove(tabPage);
-						int num2 = -1;
+						int firstTabIndex = -1;
 						if (firstPage != null)
 						{
 							C1DockingTabPage firstTabPage = (from x in form.c1DockingTab1.Controls.OfType<C1DockingTabPage>()
 								where x.Tag.ToString() == firstPage.Id
 								select x).FirstOrDefault();
-							num2 = form.c1DockingTab1.TabPages.IndexOf(firstTabPage);
+							firstTabIndex = form.c1DockingTab1.TabPages.IndexOf(firstTabPage);
 						}
-						if (num2 == -1)
+						if (firstTabIndex == -1)
 						{
 							form.c1DockingTab1.TabPages.Add(tabPage);
 						}
 						else
 						{
-							form.c1DockingTab1.TabPages.Insert(num2, tabPage);
+							form.c1DockingTab1.TabPages.Insert(firstTabIndex, tabPage);
 						}
 					}
 					Global.MainDashboard.TabGroups.Remove(group);
-					Global.MainDashboard.DrawPagesGroup(o, group3.ControlName);
-					Dashboard.Selection.SetSelectionGroups(group3.ControlName);
-					userPropertyGrid.SelectedObject = group3;
+					Global.MainDashboard.DrawPagesGroup(o, defaultGroup.ControlName);
+					Dashboard.Selection.SetSelectionGroups(defaultGroup.ControlName);
+					userPropertyGrid.SelectedObject = defaultGroup;
 					userPropertyGrid.TagPG = null;
-					userPropertyGrid.Refreshc1Combo(group3.ControlName + " " + Resources.GroupName);
+					userPropertyGrid.Refreshc1Combo(defaultGroup.ControlName + " " + Resources.GroupName);
 					FGFunctions.setUpDownEnabled(c1FlexGrid1, toolStripButton1, toolStripButton2);
 					c1DockingTabPage1.CaptionText = "";
 					c1DockingTabPage1.CaptionText = Global.sLanguage[1561] + " - " + Translation.GetCaption(Global.MainDashboard.TabGroups[c1FlexGrid1.RowSel]) + " - Edit Mode";
@@ -447,7 +447,7 @@ namespace WinDashboard
 					c1DockingTabPage5.Focus();
 					// The row is found by its edit-mode text, "caption [ControlName]", which must
 					// match what was written to column 0.
-					c1FlexGrid1.Row = c1FlexGrid1.FindRow(Translation.GetCaption(group3) + " [" + group3.ControlName + "]", 0, 0, false);
+					c1FlexGrid1.Row = c1FlexGrid1.FindRow(Translation.GetCaption(defaultGroup) + " [" + defaultGroup.ControlName + "]", 0, 0, false);
 				}
 			}
 			catch (Exception ex)
@@ -462,17 +462,17 @@ namespace WinDashboard
 			{
 				c1DockingTabPage5.Focus();
 				int rowSel = c1FlexGrid1.RowSel;
-				int num = ((rowSel > 0) ? (rowSel - 1) : 0);
+				int newRow = ((rowSel > 0) ? (rowSel - 1) : 0);
 				Dashboard.Group group = Global.MainDashboard.TabGroups[rowSel];
 				Global.MainDashboard.TabGroups.Remove(group);
-				Global.MainDashboard.TabGroups.Insert(num, group);
+				Global.MainDashboard.TabGroups.Insert(newRow, group);
 				group.Selected = true;
 				// The list and the grid are moved by the same indices so that row and group
 				// positions stay aligned. Row 0 stays at 0.
 				c1FlexGrid1.BeforeRowColChange -= C1FlexGrid1_BeforeRowColChange;
-				c1FlexGrid1.Rows.Move(rowSel, num);
+				c1FlexGrid1.Rows.Move(rowSel, newRow);
 				c1FlexGrid1.BeforeRowColChange += C1FlexGrid1_BeforeRowColChange;
-				oldIndex = num;
+				oldIndex = newRow;
 				FGFunctions.setUpDownEnabled(c1FlexGrid1, toolStripButton1, toolStripButton2);
 			}
 			catch (Exception ex)
@@ -487,15 +487,15 @@ namespace WinDashboard
 			int rowSel = c1FlexGrid1.RowSel;
 			// The target is clamped to the last row. Example: with 5 rows, row 2 moves to 3, and
 			// rows 3 and 4 both move to 4.
-			int num = ((rowSel < c1FlexGrid1.Rows.Count - 2) ? (rowSel + 1) : (c1FlexGrid1.Rows.Count - 1));
+			int newRow = ((rowSel < c1FlexGrid1.Rows.Count - 2) ? (rowSel + 1) : (c1FlexGrid1.Rows.Count - 1));
 			Dashboard.Group group = Global.MainDashboard.TabGroups[rowSel];
 			Global.MainDashboard.TabGroups.Remove(group);
-			Global.MainDashboard.TabGroups.Insert(num, group);
+			Global.MainDashboard.TabGroups.Insert(newRow, group);
 			group.Selected = true;
 			c1FlexGrid1.BeforeRowColChange -= C1FlexGrid1_BeforeRowColChange;
-			c1FlexGrid1.Rows.Move(rowSel, num);
+			c1FlexGrid1.Rows.Move(rowSel, newRow);
 			c1FlexGrid1.BeforeRowColChange += C1FlexGrid1_BeforeRowColChange;
-			oldIndex = num;
+			oldIndex = newRow;
 			FGFunctions.setUpDownEnabled(c1FlexGrid1, toolStripButton1, toolStripButton2);
 		}
 
