@@ -214,42 +214,42 @@ namespace WinDashboard
 
         private void RibbonSplitButton6_Click(object sender, EventArgs e)
         {
-            // Ribbon Copy
+            // Ribbon Paste
             o.CopyObject(null, false, false, false);
         }
 
 
         private void RibbonButton62_Click(object sender, EventArgs e)
         {
-            // Ribbon 
+            // Ribbon Paste
             o.CopyObject(null, false, false, false);
         }
 
         /// <summary>
-        /// Same call as Copy except the last argument is true.
+        /// Same call as Paste except the last argument is true.
         /// </summary>
         private void RibbonButton63_Click(object sender, EventArgs e)
         {
-            // Ribbon Delete
+            // Ribbon Paste with conditions
             o.CopyObject(null, false, false, true);   
         }
         /// <summary>
-        /// Same call as Copy except the third argument is true; paste is enabled afterwards.
+        /// Same call as Paste except the third argument is true; paste is enabled afterwards.
         /// </summary>
         private void RibbonButton40_Click(object sender, EventArgs e)
         {
-            // Ribbon Cut
+            // Ribbon Copy
             o.CopyObject(null, false, true, false);
             o.PasteButtonEnabled(true);
         }
 
         /// <summary>
-        /// Same call as the Cut handler, then DeleteAll. After that, paste is enabled and cut/copy
+        /// Same call as the Copy handler, then DeleteAll. After that, paste is enabled and cut/copy
         /// are disabled.
         /// </summary>
         private void RibbonButton41_Click(object sender, EventArgs e)
         {
-            // Ribbon Copy
+            // Ribbon Cut
             o.CopyObject(null, false, true, false);
             o.DeleteAll();
             o.PasteButtonEnabled(true);
@@ -285,14 +285,14 @@ namespace WinDashboard
         }
         private void RibbonButton49_Click(object sender, EventArgs e)
         {
-            // Ribbin Undo
+            // Ribbon Undo
             Undo();
             
         }
 
         private void RibbonButton50_Click(object sender, EventArgs e)
         {
-            // Ribbin Redo
+            // Ribbon Redo
             Redo();
         }
 
