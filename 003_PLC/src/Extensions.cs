@@ -50,7 +50,7 @@ namespace PLC
 		{
 			// ServiceText is version 1 even though its enum value may be 19 or higher. For
 			// example, a value of 18 gives 1 and 19 gives 2.
-			if((Int32)typeOperator < 19 || typeOperator == OperatorType.ServiceText)
+			if(typeOperator < OperatorType.Governor || typeOperator == OperatorType.ServiceText)
 				return 1;
 
 			return 2;
