@@ -97,15 +97,15 @@ namespace PLC.Controls.Command
         internal static void SetLanguage(NDiagramCommandBarsManager manager)
         {
             /*Localize main menu*/
-            manager.Toolbars["Main Menu"].Commands[1].Properties.Text = Global.sLanguage(28); //File
+            manager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.File].Properties.Text = Global.sLanguage(28); //File
             // Main menu entries are addressed by fixed index, so inserting or removing a top-level
             // menu shifts these positions and renames the wrong entry.
-            manager.Toolbars["Main Menu"].Commands[2].Properties.Text = Global.sLanguage(232); //Edit
-            manager.Toolbars["Main Menu"].Commands[3].Properties.Text = Global.sLanguage(1577); //View
-            manager.Toolbars["Main Menu"].Commands[6].Properties.Text = Global.sLanguage(1562); //Tools
-            manager.Toolbars["Main Menu"].Commands[7].Properties.Text = Global.sLanguage(2271); //Layout
-            manager.Toolbars["Main Menu"].Commands[8].Properties.Text = Global.sLanguage(2270); //Arrange
-            manager.Toolbars["Main Menu"].Commands[10].Properties.Text = Global.sLanguage(1930); //Help
+            manager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.Edit].Properties.Text = Global.sLanguage(232); //Edit
+            manager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.View].Properties.Text = Global.sLanguage(1577); //View
+            manager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.Tools].Properties.Text = Global.sLanguage(1562); //Tools
+            manager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.Layout].Properties.Text = Global.sLanguage(2271); //Layout
+            manager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.Action].Properties.Text = Global.sLanguage(2270); //Arrange
+            manager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.Help].Properties.Text = Global.sLanguage(1930); //Help
 
             /*Localize each visible command in the main menu and all context menus, recursively */
             for (int i = 0; i < manager.Toolbars["Main Menu"].Commands.Count; i++)

@@ -180,7 +180,7 @@ namespace PLC.Controls.Command
             //Get the text of the command directly from the command bar manager to avoid getting disconnected from the command(to avoid the null reference exception)
             //This happens because the command to which we are trying to access at the beginning is null. After the first call of the method it is not null
             //and can change the text of the menu item and the toolbar item
-            string filePath = (this.diagramCommandBarsManager.Toolbars["Main Menu"].Commands[1].Commands.GetCommandById(context.ParentContext.Properties.ID)?.Commands.GetCommandById(this.Id)).Properties.Text;
+            string filePath = (this.diagramCommandBarsManager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.File].Commands.GetCommandById(context.ParentContext.Properties.ID)?.Commands.GetCommandById(this.Id)).Properties.Text;
             // OnFileSelected is called without a null check, so opening a recent file after
             // ResetDelegates throws. The handler runs only when it returns true and the path is
             // not empty.
