@@ -217,14 +217,12 @@ namespace PLC.Utils
 
         private static PlcCompositeShape CreateShape_TimerOnDelay(string name)
         {
-            PlcCompositeShape shape = CreateTimerShape(name, "T_ON" + Environment.NewLine + "(s)");
-            return shape;
+            return CreateTimerShape(name, "T_ON" + Environment.NewLine + "(s)");
         }
 
         private static PlcCompositeShape CreateShape_TimerOffDelay(string name)
         {
-            PlcCompositeShape shape = CreateTimerShape(name, "T_OFF" + Environment.NewLine + "(s)");
-            return shape;
+            return CreateTimerShape(name, "T_OFF" + Environment.NewLine + "(s)");
         }
 
         private static PlcCompositeShape CreateShape_LowerEqual(string name)
