@@ -413,14 +413,14 @@ namespace WinDashboard
         {
             var theme = C1.Win.C1Themes.C1ThemeController.GetThemeByName("Office2010Silver", false);                    
             ((C1.Win.C1Themes.FontProp)theme.Children.GetItemByPath("C1Ribbon365\\Tabs\\Font")).Value = (C1.Win.C1Themes.ThemeFont)Global.DesktopFont;
-            var item = (C1.Win.C1Themes.FontProp)theme.Children.GetItemByPath("C1Ribbon365\\AppButton\\Font");
-            item.Value = (C1.Win.C1Themes.ThemeFont)Global.DesktopFont;
+            var appButtonFont = (C1.Win.C1Themes.FontProp)theme.Children.GetItemByPath("C1Ribbon365\\AppButton\\Font");
+            appButtonFont.Value = (C1.Win.C1Themes.ThemeFont)Global.DesktopFont;
             // The bold copy keeps the family and size of the value just assigned. For example, a 9
             // pt regular desktop font becomes 9 pt bold.
-            item.Value = (C1.Win.C1Themes.ThemeFont)new System.Drawing.Font((System.Drawing.Font)item.Value, System.Drawing.FontStyle.Bold);
-            var item1 = (C1.Win.C1Themes.FontProp)theme.Children.GetItemByPath("C1Ribbon365\\AppButton\\Hot\\Font");
-            item1.Value = (C1.Win.C1Themes.ThemeFont)Global.DesktopFont;
-            item1.Value = (C1.Win.C1Themes.ThemeFont)new System.Drawing.Font((System.Drawing.Font)item1.Value, System.Drawing.FontStyle.Bold);
+            appButtonFont.Value = (C1.Win.C1Themes.ThemeFont)new System.Drawing.Font((System.Drawing.Font)appButtonFont.Value, System.Drawing.FontStyle.Bold);
+            var appButtonHotFont = (C1.Win.C1Themes.FontProp)theme.Children.GetItemByPath("C1Ribbon365\\AppButton\\Hot\\Font");
+            appButtonHotFont.Value = (C1.Win.C1Themes.ThemeFont)Global.DesktopFont;
+            appButtonHotFont.Value = (C1.Win.C1Themes.ThemeFont)new System.Drawing.Font((System.Drawing.Font)appButtonHotFont.Value, System.Drawing.FontStyle.Bold);
             ((C1.Win.C1Themes.FontProp)theme.Children.GetItemByPath("C1Ribbon365\\Elements\\Font")).Value = (C1.Win.C1Themes.ThemeFont)Global.DesktopFont;
             // This is called both from Init, before the colour edits, and again from
             // SetLanguageText.
