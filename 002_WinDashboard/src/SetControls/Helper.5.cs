@@ -67,7 +67,6 @@ namespace WinDashboard.SetControls
                         {
                             foreach (object c1 in SelectedObject.Controls)
                             {
-                                var c2 = (Control)c1;
                                 grCont = grCont + 1;
                                 if (grCont > 1)
                                 {
