@@ -2362,10 +2362,9 @@ namespace WinDashboard.Dashboard
                 if (pageList.IndexOf(pg) != 0)
                 {
                     var pgId = pg.Id;
-                    var pg1 = pg;
                     var p = (UserControls.DBPanel)o.CurrentForm.c1DockingTab1.Controls.OfType<C1DockingTabPage>().Where(x => x.Tag.ToString() == pgId).FirstOrDefault().Controls[0];
                     p.Controls.Clear();
-                    RenderPageControls(o, pg1, p);
+                    RenderPageControls(o, pg, p);
                     i++;
                 }
             }
