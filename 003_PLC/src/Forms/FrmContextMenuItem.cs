@@ -56,8 +56,8 @@ namespace PLC.Forms
             }
 
             cboType.SelectedIndex = operatorTypes.IndexOf(currentOperator.Type);
-            int number0 = editorInfo.GetParamNumber(currentOperator);
-            cboParameter.SelectedIndex = parameterNumbers.IndexOf(number0);
+            int currentNumber = editorInfo.GetParamNumber(currentOperator);
+            cboParameter.SelectedIndex = parameterNumbers.IndexOf(currentNumber);
             txtConstant.Text = currentOperator.ConstValue.ToString();
             numIndex.Value = Math.Max(0, Math.Min(numIndex.Maximum, currentOperator.ParamIndex));
             Text = Global.sLanguage?.Invoke(1566) ?? Text;
