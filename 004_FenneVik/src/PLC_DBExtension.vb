@@ -2,7 +2,7 @@
 ''' The PLC editor's (003) records of saved PLC files: for every .plc file the editor saves, the
 ''' PlcInfo table keeps its PLC code, hardware type and software version, so that a code read
 ''' from the unit or from a parameter file can be shown again with the layout drawn in that file
-''' (SaveToPlcFile and CommonLoadPlcInfo in MainPlcEditor.4.cs). The table lies in the program's
+''' (SaveToPlcFile and CommonLoadPlcInfo in MainPlcEditor.PlcCode.cs). The table lies in the program's
 ''' local database of file records, VersionsNet1.sqlite in the data folder (modOfflineVersions).
 ''' </summary>
 Public Class PLC_DBExtension
