@@ -67,7 +67,7 @@ Partial Module Definitionen
         SaveConfig = 191
     End Enum
 
-    ''' <summary>A device mode owns the parameter numbers from wBaseNumber on (Params.3 print).</summary>
+    ''' <summary>A device mode owns the parameter numbers from wBaseNumber on (Params.SaveDescription print).</summary>
     Public Structure DeviceModeStruct
         Dim wBaseNumber As Integer
     End Structure

@@ -253,7 +253,7 @@ Partial Module Params
     End Sub
 
     ''' <summary>
-    ''' The parameter address of the unit for the address list (Params.8): the parameter table
+    ''' The parameter address of the unit for the address list (Params.SaveAndRows): the parameter table
     ''' of the unit holds one long word per number, bit parameters 16 bits a word.
     ''' </summary>
     Public Function GetParamAddress(ByVal lNumber As Integer, ByRef lAddr As Integer, ByRef iBit As Integer) As Boolean
