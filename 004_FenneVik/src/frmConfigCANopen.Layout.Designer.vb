@@ -3,7 +3,7 @@ Option Explicit On
 
 ''' <summary>
 ''' Creates and lays out the controls that frmConfigCANopen declares (frmConfigCANopen.vb, .designer.vb,
-''' .2.vb, .3.vb): four tab pages (Allgemein, RPDO, TPDO, Status), each with its _fraTab_n panel, the
+''' .Controls.Designer.vb, .ControlEvents.vb): four tab pages (Allgemein, RPDO, TPDO, Status), each with its _fraTab_n panel, the
 ''' general, supervision, EMCY and COB-ID group boxes, the PDO grids and the TPDO settings. Captions
 ''' come from SetLanguageText; the control arrays are filled by frmConfigCANopen_Load.
 ''' </summary>
