@@ -13,7 +13,7 @@ Partial Module Definitionen
         frmClickTest = 32
     End Enum
 
-    ''' <summary>Tag of frmGraphT (frmGraphT.8.vb).</summary>
+    ''' <summary>Tag of frmGraphT (frmGraphT.FormEvents.vb).</summary>
     Public Const eID_GRAPH_T As Short = eForms.frmGraphT
 
     ''' <summary>Dongle levels named by the code (GetMaxLevel gives 1 to 7).</summary>

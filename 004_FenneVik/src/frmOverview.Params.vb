@@ -23,7 +23,7 @@ Partial Friend Class frmOverview
         Dim oSensors As New List(Of Integer)
         Dim oSwitches As New List(Of Integer)
         Try
-            ' The input lists the parameter file loaded (Params.2.vb).
+            ' The input lists the parameter file loaded (Params.GetProblems.vb).
             sInOutInfo = Definitionen.sInOutChannel
             With sInOutInfo
                 For Each oTab As Integer() In New Integer()() {.lAnalogInTab, .lTempInTab, .lPWMInTab, .lFreqInTab}

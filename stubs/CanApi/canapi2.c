@@ -12,12 +12,12 @@
  * Target: 127.0.0.1:2830, or CANAPI2_DEVICE=host[:port] from the environment; the second adapter's
  * CANAPI2_DEVICE2=host[:port] (port 2830 when left out).
  *
- * Only the entry points the program calls (CAN.vb, Kommunikation.vb, MainModule.11.vb, frmSelectCanHW.vb):
+ * Only the entry points the program calls (CAN.vb, Kommunikation.vb, MainModule.MenusAndFormulas.vb, frmSelectCanHW.vb):
  * SetDeviceName, Get/SetHwParam, GetNetParam, GetClientParam, RegisterClient, RemoveClient, RegisterNet,
  * RemoveNet, ConnectToNet, DisconnectFromNet, RegisterMsg, RemoveAllMsgs, ResetClient, ResetHardware,
  * Status, Read, Write, VersionInfo. Handles, nets, clients and filters live in this process.
  *
- * Parameter numbers (the enums HwParam, NetParam, ClientParam and Net_Client in CanApi2.2.vb):
+ * Parameter numbers (the enums HwParam, NetParam, ClientParam and Net_Client in CanApi2.Enums.vb):
  *   hardware  1 no automatic reset, the program's scan marker (NO_AUTO_RESET, set/read: kept as 0 or 1)
  *             2 type (GET_TYP, read)          3 description (GET_DSC, text)   6 net handle (NET_HND, read)
  *             7 bit timing BTR0BTR1 (set)     49 listen only (set)            50 device number (DEV_NR)

@@ -120,7 +120,7 @@ namespace PLC.Tests
         internal static int MessageAnswer = (int)DialogResult.No;
         internal static readonly List<string> Messages = new List<string>();
 
-        /// <summary>Sets the hooks the host sets before it opens the editor (frmMain.5.vb).</summary>
+        /// <summary>Sets the hooks the host sets before it opens the editor (frmMain.MenuInit.vb).</summary>
         internal static void SetHooks()
         {
             Global.sLanguage = i => "T" + i;
