@@ -1,3 +1,0 @@
-Partial Module Params
-
-End Module
