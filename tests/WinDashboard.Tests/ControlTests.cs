@@ -18,11 +18,7 @@ namespace WinDashboard.Tests
 		private static ParameterTextBox BoundTextbox(DashboardHost host, int lNumber)
 		{
 			var box = new SetControls.Textbox().Create(host.Form.Helper);
-			var d = Global.ActivePage.Textboxes.Single();
-			d.Parameter = Global.MainParameters.Get(lNumber).Copy();
-			d.UpdateParamterLabels(null);
-			Global.ActivePage.AddParams(lNumber);
-			d.AddParametersToPage(Global.ActivePage.Id, priorityType.Normal);
+			DashboardHost.Bind(Global.ActivePage.Textboxes.Single(), lNumber);
 			return box;
 		}
 

@@ -48,6 +48,15 @@ namespace WinDashboard.Tests
 			Application.DoEvents();
 		}
 
+		/// <summary>Binds the element to the control unit's parameter, as the property grid does.</summary>
+		internal static void Bind(DashObject d, int lNumber)
+		{
+			d.Parameter = Global.MainParameters.Get(lNumber).Copy();
+			d.UpdateParamterLabels(null);
+			Global.ActivePage.AddParams(lNumber);
+			d.AddParametersToPage(Global.ActivePage.Id, priorityType.Normal);
+		}
+
 		public void Dispose()
 		{
 			Global.isFormClosing = true;

@@ -10,15 +10,6 @@ namespace WinDashboard.Tests
 	[Collection("Dashboard window")]
 	public class DashboardTests
 	{
-		/// <summary>Binds the element to the control unit's parameter, as the property grid does.</summary>
-		private static void Bind(DashObject d, int lNumber)
-		{
-			d.Parameter = Global.MainParameters.Get(lNumber).Copy();
-			d.UpdateParamterLabels(null);
-			Global.ActivePage.AddParams(lNumber);
-			d.AddParametersToPage(Global.ActivePage.Id, priorityType.Normal);
-		}
-
 		[Fact]
 		public void SavedDashboard_OpensAgainWithItsElementsAndConditions()
 		{
@@ -96,7 +87,7 @@ namespace WinDashboard.Tests
 			using (var host = new DashboardHost())
 			{
 				var gauge = new SetControls.Gauge1().Create(host.Form.Helper, Dashboard.Enums.GaugeTypes.Round);
-				Bind(Global.ActivePage.Gauge1s.Single(), 10);
+				DashboardHost.Bind(Global.ActivePage.Gauge1s.Single(), 10);
 				var par = Global.MainParameters.Get(10).Copy();
 				par.fValue = 2500;
 
@@ -143,7 +134,7 @@ namespace WinDashboard.Tests
 			{
 				var txt = new SetControls.Textbox().Create(host.Form.Helper);
 				var textbox = Global.ActivePage.Textboxes.Single();
-				Bind(textbox, 20);
+				DashboardHost.Bind(textbox, 20);
 				textbox.Parameter.fValue = 1;
 				// a page of another group, not drawn (no panel), ahead of the shown page
 				Global.MainDashboard.TabGroups.Add(new Group { ControlName = "Group2", Name = "Group2", English = "Group2", Id = "Group2" });
@@ -172,7 +163,7 @@ namespace WinDashboard.Tests
 				Global.MainParameters.Get(20).ClearTextValues = null;
 				var txt = new SetControls.Textbox().Create(host.Form.Helper);
 				var textbox = Global.ActivePage.Textboxes.Single();
-				Bind(textbox, 20);
+				DashboardHost.Bind(textbox, 20);
 				textbox.Parameter.fValue = 1;
 				Global.bBitParamsInClearText = true;
 				try
@@ -194,7 +185,7 @@ namespace WinDashboard.Tests
 			using (var host = new DashboardHost())
 			{
 				var onOff = new SetControls.OnOff().Create(host.Form.Helper);
-				Bind(Global.ActivePage.OnOffs.Single(), 20);
+				DashboardHost.Bind(Global.ActivePage.OnOffs.Single(), 20);
 
 				onOff.Value = true;
 
