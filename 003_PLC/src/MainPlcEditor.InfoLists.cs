@@ -451,8 +451,8 @@ namespace PLC
                     {
                         if (((PlcCompositeShape)secondShape).Operation.IsForTimer())
                         {
-                            if (PlcParameters.ContainsKey(GetParamNumber(op)))
-                                param = sLanguage(550) + ": " + op.ConstValue.ToString(PlcParameters[GetParamNumber(op)].sFormat) + PlcParameters[GetParamNumber(op)].sUnit;
+                            if (PlcParameters.TryGetValue(GetParamNumber(op), out IPlcParameter timerParameter))
+                                param = sLanguage(550) + ": " + op.ConstValue.ToString(timerParameter.sFormat) + timerParameter.sUnit;
                         }
                         else
                         {
