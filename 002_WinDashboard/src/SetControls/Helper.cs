@@ -77,9 +77,9 @@ namespace WinDashboard.SetControls
                 }
                 else
                 {
-                    // As in the first area, a tab page with no Tag is matched to a panel that also
-                    // has no Tag.
-                    lstPanels.Add(CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Controls.OfType<DBPanel>().Where(x => (x.Tag == null ? null : x.Tag.ToString()) == (CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Tag == null ? null : CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Tag.ToString())).FirstOrDefault());
+                    // Every tab of the second area carries its page id (Functions.CreatePanel tags
+                    // it), so its Tag is never null here.
+                    lstPanels.Add(CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Controls.OfType<DBPanel>().Where(x => x.Tag.ToString() == CurrentForm.c1DockingTab2.TabPages[CurrentForm.c1DockingTab2.SelectedIndex].Tag.ToString()).FirstOrDefault());
                 }
 
                 return lstPanels;
