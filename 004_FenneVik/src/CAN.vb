@@ -406,6 +406,7 @@ Module CAN
                             RegisterNet()
                             wReturnValue = CanApi2.ConnectToNet(cMyClient, sCanNetName, cCanNet)
                             If wReturnValue <> 0 Then
+                                CanApi2.RemoveClient(cMyClient)
                                 CanError("CanApi2.ConnectToNet", wReturnValue)
                                 Exit Sub
                             End If
@@ -428,6 +429,7 @@ Module CAN
                                 End If
                                 wReturnValue = CanApi2.ConnectToNet(cMyClient, sCanNetName, cCanNet)
                                 If wReturnValue <> 0 Then
+                                    CanApi2.RemoveClient(cMyClient)
                                     CanError("CanApi2.ConnectToNet", wReturnValue)
                                     Exit Sub
                                 End If
@@ -506,6 +508,7 @@ Module CAN
                             End If
                             wReturnValue = CanApi2.ConnectToNet(cMyClient, sCanNetName, cCanNet)
                             If wReturnValue <> 0 Then
+                                CanApi2.RemoveClient(cMyClient)
                                 CanError("CanApi2.ConnectToNet", wReturnValue)
                                 Exit Sub
                             End If
@@ -1165,9 +1168,9 @@ Module CAN
                                              Not String.IsNullOrEmpty(x.Value(1)) AndAlso
                                              x.Value(0) = tmp(0) And
                                              x.Value(1) = tmp(1)).Count > 0 Then
-                                    duplicatedNodes.Add(wCanNodeCount - 1)
+                                    duplicatedNodes.Add(w)
                                 Else
-                                    tmpCanNodes(wCanNodeCount - 1) = tmp
+                                    tmpCanNodes(w) = tmp
                                 End If
                                 Exit For
                             End If
