@@ -19,7 +19,7 @@ Module CMDialog
       If oFrm.Equals(gfrmMain) Then bModalWindowActive = True
 
       If sCaption = "" Then    'Dialog soll über das ältere Formular gelegt werden
-         oCntrl.Location = New Point(oFrm.Location.X + oFrm.Width / 3, oFrm.Height / 4)
+         oCntrl.Location = New Point(oFrm.Location.X + oFrm.Width / 3, oFrm.Location.Y + oFrm.Height / 4)
       Else
          oCntrl.wCaption = sCaption
          oCntrl.Left = GetRegistry(section, "Left", 0I)
@@ -27,7 +27,7 @@ Module CMDialog
          ' Zero is the default read, so 0,0 counts as never saved and the dialog is placed over
          ' the parent instead.
          If oCntrl.Left = 0 And oCntrl.Top = 0 Then
-            oCntrl.Location = New Point(oFrm.Location.X + oFrm.Width / 3, oFrm.Height / 4)
+            oCntrl.Location = New Point(oFrm.Location.X + oFrm.Width / 3, oFrm.Location.Y + oFrm.Height / 4)
          End If
       End If
 
@@ -45,9 +45,10 @@ Module CMDialog
       If oFrm.Equals(gfrmMain) Then bModalWindowActive = isModalFormsOpened()
 
 
-      If oCntrl.wCaption = "" Then Exit Sub
-      SetRegistry(section, "Left", oCntrl.wLeft)
-      SetRegistry(section, "Top", oCntrl.wTop)
+      If oCntrl.wCaption <> "" Then
+         SetRegistry(section, "Left", oCntrl.wLeft)
+         SetRegistry(section, "Top", oCntrl.wTop)
+      End If
 
       oCntrl.Dispose()
    End Sub
