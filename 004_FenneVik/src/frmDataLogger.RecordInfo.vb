@@ -110,14 +110,15 @@ Partial Class frmDataLogger
             If ParamsCount > 0 And iTimeSpan > 0 Then
 
                 Dim iTimeValue As Int16 = IIf(iTimeUnit = DatalogerSettings.eTimeUnit.ms, 2, 0)
+                If GetCountByteInSample() = 0 Then Return oDurationForRecord
                 If dataRecords.oDataInfo.iVersOfProtocol > 0 AndAlso Kommunikation.GetValueFromBits(iBitsConf, dataRecords.oDataInfo.oBitsInfo(eBitsConfiguration.TypeOfRecord).iIndexOfStartBit, dataRecords.oDataInfo.oBitsInfo(eBitsConfiguration.TypeOfRecord).iLength) = 1 Then
                     ' When the record-type bits equal 1, the snapshot area is taken out of the
-                    ' record before counting samples. "/" divides in floating point and the
-                    ' Integer assignment rounds to nearest (ties to even) rather than truncating.
-                    ' Example: (1000 - 100) / 15 = 60, while 1000 / 15 = 66.67 becomes 67.
-                    CountSampleinRecord = (iRecordSize - iSnapshotsSize) / GetCountByteInSample()
+                    ' record before counting samples. "\" divides as integers and drops any
+                    ' partial sample.
+                    ' Example: (1000 - 100) \ 15 = 60, while 1000 \ 15 = 66.
+                    CountSampleinRecord = (iRecordSize - iSnapshotsSize) \ GetCountByteInSample()
                 Else
-                    CountSampleinRecord = iRecordSize / GetCountByteInSample()
+                    CountSampleinRecord = iRecordSize \ GetCountByteInSample()
 
                 End If
 
