@@ -123,6 +123,7 @@ Partial Friend Class frmDataLogger
             ''' </summary>
             Public Function AddNewComment(CommentId As Integer, CommentSettings As ICommentSettings) As Boolean
                 CollComments(CommentId) = CommentSettings
+                Return True
             End Function
 
 
@@ -130,6 +131,7 @@ Partial Friend Class frmDataLogger
                 ' The new entry has bActiveComment False, lInUseRecordId 0 and CheckSum 0.
                 ' Overwriting the active slot therefore clears the active comment.
                 CollComments(CommentId) = New CommentSettings With {.sCommentDate = CommentDate, .sCommentText = CommentText}
+                Return True
             End Function
 
             Public Function Comments() As List(Of ICommentSettings)
