@@ -183,11 +183,13 @@ Partial Friend Class frmDBViewer
                     .Style = AnnotationStyle.Rectangle
                 Else
                     .Style = AnnotationStyle.Tooltip
-                    ' Sizes the range box from the last annotation on the main chart. This only
+                    ' Sizes the range box from the matching annotation on the main chart, which
+                    ' sits one index higher because the main chart keeps annotation 0. This only
                     ' works if the main chart's copy of the axis annotation was added first, as
                     ' InitAnnotations does by filling lnChartMain before lnChartRange.
-                    Dim annoSize As PointInt = lnChartMain.MeasureText(lnChartMain.ViewXY.Annotations(lnChartMain.ViewXY.Annotations.Count - 1).Text,
-                                                       lnChartMain.ViewXY.Annotations(lnChartMain.ViewXY.Annotations.Count - 1).TextStyle.Font)
+                    Dim lMainIndex As Integer = Math.Min(ChartName.ViewXY.Annotations.Count + 1, lnChartMain.ViewXY.Annotations.Count - 1)
+                    Dim annoSize As PointInt = lnChartMain.MeasureText(lnChartMain.ViewXY.Annotations(lMainIndex).Text,
+                                                       lnChartMain.ViewXY.Annotations(lMainIndex).TextStyle.Font)
                     fWidth = annoSize.X
                     fHeight = annoSize.Y
                 End If
@@ -357,7 +359,7 @@ Partial Friend Class frmDBViewer
                             ' Add Data Cursors for Axis Annotations Events
                             If drow("SeriesNo") < 0 Then
                                 'only max 10 Datacursors
-                                If lnChartMain.ViewXY.LineSeriesCursors.Count - 2 < 10 Then AddAnnotation(ChartName, -lRecIndex, fValue, drow("TargetValue"), drow("LocationOffsetX"), drow("LocationOffsetY"), drow("Height"), drow("Width"), drow("Description"))
+                                If ChartName.ViewXY.LineSeriesCursors.Count - lEndIndex < 10 Then AddAnnotation(ChartName, -lRecIndex, fValue, drow("TargetValue"), drow("LocationOffsetX"), drow("LocationOffsetY"), drow("Height"), drow("Width"), drow("Description"))
                             Else
                                 ' Annotation rows store the series number, not the sGraph index,
                                 ' so the series is looked up by record and number. A series that
