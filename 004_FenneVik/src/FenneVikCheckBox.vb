@@ -41,18 +41,21 @@ Public Class FenneVikCheckBox
     End Sub
 
     Private Sub SetCheckmark()
+        Dim oldImage As System.Drawing.Image = Image
         If Checked Then
             Image = My.Resources.checkmark.ToBitmap()
         Else
             Image = Nothing
         End If
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         MyBase.OnPaint(e)
-        Dim rectBorderColorPen As New Pen(FlatAppearance.BorderColor, 1)
-        Dim rectBorderBounds As New Rectangle(0, 0, Size.Width - 1, Size.Height - 1)
-        e.Graphics.DrawRectangle(rectBorderColorPen, rectBorderBounds)
+        Using rectBorderColorPen As New Pen(FlatAppearance.BorderColor, 1)
+            Dim rectBorderBounds As New Rectangle(0, 0, Size.Width - 1, Size.Height - 1)
+            e.Graphics.DrawRectangle(rectBorderColorPen, rectBorderBounds)
+        End Using
     End Sub
 
     Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
