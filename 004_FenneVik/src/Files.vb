@@ -699,7 +699,7 @@ Module Files
 
             Else
                 'Parent or MDI child
-                wp.Length = wp.Length
+                wp.Length = System.Runtime.InteropServices.Marshal.SizeOf(wp)
                 ' rcNormalPosition holds the restored bounds, so a maximized or minimized window
                 ' saves those together with its state.
                 GetWindowPlacement(sForm.Handle.ToInt32, wp)
