@@ -144,6 +144,7 @@ Module Handprogrammer
                 Files = Dir.GetFiles("*" & RightString("0000" & Hex$(sDataSetVersion.lSoftware), 4) & "._pp")
 
                 If Files.Length > 0 Then
+                    HP_ReceiveParamSet = 5
                     For i = 0 To Files.Length - 1
                         ReadPPFile(sApplicationDataPath & "\" & Files(i).Name, Version)
                         If sDataSetVersion.lHardware = Version.lHardware And sDataSetVersion.lSoftware = Version.lSoftware And sDataSetVersion.lUserSoftware = Version.lUserSoftware And sDataSetVersion.lParameter = Version.lParameter Then
