@@ -158,10 +158,13 @@ Public Class Label3D
                 Dim LGBrush As New  _
                 System.Drawing.Drawing2D.LinearGradientBrush(rc, cTopColor, cBottomColor, 90)
                 .FillRectangle(LGBrush, rc)
+                LGBrush.Dispose()
             End If
             ' The same colour at both ends gives flat TextColor text.
-            .DrawString(strText, Me.Font, New System.Drawing.Drawing2D.LinearGradientBrush( _
-            rc, cTextColor, cTextColor, 0), rcText, sf)
+            Using TextBrush As New System.Drawing.Drawing2D.LinearGradientBrush( _
+            rc, cTextColor, cTextColor, 0)
+                .DrawString(strText, Me.Font, TextBrush, rcText, sf)
+            End Using
 
             'EDGES
             If intRoundness = 0 Then
@@ -180,7 +183,13 @@ Public Class Label3D
             ' setters show changes at once without Invalidate.
             Dim g As System.Drawing.Graphics = Me.CreateGraphics
             g.DrawImageUnscaled(bmImage, 0, 0)
+            g.Dispose()
         End If
+        BPen.Dispose()
+        TPen.Dispose()
+        sf.Dispose()
+        gfx.Dispose()
+        bmImage.Dispose()
     End Sub
 
     Private Sub LabelHeading_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
