@@ -320,8 +320,12 @@ Partial Module MainModule
             Dim RedPen As New Pen(brush, 2)
 
             myCrosses.Add(eEnum, bmp)
-            System.drawing.Graphics.FromImage(bmp).FillPath(brush, pth)
-            System.drawing.Graphics.FromImage(bmp).DrawPath(RedPen, pth)
+            Using gr As Graphics = System.drawing.Graphics.FromImage(bmp)
+                gr.FillPath(brush, pth)
+                gr.DrawPath(RedPen, pth)
+            End Using
+            RedPen.Dispose()
+            brush.Dispose()
         Next
 
     End Sub
@@ -365,8 +369,12 @@ Partial Module MainModule
             Dim RedPen As New Pen(brush, 2)
 
             myCheckMarks.Add(eEnum, bmp)
-            System.drawing.Graphics.FromImage(bmp).FillPath(brush, pth)
-            System.drawing.Graphics.FromImage(bmp).DrawPath(RedPen, pth)
+            Using gr As Graphics = System.drawing.Graphics.FromImage(bmp)
+                gr.FillPath(brush, pth)
+                gr.DrawPath(RedPen, pth)
+            End Using
+            RedPen.Dispose()
+            brush.Dispose()
         Next
 
     End Sub
