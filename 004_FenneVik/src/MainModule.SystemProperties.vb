@@ -1961,6 +1961,7 @@ Partial Module MainModule
                     sProp.eProcessor = eProcTypes.eKE1xF
                     sProp.lHWAccessType(1) = 8
                     sProp.eHwPlatform = ePlatformTypes.eDC11_II
+                    sProp.eNORROLIXCanModule = eNORROLIXCanModuleType.ePEType
                     sProp.wNORROLIXCanModuleTypeNo = 27
 
                 ' 7140 and 7141 share the MVC04 values; only 7141 gets ePEType, with type number
