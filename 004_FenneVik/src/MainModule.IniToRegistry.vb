@@ -25,6 +25,7 @@ Partial Module MainModule
         sSection = ""
         FileOpen(iFileNumber, sIniFile, OpenMode.Input, OpenAccess.Read)
         Do While EOF(iFileNumber) = False
+          Try
           sRead = LineInput(iFileNumber)
           sRead = Trim(sRead)
           If LeftString(sRead, 1) = "[" And RightString(sRead, 1) = "]" Then
@@ -121,6 +122,7 @@ Partial Module MainModule
                           ' A FileN entry assumes the very next line is its PathN partner and
                           ' consumes it. For example, File3=a.crv followed by Path3=C:\Data is
                           ' stored as File3 = C:\Data\a.crv.
+                          If EOF(iFileNumber) Then Exit Do
                           sRead = LineInput(iFileNumber)  'Path
                           sRead = Trim(sRead)
                           If ((LeftString(sRead, 4) = "Path") And (InStr(1, sRead, "=") <> 0)) Then
@@ -162,12 +164,18 @@ Partial Module MainModule
               End Select
             End If
           End If
+          ' An entry whose value cannot be converted is skipped and reading continues.
+          Catch ex As InvalidCastException
+          Catch ex As OverflowException
+          End Try
         Loop
         ' The file is closed first because an open handle would block Kill.
         FileClose(iFileNumber)
         ' A failed delete is ignored so startup continues.
-        On Error Resume Next
-        Kill(sIniFile)
+        Try
+          Kill(sIniFile)
+        Catch
+        End Try
       End If
     End If
   End Sub
