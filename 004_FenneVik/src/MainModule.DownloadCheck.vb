@@ -147,9 +147,9 @@ Partial Module MainModule
                 ReDim sDataFlashDownload.lEndAddrInDWN(sDataFlashDownload.wNoOfSections)
 
                 For j = 0 To sDataFlashDownload.wNoOfSections - 1
-                    sDataFlashDownload.lEndAddrInDWN(j) = CInt(CLng(templatebuffer(73 - j * 12)) + 256 * CLng(templatebuffer(74 - j * 12)) + &H10000 * templatebuffer(75 - j * 12) + 1677216 * templatebuffer(76 - j * 12))
-                    sDataFlashDownload.lStartAddrInDWN(j) = CInt(CLng(templatebuffer(69 - j * 12)) + 256 * CLng(templatebuffer(70 - j * 12)) + &H10000 * templatebuffer(71 - j * 12) + 1677216 * templatebuffer(72 - j * 12))
-                    sDataFlashDownload.lDataFlashAddr(j) = CInt(CLng(templatebuffer(65 - j * 12)) + 256 * CLng(templatebuffer(66 - j * 12)) + &H10000 * templatebuffer(67 - j * 12) + 1677216 * templatebuffer(68 - j * 12))
+                    sDataFlashDownload.lEndAddrInDWN(j) = CInt(CLng(templatebuffer(73 - j * 12)) + 256 * CLng(templatebuffer(74 - j * 12)) + &H10000 * templatebuffer(75 - j * 12) + 16777216 * CLng(templatebuffer(76 - j * 12)))
+                    sDataFlashDownload.lStartAddrInDWN(j) = CInt(CLng(templatebuffer(69 - j * 12)) + 256 * CLng(templatebuffer(70 - j * 12)) + &H10000 * templatebuffer(71 - j * 12) + 16777216 * CLng(templatebuffer(72 - j * 12)))
+                    sDataFlashDownload.lDataFlashAddr(j) = BitConverter.ToInt32(templatebuffer, 65 - j * 12)
                     sDataFlashDownload.lTotalSize = sDataFlashDownload.lTotalSize + sDataFlashDownload.lEndAddrInDWN(j) - sDataFlashDownload.lStartAddrInDWN(j)
                     ' One inverted section discards the whole table by zeroing count and size. The
                     ' arrays keep their size and the values already stored.
@@ -597,7 +597,7 @@ Partial Module MainModule
         ' character, gives a step of 1.
         If lIndex = 0 Then lIndex = InStr(sFormat, "0")
         If lIndex > 0 And Len(sFormat) > 1 Then
-            sTemp = RightString(sFormat, Len(sFormat) - lIndex - 1)
+            sTemp = RightString(sFormat, Len(sFormat) - lIndex - If(InStr(sFormat, ",") > 0, 0, 1))
             If Len(sTemp) > 0 Then
                 GetMinDelta = 1 / (10 ^ Len(sTemp))
             Else
