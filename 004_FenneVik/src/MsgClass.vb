@@ -64,6 +64,7 @@ Public Class MsgClass
             ' Read after ShowDialog returns, so it holds what the user left ticked.
             Checked = .chkReport.Checked
         End With
+        frm.Dispose()
         frm = Nothing
         Return MsgTag
     End Function
