@@ -228,6 +228,8 @@ Partial Module Params
       ' PageUnit is millimetres to match the document unit, so the measured width can be used
       ' directly as the box width for centring.
       lblDuesControl9.Width = g.MeasureString(lblDuesControl9.Text, lblDuesControl9.Style.Font).Width
+      g.Dispose()
+      ThisPrintPreviewControl.Dispose()
       ThisPrintDocument.Body.Children.Add(lblDuesControl8)
       ThisPrintDocument.Body.Children.Add(lblDuesControl9)
 
@@ -474,7 +476,7 @@ Partial Module Params
               ' lRow points at the range row (block start + 2) here, so this row is the block's
               ' last row, block start + lSpanset - 1.
               tbl.Rows(lRow + lSpanset - 3).Style.Borders.Bottom = New LineDef
-              lRow = lRow + lSpanset
+              lRow = lRow + lSpanset - 2
             Next lParamIndex
 
             ' Each mode's table starts on a new page, which also pushes the first table off the
