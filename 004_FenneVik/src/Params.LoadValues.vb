@@ -74,7 +74,7 @@ Partial Module Params
             .Filter = " (*.txt;*.a2l)|*.txt;*.a2l"
             ' Cuts the last four characters, a dot and a three-letter extension, so the dialog
             ' shows the bare name.
-            .FileName = Left(.FileName, Len(.FileName) - 4)
+            If Len(.FileName) >= 4 Then .FileName = Left(.FileName, Len(.FileName) - 4)
             .OverwritePrompt = True
             .ValidateNames = True
             .Title = "Parameteradressen"
@@ -323,6 +323,7 @@ Partial Module Params
 
                 ' Datei auspacken und einlesen
                 sParams = GetContentFromFile(sFileName)
+                If sParams = "" AndAlso (InStr(LCase(sFileName), ".hzc") > 0 Or InStr(LCase(sFileName), ".tmp") > 0 Or IO.Path.GetExtension(sFileName) = ".cfgc") Then Return False
 
                 ' Die verschiedenen Versionsstände auslesen
                 vVersions = New Object(2) {}
