@@ -243,10 +243,10 @@ Partial Module Params
                 End If
             End With
 
-            LockWindowUpdate(0)
-
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+        Finally
+            LockWindowUpdate(0)
         End Try
     End Sub
 
