@@ -17,7 +17,7 @@ Partial Module Params
             For lIndex = Math.Max(oGrid.TopRow, lIndex) To oGrid.Rows.Count - 1
                 If oGrid.Rows(lIndex).Visible AndAlso Not oGrid.Rows(lIndex).UserData Is Nothing Then Exit For
             Next
-            If Not oGrid.Rows(lIndex).UserData Is Nothing Then
+            If lIndex < oGrid.Rows.Count AndAlso Not oGrid.Rows(lIndex).UserData Is Nothing Then
                 Dim lParam As Integer
                 lParam = CType(oGrid.Rows(lIndex).UserData, Integer)
 
@@ -60,7 +60,7 @@ Partial Module Params
                 Dim vDescription() As String = Split(sline, """", , CompareMethod.Binary)
                 ' A line needs a quoted description with digits after it. Other lines are
                 ' consumed, because the index has already advanced, and add nothing.
-                If UBound(vDescription) >= 2 And System.Text.RegularExpressions.Regex.IsMatch(vDescription(2), "\d+") Then
+                If UBound(vDescription) >= 2 AndAlso System.Text.RegularExpressions.Regex.IsMatch(vDescription(2), "\d+") Then
                     ' Upper bound 13 gives slots for bit indices 0 to 13.
                     Dim vBitArray(13) As String
                     lAddressIndex = CInt(Val(vDescription(0)))
@@ -181,9 +181,9 @@ Partial Module Params
                 ' "foo" & vbCrLf gives "foo". lPosition stays on the line break that ends it, so a
                 ' repeated call searches on from there.
                 lPosition = InStr(newPosition, sstring, vbCrLf, CompareMethod.Binary) + Len(vbCrLf)
-                If lPosition > 0 Then
+                If lPosition > Len(vbCrLf) Then
                     newPosition = InStr(lPosition, sstring, vbCrLf, CompareMethod.Binary)
-                    If newPosition = 0 Then newPosition = Len(sstring)
+                    If newPosition = 0 Then newPosition = Len(sstring) + 1
 
                     GetProfileString = Mid(sstring, lPosition, newPosition - lPosition).Trim
                     lPosition = newPosition
@@ -205,7 +205,7 @@ Partial Module Params
         Try
             newPosition = InStr(lPosition, sstring, vbCrLf)
             If newPosition = 0 Then
-                newPosition = Len(sstring)
+                newPosition = Len(sstring) + 1
                 If newPosition > lPosition Then
                     GetNextLine = Mid(sstring, lPosition, newPosition - lPosition)
                     lPosition = newPosition
