@@ -111,9 +111,13 @@ Partial Module Params
         MakeBackup(sFileName)
         iFNr = FreeFile()
         FileOpen(iFNr, sFileName, OpenMode.Output, OpenAccess.Write)
-        ' PrintLine adds one more line break after the last AppendLine.
-        PrintLine(iFNr, sBuff.ToString)
-        FileClose(iFNr)
+        Try
+            ' PrintLine adds one more line break after the last AppendLine.
+            PrintLine(iFNr, sBuff.ToString)
+        Finally
+            FileClose(iFNr)
+            Cursor.Current = Cursors.Default
+        End Try
 
         sBuff = Nothing
 
@@ -422,6 +426,8 @@ Partial Module Params
             sText = sText.Trim
             oCnn.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + sDBParNames + ";pwd=YOUR_DB_PASSWORD"
 
+            Dim oBuilder As OleDbCommandBuilder = Nothing
+            Try
             'Open connection
             If (oCnn.State = ConnectionState.Closed) Then
                 oCnn.Open()
@@ -431,7 +437,7 @@ Partial Module Params
             oComand = New OleDbDataAdapter("SELECT * FROM ParameterNames WHERE English = ?", oCnn)
             ' & "" passes an empty string when the original unit is Nothing.
             oComand.SelectCommand.Parameters.AddWithValue("@English", sParams(lParIndex).sOriginalUnit & "")
-            Dim oBuilder As New OleDbCommandBuilder(oComand)
+            oBuilder = New OleDbCommandBuilder(oComand)
 
             oComand.Fill(dt)
 
@@ -450,12 +456,14 @@ Partial Module Params
             End If
             oComand.Update(dt)
 
-            dt.Dispose()
-            oBuilder.Dispose()
-            oComand.Dispose()
+            Finally
+                dt.Dispose()
+                If oBuilder IsNot Nothing Then oBuilder.Dispose()
+                If oComand IsNot Nothing Then oComand.Dispose()
 
-            oCnn.Close()
-            oCnn.Dispose()
+                oCnn.Close()
+                oCnn.Dispose()
+            End Try
 
             ' Every parameter that shares the original unit gets the new text, not only lParIndex,
             ' before the lists are rebuilt.
