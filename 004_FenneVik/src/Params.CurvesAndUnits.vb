@@ -154,6 +154,7 @@ Partial Module Params
                         strFullPathFile = oFileList(iFileNumber).Directory.Name & "\" & System.IO.Path.GetFileNameWithoutExtension(oFileList(iFileNumber).Name)
                         If Not NodeExist(gfrmParametrizing.treeParametrizing(1), strFullPathFile & Tags.GetExtByTag(sTag)) Then
                             'Add Node to Treeview
+                            Dim sNodeTag As String = sTag
                             If sTag = "crv" Then
                                 Dim bHasAutoScale As Boolean = False
                                 ' If the file cannot be read, it is treated as having no
@@ -163,10 +164,10 @@ Partial Module Params
                                 Catch ex As Exception
                                 End Try
                                 If bHasAutoScale Then
-                                    sTag = "crvT"
+                                    sNodeTag = "crvT"
                                 End If
                             End If
-                            nextnode = AddNodeAutoKey(gfrmParametrizing.treeParametrizing(1), strFullPathFile, CShort(11), Nothing, 5, 6, indexFileImage, indexSelectedFileImage, True, sTag, Nothing)
+                            nextnode = AddNodeAutoKey(gfrmParametrizing.treeParametrizing(1), strFullPathFile, CShort(11), Nothing, 5, 6, indexFileImage, indexSelectedFileImage, True, sNodeTag, Nothing)
                             ' A parent node created without a tag is marked "Common".
                             If nextnode.Parent.Tag Is Nothing Then nextnode.Parent.Tag = "Common"
                         End If
