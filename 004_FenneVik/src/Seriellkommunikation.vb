@@ -98,6 +98,7 @@ Module Seriellkommunikation
         Exit Function
 
 AusgangFehler:
+        If lTimeOut <> 0 Then Kommunikation.fGlobalTimeout = lTimeOut
         If bFormWaitingActive Then sWaiting.HideForm()
         ChangeBaudrate = False
         ' Errors 8000 to 8021 are shown as a message, with 8015 getting its own text. All others
@@ -185,6 +186,7 @@ AusgangFehler:
                                 End If
                             End If
                         End If
+                        Kommunikation.StopCommunication(True, False)
                     Else
                         ' Stops even after a failed start so the next port begins from a closed
                         ' state.
@@ -258,6 +260,9 @@ AusgangFehler:
             System.Array.Sort(sCommPort, cc)
         Catch x As Exception
             MsgBox(x.ToString)
+        Finally
+            If collection IsNot Nothing Then collection.Dispose()
+            If searcher IsNot Nothing Then searcher.Dispose()
         End Try
 
 
@@ -352,7 +357,7 @@ AusgangFehler:
                 If bDontShowVersionMsg Or FtdiDriverVersion <> FoundFtdi Then
                     If FtdiDriverVersion <> "" Then
                         bOlder = IsOlderVersion(FtdiDriverVersion, MinVersion)
-                        SetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "FTDI", MinVersion)
+                        SetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "FTDI", FtdiDriverVersion)
                     End If
                 End If
                 If ProlificDriverVersion <> "" Then
@@ -368,7 +373,7 @@ AusgangFehler:
                     End If
                     If bDontShowVersionMsg Or ProlificDriverVersion <> FoundProlfic Then
                         bOlder_Prolific = IsOlderVersion(ProlificDriverVersion, MinVersionProlific)
-                        SetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "Prolific", MinVersionProlific)
+                        SetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "Prolific", ProlificDriverVersion)
                     End If
                 End If
                 If bOlder Or bOlder_Prolific Then
