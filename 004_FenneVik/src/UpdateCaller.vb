@@ -189,6 +189,9 @@ Friend Class UpdateCaller
             End If
         Catch ex As Exception
 
+        Finally
+            UpdateDialog.ProgramUpdater = Nothing
+            UpdateDialog.Dispose()
         End Try
     End Sub
 
