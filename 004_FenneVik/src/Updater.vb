@@ -277,15 +277,18 @@ Public Class Updater
         Else
             Dim reqInternetFile As System.Net.WebRequest
             Dim wrInternetFile As System.Net.WebResponse
-            Dim srInternetFile As System.IO.StreamReader
+            Dim srInternetFile As System.IO.StreamReader = Nothing
             reqInternetFile = System.Net.WebRequest.Create(url)
             wrInternetFile = reqInternetFile.GetResponse
-            srInternetFile = New System.IO.StreamReader(wrInternetFile.GetResponseStream)
+            Try
+                srInternetFile = New System.IO.StreamReader(wrInternetFile.GetResponseStream)
 
-            Dim sVersionFileContent As String = srInternetFile.ReadToEnd()
-            srInternetFile.Close()
-            wrInternetFile.Close()
-            Return sVersionFileContent
+                Dim sVersionFileContent As String = srInternetFile.ReadToEnd()
+                Return sVersionFileContent
+            Finally
+                If srInternetFile IsNot Nothing Then srInternetFile.Close()
+                wrInternetFile.Close()
+            End Try
         End If
     End Function
 
