@@ -91,6 +91,7 @@ Friend Class frmAdjustEngineOpTime
     End Sub
 
     Private Sub InitForm()
+        bIsErrorMemoryWithRTC = False
         If sGovernor.bExtendedErrorMemory = True Then
             If CommGetErrorMemoryInfo() = True Then
                 Dim iMemoryVersion As Integer = ReadWord()
@@ -357,6 +358,7 @@ Friend Class frmAdjustEngineOpTime
             Dim r As MsgBoxResult = NORROLIXMsgBox(sLanguage(2400) & " " & sLanguage(1282), MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, sLanguage(2391), -1)
             If r = MsgBoxResult.No Then
                 e.Cancel = True
+                bAdjustEngineOpTimeActive = True
             End If
         End If
     End Sub
