@@ -111,7 +111,12 @@ Friend Class frmCSVImport
         End Select
 
         InitCsvFormat(sCsvImport)
-        ShowGrid(AnalyzeCSVFile(sCsvImport, sFileName))
+        Dim dt As DataTable = AnalyzeCSVFile(sCsvImport, sFileName)
+        If dt.Rows.Count = 0 Then
+            Me.Close()
+            Exit Sub
+        End If
+        ShowGrid(dt)
     End Sub
 
     Private Sub cmdConvert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConvert.Click
