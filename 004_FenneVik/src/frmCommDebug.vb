@@ -75,12 +75,14 @@ Friend Class frmCommDebug
 					' Output mode replaces any existing file contents.
 					FileOpen((hFile), sFile, OpenMode.Output, OpenAccess.Write)
 					
-					For i = 0 To lstCommDebug.Items.Count - 1
-						PrintLine(hFile, lstCommDebug.Items.Item(i))
-					Next 
-					
-					FileClose((hFile))
-					System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+					Try
+						For i = 0 To lstCommDebug.Items.Count - 1
+							PrintLine(hFile, lstCommDebug.Items.Item(i))
+						Next 
+					Finally
+						FileClose((hFile))
+						System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+					End Try
 				Else
 					CMDialog.SaveiniDialog(DialogForm)
 				End If
