@@ -308,11 +308,16 @@ Friend Class frmCompareParams
 
             strGridData = ""
             For counter = 1 To .Rows.Count - 1
-                ' Only column 0 is copied, and it must hold at least two words separated by
-                ' spaces. The first two regex matches become the two output fields, so "12 Speed"
-                ' gives "12", the delimiter, then "Speed". The loop starts at 1 to skip the header
+                ' Only column 0 is copied. The first two regex matches become the two output
+                ' fields, so "12 Speed" gives "12", the delimiter, then "Speed". A single word is
+                ' copied alone. The loop starts at 1 to skip the header
                 ' row.
-                strGridData = strGridData & System.Text.RegularExpressions.Regex.Matches(.GetData(counter, 0), "\w*[^ ]")(0).Value & sDelimeter & System.Text.RegularExpressions.Regex.Matches(.GetData(counter, 0), "\w*[^ ]")(1).Value & vbCrLf
+                Dim oMatches As System.Text.RegularExpressions.MatchCollection = System.Text.RegularExpressions.Regex.Matches(.GetData(counter, 0), "\w*[^ ]")
+                If oMatches.Count > 1 Then
+                    strGridData = strGridData & oMatches(0).Value & sDelimeter & oMatches(1).Value & vbCrLf
+                ElseIf oMatches.Count = 1 Then
+                    strGridData = strGridData & oMatches(0).Value & vbCrLf
+                End If
             Next counter
 
         End With
