@@ -930,7 +930,7 @@ L0:
             Case "0"c To "9"c
                 Dim i As Integer = ctrl.SelectionStart               'Cursorposition
                 Dim NeueZahl As String = ctrl.Text
-                nTest = CInt(NeueZahl.Substring(0, i) & e.KeyChar)
+                nTest = CInt(Regex.Match(NeueZahl.Substring(0, i), "^\d*").Value & e.KeyChar)
                 lSelectedNumber = GetListParams.FirstOrDefault(Function(x) x.Key = nTest Or x.Value.IndexOf(CStr(nTest)) = 0).Key
                 If lSelectedNumber.ToString.IndexOf(CStr(nTest), 0) = 0 Then
                     ctrl.Text = (lSelectedNumber) & "  " & GetParamInfo(sParams, lSelectedNumber).sName
