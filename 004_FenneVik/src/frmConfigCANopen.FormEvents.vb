@@ -605,6 +605,7 @@ Partial Friend Class frmConfigCANopen
                         If Not IsConfigForNodeNumberCorrect() Then
                             MainModule.NORROLIXMsgBox(sLanguage(1036), MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, sLanguage(1232), -1)
                             Me.Close()
+                            Exit Sub
                         End If
 
                         ' If InitCanOpenConfig fails, the form closes and the error handling
