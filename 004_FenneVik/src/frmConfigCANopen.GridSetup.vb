@@ -14,8 +14,9 @@ Partial Friend Class frmConfigCANopen
         MydefStyleCheck = FlxGrdName.GetCellStyle(index, lColLenIndex)
         If MydefStyleCheck Is Nothing Then
             ' A new style copied from Normal is created only when the cell has none. Its name is
-            ' built from the tab index and column, not from the row.
-            MydefStyleCheck = FlxGrdName.Styles.Add("New" & CStr(wOldTabTPDOIndex + 1) & lColLenIndex.ToString(), FlxGrdName.Styles.Normal)
+            ' built from row and column, as in RowsEnabled, so each cell keeps its own style.
+            MydefStyleCheck = FlxGrdName.Styles.Add("New" & CStr(index) & lColLenIndex.ToString(), FlxGrdName.Styles.Normal)
+            FlxGrdName.SetCellStyle(index, lColLenIndex, MydefStyleCheck)
         End If
 
         ' An active message with length 0 is drawn in red with a changed font style. Any other
