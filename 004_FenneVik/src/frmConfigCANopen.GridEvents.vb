@@ -48,8 +48,7 @@ Partial Friend Class frmConfigCANopen
 
 #Region "TPDO - Trasmit Process Data Object"
     ''' <summary>
-    ''' Shared by both grids, but the column test uses the RPDO column numbers (2, 3 and 4) for
-    ''' either grid.
+    ''' Shared by both grids; the column test uses the column numbers of the grid being edited.
     ''' </summary>
     Private Sub FlxGrdTPDO_ValidateEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.ValidateEditEventArgs) Handles FlxGrdRPDO.ValidateEdit, FlxGrdTPDO.ValidateEdit
 
@@ -60,9 +59,10 @@ Partial Friend Class frmConfigCANopen
             Dim iRow As Short = .Row
             Dim iCol As Short = .Col
 
-            Dim txt As System.Windows.Forms.TextBox = CType(ctrl, System.Windows.Forms.TextBox)
+            Dim txt As System.Windows.Forms.TextBox = TryCast(ctrl, System.Windows.Forms.TextBox)
 
-            If iCol = RPDOColsName.ID Or iCol = RPDOColsName.EvtTim Or iCol = RPDOColsName.NodeID Then
+            If (flxGrd Is FlxGrdRPDO AndAlso (iCol = RPDOColsName.ID Or iCol = RPDOColsName.EvtTim Or iCol = RPDOColsName.NodeID)) OrElse _
+               (flxGrd Is FlxGrdTPDO AndAlso (iCol = TPDOColsName.ID Or iCol = TPDOColsName.NodeID)) Then
                 ' A simulated Return key runs the edit key handler before the editor text is
                 ' written back into the cell.
                 Me.FlxGrd_KeyDownEdit(flxGrd, New C1.Win.C1FlexGrid.KeyEditEventArgs(iRow, iCol, New KeyEventArgs(Keys.Return)))
