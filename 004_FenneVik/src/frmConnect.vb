@@ -274,7 +274,7 @@ Friend Class frmConnect
                 End If
 
                 'check if a device with same number and type is already inserted, print only first one
-                If FlxGrd(Anz, CInt(sCanNodes(RowIdx).wDeviceNumber)) Is Nothing Then
+                If Not IsNodeListed(Anz - 1, RowIdx) Then
 
                     'set Name
                     FlxGrd.item(Anz, "kDeviceTyp") = s
@@ -340,6 +340,8 @@ Friend Class frmConnect
                             FlxGrd.item(Anz, "kSerialNum") = ""
                         End If
                     End If
+                Else
+                    FlxGrd.Rows.Count -= 1
                 End If
             Next
 
@@ -347,7 +349,7 @@ Friend Class frmConnect
             FlxGrd.Sort(SortFlags.Ascending, 0, 1)
             'select me
             FlxGrd.Row = 1
-            For RowIdx = 1 To wCanNodeCount
+            For RowIdx = 1 To FlxGrd.Rows.Count - 1
                 Anz = CInt(FlxGrd.Rows.Item(RowIdx).UserData)
                 If sCanNodes(Anz).wPcConnectNumber = wMyNodeNumber Then
                     FlxGrd.Row = RowIdx
@@ -358,6 +360,20 @@ Friend Class frmConnect
             MessageBox.Show(ex.ToString)
         End Try
 	End Sub
+	
+	Private Function IsNodeListed(ByVal wLastRow As Integer, ByVal wNode As Integer) As Boolean
+		Dim wIdx As Integer
+		For r As Integer = 1 To wLastRow
+			If FlxGrd.Rows(r).UserData IsNot Nothing Then
+				wIdx = CInt(FlxGrd.Rows(r).UserData)
+				If sCanNodes(wIdx).wDeviceType = sCanNodes(wNode).wDeviceType And _
+				sCanNodes(wIdx).wDeviceNumber = sCanNodes(wNode).wDeviceNumber Then
+					Return True
+				End If
+			End If
+		Next
+		Return False
+	End Function
 	
 	Public Sub ChangeConnection()
         Try
@@ -514,7 +530,10 @@ Friend Class frmConnect
 		If e.KeyCode = System.Windows.Forms.Keys.Up Or e.KeyCode = System.Windows.Forms.Keys.Down Then
 			CheckSel()
 		ElseIf e.KeyCode = System.Windows.Forms.Keys.Enter Then 
-			ChangeConnection()
+			CheckSel()
+			If cmdChangeConnection.Enabled Then
+				ChangeConnection()
+			End If
 		End If
 	End Sub
 	
