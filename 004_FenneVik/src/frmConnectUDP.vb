@@ -570,7 +570,9 @@ Friend Class frmConnectUDP
 		If e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Then
 			CheckSel()
 		ElseIf e.KeyCode = Keys.Enter Then
-			ChangeConnection()
+			If cmdChangeConnection.Enabled And FlxGrd.Row > 0 AndAlso Not FlxGrd.Rows(FlxGrd.Row).UserData Is Nothing Then
+				ChangeConnection()
+			End If
 		End If
 	End Sub
 
