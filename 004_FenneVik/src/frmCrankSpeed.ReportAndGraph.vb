@@ -217,6 +217,9 @@ Partial Friend Class frmCrankSpeed
 
 		oPrnDoc.Generate()
 
+		g.Dispose()
+		oPrv.Dispose()
+
 	End Sub
 
 	Private Sub MakePlayBack()
@@ -272,7 +275,6 @@ Partial Friend Class frmCrankSpeed
 				End If
 			Next r
 		Next l
-		If wCount > 0 Then sTxt = sTxt & ", "
 		PrintLine(filenr, sTxt & "0xFF")
 		FileClose(filenr)
 	End Sub
