@@ -100,7 +100,7 @@ Partial Friend Class frmCrankSpeed
 		FileGet(wFilenumber, sSample.lTimerClock)
 		
 		fAverage = 0
-		ReDim fchaInjectSpeed(wTeethNumber + 1)
+		ReDim fchaInjectSpeed(wTeethNumber)
 		For i = 0 To wTeethNumber - 1
 			FileGet(wFilenumber, sSample.lTicks(i))
 			FileGet(wFilenumber, fSpeed)
