@@ -268,6 +268,11 @@ Partial Friend Class frmCrankSpeed
                 FileClose(fFileHandle)
 
                 lblSampleData.Text = CStr(lSamplesInFile) & " Samples"
+                If lSamplesInFile = 0 Then
+                    udReload.Enabled = False
+                    Cursor.Current = Cursors.Default
+                    Exit Sub
+                End If
                 ' The new Maximum must be set before Value, or a sample number above the old
                 ' maximum is rejected.
                 udReload.Maximum = lSamplesInFile
