@@ -10,7 +10,7 @@ Friend Class frmCurrentErrors
 
     Dim bFormIsLoaded As Boolean = False
     Dim bFormCurrentErrorsInit As Boolean
-    Dim lErrorCounter As Short ' Globale Laufvariable für Fehler..
+    Dim lErrorCounter As Integer ' Globale Laufvariable für Fehler..
     Dim bPrintActiv As Boolean ' Flagvariable für Print
     Dim bErrHexDescr As Boolean ' Flagvariable für Hexwert generierung....
     Dim bErrTimeHexDescr As Boolean ' Flagvariable für Hexwert generierung....
