@@ -1617,7 +1617,7 @@ Friend Class frmCurve
       For wCurveIdx = 0 To UBound(sCurve)
         If sCurve(wCurveIdx).sName <> "" And wCurveIdx <> wCurveIndex Then
           If sCurve(wCurveIdx).sParam(0).X = sCurve(wCurveIndex).sParam(0).X Then
-            For wCurveIdxY = lDeleteIndex To sCurve(wCurveIndex).wMaxParCount - 1
+            For wCurveIdxY = lDeleteIndex To sCurve(wCurveIdx).wMaxParCount - 1
               fCurveValue(wCurveIdx).X(wCurveIdxY) = fCurveValue(wCurveIdx).X(wCurveIdxY + 1)
               If sCurve(wCurveIdx).bChangeYAllowed = True Then
                 fCurveValue(wCurveIdx).Y(wCurveIdxY) = fCurveValue(wCurveIdx).Y(wCurveIdxY + 1)
@@ -2138,7 +2138,7 @@ Friend Class frmCurve
       .ChartLabels.LabelsCollection.Clear()
       If wGraphStyle = frmCurve.GraphikStyle.ePolar Then
         lHorMin = chaCurve.ChartArea.AxisX.Min
-        lHorMax = 3 * (chaCurve.ChartArea.AxisX.Max - chaCurve.ChartArea.AxisX.Min) / 4
+        lHorMax = lHorMin + 3 * (chaCurve.ChartArea.AxisX.Max - chaCurve.ChartArea.AxisX.Min) / 4
         lUnitMajor = (chaCurve.ChartArea.AxisX.Max - chaCurve.ChartArea.AxisX.Min) / 4
 
         ' Labels four spokes at quarter steps of the X range; for 0 to 360 these are X = 0, 90,
@@ -2175,7 +2175,7 @@ Friend Class frmCurve
 
             Label.AttachMethodData.X = lUnitHorMajor
             Label.AttachMethodData.Y = lVerticalAxis
-            Label.Text = Format(lVerticalAxis, sGraph(kAxisX).sFormat)
+            Label.Text = Format(lVerticalAxis, sGraph(kAxisY).sFormat)
             ' Spokes 0 and 2 hide the label at the Y minimum; spokes 1 and 3 still show it at the
             ' centre.
             If pIndex = 0 Or pIndex = 2 Then
