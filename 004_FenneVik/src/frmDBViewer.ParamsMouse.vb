@@ -303,6 +303,10 @@ Partial Friend Class frmDBViewer
             ' Any exception is shown as a message and the function returns False.
             MessageBox.Show(ex.ToString)
 
+        Finally
+            dlg.Dispose()
+            frm.Dispose()
+
         End Try
 
         Return bRes
