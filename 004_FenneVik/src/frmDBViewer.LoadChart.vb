@@ -91,6 +91,7 @@ Partial Friend Class frmDBViewer
         Dim lTo As Integer
         Dim lRowId As Integer
         Dim lTimeIntervall As Integer = 0
+        Dim bInUpdate As Boolean = False
 
         Try
             If ChartName.Name = "lnChartRange" Then
@@ -100,6 +101,7 @@ Partial Friend Class frmDBViewer
             End If
 
             ChartName.BeginUpdate()
+            bInUpdate = True
 
             'Kurvendaten aus Chart löschen
             For i = 0 To lParamsCount
@@ -211,6 +213,7 @@ Partial Friend Class frmDBViewer
             End If
 
             ChartName.EndUpdate()
+            bInUpdate = False
             If bRealDateOrTimeBase Then
                 Dim sFs As String = sDateTimeFormat
                 ' Ticks are read after EndUpdate. The label format is chosen from the spacing of
@@ -234,6 +237,7 @@ Partial Friend Class frmDBViewer
             End If
 
         Catch ex As Exception
+            If bInUpdate Then ChartName.EndUpdate()
             MessageBox.Show(ex.ToString)
         End Try
     End Sub
@@ -415,7 +419,7 @@ Partial Friend Class frmDBViewer
                             ' loaded.
                             If Not bXYChartMode OrElse lCurveIndex <> lXAxisIndex Then
                                 If Not sGraph(lCurveIndex).bDataLoaded Then
-                                    LoadData(sRecordInfo(sGraph(lCurveIndex).lRecIndex).sDataCmdString, lnChartMain, sRecordInfo(sGraph(lCurveIndex).lRecIndex).fMainDeltaDateDiff)
+                                    LoadData(sGraph(lCurveIndex).lRecIndex, sRecordInfo(sGraph(lCurveIndex).lRecIndex).sDataCmdString, lnChartMain, sRecordInfo(sGraph(lCurveIndex).lRecIndex).fMainDeltaDateDiff)
                                     If lnChartMain.ViewXY.LineSeriesCursors(1).Visible Then GetRelativeCursorValue(lCurveIndex)
                                 Else
                                     flxParams(lStep, "DataMin") = GetGraphFormat(CShort(lCurveIndex), sGraph(lCurveIndex).fDataMin)
@@ -453,7 +457,7 @@ Partial Friend Class frmDBViewer
             End If
             For lRowid = lFrom To lTo
                 If Not bCombineRecordings OrElse sRecordInfo(lRowid).bUseForGrouping Then
-                    LoadData(sRecordInfo(lRowid).sDataCmdString, lnChartMain, sRecordInfo(lRowid).fMainDeltaDateDiff)
+                    LoadData(lRowid, sRecordInfo(lRowid).sDataCmdString, lnChartMain, sRecordInfo(lRowid).fMainDeltaDateDiff)
                 End If
             Next lRowid
         End If
