@@ -63,6 +63,7 @@ Partial Friend Class frmDBViewer
             SetRegistry(sSection, "ParamColorIsCurveColor", bParamColorIsCurveColor)
             SetRegistry(sSection, "PointsOrLines", bPointsOrLines)
             SetRegistry(sSection, "ShowStopLine", bShowStopLine)
+            SetRegistry(sSection, "ShowScaleBreaks", bShowScaleBreaks)
             SetRegistry(sSection, "CombinedRangeChange", bCombinedRangeChange)
 
             'info button status
