@@ -147,7 +147,12 @@ Partial Friend Class frmDBViewer
                         sqSQLCmd.CommandText = String.Format("select ID FROM {0}", DatabaseTable.RecordData & sRecordInfo(lRecordIndex).lID.ToString) & " WHERE " _
                             & sRealDateOrTimeStamp & " >= " & ((fDisplayStart + fTimeBase) / fTimeBaseFactor).ToString(CultureInfo.InvariantCulture) & " LIMIT 1"
 
-                        lRecordID2 = CInt(sqSQLCmd.ExecuteScalar)
+                        Dim oLastID As Object = sqSQLCmd.ExecuteScalar
+                        If oLastID Is Nothing OrElse IsDBNull(oLastID) Then
+                            sqSQLCmd.CommandText = String.Format("select MAX(ID) FROM {0}", DatabaseTable.RecordData & sRecordInfo(lRecordIndex).lID.ToString)
+                            oLastID = sqSQLCmd.ExecuteScalar
+                        End If
+                        lRecordID2 = CInt(oLastID)
                         ''-----------------------------------------------------------------------------------
 
                         sqSQLCmd.CommandText = "INSERT INTO " & sFromDB & DatabaseTable.RecordData & lCopiedRecord.ToString _
@@ -271,6 +276,9 @@ Partial Friend Class frmDBViewer
                             sqSQLCmd.ExecuteNonQuery()
 
                             CreateRecDBIndex(lCopiedRecord, myRecDBCon)
+                            myRecDBCon.Close()
+                            myRecDBCon.Dispose()
+                            myRecDBCon = Nothing
                         Else
                             CreateRecDBIndex(lCopiedRecord, sDB)
                         End If
