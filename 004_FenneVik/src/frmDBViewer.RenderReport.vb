@@ -216,9 +216,9 @@ Partial Friend Class frmDBViewer
             dGraphMaxValueH0 = (lnChart0.Height - lnChart0.ViewXY.Margins.Bottom) / 15
             If bBinaryChartMode AndAlso lBinaryCurveCount > 0 AndAlso lBinaryVisibleCurveCount > 0 Then
                 ' With visible binary curves, the analog scale ends where segment 0 ends. For
-                ' example, segment heights 3 and 1 give dGraphMaxValueH0 * 3 / 4, and the binary
-                ' segment fills the rest down to dGraphMaxValueH0.
-                dGraphMaxValue = ((dGraphMaxValueH0 * lnChart0.ViewXY.AxisLayout.Segments(0).Height) / (lnChart0.ViewXY.AxisLayout.Segments(0).Height + lnChart0.ViewXY.AxisLayout.Segments(1).Height))
+                ' example, segment heights 3 and 1 end it 3 / 4 of the way from dGraphMinValueH0
+                ' to dGraphMaxValueH0, and the binary segment fills the rest down to dGraphMaxValueH0.
+                dGraphMaxValue = dGraphMinValueH0 + (((dGraphMaxValueH0 - dGraphMinValueH0) * lnChart0.ViewXY.AxisLayout.Segments(0).Height) / (lnChart0.ViewXY.AxisLayout.Segments(0).Height + lnChart0.ViewXY.AxisLayout.Segments(1).Height))
             Else
                 dGraphMaxValue = dGraphMaxValueH0
             End If
@@ -611,6 +611,9 @@ Skip:
             ' Runs after success, the 56 limit jump and errors alike.
             c1pdReport.Dispose()
             c1pdReport = Nothing
+            If lnChart0 IsNot Nothing Then lnChart0.Dispose()
+            If g IsNot Nothing Then g.Dispose()
+            If c1ppInfo IsNot Nothing Then c1ppInfo.Dispose()
 
             bRenderReport = False
             Cursor.Current = Cursors.Default
