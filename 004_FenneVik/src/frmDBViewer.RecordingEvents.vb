@@ -204,9 +204,8 @@ Partial Friend Class frmDBViewer
                 ' editing causes no database write.
                 If txtComment.Text <> sRecordInfo(lRecordIndex).sComment Then
                     sRecordInfo(lRecordIndex).sComment = txtComment.Text
-                    ' Data row = record index + lRowOffset - 1. For example, record 1 with
-                    ' lRowOffset 2 is grid row 2.
-                    flxInfo(lRecordIndex + lRowOffset - 1, (flxInfo.Cols("Comment")).Index) = sRecordInfo(lRecordIndex).sComment
+                    ' The row is found by the Id column because the grid may be sorted.
+                    flxInfo(flxInfo.FindRow(lRecordIndex, lRowOffset, (flxInfo.Cols("Id")).Index, False, True, False), (flxInfo.Cols("Comment")).Index) = sRecordInfo(lRecordIndex).sComment
                     Using command As SQLiteCommand = sDB.CreateCommand()
                         ' The comment is passed as a parameter, so quotes in the text need no
                         ' escaping.
