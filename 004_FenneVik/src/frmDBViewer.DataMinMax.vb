@@ -72,7 +72,7 @@ Partial Friend Class frmDBViewer
                                 fActDY = lnChartMain.ViewXY.YAxes.Item(lSeriesNo).ValueToCoord(fNearestYValue, True)
                                 fActDX = lnChartMain.ViewXY.XAxes.Item(0).ValueToCoord(fNearestXVal, True)
 
-                                fPointDistance = Math.Sqrt((fRelativeXOrigin - fActDX) ^ 2 + (fRelativeYOriginMousePos - fActDY) ^ 2)
+                                fPointDistance = Math.Sqrt((lnChartMain.ViewXY.XAxes.Item(0).ValueToCoord(fRelativeXOrigin, True) - fActDX) ^ 2 + (fRelativeYOriginMousePos - fActDY) ^ 2)
 
                                 'Nächsten Punkt bestimmen:
                                 If bValueFound = False OrElse fPointDistance < fMinPointDistance Then
@@ -123,6 +123,7 @@ Partial Friend Class frmDBViewer
             If (TextWidth(sLabel & sFilename, hGraph, Font)) > (Width - 175) Then
                 sFilename = Files.PathShorten(sFilename, (Width - 175) - (TextWidth(sLabel, hGraph, Font)))
             End If
+            hGraph.Dispose()
             sNewCaption = sLabel & sFilename
         Else
             sNewCaption = Definitionen.sLanguage(2083)
@@ -423,6 +424,13 @@ Partial Friend Class frmDBViewer
                     End If
                 End If
             Next
+
+            If bOpenLimit = False Then
+                i = lnChartMain.ViewXY.PointLineSeries.Item(lSeriesNo).PointCount - 1
+                tmpValue.fEndRealDate = lnChartMain.ViewXY.PointLineSeries.Item(lSeriesNo).Points(i).X / 86400
+                tmpValue.fEndTimeStamp = lnChartMain.ViewXY.PointLineSeries.Item(lSeriesNo).Points(i).X
+                lValueList.Add(tmpValue)
+            End If
 
             Return lValueList
         End If
