@@ -75,7 +75,7 @@ Partial Friend Class frmDBViewer
             sender.DropDownItems.Add(mNewItem)
             ' The summary entry gets Tag -1 and no MouseEnter handler, so it never indexes
             ' sIDRanges. "xxx" becomes the limit and "yyy" the total.
-            If lCount >= kMaxDataMinMax AndAlso sIDRanges.Count >= kMaxDataMinMax Then
+            If lCount >= kMaxDataMinMax AndAlso sIDRanges.Count > kMaxDataMinMax Then
                 Dim mMoreItem As New ToolStripMenuItem()
                 mMoreItem.Text = Replace(Replace(sLanguage(2182), "xxx", kMaxDataMinMax.ToString), "yyy", sIDRanges.Count.ToString)
                 mMoreItem.Tag = -1
