@@ -332,6 +332,7 @@ Partial Friend Class frmDBViewer
                         End With
                         lIndex += 1
                     Loop
+                    tR.Close()
                     ShowViewStartAndTimeBase()
                     If lSortColumn >= 0 Then
                         flxViews.Sort(sortFlag, lSortColumn)
@@ -413,7 +414,7 @@ Partial Friend Class frmDBViewer
                     ' -1 marks a view that spans the combined recordings rather than one record.
                     .lRecordID = -1
                 Else
-                    .lRecordID = lRecordIndex
+                    .lRecordID = sRecordInfo(lRecordIndex).lID
                 End If
                 .lXAxis = lXAxisIndex
 
