@@ -210,7 +210,7 @@ Partial Friend Class frmDBViewer
     ''' </summary>
     Private Sub DeleteView(ByVal lRowIndex As Integer)
         Cursor.Current = Cursors.WaitCursor
-        Dim lViewIndex As Integer = flxViews.Rows(lRowIndex).UserData
+        Dim lViewIndex As Integer = lRowIndex
         Using sCmd As SQLiteCommand = sDB.CreateCommand
             sCmd.CommandText = $"DELETE FROM {DatabaseTable.ViewInfo} WHERE ID = {sViewInfo(lViewIndex).lID.ToString()}"
             sCmd.ExecuteNonQuery()
@@ -262,10 +262,12 @@ Partial Friend Class frmDBViewer
             With sViewInfo(iRow)
                 ' Finds the grid row by view ID, so the grid's row order does not matter here.
                 iIndex = flxViews.FindRow(.lID, lRowOffset, flxViews.Cols("Id").Index, False, True, False)
-                If bRealDateOrTimeBase AndAlso .lRecordID >= 0 Then
+                Dim lViewRecID As Integer = .lRecordID
+                Dim lRecPos As Integer = Array.FindIndex(sRecordInfo, Function(f As RecordInfoStruct) f.lID = lViewRecID)
+                If bRealDateOrTimeBase AndAlso .lRecordID >= 0 AndAlso lRecPos >= 0 Then
                     ' Line breaks in the date format become two spaces so the date fits on one
                     ' cell line.
-                    flxViews.Item(iIndex, flxViews.Cols("DisplayStart").Index) = String.Format("{0:" & Replace(sDateTimeFormat.Trim, vbCrLf, "  ") & "}", Date.FromOADate(sRecordInfo(sViewInfo(iRow).lRecordID).fRealDateStart + (sViewInfo(iRow).fDisplayStart * fTimeBaseMin)))
+                    flxViews.Item(iIndex, flxViews.Cols("DisplayStart").Index) = String.Format("{0:" & Replace(sDateTimeFormat.Trim, vbCrLf, "  ") & "}", Date.FromOADate(sRecordInfo(lRecPos).fRealDateStart + (sViewInfo(iRow).fDisplayStart * fTimeBaseMin)))
                 Else
                     ' Shown in the current time base unit with three decimals, for example "1.500
                     ' " followed by the unit.
