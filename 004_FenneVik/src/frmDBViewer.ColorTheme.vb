@@ -287,6 +287,7 @@ Partial Friend Class frmDBViewer
         Catch ex As Exception
             ' Any failure shows the full exception text, and the remaining colour steps are
             ' skipped.
+            LockWindowUpdate(0)
             MessageBox.Show(ex.ToString)
         End Try
     End Sub
