@@ -339,7 +339,7 @@ Partial Friend Class frmDataLogger
 
                     Dim indexOrWord = matchesCollection(0).Index
                     If indexOrWord > indexOfAndWord Then
-                        sResult = sResult.Insert(indexOrWord - 1, ")")
+                        sResult = "(" & sResult.Insert(indexOrWord - 1, ")")
                     End If
                 End If
             Else
@@ -408,8 +408,8 @@ Partial Friend Class frmDataLogger
                         ' When the whole text is selected, the typed key replaces it all, so
                         ' position and duplicate checks are skipped.
                         If (oTextBox.SelectionLength <> oTextBox.TextLength) Then
-                            ' A minus sign is accepted only at the start.
-                            If oTextBox.SelectionStart > 0 Then e.Handled = True
+                            ' A minus sign is accepted only at the start, and only once.
+                            If oTextBox.SelectionStart > 0 Or (oTextBox.Text.StartsWith("-") And oTextBox.SelectionLength = 0) Then e.Handled = True
                         End If
                     End If
 
