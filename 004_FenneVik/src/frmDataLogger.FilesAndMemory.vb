@@ -57,12 +57,12 @@ Partial Friend Class frmDataLogger
 
                     ' Each format keeps its own last-used file in sFileDlg: 24 for dcfg, 29 for
                     ' xml, 20 for cfgc. The dialog always opens from slot 20.
-                    If Path.GetExtension(.FileName) = "." & System.Enum.GetName(GetType(eExportFileFormat), eExportFileFormat.dcfg) Then
+                    If String.Equals(Path.GetExtension(.FileName), "." & System.Enum.GetName(GetType(eExportFileFormat), eExportFileFormat.dcfg), StringComparison.OrdinalIgnoreCase) Then
                         sFileDlg(24).sPath = Files.GetPath(.FileName)
                         sFileDlg(24).sFileName = Files.GetFilename(.FileName)
                         eExportFile = eExportFileFormat.dcfg
 
-                    ElseIf Path.GetExtension(.FileName) = "." & System.Enum.GetName(GetType(eExportFileFormat), eExportFileFormat.xml) Then
+                    ElseIf String.Equals(Path.GetExtension(.FileName), "." & System.Enum.GetName(GetType(eExportFileFormat), eExportFileFormat.xml), StringComparison.OrdinalIgnoreCase) Then
 
                         sFileDlg(29).sPath = Files.GetPath(.FileName)
                         sFileDlg(29).sFileName = Files.GetFilename(.FileName)
@@ -73,7 +73,7 @@ Partial Friend Class frmDataLogger
                         Else
                             eExportFile = eExportFileFormat.cfgc
                         End If
-                    ElseIf Path.GetExtension(.FileName) = "." & System.Enum.GetName(GetType(eExportFileFormat), eExportFileFormat.cfgc) Then
+                    ElseIf String.Equals(Path.GetExtension(.FileName), "." & System.Enum.GetName(GetType(eExportFileFormat), eExportFileFormat.cfgc), StringComparison.OrdinalIgnoreCase) Then
                         sFileDlg(20).sPath = Files.GetPath(.FileName)
                         sFileDlg(20).sFileName = Files.GetFilename(.FileName)
                         eExportFile = eExportFileFormat.cfgc
@@ -300,7 +300,7 @@ Partial Friend Class frmDataLogger
                 With oDataRecordsNew("id" & FlxRecordInfo.Row)
                     ' Checked sets the ConditionsOff bit. 2 ^ n is a Double, so start bit 3 gives
                     ' the mask 8. The record is the one for the selected row of FlxRecordInfo.
-                    .iBitsConf = IIf(chkWriteEvents.Checked, .iBitsConf Or 2 ^ oDataLoggerInfo.oBitsInfo(eBitsConfiguration.ConditionsOff).iIndexOfStartBit, .iBitsConf Xor 2 ^ oDataLoggerInfo.oBitsInfo(eBitsConfiguration.ConditionsOff).iIndexOfStartBit)
+                    .iBitsConf = IIf(chkWriteEvents.Checked, .iBitsConf Or 2 ^ oDataLoggerInfo.oBitsInfo(eBitsConfiguration.ConditionsOff).iIndexOfStartBit, .iBitsConf And Not CLng(2 ^ oDataLoggerInfo.oBitsInfo(eBitsConfiguration.ConditionsOff).iIndexOfStartBit))
                 End With
             End If
 
@@ -323,9 +323,11 @@ Partial Friend Class frmDataLogger
         If oCollMemoryInfo IsNot Nothing Then
             If oCollMemoryInfo.TryGetValue(eMemoryInfo.eFlash, oGrid) Then
                 FlxMemoryInfo.Parent.Controls.Remove(oGrid)
+                oGrid.Dispose()
             End If
             If oCollMemoryInfo.TryGetValue(eMemoryInfo.eUSB, oGrid) Then
                 FlxMemoryInfo.Parent.Controls.Remove(oGrid)
+                oGrid.Dispose()
             End If
         End If
 
@@ -364,9 +366,9 @@ Partial Friend Class frmDataLogger
         If oDLInfo.iSizeofUSB > 0 Then
             oGrid = CloneGrid()
 
-            If oDLInfo.iSizeOfRam > 0 Then
+            If oDLInfo.iSizeOfRam > 0 AndAlso oDLInfo.iSizeOfFlash > 0 Then
                 oGrid.Location = New System.Drawing.Point(FlxMemoryInfo.Location.X, FlxMemoryInfo.Location.Y + 2 * (FlxMemoryInfo.Size.Height + 2))
-            ElseIf oDLInfo.iSizeOfFlash > 0 Then
+            ElseIf oDLInfo.iSizeOfRam > 0 OrElse oDLInfo.iSizeOfFlash > 0 Then
                 oGrid.Location = New System.Drawing.Point(FlxMemoryInfo.Location.X, FlxMemoryInfo.Location.Y + (FlxMemoryInfo.Size.Height + 2))
             Else
                 ' With neither RAM nor flash present, USB takes the first slot.
