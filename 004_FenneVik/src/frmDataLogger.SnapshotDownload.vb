@@ -413,6 +413,7 @@ Partial Friend Class frmDataLogger
         ' the binary header bytes intact as string characters.
         sInBuffer2 = File.ReadAllText($"{sExportPath}Datalogger1.rec1", Encoding.GetEncoding(28591)) 'Read recording file
         oHeaderInfo = ReadHeaderSavedFile(sInBuffer2)
+        If oHeaderInfo.Item1 = String.Empty Then Exit Sub
 
         ' The records are read on a background task after the header has been parsed on the
         ' calling thread.
@@ -423,6 +424,7 @@ Partial Friend Class frmDataLogger
                 Dim sID As String
 
                 oRead = New StreamReader($"{sExportPath}Datalogger1.rec1", Encoding.GetEncoding(28591))
+                Try
                 SetDataLoggerInfoFromInfo(oDataLoggerInfo, oHeaderInfo)
 
                 sInBuffer1.Clear()
@@ -435,12 +437,14 @@ Partial Friend Class frmDataLogger
                     If oDataRecords.ContainsKey($"id{RecordData.idRecord}") Then
                         oDataRecords($"id{RecordData.idRecord}") = RecordData
                     Else
-                        oDataRecords.Add(sID, RecordData)
+                        oDataRecords.Add($"id{RecordData.idRecord}", RecordData)
                     End If
                     AddRowToInGrid(RecordData)
                 Loop
 
-                oRead.Close()
+                Finally
+                    oRead.Close()
+                End Try
             End Sub)
     End Sub
 
@@ -497,6 +501,7 @@ Partial Friend Class frmDataLogger
 
             rT = New Tuple(Of String, Integer())(StatusLblInfo.Text, iSegSizes)
         Catch ex As Exception
+            MessageBox.Show(ex.ToString())
             rT = New Tuple(Of String, Integer())(String.Empty, iSegSizes)
         End Try
 
