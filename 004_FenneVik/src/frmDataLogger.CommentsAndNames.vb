@@ -131,16 +131,17 @@ Partial Friend Class frmDataLogger
 
     ''' <summary>
     ''' Writes a header line built from the item lengths, then all items joined with no separator.
-    ''' {"abc","de"} gives the header "32" and the body "abcde". Any exception returns False.
+    ''' {"abc","de"} gives a header of the characters with codes 3 and 2 and the body "abcde". Any
+    ''' exception returns False.
     ''' </summary>
     Public Function WriteToConfFile(ByVal sListData As List(Of String)) As Boolean
         Try
             Dim sPath As String = Definitionen.sFileDlg(eFileDlg.DcfgDatei).sPath & Definitionen.sFileDlg(eFileDlg.DcfgDatei).sFileName
             Dim stDateSet As New System.Text.StringBuilder()
             sListData.ForEach(Sub(item)
-                                  stDateSet.AppendFormat("{0}", item.Length)
+                                  stDateSet.Append(ChrW(item.Length))
                               End Sub)
-            File.WriteAllText(sPath, stDateSet.ToString + Environment.NewLine + String.Join("", sListData.ToArray))
+            File.WriteAllText(sPath, stDateSet.ToString + vbCrLf + String.Join("", sListData.ToArray))
             Return True
         Catch ex As Exception
             Return False
@@ -150,7 +151,7 @@ Partial Friend Class frmDataLogger
     Private Sub txtCurrentComment_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtCurrentComment.KeyPress
 
         If Not AscW(e.KeyChar) < &H80 Then
-            e.Handled = False
+            e.Handled = True
         End If
 
     End Sub
@@ -163,7 +164,7 @@ Partial Friend Class frmDataLogger
             ' text. Both ids must fit in one UTF-16 unit. CInt throws if no numeric item is
             ' selected.
             Dim iReturn As Integer = SendData(eCmdToDataloger.WriteCommentText, ChrW(oMainInfoOfDatalogers.GetCurrentIdDataloger()) & ChrW(CInt(cmbCollOfComments.SelectedItem.ToString)) & txtCurrentComment.Text, False)
-            txtCurrentComment.Text = iReturn
+            StatusLblInfo.Text = iReturn.ToString
         End If
 
     End Sub
@@ -233,6 +234,7 @@ Partial Friend Class frmDataLogger
         frm.GetActiveCommentId = AddressOf GetActiveCommentId
         frm.isRecordsEmpty = AddressOf isRecordsEmpty
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     ''' <summary>
