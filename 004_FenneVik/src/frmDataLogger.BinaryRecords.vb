@@ -115,7 +115,11 @@ Partial Friend Class frmDataLogger
         End Function
         Private Function CompareInstances(oInstance As RecordsInfo) As Boolean
             Try
-                If oInstance.oDataInfo.Equals(Me.oDataInfo) Then Return False
+                ' The infos are compared by value: a copy made by Clone holds copies of the info's lists.
+                With oInstance.oDataInfo
+                    If .iVersOfProtocol <> Me.oDataInfo.iVersOfProtocol Or .iSizeOfRam <> Me.oDataInfo.iSizeOfRam Or .iSizeOfFlash <> Me.oDataInfo.iSizeOfFlash Or
+                        .iSizeofUSB <> Me.oDataInfo.iSizeofUSB Or .iSizeSegmOfFlash <> Me.oDataInfo.iSizeSegmOfFlash Then Return False
+                End With
                 If (oInstance.oDataRecords.Length <> Me.oDataRecords.Length) Then Return False
 
                 For iOrder As Integer = 0 To oDataRecords.Count - 1
