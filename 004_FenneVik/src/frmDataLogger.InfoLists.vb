@@ -421,6 +421,7 @@ Partial Friend Class frmDataLogger
                             Dim lSampleData As Object
                             If isReadDataRecordRunnig() Then
                                 e.Handled = True
+                                Exit Try
                             End If
 
                             SetPathAndNameForRecFile(eTypeRecords.Base)
