@@ -158,7 +158,7 @@ Partial Friend Class frmDataLogger
         End If
 
         For i As Integer = 0 To iTabsCount - 1
-            If tabMain.TabPages(i) Is Nothing Then
+            If i >= tabMain.TabPages.Count Then
                 Dim oTabPageTemp As New C1DockingTabPage
                 oTabPageTemp.Name = "TabPage" & i.ToString
                 oTabPageTemp.Text = sLanguage(1975)
@@ -193,7 +193,7 @@ Partial Friend Class frmDataLogger
                 tabMain.TabPages(i).TabForeColor = SystemColors.ControlDark
             Else
                 tabMain.TabPages(i).TabForeColor = SystemColors.ControlText
-                tabMain.TabPages(i).Image = Nothing
+                If Not PriorityIndex.Contains(i) Then tabMain.TabPages(i).Image = Nothing
             End If
         Next
 
@@ -624,13 +624,12 @@ Partial Friend Class frmDataLogger
 
                 'event after change checkbox of write snapshot, snp id and rcv id 
             Case 5
-                If FlxRecordInfo.GetCellCheck(iRowNum, iColNum) Then
-                    ' Xor toggles eRCVid, so checking the box clears the bit if it was set and
-                    ' sets it if it was clear; unchecking always leaves the bit set.
-                    oDataRecordsNew.oDataRecord(sIndex).iBitsConf = oDataRecordsNew.oDataRecord(sIndex).iBitsConf Xor eBitsReccurenceConditions.eRCVid
+                If FlxRecordInfo.GetCellCheck(iRowNum, iColNum) = CheckEnum.Checked Then
+                    ' Checking the box sets eRCVid and unchecking clears it, as the list shows the bit.
+                    oDataRecordsNew.oDataRecord(sIndex).iBitsConf = oDataRecordsNew.oDataRecord(sIndex).iBitsConf Or eBitsReccurenceConditions.eRCVid
 
                 Else
-                    oDataRecordsNew.oDataRecord(sIndex).iBitsConf = oDataRecordsNew.oDataRecord(sIndex).iBitsConf Or eBitsReccurenceConditions.eRCVid
+                    oDataRecordsNew.oDataRecord(sIndex).iBitsConf = oDataRecordsNew.oDataRecord(sIndex).iBitsConf And Not eBitsReccurenceConditions.eRCVid
 
                 End If
         End Select
