@@ -131,7 +131,7 @@ Partial Friend Class frmDataLogger : Inherits HwParameters.BasicForm : Implement
         ' added, then rounded down to whole segments. Example: 65536 bytes of flash, segment size
         ' 4096 and two flash records give 65536 / 3 = 21845.33, which is 5 segments, so 20480
         ' bytes per snapshot.
-        iMaxSizeSnapShot = CInt((oDataLoggerInfo.iSizeOfFlash / num) \ oDataLoggerInfo.iSizeSegmOfFlash * oDataLoggerInfo.iSizeSegmOfFlash)
+        iMaxSizeSnapShot = CInt(((oDataLoggerInfo.iSizeOfFlash / num) \ oDataLoggerInfo.iSizeSegmOfFlash) * oDataLoggerInfo.iSizeSegmOfFlash)
 
         Dim oRecInfo As RecordsInfo = DirectCast(oDataRecordsCheck.Clone, RecordsInfo)
         For Each oDataInfo As RecordInfo In oRecInfo
