@@ -261,12 +261,12 @@ Partial Friend Class frmDataLogger
         Dim iCountRepeatCycles As Integer
         Dim iRepeatEvents As Integer
 
-        ' Protocol above 2 uses subcommand 9 with a word-wide msec field. Protocol 1–2 uses
+        ' Protocol above 2 uses subcommand 9 with a word-wide msec field. Protocol 0–2 uses
         ' subcommand 2 with a byte-wide one.
         Select Case oDataLoggerInfo.iVersOfProtocol
             Case Is > 2
                 GetInfo(9, iNumRecord)
-            Case Is > 0
+            Case Else
                 GetInfo(2, iNumRecord)
         End Select
         Dim oRecordInfo As RecordInfo = oDataRecords.item("id" & iNumRecord)
@@ -462,6 +462,8 @@ Partial Friend Class frmDataLogger
                 If WaitForBytes(lDataLen, fGlobalTimeout) Then
                     If lDataLen = 6 Then 'length of return data is 4 bytes (int)
                         Return ReadLong()
+                    Else
+                        Return -1
                     End If
                 Else
                     Return -1
@@ -485,6 +487,8 @@ Partial Friend Class frmDataLogger
                 If WaitForBytes(lDataLen, fGlobalTimeout) Then
                     If lDataLen = 6 Then 'length of return data is 4 bytes (int)
                         Return ReadLong()
+                    Else
+                        Return -1
                     End If
                 Else
                     Return -1
