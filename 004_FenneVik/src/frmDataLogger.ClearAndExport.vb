@@ -296,6 +296,8 @@ Partial Friend Class frmDataLogger
                     Dim listSql As New List(Of String)
                     If SendConfiguration(False, listSql) = eResultProcess.Correct Then
                         WriteToConfFile(listSql)
+                    Else
+                        Return eResultProcess.WithError
                     End If
             End Select
 
