@@ -201,7 +201,7 @@ Partial Friend Class frmDataLogger
                                     ' Unknown or disallowed event names are dropped rather than
                                     ' rejecting the file.
                                     If [Enum].TryParse(Of EventsInRec)(stemp, tempvar) Then
-                                        If oDataLoggerInfo.oAllowedEventsInRec.Contains(tempvar) And RecInfo.oEventsInRec.Count <= oDataLoggerInfo.iMaxCountEventsInRec Then
+                                        If oDataLoggerInfo.oAllowedEventsInRec.Contains(tempvar) And RecInfo.oEventsInRec.Count < oDataLoggerInfo.iMaxCountEventsInRec Then
                                             RecInfo.AddEventsRecord(tempvar, 0, 0, 0)
                                         End If
                                     End If
