@@ -10,6 +10,7 @@ Partial Class frmDataLogger
     '*********************************************************
     '*  Global Members in Dataloger Settings Window
     '*********************************************************
+    Private oRecordsListContextMenu As ContextMenuStrip
 #End Region
 
 #Region "MainWindow Events"
@@ -36,7 +37,8 @@ Partial Class frmDataLogger
             If oDataRecordsNew(idRecord) IsNot Nothing Then
                 ' Only Base and Extended records take a duration; other types ignore the entry.
                 If {eTypeRecords.Base, eTypeRecords.Extended}.Contains(GetValueOfBits(oDataRecordsNew(idRecord), eBitsConfiguration.TypeOfRecord)) Then
-                    oDataRecordsNew(idRecord).iDurationRecByCondition = txtDuration.Text
+                    Dim iDuration As Integer
+                    If Integer.TryParse(txtDuration.Text, iDuration) Then oDataRecordsNew(idRecord).iDurationRecByCondition = iDuration
                 End If
             End If
             ' Deferred until the key event has finished, so the select-all is not undone by the
@@ -103,10 +105,10 @@ Partial Class frmDataLogger
                     Else
                         ' Keeps at least 10 rows; the +1 accounts for the header row.
                         flxSnapShotsInfo.Rows.Count = Math.Max(10, oDataRecordsDefault("id" & iRecordIndex).SnapshotsCount + 1)
-                        ' Buttons are rebuilt only when fewer exist than data rows. This keeps
-                        ' existing hosts when the tab is reselected and the list already covers
-                        ' the grid.
-                        If CollButtonsInList(eListType.SnapShotsList).Count < flxSnapShotsInfo.Rows.Count - eFlxConf.iFixedRows Then
+                        ' Buttons are rebuilt only when their count differs from the record's
+                        ' snapshot count. This keeps existing hosts when the tab is reselected and
+                        ' the list already matches the record.
+                        If CollButtonsInList(eListType.SnapShotsList).Count <> oDataRecordsDefault("id" & iRecordIndex).SnapshotsCount Then
                             ClearSnapshotButtonsList()
                             ' Suppresses grid repaints while hosts are added; paired with
                             ' EndUpdate below.
@@ -217,7 +219,9 @@ Partial Class frmDataLogger
         Dim RecordID As Integer = FlxRecordInfo(FlxRecordInfo.Row, 0)
 
 
+        If oRecordsListContextMenu IsNot Nothing Then oRecordsListContextMenu.Dispose()
         Dim context As ContextMenuStrip = CreateContextMenu(chkEdit.CheckState = CheckState.Checked, RecordID)
+        oRecordsListContextMenu = context
         If context IsNot Nothing Then context.Show(btnMoreMenu, New Point(e.X, e.Y))
     End Sub
 
@@ -470,7 +474,7 @@ Partial Class frmDataLogger
                 MaxSnapshotsSize = ((MaxSnapshotsSize / element.SnapshotsCount) \ oDataLoggerInfo.iSizeSegmOfFlash) * oDataLoggerInfo.iSizeSegmOfFlash * element.SnapshotsCount
                 ' Total seconds per snapshot at that limit, shared between time before and time
                 ' after.
-                iTotalLengthOfPeriodSeconds = MaxSnapshotsSize \ (element.SnapshotsCount * SizeSample * dSampleRate)
+                iTotalLengthOfPeriodSeconds = CInt(Math.Floor(MaxSnapshotsSize / (element.SnapshotsCount * SizeSample * dSampleRate)))
                 If iParameter = eSnapshotCalc.eSnapshotTimeAfter Then
                     ' Capped to 65535. Can be zero or negative when the other time already uses
                     ' the whole budget.
@@ -496,7 +500,7 @@ Partial Class frmDataLogger
                 ' Bytes per sample left at the limit, minus the bytes already used per sample,
                 ' halved: each extra parameter is counted as 2 bytes per sample. The result is
                 ' capped by the device's maximum parameter count.
-                Dim iValCountParam As Integer = (MaxSnapshotsSize \ (element.SnapshotsCount * (element.iTimeBefore + element.iTimeAfter) * dSampleRate) - element.GetCountByteInSample()) / 2
+                Dim iValCountParam As Integer = (Math.Floor(MaxSnapshotsSize / (element.SnapshotsCount * (element.iTimeBefore + element.iTimeAfter) * dSampleRate)) - element.GetCountByteInSample()) / 2
                 iResult = Math.Min(iValCountParam, oDataLoggerInfo.iMaxCountParamsInRec)
                 Return iResult
         End Select
