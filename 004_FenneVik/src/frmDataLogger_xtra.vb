@@ -203,7 +203,7 @@ Partial Class frmDataLogger
                 If chkEdit.Checked And Not String.IsNullOrEmpty(FlxRecordInfo.Item(FlxRecordInfo.Row, 1)) Then
                     ' Row 0 is the header and is never cleared.
                     If flx.Row > 0 And Not String.IsNullOrEmpty(flx.Item(flx.Row, flx.Col)) Then 'new paramter was chosen
-                        flx.Clear(C1.Win.C1FlexGrid.ClearFlags.Content, flx.Row, 1, flx.Row, flx.Cols.Count)
+                        flx.Clear(C1.Win.C1FlexGrid.ClearFlags.Content, flx.Row, 1, flx.Row, flx.Cols.Count - 1)
                         ' The record is updated before the size and duration are recalculated, so
                         ' both reflect the removed parameter.
                         Me.oDataRecordsNew.Item("id" & FlxRecordInfo.Row).RemoveParam(flx.Row)
@@ -295,7 +295,7 @@ Partial Class frmDataLogger
                 If iOccupancy >> 7 > 0 Then
                     isExistFalseData = True
                 End If
-                rec.fOccupancy = GetValueFromBits(iOccupancy, 0, 6)
+                rec.fOccupancy = GetValueFromBits(iOccupancy, 0, 7)
                 Dim iMaxPadding As Integer = 8
                 Dim iProcOccupancy As Integer = If(rec.iRecordSize > 0, rec.fOccupancy, 0)
                 If iProcOccupancy > 100 Then iProcOccupancy = 100
@@ -373,7 +373,9 @@ Partial Class frmDataLogger
             Else
                 Select Case eMemoryType
                     Case eTypeMemory.RAM
-                        oCollMemoryInfo(0).Styles.Highlight.BackColor = System.Drawing.Color.DarkGreen
+                        If oCollMemoryInfo(eMemoryType).GetUserData(0, CInt(oCollMemoryInfo(eMemoryType).Col)) = oRecord.idRecord Then
+                            oCollMemoryInfo(0).Styles.Highlight.BackColor = System.Drawing.Color.DarkGreen
+                        End If
                         oColumn.StyleNew.BackColor = System.Drawing.Color.DarkGreen
                     Case eTypeMemory.Flash
                         oColumn.StyleNew.BackColor = Color.Orange
