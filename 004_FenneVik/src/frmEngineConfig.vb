@@ -276,15 +276,17 @@ Friend Class frmEngineConfig
         With flxCurrConfig
             ' A message in the current-config row is the only text measured; otherwise every
             ' firing order is measured.
-            If Not String.IsNullOrEmpty(CStr(.GetUserData(eCurrConfRows.CurrConfig, eCurrConfListCols.Operation))) Then
-                iWidestTextWitdh = Math.Max(iWidestTextWitdh, TextWidth(CStr(flxCurrConfig.GetData(eCurrConfRows.CurrConfig, eCurrConfListCols.Operation)), .CreateGraphics, .Font))
-            Else
-                Dim iCount As Integer
-                iCount = sEngineConfigs.Count
-                For i As Integer = eCurrConfRows.CurrConfig To iCount
-                    iWidestTextWitdh = Math.Max(iWidestTextWitdh, TextWidth(CStr(flxCurrConfig(i, .Cols.Count - 1)), .CreateGraphics, .Font))
-                Next i
-            End If
+            Using oGraphics As Graphics = .CreateGraphics
+                If Not String.IsNullOrEmpty(CStr(.GetUserData(eCurrConfRows.CurrConfig, eCurrConfListCols.Operation))) Then
+                    iWidestTextWitdh = Math.Max(iWidestTextWitdh, TextWidth(CStr(flxCurrConfig.GetData(eCurrConfRows.CurrConfig, eCurrConfListCols.Operation)), oGraphics, .Font))
+                Else
+                    Dim iCount As Integer
+                    iCount = .Rows.Count - 1
+                    For i As Integer = eCurrConfRows.CurrConfig To iCount
+                        iWidestTextWitdh = Math.Max(iWidestTextWitdh, TextWidth(CStr(flxCurrConfig(i, .Cols.Count - 1)), oGraphics, .Font))
+                    Next i
+                End If
+            End Using
 
 
             ' The Operation column is sized to its widest text plus a scroll bar. The sum of all
@@ -355,6 +357,9 @@ Friend Class frmEngineConfig
         ' Four radio images are rendered once from a control that is never shown: unchecked,
         ' checked, checked-disabled and unchecked-disabled. Each bitmap captures the Checked and
         ' Enabled values set just before it, so these steps must stay in order.
+        For Each oOldBitmap As Bitmap In oBitmapCollection
+            If oOldBitmap IsNot Nothing Then oOldBitmap.Dispose()
+        Next
         oBitmapCollection(eImessageState.ConfiguredActiveOnline) = New Bitmap(chkConfigured.Width, chkConfigured.Height)
         chkConfigured.DrawToBitmap(oBitmapCollection(eImessageState.ConfiguredActiveOnline), chkConfigured.ClientRectangle)
 
@@ -369,6 +374,7 @@ Friend Class frmEngineConfig
         chkConfigured.Enabled = False
         oBitmapCollection(eImessageState.ConfiguredDisabledOnline) = New Bitmap(chkConfigured.Width, chkConfigured.Height)
         chkConfigured.DrawToBitmap(oBitmapCollection(eImessageState.ConfiguredDisabledOnline), chkConfigured.ClientRectangle)
+        chkConfigured.Dispose()
 
         With flxCurrConfig
             .BeginUpdate()
@@ -549,8 +555,10 @@ Friend Class frmEngineConfig
         End If
 
         If oCurrentView = eView.Ariadne Then
+            Dim sTerminalBlockAriadneBase As String() = sTerminalBlockAriadne
             AriadneCheckMasterSlaveState(oDeviceMotorConfiguration)
             sTerminalBlockActive = sTerminalBlockAriadne
+            sTerminalBlockAriadne = sTerminalBlockAriadneBase
         End If
 
         With flxConfigDetails
@@ -781,9 +789,9 @@ Friend Class frmEngineConfig
 
         oPoint = e.Location
         iRow = flxCurrConfig.HitTest(oPoint.X, oPoint.Y).Row
-        ' In user mode the hint always refers to the selected slot. In the predefined list, the
+        ' In user mode the hint always refers to the active configuration. In the predefined list, the
         ' hovered row maps to configuration row - 1.
-        iConfigIndex = If(IsUserConfigActive(), iSelectedConfigIndex, (iRow - 1))
+        iConfigIndex = If(IsUserConfigActive(), iConfigNum, (iRow - 1))
         sCurrListAngles = String.Empty
         If iRow > 0 Then
             If iConfigNum > -1 Then
@@ -987,13 +995,13 @@ Friend Class frmEngineConfig
             Dim oPhloxConf As oPhloxConfiguration
             oPhloxConf = CType(oDeviceMotorConfiguration, oPhloxConfiguration)
             If oPhloxConf IsNot Nothing Then
-                SetValue(GetParamInfo(sParams, oPhloxConf.iParPhloxA_B).lNumber, optDeviceA.Checked, Me.Handle.ToInt32)
+                SetValue(GetParamInfo(sParams, oPhloxConf.iParPhloxA_B).lNumber, If(optDeviceB.Checked, 1, 0), Me.Handle.ToInt32)
             End If
 
         ElseIf oCurrentView = eView.Ariadne Then
             Dim oAriadneConf As oAriadneConfiguration = CType(oDeviceMotorConfiguration, oAriadneConfiguration)
             If oAriadneConf IsNot Nothing Then
-                SetValue(GetParamInfo(sParams, oAriadneConf.iParMasterSlaveUnitNumber).lNumber, optDeviceA.Checked, Me.Handle.ToInt32)
+                SetValue(GetParamInfo(sParams, oAriadneConf.iParMasterSlaveUnitNumber).lNumber, If(optDeviceB.Checked, 1, 0), Me.Handle.ToInt32)
             End If
 
         End If
