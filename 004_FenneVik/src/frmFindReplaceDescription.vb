@@ -129,7 +129,8 @@ Friend Class frmFindReplaceDescription
     ''' "speeds" does not.
     ''' </summary>
     Private Function ContainsWord(ByVal input As String, word As String) As Boolean
-        Return Regex.IsMatch(input, String.Format("\b{0}\b", word))
+        Return Regex.IsMatch(input, String.Format("\b{0}\b", Regex.Escape(word)),
+                             If(chkMatchCase.Checked, RegexOptions.None, RegexOptions.IgnoreCase))
     End Function
 
     ''' <summary>
@@ -179,7 +180,7 @@ Friend Class frmFindReplaceDescription
 
             ' Regex.Replace changes every occurrence in the cell, not only the highlighted one. It
             ' ignores case whatever Match case is set to.
-            Dim replaceText As String = Regex.Replace(sContent, cmbSearch.Text.TrimEnd, cmbReplace.Text, RegexOptions.IgnoreCase)
+            Dim replaceText As String = Regex.Replace(sContent, Regex.Escape(cmbSearch.Text.TrimEnd), cmbReplace.Text, RegexOptions.IgnoreCase)
 
             gfrmParamDescription.flxDescription.StartEditing()
 
@@ -302,6 +303,7 @@ Friend Class frmFindReplaceDescription
         ' then 0.
         For row = 2 To c
             Dim content As Object = Nothing
+            finded = 1
             If lStartRow >= 2 Then
                 NextIndex = ((lStartRow) + row - 2) Mod gfrmParamDescription.flxDescription.Rows.Count
             Else
@@ -558,7 +560,7 @@ Friend Class frmFindReplaceDescription
                         gfrmParamDescription.flxDescription.Select(index, gfrmParamDescription.flxDescription.Cols(colName).Index)
                         content = gfrmParamDescription.flxDescription.Item(index, gfrmParamDescription.flxDescription.Cols(colName).Index)
 
-                        Dim replaceText As String = Regex.Replace(content, cmbSearch.Text.TrimEnd, cmbReplace.Text,
+                        Dim replaceText As String = Regex.Replace(content, Regex.Escape(cmbSearch.Text.TrimEnd), cmbReplace.Text,
                                                                   RegexOptions.IgnoreCase)
 
                         gfrmParamDescription.flxDescription.StartEditing()
@@ -595,6 +597,7 @@ Friend Class frmFindReplaceDescription
         ' In "Both" mode each row is handled in German and then in English through the same path
         ' as a single Replace.
         If _optCol_2.Checked = True Then
+            lStartRow = 0
             Dim row As Integer
             Dim ctrl As Control = gfrmParamDescription.flxDescription.Editor
             Dim NextIndex As Integer, index As Integer = 0
@@ -691,7 +694,7 @@ Friend Class frmFindReplaceDescription
         Next
         ' With no saved terms, the search box starts with the English text of the first selected
         ' row.
-        If cmbSearch.Items.Count = 0 Then
+        If cmbSearch.Items.Count = 0 AndAlso gfrmParamDescription.flxDescription.Rows.Selected.Count > 0 Then
             Dim selected As String
 
             selected = gfrmParamDescription.flxDescription.Rows.Selected(0).Item("English")
