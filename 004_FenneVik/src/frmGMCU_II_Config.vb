@@ -186,6 +186,7 @@ Partial Friend Class frmGMCU_II_Config
             Me.Hide()
             iAns = NORROLIXMsgBox(sLanguage(1358) & vbNewLine & Replace(sLanguage(1368), "xxx", "FenneVik"), MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, Text, -1)
             If iAns = vbYes Then
+                bChannelChanged = False
                 Me.Close()
                 SaveParameter(False)
                 ResetControlUnit(True, "", "")
