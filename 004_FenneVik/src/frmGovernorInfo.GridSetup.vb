@@ -225,8 +225,8 @@ Partial Friend Class frmGovernorInfo
             .Cols(0).Width = 150
             .Cols(1).Width = 55
             .Cols(2).Width = 200
-            .Cols(1).Width = 55
-            .Cols(2).Width = 150
+            .Cols(3).Width = 55
+            .Cols(4).Width = 150
             If .ScrollBarsVisible = ScrollBars.Vertical Then
                 .Width += SystemInformation.VerticalScrollBarWidth
             End If
