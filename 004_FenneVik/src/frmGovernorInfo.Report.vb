@@ -290,7 +290,7 @@ Partial Friend Class frmGovernorInfo
                 If wPosY + wMaxSensorCount + 6 > 60 Then
                     ' Unlike the later tables, the sensor table adds no spacer rows when it stays
                     ' on the same page, because two blank rows were just written above.
-                    body.Rows(lRowNumbers).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
+                    body.Rows(lRowNumbers - 1).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
                     wPosY = 0
                 End If
 
@@ -336,7 +336,7 @@ Partial Friend Class frmGovernorInfo
                 ' After a page break the table starts at the top of the new page without spacers.
                 ' Otherwise two blank rows separate it from the previous table.
                 If wPosY + wMaxSwitchCount + 6 > 60 Then
-                    body.Rows(lRowNumbers).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
+                    body.Rows(lRowNumbers - 1).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
                     wPosY = 0
                 Else
                     body.Cells(lRowNumbers, 0).Text = " "
@@ -380,7 +380,7 @@ Partial Friend Class frmGovernorInfo
             ' Analogeingänge
             If wMaxADChannelCount > 0 Then
                 If wPosY + wMaxADChannelCount + 6 > 60 Then
-                    body.Rows(lRowNumbers).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
+                    body.Rows(lRowNumbers - 1).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
                     wPosY = 0
                 Else
                     body.Cells(lRowNumbers, 0).Text = " "
@@ -420,7 +420,7 @@ Partial Friend Class frmGovernorInfo
             'Analogausgänge
             If wMaxDAChannelCount > 0 Then
                 If wPosY + wMaxDAChannelCount + 6 > 60 Then
-                    body.Rows(lRowNumbers).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
+                    body.Rows(lRowNumbers - 1).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
                     wPosY = 0
                 Else
                     body.Cells(lRowNumbers, 0).Text = " "
@@ -466,7 +466,7 @@ Partial Friend Class frmGovernorInfo
             'Digitaleingänge
             If wMaxDIChannelCount > 0 Then
                 If wPosY + wMaxDIChannelCount + 6 > 60 Then
-                    body.Rows(lRowNumbers).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
+                    body.Rows(lRowNumbers - 1).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
                     wPosY = 0
                 Else
                     body.Cells(lRowNumbers, 0).Text = " "
@@ -502,7 +502,7 @@ Partial Friend Class frmGovernorInfo
             'Digitalausgang
             If wMaxDOChannelCount > 0 Then
                 If wPosY + wMaxDOChannelCount + 6 > 60 Then
-                    body.Rows(lRowNumbers).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
+                    body.Rows(lRowNumbers - 1).PageBreakBehavior = C1.C1Preview.PageBreakBehaviorEnum.After
                     wPosY = 0
                 Else
                     body.Cells(lRowNumbers, 0).Text = " "
@@ -562,6 +562,9 @@ Partial Friend Class frmGovernorInfo
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+        Finally
+            gr.Dispose()
+            prevRep.Dispose()
         End Try
     End Sub
 
