@@ -90,7 +90,7 @@ Partial Friend Class frmGovernorInfo
         ' The font is set before error trapping starts, so an error here is still raised.
         SetFormFont(Me, "")
 
-        ' From here on, any failing statement is skipped, so a missing language text or control
+        ' Until the tables are filled, any failing statement is skipped, so a missing language text or control
         ' leaves that caption unchanged instead of aborting the whole method.
         On Error Resume Next
 
@@ -288,6 +288,7 @@ Partial Friend Class frmGovernorInfo
 
         ' The tables and grids are filled only while bInit is False. Re-running this method for a
         ' language change with bInit True only replaces captions.
+        On Error GoTo 0
         If Not bInit Then
             Call ShowAnalogInInfo()
             Call ShowAnalogOutInfo()
