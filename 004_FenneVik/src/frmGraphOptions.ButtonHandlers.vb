@@ -217,7 +217,7 @@ Partial Friend Class frmGraphOptions
 				lCurveColor(14) = ColorTranslator.ToOle(ColorFromOle(&H98A2EC)) 'Rose
 				lCurveColor(15) = ColorTranslator.ToOle(ColorFromOle(&H7A0008)) 'DkBlue
 				lCurveColor(16) = ColorTranslator.ToOle(ColorFromOle(&H2458A3)) 'Mustard
-				lCurveColor(17) = ColorTranslator.ToOle(ColorFromOle(&H8080)) 'Brown
+				lCurveColor(17) = ColorTranslator.ToOle(ColorFromOle(&H80C0)) 'LcBrown
 				lCurveColor(18) = ColorTranslator.ToOle(ColorFromOle(&HFF00FC)) 'LcBlue
 				lCurveColor(19) = ColorTranslator.ToOle(ColorFromOle(&HFD2B0C)) 'Yellow
 			End If
