@@ -303,7 +303,7 @@ Partial Friend Class frmGraphOptions
             If wGlobalHandOver = 5 Then
                 Dim wIndex As Short
                 Dim info As ListViewHitTestInfo = lvwRecords.HitTest(eventArgs.Location)
-                If Not info Is Nothing Then
+                If Not info Is Nothing AndAlso Not info.Item Is Nothing Then
                     Dim columnIndex As Integer = info.Item.SubItems.IndexOf(info.SubItem)
                     Dim listitenindex As Integer = info.Item.Index
                     If sRecorder.sInfo(sRecorder.wRecSelect).lRecNumber(info.Item.Tag - 1) > 0 Then
