@@ -36,9 +36,9 @@ Partial Friend Class frmGraphOptions
 
                 If Files.GetFileExtension(sRecFile.sFileName) = ".recdb" Then
 
-                    Dim Connection = New SQLiteConnection($"Data Source = {Replace(sRecFile.sPath + sRecFile.sFileName, "\", "/")}")
+                    Using Connection As New SQLiteConnection($"Data Source = {Replace(sRecFile.sPath + sRecFile.sFileName, "\", "/")}")
                     Connection.Open()
-                    Dim Cmd = Connection.CreateCommand()
+                    Using Cmd As SQLiteCommand = Connection.CreateCommand()
 
                     ' The comment text goes in as a parameter, so quotes in it need no escaping.
                     ' Only the numeric id is joined into the SQL.
@@ -48,6 +48,8 @@ Partial Friend Class frmGraphOptions
                     Cmd.Dispose()
                     Connection.Close()
                     Connection.Dispose()
+                    End Using
+                    End Using
 
                     sRecorder.sInfo(sRecorder.wRecSelect).sDescription = txtDescription.Text
 
@@ -65,6 +67,7 @@ Partial Friend Class frmGraphOptions
 
                     FileOpen(wFile, FileName, OpenMode.Binary, OpenAccess.Read)
                     wTmpFile = FreeFile()
+                    Try
                     FileOpen(wTmpFile, TmpFileName, OpenMode.Binary, OpenAccess.Write)
                     ' The file is rebuilt in a temp file: the bytes before the old description, a
                     ' new [Comment] block, then everything from the old description's end. The
@@ -74,8 +77,10 @@ Partial Friend Class frmGraphOptions
                     FilePut(wTmpFile, "[Comment]" & vbCrLf, , False)
                     FilePut(wTmpFile, sRecorder.sInfo(sRecorder.wRecSelect).sDescription & vbCrLf, , False)
                     Files.FileContentCopy(sRecorder.sInfo(sRecorder.wRecSelect).lSeekPosDescriptionEnd, CInt(LOF(wFile) + 1), wTmpFile, wFile)
+                    Finally
                     FileClose(wTmpFile)
                     FileClose(wFile)
+                    End Try
                     Kill(FileName)
                     Rename(TmpFileName, FileName)
 
@@ -386,9 +391,9 @@ FormatData:
 
                     If Files.GetFileExtension(sRecFile.sFileName) = ".recdb" Then
 
-                        Dim Connection = New SQLiteConnection($"Data Source = {Replace(sRecFile.sPath + sRecFile.sFileName, "\", "/")}")
+                        Using Connection As New SQLiteConnection($"Data Source = {Replace(sRecFile.sPath + sRecFile.sFileName, "\", "/")}")
                         Connection.Open()
-                        Dim Cmd = Connection.CreateCommand()
+                        Using Cmd As SQLiteCommand = Connection.CreateCommand()
 
                         ' Each record has its own params and data tables, named with its id as
                         ' suffix. Both are dropped before the info row that holds that id.
@@ -401,6 +406,8 @@ FormatData:
                         Cmd.Dispose()
                         Connection.Close()
                         Connection.Dispose()
+                        End Using
+                        End Using
 
                     Else
 
@@ -412,6 +419,7 @@ FormatData:
 
                         FileOpen(wFile, FileName, OpenMode.Binary, OpenAccess.Read)
                         wTmpFile = FreeFile()
+                        Try
                         FileOpen(wTmpFile, TmpFileName, OpenMode.Binary, OpenAccess.Write)
                         ' The selected record is cut out by copying the bytes before its start
                         ' (none if it is the first) and the bytes from the next record's start to
@@ -422,8 +430,10 @@ FormatData:
                         If sRecorder.wRecSelect < sRecorder.wRecCount Then
                             Call Files.FileContentCopy(sRecorder.sInfo(sRecorder.wRecSelect + 1).lSeekPosBegin, LOF(wFile) + 1, wTmpFile, wFile)
                         End If
+                        Finally
                         FileClose(wTmpFile)
                         FileClose(wFile)
+                        End Try
                         Kill(FileName)
                         Rename(TmpFileName, FileName)
 
