@@ -376,20 +376,23 @@ CheckFileSize_Error:
         ' The select-all box is drawn only for column 0 and at most 20 record numbers. The header
         ' text is right-aligned so it clears the 14-pixel box at x = 5.
         If e.ColumnIndex = 0 And sRecorder.sInfo(sRecorder.wRecSelect).wRecNumberCount <= 20 Then
-            chkBox = New CheckBox
+            If chkBox Is Nothing Then
+                chkBox = New CheckBox
+                AddHandler chkBox.CheckedChanged, AddressOf chkBox_CheckedChanged
+                AddHandler chkBox.MouseDown, AddressOf chkBox_MouseDown
+                AddHandler chkBox.KeyDown, AddressOf chkBox_KeyDown
+                lvwRecords.Controls.Add(chkBox)
+            End If
             e.DrawBackground()
             chkBox.BackColor = e.BackColor
             chkBox.Font = e.Font
             chkBox.ThreeState = False
+            chkBox.Tag = False
             chkBox.Checked = isAllItemsChecked()
             chkBox.Tag = False
-            AddHandler chkBox.CheckedChanged, AddressOf chkBox_CheckedChanged
-            AddHandler chkBox.MouseDown, AddressOf chkBox_MouseDown
-            AddHandler chkBox.KeyDown, AddressOf chkBox_KeyDown
             chkBox.UseVisualStyleBackColor = True
             chkBox.Size = New Size(14, 14)
             chkBox.Location = New Point(5, 1)
-            lvwRecords.Controls.Add(chkBox)
             chkBox.Show()
             chkBox.BringToFront()
             e.DrawText(TextFormatFlags.Right Or TextFormatFlags.VerticalCenter)
@@ -532,9 +535,17 @@ CheckFileSize_Error:
     End Sub
 
     Private Sub dtPickerWindowStart_ValueChanged(sender As Object, e As EventArgs) Handles dtPickerWindowStart.ValueChanged
-        If bFormIsLoaded Then
+        Static bAdjustingStart As Boolean
+        If bFormIsLoaded AndAlso Not bAdjustingStart Then
             ' Start times in the past are moved to the current time.
-            If dtPickerWindowStart.Value < Date.Now Then dtPickerWindowStart.Value = Date.Now
+            If dtPickerWindowStart.Value < Date.Now Then
+                bAdjustingStart = True
+                Try
+                    dtPickerWindowStart.Value = Date.Now
+                Finally
+                    bAdjustingStart = False
+                End Try
+            End If
             sGraphOptions.sRecordingStartDate = dtPickerWindowStart.Value
         End If
     End Sub
