@@ -419,7 +419,12 @@ Partial Friend Class frmGraphT
         Try
             ' The number goes in before the dot, e.g. "data.rec" with number 3 gives "data_3.rec";
             ' the counter then moves on for the next file.
-            sFileDlg(3).sFileName = Replace(sRecFileName, ".", "_" & wRecFileNo & ".")
+            Dim iDot As Integer = InStrRev(sRecFileName, ".")
+            If iDot > InStrRev(sRecFileName, "\") Then
+                sFileDlg(3).sFileName = sRecFileName.Substring(0, iDot - 1) & "_" & wRecFileNo & sRecFileName.Substring(iDot - 1)
+            Else
+                sFileDlg(3).sFileName = sRecFileName
+            End If
             wRecFileNo = wRecFileNo + 1
             GetNextRecName = True
         Catch ex As Exception
@@ -462,5 +467,7 @@ Partial Friend Class frmGraphT
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
+        FileOpen.Dispose()
+        OpenTxt.Dispose()
     End Function
 End Class
