@@ -305,7 +305,9 @@ Partial Friend Class frmGraphT
                         End If
                         YPos = sGraph(i).wScalaMaxPos
                         XPos = picScalaY.ClientRectangle.Width - 2 - TextWidth(Text, g)
-                        g.DrawString(Text, Me.Font, New SolidBrush(ColorFromOle(sGraph(i).lColor)), XPos, YPos)
+                        Using oBrush As New SolidBrush(ColorFromOle(sGraph(i).lColor))
+                            g.DrawString(Text, Me.Font, oBrush, XPos, YPos)
+                        End Using
 
                         YPos = sGraph(i).wScalaMinPos
                         If bRecorderAnimation Then
@@ -314,7 +316,9 @@ Partial Friend Class frmGraphT
                             Text = GetParamFormat(sGraph(i).lParIndex, sGraph(i).fMinValue, False)
                         End If
                         XPos = picScalaY.ClientRectangle.Width - 2 - TextWidth(Text, g)
-                        g.DrawString(Text, Me.Font, New SolidBrush(ColorFromOle(sGraph(i).lColor)), XPos, YPos)
+                        Using oBrush As New SolidBrush(ColorFromOle(sGraph(i).lColor))
+                            g.DrawString(Text, Me.Font, oBrush, XPos, YPos)
+                        End Using
 
                         If bRecorderAnimation Then
                             Text = GetRecorderParamFormat(i, sGraph(i).fMinValue)
@@ -418,9 +422,9 @@ Partial Friend Class frmGraphT
                     End If
                     lblAktTime.Text = Format(fDiff, "0.000")
 
+                    lIndex = ParamValueInZoomCursorPos(fMouseOldX)
+                    If lIndex < 0 Then Exit Sub
                     If bGraphCrosshairCurrentValue Then
-                        lIndex = ParamValueInZoomCursorPos(fMouseOldX)
-                        If lIndex < 0 Then Exit Sub
                         ' Same wrap rule as the live view: the index after lMaxSavePoints is
                         ' 0.
                         If lIndex = sGraphOptionsT.lMaxSavePoints Then
