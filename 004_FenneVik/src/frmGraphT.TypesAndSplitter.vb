@@ -282,6 +282,7 @@ Partial Friend Class frmGraphT
                 ' shortened, to the space left after the label.
                 If Me.TextWidth(s1 + s2, g, Me.Font) > Me.Width - 175 Then s2 = Files.PathShorten(s2, Me.Width - 175 - Me.TextWidth(s1, g, Me.Font))
                 sCaption = s1 + s2
+                g.Dispose()
             End If
         Else
             If bGrafikStart Then
