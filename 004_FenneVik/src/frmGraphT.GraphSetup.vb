@@ -385,6 +385,7 @@ Partial Friend Class frmGraphT
                         picGraph2.Graphics.DrawEllipse(p, j, CSng(dblMerk), 1, 1)
                     Next j
                 Next i
+                p.Dispose()
             End If
             ' Invalidated even with the grid off, so the picture is refreshed either way.
             picGraph2.Invalidate()
