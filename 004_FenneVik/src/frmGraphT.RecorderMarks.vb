@@ -78,6 +78,8 @@ Partial Friend Class frmGraphT
                 If CheckFileEnd() Then
                     ' yes, jump to end
                     FileClose(wRecFileNumber)
+                    bRecorderOn = False
+                    cmdRecorder.Text = sLanguage(11)
                     If MsgBox(sLanguage(1145) & vbCrLf & vbCrLf & sLanguage(481), vbQuestion Or vbOKCancel Or vbCritical, sLanguage(40)) = MsgBoxResult.Ok Then
                         If GetNewRecFileName() Then
                             bRecorderToggle = True
@@ -265,7 +267,7 @@ Partial Friend Class frmGraphT
                 fRecorderTimer = 0
                 bRecorderTimerInit = False
                 sGraphOptionsT.sRealDate = DateTime.Now
-                RecorderSetStartMark()
+                If Not RecorderSetStartMark() Then bRecError = True : Exit Sub
             Else
                 ' The difference between timer ticks is divided by 1000. For example, going from
                 ' 1250 to 1500 adds 0.25 s.
