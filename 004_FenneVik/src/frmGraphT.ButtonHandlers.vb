@@ -121,6 +121,7 @@ Partial Friend Class frmGraphT
 			bEcuTestRecordGraphT = False
 			Call LockWindowUpdate(0)
 		Catch ex As Exception
+			Call LockWindowUpdate(0)
 			MessageBox.Show(ex.ToString)
 		End Try
 	End Sub
