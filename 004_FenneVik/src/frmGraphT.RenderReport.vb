@@ -64,7 +64,7 @@ Partial Friend Class frmGraphT
                 oPrnDoc.PageLayout.PageSettings.PaperKind = prnSet.DefaultPageSettings.PaperSize.Kind
                 oPrnDoc.PageLayout.PageSettings.Color = prnSet.DefaultPageSettings.Color
             Else
-                oPrnDoc.PageLayout.PageSettings.PaperKind = PaperKind.Letter
+                oPrnDoc.PageLayout.PageSettings.PaperKind = PaperKind.A4
                 oPrnDoc.PageLayout.PageSettings.Color = False
             End If
             oPrnDoc.PageLayout.PageSettings.Landscape = True
@@ -148,7 +148,11 @@ Partial Friend Class frmGraphT
                         End If
                     Else 'Recorder von digicard bzw Configurator
                         If bPicZoomActive Then
-                            oTableGraphic.Cells(10 - iGrafStep, wXStart).Text = " " & String.Format(GetRecorderParamFormat(zoomGrafN(iZoom)), wWertSingle)
+                            If sGraph(zoomGrafN(iZoom)).bHexValue Then
+                                oTableGraphic.Cells(10 - iGrafStep, wXStart).Text = " " & String.Format(GetRecorderParamFormat(zoomGrafN(iZoom)), wWertInteger)
+                            Else
+                                oTableGraphic.Cells(10 - iGrafStep, wXStart).Text = " " & String.Format(GetRecorderParamFormat(zoomGrafN(iZoom)), wWertSingle)
+                            End If
                         Else
                             If sGraph(zoomGrafN(iZoom)).bHexValue Then
                                 oTableGraphic.Cells(iGrafStep, wXStart).Text = " " & String.Format(GetRecorderParamFormat(zoomGrafN(iZoom)), wWertInteger)
@@ -222,8 +226,8 @@ Partial Friend Class frmGraphT
                 wXStart = wXStart + 1
             Next
             oTableGraphicDescription.X = 10
-            If 20 > wColTextLength Then
-                oTableGraphicDescription.Y = 20 - wColTextLength
+            If 20 > wMaxLeftTextLength Then
+                oTableGraphicDescription.Y = 20 - wMaxLeftTextLength
             Else
                 oTableGraphicDescription.Y = 5
             End If
@@ -426,6 +430,9 @@ Partial Friend Class frmGraphT
             ' The flag is also cleared on failure, so a test waiting on it does not stay blocked.
             bEcuTestSaveRecordGraphT = False
             MessageBox.Show(ex.ToString)
+        Finally
+            DrawGr.Dispose()
+            oPrvCtl.Dispose()
         End Try
     End Sub
 
