@@ -195,7 +195,8 @@ Partial Class frmGraphT
                     col.AllowSorting = False
                     col.DataType = GetType(String)
                     Select Case col.Index
-                        Case eFlxGrid1.eName, col.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter
+                        Case eFlxGrid1.eName
+                            col.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.LeftCenter
                         Case eFlxGrid1.eUnit, eFlxGrid1.eValue_Y
                             col.TextAlign = C1.Win.C1FlexGrid.TextAlignEnum.CenterCenter
                         Case Else
