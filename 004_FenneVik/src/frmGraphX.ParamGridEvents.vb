@@ -81,6 +81,7 @@ Partial Friend Class frmGraphX
         Try
             grid = CType(sender, C1FlexGrid)
             r = grid.HitTest(e.X, e.Y).Row
+            If r < 1 Then Exit Sub
             If Not grid.GetUserData(r, grid.Cols("Number").Index) Then
                 'spalte kann editiert werden
                 grid.StartEditing(r, grid.Cols("Number").Index)
@@ -178,7 +179,7 @@ Partial Friend Class frmGraphX
             End If
         End If
 
-        If e.Button = MouseButtons.Left And row > 0 Then
+        If e.Button = MouseButtons.Left And row > 0 And col >= 0 Then
             ' A left click starts editing wherever the cell's UserData is set or the column allows
             ' editing.
             If grid.GetUserData(row, col) Or grid.Cols(col).AllowEditing Then grid.StartEditing(row, col)
