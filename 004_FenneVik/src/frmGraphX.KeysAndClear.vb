@@ -30,9 +30,11 @@ Partial Class frmGraphX
         Dim nStepSize As Short 'Per Tastatur ist eine genauere Einstellung möglich
         Dim nXDiff As Double
         Dim nYDiff As Double
+        Dim oArrowKey As Keys
         ' While bGrafikStart is set, no key is intercepted here.
         If bGrafikStart Then Return MyBase.ProcessCmdKey(sMessage, oKeyData)
         nStepSize = 0
+        oArrowKey = oKeyData
         Select Case oKeyData
             Case Keys.Down, Keys.Up, Keys.Right, Keys.Left
                 nStepSize = 1
@@ -40,10 +42,10 @@ Partial Class frmGraphX
             Keys.Control + Keys.Right, Keys.Control + Keys.Left
                 nStepSize = 10
                 ' Xor removes the modifier so the Select below matches the plain arrow key.
-                oKeyData = oKeyData Xor Keys.Control
+                oArrowKey = oKeyData Xor Keys.Control
             Case Keys.Shift + Keys.Down, Keys.Shift + Keys.Up, _
             Keys.Shift + Keys.Right, Keys.Shift + Keys.Left
-                oKeyData = oKeyData Xor Keys.Shift
+                oArrowKey = oKeyData Xor Keys.Shift
                 nStepSize = 100
             Case Else
         End Select
@@ -51,7 +53,7 @@ Partial Class frmGraphX
             bMouseMoveStep = True
             nXDiff = fMouseOldX
             nYDiff = fMouseOldY
-            Select Case oKeyData
+            Select Case oArrowKey
                 Case Keys.Up 'pfeil_oben
                     ' Up lowers Y because screen Y grows downward; Shift+Up from Y 150 gives Y 50.
                     nYDiff = nYDiff - nStepSize
