@@ -13,7 +13,7 @@ Partial Friend Class frmGraphX
             ' Callers must pass max > min. With an equal or reversed range the logarithm is not
             ' finite and no usable delta comes back. If an exception is caught, the function falls
             ' through and returns 0.
-            Dim potence As Double = 10 ^ Fix((Math.Log(fFactor)) / (Math.Log(10)) + 1)
+            Dim potence As Double = 10 ^ Math.Floor((Math.Log(fFactor)) / (Math.Log(10)) + 1)
             ' Scales fFactor to the band 0.1 to 1 and keeps three decimals, so 0.2004 still counts
             ' as 0.2. Example: 0..300 gives fFactor 20, potence 100 and a normalised value of 0.2,
             ' so the delta is 20 and there are about 15 grid lines.
@@ -220,6 +220,7 @@ Partial Friend Class frmGraphX
                 gfrmGraphOptions = Nothing
             End If
 
+            Dim bNewColors As Boolean = (wGlobalHandOver = 1)
             sRecFileName = sFileDlg(13).sFileName
             wRecFileNo = 1
 
@@ -257,12 +258,12 @@ Partial Friend Class frmGraphX
             ' means the storage depth changed.
             If sGraphOptionsX.lMaxSavePoints <> sSavePos.GetUpperBound(0) Then
 
-                ' iCount is the old element count. Only when it is below the new maximum is every
+                ' iCount is the old element count. Only when it is below the new count is every
                 ' entry reinitialised, old ones included. On shrinking, the remaining entries are
                 ' kept.
                 iCount = UBound(sSavePos) + 1
                 ReDim Preserve sSavePos(sGraphOptionsX.lMaxSavePoints)
-                If iCount < sGraphOptionsX.lMaxSavePoints Then
+                If iCount <= sGraphOptionsX.lMaxSavePoints Then
                     For iSavePos = 0 To sGraphOptionsX.lMaxSavePoints
                         sSavePos(iSavePos).Initialize()
                     Next
@@ -285,7 +286,7 @@ Partial Friend Class frmGraphX
             '************************************************************************************
             'Set new colors after change
             '************************************************************************************
-            If wGlobalHandOver = 1 Then
+            If bNewColors Then
                 bRangeUpdate = True
                 bDarkBackground = vGlobalHandOver(1)
                 SetBackColor()
@@ -552,7 +553,7 @@ Partial Friend Class frmGraphX
         Catch e As Exception
             MessageBox.Show(e.ToString)
         End Try
-
+        penGrid.Dispose()
     End Sub
 
     '************************************************************************************
