@@ -59,6 +59,10 @@ Partial Friend Class frmGraphX
                         Exit Sub
                     End If
                 End If
+            ElseIf sGraphOptionsX.bDataBaseOrRec AndAlso sGraphOptionsX.sDB IsNot Nothing Then
+                sGraphOptionsX.sDB.Close()
+                sGraphOptionsX.sDB.Dispose()
+                sGraphOptionsX.sDB = Nothing
             End If
 
             bRecorderOn = False
@@ -227,6 +231,10 @@ Partial Friend Class frmGraphX
             If Not sGraphOptionsX.bDataBaseOrRec Then
                 FileClose(wRecFileNumber)
                 wRecFileNumber = 0
+            ElseIf sGraphOptionsX.sDB IsNot Nothing Then
+                sGraphOptionsX.sDB.Close()
+                sGraphOptionsX.sDB.Dispose()
+                sGraphOptionsX.sDB = Nothing
             End If
             bRecorderToggle = False
             bRecorderOn = False
@@ -377,7 +385,11 @@ Partial Friend Class frmGraphX
                 fRecorderTimer = 0
                 bRecorderTimerInit = False
                 sGraphOptionsX.sRealDate = DateTime.Now
-                Call RecorderSetStartMark()
+                If Not RecorderSetStartMark() Then
+                    bRecorderOn = False
+                    cmdRecorder.Text = sLanguage(11)
+                    Exit Sub
+                End If
             Else
                 fRecorderTimer += (fMTimer - fRecTimer) / 1000
             End If
