@@ -267,7 +267,7 @@ Partial Friend Class frmGraphX
                             If sSavePos(i1).Y(i) >= sGraph(i).fZoomMin And sSavePos(i1).Y(i) <= sGraph(i).fZoomMax _
                                 And sSavePos(i1).Y(0) >= fZoomXStart And sSavePos(i1).Y(0) <= fZoomXEnd Then
                                 If sSavePos(i1).X = 0 Then
-                                    curve.IsHole(value)
+                                    curve.X(shift) = chCurveX.ChartGroups(0).ChartData.Hole
                                 Else
                                     curve.X(shift) = sSavePos(i1).Y(0)
                                 End If
@@ -286,7 +286,7 @@ Partial Friend Class frmGraphX
                             End If
                         Else
                             If sSavePos(i1).X = 0 Then
-                                curve.IsHole(value)
+                                curve.X(shift) = chCurveX.ChartGroups(0).ChartData.Hole
                             Else
                                 curve.X(shift) = sSavePos(i1).Y(0)
                             End If
@@ -365,7 +365,7 @@ Partial Friend Class frmGraphX
                 dXMax = 10
                 dXDelta = GetGridDelta(dXMin, dXMax)
             End If
-            If sGraph(index).lNumber Then
+            If index.HasValue AndAlso sGraph(index).lNumber Then
                 dYMin = sGraph(index).fGraphMin
                 dYMax = sGraph(index).fGraphMax
                 dYDelta = Math.Round((dYMax - dYMin) / 10, 3)
@@ -392,6 +392,7 @@ Partial Friend Class frmGraphX
             sZahl = "{0:0.0}"
         End If
 
+        If dXDelta <> 0 Then
         For x As Double = dXMin To dXMax + dXDelta Step dXDelta
 
             ' Rounding to two decimals absorbs drift from the Double step. Once no full step fits
@@ -410,6 +411,7 @@ Partial Friend Class frmGraphX
                 End If
             End If
         Next
+        End If
 
         axisY.Min = dYMin
         axisY.Max = dYMax
@@ -432,19 +434,21 @@ Partial Friend Class frmGraphX
             ' dYMax is labeled once after it: 0..10 step 1 gives 0..9, then 10.
             For dMX As Decimal = dYMin To CDec(dYMax - dYDelta / 2) Step dYDelta
                 If Not bRecorderDataShow Then
-                    axisY.ValueLabels.Add(dMX, GetParamFormat(zoomGrafN.Item(0), CDbl(dMX), False))
+                    axisY.ValueLabels.Add(dMX, GetParamFormat(sGraph(zoomGrafN.Item(0)).lParIndex, CDbl(dMX), False))
                 Else
                     axisY.ValueLabels.Add(dMX, GetRecorderParamFormat(zoomGrafN.Item(0), CDbl(dMX)))
                 End If
             Next
             If Not bRecorderDataShow Then
                 axisY.ValueLabels.Add(dYMax, GetParamFormat(sGraph(zoomGrafN.Item(0)).lParIndex, dYMax, False))
-                axisY.AnnoFormatString = GetParamFormat(CInt(dYMax), zoomGrafN.Item(0), False)
+                axisY.AnnoFormatString = GetParamFormatC1(sGraph(zoomGrafN.Item(0)).lParIndex, dYMax, False)
             Else
                 axisY.ValueLabels.Add(dYMax, GetRecorderParamFormat(zoomGrafN.Item(0), dYMax))
                 axisY.AnnoFormatString = GetRecorderParamFormat(zoomGrafN.Item(0))
             End If
         End If
+
+        oFont.Dispose()
 
     End Sub
 

@@ -252,6 +252,7 @@ namespace C1.Win.C1Chart
 	{
 		internal ChartData(C1Chart owner) { SeriesList = new ChartDataSeriesCollection { Owner = owner }; }
 		public ChartDataSeriesCollection SeriesList { get; private set; }
+		public object Hole { get; set; } = double.MaxValue;
 		public PointStylesCollection PointStylesList { get; } = new PointStylesCollection();
 		// the designers' series come from property bags this stand-in does not read: a series asked for by index is made on first use
 		public ChartDataSeries this[int index] { get { while (SeriesList.Count <= index) SeriesList.AddNewSeries(); return SeriesList[index]; } }
