@@ -190,9 +190,14 @@ Partial Friend Class frmGraphX
 
     Private Function GetNextRecName() As Boolean
         Try
-            ' Every "." in the name gets the running number, e.g. "data.rec" with number 3 gives
+            ' The number goes in before the name's last dot, e.g. "data.rec" with number 3 gives
             ' "data_3.rec". A name with no dot is left unchanged.
-            sFileDlg(13).sFileName = Replace(sRecFileName, ".", "_" & CStr(wRecFileNo) & ".", 1, -1, vbBinaryCompare)
+            Dim iDot As Integer = InStrRev(sRecFileName, ".")
+            If iDot > InStrRev(sRecFileName, "\") Then
+                sFileDlg(13).sFileName = sRecFileName.Substring(0, iDot - 1) & "_" & CStr(wRecFileNo) & sRecFileName.Substring(iDot - 1)
+            Else
+                sFileDlg(13).sFileName = sRecFileName
+            End If
             wRecFileNo += 1S
             GetNextRecName = True
         Catch ex As Exception
@@ -233,6 +238,9 @@ Partial Friend Class frmGraphX
             End With
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
+        Finally
+            dgOpenFile.Dispose()
+            dlg.Dispose()
         End Try
     End Function
 
@@ -307,7 +315,7 @@ Partial Friend Class frmGraphX
             ' A curve number above 0 marks an assigned curve. Only assigned curves get an image
             ' and have user data in columns 3 and 4 set to True.
             If sGraph(Index).lNumber > 0 Then
-                If sGraph(Index).bCurveBlank Then
+                If sGraph(Index).bCurveBlank OrElse sGraph(Index).bCurveHighLight Then
                     If sGraph(Index).bCurveBlank Then
                         f.SetCellImage(Index + 1US, 0, ImageList2.Images(0))
                     Else
