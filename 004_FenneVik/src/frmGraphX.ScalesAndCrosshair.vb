@@ -28,14 +28,16 @@ Partial Friend Class frmGraphX
                             ' Right-aligns the label: the text's left edge sits 2 pixels plus its
                             ' own width in from the right side of the scale box.
                             Dim FontWidth As Double = picScalaY.ClientRectangle.Width - 2 - TextWidth(str, gpicScalaY)
-                            gpicScalaY.DrawString(str, Font, New SolidBrush(ColorFromOle(sGraph(index).lColor)), CSng(FontWidth), CSng(FontStart))
+                            Using br As New SolidBrush(ColorFromOle(sGraph(index).lColor))
+                            gpicScalaY.DrawString(str, Font, br, CSng(FontWidth), CSng(FontStart))
                             FontStart = .wScalaMinPos
                             If Definitionen.bRecorderAnimation Then
                                 str = GetRecorderParamFormat(index, .fMinValue)
                             Else
                                 str = Params.GetParamFormat(sGraph(index).lParIndex, sGraph(index).fMinValue, False)
                             End If
-                            gpicScalaY.DrawString(str, Font, New SolidBrush(ColorFromOle(sGraph(index).lColor)), CSng(FontWidth), CSng(FontStart))
+                            gpicScalaY.DrawString(str, Font, br, CSng(FontWidth), CSng(FontStart))
+                            End Using
 
                             If Definitionen.bRecorderAnimation Then
                                 str = GetRecorderParamFormat(index, .fMinValue)
