@@ -201,7 +201,10 @@ Partial Friend Class frmGraphX
 		End If
 
 		Dim iLast As Integer
-		sPar = Split(sListBuffer, vbCrLf)
+		sPar = sListBuffer.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+		If UBound(sPar) < 0 Then
+			Exit Sub
+		End If
 		iLast = 1
 		For id = iLine + 1 To wMaxGraph
 			If iLast > UBound(sPar) Then
