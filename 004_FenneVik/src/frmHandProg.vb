@@ -24,6 +24,9 @@ Friend Class frmHandProg
 		' Only a return of -1 from the load dialog starts programming.
 		If wGlobalReturnValue = -1 Then
 			Call ProgrammToGovernor(0)
+		Else
+			MyBase.Show()
+			Exit Sub
 		End If
 		
 		Select Case sWaiting.wReturnValue
