@@ -413,10 +413,10 @@ Partial Friend Class frmHardwareIdentification
         With oTextBox
             Select Case e.KeyCode
                 Case System.Windows.Forms.Keys.Up
-                    ' The parse only checks that the text is numeric; the value itself comes from
-                    ' Convert.ToInt32 on the next line. If the text is not numeric, the key is not
+                    ' The parse only checks that the text is a whole number; the value itself comes
+                    ' from Convert.ToInt32 on the next line. If it is not, the key is not
                     ' marked handled and the box is reset to lMin.
-                    If Double.TryParse(.Text, 32&) Then
+                    If Integer.TryParse(.Text, i) Then
                         i = Convert.ToInt32(.Text)
                         e.Handled = True
                         ' Ctrl steps by 100 and Shift by 10, and both stop at lMax. A plain Up
@@ -447,8 +447,8 @@ Partial Friend Class frmHardwareIdentification
                     .SelectionStart = wLen
                 Case System.Windows.Forms.Keys.Down
                     ' This mirrors Up. Ctrl and Shift stop at lMin, a plain Down wraps from lMin
-                    ' to lMax, and non-numeric text is set to lMax.
-                    If Double.TryParse(.Text, 32&) Then
+                    ' to lMax, and any other text is set to lMax.
+                    If Integer.TryParse(.Text, i) Then
                         i = Convert.ToInt32(.Text)
                         e.Handled = True
                         If e.Control = True Then
@@ -584,8 +584,9 @@ Partial Friend Class frmHardwareIdentification
                 .SelectAll()
                 .Focus()
             Else
+                Err.Clear()
                 lValue = .Text
-                If (lValue < lMin Or lValue > lMax) Then
+                If (Err.Number <> 0 Or lValue < lMin Or lValue > lMax) Then
                     lblStatus.Text = sLanguage(692) & ": " & sLanguage(369) & lMin & "; " & sLanguage(370) & lMax
                     .SelectAll()
                     .Focus()
