@@ -29,6 +29,8 @@ Partial Friend Class frmHardwareIdentification
 
     ' work with a temp copy to allow cancel
     sHWIdentTemp = sHWIdent
+    sHWIdentTemp.lSerialPart = sHWIdent.lSerialPart.Clone()
+    sHWIdentTemp.sHWConfigResList.lValueList = sHWIdent.sHWConfigResList.lValueList.Clone()
 
     If Not CheckValue(txtSerialDate.Item(0), 0, 99) Then
       Exit Sub
@@ -295,6 +297,7 @@ Partial Friend Class frmHardwareIdentification
 
     ' MAC address
     If sHWIdentTemp.bMacAdressAvailable = True Then
+      sHWIdentTemp.bMacAddress = sHWIdent.bMacAddress.Clone()
       ' Each entry of sMacAddress is split on "-" into six hex pairs, and each pair fills one byte
       ' of row nIndex. Val with the "&H" prefix parses the pair as hex, so "1A" gives 26.
       For nIndex = 0 To UBound(sMacAddress)
