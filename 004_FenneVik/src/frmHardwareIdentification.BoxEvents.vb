@@ -400,7 +400,8 @@ Partial Friend Class frmHardwareIdentification
 							' Splitten an den Bindestrichen vor dem Leerzeichen
 							Dim parr() As String = Split(sarr(0), "-")
 							' Splitten am Schrägstrich nach dem Leerzeichen
-							Dim darr() As String = Split(sarr(2), "/")
+							Dim darr() As String = Split(If(sarr.Length > 2, sarr(2), ""), "/")
+							If parr.Length >= 4 AndAlso darr.Length >= 2 Then
 
 							' PPS-Nr.
 							txtPPS(0).Text = parr(0)
@@ -423,6 +424,7 @@ Partial Friend Class frmHardwareIdentification
 							' nachgestellten 0 immer füllen
 							' alle vorderen Werte aus dem gescanntem Code übernehmen
 							txtBoard(2).Text = RightString("000000" & darr(1), 6)
+							End If
 
 							txtBarcode.Text = ""
 
