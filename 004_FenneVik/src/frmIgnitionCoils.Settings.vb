@@ -148,6 +148,7 @@ Partial Friend Class frmIgnitionCoils
                     If Not IsRequiredParametersExist() Then
                         NORROLIXMsgBox(sLanguage(532), MsgBoxStyle.Exclamation, "FenneVik", -1)
                         Me.Close()
+                        Exit Sub
                     End If
 
                     ClearCharts()
