@@ -311,7 +311,8 @@ Partial Friend Class frmIgnitionCoils
     Private Sub tmrIgnitionCoils_Tick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles tmrIgnitionCoils.Tick
         If bOnline Then
             If bPictureUpdate Then
-                If (Not bSetReady) Then MakeParameterSet()
+                If (Not bSetReady) Then bSetReady = MakeParameterSet()
+                If (Not bSetReady) Then Exit Sub
 
                 ' Executed before ShowAdvancedValues and ReadAktualCylInfo, which read their
                 ' values from sParams.
@@ -429,7 +430,7 @@ Partial Friend Class frmIgnitionCoils
 
             End If
 
-            SetTextByFormat(txtRangeMin, lData) 'устанавливаем значение в TextBox
+            SetTextByFormat(txtRangeMin, fDiagramRange(2)) 'устанавливаем значение в TextBox
 
             'автоселект
             txtRangeMin.SelectAll()
