@@ -336,7 +336,6 @@ Partial Friend Class frmMVC
                 fraBorders.Text = sLanguage(250)
             End If
 
-            fraBorders.Text = sLanguage(250)
             lblMin.Text = sLanguage(369)
             lblMax.Text = sLanguage(370)
             fraCorr.Text = sLanguage(1111) '"Correctur"
