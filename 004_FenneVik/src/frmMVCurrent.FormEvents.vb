@@ -361,9 +361,8 @@ Partial Friend Class frmMVCurrent
         Dim Index As Short = txtMax.GetIndex(eventSender)
 
         ' Entering by keyboard selects all at once. When entering by mouse, Tag stays False so
-        ' MouseUp does the select-all after the click. Unlike the Min and Adjust boxes, this one
-        ' also selects all on a mouse entry that has no selection.
-        If System.Windows.Forms.Control.MouseButtons = 0 Or txtMax(Index).SelectionLength = 0 Then
+        ' MouseUp does the select-all after the click, as in the Min and Adjust boxes.
+        If System.Windows.Forms.Control.MouseButtons = 0 Then
 
             txtMax(Index).SelectAll()
             txtMax(Index).Tag = True
