@@ -554,6 +554,9 @@ Partial Friend Class frmMVCurrent
 
         ' generate document
         oPrnDoc.Generate()
+
+        g.Dispose()
+        prevCtrl.Dispose()
     End Sub
 
     Private Sub chaGraph_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles chaGraph.Resize
