@@ -49,7 +49,10 @@ Partial Public Class frmMain
                 frm.Close()
                 ' When the user cancels closing a prompting form, none of the remaining shutdown
                 ' steps run.
-                If DirectCast(frm, HwParameters.BasicForm).bCloseCanceling Then Return
+                If DirectCast(frm, HwParameters.BasicForm).bCloseCanceling Then
+                    e.Cancel = True
+                    Return
+                End If
             Next
             If Not Kommunikation.bRefOrWorkPage Then
                 ' A result of 2 keeps the main window open. Any other result clears the changed
@@ -71,7 +74,10 @@ Partial Public Class frmMain
                 If frm.Tag IsNot Nothing AndAlso CInt(frm.Tag) < Definitionen.frmLvwListe.Length AndAlso Not Definitionen.bProgramEnd Then Definitionen.bProgramEnd = True
                 frm.Close()
                 ' A cancelled close of a child form stops shutdown here.
-                If TypeOf frm Is HwParameters.BasicForm AndAlso DirectCast(frm, HwParameters.BasicForm).bCloseCanceling Then Return
+                If TypeOf frm Is HwParameters.BasicForm AndAlso DirectCast(frm, HwParameters.BasicForm).bCloseCanceling Then
+                    e.Cancel = True
+                    Return
+                End If
             Next
             For Each frm In lstCloseForms
                 frm.Close()
