@@ -141,10 +141,10 @@ Partial Public Class frmMain
 
             Case Keys.Up
                 If e.Control = True Then
-                    ' Ctrl+Up jumps to the next hundred. CInt rounds the quotient to the nearest
-                    ' whole number, so 1234 gives 12 * 100 + 100 - 1 = 1299, and the search then
+                    ' Ctrl+Up jumps to the next hundred. Integer division drops the last two
+                    ' digits, so 1234 gives 12 * 100 + 100 - 1 = 1299, and the search then
                     ' continues upward from there.
-                    lSelectedNumber = CInt(lSelectedNumber / 100) * 100 + 100 - 1
+                    lSelectedNumber = (lSelectedNumber \ 100) * 100 + 100 - 1
                 End If
                 lSelectedNumber = SearchNextNumber(lSelectedNumber, True, True, 1)
                 txtParaNummer.Text = CStr(lSelectedNumber)
@@ -159,7 +159,7 @@ Partial Public Class frmMain
                     ' Ctrl+Down jumps to the previous hundred. For 1234 this gives 12 * 100 - 100
                     ' + 1 = 1101, which SearchNextNumber then uses as the base for a downward
                     ' search.
-                    lSelectedNumber = CInt(lSelectedNumber / 100) * 100 - 100 + 1
+                    lSelectedNumber = (lSelectedNumber \ 100) * 100 - 100 + 1
                 End If
                 lSelectedNumber = SearchNextNumber(lSelectedNumber, False, True, 1)
 
