@@ -151,7 +151,7 @@ Partial Public Class frmMain
     Private Sub SetProgrammIcon()
 
         Select Case wDefComm
-            Case eComType.eCAN1
+            Case eComType.eCAN1, eComType.eCAN2
                 Me.Icon = My.Resources.fennevik_can
             Case eComType.eUDP
                 If bUDPComm_Remote Then
@@ -310,7 +310,7 @@ Partial Public Class frmMain
 
         ' All four items are cleared above, so at most one of them stays checked.
         Select Case wDefComm
-            Case eComType.eCAN1
+            Case eComType.eCAN1, eComType.eCAN2
                 mnuCan.Checked = True
             Case eComType.eUDP
                 If bUDPComm_Remote Then
