@@ -1364,7 +1364,7 @@ Partial Class frmMain
         '
         Me.MenuGrafik.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.MenuItemGrafikT, Me.MenuItemGrafikX, Me.MenuItemGrafikRecordViewer, Me.MenuItemGrafikOscilloscope, Me.MenuItemGrafikEmpty1, Me.MenuItemCurve, Me.MenuItemMap, Me.MenuItemGrafikEmpty2, Me.MenuItemMeasCurve, Me.MenuItemMeasMap, Me.MenuItemGrafikEmpty3, Me.MenuItemOverview, Me.MenuItemMVC, Me.MenuItemTheseus, Me.MenuItemVCP, Me.MenuItemCrankSpeed, Me.MenuItemPickupOscilloscope, Me.MenuItemGetRecordedData, Me.MenuItemMVCurrent, Me.MenuItemDashboard, Me.MenuItemIgnitionCoils})
         Me.MenuGrafik.Name = "MenuGrafik"
-        Me.MenuGrafik.ShortcutKeys = System.Windows.Forms.Keys.F8
+        Me.MenuGrafik.ShortcutKeys = System.Windows.Forms.Keys.None
         Me.MenuGrafik.Size = New System.Drawing.Size(47, 20)
         Me.MenuGrafik.Text = "Grafik"
         '
