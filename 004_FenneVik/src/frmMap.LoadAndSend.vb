@@ -458,9 +458,9 @@ Partial Friend Class frmMap
           Next x
         End If
       Next y
-      ' In the Y branch, the last Y value is reset only when Z may be changed.
+      ' In the Y branch, the last Y value is reset to its default, and the last Z row only when Z may be changed.
+      fMapValue(wMapIndex).Y(sMap(wMapIndex).sMaxParCount.Y) = fMapValue(wMapIndex).fYDefaultValue
       If sMap(wMapIndex).bChangeZAllowed Then
-        fMapValue(wMapIndex).Y(sMap(wMapIndex).sMaxParCount.Y) = fMapValue(wMapIndex).fYDefaultValue
         For x = 0 To sMap(wMapIndex).sMaxParCount.X
           fMapValue(wMapIndex).Z(x, sMap(wMapIndex).sMaxParCount.Y) = sMap(wMapIndex).fDefault
         Next x
@@ -508,7 +508,7 @@ Partial Friend Class frmMap
 #End Region
 #Region "--- Frische ... ------------------------------------------------------------------------"
   Private Sub CheckShowCurrentPoint()
-    If ((sMap(wMapIndex).sMeasParam.X And sMap(wMapIndex).sMeasParam.Y) <> 0) Then
+    If (sMap(wMapIndex).sMeasParam.X <> 0) AndAlso (sMap(wMapIndex).sMeasParam.Y <> 0) Then
       bShowCurrentPointPossible = True
       ' If there is no Z measurement parameter, or the tool is offline, interpolation is forced on
       ' and locked.
