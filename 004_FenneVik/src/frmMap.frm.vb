@@ -365,8 +365,11 @@ Partial Friend Class frmMap
 
             ' Rendering runs between CommChangeTimeOut(False) and CommChangeTimeOut(True).
             CommChangeTimeOut(False)
-            RenderReport(New System.Drawing.Printing.PrinterSettings, prevMap)
-            CommChangeTimeOut(True)
+            Try
+                RenderReport(New System.Drawing.Printing.PrinterSettings, prevMap)
+            Finally
+                CommChangeTimeOut(True)
+            End Try
             prntMap = New frmPrint(prevMap, 2, 2, ": " & cmbMap.SelectedItem.ToString())
             ShowModalWindow(prntMap)
         Catch ex As Exception
