@@ -54,12 +54,15 @@ Friend Class frmMemory
 						lLength = 0
 					Else
 						'Not supported yet
+						Exit Do
 					End If
 				Else
 					If (Kommunikation.CommReadMemory(lAddress, lSize, wMode)) Then
 						sBuffer = sBuffer & Kommunikation.sInBuffer
 						lLength = lLength - lSize
 						lAddress = lAddress + lSize
+					Else
+						Exit Do
 					End If
 
 				End If
@@ -291,6 +294,10 @@ Friend Class frmMemory
 
                     Next i
 
+                    If k > 0 Then
+                        lstMemory.Items.Add(sStringToPrint & sVerticalText)
+                    End If
+
                     Definitionen.LockWindowUpdate(0)
 
                 Else
@@ -340,11 +347,11 @@ Friend Class frmMemory
 			If AS_module.LeftString(sText, 2) = "0x" Then
 				' The trailing "&" makes Val read the hex as a Long, e.g. "0x1A2B" becomes &H1A2B&
 				' = 6699.
-				iAdress = CInt(Val("&H" & AS_module.RightString(sText, Len(sText) - 2) & "&"))
+				iAdress = ToAddress(Val("&H" & AS_module.RightString(sText, Len(sText) - 2) & "&"))
 			Else
 				' Without a "0x" prefix the text is read as decimal; Val stops at the first
 				' non-digit, so "Text1" gives 0.
-				iAdress = CInt(Val(sText))
+				iAdress = ToAddress(Val(sText))
 			End If
 			
 			' The address is shown again as 8 hex digits, e.g. 6699 becomes "0x00001A2B".
@@ -369,6 +376,12 @@ Friend Class frmMemory
 	Private Sub txtAddress_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtAddress.Leave
 		txtAddress_KeyPress(txtAddress, New System.Windows.Forms.KeyPressEventArgs(Chr(13)))
 	End Sub
+	
+	' Keeps the low 32 bits of the value as a signed Integer, so addresses from 0x80000000 up fit.
+	Private Function ToAddress(ByVal dValue As Double) As Integer
+		Dim lValue As Long = CLng(dValue - System.Math.Floor(dValue / 4294967296.0) * 4294967296.0)
+		Return BitConverter.ToInt32(BitConverter.GetBytes(lValue), 0)
+	End Function
 	
 	Private Sub cmdCopy_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCopy.Click
 		Dim i As Integer
