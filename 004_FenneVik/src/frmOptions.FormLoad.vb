@@ -707,10 +707,11 @@ Partial Friend Class frmOptions
     Private Sub cmbLevel_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cmbLevel.KeyPress
         ' Convert.ToByte throws for a character above 255. The Catch then shows the exception and
         ' the key goes through unchanged.
-        Dim KeyAscii As Short = Convert.ToByte(eventArgs.KeyChar)
+        Dim KeyAscii As Short
         Dim wTemp As Integer
 
         Try
+            KeyAscii = Convert.ToByte(eventArgs.KeyChar)
             ' Enter clamps the typed level to 1 to GetMaxLevel and selects it. Example: max 3 and
             ' "7" give index 2; "0" gives index 0.
             If KeyAscii = System.Windows.Forms.Keys.Return Then
