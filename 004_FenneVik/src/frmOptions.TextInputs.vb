@@ -228,7 +228,7 @@ Partial Friend Class frmOptions
 
                 ' Standard identifiers are 11 bit (max 7FF) and extended ones 29 bit (max
                 ' 1FFFFFFF). A value over the limit falls back to the last accepted value in Tag.
-                If (chkExtendedID.CheckState = System.Windows.Forms.CheckState.Unchecked And egn > &H7FF) Or (chkExtendedID.CheckState = System.Windows.Forms.CheckState.Checked And egn > &H1FFFFFFF) Then
+                If (chkExtendedID.CheckState = System.Windows.Forms.CheckState.Unchecked And egn > &H7FF) Or (chkExtendedID.CheckState = System.Windows.Forms.CheckState.Checked And egn > &H1FFFFFFF) Or egn < 0 Then
                     egn = Int32.Parse(txtIdentifier(Index).Tag.ToString.Trim(), NumberStyles.HexNumber)
                 End If
 
@@ -265,7 +265,8 @@ Partial Friend Class frmOptions
 
         Try
 
-            txtIdentifier_KeyPress(txtIdentifier(Index), New System.Windows.Forms.KeyPressEventArgs(CChar(Chr(0))))
+            ' An emptied box is restored as Escape does; other text is committed as Enter does.
+            txtIdentifier_KeyPress(txtIdentifier(Index), New System.Windows.Forms.KeyPressEventArgs(CChar(Chr(If(txtIdentifier(Index).Text = "", 27, 13)))))
 
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
@@ -527,13 +528,17 @@ Partial Friend Class frmOptions
     End Sub
     'KeyPress Handling
     Private Sub txtUDPRemotePort_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        If AscW(e.KeyChar) > 255 Then
+            e.Handled = True
+            Exit Sub
+        End If
         Dim KeyAscii As Short = Convert.ToByte(e.KeyChar)
         Dim Index As Short = txtUDPRemotePort.GetIndex(sender)
         Dim lNewValue As Integer
 
         If KeyAscii = System.Windows.Forms.Keys.Return Then
             KeyAscii = 0
-            lNewValue = Convert.ToInt32(txtUDPRemotePort(Index).Text)
+            If Not Int32.TryParse(txtUDPRemotePort(Index).Text, lNewValue) Then lNewValue = 0
             ' Ports below 1000 or above 65535 are replaced, with the saved Tag value passed to
             ' CheckValueLimit as the fallback.
             CheckValueLimit(lNewValue, 1000, 65535, Convert.ToInt32(txtUDPRemotePort(Index).Tag))
