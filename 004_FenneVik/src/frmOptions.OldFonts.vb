@@ -4,15 +4,20 @@ Partial Friend Class frmOptions
 	'bNewFont is TRUE when font is changed
 
     Private Sub txtUDPLocalPort_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        ' Convert.ToByte raises an exception for characters above code 255, so only single-byte
+        ' Characters above code 255 are ignored, so only single-byte
         ' keys get through.
+        If AscW(e.KeyChar) > 255 Then
+            e.Handled = True
+            Exit Sub
+        End If
         Dim KeyAscii As Short = Convert.ToByte(e.KeyChar)
         Dim Index As Short = txtUDPLocalPort.GetIndex(sender)
 
         If KeyAscii = System.Windows.Forms.Keys.Enter Then
             ' A zero key code marks the Enter as handled, so it is not passed on to the box.
             KeyAscii = 0
-            Dim lValue As Integer = Convert.ToInt32(txtUDPLocalPort(Index).Text)
+            Dim lValue As Integer = 0
+            Integer.TryParse(txtUDPLocalPort(Index).Text, lValue)
             'check if the entered value is more then max.allowed
             If lValue <> 0 Then CheckValueLimit(lValue, 1000, 65535, Convert.ToInt32(txtUDPLocalPort(Index).Tag))
             ' Writing the parsed number back drops leading zeros, e.g. "01234" becomes "1234".
