@@ -282,6 +282,7 @@ Friend Class frmPLC_Editor
       ' Only a successful send marks the online parameters as changed.
       bParamsOnlineChanged = True
     End If
+    Return sWaiting.wReturnValue <> 0
   End Function 'SendPlcCodeToDecive
 
   Protected Overrides Sub PreparePlcInfoForExport()
@@ -334,7 +335,7 @@ Friend Class frmPLC_Editor
         .CheckFileExists = True
         .CheckPathExists = True
         .ShowReadOnly = False
-        .DefaultExt = "plc"
+        If .FilterIndex <> 2 Then .DefaultExt = "plc"
         .Title = sLanguage(1924).Replace("zzz", sLanguage(2330))
 
         ' The dialog repeats until a file passes the checksum or the user cancels. A rejected file
@@ -418,7 +419,7 @@ Friend Class frmPLC_Editor
   Protected Overrides Function ExtractPlcCodeFromFile(sfileName As String) As LoadedFileInfo
     ' Any extension containing "plc" goes to the base reader. Other files are parsed here from the
     ' GetPLCInfo fields 0 and 1 and the [SW] entry.
-    If System.IO.Path.GetExtension(sfileName).Contains("plc") Then
+    If System.IO.Path.GetExtension(sfileName).ToLowerInvariant().Contains("plc") Then
       Return MyBase.ExtractPlcCodeFromFile(sfileName)
     End If
 
