@@ -362,7 +362,7 @@ Friend Class frmParamDescription
                         ' cache, because linked parameters show only the English text.
                         ds = sDescriptionDict(lDescriptionID)
                         sDescriptionDict.Remove(lDescriptionID)
-                        ds.sEnglish = flxDescription.Rows(e.Row)("English")
+                        ds.sEnglish = If(IsDBNull(flxDescription.Rows(e.Row)("English")), "", flxDescription.Rows(e.Row)("English"))
                         sDescriptionDict.Add(lDescriptionID, ds)
 
                         ' Every parameter linked to this description gets its shown text rebuilt
@@ -443,7 +443,7 @@ Friend Class frmParamDescription
                 If Not IsDBNull(flxDescription(e.Row, flxDescription.Cols("Check").Index)) AndAlso flxDescription(e.Row, flxDescription.Cols("Check").Index) = 1 Then
                     e.Cancel = True
                 Else
-                    sEditText = flxDescription(e.Row, e.Col)
+                    sEditText = If(IsDBNull(flxDescription(e.Row, e.Col)), "", flxDescription(e.Row, e.Col))
                 End If
             End If
         End If
@@ -530,6 +530,7 @@ Friend Class frmParamDescription
         If NORROLIXMsgBox(sMessage, MsgBoxStyle.Exclamation + MsgBoxStyle.YesNo, "Delete Descriptions", Me.Handle.ToInt32) = MsgBoxResult.Yes Then
             sList.Sort()
             For i = sList.Count - 1 To 0 Step -1
+                sDescriptionDict.Remove(flxDescription.Rows(sList(i))("ID"))
                 flxDescription.RemoveItem(sList(i))
             Next
             UpdateParamsText(False)
@@ -586,7 +587,7 @@ Friend Class frmParamDescription
 
 
     Private Sub cmdImportFromCSV_Click(sender As Object, e As EventArgs) Handles cmdImportFromCSV.Click
-        Dim sfile As IO.StreamReader
+        Dim sfile As IO.StreamReader = Nothing
         Dim sLine As String
         Dim sValues() As String = Nothing
         Dim dr As DialogResult
@@ -693,6 +694,7 @@ Friend Class frmParamDescription
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally
+            If sfile IsNot Nothing Then sfile.Close()
         End Try
     End Sub
 
@@ -722,7 +724,7 @@ Friend Class frmParamDescription
 
         For Each r As Row In flxParams.Rows.Selected
             r("DescriptionID") = dwID
-            r("Description") = sDescriptionDict(dwID).sEnglish
+            r("Description") = ReplaceDescription(sDescriptionDict(dwID).sEnglish, r("Name"))
         Next
         UpdateParamsText(False)
     End Sub
@@ -946,7 +948,7 @@ Friend Class frmParamDescription
             If e.Delta > 0 Then
                 flxParams.Font = New Drawing.Font(flxParams.Font.FontFamily, flxParams.Font.Size + 1)
                 flxDescription.Font = New Drawing.Font(flxDescription.Font.FontFamily, flxDescription.Font.Size + 1)
-            Else
+            ElseIf flxParams.Font.Size > 1 AndAlso flxDescription.Font.Size > 1 Then
                 flxParams.Font = New Drawing.Font(flxParams.Font.FontFamily, flxParams.Font.Size - 1)
                 flxDescription.Font = New Drawing.Font(flxDescription.Font.FontFamily, flxDescription.Font.Size - 1)
             End If
@@ -1007,7 +1009,7 @@ Friend Class frmParamDescription
         Static lReviewedCount As Long
 
         If bWithUsedDescriptions Then
-            lUsedCount = dtParams.DefaultView.ToTable(True, "DescriptionID").Rows.Count
+            lUsedCount = dtParams.DefaultView.ToTable(True, "DescriptionID").Select("DescriptionID > 0").Count
             ' A parameter counts as cross-referenced only when its DescriptionID is greater than
             ' 0, so null and 0 both mean unlinked.
             lCrossRefCount = dtParams.Select("DescriptionID > 0").Count
@@ -1042,7 +1044,7 @@ Friend Class frmParamDescription
                     e.Cancel = True
             End Select
         End If
-        If IsFormOpen(gfrmFindReplaceDescription) Then gfrmFindReplaceDescription.Close()
+        If Not e.Cancel AndAlso IsFormOpen(gfrmFindReplaceDescription) Then gfrmFindReplaceDescription.Close()
     End Sub
 
     Private Sub flxDescription_SelChange(sender As Object, e As EventArgs) Handles flxDescription.SelChange
@@ -1056,7 +1058,7 @@ Friend Class frmParamDescription
         lRevision = 0
         Try
             If bRevisionExists Then
-                Dim sqlConn As New SQLiteConnection(String.Format("Data Source = {0}", Replace("\\fileserver.example\share\FenneVik2000\Hilfe\Params.sqlite", "\", "/")))
+                Using sqlConn As New SQLiteConnection(String.Format("Data Source = {0}", Replace("\\fileserver.example\share\FenneVik2000\Hilfe\Params.sqlite", "\", "/")))
                 sqlConn.Open()
                 Using cmd As SQLiteCommand = sqlConn.CreateCommand()
 
@@ -1064,7 +1066,7 @@ Friend Class frmParamDescription
                     ' The value comes from the first row of ActiveUserName.
                     lRevision = cmd.ExecuteScalar()
                 End Using
-                sqlConn.Close()
+                End Using
             End If
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
