@@ -725,7 +725,7 @@ Partial Friend Class frmParamLoad
             For iCnt = 0 To 3
 				oGrid = Me.Controls("FlxGrid_" & iCnt)
 				For lRow = 1 To oGrid.Rows.Count - 1
-                    If oGrid.Rows(lRow).UserData IsNot Nothing Then
+                    If oGrid.Rows(lRow).UserData IsNot Nothing AndAlso CInt(oGrid.Rows(lRow).UserData) <> -1 Then
                         ' UserData is used as a position in sListPar. Rows without UserData are
                         ' skipped.
                         oGrid(lRow, 2) = GetParamFormat(sListPar(oGrid.Rows(lRow).UserData).lIndex, sListPar(oGrid.Rows(lRow).UserData).fValue, True)
