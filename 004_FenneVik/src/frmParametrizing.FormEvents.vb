@@ -143,7 +143,10 @@ Partial Friend Class frmParametrizing
 			If WindowState = FormWindowState.Maximized Then
 				' A maximized form cannot widen, so the split is made inside the current client
 				' width.
-				SplitFrameMain.Width = ClientSize.Width - iParamListWidth
+				If iParamListWidth = 0 Then
+					iParamListWidth = CInt(SplitFrameMain.Width / 2)
+				End If
+				SplitFrameMain.Width = ClientSize.Width - iParamListWidth - SplitFramesContainer.SplitterWidth
 			Else
 				' On first opening there is no remembered width, so half the main frame is used.
 				' For example, 600 becomes 300.
