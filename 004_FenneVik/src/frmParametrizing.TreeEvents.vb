@@ -135,10 +135,10 @@ Partial Friend Class frmParametrizing
                     NodeClick(wParamTree, nNodeClicked)
                 End If
             End If
-        Catch exc As UnauthorizedAccessException
+        Catch exc As Exception When TypeOf exc Is UnauthorizedAccessException OrElse TypeOf exc Is IOException
             NORROLIXMsgBox(strErr, vbExclamation + vbOKOnly, "FenneVik", -1)
             ' Undoes the grey marking set in the Delete key handler. Exceptions other than
-            ' UnauthorizedAccessException are not caught here.
+            ' UnauthorizedAccessException and IOException are not caught here.
             nNode.BackColor = Color.White
         End Try
     End Sub
@@ -391,7 +391,7 @@ Partial Friend Class frmParametrizing
                     ElseIf .Tag IsNot Nothing Then
                         If EquallyOfAny(.Tag.ToString, {"norrolix", "crv", "crvT"}) Then
                             strErr = sLanguage(1795)
-                        ElseIf StartsWithOfAny(nNodeClicked.Tag.ToString, {"map", "curve", "sensor"}) Then
+                        ElseIf StartsWithOfAny(.Tag.ToString, {"map", "curve", "sensor"}) Then
                             strErr = sLanguage(868)
                         Else
                             strErr = sLanguage(872)
@@ -425,7 +425,7 @@ Partial Friend Class frmParametrizing
     End Sub
 
     Private Sub treeParametrizing_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
-        Dim KeyAscii As Short = Convert.ToByte(eventArgs.KeyChar)
+        Dim KeyAscii As Integer = AscW(eventArgs.KeyChar)
         Dim nNodeTreeIndex As Short = treeParametrizing.GetIndex(eventSender)
 
         ' Enter behaves like a double-click on the selected node.
@@ -486,7 +486,7 @@ Partial Friend Class frmParametrizing
                     If sTestPerson <> "" Then
                         nLengthCommonPath = sTestPerson.LastIndexOf(Convert.ToChar(92))
                         ' if the path ends with a backslash, delete the last backslash
-                        If nLengthCommonPath = sTestPerson.Length Then sTestPerson = MidString(sTestPerson, 0, nLengthCommonPath - 1)
+                        If nLengthCommonPath = sTestPerson.Length - 1 Then sTestPerson = sTestPerson.Substring(0, nLengthCommonPath)
 
                         cmbParamList.Items.Add(sTestPerson)
                     End If
