@@ -396,7 +396,7 @@ Partial Friend Class frmParametrizing
                 If Not nNodeDeleted.Tag Is Nothing Then
                     If EquallyOfAny(nNodeDeleted.Tag.ToString, {"norrolix", "crv", "crvT"}) Then
                         sMessage = sLanguage(1795)
-                    ElseIf StartsWithOfAny(nNodeClicked.Tag.ToString, {"map", "curve", "sensor"}) Then
+                    ElseIf StartsWithOfAny(nNodeDeleted.Tag.ToString, {"map", "curve", "sensor"}) Then
                         sMessage = sLanguage(868)
                     Else
                         sMessage = sLanguage(872)
