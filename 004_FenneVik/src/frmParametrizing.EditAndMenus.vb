@@ -182,7 +182,7 @@ Partial Class frmParametrizing
                         ' The caret is pulled back before the key is processed, so Right lands at
                         ' the end of the text instead of past it. One character needs a collapsed
                         ' selection at the start for the same effect.
-                        If ctlTxt.TextLength = 1 Then
+                        If ctlTxt.TextLength <= 1 Then
                             ctlTxt.Select(0, 0)
                         ElseIf ctlTxt.SelectionStart >= ctlTxt.TextLength Then
                             ctlTxt.SelectionStart -= 1
