@@ -407,9 +407,10 @@ Partial Friend Class frmParametrizing
         ' Beschreibung: QueryContinueDrag-Event .
         ' **********************************************************************************
 
+        If e.Action = DragAction.Cancel Then tmrDragDrop.Enabled = False
         If e.Action = DragAction.Drop Then
-            ' This stops the timer started when the drag began. Without the drop check it would
-            ' keep running after a cancelled drag.
+            ' This stops the timer started when the drag began. A cancelled drag stops it in the
+            ' line above.
             tmrDragDrop.Enabled = False
             ' bInOutTreeview is set by DragOver on the tree and cleared by DragLeave, so False
             ' means the rows were dropped outside the tree. In that case the selection returns to
@@ -616,8 +617,9 @@ Partial Friend Class frmParametrizing
                     If Not Liste.GetCellStyle(lGridRow, lGridCol) Is Nothing Then
 
                         If Liste.GetCellStyle(lGridRow, lGridCol).Name = "csCombo" Then
+                            If Liste.Editor Is Nothing Then Liste.StartEditing()
                             Dim sevCombo As ComboBox = CType(Liste.Editor, ComboBox)
-                            sevCombo.DroppedDown = True
+                            If sevCombo IsNot Nothing Then sevCombo.DroppedDown = True
                         End If
 
                     End If
@@ -640,7 +642,7 @@ Partial Friend Class frmParametrizing
             End If
 
             If bFormIsLoaded = True Then
-                If e.NewRange.r1 > .Rows.Fixed And e.NewRange.r1 < .Rows.Count Then
+                If e.NewRange.r1 >= .Rows.Fixed And e.NewRange.r1 < .Rows.Count Then
 
                     ' Once the form is loaded, the cursor cannot move onto rows that carry no
                     ' parameter index in UserData.
