@@ -109,11 +109,11 @@ Partial Friend Class frmParametrizing
 
         ' Selections made while the form is loading are ignored.
         If bFormIsLoaded Then
-            ' A vanished folder refreshes the path list and removes that entry before the switch
-            ' below.
+            ' A vanished folder refreshes the path list and removes that entry without a switch.
             If Not Files.CheckTask(Function() Directory.Exists(s)) Then
                 CustomerPathListRefresh()
                 CustomerPathRemove()
+                Exit Sub
             End If
 
             ' Rebuilding runs only on a real folder change. The tree is sorted after
@@ -180,7 +180,7 @@ Partial Friend Class frmParametrizing
             oGrid.Cols(1).Filter = Params.CreateFilter(sTextForSearch)
         Else
             oGrid.Cols(1).Filter = Nothing
-            CheckVisibilityListRows(Nothing, False)
+            CheckVisibilityListRows(oGrid, False)
             Params.SetZebraColor(oGrid)
         End If
     End Sub
