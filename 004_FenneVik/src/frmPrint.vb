@@ -34,10 +34,10 @@ Friend Class frmPrint
         End Get
         Set(value As String)
             ' Callers must not assign Nothing, because Length would throw. Text longer than the
-            ' limit is cut to its first lMaxLenghtDescription - 1 characters, so 200 characters at
-            ' a limit of 150 keep 149.
+            ' limit is cut to its first lMaxLenghtDescription characters, so 200 characters at
+            ' a limit of 150 keep 150.
             If value.Length > lMaxLenghtDescription Then
-                Description = value.Substring(0, lMaxLenghtDescription - 1)
+                Description = value.Substring(0, lMaxLenghtDescription)
             Else
                 Description = value
             End If
@@ -179,8 +179,9 @@ Friend Class frmPrint
         For nr = 0 To Drawing.Printing.PrinterSettings.InstalledPrinters.Count - 1
             tlsCmb.Items.Add(Drawing.Printing.PrinterSettings.InstalledPrinters(nr))
             ' The combo grows to the widest installed printer name plus 5 pixels.
-            tlsCmb.Width = CInt(Math.Max(CSng(tlsCmb.Width), Me.CreateGraphics().MeasureString(tlsCmb.Items(nr).ToString(), tlsCmb.Font).Width + 5))
+            tlsCmb.Width = CInt(Math.Max(CSng(tlsCmb.Width), oGraph.MeasureString(tlsCmb.Items(nr).ToString(), tlsCmb.Font).Width + 5))
         Next nr
+        oGraph.Dispose()
 
         tlsCmb.DropDownStyle = ComboBoxStyle.DropDownList
         ' The default printer is shown before the handler is attached, so no SelectedIndexChanged
@@ -664,6 +665,7 @@ Friend Class frmPrint
         If Frm.ShowDialog(sForm) = Windows.Forms.DialogResult.OK Then
             sDescription = TxtBox.Text
         End If
+        Frm.Dispose()
     End Sub
 
     Private Sub TxtBoxInputForm_TextChanged(sender As Object, e As EventArgs)
