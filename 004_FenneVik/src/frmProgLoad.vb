@@ -114,8 +114,7 @@ Friend Class frmProgLoad
     Private Sub cmdBrowse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBrowse.Click
         Try
 
-        Dim frmDummy As New DummyForm
-        Dim CMDialog1 As New System.Windows.Forms.OpenFileDialog
+        Using frmDummy As New DummyForm, CMDialog1 As New System.Windows.Forms.OpenFileDialog
 
         With CMDialog1
             If cmbProgFile.Text = "" Then
@@ -162,6 +161,7 @@ Friend Class frmProgLoad
             SaveiniDialog(frmDummy)
 
         End With
+        End Using
         Catch e As Exception
             GlobalErrorHandler()
         End Try
@@ -500,7 +500,11 @@ Friend Class frmProgLoad
         If KeyAscii = 13 Then
             KeyAscii = 0
             If IsNumeric(txtCode.Text) Then
-                lDownloadCode = CInt(txtCode.Text)
+                Try
+                    lDownloadCode = CInt(txtCode.Text)
+                Catch ex As OverflowException
+                    ' Values outside the integer range keep the previous code.
+                End Try
             End If
             txtCode.Text = CStr(lDownloadCode)
 
