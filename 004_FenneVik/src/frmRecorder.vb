@@ -244,10 +244,13 @@ Partial Friend Class frmRecorder
                 lRecTimeBuffer(wRecTabIndex) = lMaxRecBuffer(wRecTabIndex)
                 ' Lowering SelectedIndex raises this handler again with the clamped value.
                 If lRecTimeBuffer(wRecTabIndex) <= 60 And cmbBufferUnit.SelectedIndex > 0 Then
+                    txtRecTimeBuffer.Text = Trim(lRecTimeBuffer(wRecTabIndex))
                     cmbBufferUnit.SelectedIndex = 0
                 ElseIf lRecTimeBuffer(wRecTabIndex) <= 3600 And cmbBufferUnit.SelectedIndex > 1 Then
+                    txtRecTimeBuffer.Text = Trim(Int(lRecTimeBuffer(wRecTabIndex) / 60))
                     cmbBufferUnit.SelectedIndex = 1
                 ElseIf lRecTimeBuffer(wRecTabIndex) <= 86400 And cmbBufferUnit.SelectedIndex > 2 Then
+                    txtRecTimeBuffer.Text = Trim(Int(lRecTimeBuffer(wRecTabIndex) / 3600))
                     cmbBufferUnit.SelectedIndex = 2
                 End If
             Else
@@ -395,6 +398,9 @@ Partial Friend Class frmRecorder
             bRecorderToggle(Index) = False
             If GetFileExtension(sRecFile(Index).sFileName) <> ".recdb" Then
                 FileClose(wRecFileNumber(Index))
+            ElseIf sDB(Index) IsNot Nothing Then
+                sDB(Index).Close()
+                sDB(Index) = Nothing
             End If
             bRecorderOn(Index) = False
             wRecFileNumber(Index) = 0
@@ -526,7 +532,8 @@ Partial Friend Class frmRecorder
                 End If
                 PrintLine(wRecFileNumber(Index))
             End If
-        Catch
+        Catch ex As System.Exception
+            MessageBox.Show(ex.ToString)
         Finally
             If GetFileExtension(sRecFile(Index).sFileName) <> ".recdb" Then
                 FileClose(wRecFileNumber(Index))
@@ -972,6 +979,7 @@ Partial Friend Class frmRecorder
                 End If
                 sRecFile(i).sPath = GetPath(sRecFileName)
             End If
+            Me.sRecFileName(i) = sRecFile(i).sFileName
             lRecScanRate(i) = GetRegistry(sSection, ("RecScanRate" & i), 0)
             ValueRangeChecking(lRecScanRate(i), 1, 10000, Nothing, Nothing)
 
@@ -1179,6 +1187,7 @@ Partial Friend Class frmRecorder
         ' "test.rec" becomes "test_new.rec". sRecFile is switched to it, so later recordings go to
         ' the new file.
         sRecFile(wRecTabIndex).sFileName = LeftString(sRecFile(wRecTabIndex).sFileName, InStr(1, sRecFile(wRecTabIndex).sFileName, ".") - 1) & "_new.rec"
+        Try
         wTemp = FreeFile()
         FileOpen(wTemp, sOldRecFile, OpenMode.Input, OpenAccess.Read, OpenShare.Default, -1)
         wTemp1 = FreeFile()
@@ -1201,7 +1210,7 @@ Partial Friend Class frmRecorder
                 ' found line through sKey.
                 Write(wTemp1, CInt(RightString(sKey, Len(sKey) - InStr(1, sKey, "="))))
             Else
-                WriteLine(wTemp1, 0)
+                Write(wTemp1, 0)
             End If
             Write(wTemp1, Trim(LeftString(vArray(index), InStr(1, vArray(index), "[") - 2)))
             Write(wTemp1, Trim(Mid(vArray(index), InStr(1, vArray(index), "[") + 1, InStr(1, vArray(index), "]") - InStr(1, vArray(index), "[") - 1)))
@@ -1211,13 +1220,13 @@ Partial Friend Class frmRecorder
                 Write(wTemp1, TextToDouble(sTemp))
             Else
                 sTemp = "0"
-                WriteLine(wTemp1, 0)
+                Write(wTemp1, 0)
             End If
             sKey = "Max" & Trim(index - 1)
             If SearchAndGetString(wTemp2, sKey) Then
                 Write(wTemp1, TextToDouble(RightString(sKey, Len(sKey) - InStr(1, sKey, "="))))
             Else
-                WriteLine(wTemp1, 0)
+                Write(wTemp1, 0)
             End If
             Write(wTemp1, -65535)
             Write(wTemp1, 65535)
@@ -1230,6 +1239,7 @@ Partial Friend Class frmRecorder
                     Case 1 : WriteLine(wTemp1, "0.0")
                     Case 2 : WriteLine(wTemp1, "0.00")
                     Case 3 : WriteLine(wTemp1, "0.000")
+                    Case Else : WriteLine(wTemp1, "")
                 End Select
             Else
                 i = InStr(1, sTemp, ",")
@@ -1238,6 +1248,7 @@ Partial Friend Class frmRecorder
                         Case 1 : WriteLine(wTemp1, "0.0")
                         Case 2 : WriteLine(wTemp1, "0.00")
                         Case 3 : WriteLine(wTemp1, "0.000")
+                        Case Else : WriteLine(wTemp1, "")
                     End Select
                 Else
                     WriteLine(wTemp1, "0")
@@ -1252,7 +1263,7 @@ Partial Friend Class frmRecorder
         ' Startzeitpunkt abarbeiten
         dStartTime = TextToDouble(vArray(0))
         vArray(0) = "0.000"
-        dPaket = 0
+        dPaket = dStartTime
         PrintLine(wTemp1, Join(vArray, vbTab))
         ' Dann das ganze File zeilenweise abarbeiten und neuschreiben
         Do Until EOF(wTemp)
@@ -1278,6 +1289,12 @@ Partial Friend Class frmRecorder
         FileClose(wTemp)
         FileClose(wTemp1)
         FileClose(wTemp2)
+        Catch
+            If wTemp <> 0 Then FileClose(wTemp)
+            If wTemp1 <> 0 Then FileClose(wTemp1)
+            If wTemp2 <> 0 Then FileClose(wTemp2)
+            Throw
+        End Try
         sTemp = sLanguage(540) & vbCrLf 'Alte Aufzeichnung ist konvertiert in
         sTemp = sTemp & sLanguage(541) & " " & sRecFile(wRecTabIndex).sFileName
         MsgBox(sTemp, vbExclamation, sLanguage(542))
@@ -1353,7 +1370,7 @@ Partial Friend Class frmRecorder
                 txtRecTimeBuffer.SelectAll()
                 eventArgs.Handled = True
             End If
-        Catch ex As System.ApplicationException
+        Catch ex As System.OverflowException
             lRecTimeBuffer(wRecTabIndex) = lMaxRecBuffer(wRecTabIndex)
             CheckMaxRecBuffer()
             txtRecTimeBuffer.SelectAll()
@@ -1505,10 +1522,15 @@ CheckFileSizeError:
         End If
     End Function
     Private Function GetNextRecName(ByRef Index As Short) As Boolean
-        ' The numbered name always builds on the base name stored at browse time. Example:
-        ' "recorder1.rec" becomes "recorder1_1.rec", then "recorder1_2.rec". Replace acts on every
-        ' dot in the name.
-        sRecFile(Index).sFileName = Replace(sRecFileName(Index), ".", "_" & wRecFileNo(Index) & ".")
+        ' The numbered name always builds on the base name stored at load or browse time. Example:
+        ' "recorder1.rec" becomes "recorder1_1.rec", then "recorder1_2.rec". The number goes in before
+        ' the name's last dot.
+        Dim iDot As Integer = InStrRev(sRecFileName(Index), ".")
+        If iDot > InStrRev(sRecFileName(Index), "\") Then
+            sRecFile(Index).sFileName = sRecFileName(Index).Substring(0, iDot - 1) & "_" & wRecFileNo(Index) & sRecFileName(Index).Substring(iDot - 1)
+        Else
+            sRecFile(Index).sFileName = sRecFileName(Index)
+        End If
         wRecFileNo(Index) += 1
         Return True
     End Function
