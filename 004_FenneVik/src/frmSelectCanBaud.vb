@@ -83,8 +83,10 @@ Friend Class frmSelectCanBaud
     End Sub
 
     Private Sub picIcon_Paint(sender As Object, e As PaintEventArgs) Handles picIcon.Paint
-        Dim Icon As New Icon(SystemIcons.Exclamation, 40, 40)
-        Dim iconBitmap As Bitmap = Icon.ToBitmap()
-        e.Graphics.DrawImage(iconBitmap, New Point(0, 0))
+        Using Icon As New Icon(SystemIcons.Exclamation, 40, 40)
+            Using iconBitmap As Bitmap = Icon.ToBitmap()
+                e.Graphics.DrawImage(iconBitmap, New Point(0, 0))
+            End Using
+        End Using
     End Sub
 End Class
