@@ -23,6 +23,7 @@ Friend Class frmSelectCanHW
 		Try
 			' Array entries start at 1 while list indexes start at 0, hence the +1 here and below.
 			' The default shown is the current number in hex.
+			If lvwCanHW.FocusedItem Is Nothing AndAlso lvwCanHW.SelectedItems.Count > 0 Then lvwCanHW.SelectedItems(0).Focused = True
 			sHWNumber = InputBox(sLanguage(1094), lvwCanHW.FocusedItem.SubItems(1).Text, Hex(sCanHardware(lvwCanHW.FocusedItem.Index + 1).lHWNumber))
 			
 			If sHWNumber = "" Then Exit Sub
@@ -121,6 +122,7 @@ Friend Class frmSelectCanHW
 	End Sub
 	
 	Private Sub cmdOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdOk.Click
+		If lvwCanHW.SelectedItems.Count = 0 Then Exit Sub
 		wHWListIndex = lvwCanHW.SelectedItems(0).Index + 1
         Me.Close()
 	End Sub
