@@ -465,6 +465,7 @@ Partial Friend Class frmSensorConfig
 		gPic.DrawLine(pPenArrow, 23, 17, 20, 10)
 		gPic.DrawLine(pPenArrow, oDrawSize.Width - 10 - 7, oDrawSize.Height - 20 - 3, oDrawSize.Width - 10, oDrawSize.Height - 20)
 		gPic.DrawLine(pPenArrow, oDrawSize.Width - 10 - 7, oDrawSize.Height - 20 + 3, oDrawSize.Width - 10, oDrawSize.Height - 20)
+		pPenArrow.Dispose()
 
 	End Sub
 
@@ -526,7 +527,9 @@ Partial Friend Class frmSensorConfig
 		If tabSensorConfig.TabPages(tabSensorConfig.SelectedIndex).Name = picSensorChannel.Parent.Parent.Name Then
 			Call picSensorChannel.Refresh()
 		Else
-			InitPicChannel(picSensorChannel.CreateGraphics)
+			Using gPicChannel As Graphics = picSensorChannel.CreateGraphics
+				InitPicChannel(gPicChannel)
+			End Using
 		End If
 	End Sub
 
@@ -535,7 +538,9 @@ Partial Friend Class frmSensorConfig
 		If tabSensorConfig.TabPages(tabSensorConfig.SelectedIndex).Name = picSensor.Parent.Parent.Name Then
 			Call picSensor.Refresh()
 		Else
-			InitPicSensor(picSensor.CreateGraphics)
+			Using gPicSensor As Graphics = picSensor.CreateGraphics
+				InitPicSensor(gPicSensor)
+			End Using
 		End If
 	End Sub
 
