@@ -362,6 +362,7 @@ Partial Friend Class frmSessionInfo
 		' addresses existing items.
 		For i = 0 To 4
 			With lvwShowCanDevices
+				.Items.Item(z).SubItems.Clear()
 				If i > UBound(sLines) - 1 Then
 					.Items.Item(z).Text = ""
 					.Items.Item(z).SubItems.Add("")
@@ -403,6 +404,7 @@ Partial Friend Class frmSessionInfo
 
     End Sub
     Private Sub MenuFile_Click(sender As Object, e As EventArgs) Handles MenuFile.Click
+        Dim sFile As String = sOpenConfigFile
         Try
             Dim item = DirectCast(sender, ToolStripMenuItem)
             Dim oMenu = DirectCast(item.Owner, ContextMenuStrip)
@@ -424,21 +426,21 @@ Partial Friend Class frmSessionInfo
 
                     Process.Start(sOpenConfigFile)
                 Case lblShowPPFile.Name
-                    ' The label is cleared only when the file is really gone afterwards. A failed
-                    ' delete leaves the path shown.
-                    If File.Exists(sCurrentPPFile) Then
-                        File.Delete(sCurrentPPFile)
-                    End If
+                    ' The PP file is opened with its default program, like the config file.
                     If Not File.Exists(sCurrentPPFile) Then
-                        lblShowPPFile.Text = ""
+                        NORROLIXMsgBox("Datei wurde nicht gefunden", MsgBoxStyle.Information, "Fehler", -1)
+                        Exit Sub
                     End If
+
+                    sFile = sCurrentPPFile
+                    Process.Start(sCurrentPPFile)
             End Select
 
 
         Catch ex As System.ComponentModel.Win32Exception
             'kein standardmäßiges Programm zum Öffnen der Datei gefunden
             'dann mit Editor öffnen
-            Process.Start("notepad.exe", """" & sOpenConfigFile & """")
+            Process.Start("notepad.exe", """" & sFile & """")
         Catch iex As UnauthorizedAccessException
             MsgBox(sLanguage(is115_NoRights), MsgBoxStyle.Exclamation, "FenneVik")
         Catch ex As Exception
