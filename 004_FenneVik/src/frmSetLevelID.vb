@@ -583,7 +583,7 @@ Partial Friend Class frmSetLevelID
 				Else
 					wDisplayLevel = CShort(dValue)
 				End If
-				txtLevel.Text = CStr(dValue)
+				txtLevel.Text = CStr(CShort(dValue))
 				txtLevel.SelectionStart = 0
 				txtLevel.SelectionLength = Len(txtLevel.Text)
 		End Select
