@@ -283,7 +283,7 @@ Friend Class frmSevList
             With objFormControl
                 .BeginUpdate()
                 iFontStyle = AS_module.GetFontStyle(sFont.bBold, sFont.bItalic, False, False)
-                .Font = New System.Drawing.Font(sFont.sName, sFont.wSize, iFontStyle, GraphicsUnit.Point)
+                If .Font.Name <> sFont.sName OrElse .Font.Size <> sFont.wSize OrElse .Font.Style <> iFontStyle OrElse .Font.Unit <> GraphicsUnit.Point Then .Font = New System.Drawing.Font(sFont.sName, sFont.wSize, iFontStyle, GraphicsUnit.Point)
                 .Cols("Number").Caption = sLanguage(548)
                 .Cols("Name").Caption = sLanguage(549)
                 .Cols("Value").Caption = sLanguage(550)
@@ -485,19 +485,21 @@ Friend Class frmSevList
                 bDropDataInList = False
             Else
                 If (CType(.Tag, Integer) > .Rows.Fixed - 1 And bListFilterRow) And e.Row = FilterRowIndex Then
-                    ' A new editor menu is built every time editing starts in the filter row. It
+                    ' The editor menu is built the first time editing starts in the filter row. It
                     ' is used only when the grid Tag is above Rows.Fixed - 1 and the filter row is
                     ' shown.
-                    .Editor.ContextMenuStrip = BuildContextMenu()
+                    If .Editor.ContextMenuStrip Is Nothing Then .Editor.ContextMenuStrip = BuildContextMenu()
                     ' Leaving the filter editor commits the text through FinishEditing instead of
                     ' leaving the edit open.
-                    AddHandler .Editor.LostFocus, Sub() CType(sender, C1.Win.C1FlexGrid.C1FlexGrid).FinishEditing()
+                    RemoveHandler .Editor.LostFocus, AddressOf Editor_LostFocus
+                    AddHandler .Editor.LostFocus, AddressOf Editor_LostFocus
                 Else
                     ' An empty ContextMenu replaces the standard text box menu in the value
                     ' editor.
                     .Editor.ContextMenu = New ContextMenu
                     If Not .Editor Is Nothing And TypeOf (.Editor) Is ComboBox Then
-                        AddHandler .Editor.LostFocus, Sub() CType(sender, C1.Win.C1FlexGrid.C1FlexGrid).FinishEditing()
+                        RemoveHandler .Editor.LostFocus, AddressOf Editor_LostFocus
+                        AddHandler .Editor.LostFocus, AddressOf Editor_LostFocus
                     End If
                 End If
 
@@ -510,6 +512,9 @@ Friend Class frmSevList
             End If
         End With
 
+    End Sub
+    Private Sub Editor_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+        _sevList_0.FinishEditing()
     End Sub
     Private Sub sevList_KeyDownEdit(ByVal eventSender As System.Object, ByVal eventArgs As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles _sevList_0.KeyDownEdit
         With CType(eventSender, C1.Win.C1FlexGrid.C1FlexGrid)
@@ -876,7 +881,7 @@ Friend Class frmSevList
             End If
             If bFormIsLoaded = True Then
                 ' Moves onto a row without UserData are refused.
-                If e.NewRange.r1 > .Rows.Fixed And e.NewRange.r1 < .Rows.Count Then
+                If e.NewRange.r1 >= .Rows.Fixed And e.NewRange.r1 < .Rows.Count Then
                     If .Rows(e.NewRange.r1).UserData Is Nothing Then
                         e.Cancel = True
                     End If
@@ -888,7 +893,7 @@ Friend Class frmSevList
         Dim flexGrid As C1FlexGrid = CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
         With flexGrid
             .HighLight = HighLightEnum.Always
-            If .Rows.Count > .Rows.Fixed And .Row > 0 Then
+            If .Rows.Count > .Rows.Fixed And .Row > 0 AndAlso Not .Rows(.Row).UserData Is Nothing Then
                 If lSelectedNumber <> sParams(.Rows(.Row).UserData).lNumber And .Focused Then
                     Params.SetParamInInputLine(sParams(.Rows(.Row).UserData).lNumber)
                 End If
@@ -1164,6 +1169,7 @@ Friend Class frmSevList
     End Sub
     Private Sub sevList_QueryContinueDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.QueryContinueDragEventArgs) Handles _sevList_0.QueryContinueDrag
         Dim iFrmCount As Integer
+        If e.Action = DragAction.Cancel Then tmrDragDropListe.Enabled = False
         If e.Action = DragAction.Drop Then
             tmrDragDropListe.Enabled = False
             For iFrmCount = 0 To 3
@@ -1196,7 +1202,7 @@ Friend Class frmSevList
             End If
 
             If iRow >= 0 AndAlso Not .Rows(iRow).UserData Is Nothing Then
-                With sParams(.Rows(.Row).UserData)
+                With sParams(.Rows(iRow).UserData)
 
                     If (.lParValDescriptionIndex <> 0) And iCol = flexGrid.Cols("Value").Index And flexGrid.AllowEditing And flexGrid.Focused Then
                         If flexGrid.GetCellStyle(iRow, iCol) Is Nothing OrElse flexGrid.GetCellStyle(iRow, iCol).Name <> "csCombo" Then
@@ -1384,8 +1390,10 @@ Friend Class frmSevList
             Dim oFont As System.Drawing.Font
             If e.Delta > 0 Then
                 oFont = New Font(_sevList_0.Font.FontFamily, _sevList_0.Font.Size + 1)
-            Else
+            ElseIf _sevList_0.Font.Size - 1 > 0 Then
                 oFont = New Font(_sevList_0.Font.FontFamily, _sevList_0.Font.Size - 1)
+            Else
+                Exit Sub
             End If
             ' Ctrl+wheel changes the font of all four lists together by one point, using one
             ' shared Font object.
