@@ -207,7 +207,7 @@ Friend Class frmStoredErrors
 
 		' Element 0 carries the count of rating values. After the dialog closes, -1 in element 0
 		' means nothing is written.
-		ReDim vGlobalHandOver(wRatingParNoSize)
+		ReDim vGlobalHandOver(Math.Max(wRatingParNoSize, wRatingParNoCount))
 		'Set number of rating values to handle
 		vGlobalHandOver(0) = wRatingParNoSize
 		'Number of Matrix Elements
