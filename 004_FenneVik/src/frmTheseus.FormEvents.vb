@@ -164,6 +164,7 @@ Partial Friend Class frmTheseus
                 End If
             Loop
 
+            wCount = 0
             Do
                 dgDataGrid = ReflectionInfo.GetControlByName("fraPhase_" & wCount, Me)
                 If IsNothing(dgDataGrid) = False Then
@@ -581,7 +582,7 @@ Partial Friend Class frmTheseus
                         Exit Sub
                     End If
 
-                    bVersionChange = False
+                    bVersionChange = True
 
                     sSystemNameBit36 = sProperties.sSystemName & "_" & CStr(sVersion.lHardwareTyp) & "_" & sProperties.sSoftwareVersionName
 
