@@ -690,7 +690,7 @@ Friend Class frmUnitConfiguration
                 Exit Function
             End If
             lVr = CInt(.Text)
-            If lVr < lMin Or lVr > lMax Then
+            If Err.Number <> 0 Or lVr < lMin Or lVr > lMax Then
                 .SelectionStart = 0
                 .SelectionLength = Len(.Text)
                 .Focus()
