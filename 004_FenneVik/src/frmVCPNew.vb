@@ -574,6 +574,8 @@ Friend Class frmVCPNew
         oPrnDoc.EndDoc()
         ' Generate lays out the pages, and frmPrint receives the finished document.
         oPrnDoc.Generate()
+        g.Dispose()
+        ctlPreview.Dispose()
 
     End Sub
 
