@@ -413,9 +413,11 @@ Friend Class frmVersions
                 Dim n As C1TreeNode
                 Dim nNode As C1TreeNode = treeVersion.SelectedNodes(0)
                 Try
-                    ' A failed file delete is ignored; the node is removed anyway.
+                    ' If the file cannot be deleted, the error is shown and the node is kept.
                     My.Computer.FileSystem.DeleteFile(sApplicationDataPath & "\" & nNode.Tag)
                 Catch ex As Exception
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, Me.Text)
+                    Return
                 End Try
 
                 ' Removes the node, then every ancestor left without children, stopping at the
