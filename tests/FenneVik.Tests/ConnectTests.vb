@@ -314,4 +314,21 @@ Public Class ConnectTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Regler > Handprogrammer, Receive from a version-200 hand programmer whose data set has the
+    ''' software number of a shipped version file (03E9) but is of another unit: no matching file (5), not loaded.
+    ''' </summary>
+    <Fact>
+    Public Sub HandProgrammerDataSetOfAnotherUnitFindsNoFile()
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+            Sub()
+                InitPath()
+                sHPVersion.wVersion = 200
+                sDataSetVersion = New DataSetStruct With {.lHardware = 12345, .lSoftware = &H3E9}
+                sWaiting.wReturnValue = -1
+                ShowWaitingWindow(eWaitingRoutine.eHP_ReceiveParamSet, sLanguage(22), sLanguage(506), eWaitingType.eMsgOnly, Nothing)
+                Assert.Equal(5S, sWaiting.wReturnValue)
+            End Sub)
+    End Sub
+
 End Class
