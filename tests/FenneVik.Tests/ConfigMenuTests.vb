@@ -402,4 +402,25 @@ Public Class ConfigMenuTests
                           End Sub, 3501, 3511)
     End Sub
 
+    ''' <summary>CANopen: the length of a transmit PDO switched on with length 0 is shown red, that of one switched off black.</summary>
+    <Fact>
+    Public Sub CanOpenMarksTheLengthOfAnActiveEmptyPdoRed()
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         ModuleConfigTests.LoadDefinition("[ParameterList]", "1;Engine speed;rpm;1;1;0;65535;0;6553.5;1;15000",
+                                                                          "21766;CANopen node number 0;;2;2;1;127;1;127;0;5", "21767;CANopen node number 1;;2;2;1;127;1;127;0;6",
+                                                                          "23767;CANopen extended node number;;2;2;0;127;0;127;0;0", "24000;TPDO 1 on;;2;2;0;1;0;1;0;1",
+                                                                          "24020;TPDO 1 COB-ID;;2;2;0;2047;0;2047;0;384", "24040;TPDO 1 length;;2;2;0;8;0;8;0;0",
+                                                                          "24100;TPDO 1 parameter 1;;2;2;0;65535;0;65535;0;1", "",
+                                                                          "[InOutList]", "lCANopenTPDOOn=24000", "lCANopenTPDOID=24020", "lCANopenTPDOTelLen=24040", "lCANopenTPDOAssign=24100", "")
+                                         sParams(Params.ParamExist(24000)).fValue = 1
+                                         Dim frm As frmConfigCANopen = CType(OpenByMenu("MenuItemCANopen"), frmConfigCANopen)
+                                         Try
+                                             Assert.Equal({Drawing.Color.Red, Drawing.Color.Black}, {frm.FlxGrdTPDO.GetCellStyle(1, 5).ForeColor, frm.FlxGrdTPDO.GetCellStyle(2, 5).ForeColor})
+                                         Finally
+                                             frm.Close()
+                                         End Try
+                                     End Sub)
+    End Sub
+
 End Class

@@ -118,4 +118,25 @@ Public Class ConfigRefreshTests
         End Try
     End Sub
 
+    ''' <summary>Bit-Kollektion: a digit typed behind the name a bit's combo shows is taken, not a crash.</summary>
+    <Fact>
+    Public Sub BitCollectionTakesADigitTypedBehindTheName()
+        LoadDefinition("[ParameterList]", "810;Switch start;;1;1;0;1;0;1;0;0", "4700;Bit collection 1 bit 0;;2;2;0;65535;0;65535;0;810", "",
+                       "[InOutList]", "wMaxBitCollNumber=1", "lBitCollValueParam=3590", "lBitCollAssignParam=4700", "")
+        sGovernor.bBitCollectionAllPar = True
+        sParams(Params.ParamExist(4700)).fValue = 810
+        Dim frm As New frmConfigBitCollection()
+        Try
+            frm.Show()
+            Dim oCombo = CType(GetType(frmConfigBitCollection).GetField("CmbBoxList", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm), List(Of C1.Win.C1List.C1Combo))(1)
+            oCombo.SelectionStart = oCombo.Text.Length
+            Dim e As New KeyPressEventArgs("1"c)
+            HandlerTests.Raise(oCombo, "OnKeyPress", e)
+            Assert.True(e.Handled)
+        Finally
+            frm.Close()
+            frm.Dispose()
+        End Try
+    End Sub
+
 End Class

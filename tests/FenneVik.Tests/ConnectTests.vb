@@ -331,4 +331,27 @@ Public Class ConnectTests
             End Sub)
     End Sub
 
+    ''' <summary>Regler > CAN-Verbindung: of two nodes with the same type and number only the first is listed.</summary>
+    <Fact>
+    Public Sub CanNodeListShowsANodeOfTheSameTypeAndNumberOnce()
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         wCanNodeCount = 2
+                                         ReDim sCanNodes(2)
+                                         For Each i As Integer In {0, 1}
+                                             sCanNodes(i).wDeviceType = 15
+                                             sCanNodes(i).wDeviceNumber = 1
+                                         Next
+                                         Try
+                                             Assert.Empty(FileMenuTests.AsUser(Nothing, Sub()
+                                                                                            Using frm As New frmConnect()
+                                                                                                frm.Show()
+                                                                                                Assert.Equal({"Bootloader", Nothing}, {frm.FlxGrd(1, "kDeviceTyp"), frm.FlxGrd(2, "kDeviceTyp")})
+                                                                                            End Using
+                                                                                        End Sub))
+                                         Finally
+                                             wCanNodeCount = 0
+                                         End Try
+                                     End Sub)
+    End Sub
 End Class

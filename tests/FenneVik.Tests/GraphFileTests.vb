@@ -89,4 +89,33 @@ Public Class GraphFileTests
         End Using
     End Sub
 
+    ''' <summary>Laden: a value file whose last line, the [UW] version, ends without a line break gives that version whole.</summary>
+    <Fact>
+    Public Sub VersionOnTheLastLineOfAValueFileIsReadWhole()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".norrolix")
+        File.WriteAllText(sFile, "[HW]" & vbCrLf & "2" & vbCrLf & "[SW]" & vbCrLf & "11008" & vbCrLf & "[UW]" & vbCrLf & "3")
+        Try
+            Dim sText As String = ""
+            Dim vVersions As Object = Nothing
+            Assert.True(Params.LoadParamsToString(sFile, sText, vVersions))
+            Assert.Equal({"2", "11008", "3"}, CType(vVersions, String()))
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>Laden: a coded value file whose length header does not match is not loaded.</summary>
+    <Fact>
+    Public Sub CodedValueFileWithAWrongLengthIsNotLoaded()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".hzc")
+        File.WriteAllBytes(sFile, {9, 0, 0, 0, 0, 0, 65, 66})
+        bInCommandMode = True
+        Try
+            Assert.False(Params.LoadParamsToString(sFile, ""))
+        Finally
+            bInCommandMode = False
+            File.Delete(sFile)
+        End Try
+    End Sub
+
 End Class
