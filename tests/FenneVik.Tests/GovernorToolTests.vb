@@ -176,4 +176,32 @@ Public Class GovernorToolTests
                           End Sub)
     End Sub
 
+    ''' <summary>Betriebsstunden anpassen: Close with a digit not sent, answered No, leaves the window reading the unit's meters.</summary>
+    <Fact>
+    Public Sub OperatingHoursKeepBeingReadWhenCloseIsAnsweredNo()
+        oOnline.RunOnline(Sub()
+                              wAktLevel = GetMaxLevel(wDongleAccessMode)
+                              Dim wStep As Integer = 0
+                              Dim bReading As Boolean = False
+                              Try
+                                  OnlineToolTests.AnswerBoxes(Sub()
+                                                Dim frm As frmAdjustEngineOpTime = OpenForm(Of frmAdjustEngineOpTime)()
+                                                If frm Is Nothing OrElse wStep = 1 OrElse wStep = 3 Then Exit Sub
+                                                Dim cmdClose As Button = CType(frm.Controls.Find("cmdClose", True)(0), Button)
+                                                If wStep = 0 Then frm.upDownTimePlace4.CommonValue = (frm.upDownTimePlace4.CommonValue + 1) Mod 10 Else bReading = bAdjustEngineOpTimeActive
+                                                wStep += 1
+                                                frm.BeginInvoke(Sub()
+                                                                    cmdClose.PerformClick()
+                                                                    wStep += 1
+                                                                End Sub)
+                                            End Sub,
+                                            Sub() gfrmMain.MenuItemAdjustEngineOperationTime.PerformClick(), "No", "No", "Yes")
+                              Finally
+                                  wAktLevel = 0
+                                  gfrmAdjustEngineOpTime = Nothing
+                              End Try
+                              Assert.True(bReading)
+                          End Sub)
+    End Sub
+
 End Class
