@@ -121,4 +121,78 @@ Public Class DataLoggerTests
             If File.Exists(sFile) Then File.Delete(sFile)
         End Try
     End Sub
+
+    ''' <summary>Two loggers found, the first with priority: a tab each, the first with its priority icon.</summary>
+    <Fact>
+    Public Sub TwoLoggersGetATabEachAndThePriorityIcon()
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         Dim frm As New frmDataLogger()
+                                         Try
+                                             CallPrivate(frm, "CreateTabPages", 2, New Integer() {0}, New Integer() {}, New Integer() {})
+                                             Assert.Equal(2, frm.tabMain.TabPages.Count)
+                                             Assert.NotNull(frm.tabMain.TabPages(0).Image)
+                                         Finally
+                                             frm.Dispose()
+                                         End Try
+                                     End Sub)
+    End Sub
+
+    ''' <summary>A record's ring check box, checked again (as a priority record's span does) and unchecked: the record's bit follows the box.</summary>
+    <Fact>
+    Public Sub RingCheckBoxSetsTheRecordsBit()
+        Dim frm As New frmDataLogger()
+        Try
+            Dim oRecords As frmDataLogger.RecordsInfo = OneRecord(1, 20).dataRecords
+            GetType(frmDataLogger).GetField("oDataRecordsNew", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, oRecords)
+            Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = CType(frm.Controls.Find("FlxRecordInfo", True)(0), C1.Win.C1FlexGrid.C1FlexGrid)
+            Dim Check = Sub(eCheck As C1.Win.C1FlexGrid.CheckEnum)
+                            flx.SetCellCheck(1, 5, eCheck)
+                            CallPrivate(frm, "FlxRecordInfo_AfterEdit", flx, New C1.Win.C1FlexGrid.RowColEventArgs(1, 5))
+                        End Sub
+            Check(C1.Win.C1FlexGrid.CheckEnum.Checked)
+            Check(C1.Win.C1FlexGrid.CheckEnum.Checked)
+            Assert.Equal(1, oRecords("id1").iBitsConf And 1)
+            Check(C1.Win.C1FlexGrid.CheckEnum.Unchecked)
+            Assert.Equal(0, oRecords("id1").iBitsConf And 1)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Record 1 of one parameter, time unit s, period 10 s (7 bytes a sample on protocol 1), on a logger of that protocol.</summary>
+    Private Shared Function OneRecord(ByVal iProtocol As Integer, ByVal iSize As Integer) As frmDataLogger.RecordInfo
+        Dim oInfo As New frmDataLogger.DataLoggerInfo(Date.FromOADate(0))
+        oInfo.iVersOfProtocol = iProtocol
+        oInfo.oBitsInfo.Add(frmDataLogger.eBitsConfiguration.TimeUnit, New frmDataLogger.BitInfo(3, 2))
+        oInfo.oBitsInfo.Add(frmDataLogger.eBitsConfiguration.TypeOfRecord, New frmDataLogger.BitInfo(9, 2))
+        oInfo.oBitsInfo.Add(frmDataLogger.eBitsConfiguration.Level, New frmDataLogger.BitInfo(12, 3))
+        Dim oRecords As New frmDataLogger.RecordsInfo With {.oDataInfo = oInfo}
+        Dim oRecord As New frmDataLogger.RecordInfo With {.dataRecords = oRecords, .idRecord = 1, .iTimeSpan = 10, .iBitsConf = 8, .iRecordSize = iSize}
+        oRecord.AddParam(1, 100)
+        oRecords.Add(oRecord)
+        Return oRecord
+    End Function
+
+    ''' <summary>The duration a record shows counts whole samples only: 20 bytes hold 2 samples of 7 bytes (20 s).</summary>
+    <Fact>
+    Public Sub RecordDurationCountsWholeSamples()
+        Assert.Equal(20.0, OneRecord(1, 20).CalcDurationbyRecord().fTime)
+    End Sub
+
+    ''' <summary>A record on a protocol 0 logger shows no duration rather than failing.</summary>
+    <Fact>
+    Public Sub RecordOnProtocol0ShowsNoDuration()
+        Assert.Equal(0.0, OneRecord(0, 20).CalcDurationbyRecord().fTime)
+    End Sub
+
+    ''' <summary>The records compared with their edit copy and with the same records built again on the same logger: equal, so leaving edit mode asks no save.</summary>
+    <Fact>
+    Public Sub UnchangedRecordsCompareEqual()
+        Dim oRecords As frmDataLogger.RecordsInfo = OneRecord(1, 20).dataRecords
+        Dim oSame As frmDataLogger.RecordsInfo = OneRecord(1, 20).dataRecords
+        oSame.oDataInfo = oRecords.oDataInfo
+        Assert.True(oRecords.Equals(CType(oRecords.Clone(), frmDataLogger.RecordsInfo)))
+        Assert.True(oRecords.Equals(oSame))
+    End Sub
 End Class
