@@ -195,4 +195,24 @@ Public Class DataLoggerTests
         Assert.True(oRecords.Equals(CType(oRecords.Clone(), frmDataLogger.RecordsInfo)))
         Assert.True(oRecords.Equals(oSame))
     End Sub
+
+    ''' <summary>A record's duration box emptied and Enter pressed: no error, the record keeps its duration.</summary>
+    <Fact>
+    Public Sub EmptiedDurationBoxKeepsTheRecordsDuration()
+        Dim frm As New frmDataLogger()
+        Try
+            Dim oRecords As frmDataLogger.RecordsInfo = OneRecord(1, 20).dataRecords
+            oRecords("id1").iDurationRecByCondition = 5
+            GetType(frmDataLogger).GetField("oDataRecordsNew", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, oRecords)
+            GetType(frmDataLogger).GetField("oDataLoggerInfo", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, oRecords.oDataInfo)
+            CType(frm.Controls.Find("FlxRecordInfo", True)(0), C1.Win.C1FlexGrid.C1FlexGrid).Row = 1
+            Dim txt As Control = frm.Controls.Find("txtDuration", True)(0)
+            txt.Text = ""
+            Dim hWnd As IntPtr = frm.Handle
+            CallPrivate(frm, "txtDuration_KeyDown", txt, New KeyEventArgs(Keys.Enter))
+            Assert.Equal(5, oRecords("id1").iDurationRecByCondition)
+        Finally
+            frm.Dispose()
+        End Try
+    End Sub
 End Class
