@@ -71,6 +71,7 @@ Partial Friend Class frmGraphT
         Dim fSteps As Double
         Dim fX As Double
         Dim fY As Double
+        Dim oOrigKeyData As Keys = oKeyData
 
 
         fSteps = 0
@@ -116,7 +117,7 @@ Partial Friend Class frmGraphT
             End If
         End If
 
-        Return MyBase.ProcessCmdKey(sMessage, oKeyData)
+        Return MyBase.ProcessCmdKey(sMessage, oOrigKeyData)
     End Function
 
     Private Sub frmGraphT_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
