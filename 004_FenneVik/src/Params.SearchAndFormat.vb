@@ -131,7 +131,7 @@ Partial Module MainModule
         If wLines <= 0 Then wLines = 15
         Dim fFactor As Double = (max - min) / wLines
         If fFactor <= 0 Or Double.IsNaN(fFactor) Or Double.IsInfinity(fFactor) Then Return 0
-        Dim potence As Double = 10 ^ Fix(Math.Log10(fFactor) + 1)
+        Dim potence As Double = 10 ^ Math.Floor(Math.Log10(fFactor) + 1)
         fFactor = Fix(fFactor / potence * 1000) / 1000
         If fFactor <= 0.1 Then
             Return 1 / 10 * potence
