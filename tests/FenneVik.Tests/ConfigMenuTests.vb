@@ -423,4 +423,33 @@ Public Class ConfigMenuTests
                                      End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Hardware-Identifikation on the LIDEC1 unit: OK with a new PPS number but an empty board year
+    ''' is refused, and the dialog closed then leaves the identity as it was (nothing was sent).
+    ''' </summary>
+    <Fact>
+    Public Sub HardwareIdentRefusedThenClosedKeepsTheIdentity()
+        oLidecOnline.RunOnline(Sub()
+                              Dim lOld As Integer = -1
+                              sHWIdent.Initialize()
+                              Try
+                                  OpenByMenu("MenuItemHardwareIdent",
+                                             Sub()
+                                                 Dim frm As frmHardwareIdentification = Application.OpenForms.OfType(Of frmHardwareIdentification)().FirstOrDefault()
+                                                 If frm Is Nothing OrElse Not frm.Visible OrElse lOld <> -1 Then Exit Sub
+                                                 lOld = sHWIdent.lSerialPart(0)
+                                                 frm.txtSerialDate(1).Text = "03"
+                                                 frm.txtPPS(0).Text = "321"
+                                                 frm.txtBoard(0).Text = ""
+                                                 frm.cmdOk.PerformClick()
+                                                 frm.Close()
+                                             End Sub)
+                                  Assert.Equal(0, lOld)
+                                  Assert.Equal(lOld, sHWIdent.lSerialPart(0))
+                              Finally
+                                  sHWIdent = Nothing
+                              End Try
+                          End Sub)
+    End Sub
+
 End Class
