@@ -452,4 +452,31 @@ Public Class ConfigMenuTests
                           End Sub)
     End Sub
 
+    ''' <summary>Hardware-Identifikation on the LIDEC1 unit: Up in the board week box holding "1." puts in the box's first week.</summary>
+    <Fact>
+    Public Sub HardwareIdentUpOnADecimalWeekPutsInTheFirstWeek()
+        oLidecOnline.RunOnline(Sub()
+                              Dim sShown As String = Nothing
+                              sHWIdent.Initialize()
+                              Try
+                                  OpenByMenu("MenuItemHardwareIdent",
+                                             Sub()
+                                                 Dim frm As frmHardwareIdentification = Application.OpenForms.OfType(Of frmHardwareIdentification)().FirstOrDefault()
+                                                 If frm Is Nothing OrElse Not frm.Visible OrElse sShown IsNot Nothing Then Exit Sub
+                                                 sShown = ""
+                                                 Try
+                                                     frm.txtBoard(1).Text = "1."
+                                                     GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtBoard(1), {New KeyEventArgs(Keys.Up)})
+                                                     sShown = frm.txtBoard(1).Text
+                                                 Finally
+                                                     frm.Close()
+                                                 End Try
+                                             End Sub)
+                                  Assert.Equal("01", sShown)
+                              Finally
+                                  sHWIdent = Nothing
+                              End Try
+                          End Sub)
+    End Sub
+
 End Class
