@@ -575,6 +575,7 @@ Partial Friend Class frmGraphT
       Dim sGrid As C1FlexGrid = CType(sender, C1FlexGrid)
       Dim wRow As Integer = sGrid.HitTest(e.X, e.Y).Row
       Dim iEditCol As Integer
+      If wRow < 1 Then Exit Sub
 
       ' With database parameters only column 3 is edited, and only in rows whose user data marks
       ' them editable.
@@ -605,6 +606,7 @@ Partial Friend Class frmGraphT
       Dim sGrid As C1FlexGrid = CType(sender, C1FlexGrid)
       Dim wRow As Integer = sGrid.HitTest(e.X, e.Y).Row
       Dim iEditCol As Integer
+      If wRow < 1 Then Exit Sub
 
       iEditCol = 1
       If Not (sGrid.HitTest(e.X, e.Y).Type = HitTestTypeEnum.RowResize Or sGrid.HitTest(e.X, e.Y).Type = HitTestTypeEnum.ColumnHeader) Then
