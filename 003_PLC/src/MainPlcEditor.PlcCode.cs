@@ -589,7 +589,7 @@ namespace PLC
             Cursor.Current = Cursors.WaitCursor;
             // Any extension containing "plc" counts as opening a scheme file. Otherwise the data
             // is treated as raw code.
-            var openingByFile = Path.GetExtension(pathToFile).Contains("plc");
+            var openingByFile = Path.GetExtension(pathToFile).ToLowerInvariant().Contains("plc");
             var noFileInfo = plcFileInfo is null;
             if ((noFileInfo || !openingByFile))
             {
