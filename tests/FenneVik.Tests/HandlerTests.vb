@@ -66,6 +66,25 @@ Public Class HandlerTests
         End Using
     End Sub
 
+    ''' <summary>Ctrl+Up/Ctrl+Down in the number box jump to the next/previous hundred, also from a number whose last two digits are 50 or more.</summary>
+    <Theory>
+    <InlineData(Keys.Up, 150, 250)>
+    <InlineData(Keys.Down, 350, 150)>
+    Public Sub CtrlArrowInTheNumberBoxJumpsAHundred(ByVal eKey As Keys, ByVal lFrom As Integer, ByVal lTo As Integer)
+        ModuleConfigTests.LoadDefinition("[Unit]", "Hardware=2", "", "[ParameterList]", "150;A;rpm;2;2;0;4000;0;4000;0;1",
+                                         "250;B;rpm;2;2;0;4000;0;4000;0;1", "350;C;rpm;2;2;0;4000;0;4000;0;1", "")
+        lSelectedNumber = lFrom
+        Using oMain As New frmMain()
+            gfrmMain = oMain
+            Try
+                Raise(Ctl(oMain, "txtParaNummer"), "OnKeyDown", New KeyEventArgs(eKey Or Keys.Control))
+                Assert.Equal(lTo, lSelectedNumber)
+            Finally
+                gfrmMain = Nothing
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>The map window as Kennfeld opens it, for a user with full access.</summary>
     Private Shared Function ShowMap() As frmMap
         ' The map link list, as the program prepares it (GetProblems) before it reads a unit's file: without it GetMapDefinition drops the map.

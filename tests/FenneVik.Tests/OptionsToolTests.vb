@@ -292,6 +292,18 @@ Public Class OptionsToolTests
                                  End Sub)
     End Sub
 
+    ''' <summary>Options > Show Memory: an address beyond the Integer range typed in decimal (2^31) and Enter is read from 0x80000000 and shown so.</summary>
+    <Fact>
+    Public Sub ShowMemoryReadsAnAddressWithTheTopBitSet()
+        CheckChild(Of frmMemory)(Function() gfrmMain.MenuItemMemory,
+                                 Sub(frm)
+                                     frm.txtAddress.Text = "2147483648"
+                                     HandlerTests.Raise(frm.txtAddress, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                                     Assert.Equal("0x80000000", frm.txtAddress.Text)
+                                     Assert.StartsWith("  0x80000000", CStr(frm.lstMemory.Items(0)))
+                                 End Sub)
+    End Sub
+
     ''' <summary>
     ''' Info > Sitzung Info: the link, its state and the unit's system as connected; Dateien in die
     ''' Zwischenablage puts the unit file and the parameters saved as .norrolix and .hzc on the clipboard.
