@@ -135,6 +135,32 @@ Public Class HandlerTests
         End Try
     End Sub
 
+    ''' <summary>In a map whose Z may not change, deleting the first Y line sets the last Y back to its default (the top of its range), as for X, and Send all writes it.</summary>
+    <Fact>
+    Public Sub DeletedYLineLeavesTheLastYAtItsDefault()
+        ReDim sMapLink(0)
+        ModuleConfigTests.LoadDefinition(sParFile.Select(Function(s) If(s = "ChangeZ=1", "ChangeZ=0", s)).ToArray())
+        sParams(GetParamIndexByNumber(310)).fValue = 20
+        sParams(GetParamIndexByNumber(311)).fValue = 50
+        lGlobalHandOver = 0
+        wGlobalHandOver = 0
+        bFenneVikFullAccess = True
+        Params.GetParameterAccess(False)
+        gfrmMain = New frmMain()
+        Dim oMap As New frmMap()
+        oMap.Show()
+        Try
+            CType(Ctl(oMap, "cmdEditValues"), Button).PerformClick()
+            Dim oGrid As C1.Win.C1FlexGrid.C1FlexGrid = CType(Ctl(oMap, "FlxGrd"), C1.Win.C1FlexGrid.C1FlexGrid)
+            Assert.True(oGrid.StartEditing(1, 0))
+            CType(Ctl(oMap, "cmdDelete"), Button).PerformClick()
+            CType(Ctl(oMap, "cmdSendData"), Button).PerformClick()
+            Assert.Equal(100.0, ValueOf(311))
+        Finally
+            CloseMap(oMap)
+        End Try
+    End Sub
+
     ''' <summary>Online, the map's timer reads the instruments; a unit without them has none to read.</summary>
     <Fact>
     Public Sub MapTimerTicksOnlineWithoutInstruments()
