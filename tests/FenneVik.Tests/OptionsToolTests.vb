@@ -104,6 +104,32 @@ Public Class OptionsToolTests
     End Sub
 
     ''' <summary>
+    ''' Options > Einstellungen on the CAN wrapper link: an extended identifier with the top bit set
+    ''' (80000000, above 1FFFFFFF) typed and Enter is refused; the box shows the last identifier again.
+    ''' </summary>
+    <Fact>
+    Public Sub OptionsRefuseAnIdentifierWithTheTopBitSet()
+        Dim sBefore As String = Nothing, sAfter As String = Nothing
+        RunInProgram(Sub()
+                         wDefComm = 5
+                         Try
+                             ClickAndAnswer(Of frmOptions)(AddressOf gfrmMain.MenuItemOptions.PerformClick, Sub(frm)
+                                                                                         frm.chkExtendedID.Checked = True
+                                                                                         sBefore = CStr(frm._txtIdentifier_0.Tag)
+                                                                                         frm._txtIdentifier_0.Text = "80000000"
+                                                                                         HandlerTests.Raise(frm._txtIdentifier_0, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+                                                                                         sAfter = frm._txtIdentifier_0.Text
+                                                                                         frm.cmdCancel.PerformClick()
+                                                                                     End Sub)
+                         Finally
+                             wDefComm = 0
+                         End Try
+                     End Sub)
+        Assert.NotNull(sBefore)
+        Assert.Equal(sBefore, sAfter)
+    End Sub
+
+    ''' <summary>
     ''' Options > Einstellungen, Anglo-American units, online with the parameter lists shown
     ''' (GovernorMenuTests.ShowLists): ticked, the lists show value, unit and range of a pressure in
     ''' psi; unticked, in bar again.
