@@ -739,4 +739,78 @@ Public Class DBViewerTests
                   End Sub)
     End Sub
 
+    ''' <summary>The views grid's menu deletes the view of the row chosen, here the second of two.</summary>
+    <Fact>
+    Public Sub DeleteViewRemovesTheChosenView()
+        RunViewer(Sub(frm)
+                      For Each sTimeBase As String In {"2", "3"}
+                          Enter(frm.txtTimeBase, sTimeBase)
+                          ChartMenu(frm)
+                          Choose(frm.mnuAddView)
+                      Next
+                      OptionMenu(frm, frm.flxViews, 3)
+                      Choose(frm.mnuDeleteView)
+                      Assert.Equal(1L, Scalar("SELECT ID FROM ViewInfo"))
+                  End Sub)
+    End Sub
+
+    ''' <summary>A comment edited with the recordings grid sorted (Id descending) goes into the row of its own recording.</summary>
+    <Fact>
+    Public Sub CommentGoesToItsRecordingsRowInASortedGrid()
+        RunViewer(Sub(frm)
+                      frm.flxInfo.Sort(SortFlags.Descending, frm.flxInfo.Cols("Id").Index)
+                      frm.txtComment.Text = "bench run 2"
+                      GetType(Control).GetMethod("OnMouseLeave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm.txtComment, {EventArgs.Empty})
+                      Assert.Equal({"second run", "bench run 2"}, {2, 3}.Select(Function(r) CStr(frm.flxInfo(r, "Comment"))).ToArray())
+                  End Sub)
+    End Sub
+
+    ''' <summary>Scale breaks switched off through the chart menu stay off for the next session.</summary>
+    <Fact>
+    Public Sub ScaleBreaksSwitchedOffAreSaved()
+        RunViewer(Sub(frm)
+                      ChartMenu(frm)
+                      Choose(frm.mnuScaleBreaks)
+                      frm.Close()
+                      Assert.False(CBool(GetRegistry("DBViewer", "ShowScaleBreaks", True)))
+                  End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A section of a range the user zoomed out (mouse wheel) past the recording's end is saved with
+    ''' the rows up to its end (the last 2 s shown, zoomed out around their middle: 21.65 to 24.15 s).
+    ''' </summary>
+    <Fact>
+    Public Sub SectionPastTheEndHoldsTheRowsToTheEnd()
+        RunViewer(Sub(frm)
+                      Enter(frm.txtTimeBase, "2")
+                      frm.dtPicker.Value = New Date(2024, 1, 2, 10, 0, 22)
+                      Dim oChart As LightningChart = MainChart(frm)
+                      GetType(Control).GetMethod("OnMouseWheel", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oChart, {New MouseEventArgs(MouseButtons.None, 0, oChart.Width \ 2, oChart.Height \ 2, -120)})
+                      Dim oWatch As Stopwatch = Stopwatch.StartNew()
+                      Do While CType(Member(frm, "tmrZoom"), Timer).Enabled AndAlso oWatch.ElapsedMilliseconds < 5000
+                          Application.DoEvents()
+                      Loop
+                      Assert.True(oChart.ViewXY.XAxes(0).Maximum > New Date(2024, 1, 2, 10, 0, 23, 900).ToOADate() * 86400.0)
+                      ChartMenu(frm)
+                      Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sFile), Sub() Choose(frm.mnuSaveSection)))
+                  End Sub)
+        Assert.InRange(CLng(Scalar("SELECT COUNT(*) FROM RecordData3")), 20L, 26L)
+    End Sub
+
+    ''' <summary>A view saved after the first recording was deleted belongs to the recording shown (its Id 2) and lists its start as a date.</summary>
+    <Fact>
+    Public Sub ViewAfterARecordingWasDeletedKeepsItsRecording()
+        RunViewer(Sub(frm)
+                      OnlineToolTests.AnswerBoxes(Nothing, Sub()
+                                                               OptionMenu(frm, frm.flxInfo, 2)
+                                                               Choose(frm.mnuDeleteCurveInfo)
+                                                           End Sub, "Yes")
+                      ChartMenu(frm)
+                      Choose(frm.mnuAddView)
+                      Assert.Equal(2L, Scalar("SELECT RecordID FROM ViewInfo"))
+                      Assert.DoesNotContain(" s", CStr(frm.flxViews(2, "DisplayStart")))
+                  End Sub)
+    End Sub
+
 End Class
