@@ -70,6 +70,27 @@ Public Class ErrorWindowTests
                           End Sub, 20)
     End Sub
 
+    ''' <summary>The current errors window takes more rows in a session than a Short counts (32767), as its 100000-row log allows.</summary>
+    <Fact>
+    Public Sub CurrentErrorsTakeMoreThan32767Rows()
+        RunShown(oOnline, Sub()
+                              gfrmMain.MenuItemCurrentErrors.PerformClick()
+                              Try
+                                  Dim lRows As Integer = gfrmCurrentErrors.flxGrgCurrentErrors.Rows.Count
+                                  gfrmCurrentErrors.flxGrgCurrentErrors.BeginUpdate()
+                                  For i As Integer = 1 To 32768
+                                      gfrmCurrentErrors.WriteErrorRow("20", "Current errors", "1", Now, False)
+                                  Next
+                                  gfrmCurrentErrors.flxGrgCurrentErrors.EndUpdate()
+                                  Assert.Equal(lRows + 32768, gfrmCurrentErrors.flxGrgCurrentErrors.Rows.Count)
+                              Finally
+                                  gfrmCurrentErrors.Close()
+                                  gfrmCurrentErrors.Dispose()
+                                  gfrmCurrentErrors = Nothing
+                              End Try
+                          End Sub)
+    End Sub
+
     ''' <summary>The main window's error label, double-clicked: the current errors window opens.</summary>
     <Fact>
     Public Sub ErrorLabelOpensTheCurrentErrors()
