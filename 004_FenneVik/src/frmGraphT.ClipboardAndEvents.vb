@@ -185,7 +185,8 @@ Partial Friend Class frmGraphT
 
     ' Example: a buffer of "101", "102" and "103" with the cursor on row 4 puts 102 in row 5, 103
     ' in row 6, and then 101 in row 4. Rows past wMaxGraph are not filled.
-    Dim sTmp() As String = Split(sListBuffer, vbCrLf)
+    Dim sTmp() As String = sListBuffer.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+    If UBound(sTmp) < 0 Then Exit Sub
     wCount = 1
 
     For wZeile = wRow + 1 To wMaxGraph
