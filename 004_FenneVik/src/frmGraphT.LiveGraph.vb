@@ -602,6 +602,7 @@ Partial Friend Class frmGraphT
                     sGraph(i).fValue = sSavePos(k).Y(i)
                 Next
                 RecorderSaveData()
+                If bRecError Then Exit Sub
             Next
             RecorderSetEndMark()
         Catch ex As Exception
