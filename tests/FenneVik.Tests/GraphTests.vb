@@ -530,6 +530,49 @@ Public Class GraphTests
                 End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Zeitgrafik and X-Y-Grafik, the list's Paste: a buffer copied with a row that holds no number
+    ''' (an empty line) puts in the numbers it holds.
+    ''' </summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub GraphListPasteSkipsAnEmptyLineOfTheBuffer(ByVal bTimeGraph As Boolean)
+        RunMenu(oOnline, Function() If(bTimeGraph, gfrmMain.MenuItemGrafikT, gfrmMain.MenuItemGrafikX),
+                Sub()
+                    Dim flx As C1.Win.C1FlexGrid.C1FlexGrid = If(bTimeGraph, gfrmGraphT.FlxParams, gfrmGraphX.FlxParams)
+                    sListBuffer = "100" & vbCrLf & vbCrLf & "101"
+                    PressCell(flx, 1, 2, MouseButtons.Right)
+                    Dim oMenu As ContextMenuStrip = If(bTimeGraph, gfrmGraphT.cmGrid, gfrmGraphX.cmGrid)
+                    oMenu.Items("MenuItemPaste").PerformClick()
+                    Assert.Equal({"100", "101"}, Column(flx, flx.Cols("Number").Index, 2))
+                End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Zeitgrafik: the recorder started on a file whose folder is gone stops at its first sample and
+    ''' writes nothing more (no error box).
+    ''' </summary>
+    <Fact>
+    Public Sub TimeGraphRecorderOnAFileThatCannotBeOpenedStops()
+        Dim oOld As FileDlgStruct = sFileDlg(3)
+        Try
+            RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                    Sub()
+                        EnterNumbers(gfrmGraphT.FlxParams, 1)
+                        sFileDlg(3).sPath = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+                        sFileDlg(3).sFileName = "gone.rec"
+                        gfrmGraphT.cmdRecorder.PerformClick()
+                        For i As Integer = 1 To 3
+                            Tick(gfrmMain.MainTimer)
+                        Next
+                        Assert.Equal(sLanguage(11), gfrmGraphT.cmdRecorder.Text)
+                    End Sub)
+        Finally
+            sFileDlg(3) = oOld
+        End Try
+    End Sub
+
     ''' <summary>X-Y-Grafik: the X and the Y curve typed in show the unit's values as the graph runs (Clear as above).</summary>
     <Fact>
     Public Sub XYGraphShowsTheUnitsValuesOfItsCurves()
