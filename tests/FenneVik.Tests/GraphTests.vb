@@ -573,6 +573,22 @@ Public Class GraphTests
         End Try
     End Sub
 
+    ''' <summary>Zeitgrafik > Options, curves: the default colours give every curve the colour of its swatch.</summary>
+    <Fact>
+    Public Sub TimeGraphOptionsDefaultColoursMatchTheirSwatches()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikT,
+                Sub()
+                    Dim lSwatch() As Integer = Nothing
+                    InDialog(Of frmGraphOptions)(gfrmGraphT.cmdOptions, Sub(frm)
+                                                                          frm.tabGraphOptions.SelectedIndex = 1
+                                                                          frm.cmdDefaultColor.PerformClick()
+                                                                          lSwatch = Enumerable.Range(0, 20).Select(Function(i) Drawing.ColorTranslator.ToOle(frm.lblColor(i).BackColor)).ToArray()
+                                                                          frm.Close()
+                                                                      End Sub)
+                    Assert.Equal(lSwatch, lCurveColor.Take(20).ToArray())
+                End Sub)
+    End Sub
+
     ''' <summary>X-Y-Grafik: the X and the Y curve typed in show the unit's values as the graph runs (Clear as above).</summary>
     <Fact>
     Public Sub XYGraphShowsTheUnitsValuesOfItsCurves()
