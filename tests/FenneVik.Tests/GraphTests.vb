@@ -589,6 +589,18 @@ Public Class GraphTests
                 End Sub)
     End Sub
 
+    ''' <summary>X-Y-Grafik > Options: a click on the record list where no record is does nothing (no error box).</summary>
+    <Fact>
+    Public Sub XYGraphOptionsClickBesideTheRecordsDoesNothing()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikX,
+                Sub()
+                    InDialog(Of frmGraphOptions)(gfrmGraphX.cmdOptions, Sub(frm)
+                                                                          Mouse(frm.lvwRecords, "OnMouseDown", MouseButtons.Left, 5, frm.lvwRecords.ClientSize.Height - 5)
+                                                                          frm.Close()
+                                                                      End Sub)
+                End Sub)
+    End Sub
+
     ''' <summary>X-Y-Grafik: the X and the Y curve typed in show the unit's values as the graph runs (Clear as above).</summary>
     <Fact>
     Public Sub XYGraphShowsTheUnitsValuesOfItsCurves()
