@@ -32,7 +32,8 @@ namespace C1.Win.C1Preview
 		internal ToolStrip Strip;
 		internal ToolStripButton Button(string text, EventHandler click)
 		{
-			ToolStripButton b = new ToolStripButton(text) { DisplayStyle = ToolStripItemDisplayStyle.ImageAndText };
+			// the reports read the last file button's Tag, which names its action
+			ToolStripButton b = new ToolStripButton(text) { DisplayStyle = ToolStripItemDisplayStyle.ImageAndText, Tag = "C1PreviewActionEnum." + text.Replace(" ", "") };
 			if (click != null) b.Click += click;
 			Strip.Items.Add(b);
 			return b;
