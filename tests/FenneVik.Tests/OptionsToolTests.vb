@@ -285,6 +285,23 @@ Public Class OptionsToolTests
         Assert.Equal(120, CInt(GetRegistry("CurveRec", "RecTimeBuffer0", 0)))
     End Sub
 
+    ''' <summary>
+    ''' Options > Kurve-Aufzeichnung: a buffer of 1 day, above the limit, is put back to the limit in
+    ''' the next smaller unit (whole hours of the limit), not to the 1 read with that unit.
+    ''' </summary>
+    <Fact>
+    Public Sub RecorderBufferAboveTheLimitKeepsTheLimit()
+        Dim sShown As String = Nothing
+        CheckChild(Of frmRecorder)(Function() gfrmMain.MenuItemRecorder,
+                                   Sub(frm)
+                                       frm.txtRecTimeBuffer.Text = "1"
+                                       frm.cmbBufferUnit.SelectedIndex = 3
+                                       sShown = frm.txtRecTimeBuffer.Text & " " & frm.cmbBufferUnit.SelectedIndex & " " & frm.lblRecTimeLimit.Text
+                                   End Sub)
+        Assert.Equal("4 2 (" & sLanguage(370) & " 298 " & sLanguage(1152) & ")", sShown)
+        Assert.Equal(14400, CInt(GetRegistry("CurveRec", "RecTimeBuffer0", 0)))
+    End Sub
+
     ''' <summary>Options > Comm Data Logger: switched on from its menu it lists the requests to the unit and the answers, switched off it says so.</summary>
     <Fact>
     Public Sub CommDataLoggerListsTheRequestsWhileOn()
@@ -351,6 +368,32 @@ Public Class OptionsToolTests
                                           Assert.Single(sFiles, Function(sFile) sFile.EndsWith(".hzc"))
                                           Assert.Contains(vbLf & "100;1500", File.ReadAllText(sFiles.Single(Function(sFile) sFile.EndsWith(".norrolix"))))
                                       End Sub)
+    End Sub
+
+    ''' <summary>Info > Sitzung Info: the menu of the unit's version file (captioned to open it) leaves the file where it is.</summary>
+    <Fact>
+    Public Sub SessionInfoMenuOfTheVersionFileKeepsIt()
+        Dim sOldPP As String = sCurrentPPFile
+        sCurrentPPFile = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & "._pp")
+        File.WriteAllBytes(sCurrentPPFile, {1, 2, 3})
+        Try
+            CheckChild(Of frmSessionInfo)(Function() gfrmMain.MenuItemSessionInfo,
+                                          Sub(frm)
+                                              Dim lbl As Control = frm.Controls.Find("lblShowPPFile", True)(0)
+                                              ' the right click as Mono's X11 driver passes it on (WM_CONTEXTMENU)
+                                              GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lbl, {Message.Create(lbl.Handle, &H7B, lbl.Handle, New IntPtr(-1))})
+                                              Try
+                                                  lbl.ContextMenuStrip.Items(0).PerformClick()
+                                              Catch ex As ComponentModel.Win32Exception
+                                                  ' no program here opens the file
+                                              End Try
+                                              lbl.ContextMenuStrip.Close()
+                                          End Sub)
+            Assert.True(File.Exists(sCurrentPPFile))
+        Finally
+            File.Delete(sCurrentPPFile)
+            sCurrentPPFile = sOldPP
+        End Try
     End Sub
 
     ''' <summary>Info > Info: the program's version and the key the start found (demo: its identifier, level 4 for all software).</summary>
