@@ -613,6 +613,22 @@ Public Class GraphTests
                 End Sub, 1, 3)
     End Sub
 
+    ''' <summary>X-Y-Grafik > Drucken, once curves are drawn: the report renders and the print window opens without an error box.</summary>
+    <Fact>
+    Public Sub XYGraphPrintOpensThePrintWindow()
+        RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikX,
+                Sub()
+                    EnterNumbers(gfrmGraphX.FlxParams, 1, 3)
+                    gfrmGraphX.cmdClear.PerformClick()
+                    TickUntil(Function() CInt(GetType(frmGraphX).GetField("lAktSavePos", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(gfrmGraphX)) > 1)
+                    Dim bShown As Boolean
+                    Assert.Empty(FileMenuTests.AsUser(Sub(frm)
+                                                          If TypeOf frm Is frmPrint Then bShown = True : frm.Close()
+                                                      End Sub, Sub() gfrmGraphX.cmdPrint.PerformClick()))
+                    Assert.True(bShown)
+                End Sub, 1, 3)
+    End Sub
+
     ''' <summary>Übersicht: its timer shows the unit's sensor inputs (from the unit's in/out list).</summary>
     <Fact>
     Public Sub OverviewShowsTheUnitsSensorInputs()
