@@ -411,7 +411,7 @@ Partial Friend Class frmGraphX
                     Spalte.AllowResizing = False
                     Spalte.AllowSorting = False
                     Spalte.DataType = GetType(String)
-                    Select Case Spalte.Name
+                    Select Case Spalte.Index
                         Case 1, 2 : Spalte.TextAlign = TextAlignEnum.LeftCenter
                         Case 6, 5, 7 : Spalte.TextAlign = TextAlignEnum.CenterCenter
                         Case Else : Spalte.TextAlign = TextAlignEnum.RightCenter
@@ -458,7 +458,7 @@ Partial Friend Class frmGraphX
                     Spalte.AllowResizing = False
                     Spalte.AllowSorting = False
                     Spalte.DataType = GetType(String)
-                    Select Case Spalte.Name
+                    Select Case Spalte.Index
                         Case 0, 1 : Spalte.TextAlign = TextAlignEnum.LeftCenter
                         Case 3, 2 : Spalte.TextAlign = TextAlignEnum.CenterCenter
                         Case Else : Spalte.TextAlign = TextAlignEnum.RightCenter
