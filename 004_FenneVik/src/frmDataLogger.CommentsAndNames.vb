@@ -83,7 +83,7 @@ Partial Friend Class frmDataLogger
     End Function
 
     ''' <summary>
-    ''' Return codes: 0 loaded, 1 exception, 2 empty path or wrong extension, 3 CheckTask refused, 4
+    ''' Return codes: 0 loaded, 1 exception, 2 empty path or wrong extension, 3 no such file in sExportPath, 4
     ''' device rejected a block.
     ''' </summary>
     Public Function LoadToConfFromFile(ByVal sPathToConfFile As String) As Integer
@@ -94,7 +94,7 @@ Partial Friend Class frmDataLogger
 
             If Not String.IsNullOrEmpty(sPathToConfFile) And Path.GetExtension(sPathToConfFile) = sExtensionFile Then
 
-                If CheckTask(Function() sPathToConfFile Is Nothing) Then
+                If CheckTask(Function() File.Exists(sExportPath & Path.GetFileNameWithoutExtension(sPathToConfFile) & sExtensionFile)) Then
                     ' Only the file name is taken from the argument; the folder is always
                     ' sExportPath.
                     Dim sFullPathToFile As String = sExportPath & Path.GetFileNameWithoutExtension(sPathToConfFile)

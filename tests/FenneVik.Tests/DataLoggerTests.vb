@@ -2,6 +2,13 @@ Imports System.Reflection
 Imports FenneVik
 
 Public Class DataLoggerTests
+    Implements IClassFixture(Of DeviceFixture)
+
+    Private ReadOnly oOnline As OnlineToolTests
+
+    Public Sub New(ByVal oFixture As DeviceFixture)
+        oOnline = New OnlineToolTests(oFixture)
+    End Sub
 
     Private Shared Function CallPrivate(ByVal oForm As frmDataLogger, ByVal sName As String, ParamArray oArgs() As Object) As Object
         Return GetType(frmDataLogger).GetMethod(sName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oForm, oArgs)
@@ -214,5 +221,41 @@ Public Class DataLoggerTests
         Finally
             frm.Dispose()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' The record configuration exported as *.dcfg into the recordings folder and loaded again online,
+    ''' as the ECU test's LoadDataloggerConf does: loaded (0), the unit holds the record.
+    ''' </summary>
+    <Fact>
+    Public Sub ExportedDcfgLoadsIntoTheUnit()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "dlog_dcfg_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Dim eFlags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim oOldDlg As Definitionen.FileDlgStruct = sFileDlg(eFileDlg.DcfgDatei)
+        Directory.CreateDirectory(sDir)
+        oOnline.RunOnline(Sub()
+                              Dim frm As New frmDataLogger()
+                              Try
+                                  Dim oRecords As frmDataLogger.RecordsInfo = OneRecord(1, 1000).dataRecords
+                                  GetType(frmDataLogger).GetField("oDataRecords", eFlags).SetValue(frm, oRecords)
+                                  GetType(frmDataLogger).GetField("sExportPath", eFlags).SetValue(frm, sDir)
+                                  sFileDlg(eFileDlg.DcfgDatei).sPath = sDir : sFileDlg(eFileDlg.DcfgDatei).sFileName = "Datalogger.dcfg"
+                                  Assert.Equal(frmDataLogger.eResultProcess.Correct, CallPrivate(frm, "ExportConfigurationToFile", oRecords, sDir & "Datalogger.dcfg", frmDataLogger.eExportFileFormat.dcfg))
+                                  Assert.Equal(0, frm.LoadToConfFromFile(sDir & "Datalogger.dcfg"))
+
+                                  Dim oInfo As frmDataLogger.DataLoggerInfo = DirectCast(oRecords.oDataInfo, frmDataLogger.DataLoggerInfo)
+                                  oInfo.iMaxCountRecords = 1
+                                  GetType(frmDataLogger).GetField("oDataLoggerInfo", eFlags).SetValue(frm, oInfo)
+                                  Assert.True(CallPrivate(frm, "GetConfigOfRecords"))
+                                  Dim oRead As frmDataLogger.RecordsInfo = GetType(frmDataLogger).GetField("oDataRecords", eFlags).GetValue(frm)
+                                  Assert.NotSame(oRecords, oRead)
+                                  Assert.Equal(10, oRead("id1").iTimeSpan)
+                                  Assert.Equal({100}, oRead("id1").oNumParams.Values.ToArray())
+                              Finally
+                                  frm.Dispose()
+                                  sFileDlg(eFileDlg.DcfgDatei) = oOldDlg
+                              End Try
+                          End Sub)
+        Directory.Delete(sDir, True)
     End Sub
 End Class
