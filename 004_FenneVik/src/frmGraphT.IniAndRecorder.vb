@@ -419,12 +419,7 @@ Partial Friend Class frmGraphT
         Try
             ' The number goes in before the dot, e.g. "data.rec" with number 3 gives "data_3.rec";
             ' the counter then moves on for the next file.
-            Dim iDot As Integer = InStrRev(sRecFileName, ".")
-            If iDot > InStrRev(sRecFileName, "\") Then
-                sFileDlg(3).sFileName = sRecFileName.Substring(0, iDot - 1) & "_" & wRecFileNo & sRecFileName.Substring(iDot - 1)
-            Else
-                sFileDlg(3).sFileName = sRecFileName
-            End If
+            sFileDlg(3).sFileName = Files.NumberedFileName(sRecFileName, wRecFileNo)
             wRecFileNo = wRecFileNo + 1
             GetNextRecName = True
         Catch ex As Exception

@@ -192,12 +192,7 @@ Partial Friend Class frmGraphX
         Try
             ' The number goes in before the name's last dot, e.g. "data.rec" with number 3 gives
             ' "data_3.rec". A name with no dot is left unchanged.
-            Dim iDot As Integer = InStrRev(sRecFileName, ".")
-            If iDot > InStrRev(sRecFileName, "\") Then
-                sFileDlg(13).sFileName = sRecFileName.Substring(0, iDot - 1) & "_" & CStr(wRecFileNo) & sRecFileName.Substring(iDot - 1)
-            Else
-                sFileDlg(13).sFileName = sRecFileName
-            End If
+            sFileDlg(13).sFileName = Files.NumberedFileName(sRecFileName, wRecFileNo)
             wRecFileNo += 1S
             GetNextRecName = True
         Catch ex As Exception

@@ -1525,12 +1525,7 @@ CheckFileSizeError:
         ' The numbered name always builds on the base name stored at load or browse time. Example:
         ' "recorder1.rec" becomes "recorder1_1.rec", then "recorder1_2.rec". The number goes in before
         ' the name's last dot.
-        Dim iDot As Integer = InStrRev(sRecFileName(Index), ".")
-        If iDot > InStrRev(sRecFileName(Index), "\") Then
-            sRecFile(Index).sFileName = sRecFileName(Index).Substring(0, iDot - 1) & "_" & wRecFileNo(Index) & sRecFileName(Index).Substring(iDot - 1)
-        Else
-            sRecFile(Index).sFileName = sRecFileName(Index)
-        End If
+        sRecFile(Index).sFileName = Files.NumberedFileName(sRecFileName(Index), wRecFileNo(Index))
         wRecFileNo(Index) += 1
         Return True
     End Function
