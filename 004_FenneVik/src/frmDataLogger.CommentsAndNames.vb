@@ -94,10 +94,10 @@ Partial Friend Class frmDataLogger
 
             If Not String.IsNullOrEmpty(sPathToConfFile) And Path.GetExtension(sPathToConfFile) = sExtensionFile Then
 
-                If CheckTask(Function() File.Exists(sExportPath & Path.GetFileNameWithoutExtension(sPathToConfFile) & sExtensionFile)) Then
-                    ' Only the file name is taken from the argument; the folder is always
-                    ' sExportPath.
-                    Dim sFullPathToFile As String = sExportPath & Path.GetFileNameWithoutExtension(sPathToConfFile)
+                ' Only the file name is taken from the argument; the folder is always
+                ' sExportPath.
+                Dim sFullPathToFile As String = sExportPath & Path.GetFileNameWithoutExtension(sPathToConfFile)
+                If CheckTask(Function() File.Exists(sFullPathToFile & sExtensionFile)) Then
                     Dim sText As String = File.ReadAllText(sFullPathToFile & sExtensionFile)
                     Dim reader As New StringReader(sText)
                     Dim sLine As String = reader.ReadLine()

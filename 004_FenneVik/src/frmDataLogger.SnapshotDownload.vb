@@ -433,11 +433,11 @@ Partial Friend Class frmDataLogger
                 Do While Not oRead.EndOfStream
                     RecordData = New RecordInfo
                     SetDataToDataLoggerObject(RecordData, sInBuffer1)
-                    sID = RecordData.idRecord
+                    sID = $"id{RecordData.idRecord}"
                     If oDataRecords.ContainsKey($"id{RecordData.idRecord}") Then
                         oDataRecords($"id{RecordData.idRecord}") = RecordData
                     Else
-                        oDataRecords.Add($"id{RecordData.idRecord}", RecordData)
+                        oDataRecords.Add(sID, RecordData)
                     End If
                     AddRowToInGrid(RecordData)
                 Loop
