@@ -267,9 +267,9 @@ Friend Class frmVirtualDataSeries
                 sResult += sFormula.Substring(lEndPos, lStartPos - lEndPos + 1)
                 lEndPos = sFormula.IndexOf("]", lStartPos + 1)
                 If lEndPos >= 0 Then
-                    ' Val reads only the leading digits, so "2222 Speed" gives 2222. A number of 0
+                    ' Only the text before the first space is read, so "2222 Speed" gives 2222. A number of 0
                     ' or less adds nothing between the brackets.
-                    lParNumber = Val(sFormula.Substring(lStartPos + 1, lEndPos - lStartPos - 1))
+                    lParNumber = Val(sFormula.Substring(lStartPos + 1, lEndPos - lStartPos - 1).Split(" "c)(0))
                     If lParNumber > 0 Then
                         ' This is the character count from the first space to "]". The Substring
                         ' therefore yields " Speed" without the bracket, and Trim removes the
