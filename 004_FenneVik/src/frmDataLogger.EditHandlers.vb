@@ -243,7 +243,7 @@ Inherits HwParameters.BasicForm
                 ' "00\.00" puts a literal dot before the last two digits; for example, 1234 prints
                 ' "12.34".
                 sMessage &= " " & sLanguage(266) & " " & systemProperty.sSystemName & Environment.NewLine &
-                    sLanguage(268) & " " & sVersion.lHardware.ToString("00\.00") & Environment.NewLine &
+                    sLanguage(268) & " " & version.lHardware.ToString("00\.00") & Environment.NewLine &
                     sLanguage(267) & " " & systemProperty.sSoftwareVersionName &
                     IIf(formatDate <> String.Empty, Environment.NewLine & sLanguage(140) & " " & formatDate, String.Empty)
 
