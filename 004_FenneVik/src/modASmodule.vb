@@ -188,9 +188,9 @@ Public Function TextWidth(ByVal str As String, ByVal G As Graphics, ByVal oFont 
 End Function
 
 Public Function TextWidth(ByVal str As String, ByVal oForm As Form) As Integer
-	Dim G As Graphics
-	G = oForm.CreateGraphics
-	Return CInt(G.MeasureString(str, oForm.Font).Width)
+	Using G As Graphics = oForm.CreateGraphics
+		Return CInt(G.MeasureString(str, oForm.Font).Width)
+	End Using
 End Function
 
 Public Function TextWidth(ByVal str As String, ByRef oObj As Object) As Integer
@@ -203,9 +203,9 @@ End Function
 
 
 Public Function TextHeight(ByVal str As String, ByVal oForm As Form) As Integer
-	Dim G As Graphics
-	G = oForm.CreateGraphics
-	Return CInt(G.MeasureString(str, oForm.Font).Height)
+	Using G As Graphics = oForm.CreateGraphics
+		Return CInt(G.MeasureString(str, oForm.Font).Height)
+	End Using
 End Function
 
 Public Function TextHeight(ByVal str As String, ByVal oPic As PictureBox, ByVal oForm As Form) As Integer
@@ -477,7 +477,7 @@ End Sub
 Public Function isKeyAllow(ByVal txtBoxWithValue As TextBox, ByVal KeyChar As Char, ByVal isMinusAvailable As Boolean, ByVal txtLength As Integer) As Boolean
 	' The length limit applies only when nothing is selected, since a typed key replaces the
 	' selection. Backspace always passes, so a full box can still be shortened.
-	If txtBoxWithValue.Text.Length >= txtLength And txtBoxWithValue.SelectionLength = 0 And KeyChar <> Chr(Keys.Back) And KeyChar <> Chr(Keys.Delete) Then Return False
+	If txtBoxWithValue.Text.Length >= txtLength And txtBoxWithValue.SelectionLength = 0 And KeyChar <> Chr(Keys.Back) And KeyChar <> Chr(127) Then Return False
 
 	Select Case KeyChar
 		Case "0"c To "9"c ' Only numbers are allow
