@@ -392,7 +392,7 @@ Module modChannelType
     Public sGMCU_II_ChannelTypes() As String = {"Not Available", "Analogue Input (0..10 V)", "Analogue Input (4..20 mA)", "Temperature Input (PT100)", "Temperature Input (PT200)", "Temperature Input (PT1000)", "Temperature Input (Ni1000)", "Temperature Input (NTC)", "Temperature Input (User 1)", "Binary Input (High Side)", "Binary Input (Low Side)", "Binary Input with Broken Wire Detection", "Binary Input with Broken Wire and Short Circuit Detection", "Frequency Input", "PWM Input", "Analogue Output (0..5 V)", "Binary Output", "Analogue Input (0..5 V)"}
     ''' <summary>Same scheme for GMCU II (sHPCV_ChannelTypeName): the temperature and 0..5 V inputs show as "AI".</summary>
     Public lGMCU_II_ChannelTypes() As Integer = {-1, 0, 0, 0, 0, 0, 0, 0, 0, 1, 1, 1, 1, 2, 3, 4, 5, 0}
-    Public sDC11_II_ChannelTypes() As String = {"Not Available", "Analogue Input (0..5 V)", "Analogue Input (4..20 mA)", "Binary Input (High Side)", "Binary Input (Low Side)", "Binary Input with Broken Wire Detection", "Binary Input with Broken Wire and Short To Ground Detection", "Analogue Output (4..20 mA)", "Binary Output"}
+    Public sDC11_II_ChannelTypes() As String = {"Not Available", "Analogue Input (0..5 V)", "Analogue Input (4..20 mA)", "Binary Input (High Side)", "Binary Input (Low Side)", "Binary Input with Broken Wire and Short To Ground Detection", "Binary Input with Broken Wire Detection", "Analogue Output (4..20 mA)", "Binary Output"}
     ''' <summary>
     ''' sDC11_II_ChannelTypeName has only four names, so here 2 means "AO" and 3 means "DO". In the
     ''' six-name arrays of StG_EC and HPCV, 2 and 3 mean "FI" and "PWM-I". Example:
