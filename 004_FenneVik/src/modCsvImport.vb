@@ -69,6 +69,7 @@ Module modCsvImport
         End If
 
         sr = New StreamReader(sFileName, System.Text.Encoding.GetEncoding(1252))
+        Try
 
         Do
             sRead = sr.ReadLine
@@ -98,7 +99,7 @@ Module modCsvImport
                             If asTimeString.Count = 4 Then
                                 ' A day:hour:minute:second stamp becomes seconds. For example,
                                 ' 1:02:03:04.5 gives 86400 + 7200 + 180 + 4.5 = 93784.5.
-                                asSplitString(0) = ((CDbl(asTimeString(0)) * 24 * 3600) + (CDbl(asTimeString(1)) * 3600) + (CDbl(asTimeString(2)) * 60) + CDbl(asTimeString(3))).ToString
+                                asSplitString(0) = ((Double.Parse(asTimeString(0), CultureInfo.InvariantCulture) * 24 * 3600) + (Double.Parse(asTimeString(1), CultureInfo.InvariantCulture) * 3600) + (Double.Parse(asTimeString(2), CultureInfo.InvariantCulture) * 60) + Double.Parse(asTimeString(3), CultureInfo.InvariantCulture)).ToString(CultureInfo.InvariantCulture)
                             End If
                         End If
                     End If
@@ -157,7 +158,9 @@ Module modCsvImport
             dtTable.Rows.Add(drDataRow)
             lLineCounter += 1
         Loop Until lLineCounter = lMaxLineCount
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         'No Date/Time from *.csv-file, take FileWriteDateTime
         If sCsvImport.lDateTimeRow = -1 AndAlso sCsvImport.lDateRow = -1 Then
