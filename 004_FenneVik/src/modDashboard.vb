@@ -349,6 +349,7 @@ Partial Module modDashboard
 			RemoveHandler frmDash.FormClosed, AddressOf frmDash_FormClosed
 			frmDash = Nothing
 		End If
+		frmBeforeOpen.Dispose()
 	End Sub
 
 	Private Sub OpenFileDialog()
@@ -376,6 +377,7 @@ Partial Module modDashboard
                 frmDash = Nothing
             End If
 		End With
+		dlgOpenFile.Dispose()
 	End Sub
 
     ''' <summary>
