@@ -449,12 +449,13 @@ Module modDataBase
 
         Dim bRet As Boolean = False
         Try
-            Dim sDB As New SQLiteConnection(String.Format("Data Source = {0}", (Replace(sDBFilename, "\", "/"))))
+            Using sDB As New SQLiteConnection(String.Format("Data Source = {0}", (Replace(sDBFilename, "\", "/"))))
             sDB.Open()
 
             bRet = CheckColumnExists(sDB, sTableName, sColumnName)
 
             sDB.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -534,7 +535,7 @@ Module modDataBase
         Dim sName As String = ""
         Try
 
-            Dim sDB As New SQLiteConnection(String.Format("Data Source = {0}", (Replace("\\files.example\share$\dev\common\Allgemeines\FenneVik2000\Hilfe\Params.sqlite", "\", "/"))))
+            Using sDB As New SQLiteConnection(String.Format("Data Source = {0}", (Replace("\\files.example\share$\dev\common\Allgemeines\FenneVik2000\Hilfe\Params.sqlite", "\", "/"))))
             sDB.Open()
 
             Using sCmd As SQLiteCommand = sDB.CreateCommand
@@ -546,6 +547,7 @@ Module modDataBase
 
             End Using
             sDB.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -555,7 +557,7 @@ Module modDataBase
 
         Try
 
-            Dim sDB As New SQLiteConnection(String.Format("Data Source = {0}", (Replace("\\files.example\share$\dev\common\Allgemeines\FenneVik2000\Hilfe\Params.sqlite", "\", "/"))))
+            Using sDB As New SQLiteConnection(String.Format("Data Source = {0}", (Replace("\\files.example\share$\dev\common\Allgemeines\FenneVik2000\Hilfe\Params.sqlite", "\", "/"))))
             sDB.Open()
 
             Using sCmd As SQLiteCommand = sDB.CreateCommand
@@ -568,6 +570,7 @@ Module modDataBase
 
             End Using
             sDB.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -628,6 +631,8 @@ Module modDataBase
         Dim sColumns As String
         Dim sSelectColumns As String
         Dim lRecID As Integer
+        Dim sDBNew As SQLiteConnection = Nothing
+        Dim sDBSrc As SQLiteConnection = Nothing
 
         Dim dlg As New DummyForm
         Dim filedlg As New SaveFileDialog
@@ -647,8 +652,6 @@ Module modDataBase
                 lResult = .ShowDialog(LoadiniDialog(dlg, .Title))
                 SaveiniDialog(dlg)
                 If lResult = Windows.Forms.DialogResult.OK Then
-                    Dim sDBNew As SQLiteConnection = Nothing
-                    Dim sDBSrc As SQLiteConnection
                     Dim sParamFields As String
                     Dim dt As New DataTable
 
@@ -700,7 +703,7 @@ Module modDataBase
                                 sDBCommDest.Parameters.Clear()
 
                                 Using sDBComm As SQLiteCommand = sDBNew.CreateCommand
-                                    dt.Clear()
+                                    dt.Reset()
                                     sDBComm.CommandText = String.Format("SELECT * FROM db_src.{0}", DatabaseTable.RecordInfo)
                                     Using sAdapter As New SQLiteDataAdapter
                                         sAdapter.SelectCommand = sDBComm
@@ -709,7 +712,7 @@ Module modDataBase
                                 End Using
 
                                 ' Starting at column 1 skips ID, so the target assigns new IDs.
-                                ' The column list comes from dt, which is reused for every source
+                                ' The column list comes from dt, which is reset for every source
                                 ' file.
                                 For i = 1 To dt.Columns.Count - 1
                                     If (sColumns <> String.Empty) Then sColumns &= ","
@@ -718,7 +721,7 @@ Module modDataBase
                                 ' Each copied comment gets a line break, "copy from:" and the
                                 ' source file name appended. A NULL comment stays NULL, since ||
                                 ' with NULL yields NULL.
-                                sSelectColumns = sColumns.Replace("Comment", "Comment||'" & sParamFields & "'")
+                                sSelectColumns = sColumns.Replace("Comment", "Comment||'" & sParamFields.Replace("'", "''") & "'")
 
                                 For i = 0 To dt.Rows.Count - 1
                                     Dim dtCols As String = String.Empty
@@ -789,6 +792,9 @@ Module modDataBase
             End With
             Return False
         Catch ex As Exception
+            If (sDBSrc IsNot Nothing) Then sDBSrc.Close()
+            If (sDBNew IsNot Nothing) Then sDBNew.Close()
+            Cursor.Current = Cursors.Default
             MessageBox.Show(ex.ToString)
             Return False
         End Try
