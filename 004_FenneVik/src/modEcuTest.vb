@@ -241,12 +241,14 @@ Module modEcuTest
         Dim h As Object
         Dim uVar As Object
         Dim lCounter As Integer
+        Dim lFailsAtEntry As Integer
         Dim lTemp As Integer
         Dim sVarName As String
 
         sParsedLine = ""
         sLogText = ""
         lTestLine = lLine
+        lFailsAtEntry = lFailCounter
 
         sLineText = Trim(Replace(sLineText, vbCrLf, "  "))
         If InStr(sLineText, KOMMENTAR) <> 0 Then
@@ -555,9 +557,11 @@ Module modEcuTest
         ' entry.
         If sLogText <> "" Then sEcuLogText.AppendLine(sLogText)
 
-        If LeftString(sParsedLine, Len("Error:")) = "Error:" Then
-            sEcuLogText.AppendLine("Line " & Right(SPACE3 & (lCounter + 1), 3) & COLON_SPACE & sParsedLine)
-            lErrorCounter = lErrorCounter + 1
+        If LeftString(sParsedLine, Len("Error:")) = "Error:" Or (bStopOnTestCaseError And lFailCounter > lFailsAtEntry) Then
+            If LeftString(sParsedLine, Len("Error:")) = "Error:" Then
+                sEcuLogText.AppendLine("Line " & Right(SPACE3 & (lCounter + 1), 3) & COLON_SPACE & sParsedLine)
+                lErrorCounter = lErrorCounter + 1
+            End If
             ' This flag is set by the first argument of SetTestStop, and it stops the test on any
             ' line error, not only on failed test cases.
             If bStopOnTestCaseError Then
@@ -813,6 +817,7 @@ Module modEcuTest
                     sDefines(lIndex).sValue = v
                 Else
                     sDefines(lIndex).vValue = v
+                    sDefines(lIndex).sValue = ""
                     sDefines(lIndex).fValue = CDbl(v)
                 End If
                 bFound = True
@@ -1076,10 +1081,12 @@ Module modEcuTest
                     sLineText = ""
                 End If
             Else
-                ' In console mode a negative index becomes 0, and the caller's variable changes
-                ' too.
-                If lLine < 0 Then lLine = 0
-                sLineText = vEcuTestLines(lLine)
+                ' In console mode a negative index gives an empty line, as in the editor.
+                If lLine < 0 Then
+                    sLineText = ""
+                Else
+                    sLineText = vEcuTestLines(lLine)
+                End If
             End If
             ' Tabs are removed entirely, not replaced with spaces.
             sLineText = RTrim(Replace(sLineText, vbTab, ""))
@@ -1471,7 +1478,7 @@ Module modEcuTest
                 If lSciHandle > 0 Then
                     file = FreeFile()
                     ' The whole file is read in binary as one string.
-                    FileOpen(file, sFileDlg(eFileName.EcuTestFile).sPath & sFileDlg(eFileName.EcuTestFile).sFileName, OpenMode.Binary, OpenAccess.ReadWrite)
+                    FileOpen(file, sFileDlg(eFileName.EcuTestFile).sPath & sFileDlg(eFileName.EcuTestFile).sFileName, OpenMode.Binary, OpenAccess.Read)
                     sContent = Space(LOF(file))
                     FileGet(file, sContent)
                     FileClose(file)
@@ -2096,8 +2103,6 @@ Module modEcuTest
                     If lSciHandle > 0 Then
                         bInCommandMode = False
                     End If
-                    muResultText = "Parameter file loaded: " & sFileDlg(eFileName.ParFile).sPath & sFileDlg(eFileName.ParFile).sFileName
-                    muLoadNorrolixFile = 0
                 Else
                     muResultText = "Error: File """ & sFileDlg(eFileName.ParFile).sPath & sFileDlg(eFileName.ParFile).sFileName & """ does not exist."
                     muLoadNorrolixFile = -1
