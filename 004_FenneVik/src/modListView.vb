@@ -71,7 +71,7 @@ Module modListView
 
         ' Rows outside the grid, or rows whose parameter number is not above zero, leave the
         ' current tooltip unchanged.
-        If oCntrlToolTip IsNot Nothing And oGrid IsNot Nothing And (lRowHover >= 0 AndAlso sParams.Count >= oGrid.Rows(lRowHover).UserData AndAlso sParams(oGrid.Rows(lRowHover).UserData).lNumber > 0) Then
+        If oCntrlToolTip IsNot Nothing And oGrid IsNot Nothing And (lRowHover >= 0 AndAlso sParams.Count > oGrid.Rows(lRowHover).UserData AndAlso sParams(oGrid.Rows(lRowHover).UserData).lNumber > 0) Then
             lParamId = oGrid.Rows(lRowHover).UserData
         Else
             Exit Sub
@@ -99,6 +99,7 @@ Module modListView
                         If (TextWidth(oGrid(lRowHover, lColumnHover).ToString, oFont, oGrid.Font) - 2 * oGrid.Styles.Normal.Border.Width) > oGrid.Cols(lColumnHover).WidthDisplay Then
                             sToolTip = .lNumber & " " & .sName
                         End If
+                        oFont.Dispose()
                     End If
                     If sToolTip <> "" Then
                         ' Error bit texts are only added for nonzero hex error parameters, and
@@ -122,6 +123,7 @@ Module modListView
                                 sToolTip = GetParamFormat(lParamId, .fValue, True)
                             End If
                         End If
+                        oFont.Dispose()
                     End If
                 End If
 
