@@ -86,12 +86,12 @@ Partial Module modParametrizing
         With sObj
             For Each Row As C1.Win.C1FlexGrid.Row In .Rows.Selected
                 If Row.Visible Then
-                    If Len(sListBuffer) Then sListBuffer = sListBuffer + vbCrLf
                     Dim i As Integer = Row.UserData
                     With sParams(i)
                         ' Text parameters count only when they are a parameter field that refers
                         ' to itself. A number of 0 or less is never copied.
                         If .lNumber > 0 And (Not .bText OrElse (.bParamField And .lNumber = .lFieldRefNumber)) Then
+                            If Len(sListBuffer) Then sListBuffer = sListBuffer + vbCrLf
                             sListBuffer = sListBuffer + CStr(.lNumber)
                         End If
                     End With
@@ -283,7 +283,7 @@ Partial Module modParametrizing
             For Each et As Char In sInputString.ToCharArray()
                 Select Case CStr(et)
                     ' Only these characters are escaped; any others go into the regex as typed.
-                    Case ".", ",", "?", "+", "(", ")", "-", "=", "\", "{", "}", "[", "]"
+                    Case ".", ",", "?", "+", "(", ")", "-", "=", "\", "{", "}", "[", "]", "|", "^", "$"
                         sbPatternstring.Append("\" & et)
                     Case Else
                         sbPatternstring.Append(et)
