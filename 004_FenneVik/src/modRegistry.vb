@@ -42,7 +42,7 @@ Module modRegistry
             sRoot = "Software\FenneVik 2000\"
         End If
         sKey = GetRegistryValue(HKEY_CURRENT_USER, sRoot & sKeyName, sValueName, vDefault)
-        If sKey Is String.Empty Then GetRegistry = vDefault : Exit Function
+        If Not IsNumeric(sKey) Then GetRegistry = vDefault : Exit Function
         GetRegistry = sKey
     End Function
     Public Function GetRegistry(ByVal sKeyName As String, ByVal sValueName As String, ByRef vDefault As Double) As Double
