@@ -216,7 +216,7 @@ Module modUDP
 
       Dim [sByte]() As Byte = StringToBytes(sBytes, -1)
 
-      oSckUDPMain.SendTo([sByte], New IPEndPoint(IPAddress.Parse(sUDPRemoteIP), kUDPRemotePort))
+      oSckUDPMain.SendTo([sByte], New IPEndPoint(IPAddress.Parse(sUDPRemoteIP), If(lUDPRemotePort > 0, lUDPRemotePort, kUDPRemotePort)))
       'Write Bytes send to ProgressBar 
       If sWaiting.bSendProgressBar = True Then
         sWaiting.lProgressBytesCount = sWaiting.lProgressBytesCount + LenB(sBytes)
