@@ -22,6 +22,7 @@ Public Class TransparentLabel : Inherits Control
         ' The offsets work out to (-1, 0), so the text starts one pixel left of the control's
         ' edge.
         e.Graphics.DrawString(Me.Text, Me.Font, tb, New PointF(3.0F - 4.0F, 3.0F - 3.0F))
+        tb.Dispose()
     End Sub
     Protected Overrides Sub OnPaintBackground(ByVal pevent As PaintEventArgs)
         'Overriding paint background to not call the default background
