@@ -78,4 +78,79 @@ Public Class EcuTestTests
         End Try
     End Sub
 
+    ''' <summary>Console run (-t): the first line runs once, not again on the next timer tick.</summary>
+    <Fact>
+    Public Sub ConsoleRunExecutesTheFirstLineOnce()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "ecutest_" & Guid.NewGuid().ToString("N") & ".txt")
+        File.WriteAllText(sFile, "Print(""start"")" & vbCrLf & "Dim i" & vbCrLf & "i++" & vbCrLf & "i++" & vbCrLf)
+        Dim oMainBefore As frmMain = gfrmMain
+        gfrmMain = New frmMain()
+        Try
+            lSciHandle = 0
+            bEcuTestConsole = False
+            Assert.True(RunEcuTest(sFile))
+            gfrmMain.tmrEcuTesttick()
+            Assert.Equal(1, Split(sEcuLogText.ToString, "start").Length - 1)
+        Finally
+            gfrmMain.tmrEcuTest.Enabled = False
+            bTestRunning = False
+            InitDefines()
+            gfrmMain.Dispose()
+            gfrmMain = oMainBefore
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>SetTestStop(1, 0) in the editor: a failed TestCase stops the run at its line.</summary>
+    <Fact>
+    Public Sub FailedTestCaseStopsTheRun()
+        ModuleConfigTests.LoadDefinition({"[ParameterList]", "100;Rated speed;rpm;2;2;0;4000;0;4000;0;1500", ""})
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "ecutest_" & Guid.NewGuid().ToString("N") & ".txt")
+        File.WriteAllText(sFile, "SetTestStop(1, 0)" & vbCrLf & "TestCase(1 == 2)" & vbCrLf & "Print(""after"")" & vbCrLf & "Print(""end"")" & vbCrLf)
+        Dim oMainBefore As frmMain = gfrmMain
+        gfrmMain = New frmMain()
+        Dim frm As New frmEcuTest()
+        gfrmEcuTest = frm
+        Dim oFlags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Try
+            frm.Show()
+            frm.GetType().GetMethod("OpenTestFile", oFlags).Invoke(frm, {sFile})
+            Dim oStep As New ToolStripItemClickedEventArgs(frm.mbrMain.Items("btnStep"))
+            For i As Integer = 1 To 3
+                frm.GetType().GetMethod("mbrMain_ItemClicked", oFlags).Invoke(frm, {frm.mbrMain, oStep})
+            Next
+            ' The third step ran the failed case; the run ended there instead of moving on.
+            Assert.Equal(-1, lRunLine)
+            Assert.False(frm.mbrMain.Items("btnStop").Enabled)
+        Finally
+            ' As the Stop button, so no stop option outlives the case.
+            StopEcuTest()
+            frm.Scintilla.Modified = False
+            frm.Close()
+            frm.Dispose()
+            gfrmMain.Dispose()
+            gfrmMain = oMainBefore
+            lSciHandle = 0
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>LoadNorrolixFile of a file none of whose values can be loaded is a line error.</summary>
+    <Fact>
+    Public Sub LoadNorrolixFileReportsAFailedLoad()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "par_" & Guid.NewGuid().ToString("N") & ".norrolix")
+        File.WriteAllText(sFile, "[HW]" & vbCrLf & "X1" & vbCrLf)
+        Dim sSaved As Definitionen.FileDlgStruct = sFileDlg(eFileName.ParFile)
+        Try
+            bVersionInit = True
+            NewScript()
+            ParseLine("LoadNorrolixFile(""" & sFile & """)", 0, "LoadNorrolixFile", 0, True)
+            Assert.Equal(1, lErrorCounter)
+        Finally
+            bVersionInit = False
+            sFileDlg(eFileName.ParFile) = sSaved
+            File.Delete(sFile)
+        End Try
+    End Sub
+
 End Class
