@@ -739,6 +739,23 @@ Public Class DBViewerTests
                   End Sub)
     End Sub
 
+    ''' <summary>A virtual data series on a series whose name begins with digits (3 "2nd gear") is accepted and shows that series.</summary>
+    <Fact>
+    Public Sub VirtualDataSeriesOnASeriesNamedWithDigitsIsAccepted()
+        Scalar("UPDATE RecordParams1 SET ParName = '2nd gear' WHERE ParNumber = 3")
+        RunViewer(Sub(frm)
+                      InSeriesWindow(Sub()
+                                         OptionMenu(frm, Params(frm), 0)
+                                         Choose(frm.mnuAddVirtualDataSeries)
+                                     End Sub,
+                                     Sub(f)
+                                         FormulaMenu(f, f.mnuInsertDataSeries.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "3 2nd gear"))
+                                         Assert.True(f.cmdOk.Enabled)
+                                     End Sub)
+                      Assert.Equal(Ys(frm, 2), Ys(frm, 3))
+                  End Sub)
+    End Sub
+
     ''' <summary>The views grid's menu deletes the view of the row chosen, here the second of two.</summary>
     <Fact>
     Public Sub DeleteViewRemovesTheChosenView()
