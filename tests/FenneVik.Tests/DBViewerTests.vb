@@ -830,4 +830,24 @@ Public Class DBViewerTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Browse with two record databases chosen merges them into the file named next: the test's
+    ''' recording, then an older one (its RecordInfo without TimeOffset) whose name holds an apostrophe.
+    ''' </summary>
+    <Fact>
+    Public Sub OlderRecordingWithAnApostropheInItsNameIsMerged()
+        Dim sOld As String = Path.Combine(Path.GetTempPath(), Path.GetFileNameWithoutExtension(sFile) & " O'Brien.recdb")
+        Dim sMerged As String = Path.ChangeExtension(sFile, ".merged.recdb")
+        File.Copy(sFile, sOld)
+        Scalar("ALTER TABLE RecordInfo DROP COLUMN TimeOffset", sOld)
+        Dim sNames As New Queue(Of String)({"""" & sFile & """ """ & sOld & """", sMerged})
+        RunViewer(Sub(frm)
+                      frm.dtDockingTab.SelectedTab = frm.dtabRecording
+                      Assert.Empty(FileMenuTests.AsUser(Sub(f) If f.GetType().Name = "DialogForm" Then FileMenuTests.EnterFileName(f, sNames.Dequeue()),
+                                                        AddressOf frm.cmdBrowse.PerformClick))
+                  End Sub)
+        Assert.Equal(4L, Scalar("SELECT COUNT(*) FROM RecordInfo", sMerged))
+        Assert.EndsWith("O'Brien.recdb", CStr(Scalar("SELECT Comment FROM RecordInfo WHERE ID = 4", sMerged)))
+    End Sub
+
 End Class
