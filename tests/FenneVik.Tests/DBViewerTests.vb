@@ -850,4 +850,27 @@ Public Class DBViewerTests
         Assert.EndsWith("O'Brien.recdb", CStr(Scalar("SELECT Comment FROM RecordInfo WHERE ID = 4", sMerged)))
     End Sub
 
+    ''' <summary>
+    ''' A temperature data logger file (CSV import) with fractional seconds, converted where the decimal
+    ''' separator is a comma: its first sample lies at 0 s, the next 0.5 s later.
+    ''' </summary>
+    <Fact>
+    Public Sub DataLoggerCsvOnACommaCultureStartsAtZero()
+        Dim sCsv As String = Path.ChangeExtension(sFile, ".csv")
+        Dim sTarget As String = Path.ChangeExtension(sFile, ".csv.recdb")
+        File.WriteAllLines(sCsv, {"Logger", "", "", "Start;02.01.2024 10:00:00", "Time;Temp", "0:00:00:01,5;20,5", "0:00:00:02,0;21,0"})
+        Dim oCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        sFileDlg(34).sPath = Path.GetTempPath() : sFileDlg(34).sFileName = Path.GetFileName(sCsv)
+        sFileDlg(31).sPath = Path.GetTempPath() : sFileDlg(31).sFileName = Path.GetFileName(sTarget)
+        vGlobalHandOver = {False, True, eCsvImportModes.eNiemetzDataLogger}
+        Try
+            Assert.Equal(-1S, modWait.DoConvertCSVToDB())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = oCulture
+            Array.Clear(sFileDlg, 34, 1) : Array.Clear(sFileDlg, 31, 1)
+        End Try
+        Assert.Equal({0.0, 0.5}, {CDbl(Scalar("SELECT MIN(TimeStamp) FROM RecordData1", sTarget)), CDbl(Scalar("SELECT MAX(TimeStamp) FROM RecordData1", sTarget))})
+    End Sub
+
 End Class
