@@ -354,4 +354,24 @@ Public Class ConnectTests
                                          End Try
                                      End Sub)
     End Sub
+
+    ''' <summary>A unit on another port than 2828 (Optionen: Communication Port): the program's requests go to that port.</summary>
+    <Fact>
+    Public Sub UdpRequestsGoToTheChosenRemotePort()
+        Using oUnit As New Net.Sockets.UdpClient(New Net.IPEndPoint(Net.IPAddress.Parse(oDevice.sIP), 0))
+            oUnit.Client.ReceiveTimeout = 2000
+            sUDPLocalIP = oDevice.sIP
+            sUDPRemoteIP = oDevice.sIP
+            lUDPRemotePort = CType(oUnit.Client.LocalEndPoint, Net.IPEndPoint).Port
+            Try
+                Assert.True(UDPOpenPort())
+                UDPSendBytes("v")
+                Assert.Equal("v", Text.Encoding.ASCII.GetString(oUnit.Receive(New Net.IPEndPoint(Net.IPAddress.Any, 0))))
+            Finally
+                UDPClosePort()
+                lUDPRemotePort = 0
+                lUDPLocalPort = 0
+            End Try
+        End Using
+    End Sub
 End Class
