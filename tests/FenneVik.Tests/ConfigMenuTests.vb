@@ -376,6 +376,7 @@ Public Class ConfigMenuTests
     <Theory>
     <InlineData("MenuItemHPCV_Config", 17, "Analogue Input (0..5 V)|Analogue Input (4..20 mA)", "2.350 V|12.400 mA", 3, "Binary Output", 22002, 9)>
     <InlineData("MenuItemDC11_II_Config", 7, "Analogue Input (0..5 V)|Analogue Input (4..20 mA)", "12.400 mA|", 6, "Binary Output", 22005, 8)>
+    <InlineData("MenuItemDC11_II_Config", 7, "Analogue Input (0..5 V)|Analogue Input (4..20 mA)", "12.400 mA|", 3, "Binary Input with Broken Wire Detection", 22002, 6)>
     Public Sub IoChannelScreenShowsTheUnitsFunctionsAndWritesAPickedFunction(ByVal sItem As String, ByVal lRows As Integer, ByVal sFunctions As String, ByVal sValues As String, ByVal lRow As Integer, ByVal sFunction As String, ByVal lNumber As Integer, ByVal lFunction As Integer)
         oOnline.RunOnline(Sub()
                               ' The grid font, as LoadIniFile sets it at the start.
