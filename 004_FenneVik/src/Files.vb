@@ -2617,9 +2617,6 @@ Module Files
     End Function
 
     ''' <summary>
-    ''' Example: "C:\d\a.txt" with SpaceCount 2 and CopyIndex 3 gives "C:\d\a(  3).txt".
-    ''' </summary>
-    ''' <summary>
     ''' Puts "_" and the number before the name's last dot: "data.rec" with 3 gives "data_3.rec". A
     ''' name with no dot in its last part comes back unchanged.
     ''' </summary>
@@ -2629,6 +2626,9 @@ Module Files
         Return sFileName.Substring(0, iDot - 1) & "_" & lNumber & sFileName.Substring(iDot - 1)
     End Function
 
+    ''' <summary>
+    ''' Example: "C:\d\a.txt" with SpaceCount 2 and CopyIndex 3 gives "C:\d\a(  3).txt".
+    ''' </summary>
     Public Function CreateCopyFileName(sPathFile As String, SpaceCount As Integer, CopyIndex As Integer) As String
         Dim sFilePath As String = IO.Path.GetDirectoryName(sPathFile)
         Dim sFileName As String = IO.Path.GetFileNameWithoutExtension(sPathFile)

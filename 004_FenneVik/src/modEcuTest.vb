@@ -557,8 +557,9 @@ Module modEcuTest
         ' entry.
         If sLogText <> "" Then sEcuLogText.AppendLine(sLogText)
 
-        If LeftString(sParsedLine, Len("Error:")) = "Error:" Or (bStopOnTestCaseError And lFailCounter > lFailsAtEntry) Then
-            If LeftString(sParsedLine, Len("Error:")) = "Error:" Then
+        Dim bLineError As Boolean = LeftString(sParsedLine, Len("Error:")) = "Error:"
+        If bLineError Or (bStopOnTestCaseError And lFailCounter > lFailsAtEntry) Then
+            If bLineError Then
                 sEcuLogText.AppendLine("Line " & Right(SPACE3 & (lCounter + 1), 3) & COLON_SPACE & sParsedLine)
                 lErrorCounter = lErrorCounter + 1
             End If
