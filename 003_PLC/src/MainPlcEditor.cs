@@ -281,16 +281,16 @@ namespace PLC
 
         protected void ShowRecentFiles()
         {
-            // Menu command ids are assumed to be consecutive from 179, one per ring slot. They
-            // must line up with the ids the recent-file commands are created with.
+            // Menu command ids are assumed to be consecutive from SubmenuRecentFile1's, one per ring
+            // slot. They must line up with the ids the recent-file commands are created with.
             for (int rFile = 0; rFile < colRecentFiles.MaxIndex; rFile++)
             {
                 if (string.IsNullOrEmpty(colRecentFiles[rFile]) == false)
                 {
-                    NCommandContext context = dgmCommBarsManager.Contexts.ContextFromID(179 + rFile);
-                    var subMenu = ((NCommandParent)dgmCommBarsManager.Toolbars["Main Menu"]).Commands[1].Commands.GetCommandById(context.ParentContext.Properties.ID);
+                    NCommandContext context = dgmCommBarsManager.Contexts.ContextFromID(PlcDiagramCommand.SubmenuRecentFile1.ConvertToDiagramCommand() + rFile);
+                    var subMenu = ((NCommandParent)dgmCommBarsManager.Toolbars["Main Menu"]).Commands[(int)MainMenuItems.File].Commands.GetCommandById(context.ParentContext.Properties.ID);
                     // If the submenu or command is not found, the slot is silently skipped.
-                    var fileRecentCommand = subMenu?.Commands.GetCommandById(179 + rFile);
+                    var fileRecentCommand = subMenu?.Commands.GetCommandById(PlcDiagramCommand.SubmenuRecentFile1.ConvertToDiagramCommand() + rFile);
 
                     if (fileRecentCommand != null)
                     {
@@ -300,7 +300,7 @@ namespace PLC
                 }
                 else
                 {
-                    CommandBar.HideMenuItemById(dgmCommBarsManager, 179 + rFile);
+                    CommandBar.HideMenuItemById(dgmCommBarsManager, PlcDiagramCommand.SubmenuRecentFile1.ConvertToDiagramCommand() + rFile);
                 }
             }
         }
@@ -610,9 +610,9 @@ namespace PLC
             if (answer == MessageService.MsgBoxResult.Cancel) return -1;
             if (answer == MessageService.MsgBoxResult.Yes)
             {
-                // Saving goes through the command registered under id 2. If that is not a button
-                // command, Yes returns 1 without saving.
-                if (dgmCommBarsManager.Commander.Commands.GetCommandFromId(2) is NDiagramButtonCommand saveCmd)
+                // Saving goes through the command registered under SaveDrawing's id. If that is not
+                // a button command, Yes returns 1 without saving.
+                if (dgmCommBarsManager.Commander.Commands.GetCommandFromId(PlcDiagramCommand.SaveDrawing.ConvertToDiagramCommand()) is NDiagramButtonCommand saveCmd)
                 {
                     saveCmd.Execute();
                 }
@@ -702,9 +702,9 @@ namespace PLC
 
         private void ProcessMeasurementParamChanged(int paramNumber, double paramValue)
         {
-            // Only the second common parameter is watched. A positive number guards against an
-            // unset value of zero.
-            if (paramNumber > 0 && paramNumber == EditorPLCInfo.commonParamsNumber[1])
+            // Only the second common parameter (plcCodeRunning) is watched. A positive number
+            // guards against an unset value of zero.
+            if (paramNumber > 0 && paramNumber == EditorPLCInfo.commonParamsNumber[(int)(Global.PlcCommonParams.plcCodeRunning)])
             {
                 lblPlcCodeStatus.Text = paramValue > 0 && Global.IsOnlineMode() ? Global.sLanguage(2350) : Global.sLanguage(2351);
                 // A value of 0 while display mode runs toggles display mode off.
