@@ -552,16 +552,16 @@ namespace PLC
             {
                 // IsDataLoaded stays false while parameter indexes are rewritten and is set back
                 // to true after the loop.
-                if (selectedShapes[i] is PlcCompositeShape operation && operation.Operation is not OperatorType.ServiceText)
+                if (selectedShapes[i] is PlcCompositeShape selectedShape && selectedShape.Operation is not OperatorType.ServiceText)
                 {
-                    operation.FuncGetShapeText = Shapes.FuncShapeText(operation.Operation);
-                    var diagramOperator = FunctionsScheme.GetOperatorByGuid(operation.UniqueId);
+                    selectedShape.FuncGetShapeText = Shapes.FuncShapeText(selectedShape.Operation);
+                    var diagramOperator = FunctionsScheme.GetOperatorByGuid(selectedShape.UniqueId);
                     // A pasted constant keeps its ParamIndex only if its output is connected and,
                     // for a non-timer target, the target's other input is connected to an operator
                     // with a valid index. Otherwise the index becomes -1.
                     if (diagramOperator.Type is OperatorType.GetConstant)
                     {
-                        var connectedShape = operation.GetConnectedElementByOutput();
+                        var connectedShape = selectedShape.GetConnectedElementByOutput();
                         if (connectedShape == default)
                         {
                             diagramOperator.ParamIndex = -1;
@@ -575,7 +575,7 @@ namespace PLC
                                 // Input "0" is tried first. If that is this constant itself, the
                                 // other operand is on input "1".
                                 var otherInput = ((PlcCompositeShape)connectedShape).GetConnectedElementByInputIndex("0");
-                                if (otherInput == operation)
+                                if (otherInput == selectedShape)
                                     otherInput = ((PlcCompositeShape)connectedShape).GetConnectedElementByInputIndex("1");
 
                                 if (otherInput == default)
@@ -591,7 +591,7 @@ namespace PLC
                     }
                     // The shape always receives the operator's index, including one left unchanged
                     // above.
-                    operation.ParamIndex = diagramOperator.ParamIndex;
+                    selectedShape.ParamIndex = diagramOperator.ParamIndex;
                 }
             }
             functionScheme.IsDataLoaded = true;
