@@ -501,7 +501,7 @@ namespace PLC
             settings = new CommandSettings(null, PlcDiagramCommand.Exit, PlcDiagramCommand.Hidden);
             // The lambda reads the ring each time it is evaluated, so the submenu follows later
             // additions.
-            subMenuRecentFilesCmd = new SubMenuRecentFilesCommand(() => colRecentFiles.IsEmpty(), settings);
+            subMenuRecentFilesCmd = new SubMenuRecentFilesCommand(() => colRecentFiles.HasItems(), settings);
 
             // The fixed commands come first, then the recent-file entries, then their submenu.
             List<NDiagramCommand> newCommands = new List<NDiagramCommand>() { newContextMenuCmd, newSaveCmd, newDebugModeCmd, newDisplayModeCmd, newExportToDeviceCmd, markInvalidElementsCmd };

@@ -37,7 +37,7 @@ namespace PLC
 			items = new List<T>();
 		}
 
-		public Boolean IsEmpty()
+		public Boolean HasItems()
 		{
 			for (Int32 index = 0; index <= items.Count - 1; index++)
 				if (!EqualityComparer<T>.Default.Equals(items[index], default(T)))
