@@ -330,7 +330,7 @@ namespace PLC
                     var shape2 = Utils.Shapes.GetConnectedElementByOutput(shape);
                     if (((PlcCompositeShape)shape2).Operation.IsForTimer())
                     {
-                        constant.ParamIndex = -2;
+                        constant.ParamIndex = (int)Global.CommonInfo.ParameterConstType.Time;
                         // константа для регулятора задержки
                         constant.ConstValue = constant.ConstValue / EditorPLCInfo.GetTimeFactor();
                         PlcShape.ParamIndex = constant.ParamIndex;
@@ -429,7 +429,7 @@ namespace PLC
                             // getting constant will be a special way
                             int constVal = 0;
                             var consts = Models.FunctionsScheme.GetOperatorByGuid(Shape.UniqueId);
-                            if (consts.ParamIndex == -2)
+                            if (consts.ParamIndex == (int)Global.CommonInfo.ParameterConstType.Time)
                             {
                                 // Timer constants are stored in time units in the diagram, so they
                                 // are scaled back by the time factor. ConfigureConstants divides
