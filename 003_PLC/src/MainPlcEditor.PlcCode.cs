@@ -450,7 +450,7 @@ namespace PLC
                                             // unnormalised, and halved when the parameter marks
                                             // its constant as doubled. If the parameter is not
                                             // found, the constant stays 0.
-                                            constVal = iPlcParameter.IsConstValueBeDivided ? (int)Global.UnnormValue(iPlcParameter.lNumber, consts.ConstValue) / 2 : (int)Global.UnnormValue(iPlcParameter.lNumber, consts.ConstValue);
+                                            constVal = iPlcParameter.IsConstValueBeDivided ? Global.UnnormValue(iPlcParameter.lNumber, consts.ConstValue) / 2 : Global.UnnormValue(iPlcParameter.lNumber, consts.ConstValue);
                                         }
                                     }
                                 }
