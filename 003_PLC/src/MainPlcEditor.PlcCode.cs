@@ -78,8 +78,7 @@ namespace PLC
             {
                 if (shape is PlcCompositeShape PlcShape)
                 {
-                    var Operation = PlcShape.Operation;
-                    if (Operation.IsForOuput())
+                    if (PlcShape.Operation.IsForOuput())
                         Shapes.Add(PlcShape);
                 }
             }
@@ -96,7 +95,6 @@ namespace PLC
                 // never negative.
                 outputCode.Push(Models.FunctionsScheme.GetOperatorByGuid(Shape.UniqueId).ParamIndex > -1 ? Models.FunctionsScheme.GetOperatorByGuid(Shape.UniqueId).ParamIndex : 0);
                 outputCode.Push(Models.FunctionsScheme.GetOperatorByGuid(Shape.UniqueId).OperatorDetails().plcCode);
-                var varDebug = Models.FunctionsScheme.GetOperatorByGuid(Shape.UniqueId).OperatorDetails().ChangeStackSizeInBytes;
                 if (Shape.Ports.ChildrenCount(NFilters.TypeNPort) > 0)
                 {
                     ShapesBrowse(Shape, outputCode);
@@ -347,8 +345,7 @@ namespace PLC
                             {
                                 // The doubling here is the reverse of the halving in ShapesBrowse, so
                                 // a save and reload keeps the same displayed value.
-                                var constValue = parameter.IsConstValueBeDivided ? Global.NormValue(parameter.lNumber, ((int)constant.ConstValue) * 2) : Global.NormValue(parameter.lNumber, (int)constant.ConstValue);
-                                constant.ConstValue = constValue;
+                                constant.ConstValue = parameter.IsConstValueBeDivided ? Global.NormValue(parameter.lNumber, ((int)constant.ConstValue) * 2) : Global.NormValue(parameter.lNumber, (int)constant.ConstValue);
                             }
                             PlcShape.ParamIndex = constant.ParamIndex;
                             PlcShape.ConstValue = constant.ConstValue;
@@ -491,8 +488,7 @@ namespace PLC
                     {
                         if (!Shape.Operation.IsForOuput() && Operator.GetInfo(Shape.Operation).postOperatorByteCount > 0)
                         {
-                            var indexForOperator = IndexForOperator.CreateIndex(Shape.Operation);
-                            OutputCode.Push(indexForOperator);
+                            OutputCode.Push(IndexForOperator.CreateIndex(Shape.Operation));
                         }
                         OutputCode.Push(Models.FunctionsScheme.GetOperatorByGuid(Shape.UniqueId).OperatorDetails().plcCode);
                         // Recursion walks each operator's input tree depth-first, so the nested
@@ -633,10 +629,9 @@ namespace PLC
                     { plcFileInfo.SoftWareVersion, plcFileInfo.HardWareTyp };
 
                 var newInfo = EditorPLCInfo.CreateInstance();
-                var res = newInfo.LoadPlcCode(plcFileInfo.PlcCode);
                 // If the code fails to load, the method returns before any state is changed. The
                 // wait cursor is not reset on this path.
-                if (!res)
+                if (!newInfo.LoadPlcCode(plcFileInfo.PlcCode))
                 {
                     NORROLIXMsgBox(sLanguage(2309).Replace("zzz", sLanguage(2330)).Replace("yyy", "FenneVik"), MsgBoxStyle.Critical, sLanguage(1924).Replace("zzz", sLanguage(2330)));
                     return;
@@ -725,8 +720,7 @@ namespace PLC
                 {
                 if (shape is PlcCompositeShape composite)
                 {
-                    var oper = composite.Operation;
-                    if (oper.IsCustomised())
+                    if (composite.Operation.IsCustomised())
                         SetShapeCaption(composite.UniqueId);
                 }
             }
