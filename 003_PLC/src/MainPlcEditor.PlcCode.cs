@@ -168,7 +168,7 @@ namespace PLC
             drwgView.Document.SmartRefreshAllViews();
 
             PlcCompositeShape CompositeShape;
-            var num = 0;
+            var inputCount = 0;
             // Bytecode is postfix. Each input or operator output pushes its port together with the
             // X at which the next shape may start. Operators and outputs pop as many entries as
             // they have inputs, so the code must be balanced or Pop will throw.
@@ -183,7 +183,7 @@ namespace PLC
                 {
                     CompositeShape = Utils.Shapes.Create(Operator.GetOperatorByCode(oPLCCode[i]));
                     var scale = drwgView.MeasurementUnitConverter.ConvertSize(NGraphicsUnit.Pixel, drwgView.HorizontalRuler.MeasurementUnit, CompositeShape.Bounds.Size);
-                    CompositeShape.Bounds = new NRectangleF(50, num * 2 * scale.Height + scale.Height, scale.Width, scale.Height);
+                    CompositeShape.Bounds = new NRectangleF(50, inputCount * 2 * scale.Height + scale.Height, scale.Width, scale.Height);
 
                     // At the start of a new output chain, X placement starts again from the left
                     // edge.
@@ -191,7 +191,7 @@ namespace PLC
                     FlagFirstOutput = false;
 
                     drwgView.Document.ActiveLayer.AddChild(CompositeShape);
-                    ++num;
+                    ++inputCount;
                     PortStack.Push(new Tuple<NPort, int>((NPort)CompositeShape.Ports.Children(NFilters.TypeNPort)[0],
                         (int)CompositeShape.Bounds.Right + Space));
                     // доработано для GetConstant
@@ -225,14 +225,14 @@ namespace PLC
                         var connector = new NStep3Connector(false);
                         drwgView.Document.ActiveLayer.AddChild(connector);
                         var tuple = PortStack.Pop();
-                        var Y = tuple.Item1;
+                        var sourcePort = tuple.Item1;
                         BestX = Math.Max(BestX, tuple.Item2);
                         connector.StartPlug.Connect(CompositeShape.Ports.Children(NFilters.TypeNPort)[0] as NPort);
-                        connector.EndPlug.Connect(Y);
+                        connector.EndPlug.Connect(sourcePort);
                         CompositeShape.Bounds =
                             new NRectangleF(
                                 BestX,
-                                Y.Location.Y - scale.Height / 2,
+                                sourcePort.Location.Y - scale.Height / 2,
                                 scale.Width, 
                                 scale.Height);
                         ++i;
@@ -256,7 +256,7 @@ namespace PLC
                         }
                         CompositeShape.Bounds = new NRectangleF(0.0f, 0.0f, scale.Width, scale.Height);
                         drwgView.Document.ActiveLayer.AddChild(CompositeShape);
-                        var chidren = CompositeShape.Ports.Children(NFilters.TypeNPort);
+                        var ports = CompositeShape.Ports.Children(NFilters.TypeNPort);
                         var summ = 0.0f;
                         for (var iCount = 0; iCount < inputPorts; iCount++)
                         {
@@ -270,7 +270,7 @@ namespace PLC
                             else
                                 BestX = Math.Max(BestX, tuple.Item2);
 
-                            foreach (NPort inPort in chidren)
+                            foreach (NPort inPort in ports)
                             {
                                 // Stack pops come out last-first, so pop number iCount goes to
                                 // port Input(n-1-iCount). A single-input shape has a port named
@@ -294,7 +294,7 @@ namespace PLC
                             CompositeShape.Bounds = new NRectangleF(BestX, summ / 2 - scale.Height / 2, scale.Width, scale.Height);
                         }
 
-                        foreach (NPort outputPort in chidren)
+                        foreach (NPort outputPort in ports)
                         {
                             if (outputPort.Name == "Output")
                             {
@@ -325,8 +325,8 @@ namespace PLC
                     // ShapesBrowse relies on these values when turning the constant back into
                     // code.
                     constant.ParamIndex = -1;
-                    var shape2 = Utils.Shapes.GetConnectedElementByOutput(shape);
-                    if (((PlcCompositeShape)shape2).Operation.IsForTimer())
+                    var targetShape = Utils.Shapes.GetConnectedElementByOutput(shape);
+                    if (((PlcCompositeShape)targetShape).Operation.IsForTimer())
                     {
                         constant.ParamIndex = (int)Global.CommonInfo.ParameterConstType.Time;
                         // константа для регулятора задержки
@@ -336,10 +336,10 @@ namespace PLC
                     }
                     else
                     {
-                        var shape3 = Utils.Shapes.GetConnectedElementByOtherIndex(shape2);
-                        if (((PlcCompositeShape)shape3).Operation.IsCustomised())
+                        var targetInputShape = Utils.Shapes.GetConnectedElementByOtherIndex(targetShape);
+                        if (((PlcCompositeShape)targetInputShape).Operation.IsCustomised())
                         {
-                            var others = Models.FunctionsScheme.GetOperatorByGuid(shape3.UniqueId);
+                            var others = Models.FunctionsScheme.GetOperatorByGuid(targetInputShape.UniqueId);
                             constant.ParamIndex = others.ParamIndex;
                             if (PlcParameters.TryGetValue(GetParamNumber(others), out var parameter))
                             {
@@ -395,21 +395,21 @@ namespace PLC
                 for (int PortNum = 0; PortNum < InputList.Count; PortNum++)
                 {
                     //Check Any Connection to Input Port
-                    var PortInteractions = InputList[PortNum].Plugs;
-                    if (PortInteractions != null && PortInteractions.Count > 0)
+                    var portPlugs = InputList[PortNum].Plugs;
+                    if (portPlugs != null && portPlugs.Count > 0)
                     {
                         //Start Point Connection should be one
-                        var Interaction = ((NPlug)PortInteractions[0]).Shape;
+                        var connectorShape = ((NPlug)portPlugs[0]).Shape;
                         // Depending on how the connector was drawn, the port holds either its
                         // start plug or its end plug. Either way the shape at the other end is
                         // taken.
-                        if (((NPlug)PortInteractions[0]) is NStartPlug)
+                        if (((NPlug)portPlugs[0]) is NStartPlug)
                         {
-                            CurrShape = (PlcCompositeShape)Interaction.ToShape;
+                            CurrShape = (PlcCompositeShape)connectorShape.ToShape;
                         }
                         else
                         {
-                            CurrShape = (PlcCompositeShape)Interaction.FromShape;
+                            CurrShape = (PlcCompositeShape)connectorShape.FromShape;
                         }
                         if (CurrShape != null)
                         {
@@ -425,29 +425,29 @@ namespace PLC
                         {
                             // getting constant will be a special way
                             int constVal = 0;
-                            var consts = Models.FunctionsScheme.GetOperatorByGuid(Shape.UniqueId);
-                            if (consts.ParamIndex == (int)Global.CommonInfo.ParameterConstType.Time)
+                            var constant = Models.FunctionsScheme.GetOperatorByGuid(Shape.UniqueId);
+                            if (constant.ParamIndex == (int)Global.CommonInfo.ParameterConstType.Time)
                             {
                                 // Timer constants are stored in time units in the diagram, so they
                                 // are scaled back by the time factor. ConfigureConstants divides
                                 // by the same factor on load.
-                                constVal = (int)(consts.ConstValue * EditorPLCInfo.GetTimeFactor());
+                                constVal = (int)(constant.ConstValue * EditorPLCInfo.GetTimeFactor());
                             }
                             else
                             {
-                                var shape3 = Utils.Shapes.GetConnectedElementByOtherIndex(Utils.Shapes.GetConnectedElementByOutput(Shape));
-                                if (shape3 != null)
+                                var targetInputShape = Utils.Shapes.GetConnectedElementByOtherIndex(Utils.Shapes.GetConnectedElementByOutput(Shape));
+                                if (targetInputShape != null)
                                 {
-                                    if (((PlcCompositeShape)shape3).Operation.IsCustomised())
+                                    if (((PlcCompositeShape)targetInputShape).Operation.IsCustomised())
                                     {
-                                        var others = Models.FunctionsScheme.GetOperatorByGuid(shape3.UniqueId);
+                                        var others = Models.FunctionsScheme.GetOperatorByGuid(targetInputShape.UniqueId);
                                         if (PlcParameters.TryGetValue(GetParamNumber(others), out var iPlcParameter))
                                         {
                                             // The reverse of ConfigureConstants: the value is
                                             // unnormalised, and halved when the parameter marks
                                             // its constant as doubled. If the parameter is not
                                             // found, the constant stays 0.
-                                            constVal = iPlcParameter.IsConstValueBeDivided ? Global.UnnormValue(iPlcParameter.lNumber, consts.ConstValue) / 2 : Global.UnnormValue(iPlcParameter.lNumber, consts.ConstValue);
+                                            constVal = iPlcParameter.IsConstValueBeDivided ? Global.UnnormValue(iPlcParameter.lNumber, constant.ConstValue) / 2 : Global.UnnormValue(iPlcParameter.lNumber, constant.ConstValue);
                                         }
                                     }
                                 }
