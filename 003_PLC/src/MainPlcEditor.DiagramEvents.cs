@@ -34,10 +34,11 @@ namespace PLC
             {
                 if (warningErrorList.Count(item => item.Warning_ErrorsType.IsInformation()) == 0)
                 {
-                    // A blank message marks an edited document whose code still matches the
-                    // device, so the all-OK row can tell it apart from the plain case.
-                    bool hasShimpings = (drwgView.Document.IsModified && (CompareDeviceAndFormsPlcCode() == 0));
-                    warningErrorList.Add(new IssuesItem(Issues.AllOk, Guid.NewGuid(), string.Empty, Guid.Empty, hasShimpings ? " " : string.Empty));
+                    // A blank message marks an edited document whose code differs from the
+                    // device's (CompareDeviceAndFormsPlcCode gives 0), so the all-OK row can tell
+                    // it apart from the plain case.
+                    bool hasUnsentChanges = (drwgView.Document.IsModified && (CompareDeviceAndFormsPlcCode() == 0));
+                    warningErrorList.Add(new IssuesItem(Issues.AllOk, Guid.NewGuid(), string.Empty, Guid.Empty, hasUnsentChanges ? " " : string.Empty));
                 }
             }
             
@@ -79,18 +80,18 @@ namespace PLC
         }
         void OnElementDisconnected(NConnectionEventArgs args)
         {
-            var element1 = args.Document.GetElementFromUniqueId(args.UniqueId1) as NPlug;
-            var element2 = args.Document.GetElementFromUniqueId(args.UniqueId2) as NPort;
+            var plug = args.Document.GetElementFromUniqueId(args.UniqueId1) as NPlug;
+            var port = args.Document.GetElementFromUniqueId(args.UniqueId2) as NPort;
 
-            if (element1 != null && element2 != null)
+            if (plug != null && port != null)
             {
-                NShape sourceShape = element2.Shape;
+                NShape sourceShape = port.Shape;
                 // A plug belongs to a connector, so the block at its far end is whichever end is
                 // attached.
-                NShape targetShape = element1.Shape.ToShape ?? element1.Shape.FromShape;
+                NShape targetShape = plug.Shape.ToShape ?? plug.Shape.FromShape;
                 // When the port is an output, the roles are swapped so targetShape is always the
                 // block that receives the value.
-                if (element2.Name.Contains("Output"))
+                if (port.Name.Contains("Output"))
                 {
                     var tempShape = sourceShape;
                     sourceShape = targetShape;
@@ -109,16 +110,16 @@ namespace PLC
 
         private void OnElementConnecting(NConnectionCancelEventArgs args)
         {
-            var connectorA = args.Document.GetElementFromUniqueId(args.UniqueId1) as NPlug;
-            var connectorB = args.Document.GetElementFromUniqueId(args.UniqueId2) as NPort;
+            var plug = args.Document.GetElementFromUniqueId(args.UniqueId1) as NPlug;
+            var port = args.Document.GetElementFromUniqueId(args.UniqueId2) as NPort;
 
             // Both casts assume the first id is a plug and the second a port; either being of
             // another type makes these lines throw.
-            NShape sourceShape = connectorB.Shape;
-            NShape targetShape = connectorA.Shape.ToShape ?? connectorA.Shape.FromShape;
+            NShape sourceShape = port.Shape;
+            NShape targetShape = plug.Shape.ToShape ?? plug.Shape.FromShape;
             if(targetShape != null && targetShape is PlcCompositeShape && sourceShape != null && sourceShape is PlcCompositeShape)
             {
-                if (connectorB.Name.Contains("Output"))
+                if (port.Name.Contains("Output"))
                 {
                     var tempShape = sourceShape;
                     sourceShape = targetShape;
@@ -129,7 +130,7 @@ namespace PLC
                 {
                     // The first input of a timer is identified by port names containing both
                     // "Input" and "1", checked on whichever end of the connector lands on it.
-                    if((connectorB.Name.Contains("Input") && connectorB.Name.Contains("1")) || ((connectorB.Name.Contains("Output") && connectorA.Shape.StartPlug.InwardPort != null && connectorA.Shape.StartPlug.InwardPort.Name.Contains("Input") && connectorA.Shape.StartPlug.InwardPort.Name.Contains("1")) || (connectorA.Shape.EndPlug.InwardPort != null && connectorA.Shape.EndPlug.InwardPort.Name.Contains("Input") && connectorA.Shape.EndPlug.InwardPort.Name.Contains("1"))))
+                    if((port.Name.Contains("Input") && port.Name.Contains("1")) || ((port.Name.Contains("Output") && plug.Shape.StartPlug.InwardPort != null && plug.Shape.StartPlug.InwardPort.Name.Contains("Input") && plug.Shape.StartPlug.InwardPort.Name.Contains("1")) || (plug.Shape.EndPlug.InwardPort != null && plug.Shape.EndPlug.InwardPort.Name.Contains("Input") && plug.Shape.EndPlug.InwardPort.Name.Contains("1"))))
                     {
                         // A GetParameter block with no parameter index that feeds a timer's first
                         // input becomes a constant, before the connection check below runs.
@@ -145,7 +146,7 @@ namespace PLC
             
             // Cancelling here rejects the wire; the test-info updates below run only for
             // connections that pass verification.
-            var issue = new ConnectionsIssues(connectorB, connectorA);
+            var issue = new ConnectionsIssues(port, plug);
             if (!issue.Verification())
             {
                 args.Cancel = true;
@@ -163,7 +164,7 @@ namespace PLC
                    // The input port of the link (the other end when this end is an output) picks
                    // the slot: a name containing "1" feeds the second input slot of the test data,
                    // every other port slot 0.
-                   NPort inputPort = connectorB.Name.Contains("Output") ? (connectorA == connectorA.Shape.StartPlug ? connectorA.Shape.EndPlug : connectorA.Shape.StartPlug).InwardPort : connectorB;
+                   NPort inputPort = port.Name.Contains("Output") ? (plug == plug.Shape.StartPlug ? plug.Shape.EndPlug : plug.Shape.StartPlug).InwardPort : port;
                    if (inputPort != null && inputPort.Name.Contains("1"))
                    {
                       functionScheme.Connection1TestInfoUpdate(sourceShape.UniqueId, targetShape.UniqueId);
@@ -198,11 +199,11 @@ namespace PLC
                 var shapeId = ((PlcCompositeShape)args.Child).UniqueId;
                 // The text view is looked up before RemoveOperator, which drops the mapping from
                 // shape to text view.
-                var abcd = drwgView.Document.ActiveLayer.GetChildFromUniqueId(functionScheme.GetTextViewIdByShapeId(shapeId));
+                var textView = drwgView.Document.ActiveLayer.GetChildFromUniqueId(functionScheme.GetTextViewIdByShapeId(shapeId));
                 functionScheme.RemoveOperator((PlcCompositeShape)args.Child);
-                if (abcd != null)
+                if (textView != null)
                 {
-                    drwgView.Document.ActiveLayer.RemoveChild(abcd);
+                    drwgView.Document.ActiveLayer.RemoveChild(textView);
                 }
                 drwgView.Document.RefreshAllViews();
             }
@@ -223,9 +224,9 @@ namespace PLC
             {
                 // Protection is a struct copy, so it has to be assigned back for InplaceEdit to
                 // take effect.
-                NAbilities na = nShape.Protection;
-                na.InplaceEdit = true;
-                nShape.Protection = na;
+                NAbilities protection = nShape.Protection;
+                protection.InplaceEdit = true;
+                nShape.Protection = protection;
 
                 functionScheme.RefreshUI();
             }
@@ -287,9 +288,9 @@ namespace PLC
 
             foreach (NShape connection in drwgView.Document.ActiveLayer.Children(NFilters.TypeINPoints))
             {
-                NShape targetsShape = null;
+                NShape targetShape = null;
                 NShape sourceShape = null;
-                int br = 0;
+                int inputIndex = 0;
                 // Only connectors with both ends attached are used; a half-attached connector
                 // gives no source or target and is skipped.
                 if (connection.EndPlug.InwardPort != null && connection.StartPlug.InwardPort != null)
@@ -298,43 +299,43 @@ namespace PLC
                     // and To are swapped.
                     if (connection.EndPlug.InwardPort.Name.Contains("Output"))
                     {
-                        targetsShape = connection.FromShape;
+                        targetShape = connection.FromShape;
                         sourceShape = connection.ToShape;
 
                         // "Input" + 1 is "Input1", the second input of a block, which is recorded
-                        // as branch 1.
+                        // as input index 1.
                         if (connection.StartPlug.InwardPort.Name.Contains("Input" + 1))
                         {
-                            br = 1;
+                            inputIndex = 1;
                         }
                     }
                     else
                     {
-                        targetsShape = connection.ToShape;
+                        targetShape = connection.ToShape;
                         sourceShape = connection.FromShape;
                         if (connection.EndPlug.InwardPort.Name.Contains("Input" + 1))
                         {
-                            br = 1;
+                            inputIndex = 1;
                         }
                     }
                 }
 
-                if (sourceShape != null && sourceShape is PlcCompositeShape && targetsShape != null)
+                if (sourceShape != null && sourceShape is PlcCompositeShape && targetShape != null)
                 {
-                    if (targetsShape is PlcCompositeShape shape)
+                    if (targetShape is PlcCompositeShape shape)
                     {
                         if (Extensions.IsForOuput(shape.Operation))
                         {
-                            functionScheme.Connection0TestInfoUpdate(targetsShape.UniqueId, sourceShape.UniqueId);
+                            functionScheme.Connection0TestInfoUpdate(targetShape.UniqueId, sourceShape.UniqueId);
                         }
                         else
-                        if (br == 1)
+                        if (inputIndex == 1)
                         {
-                            functionScheme.Connection1TestInfoUpdate(targetsShape.UniqueId, sourceShape.UniqueId);
+                            functionScheme.Connection1TestInfoUpdate(targetShape.UniqueId, sourceShape.UniqueId);
                         }
                         else
                         {
-                            functionScheme.Connection0TestInfoUpdate(targetsShape.UniqueId, sourceShape.UniqueId);
+                            functionScheme.Connection0TestInfoUpdate(targetShape.UniqueId, sourceShape.UniqueId);
                         }
                     }
                 }
@@ -355,12 +356,12 @@ namespace PLC
 
                 if (Extensions.IsCustomised(oprType))
                 {
-                    NShape andShape = (NShape)element;
-                    var textViewId = functionScheme.GetTextViewIdByShapeId(andShape.UniqueId);
+                    NShape shape = (NShape)element;
+                    var textViewId = functionScheme.GetTextViewIdByShapeId(shape.UniqueId);
                     var txtView = (NTextPrimitive)drwgView.Document.GetElementFromUniqueId(textViewId);
                     if (txtView != null)
                     {
-                        txtView.Location = new NPointF(andShape.Bounds.Location.X, andShape.Bounds.Location.Y);
+                        txtView.Location = new NPointF(shape.Bounds.Location.X, shape.Bounds.Location.Y);
                         drwgView.Document.UpdateAllViews();
                     }
                 }
@@ -426,9 +427,9 @@ namespace PLC
             }
         }
 
-        private void SelectElementOnView(Guid ElelementId)
+        private void SelectElementOnView(Guid elementId)
         {
-            var shape = (NShape)drwgView.Document.ActiveLayer.GetChildFromUniqueId(ElelementId);
+            var shape = (NShape)drwgView.Document.ActiveLayer.GetChildFromUniqueId(elementId);
             if (shape != null)
             {
                 drwgView.Selection.SingleSelect(shape);
@@ -464,7 +465,7 @@ namespace PLC
                 // to be replaced; customised operators only get new data on the existing shape.
                 if (updatedInfo.OperatorInfo.Type != previousOperator.Type && !Extensions.IsCustomised(previousOperator.Type))
                 {
-                    var newOperatorType = Shapes.Create(updatedInfo.OperatorInfo.Type);
+                    var newShape = Shapes.Create(updatedInfo.OperatorInfo.Type);
                     var prevShape = (PlcCompositeShape)drwgView.Document.ActiveLayer.GetChildFromUniqueId(_guid[0]);
                     // Keys are port names of the old shape, so two wires into one port would throw
                     // on Add.
@@ -505,24 +506,24 @@ namespace PLC
                     // and OnElementAdded fire for each, so the scheme drops the old operator and
                     // registers the new one under the new shape's id.
                     drwgView.Document.ActiveLayer.RemoveChild(prevShape);
-                    drwgView.Document.ActiveLayer.AddChild(newOperatorType);
-                    newOperatorType.Location = prevShape.Location;
+                    drwgView.Document.ActiveLayer.AddChild(newShape);
+                    newShape.Location = prevShape.Location;
                     // Each captured plug is reconnected to the port of the new shape that has the
                     // same name; a port name missing on the new type leaves that wire unconnected.
-                    foreach (KeyValuePair<string, NPlug> uknown in connectionPlugs)
+                    foreach (KeyValuePair<string, NPlug> namedPlug in connectionPlugs)
                     {
-                        foreach (NPort port in newOperatorType.Ports)
+                        foreach (NPort port in newShape.Ports)
                         {
-                            if (port.Name == uknown.Key)
+                            if (port.Name == namedPlug.Key)
                             {
-                                uknown.Value.Connect(port);
+                                namedPlug.Value.Connect(port);
                             }
                         }
                     }
 
                     drwgView.EndInit();
                     drwgView.Document.RefreshAllViews();
-                    _guid[0] = newOperatorType.UniqueId;
+                    _guid[0] = newShape.UniqueId;
                 }
 
                 var oldParameterNumberInLocalDevice = EditorPLCInfo.GetParamNumber(previousOperator.Type, cm.previousParamIndex);
@@ -561,15 +562,15 @@ namespace PLC
 
                             // ToList snapshots the matches first, because ApplyUpdateForElement
                             // changes the types that the filter tests.
-                            foreach (Operator ddc in functionScheme.GetAllOperators().Where(op => op.IsOperatorForSameParameter(cm.previousParamIndex)).ToList())
+                            foreach (Operator sharingOperator in functionScheme.GetAllOperators().Where(op => op.IsOperatorForSameParameter(cm.previousParamIndex)).ToList())
                             {
-                                ApplyUpdateForElement(ddc.ShapeiD, updatedInfo);
-                                var conected = (PlcCompositeShape)Shapes.GetConnectedElementByOtherInput((PlcCompositeShape)drwgView.Document.ActiveLayer.GetChildFromUniqueId(ddc.ShapeiD));
+                                ApplyUpdateForElement(sharingOperator.ShapeiD, updatedInfo);
+                                var otherInputShape = (PlcCompositeShape)Shapes.GetConnectedElementByOtherInput((PlcCompositeShape)drwgView.Document.ActiveLayer.GetChildFromUniqueId(sharingOperator.ShapeiD));
                                 // A constant wired to the other input follows the new parameter
                                 // index, so its value is read in the new parameter's format.
-                                if (conected != null && conected.Operation == OperatorType.GetConstant)
+                                if (otherInputShape != null && otherInputShape.Operation == OperatorType.GetConstant)
                                 {
-                                    FunctionsScheme.GetOperatorByGuid(conected.UniqueId).ParamIndex = updatedInfo.OperatorInfo.ParamIndex;
+                                    FunctionsScheme.GetOperatorByGuid(otherInputShape.UniqueId).ParamIndex = updatedInfo.OperatorInfo.ParamIndex;
                                 }
                             }
                             return;
@@ -602,10 +603,10 @@ namespace PLC
                 // the new parameter as well.
                 if (updatedInfo.OperatorInfo.Type == OperatorType.GetParameter & _guid[2] != Guid.Empty)
                 {
-                    Operator conectedByIndex0To1 = FunctionsScheme.GetOperatorByGuid(_guid[2]);
-                    if (conectedByIndex0To1.Type == OperatorType.GetConstant)
+                    Operator otherInputOperator = FunctionsScheme.GetOperatorByGuid(_guid[2]);
+                    if (otherInputOperator.Type == OperatorType.GetConstant)
                     {
-                        conectedByIndex0To1.ParamIndex = updatedInfo.OperatorInfo.ParamIndex;
+                        otherInputOperator.ParamIndex = updatedInfo.OperatorInfo.ParamIndex;
                     }
                 }
             }
@@ -626,14 +627,14 @@ namespace PLC
         bool TryAssignParameterIndex(Global.IOperatorUpdateInfo updatedInfo, bool freeIndexSearch = true)
         {
             bool result = false;
-            bool searchInThis = false;
+            bool foundInTable = false;
 
             for (int indx = 0; indx < EditorPLCInfo.MaxConfig.iNoOfParameters; indx++)
             {
                 if (EditorPLCInfo.ParameterNumbers[indx] == updatedInfo.NewParameterNumber)
                 {
                     updatedInfo.OperatorInfo.ParamIndex = indx;
-                    searchInThis = true;
+                    foundInTable = true;
                     break;
                 }
             }
@@ -643,7 +644,7 @@ namespace PLC
                 result = true;
             }
 
-            if (!searchInThis & freeIndexSearch)
+            if (!foundInTable & freeIndexSearch)
             {
                 for (int indx = 0; indx < EditorPLCInfo.MaxConfig.iNoOfParameters; indx++)
                 {
@@ -656,7 +657,7 @@ namespace PLC
                 }
             }
 
-            if (!searchInThis & !result)
+            if (!foundInTable & !result)
             {
                 MessageService.NORROLIXMsgBox(Global.sLanguage(2338), MessageService.MsgBoxStyle.Critical, Global.sLanguage(1924).Replace("zzz", Global.sLanguage(2330)).ToString());
                 return false;
@@ -664,7 +665,7 @@ namespace PLC
 
             // A slot that already held the number is written again only when it was not taken from
             // an existing match, so a found slot is never rewritten.
-            if (!searchInThis | result)
+            if (!foundInTable | result)
             {
                 EditorPLCInfo.ParameterNumbers[updatedInfo.OperatorInfo.ParamIndex] = updatedInfo.NewParameterNumber;
             }
