@@ -452,10 +452,7 @@ namespace PLC
             var previousOperator = FunctionsScheme.GetOperatorByGuid(_guid[0]);
             // The old parameter index is captured before the dialog runs, because the dialog can
             // change the shared operator that previousOperator refers to.
-            var cm = new
-            {
-                previousParamIndex = previousOperator.ParamIndex
-        };
+            var previousParamIndex = previousOperator.ParamIndex;
             var updatedInfo = new Forms.FrmContextMenuItem(EditorPLCInfo, inputIndex, _guid);
 
 
@@ -526,7 +523,7 @@ namespace PLC
                     _guid[0] = newShape.UniqueId;
                 }
 
-                var oldParameterNumberInLocalDevice = EditorPLCInfo.GetParamNumber(previousOperator.Type, cm.previousParamIndex);
+                var oldParameterNumberInLocalDevice = EditorPLCInfo.GetParamNumber(previousOperator.Type, previousParamIndex);
                 var shapeParameterNumberInLocalDevice = updatedInfo.OperatorInfo.Type == OperatorType.GetParameter ?  updatedInfo.NewParameterNumber : EditorPLCInfo.GetParamNumber(updatedInfo.OperatorInfo.Type, updatedInfo.OperatorInfo.ParamIndex);
                 // Nothing changes when the same device parameter is still selected, unless the
                 // choice is a constant or has no parameter index.
@@ -547,11 +544,11 @@ namespace PLC
                     ApplyUpdateForElement(_guid[0], updatedInfo);
                 }
                 else
-                if (cm.previousParamIndex >= 0)
+                if (previousParamIndex >= 0)
                 {
                     // When other operators share the old parameter, the user is asked whether to
                     // retarget all of them or only this one.
-                    if (functionScheme.GetAllOperators().Where(op => op.IsOperatorForSameParameter(cm.previousParamIndex)).Count() > 1)
+                    if (functionScheme.GetAllOperators().Where(op => op.IsOperatorForSameParameter(previousParamIndex)).Count() > 1)
                     {
                         if (MessageService.NORROLIXMsgBox(Global.sLanguage(2339).Replace("xxx", oldParameterNumberInLocalDevice.ToString()).Replace("yyy", shapeParameterNumberInLocalDevice.ToString()), MessageService.MsgBoxStyle.YesNo | MessageService.MsgBoxStyle.Question, Global.sLanguage(1924).Replace("zzz", Global.sLanguage(2330)).ToString()) == (int)DialogResult.Yes)
                         {
@@ -562,7 +559,7 @@ namespace PLC
 
                             // ToList snapshots the matches first, because ApplyUpdateForElement
                             // changes the types that the filter tests.
-                            foreach (Operator sharingOperator in functionScheme.GetAllOperators().Where(op => op.IsOperatorForSameParameter(cm.previousParamIndex)).ToList())
+                            foreach (Operator sharingOperator in functionScheme.GetAllOperators().Where(op => op.IsOperatorForSameParameter(previousParamIndex)).ToList())
                             {
                                 ApplyUpdateForElement(sharingOperator.ShapeiD, updatedInfo);
                                 var otherInputShape = (PlcCompositeShape)Shapes.GetConnectedElementByOtherInput((PlcCompositeShape)drwgView.Document.ActiveLayer.GetChildFromUniqueId(sharingOperator.ShapeiD));
