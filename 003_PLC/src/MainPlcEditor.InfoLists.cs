@@ -20,9 +20,8 @@ namespace PLC
         {
             NDiagramCommand dgmCommand = dgmCommBarsManager.Commander.Commands.GetCommandFromId(command.ConvertToDiagramCommand());
             var context = dgmCommBarsManager.Contexts.ContextFromID(dgmCommand.Id);
-            var check = ((NDiagramCheckButtonCommand)dgmCommand).Checked;
 
-            return check;
+            return ((NDiagramCheckButtonCommand)dgmCommand).Checked;
         }
 
         /// <summary>
