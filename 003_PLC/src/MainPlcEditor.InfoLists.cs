@@ -455,23 +455,23 @@ namespace PLC
                         }
                         else
                         {
-                            IPlcParameter item;
-                            var secondShapeOp = secondShape.GetConnectedElementByInputIndex("0");
+                            IPlcParameter formatParameter;
+                            var partnerShape = secondShape.GetConnectedElementByInputIndex("0");
                             // Input 0 is the constant itself, so the partner is on input 1.
-                            if (secondShapeOp == shape)
-                                secondShapeOp = secondShape.GetConnectedElementByInputIndex("1");
+                            if (partnerShape == shape)
+                                partnerShape = secondShape.GetConnectedElementByInputIndex("1");
 
-                            if (secondShapeOp != null)
+                            if (partnerShape != null)
                             {
-                                if (PlcParameters.TryGetValue(GetParamNumber(FunctionsScheme.GetOperatorByGuid(secondShapeOp.UniqueId)), out item))
+                                if (PlcParameters.TryGetValue(GetParamNumber(FunctionsScheme.GetOperatorByGuid(partnerShape.UniqueId)), out formatParameter))
                                 {
-                                    param = sLanguage(550) + ": " + ValueInParamFormat(item.lNumber, op.ConstValue, false) + " " + item.sUnit;
+                                    param = sLanguage(550) + ": " + ValueInParamFormat(formatParameter.lNumber, op.ConstValue, false) + " " + formatParameter.sUnit;
                                 }
                             }
                             else
                             {
-                                item = PlcParameters[GetParamNumber(op)];
-                                param = sLanguage(550) + ": " + ValueInParamFormat(item.lNumber, op.ConstValue, false) + " " + item.sUnit;
+                                formatParameter = PlcParameters[GetParamNumber(op)];
+                                param = sLanguage(550) + ": " + ValueInParamFormat(formatParameter.lNumber, op.ConstValue, false) + " " + formatParameter.sUnit;
                             }
                         }
                     }
