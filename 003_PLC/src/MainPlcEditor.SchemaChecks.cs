@@ -186,67 +186,67 @@ namespace PLC
 
         private List<IssuesItem> GetSchemaErrors()
         {
-            List<IssuesItem> lst = new List<IssuesItem>();
+            List<IssuesItem> issues = new List<IssuesItem>();
 
             foreach (NShape item in drwgView.Document.ActiveLayer.Children(NFilters.Shape1D))
             {
                 if (item.ToShape == null && item.FromShape == null)
                 {
-                    lst.Add(new IssuesItem(Issues.UnusedConnectors, item.UniqueId, string.Empty));
+                    issues.Add(new IssuesItem(Issues.UnusedConnectors, item.UniqueId, string.Empty));
                 }
             }
             // Check the MemoryIsFull
             if (functionScheme.GetDiagramInfoByItem(Global.StatisticDiagram.Codesize) >= EditorPLCInfo.MaxConfig.iCodeSize)
-                lst.Add(new IssuesItem(Issues.CodeSizeOverflow));
+                issues.Add(new IssuesItem(Issues.CodeSizeOverflow));
             if (functionScheme.GetDiagramInfoByItem(Global.StatisticDiagram.Stacksize) >= EditorPLCInfo.MaxConfig.iStackSize)
-                lst.Add(new IssuesItem(Issues.StackSizeOverflow));
+                issues.Add(new IssuesItem(Issues.StackSizeOverflow));
 
             //Check Timers
             if (EditorPLCInfo.MaxConfig.iNoOfTimers > 0)
             {
                 if (functionScheme.GetDiagramInfoByItem(Global.StatisticDiagram.Timers) == EditorPLCInfo.MaxConfig.iNoOfTimers)
-                    lst.Add(new IssuesItem(Issues.AllTimersUsed));
+                    issues.Add(new IssuesItem(Issues.AllTimersUsed));
                 if (functionScheme.GetDiagramInfoByItem(Global.StatisticDiagram.Timers) > EditorPLCInfo.MaxConfig.iNoOfTimers)
-                    lst.Add(new IssuesItem(Issues.TimersOverflow));
+                    issues.Add(new IssuesItem(Issues.TimersOverflow));
             }
             else if (functionScheme.GetDiagramInfoByItem(Global.StatisticDiagram.Timers) > 0)
             {
-                lst.Add(new IssuesItem(Issues.UnsupportedElements));
+                issues.Add(new IssuesItem(Issues.UnsupportedElements));
             }
 
             //Check Governors
             if (EditorPLCInfo.MaxConfig.iNoOfGovernors > 0)
             {
                 if (functionScheme.GetDiagramInfoByItem(Global.StatisticDiagram.Governors) == EditorPLCInfo.MaxConfig.iNoOfGovernors)
-                    lst.Add(new IssuesItem(Issues.AllGovernorsUsed));
+                    issues.Add(new IssuesItem(Issues.AllGovernorsUsed));
                 if (functionScheme.GetDiagramInfoByItem(Global.StatisticDiagram.Governors) > EditorPLCInfo.MaxConfig.iNoOfGovernors)
-                    lst.Add(new IssuesItem(Issues.GovernorsOverflow));
+                    issues.Add(new IssuesItem(Issues.GovernorsOverflow));
             }
             else if (functionScheme.GetDiagramInfoByItem(Global.StatisticDiagram.Governors) > 0)
             {
-                lst.Add(new IssuesItem(Issues.UnsupportedElements));
+                issues.Add(new IssuesItem(Issues.UnsupportedElements));
             }
             //Check Input/Output support
             if (functionScheme.GetAllOperators() != null)
             {
                 if (functionScheme.GetAllOperators().Count(x => x.IsInput) == 0)
-                    lst.Add(new IssuesItem(Issues.MustHaveOneInput));
+                    issues.Add(new IssuesItem(Issues.MustHaveOneInput));
                 if (functionScheme.GetAllOperators().Count(x => x.IsOutput) == 0)
-                    lst.Add(new IssuesItem(Issues.MustHaveOneOutput));
+                    issues.Add(new IssuesItem(Issues.MustHaveOneOutput));
                 if (functionScheme.GetAllOperators().Count(x => !x.Type.IsCustomised()) == 0)
-                    lst.Add(new IssuesItem(Issues.MustHaveActionElements));
+                    issues.Add(new IssuesItem(Issues.MustHaveActionElements));
             }
             List<int> parsWithPossibleDuplicateNumbers = new List<int>();
             foreach (Guid guid in functionScheme.GetIdsAllOperators())
             {
                 if (GetOperatorByGuid(guid).ParamIndex == -1 && GetOperatorByGuid(guid).IsInput)
-                    lst.Add(new IssuesItem(Issues.UnconfiguredInput, guid, GetOperatorByGuid(guid).Type.ToString()));
+                    issues.Add(new IssuesItem(Issues.UnconfiguredInput, guid, GetOperatorByGuid(guid).Type.ToString()));
                 if (GetOperatorByGuid(guid).ParamIndex == -1 && GetOperatorByGuid(guid).IsOutput)
-                    lst.Add(new IssuesItem(Issues.UnconfiguredOutput, guid, GetOperatorByGuid(guid).Type.ToString()));
+                    issues.Add(new IssuesItem(Issues.UnconfiguredOutput, guid, GetOperatorByGuid(guid).Type.ToString()));
                 if (GetOperatorByGuid(guid).Type.IsBasedOnParameter())
                 {
                     if (!Global.PlcParameters.ContainsKey(EditorPLCInfo.GetParamNumber(GetOperatorByGuid(guid))))
-                        lst.Add(new IssuesItem(Issues.ParameterNotExist, guid, GetOperatorByGuid(guid).Type.ToString()));
+                        issues.Add(new IssuesItem(Issues.ParameterNotExist, guid, GetOperatorByGuid(guid).Type.ToString()));
                 }
                 if (GetOperatorByGuid(guid).ParamIndex >= 0 && GetOperatorByGuid(guid).IsOutput)
                     parsWithPossibleDuplicateNumbers.Add(EditorPLCInfo.GetParamNumber(GetOperatorByGuid(guid)));
@@ -261,22 +261,22 @@ namespace PLC
                         {
                             foreach (NPlug plug in portPlugs)
                             {
-                                NShape s = plug.Shape;
-                                if (s.ToShape == null || s.FromShape == null)
+                                NShape connector = plug.Shape;
+                                if (connector.ToShape == null || connector.FromShape == null)
                                 {
                                     if (port.Name.Contains("Input"))
-                                        lst.Add(new IssuesItem(Issues.UnconnectedInput, guid, GetOperatorByGuid(guid).Type.ToString()));
+                                        issues.Add(new IssuesItem(Issues.UnconnectedInput, guid, GetOperatorByGuid(guid).Type.ToString()));
                                     if (port.Name.Contains("Output"))
-                                        lst.Add(new IssuesItem(Issues.UnconnectedOutput, guid, GetOperatorByGuid(guid).Type.ToString()));
+                                        issues.Add(new IssuesItem(Issues.UnconnectedOutput, guid, GetOperatorByGuid(guid).Type.ToString()));
                                 }
                             }
                         }
                         else
                         {
                             if (port.Name.Contains("Input"))
-                                lst.Add(new IssuesItem(Issues.UnconnectedInput, guid, GetOperatorByGuid(guid).Type.ToString()));
+                                issues.Add(new IssuesItem(Issues.UnconnectedInput, guid, GetOperatorByGuid(guid).Type.ToString()));
                             if (port.Name.Contains("Output"))
-                                lst.Add(new IssuesItem(Issues.UnconnectedOutput, guid, GetOperatorByGuid(guid).Type.ToString()));
+                                issues.Add(new IssuesItem(Issues.UnconnectedOutput, guid, GetOperatorByGuid(guid).Type.ToString()));
                         }
                     }
 
@@ -291,23 +291,23 @@ namespace PLC
                             {
                                 foreach (NPlug plug in portPlugs)
                                 {
-                                    NShape s = plug.Shape;
-                                    if (s.ToShape != null || s.FromShape != null)
+                                    NShape connector = plug.Shape;
+                                    if (connector.ToShape != null || connector.FromShape != null)
                                     {
                                         if (port.Name == "Input" + 0)
                                         {
-                                            if (s.ToShape != null && s.ToShape != shape) ConnectedOperators[0] = GetOperatorByGuid(s.ToShape.UniqueId);
-                                            if (s.FromShape != null && s.FromShape != shape) ConnectedOperators[0] = GetOperatorByGuid(s.FromShape.UniqueId);
+                                            if (connector.ToShape != null && connector.ToShape != shape) ConnectedOperators[0] = GetOperatorByGuid(connector.ToShape.UniqueId);
+                                            if (connector.FromShape != null && connector.FromShape != shape) ConnectedOperators[0] = GetOperatorByGuid(connector.FromShape.UniqueId);
                                         }
                                         if (port.Name == "Input" + 1)
                                         {
-                                            if (s.ToShape != null && s.ToShape != shape) ConnectedOperators[1] = GetOperatorByGuid(s.ToShape.UniqueId);
-                                            if (s.FromShape != null && s.FromShape != shape) ConnectedOperators[1] = GetOperatorByGuid(s.FromShape.UniqueId);
+                                            if (connector.ToShape != null && connector.ToShape != shape) ConnectedOperators[1] = GetOperatorByGuid(connector.ToShape.UniqueId);
+                                            if (connector.FromShape != null && connector.FromShape != shape) ConnectedOperators[1] = GetOperatorByGuid(connector.FromShape.UniqueId);
                                         }
                                         if (port.Name == "Output")
                                         {
-                                            if (s.ToShape != null && s.ToShape != shape) ConnectedOperators[2] = GetOperatorByGuid(s.ToShape.UniqueId);
-                                            if (s.FromShape != null && s.FromShape != shape) ConnectedOperators[2] = GetOperatorByGuid(s.FromShape.UniqueId);
+                                            if (connector.ToShape != null && connector.ToShape != shape) ConnectedOperators[2] = GetOperatorByGuid(connector.ToShape.UniqueId);
+                                            if (connector.FromShape != null && connector.FromShape != shape) ConnectedOperators[2] = GetOperatorByGuid(connector.FromShape.UniqueId);
                                         }
                                     }
                                 }
@@ -318,7 +318,7 @@ namespace PLC
                             && ConnectedOperators[2].Type.IsForOuput()
                             && !Operator.GetInfo(shape.Operation).AllowedOutputTypes.Contains(ConnectedOperators[2].Type))
                         {
-                            lst.Add(new IssuesItem(Issues.WrongConfiguredAfterConnect, ConnectedOperators[2].ShapeiD,
+                            issues.Add(new IssuesItem(Issues.WrongConfiguredAfterConnect, ConnectedOperators[2].ShapeiD,
                                 GetOperatorByGuid(ConnectedOperators[2].ShapeiD).Type.ToString(), shape.UniqueId, string.Empty));
                         }
 
@@ -326,32 +326,32 @@ namespace PLC
                             && ConnectedOperators[1] != null
                             && ConnectedOperators[1].ParamIndex != (int)(Global.CommonInfo.ParameterConstType.Time))
                         {
-                            lst.Add(new IssuesItem(Issues.WrongConfiguredConstTime, ConnectedOperators[1].ShapeiD,
+                            issues.Add(new IssuesItem(Issues.WrongConfiguredConstTime, ConnectedOperators[1].ShapeiD,
                                 GetOperatorByGuid(ConnectedOperators[1].ShapeiD).Type.ToString()));
                         }
 
                         if (shape.Operation.IsForComparison()
                             && ConnectedOperators[0] != null
                             && ConnectedOperators[1] != null
-                            && Global.PlcParameters.TryGetValue(GetParamNumber(ConnectedOperators[0]), out PLC.Models.IPlcParameter op0)
-                            && Global.PlcParameters.TryGetValue(GetParamNumber(ConnectedOperators[1]), out PLC.Models.IPlcParameter op1))
+                            && Global.PlcParameters.TryGetValue(GetParamNumber(ConnectedOperators[0]), out PLC.Models.IPlcParameter parameter0)
+                            && Global.PlcParameters.TryGetValue(GetParamNumber(ConnectedOperators[1]), out PLC.Models.IPlcParameter parameter1))
                         {
                             if (ConnectedOperators[1].Type != OperatorType.GetConstant)
                             {
-                                if (op0.fParMin != op1.fParMin
-                                   || op0.fParMax != op1.fParMax
-                                   || op0.sUnit != op1.sUnit)
+                                if (parameter0.fParMin != parameter1.fParMin
+                                   || parameter0.fParMax != parameter1.fParMax
+                                   || parameter0.sUnit != parameter1.sUnit)
                                 {
-                                    lst.Add(new IssuesItem(Issues.WrongConfigured, ConnectedOperators[1].ShapeiD,
+                                    issues.Add(new IssuesItem(Issues.WrongConfigured, ConnectedOperators[1].ShapeiD,
                                         GetOperatorByGuid(ConnectedOperators[1].ShapeiD).Type.ToString()));
                                 }
                             }
-                            else if (op0.fParMin > ConnectedOperators[1].ConstValue
-                                  || op0.fParMax < ConnectedOperators[1].ConstValue
-                                  || op1.lNumber == 0
-                                  || op0.sUnit != op1.sUnit)
+                            else if (parameter0.fParMin > ConnectedOperators[1].ConstValue
+                                  || parameter0.fParMax < ConnectedOperators[1].ConstValue
+                                  || parameter1.lNumber == 0
+                                  || parameter0.sUnit != parameter1.sUnit)
                             {
-                                lst.Add(new IssuesItem(Issues.WrongConfigured, ConnectedOperators[1].ShapeiD,
+                                issues.Add(new IssuesItem(Issues.WrongConfigured, ConnectedOperators[1].ShapeiD,
                                     GetOperatorByGuid(ConnectedOperators[1].ShapeiD).Type.ToString()));
                             }
                         }
@@ -366,12 +366,12 @@ namespace PLC
                     .Where(g => g.Count() > 1)
                     .Select(z => z.Key).ToArray();
 
-                lst.Add(new IssuesItem(Issues.ParameterDuplicated, Guid.NewGuid(), string.Empty, Guid.Empty, string.Join(", ", duplicates)));
+                issues.Add(new IssuesItem(Issues.ParameterDuplicated, Guid.NewGuid(), string.Empty, Guid.Empty, string.Join(", ", duplicates)));
             }
 
             //This is to notify the UI of the new error/warnings number just evaluated
-            ErrorsWarningsCountChanged?.Invoke(this, new int[2] { lst.Count(x => x.Warning_ErrorsType.IsError()), lst.Count(x => x.Warning_ErrorsType.IsWarning()) });
-            return lst;
+            ErrorsWarningsCountChanged?.Invoke(this, new int[2] { issues.Count(x => x.Warning_ErrorsType.IsError()), issues.Count(x => x.Warning_ErrorsType.IsWarning()) });
+            return issues;
         }
         private bool ShouldCloseForm()
         {
@@ -424,13 +424,13 @@ namespace PLC
         {
             ContextMenuStrip contextMenu = new ContextMenuStrip { ShowImageMargin = false };
             ToolStripMenuItem delPar = new ToolStripMenuItem(Global.sLanguage(1578)); //1578  Delete Parameter
-            delPar.Click += ContextMenuItem1_Click;
+            delPar.Click += DeleteParameterMenuItem_Click;
             delPar.Tag = e.Row - 1;
             contextMenu.Items.Add(delPar);
             contextMenu.Show(flxParametersInfo, flxParametersInfo.PointToClient(Cursor.Position));
         }
 
-        private void ContextMenuItem1_Click(object sender, EventArgs e)
+        private void DeleteParameterMenuItem_Click(object sender, EventArgs e)
         {
             int paramIndex = (int)((ToolStripMenuItem)sender).Tag;
             EditorPLCInfo.ParameterNumbers[paramIndex] = 0;
