@@ -377,8 +377,7 @@ namespace PLC
         {
             if ((!IsTestNotExecuted() && documentModeState) || drwgView.Document.IsModified)
             {
-                int s = ShowSaveConfirmationDialog();
-                if (s < 0)
+                if (ShowSaveConfirmationDialog() < 0)
                     return false;
                 else
                     dgrStatusBar.AutoRefresh = false;
