@@ -357,34 +357,32 @@ namespace PLC
             internal int GetParamNumber(OperatorType operatorType, int paramIndex)
             {
                 {
-                    int index = paramIndex;
-                    OperatorType localOperType = operatorType;
                     // Non-customised operators, and indices out of range, fall through to return
                     // 0.
-                    if (localOperType.IsCustomised())
+                    if (operatorType.IsCustomised())
                     {
                         // Find actual parameter number:
-                        switch (localOperType)
+                        switch (operatorType)
                         {
                             // Get parameter
                             case OperatorType.GetParameter:
-                                if ((index >= 0) && (index < ParameterNumbers.Count))
-                                    return ParameterNumbers[index];
+                                if ((paramIndex >= 0) && (paramIndex < ParameterNumbers.Count))
+                                    return ParameterNumbers[paramIndex];
                                 break;
 
                             case OperatorType.GetConstant:
                                 // An index outside the parameter table falls back to the raw
                                 // index, treated as a literal constant.
-                                if ((index >= 0) && (index < ParameterNumbers.Count))
-                                    return ParameterNumbers[index];
-                                return index;
+                                if ((paramIndex >= 0) && (paramIndex < ParameterNumbers.Count))
+                                    return ParameterNumbers[paramIndex];
+                                return paramIndex;
 
                             // Get Variable:
                             case OperatorType.GetVar:
                             // Variable:
                             case OperatorType.SetVar:
-                                if ((index >= 0) && (index < MaxConfig.iNoOfVariables))
-                                    return commonParamsNumber[(byte)PlcCommonParams.Var] + index;
+                                if ((paramIndex >= 0) && (paramIndex < MaxConfig.iNoOfVariables))
+                                    return commonParamsNumber[(byte)PlcCommonParams.Var] + paramIndex;
                                 break;
 
                             // Get BinaryParameter:
@@ -392,8 +390,8 @@ namespace PLC
                             case OperatorType.SetBinaryVar:
                                 // Binary indices run up to iNoOfBinary * 16, the same limit used
                                 // by AnalyzePLCCode.
-                                if ((index >= 0) && (index < MaxConfig.iNoOfBinary * baseForConvertToHex))
-                                    return commonParamsNumber[(byte)PlcCommonParams.BinaryVar] + index;
+                                if ((paramIndex >= 0) && (paramIndex < MaxConfig.iNoOfBinary * baseForConvertToHex))
+                                    return commonParamsNumber[(byte)PlcCommonParams.BinaryVar] + paramIndex;
                                 break;
                         }
                     }
