@@ -409,7 +409,7 @@ namespace PLC
              * and determine the minimum supported version. */
             public bool AnalyzePLCCode()
             {
-                InfoStruct stackSizeMax;
+                InfoStruct runningStack;
                 int nPos = 0;
                 int PPS = 0;
                 this.CurrConfig.iStackSize = 0;
@@ -426,7 +426,7 @@ namespace PLC
                     // An empty program skips the loop, which leaves stack size 0 and all counts 0.
                     if (this.CurrConfig.iCodeSize > 0)
                     {
-                        stackSizeMax.iStackSize = 0;
+                        runningStack.iStackSize = 0;
                         do
                         {
                             // PPS is the byte after the opcode, used as the operand index. On the
@@ -435,20 +435,20 @@ namespace PLC
                             OperatorType type = PLC.Models.Operator.GetOperatorByCode(oPLCCode[nPos]);
                             // An unknown opcode rejects the whole image.
                             if (type == OperatorType.None) return false;     // bad PLC code
-                            CommonOperatorsInfo opcode = PLC.Models.Operator.GetInfo(type);
+                            CommonOperatorsInfo operatorInfo = PLC.Models.Operator.GetInfo(type);
 
 
                             // The stack size is a running sum of each operator's change, and
                             // CurrConfig.iStackSize records the highest value reached. Example:
                             // changes of +2, +2 and -2 give a peak of 4.
-                            stackSizeMax.iStackSize += opcode.ChangeStackSizeInBytes;
+                            runningStack.iStackSize += operatorInfo.ChangeStackSizeInBytes;
                             // This skips the operator's operand bytes, so operands are never
                             // decoded as opcodes.
-                            nPos = nPos + opcode.postOperatorByteCount + 1;
+                            nPos = nPos + operatorInfo.postOperatorByteCount + 1;
 
                             // minSupportedVersion only grows. It is never reset here, so repeated
                             // analyses keep the highest version seen so far.
-                            minSupportedVersion = Math.Max(minSupportedVersion, opcode.MinVersionForUse);
+                            minSupportedVersion = Math.Max(minSupportedVersion, operatorInfo.MinVersionForUse);
                             switch (type)
                             {
                                 case OperatorType.TimerOnDelay:
@@ -482,8 +482,8 @@ namespace PLC
                                         bUsedBinaryParameter[PPS] = 1;
                                     break;
                             }
-                            if (stackSizeMax.iStackSize > this.CurrConfig.iStackSize)
-                                this.CurrConfig.iStackSize = stackSizeMax.iStackSize;
+                            if (runningStack.iStackSize > this.CurrConfig.iStackSize)
+                                this.CurrConfig.iStackSize = runningStack.iStackSize;
                         } while (nPos < (this.CurrConfig.iCodeSize));
                     }
 
