@@ -230,26 +230,26 @@ namespace PLC.Models
         {
             if (item == Global.StatisticDiagram.Stacksize) {
                 TemporaryPlcCode = GetPLCCode?.Invoke();
-                int resultVal = 0;
+                int maxStackSize = 0;
                 if (TemporaryPlcCode != null && TemporaryPlcCode.Length > 0)
                 {
-                    int MinimalByteStackInOneReview = 0;
+                    int stackSize = 0;
                     // Each step skips the opcode plus its operand count. For example, opcode A
                     // with 2 operand bytes at 0, then B with none at 3: stack +2 then -1 gives a
                     // peak of 2.
                     for (int i = 0; i < TemporaryPlcCode.Length;)
                     {
-                        var tool_CommonOperatorsInfo = Operator.GetInfo(Operator.GetOperatorByCode(TemporaryPlcCode[i]));
-                        MinimalByteStackInOneReview += tool_CommonOperatorsInfo.ChangeStackSizeInBytes;
-                        i = i + tool_CommonOperatorsInfo.postOperatorByteCount + 1;
-                        if (MinimalByteStackInOneReview > resultVal)
+                        var operatorInfo = Operator.GetInfo(Operator.GetOperatorByCode(TemporaryPlcCode[i]));
+                        stackSize += operatorInfo.ChangeStackSizeInBytes;
+                        i = i + operatorInfo.postOperatorByteCount + 1;
+                        if (stackSize > maxStackSize)
                         {
-                            resultVal = MinimalByteStackInOneReview;
+                            maxStackSize = stackSize;
                         }
                     }
                 }
                 // A code whose running total never rises above 0 reports 0.
-                return resultVal > 0 ? resultVal : 0;
+                return maxStackSize > 0 ? maxStackSize : 0;
             }
             else
               return diagramInfo != null && diagramInfo.TryGetValue(item, out int value) ? value : 0;
@@ -272,8 +272,8 @@ namespace PLC.Models
                 else
                     diagramElementsInfo.Add(item, addedValue);
             }
-            var _binId = new List<int>();
-            var _varId = new List<int>();
+            var usedBinaryIndexes = new List<int>();
+            var usedVariableIndexes = new List<int>();
             foreach (var diagramElement in Operators.Values)
             {
                 switch (diagramElement.Type)
@@ -307,9 +307,9 @@ namespace PLC.Models
                             // A variable index is counted once, however many get and set blocks
                             // use it; negative indexes are unassigned and skipped. Every block
                             // adds its code bytes.
-                            if (diagramElement.ParamIndex > -1 && !_varId.Contains(diagramElement.ParamIndex))
+                            if (diagramElement.ParamIndex > -1 && !usedVariableIndexes.Contains(diagramElement.ParamIndex))
                             {
-                                _varId.Add(diagramElement.ParamIndex);
+                                usedVariableIndexes.Add(diagramElement.ParamIndex);
                                 AddInfoToColl(Global.StatisticDiagram.Variables, 1);
                             }
                             AddInfoToColl(Global.StatisticDiagram.Codesize, diagramElement.OperatorDetails().postOperatorByteCount + 1);
@@ -318,9 +318,9 @@ namespace PLC.Models
                     case OperatorType.GetBinaryVar: // Single binary
                     case OperatorType.SetBinaryVar: // Single binary
                         {
-                            if (diagramElement.ParamIndex > -1 && !_binId.Contains(diagramElement.ParamIndex))
+                            if (diagramElement.ParamIndex > -1 && !usedBinaryIndexes.Contains(diagramElement.ParamIndex))
                             {
-                                _binId.Add(diagramElement.ParamIndex);
+                                usedBinaryIndexes.Add(diagramElement.ParamIndex);
                                 AddInfoToColl(Global.StatisticDiagram.Binaries, 1);
                             }
                             AddInfoToColl(Global.StatisticDiagram.Codesize, diagramElement.OperatorDetails().postOperatorByteCount + 1);
