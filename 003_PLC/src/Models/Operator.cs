@@ -162,8 +162,7 @@ namespace PLC.Models
 
             // A null output list, as for SetVar and SetBinaryVar, throws here; an empty list would
             // return true.
-            bool result = allowedOutputTypes.All(x => allowedOperatorTypes.Contains(x));
-            return result;
+            return allowedOutputTypes.All(x => allowedOperatorTypes.Contains(x));
         }
 
         internal static OperatorType GetOperatorByCode(int opCode)
