@@ -49,8 +49,7 @@ namespace PLC.Utils
         /// </summary>
         internal static int NORROLIXMsgBox(string sText1, MsgBoxStyle lCode, string sText2, int lHandle = -1)
         {
-            int? result = WarningMessageDisplay?.Invoke(sText1, (int)lCode, sText2, lHandle);
-            return result ?? 0;
+            return WarningMessageDisplay?.Invoke(sText1, (int)lCode, sText2, lHandle) ?? 0;
         }
     }
 }
