@@ -115,8 +115,7 @@ namespace PLC.Models
                 }
             }
 
-            NLibraryGroup parameter = libGroup;
-            Controls.LibraryBrowser.LibraryGroupInitializer(ref parameter);
+            Controls.LibraryBrowser.LibraryGroupInitializer(ref libGroup);
         }
 
         /// <summary> Set Language to display a Group in a specific language.
