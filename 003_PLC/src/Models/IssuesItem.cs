@@ -74,8 +74,8 @@ namespace PLC.Models
                 case Issues.AllOk:
                     // A single space in the second element appends an extra note to the all-ok
                     // text.
-                    string urs = additionalText[1] == " " ? " " + Global.sLanguage(2408) : string.Empty;
-                    return Global.sLanguage(2226) + urs;
+                    string allOkNote = additionalText[1] == " " ? " " + Global.sLanguage(2408) : string.Empty;
+                    return Global.sLanguage(2226) + allOkNote;
                 default:
                     return string.Empty;
             }
