@@ -145,8 +145,8 @@ namespace PLC.Models
         }
         internal override bool Check()
         {
-            bool change = false;
-            bool converShape = false;
+            bool sourceIsNotInput = false;
+            bool offerConversion = false;
             if (sourceShape != null
                 && targetShape != null
                 && targetShape.Operation.IsForTimer()
@@ -154,41 +154,41 @@ namespace PLC.Models
             {
                 if (sourceShape.Operation.IsForInput())
                 {
-                    Operator MySourceOperator = FunctionsScheme.GetOperatorByGuid(sourceShape.UniqueId);
+                    Operator sourceOperator = FunctionsScheme.GetOperatorByGuid(sourceShape.UniqueId);
                     if (sourceShape.Operation == OperatorType.GetParameter)
                     {
                         // Parameters whose index is above 0 and that are not in seconds, or whose
                         // minimum is 0 or above, are offered conversion.
                         if (FunctionsScheme.GetOperatorByGuid(sourceShape.UniqueId).ParamIndex > 0
-                        && (Global.PlcParameters[MySourceOperator.testOperator.ParamNumbers(MySourceOperator)].sUnit != "s"
-                        || Global.PlcParameters[MySourceOperator.testOperator.ParamNumbers(MySourceOperator)].fParMin >= 0))
+                        && (Global.PlcParameters[sourceOperator.testOperator.ParamNumbers(sourceOperator)].sUnit != "s"
+                        || Global.PlcParameters[sourceOperator.testOperator.ParamNumbers(sourceOperator)].fParMin >= 0))
                         {
-                            converShape = true;
+                            offerConversion = true;
                         }
                     } else
                     {
                         // Only a constant between 0 and 100 inclusive passes without an offer to
                         // convert.
                         if (sourceShape.Operation != OperatorType.GetConstant
-                            || MySourceOperator.ConstValue > 100
-                            || MySourceOperator.ConstValue < 0)
+                            || sourceOperator.ConstValue > 100
+                            || sourceOperator.ConstValue < 0)
                         {
-                            converShape = true;
+                            offerConversion = true;
                         }
                     }
                 } else
                 {
-                    change = true;
+                    sourceIsNotInput = true;
                 }
             }
-            if (change)
+            if (sourceIsNotInput)
             {
                 warningText = Global.sLanguage(2303);
                 // A non-input source goes through the base display, which returns true and rejects
                 // the connection.
                 return base.ShowWarning(warningText);
             }
-            else if (converShape)
+            else if (offerConversion)
             {
                 warningText = Global.sLanguage(2304);
                 if (ShowWarning(warningText))
