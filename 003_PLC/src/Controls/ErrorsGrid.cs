@@ -223,13 +223,13 @@ namespace PLC.Controls
 
             // The issue is also kept on the type cell so SetLanguage can rebuild the row text
             // later.
-            flxGrid.SetUserData(rowI, 1, issue); // Set Tag
+            flxGrid.SetUserData(rowI, (int)ColName.NotificationType, issue); // Set Tag
 
             CellStyle cs_notificationStyle = UpdateCellStyle(issue.Warning_ErrorsType);
 
             if (cs_notificationStyle != null)
             {
-                flxGrid.SetCellStyle(rowI, 1, cs_notificationStyle);
+                flxGrid.SetCellStyle(rowI, (int)ColName.NotificationType, cs_notificationStyle);
             }
 
             return rowI;
@@ -379,7 +379,7 @@ namespace PLC.Controls
             // checked.
             for (int i = 1; i < fg.Rows.Count - 1; i++)
             {
-                if (fg.GetData(i, 0) == null)
+                if (fg.GetData(i, (int)ColName.Number) == null)
                 {
                     rowsCount--;
                 }
