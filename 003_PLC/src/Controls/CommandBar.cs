@@ -62,9 +62,15 @@ namespace PLC.Controls
                 }
             }
             cmdBarsManager.ContextMenuBuilder = new CustomContextMenuBuilder();
-            // These context ids are hidden by raw number rather than by PlcDiagramCommand;
-            // ContextFromID must find each one, or the next line throws a NullReferenceException.
-            var toHideMenues = new int[] { 146, 147, 148, 149 };
+            // ContextFromID must find each of these contexts, or the next line throws a
+            // NullReferenceException.
+            var toHideMenues = new int[]
+            {
+                PlcDiagramCommand.UpdateModelBounds.ConvertToDiagramCommand(),
+                PlcDiagramCommand.DocumentBackground.ConvertToDiagramCommand(),
+                PlcDiagramCommand.DocumentLayers.ConvertToDiagramCommand(),
+                PlcDiagramCommand.DocumentStyleSheets.ConvertToDiagramCommand()
+            };
             foreach (var toHideMenu in toHideMenues)
             {
                 var command = cmdBarsManager.Contexts.ContextFromID(toHideMenu);
@@ -391,8 +397,9 @@ namespace PLC.Controls.Command
             return recentFilesCommands.Length;
         }
         /// <summary>
-        /// Values up to 171 are taken as diagram command ids unchanged; the program's own commands
-        /// above that are mapped to 172-186, and any other value falls back to 171.
+        /// Values up to LastCommandId (171) are taken as diagram command ids unchanged; the
+        /// program's own commands above that are mapped to 172-186, and any other value falls back
+        /// to LastCommandId.
         /// </summary>
         internal static int ConvertToDiagramCommand(this int source)
         {
@@ -401,7 +408,7 @@ namespace PLC.Controls.Command
 
         internal static int ConvertToDiagramCommand(this PlcDiagramCommand source)
         {
-            if ((int)source <= 171)
+            if ((int)source <= (int)PlcDiagramCommand.LastCommandId)
                 return (int)source;
             switch (source)
             {
@@ -436,7 +443,7 @@ namespace PLC.Controls.Command
                 case PlcDiagramCommand.SubmenuRecentFile8:
                     return 186;
                 default:
-                    return 171;
+                    return (int)PlcDiagramCommand.LastCommandId;
             }
         }
     }
