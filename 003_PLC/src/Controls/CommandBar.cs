@@ -35,22 +35,22 @@ namespace PLC.Controls
                     cmdBarsManager.Commander.Commands.Insert(index, keyValuePair.Value);
                 }
             }
-            foreach (var d in newCommands)
+            foreach (var addedCommand in newCommands)
             {
-                cmdBarsManager.Commander.Commands.Add(d);
+                cmdBarsManager.Commander.Commands.Add(addedCommand);
                 // Only commands whose UI command is an NCommandContext get a context; others stay
                 // in the commander without a menu entry.
-                if (d.CreateUICommand() is NCommandContext uiCommand)
+                if (addedCommand.CreateUICommand() is NCommandContext uiCommand)
                 {
                     cmdBarsManager.Contexts.Add(uiCommand);
-                    if (d != null &&
-                        d as INDiagramMenuCommand != null &&
-                        (d as INDiagramMenuCommand).Items != null)
+                    if (addedCommand != null &&
+                        addedCommand as INDiagramMenuCommand != null &&
+                        (addedCommand as INDiagramMenuCommand).Items != null)
                     {
                         // A menu command's child items must already be registered as contexts, so
                         // item commands need to come earlier in newCommands than the menu that
                         // lists them; ids not found yet are skipped silently.
-                        foreach (var itemId in ((INDiagramMenuCommand)d).Items)
+                        foreach (var itemId in ((INDiagramMenuCommand)addedCommand).Items)
                         {
                             var itemCommand = cmdBarsManager.Contexts.ContextFromID(itemId);
                             if (itemCommand != null)
@@ -88,18 +88,18 @@ namespace PLC.Controls
             new MainMenuItems[] { MainMenuItems.Tools, MainMenuItems.View, MainMenuItems.Windows, MainMenuItems.Help }.ToList()
                 .ForEach(cm => cmdBarsManager.Toolbars["Main Menu"].Commands[(int)cm].Properties.Visible = false);
 
-            NCommand command1 = new NCommand();
+            NCommand testMenuCommand = new NCommand();
             // The added command is expected to land at the MainMenuItems.Test index, so that value
             // must match the number of existing main menu entries.
-            cmdBarsManager.Toolbars["Main Menu"].Commands.Add(command1);
+            cmdBarsManager.Toolbars["Main Menu"].Commands.Add(testMenuCommand);
             cmdBarsManager.Toolbars["Main Menu"].Commands[(int)MainMenuItems.Test].Properties.Text = "Test";
 
-            NDockingToolbar toolbar1 = new NDockingToolbar();
-            toolbar1.Text = "Test";
+            NDockingToolbar testToolbar = new NDockingToolbar();
+            testToolbar.Text = "Test";
 
             // This toolbar is titled "Test" so that commands in DiagramCommandRange.Custom, which
             // map to the "Test" toolbar, can be placed on it.
-            cmdBarsManager.Toolbars.Add(toolbar1);
+            cmdBarsManager.Toolbars.Add(testToolbar);
             
 
             foreach (var cmd in newCommands)
