@@ -632,7 +632,7 @@ namespace PLC.Utils
                 path.AddBezier(point1, point2, point3, point4);
 
                 //t = 0.5
-                double t = (double)0.5;
+                double t = 0.5;
 
                 // To calculate the bezier point with t
                 double x_bezier = Math.Pow(1 - t, 3) * point1.X +
