@@ -308,7 +308,7 @@ namespace PLC.Utils
                 path.AddLine(pos.X + kDefaultWidth,  25,          pos.X + kDefaultWidth + kLeadLength, 25);
                 path.StartFigure();
 
-                NCustomPath primitive2 = new NCustomPath(path, PathType.Line);
+                NCustomPath pathPrimitive = new NCustomPath(path, PathType.Line);
 
                 // Ports are created before the primitive is added; they only refer to it by
                 // UniqueId.
@@ -317,25 +317,25 @@ namespace PLC.Utils
                 // each figure contributes two points, so 0 is the start of the first input, 2 the
                 // start of the second, and 5 the end of the output lead. Changing or reordering
                 // the figures moves these ports.
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, 0)
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, 0)
                 {
                     Name = "Input" + 0
                 };
                 shapeOut.Ports.AddChild(port);
 
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, 2)
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, 2)
                 {
                     Name = "Input" + 1
                 };
                 shapeOut.Ports.AddChild(port);
 
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, 5)
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, 5)
                 {
                     Name = "Output"
                 };
                 shapeOut.Ports.AddChild(port);
 
-                shapeOut.Primitives.AddChild(primitive2);
+                shapeOut.Primitives.AddChild(pathPrimitive);
 
             }
 
@@ -400,21 +400,21 @@ namespace PLC.Utils
                 path.AddLine(pos.X, pos.Y + 25, pos.X - kLeadLength, pos.Y + 25);
                 oTerminals.Add(new NPointF(pos.X - kLeadLength, pos.Y + 25));
 
-                NCustomPath primitive2 = new NCustomPath(path, PathType.Line);
+                NCustomPath pathPrimitive = new NCustomPath(path, PathType.Line);
 
-                shapeOut.Primitives.AddChild(primitive2);
+                shapeOut.Primitives.AddChild(pathPrimitive);
 
                 shapeOut.CreateShapeElements(ShapeElementsMask.Ports);
 
                 // The NOT output terminal is added first and the input second, so the indices into
                 // the terminal list differ from the OR shape's.
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(primitive2.Points, w => w.ToPointF() == oTerminals[0].ToPointF()))
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(pathPrimitive.Points, w => w.ToPointF() == oTerminals[0].ToPointF()))
                 {
                     Name = "Output"
                 };
                 shapeOut.Ports.AddChild(port);
 
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(primitive2.Points, w => w.ToPointF() == oTerminals[1].ToPointF()))
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(pathPrimitive.Points, w => w.ToPointF() == oTerminals[1].ToPointF()))
                 {
                     Name = "Input" + 0
                 };
@@ -479,12 +479,12 @@ namespace PLC.Utils
                 path.AddLine(pos.X + 0, pos.Y + kDefaultHeight, pos.X + kDefaultWidth, pos.Y);
                 path.StartFigure();
 
-                NCustomPath primitive2 = new NCustomPath(path, PathType.Line);
+                NCustomPath pathPrimitive = new NCustomPath(path, PathType.Line);
 
-                shapeOut.Primitives.AddChild(primitive2);
+                shapeOut.Primitives.AddChild(pathPrimitive);
                 shapeOut.CreateShapeElements(ShapeElementsMask.Ports);
 
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(primitive2.Points, w => w.ToPointF() == oTerminals[0].ToPointF()))
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(pathPrimitive.Points, w => w.ToPointF() == oTerminals[0].ToPointF()))
                 {
                     Name = "Output"
                 };
@@ -539,17 +539,17 @@ namespace PLC.Utils
                 path.AddLine(pos.X - kLeadLength, 25 + pos.Y, pos.X, 25 + pos.Y);
                 path.StartFigure();
 
-                NCustomPath primitive2 = new NCustomPath(path, PathType.Line);
+                NCustomPath pathPrimitive = new NCustomPath(path, PathType.Line);
 
                 shapeOut.CreateShapeElements(ShapeElementsMask.Ports);
                 // Index 0 is the free start of the only lead line, at X -25, which becomes the
                 // single input port.
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, 0)
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, 0)
                 {
                     Name = "Input" + 0
                 };
                 shapeOut.Ports.AddChild(port);
-                shapeOut.Primitives.AddChild(primitive2);
+                shapeOut.Primitives.AddChild(pathPrimitive);
             }
 
             // This builder does not create labels itself, so it relies on AddLabelForTestValue
@@ -647,15 +647,15 @@ namespace PLC.Utils
                 path.AddLine((float)x_bezier, pos.Y + height / 2, kDefaultWidth + pos.X + kLeadLength, pos.Y + height / 2);
                 oTerminals.Add(new NPointF(kDefaultWidth + pos.X + kLeadLength, pos.Y + height / 2));
 
-                NCustomPath primitive2 = new NCustomPath(path, PathType.Line);
-                shapeOut.Primitives.AddChild(primitive2);
+                NCustomPath pathPrimitive = new NCustomPath(path, PathType.Line);
+                shapeOut.Primitives.AddChild(pathPrimitive);
 
                 // Add points to the path
                 shapeOut.CreateShapeElements(ShapeElementsMask.Ports);
 
                 for (int i = 0; i < inputCount; i++)
                 {
-                    port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(primitive2.Points, w => w.ToPointF() == oTerminals[i].ToPointF()))
+                    port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(pathPrimitive.Points, w => w.ToPointF() == oTerminals[i].ToPointF()))
                     {
                         Name = "Input" + i
                     };
@@ -663,7 +663,7 @@ namespace PLC.Utils
                 }
                 // The output terminal was added last, so it is read from the end of the terminal
                 // list.
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(primitive2.Points, w => w.ToPointF() == oTerminals[oTerminals.Count - 1].ToPointF()))
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(pathPrimitive.Points, w => w.ToPointF() == oTerminals[oTerminals.Count - 1].ToPointF()))
                 {
                     Name = "Output"
                 };
@@ -776,27 +776,27 @@ namespace PLC.Utils
                     double t = ((double)i) / (inputCount + 1);
                     // Finds where the horizontal line for input i meets the small inner curve, so
                     // the input lead stops at the curved back edge instead of the bounding box.
-                    double tempx = GetXFromBezierByY(new PointF[] { point1a, point2a, point3a, point4a }, ((i) * (height + startPoint.Y) / (inputCount + 1)));
+                    double inputLeadEndX = GetXFromBezierByY(new PointF[] { point1a, point2a, point3a, point4a }, ((i) * (height + startPoint.Y) / (inputCount + 1)));
                     // When the search finds no step, the point on the curve at t is used instead.
-                    if (double.IsNaN(tempx))
+                    if (double.IsNaN(inputLeadEndX))
                     {
                         // x getting from bezier function
-                        tempx = Math.Pow(1 - t, 3) * point1a.X + 3 * Math.Pow(1 - t, 2) * t * point2a.X + 3 * (1 - t) * Math.Pow(t, 2) * point3a.X + Math.Pow(t, 3) * point4a.X;
+                        inputLeadEndX = Math.Pow(1 - t, 3) * point1a.X + 3 * Math.Pow(1 - t, 2) * t * point2a.X + 3 * (1 - t) * Math.Pow(t, 2) * point3a.X + Math.Pow(t, 3) * point4a.X;
                     }
                     path.StartFigure();
                     // End point of the input line in the circle line of the triangle
-                    path.AddLine(startPoint.X - kLeadLength, (i) * height / (inputCount + 1) + startPoint.Y, (float)tempx, (i) * height / (inputCount + 1) + startPoint.Y);
+                    path.AddLine(startPoint.X - kLeadLength, (i) * height / (inputCount + 1) + startPoint.Y, (float)inputLeadEndX, (i) * height / (inputCount + 1) + startPoint.Y);
                     oTerminals.Add(new NPointF(startPoint.X - kLeadLength, (i) * height / (inputCount + 1) + startPoint.Y));
                 }
 
-                NCustomPath primitive2 = new NCustomPath(path, PathType.Line);
+                NCustomPath pathPrimitive = new NCustomPath(path, PathType.Line);
 
                 shapeOut.CreateShapeElements(ShapeElementsMask.Ports);
 
                 // Ports are located by finding each terminal's coordinates in the flattened path
                 // points; FindIndex returns -1 if no point matches exactly, so terminal
                 // coordinates must stay exact float values that survive the path conversion.
-                port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(primitive2.Points, w => w.ToPointF() == oTerminals[0].ToPointF()))
+                port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(pathPrimitive.Points, w => w.ToPointF() == oTerminals[0].ToPointF()))
                 {
                     Name = "Output"
                 };
@@ -808,7 +808,7 @@ namespace PLC.Utils
                 // shape the output is appended last instead.
                 for (int i = 0; i < inputCount; i++)
                 {
-                    port = new NPointPort(primitive2.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(primitive2.Points, w => w.ToPointF() == oTerminals[i + 1].ToPointF()))
+                    port = new NPointPort(pathPrimitive.UniqueId, PointIndexMode.FirstTerminalGluePoint, Array.FindIndex(pathPrimitive.Points, w => w.ToPointF() == oTerminals[i + 1].ToPointF()))
                     {
                         Name = "Input" + i
                     };
@@ -817,7 +817,7 @@ namespace PLC.Utils
 
                 // The primitive is added after its ports are created, unlike the NOT, input and
                 // AND shapes; the ports refer to it only by UniqueId.
-                shapeOut.Primitives.AddChild(primitive2);
+                shapeOut.Primitives.AddChild(pathPrimitive);
 
             }
 
