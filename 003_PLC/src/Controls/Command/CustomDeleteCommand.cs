@@ -45,15 +45,15 @@ namespace PLC.Controls.Command
         {
             get
             {
-                bool test = true;
+                bool enabled = true;
                 if (MethodForEnabled != null)
                 {
-                    test = MethodForEnabled();
+                    enabled = MethodForEnabled();
                 }
 
                 // Both the delegate and the base check must pass. For example, delegate true and
                 // base false gives false.
-                return test ? base.Enabled : test;
+                return enabled ? base.Enabled : enabled;
             }
         }
     }
