@@ -69,14 +69,14 @@ namespace PLC.Controls.Command
         {
             get
             {
-                bool test = true;
+                bool enabled = true;
                 if (MethodForEnabled != null)
                 {
-                    test = MethodForEnabled();
+                    enabled = MethodForEnabled();
                 }
 
                 // Both the delegate and the base check must pass before paste is enabled.
-                return test ? base.Enabled : test;
+                return enabled ? base.Enabled : enabled;
             }
         }
     }
