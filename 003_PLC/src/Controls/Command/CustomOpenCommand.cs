@@ -135,14 +135,14 @@ namespace PLC.Controls.Command
         {
             get
             {
-                bool test = true;
+                bool enabled = true;
                 if (MethodForEnabled != null)
                 {
-                    test = MethodForEnabled();
+                    enabled = MethodForEnabled();
                 }
 
                 // Both the delegate and the base check must pass before the command is enabled.
-                return test ? base.Enabled : test;
+                return enabled ? base.Enabled : enabled;
             }
         }
     }
