@@ -168,13 +168,13 @@ namespace PLC.Controls.Command
 
             // Children are handled before the parent, and a parent with no table entry still
             // passes its children through.
-            string test = CommandText(command.Properties.ID);
-            if (!string.IsNullOrEmpty(test))
+            string localizedText = CommandText(command.Properties.ID);
+            if (!string.IsNullOrEmpty(localizedText))
             {
                 // Text and tooltip are set to the same string, so any tooltip text set elsewhere
                 // is overwritten.
-                command.Properties.Text = test;
-                command.Properties.TooltipText = test;
+                command.Properties.Text = localizedText;
+                command.Properties.TooltipText = localizedText;
             }            
         }
     }
