@@ -42,7 +42,7 @@ namespace PLC.Controls.Command
         {
 
             // The looked-up command is not used in the context built below.
-            var command1 = Commander.Commands.GetCommandFromId(PlcDiagramCommand.SelectAll2DShapes.ConvertToDiagramCommand());
+            var selectAll2DShapesCommand = Commander.Commands.GetCommandFromId(PlcDiagramCommand.SelectAll2DShapes.ConvertToDiagramCommand());
             return new NCommandContext()
             {
                 RangeID = RangeId,
