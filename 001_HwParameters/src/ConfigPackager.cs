@@ -102,7 +102,7 @@ namespace HwParameters
 			}
 		}
 
-		// used 'cs-452 Dunamic Serialization' to decode
+		// used 'Dunamic Serialization' to decode
 		public static ConfigPackager LoadConfigFile(String iniFileName)
 		{
             Stream openFileStream;
