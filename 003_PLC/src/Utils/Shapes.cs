@@ -140,7 +140,7 @@ namespace PLC.Utils
         internal static Func<int, string> FuncShapeText(OperatorType eShape)
         {
 
-            var Dic = new Dictionary<OperatorType, Func<int, string>>()
+            var captionFunctions = new Dictionary<OperatorType, Func<int, string>>()
             {
                 { OperatorType.ServiceText, x => x == 0? Global.sLanguage.Invoke(2209): Global.sLanguage.Invoke(2209)},
                 { OperatorType.TimerOnDelay, x => x == 0? Global.sLanguage.Invoke(2342): Global.sLanguage.Invoke(2205)},
@@ -169,7 +169,7 @@ namespace PLC.Utils
 
             // Types not in the table get a function that always returns an empty string, never
             // null.
-            if (Dic.TryGetValue(eShape, out Func<int, string> oResult))
+            if (captionFunctions.TryGetValue(eShape, out Func<int, string> oResult))
                 return oResult;
             else return x => string.Empty;
         }
