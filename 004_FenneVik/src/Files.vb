@@ -107,7 +107,7 @@ Module Files
         Dim sName As String = ""
         Dim sLine As String = ""
         Dim ninput As Short
-        Dim iCodePage As Integer, sHelp() As String, i As Short, wLanguage As Short
+        Dim lTextNumber As Integer, sHelp() As String, i As Short, wMaxTextNumber As Short
 
         Try
             ' read language file
@@ -130,8 +130,8 @@ Module Files
                 ' only 4 Languages exist!!!!
                 If wLanguageIndex > 4 Then wLanguageIndex = 1
 
-                wLanguage = 0
-                ReDim Preserve sLanguage(wLanguage)
+                wMaxTextNumber = 0
+                ReDim Preserve sLanguage(wMaxTextNumber)
                 While Not EOF(ninput)
                     FileGet(ninput, sHelp)
                     For i = 0 To sHelp.Length - 1
@@ -140,39 +140,39 @@ Module Files
                         If sHelp(i) Is Nothing Then sHelp(i) = ""
                     Next i
                     ' Val gives 0 for blank or non-numeric first elements, and those records are
-                    ' skipped. The number, held in iCodePage, becomes the array index. The array
+                    ' skipped. The number, held in lTextNumber, becomes the array index. The array
                     ' grows to the largest number seen, and gaps stay Nothing.
-                    iCodePage = Val(sHelp(0))
-                    If iCodePage <> 0 Then
-                        If iCodePage > wLanguage Then
-                            wLanguage = CShort(iCodePage)
-                            ReDim Preserve sLanguage(wLanguage)
+                    lTextNumber = Val(sHelp(0))
+                    If lTextNumber <> 0 Then
+                        If lTextNumber > wMaxTextNumber Then
+                            wMaxTextNumber = CShort(lTextNumber)
+                            ReDim Preserve sLanguage(wMaxTextNumber)
                         End If
-                        Select Case iCodePage
+                        Select Case lTextNumber
                             Case 1785
                                 ' Texts 1785 to 1788 and 1792 are always taken from one fixed
                                 ' column each, whatever the selected language, and each has its
                                 ' own code page.
-                                sLanguage(iCodePage) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(1), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(1), String)))
                             Case 1786
-                                sLanguage(iCodePage) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(2), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(2), String)))
                             Case 1787
-                                sLanguage(iCodePage) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(4), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(4), String)))
                             Case 1788
-                                sLanguage(iCodePage) = System.Text.Encoding.GetEncoding(1251).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(3), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1251).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(3), String)))
                             Case 1792
-                                sLanguage(iCodePage) = System.Text.Encoding.GetEncoding(936).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(5), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(936).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(5), String)))
                             Case Else
                                 ' The string arrived through the system ANSI code page. Turning it
                                 ' back into those bytes and decoding them with 1251, 936 or 1252
                                 ' reads the text in the code page of its language instead of the
                                 ' system one.
                                 If wLanguageIndex = 2 Then  'Russisch=CP1251
-                                    sLanguage(iCodePage) = System.Text.Encoding.GetEncoding(1251).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
+                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1251).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
                                 ElseIf wLanguageIndex = 4 Then
-                                    sLanguage(iCodePage) = System.Text.Encoding.GetEncoding(936).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
+                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(936).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
                                 Else
-                                    sLanguage(iCodePage) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
+                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
                                 End If
                         End Select
                     End If
@@ -180,7 +180,7 @@ Module Files
 
                 ' Leaves 50 spare entries above the highest text number. Any index beyond that
                 ' raises IndexOutOfRangeException.
-                ReDim Preserve sLanguage(wLanguage + 50)
+                ReDim Preserve sLanguage(wMaxTextNumber + 50)
                 FileClose(ninput)
                 ' The collection is recreated on every load, so reloading does not collide with
                 ' old keys. Keys are "c" plus the text number. A number repeated within the file
@@ -204,11 +204,11 @@ Module Files
                     If wLanguageIndex > 4 Then wLanguageIndex = 1
                     While Not EOF(ninput)
                         FileGet(ninput, sHelp)
-                        iCodePage = Val(sHelp(0))
+                        lTextNumber = Val(sHelp(0))
                         sLine = sHelp(wLanguageIndex + 1)
                         ' Records with an empty text for the selected language are not stored.
-                        If iCodePage <> 0 And sLine <> "" Then
-                            colConfigError.Add(sLine, "c" & iCodePage)
+                        If lTextNumber <> 0 And sLine <> "" Then
+                            colConfigError.Add(sLine, "c" & lTextNumber)
                         End If
                     End While
                     FileClose(ninput)
