@@ -153,26 +153,26 @@ Module Files
                                 ' Texts 1785 to 1788 and 1792 are always taken from one fixed
                                 ' column each, whatever the selected language, and each has its
                                 ' own code page.
-                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(1), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(sHelp(1)))
                             Case 1786
-                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(2), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(sHelp(2)))
                             Case 1787
-                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(4), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(sHelp(4)))
                             Case 1788
-                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1251).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(3), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1251).GetString(System.Text.Encoding.Default.GetBytes(sHelp(3)))
                             Case 1792
-                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(936).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(5), String)))
+                                sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(936).GetString(System.Text.Encoding.Default.GetBytes(sHelp(5)))
                             Case Else
                                 ' The string arrived through the system ANSI code page. Turning it
                                 ' back into those bytes and decoding them with 1251, 936 or 1252
                                 ' reads the text in the code page of its language instead of the
                                 ' system one.
                                 If wLanguageIndex = 2 Then  'Russisch=CP1251
-                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1251).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
+                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1251).GetString(System.Text.Encoding.Default.GetBytes(sHelp(wLanguageIndex + 1)))
                                 ElseIf wLanguageIndex = 4 Then
-                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(936).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
+                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(936).GetString(System.Text.Encoding.Default.GetBytes(sHelp(wLanguageIndex + 1)))
                                 Else
-                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(CType(sHelp(wLanguageIndex + 1), String)))
+                                    sLanguage(lTextNumber) = System.Text.Encoding.GetEncoding(1252).GetString(System.Text.Encoding.Default.GetBytes(sHelp(wLanguageIndex + 1)))
                                 End If
                         End Select
                     End If
