@@ -1767,25 +1767,25 @@ Module Files
                 ' awaited, the binary variant wins only if it comes first. When an end is awaited,
                 ' a start marker found before it replaces the unfinished start.
                 If sLine <> "[TotalTime]" And sLine <> "[TotalTimeBinary]" Then
-                    Dim pos3 As Integer, pos2 As Integer
-                    pos2 = InStr(j, sTemp, "[RecordingTime]")
-                    pos3 = InStr(j, sTemp, "[RecordingTimeBinary]")
-                    If pos3 > 0 And (pos2 > pos3 Or pos2 = 0) Then
+                    Dim posBinaryStart As Integer, posTextStart As Integer
+                    posTextStart = InStr(j, sTemp, "[RecordingTime]")
+                    posBinaryStart = InStr(j, sTemp, "[RecordingTimeBinary]")
+                    If posBinaryStart > 0 And (posTextStart > posBinaryStart Or posTextStart = 0) Then
                         sLine = "[RecordingTimeBinary]"
                     Else
                         sLine = "[RecordingTime]"
                     End If
                 Else
-                    Dim pos1 As Integer, pos2 As Integer, pos3 As Integer
-                    pos2 = InStr(j + 1, sTemp, "[RecordingTime]")
-                    pos3 = InStr(j + 1, sTemp, "[RecordingTimeBinary]")
-                    pos1 = InStr(j, sTemp, sLine)
-                    If pos2 > 0 And (pos2 < pos1 Or pos1 = 0) Then
+                    Dim posAwaited As Integer, posTextStart As Integer, posBinaryStart As Integer
+                    posTextStart = InStr(j + 1, sTemp, "[RecordingTime]")
+                    posBinaryStart = InStr(j + 1, sTemp, "[RecordingTimeBinary]")
+                    posAwaited = InStr(j, sTemp, sLine)
+                    If posTextStart > 0 And (posTextStart < posAwaited Or posAwaited = 0) Then
                         sLine = "[RecordingTime]"
                         ' Shrinking by one drops the empty tail slot. The next stored position
                         ' then overwrites the start of the recording that never got an end marker.
                         ReDim Preserve lPositions(UBound(lPositions) - 1)
-                    ElseIf pos3 > 0 And (pos3 < pos1 Or pos1 = 0) Then
+                    ElseIf posBinaryStart > 0 And (posBinaryStart < posAwaited Or posAwaited = 0) Then
                         sLine = "[RecordingTimeBinary]"
                         ReDim Preserve lPositions(UBound(lPositions) - 1)
                     End If
@@ -1808,33 +1808,33 @@ Module Files
                     ' the trailing unused element.
                     ReDim Preserve lPositions(UBound(lPositions) + 1)
                     If sLine = "[RecordingTime]" Or sLine = "[RecordingTimeBinary]" Then
-                        Dim pos3 As Integer, pos2 As Integer
+                        Dim posBinaryStart As Integer, posTextStart As Integer
                         If sLine = "[RecordingTimeBinary]" Then
                             sLine = "[TotalTimeBinary]"
                         Else
                             sLine = "[TotalTime]"
                         End If
-                        pos2 = InStr(j + 1, sTemp, "[RecordingTime]")
-                        pos3 = InStr(j + 1, sTemp, "[RecordingTimeBinary]")
-                        Dim pos1 As Integer
+                        posTextStart = InStr(j + 1, sTemp, "[RecordingTime]")
+                        posBinaryStart = InStr(j + 1, sTemp, "[RecordingTimeBinary]")
+                        Dim posAwaited As Integer
 
-                        pos1 = InStr(j, sTemp, sLine)
+                        posAwaited = InStr(j, sTemp, sLine)
                         ' Same rule as at block start: a start marker before the awaited end
                         ' marker means the stored start has no end, and it is discarded.
-                        If pos2 > 0 And (pos2 < pos1 Or pos1 = 0) Then
+                        If posTextStart > 0 And (posTextStart < posAwaited Or posAwaited = 0) Then
                             sLine = "[RecordingTime]"
                             ReDim Preserve lPositions(UBound(lPositions) - 1)
-                        ElseIf pos3 > 0 And (pos3 < pos1 Or pos1 = 0) Then
+                        ElseIf posBinaryStart > 0 And (posBinaryStart < posAwaited Or posAwaited = 0) Then
                             sLine = "[RecordingTimeBinary]"
                             ReDim Preserve lPositions(UBound(lPositions) - 1)
                         End If
                     Else
-                        Dim pos2 As Integer, pos3 As Integer
+                        Dim posTextStart As Integer, posBinaryStart As Integer
                         ' After an end marker the next start is searched. The binary start wins
                         ' only when it comes before the text start or the text start is absent.
-                        pos2 = InStr(j, sTemp, "[RecordingTime]")
-                        pos3 = InStr(j, sTemp, "[RecordingTimeBinary]")
-                        If pos3 > 0 And (pos2 > pos3 Or pos2 = 0) Then
+                        posTextStart = InStr(j, sTemp, "[RecordingTime]")
+                        posBinaryStart = InStr(j, sTemp, "[RecordingTimeBinary]")
+                        If posBinaryStart > 0 And (posTextStart > posBinaryStart Or posTextStart = 0) Then
                             sLine = "[RecordingTimeBinary]"
                         Else
                             sLine = "[RecordingTime]"
