@@ -281,8 +281,8 @@ Partial Module MainModule
         Dim lStroke As Integer
         Dim lBorder As Integer
         Dim lPenWidth As Integer
-        Dim iHelp1 As Integer
-        Dim iHelp2 As Integer
+        Dim iRight As Integer
+        Dim iBottom As Integer
         Dim iLeft As Integer
         Dim iTop As Integer
 
@@ -299,13 +299,13 @@ Partial Module MainModule
         ' With these values the X spans x 10 to 50 and y 20 to 65, with each bar 10 px wide.
         iLeft = lBorder
         iTop = lPenWidth
-        iHelp1 = iLeft + lWidth
-        iHelp2 = iTop + lHeigth
+        iRight = iLeft + lWidth
+        iBottom = iTop + lHeigth
 
         pth.StartFigure()
-        pth.AddLines(New PointF() {New System.Drawing.PointF(iLeft, iTop), New System.Drawing.PointF(iLeft + lStroke, iTop), New System.Drawing.PointF(iHelp1, iHelp2), New System.Drawing.PointF(iHelp1 - lStroke, iHelp2), New System.Drawing.PointF(iLeft, iTop)})
+        pth.AddLines(New PointF() {New System.Drawing.PointF(iLeft, iTop), New System.Drawing.PointF(iLeft + lStroke, iTop), New System.Drawing.PointF(iRight, iBottom), New System.Drawing.PointF(iRight - lStroke, iBottom), New System.Drawing.PointF(iLeft, iTop)})
         pth.StartFigure()
-        pth.AddLines(New PointF() {New System.Drawing.PointF(iHelp1 - lStroke, iTop), New System.Drawing.PointF(iHelp1, iTop), New System.Drawing.PointF(iLeft + lStroke, iHelp2), New System.Drawing.PointF(iLeft, iHelp2), New System.Drawing.PointF(iHelp1 - lStroke, iTop)})
+        pth.AddLines(New PointF() {New System.Drawing.PointF(iRight - lStroke, iTop), New System.Drawing.PointF(iRight, iTop), New System.Drawing.PointF(iLeft + lStroke, iBottom), New System.Drawing.PointF(iLeft, iBottom), New System.Drawing.PointF(iRight - lStroke, iTop)})
         pth.CloseAllFigures()
         ' Both bars run in the same direction, so Winding keeps their overlap filled; Alternate
         ' would leave the centre of the X hollow.
@@ -336,8 +336,8 @@ Partial Module MainModule
         Dim lStroke As Integer
         Dim lBorder As Integer
         Dim lPenWidth As Integer
-        Dim iHelp1 As Integer
-        Dim iHelp2 As Integer
+        Dim iRight As Integer
+        Dim iBottom As Integer
         Dim iLeft As Integer
         Dim iTop As Integer
 
@@ -355,11 +355,11 @@ Partial Module MainModule
         ' (45,65), then up to (60,20)..(75,20). Each stroke is 15 px wide.
         iLeft = lBorder
         iTop = lPenWidth
-        iHelp1 = iLeft + lWidth
-        iHelp2 = 20 + lHeigth
+        iRight = iLeft + lWidth
+        iBottom = 20 + lHeigth
 
         pth.StartFigure()
-        pth.AddLines(New PointF() {New System.Drawing.PointF(iLeft, iTop), New System.Drawing.PointF(iLeft + lStroke, iTop), New System.Drawing.PointF(45, iHelp2 - lStroke), New System.Drawing.PointF(iHelp1, 20), New System.Drawing.PointF(iHelp1 + lStroke, 20), New System.Drawing.PointF(45, iHelp2), New System.Drawing.PointF(iLeft, iTop)})
+        pth.AddLines(New PointF() {New System.Drawing.PointF(iLeft, iTop), New System.Drawing.PointF(iLeft + lStroke, iTop), New System.Drawing.PointF(45, iBottom - lStroke), New System.Drawing.PointF(iRight, 20), New System.Drawing.PointF(iRight + lStroke, 20), New System.Drawing.PointF(45, iBottom), New System.Drawing.PointF(iLeft, iTop)})
         pth.CloseFigure()
 
         For Each eEnum As Definitionen.eColors In [Enum].GetValues(GetType(Definitionen.eColors))
