@@ -317,14 +317,14 @@ Partial Module MainModule
             ' The colour is the eColors member name, so each member must be a known colour name;
             ' an unknown name gives a transparent colour.
             Dim brush As New SolidBrush(system.drawing.Color.FromName([Enum].GetName(GetType(Definitionen.eColors), eEnum)))
-            Dim RedPen As New Pen(brush, 2)
+            Dim outlinePen As New Pen(brush, 2)
 
             myCrosses.Add(eEnum, bmp)
             Using gr As Graphics = System.drawing.Graphics.FromImage(bmp)
                 gr.FillPath(brush, pth)
-                gr.DrawPath(RedPen, pth)
+                gr.DrawPath(outlinePen, pth)
             End Using
-            RedPen.Dispose()
+            outlinePen.Dispose()
             brush.Dispose()
         Next
 
@@ -366,14 +366,14 @@ Partial Module MainModule
             'Creating a new bitmap to draw the checkmark
             Dim bmp As New Bitmap(100, 100)
             Dim brush As New SolidBrush(system.drawing.Color.FromName([Enum].GetName(GetType(Definitionen.eColors), eEnum)))
-            Dim RedPen As New Pen(brush, 2)
+            Dim outlinePen As New Pen(brush, 2)
 
             myCheckMarks.Add(eEnum, bmp)
             Using gr As Graphics = System.drawing.Graphics.FromImage(bmp)
                 gr.FillPath(brush, pth)
-                gr.DrawPath(RedPen, pth)
+                gr.DrawPath(outlinePen, pth)
             End Using
-            RedPen.Dispose()
+            outlinePen.Dispose()
             brush.Dispose()
         Next
 
