@@ -239,50 +239,50 @@ Partial Module Params
     ''' "4-5,7"), then 4, then 5 (s becomes "7"), then 7 (s becomes ""). An empty s gives 0.
     ''' </summary>
     Function GetNextDecimalNumber(ByRef s As String) As Integer
-        Dim Z1, Z2 As Short
+        Dim iItemEnd, iDashPos As Short
         Dim Start As Integer
-        Dim Stop_Renamed As Integer
+        Dim RangeEnd As Integer
         Dim sa As String
 
         GetNextDecimalNumber = 0
-        Z1 = CShort(InStr(s, ",", CompareMethod.Binary))
-        Z2 = CShort(InStr(s, "-", CompareMethod.Binary))
+        iItemEnd = CShort(InStr(s, ",", CompareMethod.Binary))
+        iDashPos = CShort(InStr(s, "-", CompareMethod.Binary))
 
-        If Z1 > 0 Then
-            sa = Left(s, Z1 - 1)
+        If iItemEnd > 0 Then
+            sa = Left(s, iItemEnd - 1)
         Else
-            Z1 = CShort(Len(s))
+            iItemEnd = CShort(Len(s))
             sa = s
         End If
 
         ' A dash counts as a range only if it comes before the first comma, so it belongs to the
         ' current item.
-        If Z2 > 0 And Z2 < Z1 Then
-            Start = CLng(Left(sa, Z2 - 1))
-            Stop_Renamed = CLng(Right(sa, Len(sa) - Z2))
+        If iDashPos > 0 And iDashPos < iItemEnd Then
+            Start = CLng(Left(sa, iDashPos - 1))
+            RangeEnd = CLng(Right(sa, Len(sa) - iDashPos))
 
             ' A range with an end of zero or less, or with its start above its end, is dropped
             ' whole and yields 0.
-            If Start > 0 And Stop_Renamed > 0 Then
-                If Start <= Stop_Renamed Then
+            If Start > 0 And RangeEnd > 0 Then
+                If Start <= RangeEnd Then
                     GetNextDecimalNumber = Start
-                    If Start = Stop_Renamed Then
-                        s = Right(s, Len(s) - Z1)
+                    If Start = RangeEnd Then
+                        s = Right(s, Len(s) - iItemEnd)
                     Else
                         Start = Start + 1
-                        If Start > Stop_Renamed Then
-                            s = Right(s, Len(s) - Z1)
+                        If Start > RangeEnd Then
+                            s = Right(s, Len(s) - iItemEnd)
                         Else
                             ' The range stays at the front of s with its start raised by one.
-                            ' Right(s, Len(s) - Z2 + 1) keeps everything from the dash onwards.
-                            s = Trim(Str(Start)) & Right(s, Len(s) - Z2 + 1)
+                            ' Right(s, Len(s) - iDashPos + 1) keeps everything from the dash onwards.
+                            s = Trim(Str(Start)) & Right(s, Len(s) - iDashPos + 1)
                         End If
                     End If
                 Else
-                    s = Right(s, Len(s) - Z1)
+                    s = Right(s, Len(s) - iItemEnd)
                 End If
             Else
-                s = Right(s, Len(s) - Z1)
+                s = Right(s, Len(s) - iItemEnd)
             End If
         Else
             If sa <> "" Then
@@ -292,7 +292,7 @@ Partial Module Params
                 Else
                     GetNextDecimalNumber = 0
                 End If
-                s = Right(s, Len(s) - Z1)
+                s = Right(s, Len(s) - iItemEnd)
             Else
                 GetNextDecimalNumber = 0
                 s = ""
