@@ -306,7 +306,7 @@ Partial Module Params
         Dim Index As Integer
         Dim sName As String = ""
         Dim sNameForDropdown As String = ""
-        Dim lNumber1, lNumber2, lNumber3, lNumber4, lNumber5, lNumber6 As Integer
+        Dim lNumber, lForceCylOnParamNr, lActCylParamNr, lMaxCylParamNr, lSecondActCylParamNr, lSecondMaxCylParamNr As Integer
 
         Try
             Index = GetIndexAndNameNew(vParFile, lParFileIndex, sNameForDropdown)
@@ -326,15 +326,15 @@ Partial Module Params
                 sName = sNameForDropdown
                 sNameForDropdown = vParFile(lParFileIndex)
                 lParFileIndex = lParFileIndex + 1
-                lNumber1 = GetNextNumber(sNameForDropdown) 'click test flag
-                lNumber2 = GetNextNumber(sNameForDropdown) 'cylinder selected flag
-                lNumber3 = GetNextNumber(sNameForDropdown) 'index 0=A, 1=B...
-                lNumber4 = GetNextNumber(sNameForDropdown)
-                lNumber5 = GetNextNumber(sNameForDropdown)
-                lNumber6 = GetNextNumber(sNameForDropdown)
+                lNumber = GetNextNumber(sNameForDropdown) 'click test flag
+                lForceCylOnParamNr = GetNextNumber(sNameForDropdown) 'cylinder selected flag
+                lActCylParamNr = GetNextNumber(sNameForDropdown) 'index 0=A, 1=B...
+                lMaxCylParamNr = GetNextNumber(sNameForDropdown)
+                lSecondActCylParamNr = GetNextNumber(sNameForDropdown)
+                lSecondMaxCylParamNr = GetNextNumber(sNameForDropdown)
 
                 'If parameter types are 'Cylinder no 0 to 7, and extended click test text is defined with text...
-                If NumberExist(lNumber1, Nothing) And NumberExist(lNumber2, Nothing) And NumberExist(lNumber3, CShort(7)) And NumberExist(lNumber4, CShort(7)) And sName <> "" Then
+                If NumberExist(lNumber, Nothing) And NumberExist(lForceCylOnParamNr, Nothing) And NumberExist(lActCylParamNr, CShort(7)) And NumberExist(lMaxCylParamNr, CShort(7)) And sName <> "" Then
 
                     ' These flags are only ever set here, never cleared. One valid block is enough
                     ' to keep them on.
@@ -342,15 +342,15 @@ Partial Module Params
                     bClickTestExtended = True 'try to reuse same code
 
                     .sClickTestName = sName
-                    .lClickTestParamNr = lNumber1
-                    .lClickTestForceCylOn = lNumber2
-                    .lActCylParamNr(0) = lNumber3
-                    .lMaxCylParamNr(0) = lNumber4
+                    .lClickTestParamNr = lNumber
+                    .lClickTestForceCylOn = lForceCylOnParamNr
+                    .lActCylParamNr(0) = lActCylParamNr
+                    .lMaxCylParamNr(0) = lMaxCylParamNr
 
                     If sGovernor.bBiAmping Then
-                        If NumberExist(lNumber5, CShort(7)) And NumberExist(lNumber6, CShort(7)) Then
-                            .lActCylParamNr(1) = lNumber5
-                            .lMaxCylParamNr(1) = lNumber6
+                        If NumberExist(lSecondActCylParamNr, CShort(7)) And NumberExist(lSecondMaxCylParamNr, CShort(7)) Then
+                            .lActCylParamNr(1) = lSecondActCylParamNr
+                            .lMaxCylParamNr(1) = lSecondMaxCylParamNr
                         End If
                     End If
 
@@ -363,13 +363,13 @@ Partial Module Params
                         ' A blank or whitespace-only line ends the block. If the check above
                         ' fails, these lines are not consumed here.
                         While Trim(vParFile(lParFileIndex)) <> ""
-                            lNumber1 = GetNumberAndName(vParFile, lParFileIndex, sName)
+                            lNumber = GetNumberAndName(vParFile, lParFileIndex, sName)
                             ' A rejected line is still consumed, because GetNumberAndName always
                             ' advances lParFileIndex.
-                            If (NumberExist(lNumber1, Nothing)) And sName <> "" Then
+                            If (NumberExist(lNumber, Nothing)) And sName <> "" Then
                                 ReDim Preserve .lCylErrorInfo(i)
                                 ReDim Preserve .sCylErrorInfoName(i)
-                                .lCylErrorInfo(i) = lNumber1
+                                .lCylErrorInfo(i) = lNumber
                                 .sCylErrorInfoName(i) = sName
                                 i += 1
                             End If
