@@ -83,12 +83,12 @@ Partial Module Params
 
       'Textbox for company name
       sStyleItalic = GetFontStyle(True, sDesktopFont.bItalic, False, False)
-      Dim lblDuesControl As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl.X = ImgPrint.X
-      lblDuesControl.Y = "55mm" & sStartTopMargin
-      lblDuesControl.Width = "60mm"
-      lblDuesControl.Style.WordWrap = True
-      lblDuesControl.Style.TextAlignHorz = AlignHorzEnum.Left
+      Dim oCompany As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oCompany.X = ImgPrint.X
+      oCompany.Y = "55mm" & sStartTopMargin
+      oCompany.Width = "60mm"
+      oCompany.Style.WordWrap = True
+      oCompany.Style.TextAlignHorz = AlignHorzEnum.Left
       Dim sTextForCompany As String = "Zalnenor GmbH & Co. KG" & vbNewLine
 
       ' Names starting with "eBike" get the electric-drive line; all others get the engine/turbine
@@ -99,173 +99,173 @@ Partial Module Params
         sTextForCompany &= sArrZalnenorDefinitions(0)
       End If
 
-      lblDuesControl.Text = sTextForCompany
-      lblDuesControl.Style.FontBold = False
-      lblDuesControl.Style.Font = New System.Drawing.Font("Arial", 10, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      oCompany.Text = sTextForCompany
+      oCompany.Style.FontBold = False
+      oCompany.Style.Font = New System.Drawing.Font("Arial", 10, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
 
-      ThisPrintDocument.Body.Children.Add(lblDuesControl)
+      ThisPrintDocument.Body.Children.Add(oCompany)
 
       sStyleItalic = GetFontStyle(False, sDesktopFont.bItalic, False, False)
 
       'Textbox for company address
-      Dim lblDuesControl2 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl2.X = ImgPrint.X
-      lblDuesControl2.Y = "65mm" & sStartTopMargin
-      lblDuesControl2.Width = "50mm"
-      lblDuesControl2.Style.FontBold = True
-      lblDuesControl2.Style.WordWrap = True
+      Dim oAddress As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oAddress.X = ImgPrint.X
+      oAddress.Y = "65mm" & sStartTopMargin
+      oAddress.Width = "50mm"
+      oAddress.Style.FontBold = True
+      oAddress.Style.WordWrap = True
       Dim sTextForZalnenorAddress As String = "Musterstraße 1" & vbNewLine
       sTextForZalnenorAddress &= "D-12345 Musterstadt" & vbNewLine
       ' An empty country entry adds no line at all, instead of adding a blank one.
       If Not sArrZalnenorDefinitions(2) = "" Then sTextForZalnenorAddress &= sArrZalnenorDefinitions(2) & vbNewLine
-      lblDuesControl2.Text = sTextForZalnenorAddress
-      lblDuesControl2.Style.Font = New System.Drawing.Font("Arial", 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      ThisPrintDocument.Body.Children.Add(lblDuesControl2)
+      oAddress.Text = sTextForZalnenorAddress
+      oAddress.Style.Font = New System.Drawing.Font("Arial", 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      ThisPrintDocument.Body.Children.Add(oAddress)
 
       ' textbox for telefon, telefax, e-mail and website
-      Dim lblDuesControl3 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl3.X = ImgPrint.X
-      lblDuesControl3.Y = "75mm" & sStartTopMargin
-      lblDuesControl3.Width = "50mm"
-      lblDuesControl3.Style.WordWrap = True
+      Dim oContact As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oContact.X = ImgPrint.X
+      oContact.Y = "75mm" & sStartTopMargin
+      oContact.Width = "50mm"
+      oContact.Style.WordWrap = True
       Dim sTextTelAdress As String = sArrZalnenorDefinitions(3) & vbNewLine
       sTextTelAdress &= sArrZalnenorDefinitions(4) & vbNewLine
       sTextTelAdress &= sArrZalnenorDefinitions(5) & vbNewLine
       sTextTelAdress &= "www.company.example" & vbNewLine & vbNewLine & vbNewLine
       sTextTelAdress &= sArrZalnenorDefinitions(6)
-      lblDuesControl3.Text = sTextTelAdress
-      lblDuesControl3.Style.Font = New System.Drawing.Font("Arial", 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      ThisPrintDocument.Body.Children.Add(lblDuesControl3)
+      oContact.Text = sTextTelAdress
+      oContact.Style.Font = New System.Drawing.Font("Arial", 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      ThisPrintDocument.Body.Children.Add(oContact)
 
       'e-mail address
       sStyleItalic = GetFontStyle(False, sDesktopFont.bItalic, True, False)
       ' Placed absolutely so it sits on the e-mail line of the contact block at 75mm. Moving that
       ' block means moving this one.
-      Dim oWebsite As New C1.C1Preview.RenderText(ThisPrintDocument)
-      oWebsite.X = "144mm" & sStartLeftMargin
-      oWebsite.Y = "82mm" & sStartTopMargin
-      oWebsite.Width = "47mm"
-      oWebsite.Style.WordWrap = True
-      oWebsite.Style.FontBold = True
-      Dim sWebsite As String = "info@company.example"
-      oWebsite.Text = sWebsite
-      oWebsite.Style.Font = New System.Drawing.Font("Arial", 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      oWebsite.Style.TextColor = Drawing.Color.Blue
-      ThisPrintDocument.Body.Children.Add(oWebsite)
+      Dim oEmail As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oEmail.X = "144mm" & sStartLeftMargin
+      oEmail.Y = "82mm" & sStartTopMargin
+      oEmail.Width = "47mm"
+      oEmail.Style.WordWrap = True
+      oEmail.Style.FontBold = True
+      Dim sEmail As String = "info@company.example"
+      oEmail.Text = sEmail
+      oEmail.Style.Font = New System.Drawing.Font("Arial", 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      oEmail.Style.TextColor = Drawing.Color.Blue
+      ThisPrintDocument.Body.Children.Add(oEmail)
 
       'inserting circle
       sStyleItalic = GetFontStyle(False, sDesktopFont.bItalic, False, False)
-      Dim lblDuesControl5 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl5.X = "127mm" & sStartLeftMargin
-      lblDuesControl5.Y = "116mm" & sStartTopMargin
-      lblDuesControl5.Text = "®"
-      lblDuesControl5.Style.Font = New System.Drawing.Font(sFontTimesNR, 14, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      lblDuesControl5.Style.FontBold = True
-      ThisPrintDocument.Body.Children.Add(lblDuesControl5)
+      Dim oRegisteredMark As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oRegisteredMark.X = "127mm" & sStartLeftMargin
+      oRegisteredMark.Y = "116mm" & sStartTopMargin
+      oRegisteredMark.Text = "®"
+      oRegisteredMark.Style.Font = New System.Drawing.Font(sFontTimesNR, 14, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      oRegisteredMark.Style.FontBold = True
+      ThisPrintDocument.Body.Children.Add(oRegisteredMark)
 
       'insert the name of the firm
-      Dim lblDuesControl6 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl6.Style.Font = New System.Drawing.Font(sFontTimesNR, 24, GetFontStyle(True, False, False, False), GraphicsUnit.Point, sDesktopFont.cCharset)
-      lblDuesControl6.Style.TextAlignHorz = AlignHorzEnum.Center
-      lblDuesControl6.Style.TextAlignVert = AlignVertEnum.Top
-      lblDuesControl6.Text = "ZALNENOR"
+      Dim oFirmName As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oFirmName.Style.Font = New System.Drawing.Font(sFontTimesNR, 24, GetFontStyle(True, False, False, False), GraphicsUnit.Point, sDesktopFont.cCharset)
+      oFirmName.Style.TextAlignHorz = AlignHorzEnum.Center
+      oFirmName.Style.TextAlignVert = AlignVertEnum.Top
+      oFirmName.Text = "ZALNENOR"
       ' Centres the box horizontally on the page using its own width.
-      lblDuesControl6.X = "page.width/2 - self.width/2" & sStartLeftMargin
-      lblDuesControl6.Y = "115mm" & sStartTopMargin
-      ThisPrintDocument.Body.Children.Add(lblDuesControl6)
+      oFirmName.X = "page.width/2 - self.width/2" & sStartLeftMargin
+      oFirmName.Y = "115mm" & sStartTopMargin
+      ThisPrintDocument.Body.Children.Add(oFirmName)
 
-      Dim lblDuesControl7 As New C1.C1Preview.RenderText(ThisPrintDocument)
+      Dim oBusinessLine As New C1.C1Preview.RenderText(ThisPrintDocument)
       If sProperties.sSystemName.StartsWith("eBike") Then
-        lblDuesControl7.Text = sArrZalnenorDefinitions(1)
+        oBusinessLine.Text = sArrZalnenorDefinitions(1)
       Else
-        lblDuesControl7.Text = sArrZalnenorDefinitions(0)
+        oBusinessLine.Text = sArrZalnenorDefinitions(0)
       End If
 
-      lblDuesControl7.Style.Font = New System.Drawing.Font(sFontTimesNR, 16, GetFontStyle(True, False, False, False), GraphicsUnit.Point, sDesktopFont.cCharset)
-      lblDuesControl7.Style.TextAlignHorz = AlignHorzEnum.Center
-      lblDuesControl7.Style.TextAlignVert = AlignVertEnum.Top
-      lblDuesControl7.X = "page.width/2 - self.width/2" & sStartLeftMargin
+      oBusinessLine.Style.Font = New System.Drawing.Font(sFontTimesNR, 16, GetFontStyle(True, False, False, False), GraphicsUnit.Point, sDesktopFont.cCharset)
+      oBusinessLine.Style.TextAlignHorz = AlignHorzEnum.Center
+      oBusinessLine.Style.TextAlignVert = AlignVertEnum.Top
+      oBusinessLine.X = "page.width/2 - self.width/2" & sStartLeftMargin
       ' Placed 2mm below the previous body child, the firm name, so it follows that element's
       ' height.
-      lblDuesControl7.Y = "prev.top + prev.height + 2mm"
-      ThisPrintDocument.Body.Children.Add(lblDuesControl7)
+      oBusinessLine.Y = "prev.top + prev.height + 2mm"
+      ThisPrintDocument.Body.Children.Add(oBusinessLine)
 
-      Dim lblDuesControl8 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl8.Style.Font = New System.Drawing.Font(sFontTimesNR, 24, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      lblDuesControl8.Style.FontBold = True
-      lblDuesControl8.Style.TextAlignHorz = AlignHorzEnum.Center
-      lblDuesControl8.X = "page.width/2 - self.width/2" & sStartLeftMargin
-      lblDuesControl8.Y = "135mm" & sStartTopMargin
+      Dim oProductLine As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oProductLine.Style.Font = New System.Drawing.Font(sFontTimesNR, 24, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      oProductLine.Style.FontBold = True
+      oProductLine.Style.TextAlignHorz = AlignHorzEnum.Center
+      oProductLine.X = "page.width/2 - self.width/2" & sStartLeftMargin
+      oProductLine.Y = "135mm" & sStartTopMargin
 
-      Dim lblDuesControl9 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl9.Style.Font = New System.Drawing.Font(sFontTimesNR, 28, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      lblDuesControl9.Style.FontBold = True
-      lblDuesControl9.Style.Borders.All = LineDef.Default
-      lblDuesControl9.Style.TextAlignHorz = AlignHorzEnum.Center
-      lblDuesControl9.Style.BackColor = Drawing.Color.LightGray
-      lblDuesControl9.X = "page.width/2 - self.width/2" & sStartLeftMargin
-      lblDuesControl9.Y = "155mm" & sStartTopMargin
+      Dim oSystemName As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oSystemName.Style.Font = New System.Drawing.Font(sFontTimesNR, 28, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      oSystemName.Style.FontBold = True
+      oSystemName.Style.Borders.All = LineDef.Default
+      oSystemName.Style.TextAlignHorz = AlignHorzEnum.Center
+      oSystemName.Style.BackColor = Drawing.Color.LightGray
+      oSystemName.X = "page.width/2 - self.width/2" & sStartLeftMargin
+      oSystemName.Y = "155mm" & sStartTopMargin
 
       If sProperties.sSystemName.StartsWith("Positioner") Then
-        lblDuesControl8.Text = sArrZalnenorDefinitions(7)
+        oProductLine.Text = sArrZalnenorDefinitions(7)
         If InStr(sProperties.sSystemName, "Type") Then
           ' Needs "(Type" and a later ")" in the name. Without them, Substring throws and the
           ' function returns False. Example: "Positioner (Type X12)" gives start 11 + 5 = 16 and
           ' length 20 - 11 - 5 = 4, which is " X12". If the name has no "Type", this box stays
           ' empty.
-          lblDuesControl9.Text = sProperties.sSystemName.Substring(sProperties.sSystemName.IndexOf("(Type") + 5, sProperties.sSystemName.IndexOf(")") - sProperties.sSystemName.IndexOf("(Type") - 5) & "         "
+          oSystemName.Text = sProperties.sSystemName.Substring(sProperties.sSystemName.IndexOf("(Type") + 5, sProperties.sSystemName.IndexOf(")") - sProperties.sSystemName.IndexOf("(Type") - 5) & "         "
         End If
       Else
         If sProperties.sSystemName.StartsWith("eBike") Then
-          lblDuesControl8.Text = sArrZalnenorDefinitions(8)
+          oProductLine.Text = sArrZalnenorDefinitions(8)
         Else
-          lblDuesControl8.Text = sArrZalnenorDefinitions(9)
+          oProductLine.Text = sArrZalnenorDefinitions(9)
         End If
 
-        lblDuesControl9.Text = sProperties.sSystemName
+        oSystemName.Text = sProperties.sSystemName
       End If
       g.PageUnit = GraphicsUnit.Millimeter
       ' PageUnit is millimetres to match the document unit, so the measured width can be used
       ' directly as the box width for centring.
-      lblDuesControl9.Width = g.MeasureString(lblDuesControl9.Text, lblDuesControl9.Style.Font).Width
+      oSystemName.Width = g.MeasureString(oSystemName.Text, oSystemName.Style.Font).Width
       g.Dispose()
       ThisPrintPreviewControl.Dispose()
-      ThisPrintDocument.Body.Children.Add(lblDuesControl8)
-      ThisPrintDocument.Body.Children.Add(lblDuesControl9)
+      ThisPrintDocument.Body.Children.Add(oProductLine)
+      ThisPrintDocument.Body.Children.Add(oSystemName)
 
-      Dim lblDuesControl11 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl11.Width = Unit.Auto
-      lblDuesControl11.X = "page.width/2 - self.width/2" & sStartLeftMargin
-      lblDuesControl11.Y = "180mm" & sStartTopMargin
-      lblDuesControl11.Text = sArrZalnenorDefinitions(10)
-      lblDuesControl11.Style.Font = New System.Drawing.Font(sFontTimesNR, 24, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      lblDuesControl11.Style.FontBold = True
-      ThisPrintDocument.Body.Children.Add(lblDuesControl11)
+      Dim oDocumentTitle As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oDocumentTitle.Width = Unit.Auto
+      oDocumentTitle.X = "page.width/2 - self.width/2" & sStartLeftMargin
+      oDocumentTitle.Y = "180mm" & sStartTopMargin
+      oDocumentTitle.Text = sArrZalnenorDefinitions(10)
+      oDocumentTitle.Style.Font = New System.Drawing.Font(sFontTimesNR, 24, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      oDocumentTitle.Style.FontBold = True
+      ThisPrintDocument.Body.Children.Add(oDocumentTitle)
 
-      Dim lblDuesControl12 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl12.Width = Unit.Auto
-      lblDuesControl12.X = "page.width/2 - self.width/2" & sStartLeftMargin
-      lblDuesControl12.Y = "195mm" & sStartTopMargin
-      lblDuesControl12.Text = "Software  " & sProperties.sSoftwareVersionName
-      lblDuesControl12.Style.Font = New System.Drawing.Font(sFontTimesNR, 24, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      lblDuesControl12.Style.FontBold = True
-      ThisPrintDocument.Body.Children.Add(lblDuesControl12)
+      Dim oSoftwareVersion As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oSoftwareVersion.Width = Unit.Auto
+      oSoftwareVersion.X = "page.width/2 - self.width/2" & sStartLeftMargin
+      oSoftwareVersion.Y = "195mm" & sStartTopMargin
+      oSoftwareVersion.Text = "Software  " & sProperties.sSoftwareVersionName
+      oSoftwareVersion.Style.Font = New System.Drawing.Font(sFontTimesNR, 24, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      oSoftwareVersion.Style.FontBold = True
+      ThisPrintDocument.Body.Children.Add(oSoftwareVersion)
 
-      Dim lblDuesControl13 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl13.Width = Unit.Auto
-      lblDuesControl13.X = "page.width/2 - self.width/2" & sStartLeftMargin
-      lblDuesControl13.Y = "275mm" & sStartTopMargin
-      lblDuesControl13.Text = "Copyright " & System.DateTime.Now.Year.ToString & " by Zalnenor GmbH & Co. KG. " & sArrZalnenorDefinitions(11)
-      lblDuesControl13.Style.Font = New System.Drawing.Font(sFontTimesNR, 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      ThisPrintDocument.Body.Children.Add(lblDuesControl13)
+      Dim oCopyright As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oCopyright.Width = Unit.Auto
+      oCopyright.X = "page.width/2 - self.width/2" & sStartLeftMargin
+      oCopyright.Y = "275mm" & sStartTopMargin
+      oCopyright.Text = "Copyright " & System.DateTime.Now.Year.ToString & " by Zalnenor GmbH & Co. KG. " & sArrZalnenorDefinitions(11)
+      oCopyright.Style.Font = New System.Drawing.Font(sFontTimesNR, 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      ThisPrintDocument.Body.Children.Add(oCopyright)
 
-      Dim lblDuesControl14 As New C1.C1Preview.RenderText(ThisPrintDocument)
-      lblDuesControl14.Width = Unit.Auto
-      lblDuesControl14.X = "page.width/2 - self.width/2" & sStartLeftMargin
-      lblDuesControl14.Y = "278mm" & sStartTopMargin
-      lblDuesControl14.Text = sArrZalnenorDefinitions(12)
-      lblDuesControl14.Style.Font = New System.Drawing.Font(sFontTimesNR, 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
-      ThisPrintDocument.Body.Children.Add(lblDuesControl14)
+      Dim oReproductionNotice As New C1.C1Preview.RenderText(ThisPrintDocument)
+      oReproductionNotice.Width = Unit.Auto
+      oReproductionNotice.X = "page.width/2 - self.width/2" & sStartLeftMargin
+      oReproductionNotice.Y = "278mm" & sStartTopMargin
+      oReproductionNotice.Text = sArrZalnenorDefinitions(12)
+      oReproductionNotice.Style.Font = New System.Drawing.Font(sFontTimesNR, 8, sStyleItalic, GraphicsUnit.Point, sDesktopFont.cCharset)
+      ThisPrintDocument.Body.Children.Add(oReproductionNotice)
 
 
       Dim fontBold As Font
