@@ -145,8 +145,8 @@ Public Class Label3D
         Dim sf As New StringFormat
         sf.LineAlignment = Me.Line_Alignment
         sf.Alignment = Me.String_Alignment
-        Dim BPen As New Pen(cTopEdgeColor, intBorder)
-        Dim TPen As New Pen(cBottomEdgeColor, intBorder)
+        Dim TopLeftPen As New Pen(cTopEdgeColor, intBorder)
+        Dim BottomRightPen As New Pen(cBottomEdgeColor, intBorder)
 
         With gfx
             ' Clear control client area
@@ -171,10 +171,10 @@ Public Class Label3D
                 ' Edges are drawn only when Roundness is 0. Pens centre on the bounds, so about
                 ' half of each line falls outside the bitmap, and BorderSize 2 shows 1 px edges.
                 ' Top and left are drawn last and win the top-right and bottom-left corners.
-                .DrawLine(TPen, rc.Left, rc.Bottom, rc.Right, rc.Bottom)
-                .DrawLine(TPen, rc.Right, rc.Top, rc.Right, rc.Bottom)
-                .DrawLine(BPen, rc.Left, rc.Top, rc.Right, rc.Top)
-                .DrawLine(BPen, rc.Left, rc.Top, rc.Left, rc.Bottom)
+                .DrawLine(BottomRightPen, rc.Left, rc.Bottom, rc.Right, rc.Bottom)
+                .DrawLine(BottomRightPen, rc.Right, rc.Top, rc.Right, rc.Bottom)
+                .DrawLine(TopLeftPen, rc.Left, rc.Top, rc.Right, rc.Top)
+                .DrawLine(TopLeftPen, rc.Left, rc.Top, rc.Left, rc.Bottom)
             End If
         End With
 
@@ -185,8 +185,8 @@ Public Class Label3D
             g.DrawImageUnscaled(bmImage, 0, 0)
             g.Dispose()
         End If
-        BPen.Dispose()
-        TPen.Dispose()
+        TopLeftPen.Dispose()
+        BottomRightPen.Dispose()
         sf.Dispose()
         gfx.Dispose()
         bmImage.Dispose()
