@@ -1622,9 +1622,9 @@ Module Definitionen
         Return (DateTime.Now.Ticks / TimeSpan.TicksPerMillisecond) And Integer.MaxValue
     End Function
     Public Function Timer() As Double
-        Dim startOfDay As New DateTime(634294368000000000) ' 1/1/2011 midnight.
-        Dim timeSinceStartOfDay As New TimeSpan(DateTime.Now.Ticks - startOfDay.Ticks)
-        Timer = timeSinceStartOfDay.TotalSeconds
+        Dim startOf2011 As New DateTime(634294368000000000) ' 1/1/2011 midnight.
+        Dim timeSince2011 As New TimeSpan(DateTime.Now.Ticks - startOf2011.Ticks)
+        Timer = timeSince2011.TotalSeconds
     End Function
     Public Function UnixToDate(ByVal dblSec As Double) As Date
         Dim dtNow As Date = DateTimeOffset.FromUnixTimeSeconds(dblSec).DateTime
