@@ -1627,8 +1627,7 @@ Module Definitionen
         Timer = timeSince2011.TotalSeconds
     End Function
     Public Function UnixToDate(ByVal dblSec As Double) As Date
-        Dim dtNow As Date = DateTimeOffset.FromUnixTimeSeconds(dblSec).DateTime
-        UnixToDate = dtNow
+        UnixToDate = DateTimeOffset.FromUnixTimeSeconds(dblSec).DateTime
     End Function
     Public Function DateToUnix(ByVal xDate As Date) As Double
         Return (xDate.Subtract(New Date(1970, 1, 1, 0, 0, 0))).TotalSeconds
