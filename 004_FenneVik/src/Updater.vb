@@ -283,8 +283,7 @@ Public Class Updater
             Try
                 srInternetFile = New System.IO.StreamReader(wrInternetFile.GetResponseStream)
 
-                Dim sVersionFileContent As String = srInternetFile.ReadToEnd()
-                Return sVersionFileContent
+                Return srInternetFile.ReadToEnd()
             Finally
                 If srInternetFile IsNot Nothing Then srInternetFile.Close()
                 wrInternetFile.Close()
