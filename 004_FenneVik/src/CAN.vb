@@ -400,9 +400,9 @@ Module CAN
                             Exit Sub
                         End If
                         wReturnValue = CanApi2.ConnectToNet(cMyClient, sCanNetName, cCanNet)
-                        ' 6144 is the invalid net handle code, meaning no net with this name is
+                        ' ERR_ILLNET is the invalid net handle code, meaning no net with this name is
                         ' registered yet. The net is registered and the connect tried again.
-                        If wReturnValue = 6144 Then
+                        If wReturnValue = CanApi2.ERR_ILLNET Then
                             RegisterNet()
                             wReturnValue = CanApi2.ConnectToNet(cMyClient, sCanNetName, cCanNet)
                             If wReturnValue <> 0 Then
@@ -667,7 +667,7 @@ Module CAN
                         Exit Sub
                     End If
                     wReturnValue = CanApi2.ConnectToNet(cCanClient, sCanNetName, cCanNet)
-                    If wReturnValue = 6144 Then
+                    If wReturnValue = CanApi2.ERR_ILLNET Then
                         RegisterNet()
                         wReturnValue = CanApi2.ConnectToNet(cCanClient, sCanNetName, cCanNet)
                         If wReturnValue <> 0 Then
