@@ -110,12 +110,12 @@ Module CAN
         sRegResponseMessage = New CanApi2.TCANMsg
         If wDefComm = 1 Then
             sRegRequestMessage.lIdentifier = GetCanIdentifier(kDCID, kPCID, wMyNodeNumber, 0, 0, 0)
-            sRegRequestMessage.cMsgType = 2
+            sRegRequestMessage.cMsgType = CanApi2.MSGTYPE_EXTENDED
             ' The range runs from source 0/0, command 0 up to source 15/31, command 255. So every
             ' frame addressed to this PC node number is received, from any sender and with any
             ' command.
             sRegResponseMessage.lIdentifier = GetCanIdentifier(kDCID, kPCID, wMyNodeNumber, 15, 31, 255)
-            sRegResponseMessage.cMsgType = 2
+            sRegResponseMessage.cMsgType = CanApi2.MSGTYPE_EXTENDED
         ElseIf wDefComm = 5 Then
             ' In mode 5 request and response are the same identifier, so only that single wrapped
             ' identifier is received.
@@ -172,9 +172,9 @@ Module CAN
         ' Priority 2, addressed to the kCMID node lMyNodeNo and coming from the one device
         ' lDeviceType/lDeviceNodeNo, for all 256 commands.
         sRegRequestMessage.lIdentifier = GetCanIdentifier(2, kCMID, lMyNodeNo, lDeviceType, lDeviceNodeNo, 0)
-        sRegRequestMessage.cMsgType = 2
+        sRegRequestMessage.cMsgType = CanApi2.MSGTYPE_EXTENDED
         sRegResponseMessage.lIdentifier = GetCanIdentifier(2, kCMID, lMyNodeNo, lDeviceType, lDeviceNodeNo, 255)
-        sRegResponseMessage.cMsgType = 2
+        sRegResponseMessage.cMsgType = CanApi2.MSGTYPE_EXTENDED
 
         wReturnValue = CanApi2.RegisterMsg(cCanClientEcuTest, cCanNet, sRegRequestMessage, sRegResponseMessage)
         If wReturnValue <> 0 Then
@@ -187,12 +187,12 @@ Module CAN
 
         With sMsgCMTx
             .lIdentifier = GetCanIdentifier(0, lDeviceType, lDeviceNodeNo, kCMID, lMyNodeNo, 0)
-            .cMsgType = 2
+            .cMsgType = CanApi2.MSGTYPE_EXTENDED
             .cData = Array.CreateInstance(GetType(Byte), 8)
         End With
         With sMsgCMRx
             .lIdentifier = GetCanIdentifier(0, kCMID, lMyNodeNo, lDeviceType, lDeviceNodeNo, 0)
-            .cMsgType = 2
+            .cMsgType = CanApi2.MSGTYPE_EXTENDED
             .cData = Array.CreateInstance(GetType(Byte), 8)
         End With
         wReturnValue = CanApi2.ResetClient(cCanClientEcuTest)
@@ -223,10 +223,10 @@ Module CAN
         sRegResponseMessage = New CanApi2.TCANMsg
 
         sRegRequestMessage.lIdentifier = 0
-        sRegRequestMessage.cMsgType = 2
+        sRegRequestMessage.cMsgType = CanApi2.MSGTYPE_EXTENDED
         ' Registers the whole 29-bit range, so any extended frame on the bus proves the speed.
-        sRegResponseMessage.lIdentifier = &H1FFFFFFF
-        sRegResponseMessage.cMsgType = 2
+        sRegResponseMessage.lIdentifier = CanApi2.MAX_EXTENDED_ID
+        sRegResponseMessage.cMsgType = CanApi2.MSGTYPE_EXTENDED
         wReturnValue = CanApi2.RegisterMsg(cCanClient, cCanNet, sRegRequestMessage, sRegResponseMessage)
         If wReturnValue <> 0 Then
             wReturnValue = CanApi2.RegisterMsg(cCanClient, cCanNet, sRegRequestMessage, sRegResponseMessage)
@@ -749,7 +749,7 @@ Module CAN
             ' Any extended frame received at the current speed counts as the speed being right.
             ' The scan flag is then cleared and the index is kept.
             wReturnValue = CanApi2.Read(cCanClient, sMsg, cData, sTimestamp)
-            If wReturnValue = 0 AndAlso sMsg.cMsgType = 2 Then
+            If wReturnValue = 0 AndAlso sMsg.cMsgType = CanApi2.MSGTYPE_EXTENDED Then
                 wReturnValue = CanApi2.SetHwParam(cCanHw, CanApi2.HwParam.NO_AUTO_RESET, 0)
                 If wReturnValue <> 0 Then
                     CanError("CanApi2.SetHwParam", wReturnValue)
@@ -889,7 +889,7 @@ Module CAN
             ' same number receives it. Data 1 asks and data 0 answers.
             .lIdentifier = GetCanIdentifier(kDCID, kPCID, wMyNodeNumber, kPCID, wMyNodeNumber, 98)
             .cDataLength = 1
-            .cMsgType = 2
+            .cMsgType = CanApi2.MSGTYPE_EXTENDED
             .cData = Array.CreateInstance(GetType(Byte), 8)
         End With
         With sCanTxMessage
@@ -901,13 +901,13 @@ Module CAN
                 ' identifier for every frame.
                 lTxIdentifier = GetCanIdentifier(kDCID, wDeviceType, wDeviceNumber, kPCID, wMyNodeNumber, 0)
                 .lIdentifier = lTxIdentifier
-                .cMsgType = 2
+                .cMsgType = CanApi2.MSGTYPE_EXTENDED
             End If
             .cData = Array.CreateInstance(GetType(Byte), 8)
         End With
         With sCanRxMessage
             .lIdentifier = GetCanIdentifier(kDCID, kPCID, wMyNodeNumber, wDeviceType, wDeviceNumber, 0)
-            .cMsgType = 2
+            .cMsgType = CanApi2.MSGTYPE_EXTENDED
             .cData = Array.CreateInstance(GetType(Byte), 8)
         End With
     End Sub
