@@ -76,9 +76,9 @@ Partial Module MainModule
         Dim tempTimeArr(7) As Byte
         Dim utc As ULong
 
-        ' &H1FFFFFFF is the largest 29-bit identifier.
-        canMsg.lIdentifier = &H1FFFFFFF
-        canMsg.cMsgType = 2                         'Message has 29 Bit Identifer
+        ' MAX_EXTENDED_ID, &H1FFFFFFF, is the largest 29-bit identifier.
+        canMsg.lIdentifier = CanApi2.MAX_EXTENDED_ID
+        canMsg.cMsgType = CanApi2.MSGTYPE_EXTENDED  'Message has 29 Bit Identifer
         ReDim canMsg.cData(7)                       'Create Data array
         ' Only 6 bytes are sent, the marker plus five time bytes, so bytes 6 and 7 never go on the
         ' bus.
