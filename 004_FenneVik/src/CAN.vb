@@ -938,41 +938,41 @@ Module CAN
 
         sErrText = ""
         Select Case wErrCode
-            Case 1
+            Case CanApi2.ERR_XMTFULL
                 sErrText = "Transmit buffer full"
-            Case 2
+            Case CanApi2.ERR_OVERRUN
                 sErrText = "CAN-controller overrun"
-            Case 4
+            Case CanApi2.ERR_BUSLIGHT
                 sErrText = "Bus light"
-            Case 8
+            Case CanApi2.ERR_BUSHEAVY
                 sErrText = "Bus heavy"
-            Case 16
+            Case CanApi2.ERR_BUSOFF
                 sErrText = "CAN controller is bus-off"
-            Case 32
+            Case CanApi2.ERR_QRCVEMPTY
                 sErrText = "Receive queue is empty"
-            Case 64
+            Case CanApi2.ERR_QOVERRUN
                 sErrText = "Receive queue overrun"
-            Case 128
+            Case CanApi2.ERR_QXMTFULL
                 sErrText = "Transmit queue full"
-            Case 256
+            Case CanApi2.ERR_REGTEST
                 sErrText = "Error on register test"
-            Case 512
+            Case CanApi2.ERR_NODRIVER
                 sErrText = "CAN driver not available"
-            Case 1024
+            Case CanApi2.ERR_HWINUSE
                 sErrText = "CAN hardware is used by another net"
-            Case 2048
+            Case CanApi2.ERR_NETINUSE
                 sErrText = "Net is used by another client"
-            Case 5120
+            Case CanApi2.ERR_ILLHW
                 sErrText = "Invalid hardware handle"
-            Case 6144
+            Case CanApi2.ERR_ILLNET
                 sErrText = "Invalid net handle"
-            Case 7168
+            Case CanApi2.ERR_ILLCLIENT
                 sErrText = "Invalid client handle"
-            Case 8192
+            Case CanApi2.ERR_RESOURCE
                 sErrText = "Can't create ressource (FIFO, Client, Timeout)"
-            Case 16384
+            Case CanApi2.ERR_ILLPARAMTYPE
                 sErrText = "Wrong parameter"
-            Case 32768
+            Case CanApi2.ERR_ILLPARAMVAL
                 sErrText = "Invalid parameter"
         End Select
 
