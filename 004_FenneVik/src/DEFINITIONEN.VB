@@ -1138,18 +1138,18 @@ Module Definitionen
         Public gfrmWait As frmWaiting
         Public wReturnValue As Short
         Public lBytesForProgressBar As Integer
-        Private sT As String
+        Private _sTitle As String
         Public Property sTitle() As String
             '---------------------------------------------
             '   Text um den Kommunikationsstatus anzuzeigen.
             '---------------------------------------------
             Get
-                sTitle = sT
+                sTitle = _sTitle
             End Get
             Set(
            New_sTitle As String
            )
-                sT = New_sTitle
+                _sTitle = New_sTitle
                 With gfrmWait
                     .lblTitle.Text = New_sTitle
                     .lblTitle.Refresh()
@@ -1176,38 +1176,38 @@ Module Definitionen
                 End If
             End If
         End Sub
-        Private sT1 As String
+        Private _sMessage As String
         Public Property sMessage() As String
             '---------------------------------------------
             '   Text um den Bearbeitungszustand anzuzeigen.
             '---------------------------------------------
             Get
-                sMessage = sT1
+                sMessage = _sMessage
             End Get
             Set(
-           New_sTitle1 As String
+           New_sMessage As String
            )
-                sT1 = New_sTitle1
+                _sMessage = New_sMessage
                 With gfrmWait
                     If Not gfrmWait Is Nothing Then
-                        .lblMessage.Text = New_sTitle1
+                        .lblMessage.Text = New_sMessage
                         .lblMessage.Refresh()
                     End If
                 End With
             End Set
         End Property
-        Private eW As eWaitingType
+        Private _eType As eWaitingType
         Public Property eType() As eWaitingType
             '---------------------------------------------
             '   Art des Fensters anzeigen.
             '---------------------------------------------
             Get
-                eType = eW
+                eType = _eType
             End Get
             Set(
            New_eType As eWaitingType
            )
-                eW = New_eType
+                _eType = New_eType
                 gfrmWait.InitWaiting()
             End Set
         End Property
