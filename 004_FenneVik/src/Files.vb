@@ -476,11 +476,11 @@ Module Files
 
     ''' <summary>
     ''' Reads a numeric INI entry through GetPrivateProfileString. "Not Used" is passed as the API
-    ''' default so a missing entry can be recognised; default_Renamed is then parsed instead. An
+    ''' default so a missing entry can be recognised; sDefault is then parsed instead. An
     ''' entry that exists but is empty returns length 0 and also falls back to the default. Values
     ''' longer than the 255-char buffer are cut.
     ''' </summary>
-    Public Function GetIniValueFile(ByRef section As String, ByRef entry As String, ByRef default_Renamed As String, ByRef sFileName As String) As Double
+    Public Function GetIniValueFile(ByRef section As String, ByRef entry As String, ByRef sDefault As String, ByRef sFileName As String) As Double
         Dim res As Short
         Dim sValue As String
 
@@ -491,7 +491,7 @@ Module Files
             ' res is the number of characters copied; the rest of the buffer is null characters.
             GetIniValueFile = TextToDouble(LeftString(sValue, res))
         Else
-            GetIniValueFile = TextToDouble(default_Renamed)
+            GetIniValueFile = TextToDouble(sDefault)
         End If
     End Function
 
