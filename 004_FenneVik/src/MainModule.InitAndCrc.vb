@@ -716,7 +716,7 @@ NextPos:
         Dim crc As Integer
         Dim i As Integer
         Dim j As Integer
-        Dim B2 As Byte
+        Dim cNextByte As Byte
         If CRC32_lookupTable(1) = 0 Then CreateLookupTable(CRC32_lookupTable, 32, True, &H4C11DB7)
 
         ' pre-conditioning
@@ -728,13 +728,13 @@ NextPos:
         For i = 0 To lMaxIndex Step 4
             For j = 0 To 3
                 Select Case j
-                    Case 0 : B2 = b(i + 3)
-                    Case 1 : B2 = b(i + 2)
-                    Case 2 : B2 = b(i + 1)
-                    Case 3 : B2 = b(i)
+                    Case 0 : cNextByte = b(i + 3)
+                    Case 1 : cNextByte = b(i + 2)
+                    Case 2 : cNextByte = b(i + 1)
+                    Case 3 : cNextByte = b(i)
                 End Select
                 ' Same logical shift by 8 as in GetCRC32.
-                crc = CRC32_lookupTable((crc Xor B2) And &HFF) Xor (crc And &HFFFFFF00) \ 256 And &HFFFFFF
+                crc = CRC32_lookupTable((crc Xor cNextByte) And &HFF) Xor (crc And &HFFFFFF00) \ 256 And &HFFFFFF
             Next
         Next i
 
