@@ -703,20 +703,20 @@ Ende:
     End Sub
 
     Public Sub CheckCanDLL()
-        Dim Version1 As String
-        Dim Version2 As String
+        Dim sInstalledVersion As String
+        Dim sMinVersion As String
 
         Try
             ' Result: 0 found and recent enough, 1 not loadable, 2 older than 2.57.1.126.
             wCanErrCode = 0
 
             If IsDLLAvailable("CANAPI2.DLL") Then
-                Version1 = GetFileVersion("CANAPI2.DLL")
-                Version2 = "2.57.1.126"
+                sInstalledVersion = GetFileVersion("CANAPI2.DLL")
+                sMinVersion = "2.57.1.126"
 
                 ' A native library without a version resource (the driver's .so under Mono) gives ""
                 ' and is taken as it is.
-                If Version1 <> "" AndAlso IsOlderVersion(Version1, Version2) Then
+                If sInstalledVersion <> "" AndAlso IsOlderVersion(sInstalledVersion, sMinVersion) Then
                     wCanErrCode = 2
                 End If
             Else
