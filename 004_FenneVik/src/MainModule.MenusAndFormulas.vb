@@ -238,16 +238,16 @@ Partial Module MainModule
                         bIsError = True
                     Else
                         'Check if reference is an number only (values reference to database not supported!)
-                        Dim strTmp As String = sFormula.Substring(lPosBracketOpen + sReferenceToSeriesTerms(lCount).Length + 1,
+                        Dim sReference As String = sFormula.Substring(lPosBracketOpen + sReferenceToSeriesTerms(lCount).Length + 1,
                                                                   lPosBracketClosed - lPosBracketOpen - (sReferenceToSeriesTerms(lCount).Length + 1)) _
                                                         .Replace("[", "").Replace("]", "") 'Could be with or without square brackets
                         ' A comma at index 0 is kept, so that argument fails to parse and counts
                         ' as an error.
-                        If strTmp.IndexOf(",", 0) > 0 Then
-                            strTmp = strTmp.Substring(0, strTmp.IndexOf(",", 0))
+                        If sReference.IndexOf(",", 0) > 0 Then
+                            sReference = sReference.Substring(0, sReference.IndexOf(",", 0))
                         End If
-                        Dim intTmp As Integer = 0
-                        If Integer.TryParse(strTmp, intTmp) Then
+                        Dim lReference As Integer = 0
+                        If Integer.TryParse(sReference, lReference) Then
                             'OK - is number
                             lPosBracketOpen = lPosBracketClosed + 1
                         Else
