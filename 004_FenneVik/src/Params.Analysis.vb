@@ -303,7 +303,7 @@ Partial Module Params
         CheckTheseusParams = False
         Try
 
-            Dim lParams1 = { _
+            Dim lParamsTheseus = { _
         2051,
         2200,
         2201,
@@ -338,7 +338,7 @@ Partial Module Params
         2412,
         2413
     }
-            Dim lParams2 = { _
+            Dim lParamsTheseusHmi = { _
            12051,
            12208,
            12209,
@@ -392,13 +392,13 @@ Partial Module Params
            10001
         }
             If sVersion.lHardwareTyp = 4002 Then
-                For Each vParam In lParams2
+                For Each vParam In lParamsTheseusHmi
                     ' For hardware type 4002, numbers 12802 to 12819 and 12831 to 12834 may be
                     ' missing without failing the check.
                     If Not NumberExist(CInt(vParam), 7S) And (vParam > 12819 Or vParam < 12802) And (vParam < 12831 Or vParam > 12834) Then GoTo LabelNoTheseus
                 Next
             Else
-                For Each vParam In lParams1
+                For Each vParam In lParamsTheseus
                     ' The first missing number jumps past the True assignment, so the result stays
                     ' False. An exception also leaves it False.
                     If Not NumberExist(CInt(vParam), 7S) Then GoTo LabelNoTheseus
