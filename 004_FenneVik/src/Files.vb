@@ -1381,10 +1381,10 @@ Module Files
             End If
         Next
         'A79WN-20150706: delete my instance number from registry
-        i = CInt(GetRegistryValue(&H80000001, "Software\FenneVik 2000", "InstanceNum", 0))
-        ' &H80000001 is HKEY_CURRENT_USER. Each running instance owns bit lMyInstance. Example:
-        ' InstanceNum 7 and lMyInstance 2 gives 7 And Not 4 = 3.
-        SetRegistryValue(&H80000001, "Software\FenneVik 2000", "InstanceNum", i And Not (2 ^ lMyInstance))
+        i = CInt(GetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000", "InstanceNum", 0))
+        ' Each running instance owns bit lMyInstance. Example: InstanceNum 7 and lMyInstance 2
+        ' gives 7 And Not 4 = 3.
+        SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000", "InstanceNum", i And Not (2 ^ lMyInstance))
     End Sub
 
 
