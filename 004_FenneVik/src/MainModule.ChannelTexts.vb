@@ -360,7 +360,7 @@ Partial Module MainModule
             If bOldDriverVersion_PEAK = True Then
                 sValue = ""
                 'HKEY_LOCAL_MACHINE
-                sDriverVersion = CStr(GetRegistryValue(&H80000002, _
+                sDriverVersion = CStr(GetRegistryValue(HKEY_LOCAL_MACHINE, _
                     "Software\FenneVik 2000\Drivers", "PEAK", sValue))
                 If Not sDriverVersion = "3.6.3.9864" Then
                     bOK = False
@@ -378,7 +378,7 @@ Partial Module MainModule
                         End If
                     End If
                     sValue = ""
-                    sDriverVersion = CStr(GetRegistryValue(&H80000002, "Software\FenneVik 2000\Drivers", sKey, sValue))
+                    sDriverVersion = CStr(GetRegistryValue(HKEY_LOCAL_MACHINE, "Software\FenneVik 2000\Drivers", sKey, sValue))
                     If Environment.OSVersion.Version.Major > 5 Then
                         'Treiber Prolific 5.1.0.0
                         If Not sDriverVersion = "5.1.0.0" Then
@@ -397,7 +397,7 @@ Partial Module MainModule
                 End If
                 If bOldDriverVersion_FTDI = True Then
                     sValue = ""
-                    sDriverVersion = CStr(GetRegistryValue(&H80000002, _
+                    sDriverVersion = CStr(GetRegistryValue(HKEY_LOCAL_MACHINE, _
                         "Software\FenneVik 2000\Drivers", "FTDI", sValue))
                     If Environment.OSVersion.Version.Major > 5 _
                         Or (Environment.OSVersion.Version.Major = 5 And Environment.OSVersion.Version.Minor >= 1) Then

@@ -635,7 +635,7 @@ Partial Module MainModule
             sInstanceRegKey = "FenneVik 2000\InstanceDevNet"
         Else
             If AppPrevInstance() = True Then
-                lInstance = GetRegistryValue(&H80000001, "Software\FenneVik 2000", "InstanceNum", 0)
+                lInstance = GetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000", "InstanceNum", 0)
                 lMyInstance = 5
                 For i = 0 To 4
                     If (lInstance And (2 ^ i)) = 0 Then
@@ -648,13 +648,13 @@ Partial Module MainModule
                 Else
                     sInstanceRegKey = "FenneVik 2000\Instance " & lMyInstance
                 End If
-                SetRegistryValue(&H80000001, "Software\FenneVik 2000", "InstanceNum", lInstance Or (2 ^ lMyInstance))
+                SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000", "InstanceNum", lInstance Or (2 ^ lMyInstance))
             Else
                 ' The only running copy resets the mask to 1, discarding bits left from earlier
                 ' runs.
                 lMyInstance = 0
                 sInstanceRegKey = "FenneVik 2000"
-                SetRegistryValue(&H80000001, "Software\FenneVik 2000", "InstanceNum", 1)
+                SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000", "InstanceNum", 1)
             End If
         End If
 

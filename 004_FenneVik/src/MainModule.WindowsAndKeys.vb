@@ -674,7 +674,7 @@ Ende:
 
         ' Reads DataPath from HKEY_LOCAL_MACHINE. If the value is absent, the application folder
         ' is used.
-        sApplicationDataPathReadOnly = GetRegistryValue(&H80000002, "Software\FenneVik 2000\Options", "DataPath", sApplicationPath)
+        sApplicationDataPathReadOnly = GetRegistryValue(HKEY_LOCAL_MACHINE, "Software\FenneVik 2000\Options", "DataPath", sApplicationPath)
 
         ' A data path that is the program folder under Program Files is not used for writing.
         ' Writing goes to CommonApplicationData\FenneVik, which all users can reach.
