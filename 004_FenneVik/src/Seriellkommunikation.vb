@@ -303,9 +303,8 @@ AusgangFehler:
         Dim DialogFontStyle As FontStyle = FontStyle.Regular
         Try
             Dim vResult As Object = Nothing
-            ' &H80000001 is HKEY_CURRENT_USER and &H80000002 is HKEY_LOCAL_MACHINE. While
-            ' VersionMsg is True, the versions are compared on every run.
-            bDontShowVersionMsg = CBool(GetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "VersionMsg", True))
+            ' While VersionMsg is True, the versions are compared on every run.
+            bDontShowVersionMsg = CBool(GetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "VersionMsg", True))
 
             Dim searcher As ManagementObjectSearcher
             Dim collection As ManagementObjectCollection
@@ -338,30 +337,30 @@ AusgangFehler:
                         value = value.Substring(i2 - 1)
                         ' Two lookups: the Enum key gives the driver's class key, and that key
                         ' holds DriverVersion.
-                        value = GetRegistryValue(&H80000002, "SYSTEM\CurrentControlSet\Enum\" & value, "Driver", Nothing)
-                        value = GetRegistryValue(&H80000002, "SYSTEM\CurrentControlSet\Control\Class\" & value, "DriverVersion", Nothing)
+                        value = GetRegistryValue(HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Enum\" & value, "Driver", Nothing)
+                        value = GetRegistryValue(HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Control\Class\" & value, "DriverVersion", Nothing)
                         FtdiDriverVersion = value
                     ElseIf index > 0 Then
                         value = value.Substring(index - 1)
-                        value = GetRegistryValue(&H80000002, "SYSTEM\CurrentControlSet\Enum\" & value, "Driver", Nothing)
-                        value = GetRegistryValue(&H80000002, "SYSTEM\CurrentControlSet\Control\Class\" & value, "DriverVersion", Nothing)
+                        value = GetRegistryValue(HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Enum\" & value, "Driver", Nothing)
+                        value = GetRegistryValue(HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Control\Class\" & value, "DriverVersion", Nothing)
                         ProlificDriverVersion = value
                     End If
                 End If
             Next
 
             If FtdiDriverVersion <> "" Or ProlificDriverVersion <> "" Then
-                vResult = GetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "FTDI", "")
+                vResult = GetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "FTDI", "")
                 FoundFtdi = CStr(vResult)
                 MinVersion = "2.12.28.0"
                 If bDontShowVersionMsg Or FtdiDriverVersion <> FoundFtdi Then
                     If FtdiDriverVersion <> "" Then
                         bOlder = IsOlderVersion(FtdiDriverVersion, MinVersion)
-                        SetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "FTDI", FtdiDriverVersion)
+                        SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "FTDI", FtdiDriverVersion)
                     End If
                 End If
                 If ProlificDriverVersion <> "" Then
-                    vResult = GetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "Prolific", "")
+                    vResult = GetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "Prolific", "")
                     FoundProlfic = CStr(vResult)
                     Dim OSVersion As Integer = Environment.OSVersion.Version.Major
                     ' Windows major version 6 and later (Vista onward) require the newer Prolific
@@ -373,7 +372,7 @@ AusgangFehler:
                     End If
                     If bDontShowVersionMsg Or ProlificDriverVersion <> FoundProlfic Then
                         bOlder_Prolific = IsOlderVersion(ProlificDriverVersion, MinVersionProlific)
-                        SetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "Prolific", ProlificDriverVersion)
+                        SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "Prolific", ProlificDriverVersion)
                     End If
                 End If
                 If bOlder Or bOlder_Prolific Then
@@ -387,7 +386,7 @@ AusgangFehler:
                     bDontShowVersionMsg = CBool(IIf(msg.Checked, False, True))
 
                     msg = Nothing
-                    SetRegistryValue(&H80000001, "Software\FenneVik 2000\Drivers", "VersionMsg", bDontShowVersionMsg)
+                    SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "VersionMsg", bDontShowVersionMsg)
                 End If
             End If
         Catch x As Exception
