@@ -75,11 +75,10 @@ Partial Module Params
             ' Search order is the registry folder, then app data, then the program folder. The
             ' first hit wins.
             bFileFound = False
-            Const nHKEY As Integer = &H80000002
+            Const nHKEY As Integer = HKEY_LOCAL_MACHINE
             Const nSUBKEY As String = "Software\FenneVik 2000\Options"
             Const nENTRY As String = "ParFilePath"
-            ' HKEY_LOCAL_MACHINE. A missing entry returns "", which fails Directory.Exists and
-            ' skips this folder.
+            ' A missing entry returns "", which fails Directory.Exists and skips this folder.
             sFilePath = GetRegistryValue(nHKEY, nSUBKEY, nENTRY, "")
             If Directory.Exists(sFilePath) Then
                bFileFound = SearchParFile(sFilePath, sFileName)
