@@ -207,7 +207,7 @@ AusgangFehler:
         Dim searcher As ManagementObjectSearcher
         Dim collection As ManagementObjectCollection
         Dim ComPortIndex As Short
-        Dim i, j As Short
+        Dim iComPos, iPort As Short
         Dim bOK, bIsOpen As Boolean
 
         Try
@@ -217,18 +217,18 @@ AusgangFehler:
             collection = searcher.Get()
             For Each obj As ManagementObject In collection
                 For Each prop As PropertyData In obj.Properties
-                    i = InStr(prop.Value, "(COM")
+                    iComPos = InStr(prop.Value, "(COM")
                     prop.Value = Mid(prop.Value, 1, Len(prop.Value) - 1)
                     'get comport index
-                    j = CShort(Val(Mid(prop.Value, i + 4)))
+                    iPort = CShort(Val(Mid(prop.Value, iComPos + 4)))
 
                     ' The port this program already has open cannot be test-opened, so it is
                     ' accepted and always enabled.
-                    If (bOnline And j = wPortNumber) Or (gfrmMain.SerialPort.IsOpen And gfrmMain.SerialPort.PortName = "COM" & CStr(CInt(j))) Then
+                    If (bOnline And iPort = wPortNumber) Or (gfrmMain.SerialPort.IsOpen And gfrmMain.SerialPort.PortName = "COM" & CStr(CInt(iPort))) Then
                         bOK = True
                         bIsOpen = True
                     Else
-                        If COMCheckPort(j) Then
+                        If COMCheckPort(iPort) Then
                             bOK = True
                             bIsOpen = False
                         Else
@@ -240,16 +240,16 @@ AusgangFehler:
                     If bOK Then
                         ReDim Preserve sCommPort(sCommPort.GetUpperBound(0) + 1)
                         ComPortIndex = sCommPort.GetUpperBound(0)
-                        sCommPort(ComPortIndex).wPortNumber = j
+                        sCommPort(ComPortIndex).wPortNumber = iPort
                         ' For the example above, the friendly name becomes "(USB Serial Port)". It
                         ' must be set before CheckAllowedUsePort reads it.
-                        sCommPort(ComPortIndex).sFriendlyName = "(" & Mid(prop.Value, 1, i - 2) & ")"
+                        sCommPort(ComPortIndex).sFriendlyName = "(" & Mid(prop.Value, 1, iComPos - 2) & ")"
                         If bIsOpen Then
                             sCommPort(ComPortIndex).bUsePort = True
                         Else
                             ' A stored UsePort setting wins. Without one, Bluetooth ports default
                             ' to off.
-                            sCommPort(ComPortIndex).bUsePort = CBool(GetRegistry("Options\SerialBaud", "UsePort" & CStr(CInt(j)), CheckAllowedUsePort(ComPortIndex)))
+                            sCommPort(ComPortIndex).bUsePort = CBool(GetRegistry("Options\SerialBaud", "UsePort" & CStr(CInt(iPort)), CheckAllowedUsePort(ComPortIndex)))
                         End If
                         If sCommPort(ComPortIndex).bUsePort Then wCommPortCount += 1
                     End If
@@ -311,8 +311,8 @@ AusgangFehler:
             searcher = New ManagementObjectSearcher("root\cimv2", "SELECT * FROM Win32_USBControllerDevice")
             collection = searcher.Get()
 
-            Dim index As Integer
-            Dim i2 As Integer
+            Dim lProlificPos As Integer
+            Dim lFtdiPos As Integer
             Dim value As String
             Dim comPtr As ManagementObject = Nothing
 
@@ -328,20 +328,20 @@ AusgangFehler:
                     ' character, the closing quote, to get a registry device key.
                     value = Replace(value, "\\", "\")
                     value = value.Substring(0, value.Length - 1)
-                    index = InStr(value, "Prolific", CompareMethod.Binary)
-                    i2 = InStr(value, "FTDI", CompareMethod.Binary)
+                    lProlificPos = InStr(value, "Prolific", CompareMethod.Binary)
+                    lFtdiPos = InStr(value, "FTDI", CompareMethod.Binary)
 
                     ' FTDI is checked first, so a path containing both names is treated as FTDI.
                     ' InStr is 1-based, hence the minus one.
-                    If i2 > 0 Then
-                        value = value.Substring(i2 - 1)
+                    If lFtdiPos > 0 Then
+                        value = value.Substring(lFtdiPos - 1)
                         ' Two lookups: the Enum key gives the driver's class key, and that key
                         ' holds DriverVersion.
                         value = GetRegistryValue(HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Enum\" & value, "Driver", Nothing)
                         value = GetRegistryValue(HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Control\Class\" & value, "DriverVersion", Nothing)
                         FtdiDriverVersion = value
-                    ElseIf index > 0 Then
-                        value = value.Substring(index - 1)
+                    ElseIf lProlificPos > 0 Then
+                        value = value.Substring(lProlificPos - 1)
                         value = GetRegistryValue(HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Enum\" & value, "Driver", Nothing)
                         value = GetRegistryValue(HKEY_LOCAL_MACHINE, "SYSTEM\CurrentControlSet\Control\Class\" & value, "DriverVersion", Nothing)
                         ProlificDriverVersion = value
