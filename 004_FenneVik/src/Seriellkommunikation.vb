@@ -294,7 +294,7 @@ AusgangFehler:
         Dim ProlificDriverVersion As String = ""
         Dim VTDriverVersion As String = ""
         Dim bOlder, bOlder_Prolific As Boolean
-        Dim bDontShowVersionMsg As Boolean
+        Dim bShowVersionMsg As Boolean
         Dim MinVersion, MinVersionProlific As String
         Dim FoundProlfic As String = ""
         Dim FoundFtdi As String = ""
@@ -304,7 +304,7 @@ AusgangFehler:
         Try
             Dim vResult As Object = Nothing
             ' While VersionMsg is True, the versions are compared on every run.
-            bDontShowVersionMsg = CBool(GetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "VersionMsg", True))
+            bShowVersionMsg = CBool(GetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "VersionMsg", True))
 
             Dim searcher As ManagementObjectSearcher
             Dim collection As ManagementObjectCollection
@@ -353,7 +353,7 @@ AusgangFehler:
                 vResult = GetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "FTDI", "")
                 FoundFtdi = CStr(vResult)
                 MinVersion = "2.12.28.0"
-                If bDontShowVersionMsg Or FtdiDriverVersion <> FoundFtdi Then
+                If bShowVersionMsg Or FtdiDriverVersion <> FoundFtdi Then
                     If FtdiDriverVersion <> "" Then
                         bOlder = IsOlderVersion(FtdiDriverVersion, MinVersion)
                         SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "FTDI", FtdiDriverVersion)
@@ -370,7 +370,7 @@ AusgangFehler:
                     Else
                         MinVersionProlific = "5.0.7.16"
                     End If
-                    If bDontShowVersionMsg Or ProlificDriverVersion <> FoundProlfic Then
+                    If bShowVersionMsg Or ProlificDriverVersion <> FoundProlfic Then
                         bOlder_Prolific = IsOlderVersion(ProlificDriverVersion, MinVersionProlific)
                         SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "Prolific", ProlificDriverVersion)
                     End If
@@ -383,10 +383,10 @@ AusgangFehler:
                     msg.MessageEx(MsgText_OldDriverVersion(bOlder_Prolific, bOlder, False), norrolixMsgboxStyle.Inf_OK, {sLanguage(168)}, norrolixMsgBtnStyle.mb_Exclamation, sLanguage(138), "", 0, True, sLanguage(1298), False, norrolixAutoCloseTimer.ac_0Sec)
                     ' Ticking the dialog's checkbox stores False. After that, the check runs only
                     ' when a driver version differs from the stored value.
-                    bDontShowVersionMsg = CBool(IIf(msg.Checked, False, True))
+                    bShowVersionMsg = CBool(IIf(msg.Checked, False, True))
 
                     msg = Nothing
-                    SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "VersionMsg", bDontShowVersionMsg)
+                    SetRegistryValue(HKEY_CURRENT_USER, "Software\FenneVik 2000\Drivers", "VersionMsg", bShowVersionMsg)
                 End If
             End If
         Catch x As Exception
