@@ -2147,27 +2147,27 @@ Module Files
     Public Function PathShorten(ByVal sFileName As String, fTextWidth As Double) As String
         'A79WN-20151117: Pfad soviel wie moeglich beibehalten und vom Dateinamen ausgehend verkuerzen und mit Puntkten ersetzen
 
-        Dim iActualPos1 As Short = 0
-        Dim iActualPos2 As Short = 0
+        Dim iSlashPos As Short = 0
+        Dim iPrevSlashPos As Short = 0
         Dim bEndOfShortingLoop As Boolean
         Dim sTempPath As String = ""
 
-        iActualPos1 = InStrRev(sFileName, "\")
-        If iActualPos1 > 0 Then
+        iSlashPos = InStrRev(sFileName, "\")
+        If iSlashPos > 0 Then
             ' Each pass cuts one more folder before the file name. Example: "C:\a\b\c\f.txt" tries
             ' "C:\a\b\ ...\f.txt", then "C:\a\ ...\f.txt", then "C:\ ...\f.txt", which is returned
             ' even if still too wide. The first candidate already drops one folder, even when the
             ' full path would fit.
             Do
-                If iActualPos1 > 1 Then iActualPos2 = InStrRev(sFileName, "\", iActualPos1 - 1) Else iActualPos2 = 0
-                If iActualPos2 > 0 Then
-                    iActualPos1 = iActualPos2
-                    PathShorten = LeftString(sFileName, iActualPos1) & " ...\" & GetFilename(sFileName)
+                If iSlashPos > 1 Then iPrevSlashPos = InStrRev(sFileName, "\", iSlashPos - 1) Else iPrevSlashPos = 0
+                If iPrevSlashPos > 0 Then
+                    iSlashPos = iPrevSlashPos
+                    PathShorten = LeftString(sFileName, iSlashPos) & " ...\" & GetFilename(sFileName)
                     If TextWidth(PathShorten, gfrmMain) <= fTextWidth Then
                         bEndOfShortingLoop = True
                     End If
                 Else
-                    PathShorten = LeftString(sFileName, iActualPos1) & " ...\" & GetFilename(sFileName)
+                    PathShorten = LeftString(sFileName, iSlashPos) & " ...\" & GetFilename(sFileName)
                     bEndOfShortingLoop = True
                 End If
             Loop Until bEndOfShortingLoop = True
