@@ -629,7 +629,7 @@ Module Files
                     lLeft = CInt(gfrmMain.Left + (gfrmMain.Width - lWidth) / 2)
                     lTop = CInt(gfrmMain.Top + (gfrmMain.Height - lHeight) / 3)
                 End If
-                If sForm.WindowState <> 0 And Not sForm.MaximizeBox Then
+                If sForm.WindowState <> FormWindowState.Normal And Not sForm.MaximizeBox Then
                     sForm.WindowState = FormWindowState.Normal
 
                     Dim fm As Form
