@@ -33,18 +33,14 @@ Public Class Utility
     End Function
 
     Public Shared Function ByteToChar(ByVal b As Byte) As Char
-        Dim c As Char
         ' ChrW maps byte n to U+00nn, matching the Latin-1 default below.
-        c = ChrW(b)
-        Return c
+        Return ChrW(b)
     End Function
 
     Public Shared Function CharToByte(ByVal c As Char) As Byte
-        Dim b As Byte
         ' CByte throws OverflowException for characters above U+00FF, so only Latin-1 characters
         ' round-trip.
-        b = CByte(AscW(c))
-        Return b
+        Return CByte(AscW(c))
     End Function
 
     'Für die Anzeige deutscher Umlaute bei Verwendung der Extended ASCII Codierung
