@@ -120,14 +120,14 @@ Module Handprogrammer
     ''' when SetNewVersion fails, and 5 when no matching definition file exists.
     ''' </summary>
     Public Function HP_ReceiveParamSet() As Short
-        Dim tmp, ParamName As String
+        Dim sMainVersion, sUserVersion As String
         Dim i, iFile As Short
         Dim Dir As System.IO.DirectoryInfo
         Dim Files() As System.IO.FileInfo
         Dim Version As VersionStruct
 
-        tmp = ""
-        ParamName = ""
+        sMainVersion = ""
+        sUserVersion = ""
         Version = New VersionStruct
 
         If sHPVersion.wVersion = 200 Then
@@ -167,24 +167,24 @@ Module Handprogrammer
                 If sDataSetVersion.bExtendedSoftwareVersion Then
                     ' The name is four hex digits of hardware type plus four or eight of software.
                     ' Example: type 6001 and software 12345 give "17713039._pp".
-                    tmp = UCase$(RightString("0000" & Hex$(sDataSetVersion.lHardwareTyp), 4) & RightString("00000000" & Hex$(sDataSetVersion.lSoftware), 8)) & "._pp"
+                    sMainVersion = UCase$(RightString("0000" & Hex$(sDataSetVersion.lHardwareTyp), 4) & RightString("00000000" & Hex$(sDataSetVersion.lSoftware), 8)) & "._pp"
                 Else
-                    tmp = UCase$(RightString("0000" & Hex$(sDataSetVersion.lHardwareTyp), 4) & RightString("0000" & Hex$(sDataSetVersion.lSoftware), 4)) & "._pp"
+                    sMainVersion = UCase$(RightString("0000" & Hex$(sDataSetVersion.lHardwareTyp), 4) & RightString("0000" & Hex$(sDataSetVersion.lSoftware), 4)) & "._pp"
                 End If
 
-                If System.IO.File.Exists(sApplicationDataPath & "\" & tmp) Then
+                If System.IO.File.Exists(sApplicationDataPath & "\" & sMainVersion) Then
                     ' A nonzero user software also needs its "._u2" file. If that file is missing,
                     ' the code returns 5 before any version is changed.
                     If sDataSetVersion.lUserSoftware <> 0 Then
-                        ParamName = UCase$(RightString("0000" & Hex$(sDataSetVersion.lHardwareTyp), 4) & RightString("0000" & Hex$(sDataSetVersion.lUserSoftware), 4)) & "._u2"
-                        If System.IO.File.Exists(sApplicationDataPath & "\" & ParamName) = False Then
+                        sUserVersion = UCase$(RightString("0000" & Hex$(sDataSetVersion.lHardwareTyp), 4) & RightString("0000" & Hex$(sDataSetVersion.lUserSoftware), 4)) & "._u2"
+                        If System.IO.File.Exists(sApplicationDataPath & "\" & sUserVersion) = False Then
                             HP_ReceiveParamSet = 5
                             Exit Function
                         End If
                     Else
-                        ParamName = ""
+                        sUserVersion = ""
                     End If
-                    If SetNewVersion(tmp, ParamName, False, True) Then
+                    If SetNewVersion(sMainVersion, sUserVersion, False, True) Then
                         HP_ReceiveParamSet = HP_GetParamSet()
                     Else
                         HP_ReceiveParamSet = 4
@@ -385,50 +385,50 @@ Module Handprogrammer
 
     'Version senden
     Private Function HP_SendVersion() As Boolean
-        Dim tmp As String
+        Dim sTelegram As String
         Dim chk As Integer
 
-        tmp = ""
+        sTelegram = ""
         lChecksum = 0
-        tmp = ChrB(GetLow(sVersion.lHardware)) & ChrB(GetHigh(sVersion.lHardware))
+        sTelegram = ChrB(GetLow(sVersion.lHardware)) & ChrB(GetHigh(sVersion.lHardware))
 
         If sHPVersion.wVersion = 200 Then
-            tmp = tmp & ChrB(GetLow(sVersion.lSoftware)) & ChrB(GetHigh(sVersion.lSoftware))
-            tmp = tmp & ChrB(GetLow(sVersion.lUserSoftware)) & ChrB(GetHigh(sVersion.lUserSoftware))
-            tmp = tmp & ChrB(GetLow(sVersion.lParameter)) & ChrB(GetHigh(sVersion.lParameter))
-            chk = GetChecksum(tmp, 0)
-            tmp = tmp & ChrB(GetLow(chk)) & ChrB(GetHigh(chk))
+            sTelegram = sTelegram & ChrB(GetLow(sVersion.lSoftware)) & ChrB(GetHigh(sVersion.lSoftware))
+            sTelegram = sTelegram & ChrB(GetLow(sVersion.lUserSoftware)) & ChrB(GetHigh(sVersion.lUserSoftware))
+            sTelegram = sTelegram & ChrB(GetLow(sVersion.lParameter)) & ChrB(GetHigh(sVersion.lParameter))
+            chk = GetChecksum(sTelegram, 0)
+            sTelegram = sTelegram & ChrB(GetLow(chk)) & ChrB(GetHigh(chk))
 
             ' As in HP_SendParam, version 200 needs the command byte sent alone and a pause before
             ' the data.
             SendBytes(ChrB(&H3CuS))
             Call Wait(0.5)
-            SendBytes(tmp)
+            SendBytes(sTelegram)
         Else
             If sHPVersion.wVersion = 300 Then
-                tmp = tmp & ChrB(GetLow(sVersion.lSoftware)) & ChrB(GetHigh(sVersion.lSoftware))
-                tmp = tmp & ChrB(GetLow(sVersion.lParameter)) & ChrB(GetHigh(sVersion.lParameter))
-                tmp = tmp & ChrB(GetLow(sVersion.lHardwareTyp)) & ChrB(GetHigh(sVersion.lHardwareTyp))
-                chk = GetChecksum(tmp, 0)
-                tmp = tmp & ChrB(GetLow(chk)) & ChrB(GetHigh(chk))
+                sTelegram = sTelegram & ChrB(GetLow(sVersion.lSoftware)) & ChrB(GetHigh(sVersion.lSoftware))
+                sTelegram = sTelegram & ChrB(GetLow(sVersion.lParameter)) & ChrB(GetHigh(sVersion.lParameter))
+                sTelegram = sTelegram & ChrB(GetLow(sVersion.lHardwareTyp)) & ChrB(GetHigh(sVersion.lHardwareTyp))
+                chk = GetChecksum(sTelegram, 0)
+                sTelegram = sTelegram & ChrB(GetLow(chk)) & ChrB(GetHigh(chk))
             Else
                 ' Version 301 sends the software as customer, variant and change index from
                 ' sProperties, not as sVersion.lSoftware.
-                tmp = tmp & ChrB(GetLow(sProperties.sSwVersion.lCustomer)) & ChrB(GetHigh(sProperties.sSwVersion.lCustomer))
-                tmp = tmp & ChrB(GetLow(sProperties.sSwVersion.lVariant)) & ChrB(GetHigh(sProperties.sSwVersion.lVariant))
-                tmp = tmp & ChrB(GetLow(sProperties.sSwVersion.lChangeIndex)) & ChrB(GetHigh(sProperties.sSwVersion.lChangeIndex))
-                tmp = tmp & ChrB(GetLow(sVersion.lParameter)) & ChrB(GetHigh(sVersion.lParameter))
-                tmp = tmp & ChrB(GetLow(sVersion.lHardwareTyp)) & ChrB(GetHigh(sVersion.lHardwareTyp))
-                tmp = tmp & ChrB(GetLow(sVersion.lUserSoftware)) & ChrB(GetHigh(sVersion.lUserSoftware))
+                sTelegram = sTelegram & ChrB(GetLow(sProperties.sSwVersion.lCustomer)) & ChrB(GetHigh(sProperties.sSwVersion.lCustomer))
+                sTelegram = sTelegram & ChrB(GetLow(sProperties.sSwVersion.lVariant)) & ChrB(GetHigh(sProperties.sSwVersion.lVariant))
+                sTelegram = sTelegram & ChrB(GetLow(sProperties.sSwVersion.lChangeIndex)) & ChrB(GetHigh(sProperties.sSwVersion.lChangeIndex))
+                sTelegram = sTelegram & ChrB(GetLow(sVersion.lParameter)) & ChrB(GetHigh(sVersion.lParameter))
+                sTelegram = sTelegram & ChrB(GetLow(sVersion.lHardwareTyp)) & ChrB(GetHigh(sVersion.lHardwareTyp))
+                sTelegram = sTelegram & ChrB(GetLow(sVersion.lUserSoftware)) & ChrB(GetHigh(sVersion.lUserSoftware))
                 ' The length prefix counts the payload plus 2, and the checksum covers the prefix
                 ' too. Example: six words are 12 bytes, so the prefix is 14.
-                chk = LenB(tmp) + 2
-                tmp = ChrB(GetLow(chk)) & ChrB(GetHigh(chk)) & tmp
-                chk = GetChecksum(tmp, 0)
-                tmp = tmp & ChrB(GetLow(chk)) & ChrB(GetHigh(chk))
+                chk = LenB(sTelegram) + 2
+                sTelegram = ChrB(GetLow(chk)) & ChrB(GetHigh(chk)) & sTelegram
+                chk = GetChecksum(sTelegram, 0)
+                sTelegram = sTelegram & ChrB(GetLow(chk)) & ChrB(GetHigh(chk))
             End If
 
-            SendBytes(ChrB(&H3CuS) & tmp)
+            SendBytes(ChrB(&H3CuS) & sTelegram)
         End If
 
         If GetResponse(fHPTimeout) = 0 Then
@@ -530,21 +530,21 @@ Module Handprogrammer
     End Function
 
     Public Function HP_SendLevelID() As Boolean
-        Dim tmp As String
+        Dim sTelegram As String
         Dim lCount As Integer
 
-        tmp = ""
+        sTelegram = ""
         With sHPVersion
-            tmp = ChrB(GetLow(.wLevel)) & ChrB(GetHigh(.wLevel))
-            tmp = tmp & ChrB(GetLow(.lIdentifier)) & ChrB(GetHigh(.lIdentifier))
-            tmp = tmp & ChrB(GetLow(.sAccess(0).lCustomer)) & ChrB(GetHigh(.sAccess(0).lCustomer))
-            tmp = tmp & ChrB(GetLow(.wAccessMask(0))) & ChrB(GetHigh(.wAccessMask(0)))
+            sTelegram = ChrB(GetLow(.wLevel)) & ChrB(GetHigh(.wLevel))
+            sTelegram = sTelegram & ChrB(GetLow(.lIdentifier)) & ChrB(GetHigh(.lIdentifier))
+            sTelegram = sTelegram & ChrB(GetLow(.sAccess(0).lCustomer)) & ChrB(GetHigh(.sAccess(0).lCustomer))
+            sTelegram = sTelegram & ChrB(GetLow(.wAccessMask(0))) & ChrB(GetHigh(.wAccessMask(0)))
             ' Four words are 8 bytes, so the prefix is 10. The checksum covers the prefix as well.
-            lCount = LenB(tmp) + 2
-            tmp = ChrB(GetLow(lCount)) & ChrB(GetHigh(lCount)) & tmp
-            lCount = GetChecksum(tmp, 0)
-            tmp = tmp & ChrB(GetLow(lCount)) & ChrB(GetHigh(lCount))
-            SendBytes(ChrB(&H41uS) & tmp)
+            lCount = LenB(sTelegram) + 2
+            sTelegram = ChrB(GetLow(lCount)) & ChrB(GetHigh(lCount)) & sTelegram
+            lCount = GetChecksum(sTelegram, 0)
+            sTelegram = sTelegram & ChrB(GetLow(lCount)) & ChrB(GetHigh(lCount))
+            SendBytes(ChrB(&H41uS) & sTelegram)
 
             If GetResponse(fHPTimeout) = 0 Then
                 HP_SendLevelID = True
@@ -555,36 +555,36 @@ Module Handprogrammer
     End Function
 
     Public Function CommSendHandprogrammerConfig() As Integer
-        Dim tmp As String
+        Dim sTelegram As String
         Dim lCount As Integer
         Dim i As Short
 
         CommSendHandprogrammerConfig = 0
         ' The field order matches what HP_GetLevelID reads for version 301. Fields read as one
         ' byte are sent as their low byte only.
-        tmp = ChrB(9)
+        sTelegram = ChrB(9)
         With sHPVersion
-            tmp = tmp & ChrB(GetLow(.lIdentifier)) & ChrB(GetHigh(.lIdentifier))
-            tmp = tmp & ChrB(GetLow(.wLevel))
-            tmp = tmp & ChrB(GetLow(.wBrightness))
-            tmp = tmp & ChrB(GetLow(.wContrast))
-            tmp = tmp & ChrB(GetLow(.wStartWindow))
+            sTelegram = sTelegram & ChrB(GetLow(.lIdentifier)) & ChrB(GetHigh(.lIdentifier))
+            sTelegram = sTelegram & ChrB(GetLow(.wLevel))
+            sTelegram = sTelegram & ChrB(GetLow(.wBrightness))
+            sTelegram = sTelegram & ChrB(GetLow(.wContrast))
+            sTelegram = sTelegram & ChrB(GetLow(.wStartWindow))
 
             For i = 0 To 2
-                tmp = tmp & ChrB(GetLow(.sAccess(i).lCustomer)) & ChrB(GetHigh(.sAccess(i).lCustomer))
-                tmp = tmp & ChrB(GetLow(.sAccess(i).lVariant))
-                tmp = tmp & ChrB(GetLow(.sAccess(i).lChangeIndex))
-                tmp = tmp & ChrB(GetLow(.wAccessMask(i)))
+                sTelegram = sTelegram & ChrB(GetLow(.sAccess(i).lCustomer)) & ChrB(GetHigh(.sAccess(i).lCustomer))
+                sTelegram = sTelegram & ChrB(GetLow(.sAccess(i).lVariant))
+                sTelegram = sTelegram & ChrB(GetLow(.sAccess(i).lChangeIndex))
+                sTelegram = sTelegram & ChrB(GetLow(.wAccessMask(i)))
             Next i
 
-            tmp = tmp & ChrB(GetLow(.wFunctions))
-            tmp = tmp & ChrB(&H0uS) & ChrB(&H0uS) & ChrB(&H0uS)
-            tmp = tmp & ChrB(GetLow(.wHWConfig))
+            sTelegram = sTelegram & ChrB(GetLow(.wFunctions))
+            sTelegram = sTelegram & ChrB(&H0uS) & ChrB(&H0uS) & ChrB(&H0uS)
+            sTelegram = sTelegram & ChrB(GetLow(.wHWConfig))
 
-            lCount = GetChecksum(tmp, 0)
-            tmp = tmp & ChrB(GetLow(lCount)) & ChrB(GetHigh(lCount))
+            lCount = GetChecksum(sTelegram, 0)
+            sTelegram = sTelegram & ChrB(GetLow(lCount)) & ChrB(GetHigh(lCount))
 
-            SendBytes(ChrB(&H59uS) & tmp)
+            SendBytes(ChrB(&H59uS) & sTelegram)
             ' The reply is awaited with fECUTimeout, not fHPTimeout.
             CommSendHandprogrammerConfig = GetResponse(fECUTimeout)
         End With
