@@ -197,10 +197,8 @@ Module Handprogrammer
     End Function
 
     Private Function HP_GetParamSet() As Short
-        Dim tmp As String
         Dim iCount As Integer
 
-        tmp = ""
         Call ClearMask()
         ' Clearing the count stops a count left from an earlier transfer from triggering the
         ' rebuild below.
@@ -329,9 +327,6 @@ Module Handprogrammer
     ''' Returns 0 on success, 2 when a step timed out, and 1 for any other failure.
     ''' </summary>
     Public Function HP_SendParamSet(ByVal wSaveMode As Short) As Short
-        Dim tmp As String
-
-        tmp = ""
         HP_SendParamSet = 1
 
         ' The version goes first, then lists 0, 2 and 3. Each step runs only if the previous one
@@ -439,12 +434,10 @@ Module Handprogrammer
     End Function
 
     Private Function HP_GetLevelID() As Boolean
-        Dim tmp As String
         Dim i As Integer
         Dim k, l As Short
         Dim Version As VersionStruct
 
-        tmp = ""
         Version = New VersionStruct
 
         HP_GetLevelID = False
