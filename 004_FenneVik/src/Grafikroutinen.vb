@@ -153,16 +153,16 @@ Module Grafikroutinen
     End Sub
 
     Private Function zMin(ByRef Values() As Double) As Double
-        Dim Temp As Double
+        Dim fMin As Double
         Dim x As Short
 
-        Temp = Values(0)
+        fMin = Values(0)
         For x = 1 To 2
-            If Values(x) < Temp Then
-                Temp = Values(x)
+            If Values(x) < fMin Then
+                fMin = Values(x)
             End If
         Next x
-        zMin = Temp
+        zMin = fMin
     End Function
 
     Public Function ChangeColorBrightness(ByVal lColor As Integer, ByVal fFactor As Double) As Integer
