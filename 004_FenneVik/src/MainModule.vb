@@ -336,7 +336,7 @@ Partial Module MainModule
 
         'Flag ermitteln, welche Zeichensätze verwendet werden.
         'DBCS-Zeichen haben Länge 2, ASCII-Zeichen nur die Länge 1, gilt für die die meisten Asiatischen Sprachen
-        If (GetSystemMetrics(42) <> 0) Or (sFont.cCharset = 134) Then
+        If (GetSystemMetrics(SM_DBCSENABLED) <> 0) Or (sFont.cCharset = GB2312_CHARSET) Then
             'Double-Byte-Character-Set (ideographic language as Chinese, Japanese...) or Chinese
             bDoubleOrSingleCharacter = True
         Else
