@@ -565,7 +565,7 @@ Module Definitionen
         Select Case nIndex
             Case 0 : Return System.Windows.Forms.Screen.PrimaryScreen.Bounds.Width
             Case 1 : Return System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height
-            Case 42
+            Case SM_DBCSENABLED
                 Select Case Globalization.CultureInfo.CurrentCulture.TextInfo.ANSICodePage
                     Case 932, 936, 949, 950 : Return 1
                 End Select
