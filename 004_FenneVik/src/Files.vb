@@ -726,7 +726,7 @@ Module Files
     ''' wLanguageIndex, so the language must be set before this runs.
     ''' </summary>
     Public Sub LoadIniFile()
-        Dim sTmp As String
+        Dim sFallbackFont As String
         Dim sValue As String
         Dim sSection As String
 
@@ -937,25 +937,25 @@ Module Files
 
         'Wenn in der Regestry andere Schriftarten gespeichet sind, 
         'prüfen ob diese im System überhaupt vorhanden sind.
-        sTmp = "System"
-        ' sTmp is the fallback for every font below: "System", or the default UI font when
-        ' "System" is missing.
-        If Not IsFontAvailable(sTmp) Then sTmp = System.Drawing.SystemFonts.DefaultFont.Name
+        sFallbackFont = "System"
+        ' The fallback for every font below: "System", or the default UI font when "System" is
+        ' missing.
+        If Not IsFontAvailable(sFallbackFont) Then sFallbackFont = System.Drawing.SystemFonts.DefaultFont.Name
 
         sFontArial = "Arial"
-        If Not IsFontAvailable(sFontArial) Then sFontArial = sTmp
+        If Not IsFontAvailable(sFontArial) Then sFontArial = sFallbackFont
 
         sFontCourier = "Courier New"
-        If Not IsFontAvailable(sFontCourier) Then sFontCourier = sTmp
+        If Not IsFontAvailable(sFontCourier) Then sFontCourier = sFallbackFont
 
         sFontTimesNR = "Times New Roman"
-        If Not IsFontAvailable(sFontTimesNR) Then sFontTimesNR = sTmp
+        If Not IsFontAvailable(sFontTimesNR) Then sFontTimesNR = sFallbackFont
 
         sFontMSSansSerif = "Microsoft Sans Serif"
         ' Microsoft Sans Serif falls back to Verdana first, then to the general fallback.
         If Not IsFontAvailable(sFontMSSansSerif) Then
             sFontMSSansSerif = "Verdana"
-            If Not IsFontAvailable(sFontMSSansSerif) Then sFontMSSansSerif = sTmp
+            If Not IsFontAvailable(sFontMSSansSerif) Then sFontMSSansSerif = sFallbackFont
         End If
 
         sSection = "Font\Parameters"
