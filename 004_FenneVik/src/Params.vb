@@ -129,7 +129,7 @@ Partial Module Params
     Sub GetConfigDefinition(ByRef vParFile() As String, ByRef lParFileIndex As Integer)
         Dim Index As Integer
         Dim sText As String = ""
-        Dim sTmp As String = ""
+        Dim sLine As String = ""
         Dim lNumber As Integer
 
         Try
@@ -140,22 +140,22 @@ Partial Module Params
             End If
             With sConfig(Index)
                 .sName = sText
-                sTmp = vParFile(lParFileIndex)
+                sLine = vParFile(lParFileIndex)
                 lParFileIndex = lParFileIndex + 1
                 ' Only the start of the line is compared, so text after the end tag is allowed.
-                While (LeftString(sTmp, Len("[End_Configuration]")) <> "[End_Configuration]")
-                    If sTmp = "[Parameters]" Then
+                While (LeftString(sLine, Len("[End_Configuration]")) <> "[End_Configuration]")
+                    If sLine = "[Parameters]" Then
                         ' A count is reset only when its section header appears. A section missing
                         ' from the block leaves that count unchanged.
                         .wMaxMaskCount = 0
-                        sTmp = vParFile(lParFileIndex)
+                        sLine = vParFile(lParFileIndex)
                         lParFileIndex = lParFileIndex + 1
                         ' This loop stops on the next line starting with "[". That line stays in
-                        ' sTmp and the outer loop checks it again, so it handles the next section
+                        ' sLine and the outer loop checks it again, so it handles the next section
                         ' header or the end tag.
-                        While (LeftString(sTmp, 1) <> "[")
-                            While (sTmp <> "")
-                                lNumber = GetNextNumber(sTmp)
+                        While (LeftString(sLine, 1) <> "[")
+                            While (sLine <> "")
+                                lNumber = GetNextNumber(sLine)
                                 ' Only numbers that NumberExist accepts for wAktLevel are kept in
                                 ' the mask.
                                 If NumberExist(lNumber, wAktLevel) Then
@@ -164,16 +164,16 @@ Partial Module Params
                                     .wMaxMaskCount = CShort(.wMaxMaskCount + 1)
                                 End If
                             End While
-                            sTmp = vParFile(lParFileIndex)
+                            sLine = vParFile(lParFileIndex)
                             lParFileIndex = lParFileIndex + 1
                         End While
-                    ElseIf sTmp = "[Curves]" Then
+                    ElseIf sLine = "[Curves]" Then
                         .wMaxCurveCount = 0
-                        sTmp = vParFile(lParFileIndex)
+                        sLine = vParFile(lParFileIndex)
                         lParFileIndex = lParFileIndex + 1
-                        While (LeftString(sTmp, 1) <> "[")
-                            While (sTmp <> "")
-                                lNumber = GetNextNumber(sTmp)
+                        While (LeftString(sLine, 1) <> "[")
+                            While (sLine <> "")
+                                lNumber = GetNextNumber(sLine)
                                 ' Curve numbers must lie in 1..wMaxCurveCount and name a curve
                                 ' that was already read. Curves therefore have to be loaded before
                                 ' configurations, and maps likewise.
@@ -185,16 +185,16 @@ Partial Module Params
                                     End If
                                 End If
                             End While
-                            sTmp = vParFile(lParFileIndex)
+                            sLine = vParFile(lParFileIndex)
                             lParFileIndex = lParFileIndex + 1
                         End While
-                    ElseIf sTmp = "[Maps]" Then
+                    ElseIf sLine = "[Maps]" Then
                         .wMaxMapCount = 0
-                        sTmp = vParFile(lParFileIndex)
+                        sLine = vParFile(lParFileIndex)
                         lParFileIndex = lParFileIndex + 1
-                        While (LeftString(sTmp, 1) <> "[")
-                            While (sTmp <> "")
-                                lNumber = GetNextNumber(sTmp)
+                        While (LeftString(sLine, 1) <> "[")
+                            While (sLine <> "")
+                                lNumber = GetNextNumber(sLine)
                                 If lNumber <= wMaxMapCount And lNumber > 0 Then
                                     If sMap(lNumber).sName <> "" Then
                                         ReDim Preserve .wMapField(.wMaxMapCount)
@@ -203,11 +203,11 @@ Partial Module Params
                                     End If
                                 End If
                             End While
-                            sTmp = vParFile(lParFileIndex)
+                            sLine = vParFile(lParFileIndex)
                             lParFileIndex = lParFileIndex + 1
                         End While
                     Else
-                        sTmp = vParFile(lParFileIndex)
+                        sLine = vParFile(lParFileIndex)
                         lParFileIndex = lParFileIndex + 1
                     End If
                 End While
