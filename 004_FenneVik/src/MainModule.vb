@@ -317,8 +317,6 @@ Partial Module MainModule
         'Die nachfolgenden Zeilen müssen in der richtigen Reihenfolge ablaufen
 
 
-        Dim sTmp As String = ""
-
         On Error GoTo GlobalInitErr
 
         'Flag ermitteln, ob App in IDE läuft oder aktiviertes Program
