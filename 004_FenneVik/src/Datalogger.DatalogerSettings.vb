@@ -344,8 +344,8 @@ Partial Friend Class frmDataLogger
         Public Function GetCommentLength() As Integer
             ' If the current id has no matching entry, IndexOf(Nothing) yields -1, which the
             ' overload resolves to the current datalogger again.
-            Dim index0fActiveDataloger As Integer = oCollDatalogers.IndexOf(GetDatalogerDataById(GetCurrentIdDataloger))
-            Return GetCommentLength(index0fActiveDataloger)
+            Dim indexOfActiveDataloger As Integer = oCollDatalogers.IndexOf(GetDatalogerDataById(GetCurrentIdDataloger))
+            Return GetCommentLength(indexOfActiveDataloger)
         End Function
 
 
@@ -377,8 +377,8 @@ Partial Friend Class frmDataLogger
         End Function
 
         Public Function GetCommentsCount() As Integer
-            Dim index0fActiveDataloger As Integer = oCollDatalogers.IndexOf(GetDatalogerDataById(GetCurrentIdDataloger))
-            Return GetCommentsCount(index0fActiveDataloger)
+            Dim indexOfActiveDataloger As Integer = oCollDatalogers.IndexOf(GetDatalogerDataById(GetCurrentIdDataloger))
+            Return GetCommentsCount(indexOfActiveDataloger)
         End Function
 
         Public Function GetCommentsCount(DatalogerIndex As Integer) As Integer
@@ -410,8 +410,8 @@ Partial Friend Class frmDataLogger
         End Function
 
         Public Function Comments() As List(Of ICommentSettings)
-            Dim index0fActiveDataloger As Integer = oCollDatalogers.IndexOf(GetDatalogerDataById(GetCurrentIdDataloger))
-            Return Comments(index0fActiveDataloger)
+            Dim indexOfActiveDataloger As Integer = oCollDatalogers.IndexOf(GetDatalogerDataById(GetCurrentIdDataloger))
+            Return Comments(indexOfActiveDataloger)
         End Function
 
         Public Function Comments(DatalogerIndex As Integer) As List(Of ICommentSettings)
@@ -450,8 +450,8 @@ Partial Friend Class frmDataLogger
 
             ' Throws when no entry is current, and does not fall back to 0 as the indexed
             ' overload's branch does.
-            Dim index0fActiveDataloger As Integer = oCollDatalogers.IndexOf(GetDatalogerDataById(GetCurrentIdDataloger))
-            Return ItemByIndex(index0fActiveDataloger).SystemCode
+            Dim indexOfActiveDataloger As Integer = oCollDatalogers.IndexOf(GetDatalogerDataById(GetCurrentIdDataloger))
+            Return ItemByIndex(indexOfActiveDataloger).SystemCode
 
         End Function
 
