@@ -21,7 +21,7 @@ Module CMDialog
       If sCaption = "" Then    'Dialog soll über das ältere Formular gelegt werden
          oCntrl.Location = New Point(oFrm.Location.X + oFrm.Width / 3, oFrm.Location.Y + oFrm.Height / 4)
       Else
-         oCntrl.wCaption = sCaption
+         oCntrl.sCaption = sCaption
          oCntrl.Left = GetRegistry(section, "Left", 0I)
          oCntrl.Top = GetRegistry(section, "Top", 0I)
          ' Zero is the default read, so 0,0 counts as never saved and the dialog is placed over
@@ -45,7 +45,7 @@ Module CMDialog
       If oFrm.Equals(gfrmMain) Then bModalWindowActive = isModalFormsOpened()
 
 
-      If oCntrl.wCaption <> "" Then
+      If oCntrl.sCaption <> "" Then
          SetRegistry(section, "Left", oCntrl.wLeft)
          SetRegistry(section, "Top", oCntrl.wTop)
       End If

@@ -8,7 +8,7 @@ Public Class DummyForm
     ''' <summary>The form the dialog belongs to: the active form, else the main window (else itself).</summary>
     Public MyParentForm As Form
     ''' <summary>Caption of the dialog; empty when the position is not to be stored.</summary>
-    Public wCaption As String = ""
+    Public sCaption As String = ""
 
     Public Sub New()
         MyBase.New()
