@@ -19,20 +19,20 @@ Partial Public Class UserDropDown
 
     Public Property CommonValue As Integer
         Get
-            Dim uint_Out As Integer = 0
-            Integer.TryParse(txtValue.Value.ToString, uint_Out)
-            Return uint_Out
+            Dim lValue As Integer = 0
+            Integer.TryParse(txtValue.Value.ToString, lValue)
+            Return lValue
         End Get
 
         Set(value As Integer)
             ' Out-of-range values are dropped silently with no event, so Up at the maximum does
             ' nothing.
             If (MaxValue >= value And value >= MinValue) Then
-                Dim str_Old As String = CStr(txtValue.Value)
+                Dim sOldValue As String = CStr(txtValue.Value)
                 txtValue.Value = value
                 ' A veto restores the old value, yet AfterValueChanged is still raised.
                 If CanProceed IsNot Nothing Then
-                    If Not CanProceed() Then txtValue.Value = str_Old
+                    If Not CanProceed() Then txtValue.Value = sOldValue
                 End If
                 RaiseEvent AfterValueChanged(Me, New EventArgs)
             End If
