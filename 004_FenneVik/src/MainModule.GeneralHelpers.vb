@@ -549,8 +549,8 @@ Partial Module MainModule
         On Error Resume Next
         For Each oForm As Form In Application.OpenForms
             oForm.Refresh()
-            ' Message 15 is WM_PAINT, sent after Refresh to force another paint.
-            SendMessage(oForm.Handle.ToInt32, 15, 0, CType(0, Object))
+            ' WM_PAINT is sent after Refresh to force another paint.
+            SendMessage(oForm.Handle.ToInt32, WM_PAINT, 0, CType(0, Object))
         Next
     End Sub
 

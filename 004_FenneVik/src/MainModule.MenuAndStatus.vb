@@ -595,7 +595,7 @@ Partial Module MainModule
         lblStatus = Nothing
         gfrmMain.Text = GetProgramName()
         gfrmMain.lblOnline.Refresh()
-        SendMessage(gfrmMain.Handle.ToInt32, &HF, 0&, 0&)  ' PERFORMANCE_HIT 
+        SendMessage(gfrmMain.Handle.ToInt32, WM_PAINT, 0&, 0&)  ' PERFORMANCE_HIT 
         ' SetMenu rewrites every menu and toolbar text, so each status change causes a full text
         ' refresh.
         SetMenu()

@@ -509,7 +509,7 @@ Ende:
                         ' open for change
                         SetLanguage(wLanguageIndex, False, Not bBitParamsInClearText)
                         ' Sent to the main window after the language texts are reset.
-                        SendMessage(gfrmMain.Handle.ToInt32, 15, 0, 0)
+                        SendMessage(gfrmMain.Handle.ToInt32, WM_PAINT, 0, 0)
                     End If
                 End If
 
