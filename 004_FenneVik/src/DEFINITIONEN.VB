@@ -370,7 +370,7 @@ Module Definitionen
     Public Function SendMessage(ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByRef lParam As Object) As Integer
         ' The program sends only WM_PAINT (15): the window paints what is invalid at once.
         Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
-        If oControl IsNot Nothing And wMsg = 15 Then oControl.Update()
+        If oControl IsNot Nothing And wMsg = WM_PAINT Then oControl.Update()
         Return 0
     End Function
     Public Function PostMessage(ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As IntPtr) As IntPtr
@@ -392,7 +392,7 @@ Module Definitionen
         Dim lOld As Integer = GetWindowLong(hwnd, nIndex)
         Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
         If oControl IsNot Nothing And nIndex = GWL_STYLE Then
-            oControl.Enabled = (dwNewLong And &H8000000) = 0
+            oControl.Enabled = (dwNewLong And WS_DISABLED) = 0
             oControl.Visible = (dwNewLong And &H10000000) <> 0
         End If
         Return lOld
@@ -408,7 +408,7 @@ Module Definitionen
         If oControl Is Nothing Or wIndx <> GWL_STYLE Then Return 0
         If oControl.Parent IsNot Nothing Then lStyle = lStyle Or &H40000000
         If oControl.Visible Then lStyle = lStyle Or &H10000000
-        If Not oControl.Enabled And (oControl.Parent Is Nothing OrElse oControl.Parent.Enabled) Then lStyle = lStyle Or &H8000000
+        If Not oControl.Enabled And (oControl.Parent Is Nothing OrElse oControl.Parent.Enabled) Then lStyle = lStyle Or WS_DISABLED
         If TypeOf oControl Is System.Windows.Forms.Form AndAlso CType(oControl, System.Windows.Forms.Form).FormBorderStyle <> System.Windows.Forms.FormBorderStyle.None Then
             lStyle = lStyle Or WS_CAPTION
         End If
