@@ -17,12 +17,12 @@ Public Class cComparer
     Public Class MySortedDictionary(Of T, T1)
         Inherits SortedDictionary(Of Integer, Integer)
 
-        Private s As Integer
+        Private lValue As Integer
 
         Public Shadows Property Item(index As Integer) As Integer
             Get
-                If Me.TryGetValue(index, s) = True Then
-                    Return s
+                If Me.TryGetValue(index, lValue) = True Then
+                    Return lValue
                 End If
                 ' A missing key returns 0 instead of throwing, so it looks the same as a stored 0.
                 Return Nothing
