@@ -1080,10 +1080,10 @@ Module CAN
         Dim lTempTxIdentifier As Integer
         Dim eTempCrypt As eCommCrypt_Enum
 
-        Dim tmpCanNodes As New Dictionary(Of Integer, String())
+        Dim colNodeKeys As New Dictionary(Of Integer, String())
         Dim duplicatedNodes As List(Of Integer) = New List(Of Integer)
-        Dim TempList As List(Of Short) = New List(Of Short)
-        Dim tmp(1) As String
+        Dim colIdentValues As List(Of Short) = New List(Of Short)
+        Dim sNodeKey(1) As String
         If Not bOnline Then
             EnableCanConnection()
         End If
@@ -1117,13 +1117,13 @@ Module CAN
             If wCanReturnValue = 0 Then
                 sIdent = AnalyseIdentifier(sMsg.lIdentifier)
                 If sIdent.wDestType = kPCID And sIdent.wDestNo = wMyNodeNumber Then
-                    tmp = New String(1) {String.Empty, String.Empty}
-                    TempList.Clear()
+                    sNodeKey = New String(1) {String.Empty, String.Empty}
+                    colIdentValues.Clear()
                     If sIdent.wCommand = 0 Then
                         With sCanNodes(wCanNodeCount)
                             .wDeviceType = sIdent.wSourceType
                             .wDeviceNumber = sIdent.wSourceNo
-                            TempList.AddRange({.wDeviceType, .wDeviceNumber})
+                            colIdentValues.AddRange({.wDeviceType, .wDeviceNumber})
                             ' type*32 + number is unique because the number field is 5 bits.
                             ' Example: type 3, number 5 gives 101.
                             .lSortIndex = .wDeviceType * 32 + .wDeviceNumber
@@ -1138,13 +1138,13 @@ Module CAN
                                 .sSwVersion.lCustomer = sMsg.cData(4) * 256 + sMsg.cData(5)
                                 .sSwVersion.lVariant = sMsg.cData(6)
                                 .sSwVersion.lChangeIndex = sMsg.cData(7)
-                                TempList.AddRange(Array.ConvertAll(sMsg.cData, Function(x) CShort(x)))
-                                tmp(0) = String.Join("", TempList.ToArray)
+                                colIdentValues.AddRange(Array.ConvertAll(sMsg.cData, Function(x) CShort(x)))
+                                sNodeKey(0) = String.Join("", colIdentValues.ToArray)
 
                             Else
                                 .lHardwareTyp = 0
                             End If
-                            tmpCanNodes.Add(wCanNodeCount, tmp)
+                            colNodeKeys.Add(wCanNodeCount, sNodeKey)
                             wCanNodeCount += 1
                             ' The array is always kept one element longer than wCanNodeCount, so
                             ' the next reply is written into the trailing empty slot.
@@ -1162,15 +1162,15 @@ Module CAN
                             If sCanNodes(w).lSortIndex = wSortIndex Then
                                 sCanNodes(w).fSerialDate = (sMsg.cData(0) * 256 + sMsg.cData(1))
                                 sCanNodes(w).fSerialNumber = (sMsg.cData(2) * 256 + sMsg.cData(3))
-                                tmp(0) = tmpCanNodes.Item(w)(0)
-                                tmp(1) = String.Join("", sMsg.cData)
-                                If tmpCanNodes.Where(Function(x) Not String.IsNullOrEmpty(tmp(0)) AndAlso
+                                sNodeKey(0) = colNodeKeys.Item(w)(0)
+                                sNodeKey(1) = String.Join("", sMsg.cData)
+                                If colNodeKeys.Where(Function(x) Not String.IsNullOrEmpty(sNodeKey(0)) AndAlso
                                              Not String.IsNullOrEmpty(x.Value(1)) AndAlso
-                                             x.Value(0) = tmp(0) And
-                                             x.Value(1) = tmp(1)).Count > 0 Then
+                                             x.Value(0) = sNodeKey(0) And
+                                             x.Value(1) = sNodeKey(1)).Count > 0 Then
                                     duplicatedNodes.Add(w)
                                 Else
-                                    tmpCanNodes(w) = tmp
+                                    colNodeKeys(w) = sNodeKey
                                 End If
                                 Exit For
                             End If
