@@ -19,16 +19,16 @@ Partial Friend Class frmConfigHZMCAN
 			Dim i As Short
 			Cursor.Current = Cursors.WaitCursor
 			
-			Dim obj As CheckBox = Nothing
+			Dim oChkHZMCANActiv As CheckBox = Nothing
 			i = 0
 			' Indices must run without gaps from 0. The first missing name ends the scan, so any
 			' control after a gap is neither indexed nor wired to its handlers.
 			Do 
-				obj = CType(GetControlByName("_chkHZMCANActiv_" & i, Me), CheckBox)
-				If Not IsNothing(obj) Then
-					Me.chkHZMCANActiv.SetIndex(obj, i)
-					AddHandler obj.CheckedChanged, AddressOf chkHZMCANActiv_CheckStateChanged
-					AddHandler obj.Resize, AddressOf Me.chkHZMCANActiv_Resize
+				oChkHZMCANActiv = CType(GetControlByName("_chkHZMCANActiv_" & i, Me), CheckBox)
+				If Not IsNothing(oChkHZMCANActiv) Then
+					Me.chkHZMCANActiv.SetIndex(oChkHZMCANActiv, i)
+					AddHandler oChkHZMCANActiv.CheckedChanged, AddressOf chkHZMCANActiv_CheckStateChanged
+					AddHandler oChkHZMCANActiv.Resize, AddressOf Me.chkHZMCANActiv_Resize
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -36,13 +36,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj2_Renamed As CheckBox = Nothing
+			Dim oChkPEOutOn As CheckBox = Nothing
 			i = 0
 			Do 
-				obj2_Renamed = CType(GetControlByName("_chkPEOutOn_" & i, Me), CheckBox)
-				If Not IsNothing(obj2_Renamed) Then
-					Me.chkPEOutOn.SetIndex(obj2_Renamed, i)
-					AddHandler obj2_Renamed.CheckedChanged, AddressOf chkPEOutOn_CheckStateChanged
+				oChkPEOutOn = CType(GetControlByName("_chkPEOutOn_" & i, Me), CheckBox)
+				If Not IsNothing(oChkPEOutOn) Then
+					Me.chkPEOutOn.SetIndex(oChkPEOutOn, i)
+					AddHandler oChkPEOutOn.CheckedChanged, AddressOf chkPEOutOn_CheckStateChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -50,13 +50,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj3 As CheckBox = Nothing
+			Dim oChkAnwenden As CheckBox = Nothing
 			i = 0
 			Do 
-				obj3 = CType(GetControlByName("_chkAnwenden_" & i, Me), CheckBox)
-				If Not IsNothing(obj3) Then
-					Me.chkAnwenden.SetIndex(obj3, i)
-					AddHandler obj3.CheckedChanged, AddressOf chkAnwenden_CheckStateChanged
+				oChkAnwenden = CType(GetControlByName("_chkAnwenden_" & i, Me), CheckBox)
+				If Not IsNothing(oChkAnwenden) Then
+					Me.chkAnwenden.SetIndex(oChkAnwenden, i)
+					AddHandler oChkAnwenden.CheckedChanged, AddressOf chkAnwenden_CheckStateChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -64,13 +64,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj4 As CheckBox = Nothing
+			Dim oChkSenden As CheckBox = Nothing
 			i = 0
 			Do 
-				obj4 = CType(GetControlByName("_chkSenden_" & i, Me), CheckBox)
-				If Not IsNothing(obj4) Then
-					Me.chkSenden.SetIndex(obj4, i)
-					AddHandler obj4.CheckedChanged, AddressOf chkSenden_CheckStateChanged
+				oChkSenden = CType(GetControlByName("_chkSenden_" & i, Me), CheckBox)
+				If Not IsNothing(oChkSenden) Then
+					Me.chkSenden.SetIndex(oChkSenden, i)
+					AddHandler oChkSenden.CheckedChanged, AddressOf chkSenden_CheckStateChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -78,13 +78,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj5 As CheckBox = Nothing
+			Dim oChkEmpfangen As CheckBox = Nothing
 			i = 0
 			Do 
-				obj5 = CType(GetControlByName("_chkEmpfangen_" & i, Me), CheckBox)
-				If Not IsNothing(obj5) Then
-					Me.chkEmpfangen.SetIndex(obj5, i)
-					AddHandler obj5.CheckedChanged, AddressOf chkEmpfangen_CheckStateChanged
+				oChkEmpfangen = CType(GetControlByName("_chkEmpfangen_" & i, Me), CheckBox)
+				If Not IsNothing(oChkEmpfangen) Then
+					Me.chkEmpfangen.SetIndex(oChkEmpfangen, i)
+					AddHandler oChkEmpfangen.CheckedChanged, AddressOf chkEmpfangen_CheckStateChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -92,13 +92,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj6 As CheckBox = Nothing
+			Dim oChkSendenSensors As CheckBox = Nothing
 			i = 0
 			Do 
-				obj6 = CType(GetControlByName("_chkSendenSensors_" & i, Me), CheckBox)
-				If Not IsNothing(obj6) Then
-					Me.chkSendenSensors.SetIndex(obj6, i)
-					AddHandler obj6.CheckedChanged, AddressOf chkSendenSensors_CheckStateChanged
+				oChkSendenSensors = CType(GetControlByName("_chkSendenSensors_" & i, Me), CheckBox)
+				If Not IsNothing(oChkSendenSensors) Then
+					Me.chkSendenSensors.SetIndex(oChkSendenSensors, i)
+					AddHandler oChkSendenSensors.CheckedChanged, AddressOf chkSendenSensors_CheckStateChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -106,12 +106,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj7 As GroupBox = Nothing
+			Dim oFraAllValue As GroupBox = Nothing
 			i = 0
 			Do 
-				obj7 = CType(GetControlByName("_fraAllvalue_" & i, Me), GroupBox)
-				If Not IsNothing(obj7) Then
-					Me.fraAllValue.SetIndex(obj7, i)
+				oFraAllValue = CType(GetControlByName("_fraAllvalue_" & i, Me), GroupBox)
+				If Not IsNothing(oFraAllValue) Then
+					Me.fraAllValue.SetIndex(oFraAllValue, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -119,12 +119,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj8 As GroupBox = Nothing
+			Dim oFraAllValueSensors As GroupBox = Nothing
 			i = 0
 			Do 
-				obj8 = CType(GetControlByName("_fraAllValueSensors_" & i, Me), GroupBox)
-				If Not IsNothing(obj8) Then
-					Me.fraAllValueSensors.SetIndex(obj8, i)
+				oFraAllValueSensors = CType(GetControlByName("_fraAllValueSensors_" & i, Me), GroupBox)
+				If Not IsNothing(oFraAllValueSensors) Then
+					Me.fraAllValueSensors.SetIndex(oFraAllValueSensors, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -132,12 +132,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj9 As GroupBox = Nothing
+			Dim oFraEmpfangen As GroupBox = Nothing
 			i = 0
 			Do 
-				obj9 = CType(GetControlByName("_fraEmpfangen_" & i, Me), GroupBox)
-				If Not IsNothing(obj9) Then
-					Me.fraEmpfangen.SetIndex(obj9, i)
+				oFraEmpfangen = CType(GetControlByName("_fraEmpfangen_" & i, Me), GroupBox)
+				If Not IsNothing(oFraEmpfangen) Then
+					Me.fraEmpfangen.SetIndex(oFraEmpfangen, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -145,12 +145,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj10 As GroupBox = Nothing
+			Dim oFraEmpfangenSensors As GroupBox = Nothing
 			i = 0
 			Do 
-				obj10 = CType(GetControlByName("_fraEmpfangenSensors_" & i, Me), GroupBox)
-				If Not IsNothing(obj10) Then
-					Me.fraEmpfangenSensors.SetIndex(obj10, i)
+				oFraEmpfangenSensors = CType(GetControlByName("_fraEmpfangenSensors_" & i, Me), GroupBox)
+				If Not IsNothing(oFraEmpfangenSensors) Then
+					Me.fraEmpfangenSensors.SetIndex(oFraEmpfangenSensors, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -158,13 +158,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj11 As ComboBox = Nothing
+			Dim oCmbKnotenTypSensors As ComboBox = Nothing
 			i = 0
 			Do 
-				obj11 = CType(GetControlByName("_cmbKnotenTypSensors_" & i, Me), ComboBox)
-				If Not IsNothing(obj11) Then
-					Me.cmbKnotenTypSensors.SetIndex(obj11, i)
-					AddHandler obj11.SelectedIndexChanged, AddressOf cmbKnotenTypSensors_SelectedIndexChanged
+				oCmbKnotenTypSensors = CType(GetControlByName("_cmbKnotenTypSensors_" & i, Me), ComboBox)
+				If Not IsNothing(oCmbKnotenTypSensors) Then
+					Me.cmbKnotenTypSensors.SetIndex(oCmbKnotenTypSensors, i)
+					AddHandler oCmbKnotenTypSensors.SelectedIndexChanged, AddressOf cmbKnotenTypSensors_SelectedIndexChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -172,13 +172,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj12 As ComboBox = Nothing
+			Dim oCmbKnotenTyp As ComboBox = Nothing
 			i = 0
 			Do 
-				obj12 = CType(GetControlByName("_cmbKnotenTyp_" & i, Me), ComboBox)
-				If Not IsNothing(obj12) Then
-					Me.cmbKnotenTyp.SetIndex(obj12, i)
-					AddHandler obj12.SelectedIndexChanged, AddressOf cmbKnotenTyp_SelectedIndexChanged
+				oCmbKnotenTyp = CType(GetControlByName("_cmbKnotenTyp_" & i, Me), ComboBox)
+				If Not IsNothing(oCmbKnotenTyp) Then
+					Me.cmbKnotenTyp.SetIndex(oCmbKnotenTyp, i)
+					AddHandler oCmbKnotenTyp.SelectedIndexChanged, AddressOf cmbKnotenTyp_SelectedIndexChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -186,12 +186,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj13 As Button = Nothing
+			Dim oLblColor As Button = Nothing
 			i = 0
 			Do 
-				obj13 = CType(GetControlByName("_lblColor_" & i, Me), Button)
-				If Not IsNothing(obj13) Then
-					Me.lblColor.SetIndex(obj13, i)
+				oLblColor = CType(GetControlByName("_lblColor_" & i, Me), Button)
+				If Not IsNothing(oLblColor) Then
+					Me.lblColor.SetIndex(oLblColor, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -199,12 +199,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj14 As Label = Nothing
+			Dim oLblReset As Label = Nothing
 			i = 0
 			Do 
-				obj14 = CType(GetControlByName("_lblReset_" & i, Me), Label)
-				If Not IsNothing(obj14) Then
-					Me.lblReset.SetIndex(obj14, i)
+				oLblReset = CType(GetControlByName("_lblReset_" & i, Me), Label)
+				If Not IsNothing(oLblReset) Then
+					Me.lblReset.SetIndex(oLblReset, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -212,12 +212,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj15 As Label = Nothing
+			Dim oLblSegment As Label = Nothing
 			i = 0
 			Do 
-				obj15 = CType(GetControlByName("_lblSegment_" & i, Me), Label)
-				If Not IsNothing(obj15) Then
-					Me.lblSegment.SetIndex(obj15, i)
+				oLblSegment = CType(GetControlByName("_lblSegment_" & i, Me), Label)
+				If Not IsNothing(oLblSegment) Then
+					Me.lblSegment.SetIndex(oLblSegment, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -225,12 +225,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj16 As Label = Nothing
+			Dim oLblSegmentUnit As Label = Nothing
 			i = 0
 			Do 
-				obj16 = CType(GetControlByName("_lblSegmentUnit_" & i, Me), Label)
-				If Not IsNothing(obj16) Then
-					Me.lblSegmentUnit.SetIndex(obj16, i)
+				oLblSegmentUnit = CType(GetControlByName("_lblSegmentUnit_" & i, Me), Label)
+				If Not IsNothing(oLblSegmentUnit) Then
+					Me.lblSegmentUnit.SetIndex(oLblSegmentUnit, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -238,12 +238,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj17 As Label = Nothing
+			Dim oLblSendRate As Label = Nothing
 			i = 0
 			Do 
-				obj17 = CType(GetControlByName("_lblSendRate_" & i, Me), Label)
-				If Not IsNothing(obj17) Then
-					Me.lblSendRate.SetIndex(obj17, i)
+				oLblSendRate = CType(GetControlByName("_lblSendRate_" & i, Me), Label)
+				If Not IsNothing(oLblSendRate) Then
+					Me.lblSendRate.SetIndex(oLblSendRate, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -251,12 +251,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj18 As Label = Nothing
+			Dim oLblSendRateUnit As Label = Nothing
 			i = 0
 			Do 
-				obj18 = CType(GetControlByName("_lblSendRateUnit_" & i, Me), Label)
-				If Not IsNothing(obj18) Then
-					Me.lblSendRateUnit.SetIndex(obj18, i)
+				oLblSendRateUnit = CType(GetControlByName("_lblSendRateUnit_" & i, Me), Label)
+				If Not IsNothing(oLblSendRateUnit) Then
+					Me.lblSendRateUnit.SetIndex(oLblSendRateUnit, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -264,12 +264,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj19 As Label = Nothing
+			Dim oLblTyp As Label = Nothing
 			i = 0
 			Do 
-				obj19 = CType(GetControlByName("_lblTyp_" & i, Me), Label)
-				If Not IsNothing(obj19) Then
-					Me.lblTyp.SetIndex(obj19, i)
+				oLblTyp = CType(GetControlByName("_lblTyp_" & i, Me), Label)
+				If Not IsNothing(oLblTyp) Then
+					Me.lblTyp.SetIndex(oLblTyp, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -277,12 +277,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj20 As Label = Nothing
+			Dim oLblKnotennummer As Label = Nothing
 			i = 0
 			Do 
-				obj20 = CType(GetControlByName("_lblKnotennummer_" & i, Me), Label)
-				If Not IsNothing(obj20) Then
-					Me.lblKnotennummer.SetIndex(obj20, i)
+				oLblKnotennummer = CType(GetControlByName("_lblKnotennummer_" & i, Me), Label)
+				If Not IsNothing(oLblKnotennummer) Then
+					Me.lblKnotennummer.SetIndex(oLblKnotennummer, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -290,12 +290,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj21 As Label = Nothing
+			Dim oLblNummer As Label = Nothing
 			i = 0
 			Do 
-				obj21 = CType(GetControlByName("_lblNummer_" & i, Me), Label)
-				If Not IsNothing(obj21) Then
-					Me.lblNummer.SetIndex(obj21, i)
+				oLblNummer = CType(GetControlByName("_lblNummer_" & i, Me), Label)
+				If Not IsNothing(oLblNummer) Then
+					Me.lblNummer.SetIndex(oLblNummer, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -303,12 +303,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj22 As Label = Nothing
+			Dim oLblTypSensors As Label = Nothing
 			i = 0
 			Do 
-				obj22 = CType(GetControlByName("_lblTypSensors_" & i, Me), Label)
-				If Not IsNothing(obj22) Then
-					Me.lblTypSensors.SetIndex(obj22, i)
+				oLblTypSensors = CType(GetControlByName("_lblTypSensors_" & i, Me), Label)
+				If Not IsNothing(oLblTypSensors) Then
+					Me.lblTypSensors.SetIndex(oLblTypSensors, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -316,12 +316,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj23 As Label = Nothing
+			Dim oLblKnotennummerSensors As Label = Nothing
 			i = 0
 			Do 
-				obj23 = CType(GetControlByName("_lblKnotennummerSensors_" & i, Me), Label)
-				If Not IsNothing(obj23) Then
-					Me.lblKnotennummerSensors.SetIndex(obj23, i)
+				oLblKnotennummerSensors = CType(GetControlByName("_lblKnotennummerSensors_" & i, Me), Label)
+				If Not IsNothing(oLblKnotennummerSensors) Then
+					Me.lblKnotennummerSensors.SetIndex(oLblKnotennummerSensors, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -329,12 +329,12 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj24 As Label = Nothing
+			Dim oLblNummerSensors As Label = Nothing
 			i = 0
 			Do 
-				obj24 = CType(GetControlByName("_lblNummerSensors_" & i, Me), Label)
-				If Not IsNothing(obj24) Then
-					Me.lblNummerSensors.SetIndex(obj24, i)
+				oLblNummerSensors = CType(GetControlByName("_lblNummerSensors_" & i, Me), Label)
+				If Not IsNothing(oLblNummerSensors) Then
+					Me.lblNummerSensors.SetIndex(oLblNummerSensors, i)
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -342,13 +342,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj25 As Button = Nothing
+			Dim oCmdSensor As Button = Nothing
 			i = 0
 			Do 
-				obj25 = CType(GetControlByName("_cmdSensor_" & i, Me), Button)
-				If Not IsNothing(obj25) Then
-					Me.cmdSensor.SetIndex(obj25, i)
-					AddHandler obj25.Click, AddressOf cmdSensor_Click
+				oCmdSensor = CType(GetControlByName("_cmdSensor_" & i, Me), Button)
+				If Not IsNothing(oCmdSensor) Then
+					Me.cmdSensor.SetIndex(oCmdSensor, i)
+					AddHandler oCmdSensor.Click, AddressOf cmdSensor_Click
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -356,13 +356,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj26 As Button = Nothing
+			Dim oCmdSwitch As Button = Nothing
 			i = 0
 			Do 
-				obj26 = CType(GetControlByName("_cmdSwitch_" & i, Me), Button)
-				If Not IsNothing(obj26) Then
-					Me.cmdSwitch.SetIndex(obj26, i)
-					AddHandler obj26.Click, AddressOf cmdSwitch_Click
+				oCmdSwitch = CType(GetControlByName("_cmdSwitch_" & i, Me), Button)
+				If Not IsNothing(oCmdSwitch) Then
+					Me.cmdSwitch.SetIndex(oCmdSwitch, i)
+					AddHandler oCmdSwitch.Click, AddressOf cmdSwitch_Click
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -370,13 +370,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj27 As RadioButton = Nothing
+			Dim oOptSegmentOrBaudrate As RadioButton = Nothing
 			i = 0
 			Do 
-				obj27 = CType(GetControlByName("_optSegmentOrBaudrate_" & i, Me), RadioButton)
-				If Not IsNothing(obj27) Then
-					Me.optSegmentOrBaudrate.SetIndex(obj27, i)
-					AddHandler obj27.CheckedChanged, AddressOf optSegmentOrBaudrate_CheckedChanged
+				oOptSegmentOrBaudrate = CType(GetControlByName("_optSegmentOrBaudrate_" & i, Me), RadioButton)
+				If Not IsNothing(oOptSegmentOrBaudrate) Then
+					Me.optSegmentOrBaudrate.SetIndex(oOptSegmentOrBaudrate, i)
+					AddHandler oOptSegmentOrBaudrate.CheckedChanged, AddressOf optSegmentOrBaudrate_CheckedChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -384,13 +384,13 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj28 As RadioButton = Nothing
+			Dim oOptHZMCANActiv As RadioButton = Nothing
 			i = 0
 			Do 
-				obj28 = CType(GetControlByName("_optHZMCANActiv_" & i, Me), RadioButton)
-				If Not IsNothing(obj28) Then
-					Me.optHZMCANActiv.SetIndex(obj28, i)
-					AddHandler obj28.CheckedChanged, AddressOf optHZMCANActiv_CheckedChanged
+				oOptHZMCANActiv = CType(GetControlByName("_optHZMCANActiv_" & i, Me), RadioButton)
+				If Not IsNothing(oOptHZMCANActiv) Then
+					Me.optHZMCANActiv.SetIndex(oOptHZMCANActiv, i)
+					AddHandler oOptHZMCANActiv.CheckedChanged, AddressOf optHZMCANActiv_CheckedChanged
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -398,16 +398,16 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj29 As TextBox = Nothing
+			Dim oTxtHZMCANConfig As TextBox = Nothing
 			i = 0
 			Do 
-				obj29 = CType(GetControlByName("_txtHZMCANConfig_" & i, Me), TextBox)
-				If Not IsNothing(obj29) Then
-					Me.txtHZMCANConfig.SetIndex(obj29, i)
-					AddHandler obj29.Enter, AddressOf txtHZMCANConfig_Enter
-					AddHandler obj29.KeyPress, AddressOf txtHZMCANConfig_KeyPress
-					AddHandler obj29.KeyDown, AddressOf txtHZMCANConfig_KeyDown
-					AddHandler obj29.Leave, AddressOf txtHZMCANConfig_Leave
+				oTxtHZMCANConfig = CType(GetControlByName("_txtHZMCANConfig_" & i, Me), TextBox)
+				If Not IsNothing(oTxtHZMCANConfig) Then
+					Me.txtHZMCANConfig.SetIndex(oTxtHZMCANConfig, i)
+					AddHandler oTxtHZMCANConfig.Enter, AddressOf txtHZMCANConfig_Enter
+					AddHandler oTxtHZMCANConfig.KeyPress, AddressOf txtHZMCANConfig_KeyPress
+					AddHandler oTxtHZMCANConfig.KeyDown, AddressOf txtHZMCANConfig_KeyDown
+					AddHandler oTxtHZMCANConfig.Leave, AddressOf txtHZMCANConfig_Leave
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -415,16 +415,16 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj30 As TextBox = Nothing
+			Dim oTxtKnotenNummerSensors As TextBox = Nothing
 			i = 0
 			Do 
-				obj30 = CType(GetControlByName("_txtKnotenNummerSensors_" & i, Me), TextBox)
-				If Not IsNothing(obj30) Then
-					Me.txtKnotenNummerSensors.SetIndex(obj30, i)
-					AddHandler obj30.Enter, AddressOf txtKnotenNummerSensors_Enter
-					AddHandler obj30.KeyPress, AddressOf txtKnotenNummerSensors_KeyPress
-					AddHandler obj30.KeyDown, AddressOf txtKnotenNummerSensors_KeyDown
-					AddHandler obj30.Leave, AddressOf txtKnotenNummerSensors_Leave
+				oTxtKnotenNummerSensors = CType(GetControlByName("_txtKnotenNummerSensors_" & i, Me), TextBox)
+				If Not IsNothing(oTxtKnotenNummerSensors) Then
+					Me.txtKnotenNummerSensors.SetIndex(oTxtKnotenNummerSensors, i)
+					AddHandler oTxtKnotenNummerSensors.Enter, AddressOf txtKnotenNummerSensors_Enter
+					AddHandler oTxtKnotenNummerSensors.KeyPress, AddressOf txtKnotenNummerSensors_KeyPress
+					AddHandler oTxtKnotenNummerSensors.KeyDown, AddressOf txtKnotenNummerSensors_KeyDown
+					AddHandler oTxtKnotenNummerSensors.Leave, AddressOf txtKnotenNummerSensors_Leave
 					i = CShort(i + 1)
 				Else
 					Exit Do
@@ -432,16 +432,16 @@ Partial Friend Class frmConfigHZMCAN
 			Loop
 			
 			
-			Dim obj31 As TextBox = Nothing
+			Dim oTxtKnotenNummer As TextBox = Nothing
 			i = 0
 			Do 
-				obj31 = CType(GetControlByName("_txtKnotenNummer_" & i, Me), TextBox)
-				If Not IsNothing(obj31) Then
-					Me.txtKnotenNummer.SetIndex(obj31, i)
-					AddHandler obj31.Enter, AddressOf txtKnotenNummer_Enter
-					AddHandler obj31.KeyPress, AddressOf txtKnotenNummer_KeyPress
-					AddHandler obj31.KeyDown, AddressOf txtKnotenNummer_KeyDown
-					AddHandler obj31.Leave, AddressOf txtKnotenNummer_Leave
+				oTxtKnotenNummer = CType(GetControlByName("_txtKnotenNummer_" & i, Me), TextBox)
+				If Not IsNothing(oTxtKnotenNummer) Then
+					Me.txtKnotenNummer.SetIndex(oTxtKnotenNummer, i)
+					AddHandler oTxtKnotenNummer.Enter, AddressOf txtKnotenNummer_Enter
+					AddHandler oTxtKnotenNummer.KeyPress, AddressOf txtKnotenNummer_KeyPress
+					AddHandler oTxtKnotenNummer.KeyDown, AddressOf txtKnotenNummer_KeyDown
+					AddHandler oTxtKnotenNummer.Leave, AddressOf txtKnotenNummer_Leave
 					i = CShort(i + 1)
 				Else
 					Exit Do
