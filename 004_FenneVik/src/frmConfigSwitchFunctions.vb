@@ -161,16 +161,16 @@ Partial Friend Class frmConfigSwitchFunctions
         Tag = CShort(25)
         'Alle Controls indizieren
 
-        Dim NextControl As CheckBox = Nothing
+        Dim oChkSwitchInvert As CheckBox = Nothing
         ' Controls are indexed _name_0, _name_1, … until the first missing number. A gap in the
         ' numbering ends the loop and leaves later controls unindexed and without handlers.
         Do
-            NextControl = CType(GetControlByName("_chkSwitchInvert_" & i, Me), CheckBox)
-            If IsNothing(NextControl) = False Then
+            oChkSwitchInvert = CType(GetControlByName("_chkSwitchInvert_" & i, Me), CheckBox)
+            If IsNothing(oChkSwitchInvert) = False Then
                 'Einstellung setzen
-                chkSwitchInvert.SetIndex(NextControl, i)
+                chkSwitchInvert.SetIndex(oChkSwitchInvert, i)
                 'Eventhandler setzen
-                AddHandler NextControl.CheckStateChanged, AddressOf chkSwitchInvert_CheckStateChanged
+                AddHandler oChkSwitchInvert.CheckStateChanged, AddressOf chkSwitchInvert_CheckStateChanged
                 i += 1
             Else
                 Exit Do
@@ -178,14 +178,14 @@ Partial Friend Class frmConfigSwitchFunctions
         Loop
 
         i = 0
-        Dim NextControl1 As ComboBox = Nothing
+        Dim oCmbSwitchInNum As ComboBox = Nothing
         Do
-            NextControl1 = CType(GetControlByName("_cmbSwitchInNum_" & i, Me), ComboBox)
-            If IsNothing(NextControl1) = False Then
+            oCmbSwitchInNum = CType(GetControlByName("_cmbSwitchInNum_" & i, Me), ComboBox)
+            If IsNothing(oCmbSwitchInNum) = False Then
                 'Einstellung setzen
-                cmbSwitchInNum.SetIndex(NextControl1, i)
+                cmbSwitchInNum.SetIndex(oCmbSwitchInNum, i)
                 'Eventhandler setzen
-                AddHandler NextControl1.SelectedIndexChanged, AddressOf cmbSwitchInNum_SelectedIndexChanged
+                AddHandler oCmbSwitchInNum.SelectedIndexChanged, AddressOf cmbSwitchInNum_SelectedIndexChanged
                 i += 1
             Else
                 Exit Do
@@ -193,12 +193,12 @@ Partial Friend Class frmConfigSwitchFunctions
         Loop
 
         i = 0
-        Dim NextControl2 As GroupBox = Nothing
+        Dim oFraSwitchFunction As GroupBox = Nothing
         Do
-            NextControl2 = CType(GetControlByName("_fraSwitchFunction_" & i, Me), GroupBox)
-            If IsNothing(NextControl2) = False Then
+            oFraSwitchFunction = CType(GetControlByName("_fraSwitchFunction_" & i, Me), GroupBox)
+            If IsNothing(oFraSwitchFunction) = False Then
                 'Einstellung setzen
-                fraSwitchFunction.SetIndex(NextControl2, i)
+                fraSwitchFunction.SetIndex(oFraSwitchFunction, i)
                 i += 1
             Else
                 Exit Do
@@ -206,12 +206,12 @@ Partial Friend Class frmConfigSwitchFunctions
         Loop
 
         i = 0
-        Dim NextControl3 As Label = Nothing
+        Dim oLblSensorValueUnit As Label = Nothing
         Do
-            NextControl3 = CType(GetControlByName("_lblSensorValueUnit_" & i, Me), Label)
-            If IsNothing(NextControl3) = False Then
+            oLblSensorValueUnit = CType(GetControlByName("_lblSensorValueUnit_" & i, Me), Label)
+            If IsNothing(oLblSensorValueUnit) = False Then
                 'Einstellung setzen
-                lblSensorValueUnit.SetIndex(NextControl3, i)
+                lblSensorValueUnit.SetIndex(oLblSensorValueUnit, i)
                 i += 1
             Else
                 Exit Do
@@ -219,12 +219,12 @@ Partial Friend Class frmConfigSwitchFunctions
         Loop
 
         i = 0
-        Dim NextControl4 As Label = Nothing
+        Dim oLblSwitchInNum As Label = Nothing
         Do
-            NextControl4 = CType(GetControlByName("_lblSwitchInNum_" & i, Me), Label)
-            If IsNothing(NextControl4) = False Then
+            oLblSwitchInNum = CType(GetControlByName("_lblSwitchInNum_" & i, Me), Label)
+            If IsNothing(oLblSwitchInNum) = False Then
                 'Einstellung setzen
-                lblSwitchInNum.SetIndex(NextControl4, i)
+                lblSwitchInNum.SetIndex(oLblSwitchInNum, i)
                 i += 1
             Else
                 Exit Do
@@ -232,14 +232,14 @@ Partial Friend Class frmConfigSwitchFunctions
         Loop
 
         i = 0
-        Dim NextControl5 As RadioButton = Nothing
+        Dim oOptStopImpOrSw As RadioButton = Nothing
         Do
-            NextControl5 = CType(GetControlByName("_optStopImpOrSw_" & i, Me), RadioButton)
-            If IsNothing(NextControl5) = False Then
+            oOptStopImpOrSw = CType(GetControlByName("_optStopImpOrSw_" & i, Me), RadioButton)
+            If IsNothing(oOptStopImpOrSw) = False Then
                 'Einstellung setzen
-                optStopImpOrSw.SetIndex(NextControl5, i)
+                optStopImpOrSw.SetIndex(oOptStopImpOrSw, i)
                 'Eventhandler setzen
-                AddHandler NextControl5.CheckedChanged, AddressOf optStopImpOrSw_CheckedChanged
+                AddHandler oOptStopImpOrSw.CheckedChanged, AddressOf optStopImpOrSw_CheckedChanged
                 i += 1
             Else
                 Exit Do
