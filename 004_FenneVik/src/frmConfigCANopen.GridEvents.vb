@@ -200,19 +200,19 @@ Partial Friend Class frmConfigCANopen
         Dim flxGrd As C1.Win.C1FlexGrid.C1FlexGrid = CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
         Dim ctrl As System.Windows.Forms.Control = flxGrd.Editor
         If e.Col = TPDOColsName.ID Then
-            Dim text As System.Windows.Forms.TextBox = CType(ctrl, System.Windows.Forms.TextBox)
+            Dim txtEditor As System.Windows.Forms.TextBox = CType(ctrl, System.Windows.Forms.TextBox)
             ' An empty context menu replaces the editor's standard right-click menu.
             Dim cm As New Windows.Forms.ContextMenu
-            text.ContextMenu = cm
+            txtEditor.ContextMenu = cm
         End If
     End Sub
     Private Sub FlxGrdRPDO_SetupEditor(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxGrdRPDO.SetupEditor
         Dim flxGrd As C1.Win.C1FlexGrid.C1FlexGrid = CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
         Dim ctrl As System.Windows.Forms.Control = flxGrd.Editor
         If e.Col = RPDOColsName.ID Or e.Col = RPDOColsName.EvtTim Then
-            Dim text As System.Windows.Forms.TextBox = CType(ctrl, System.Windows.Forms.TextBox)
+            Dim txtEditor As System.Windows.Forms.TextBox = CType(ctrl, System.Windows.Forms.TextBox)
             Dim cm As New Windows.Forms.ContextMenu
-            text.ContextMenu = cm
+            txtEditor.ContextMenu = cm
         End If
     End Sub
 #End Region
