@@ -121,17 +121,17 @@ Partial Friend Class frmDataLogger : Inherits HwParameters.BasicForm : Implement
     ''' is no snapshot record.
     ''' </summary>
     Private Function isAllowAddNewSnapshotRecord(oDataRecordsCheck As RecordsInfo) As Boolean
-        Dim num As Integer = 0, iMaxSizeSnapShot As Integer
+        Dim iFlashShares As Integer = 0, iMaxSizeSnapShot As Integer
         ' The + 1 counts the snapshot record that is not yet in the set, so the trial sizes
         ' reflect the layout after adding it.
-        num = oDataRecordsCheck.ToArray.Where(Function(num1 As IDataRecord)
-                                                  Return GetValueOfBits(num1.iBitsConf, eBitsConfiguration.TypeMemory) = 1
+        iFlashShares = oDataRecordsCheck.ToArray.Where(Function(oRec As IDataRecord)
+                                                  Return GetValueOfBits(oRec.iBitsConf, eBitsConfiguration.TypeMemory) = 1
                                               End Function).Count + 1
         ' Flash is split evenly between the records stored in flash plus the one about to be
         ' added, then rounded down to whole segments. Example: 65536 bytes of flash, segment size
         ' 4096 and two flash records give 65536 / 3 = 21845.33, which is 5 segments, so 20480
         ' bytes per snapshot.
-        iMaxSizeSnapShot = CInt(((oDataLoggerInfo.iSizeOfFlash / num) \ oDataLoggerInfo.iSizeSegmOfFlash) * oDataLoggerInfo.iSizeSegmOfFlash)
+        iMaxSizeSnapShot = CInt(((oDataLoggerInfo.iSizeOfFlash / iFlashShares) \ oDataLoggerInfo.iSizeSegmOfFlash) * oDataLoggerInfo.iSizeSegmOfFlash)
 
         Dim oRecInfo As RecordsInfo = DirectCast(oDataRecordsCheck.Clone, RecordsInfo)
         For Each oDataInfo As RecordInfo In oRecInfo
