@@ -234,7 +234,7 @@ Partial Friend Class frmDataLogger
             If WaitForBytes(iDataLen, fGlobalTimeout) Then
                 ' TypeOfRecord 1 reply: byte msec, word cycles, word events, byte version. Other
                 ' types send only byte msec and word cycles.
-                If GetValueOfBits(oRecordInfo.iBitsConf, eBitsConfiguration.TypeOfRecord) = 1 Then
+                If GetValueOfBits(oRecordInfo.iBitsConf, eBitsConfiguration.TypeOfRecord) = eTypeOfRecord.Snapshots Then
                     iCountRepeatMsec = ReadByte()
                     iCountRepeatCycles = ReadWord()
                     iRepeatEvents = ReadWord()
@@ -278,7 +278,7 @@ Partial Friend Class frmDataLogger
                 ' depend on which subcommand was sent.
                 Select Case oDataLoggerInfo.iVersOfProtocol
                     Case Is > 2
-                        If GetValueOfBits(oRecordInfo.iBitsConf, eBitsConfiguration.TypeOfRecord) = 1 Then
+                        If GetValueOfBits(oRecordInfo.iBitsConf, eBitsConfiguration.TypeOfRecord) = eTypeOfRecord.Snapshots Then
                             iCountRepeatMsec = ReadWord()
                             iCountRepeatCycles = ReadWord()
                             iRepeatEvents = ReadByte()
@@ -290,7 +290,7 @@ Partial Friend Class frmDataLogger
                             Return New Tuple(Of Integer, Integer, Integer)(iCountRepeatMsec, 0, 0)
                         End If
                     Case Is > 0
-                        If GetValueOfBits(oRecordInfo.iBitsConf, eBitsConfiguration.TypeOfRecord) = 1 Then
+                        If GetValueOfBits(oRecordInfo.iBitsConf, eBitsConfiguration.TypeOfRecord) = eTypeOfRecord.Snapshots Then
                             iCountRepeatMsec = ReadByte()
                             iCountRepeatCycles = ReadWord()
                             iRepeatEvents = ReadByte()

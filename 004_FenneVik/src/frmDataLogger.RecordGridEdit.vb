@@ -10,7 +10,7 @@ Partial Friend Class frmDataLogger : Inherits HwParameters.BasicForm : Implement
             FlxRecordInfo.Cols(1).ComboList = Join(DatalogerSettings.GetTextinArray(), "|")
             If e.Col = 1 Then
                 If oDataLoggerInfo.iSizeOfRam = 0 And oDataRecordsNew IsNot Nothing AndAlso oDataRecordsNew.Length > 0 Then
-                    Dim iNumOfSnapShots = oDataRecordsNew.oDataRecords.Count(Function(x) GetValueOfBits(x.iBitsConf, eBitsConfiguration.TypeOfRecord) = 1)
+                    Dim iNumOfSnapShots = oDataRecordsNew.oDataRecords.Count(Function(x) GetValueOfBits(x.iBitsConf, eBitsConfiguration.TypeOfRecord) = eTypeOfRecord.Snapshots)
                     ' A missing record for this row means a new record is being started. It is
                     ' only allowed if the existing snapshot records would still fit once flash is
                     ' shared with it.
@@ -67,7 +67,7 @@ Partial Friend Class frmDataLogger : Inherits HwParameters.BasicForm : Implement
                     If oDataLoggerInfo.iVersOfProtocol > 0 Then
                         '–> Protokollversion 1 ist nur vorhanden bei neuem USB Model (DRs 5 -/6.xxx)
                         Dim bCheck As Boolean = False
-                        Dim iCountOfSnapShotRec As Integer = oDataRecordsNew.oDataRecords.Count(Function(x) GetValueOfBits(x.iBitsConf, eBitsConfiguration.TypeOfRecord) = 1)
+                        Dim iCountOfSnapShotRec As Integer = oDataRecordsNew.oDataRecords.Count(Function(x) GetValueOfBits(x.iBitsConf, eBitsConfiguration.TypeOfRecord) = eTypeOfRecord.Snapshots)
 
                         ' More snapshot records than the device allows, or already at the limit
                         ' while this record's type bits are 0 or 2, removes SnapShot from the
@@ -125,7 +125,7 @@ Partial Friend Class frmDataLogger : Inherits HwParameters.BasicForm : Implement
         ' The + 1 counts the snapshot record that is not yet in the set, so the trial sizes
         ' reflect the layout after adding it.
         iFlashShares = oDataRecordsCheck.ToArray.Where(Function(oRec As IDataRecord)
-                                                  Return GetValueOfBits(oRec.iBitsConf, eBitsConfiguration.TypeMemory) = 1
+                                                  Return GetValueOfBits(oRec.iBitsConf, eBitsConfiguration.TypeMemory) = eTypeMemory.Flash
                                               End Function).Count + 1
         ' Flash is split evenly between the records stored in flash plus the one about to be
         ' added, then rounded down to whole segments. Example: 65536 bytes of flash, segment size
@@ -135,7 +135,7 @@ Partial Friend Class frmDataLogger : Inherits HwParameters.BasicForm : Implement
 
         Dim oRecInfo As RecordsInfo = DirectCast(oDataRecordsCheck.Clone, RecordsInfo)
         For Each oDataInfo As RecordInfo In oRecInfo
-            If GetValueOfBits(oDataInfo, eBitsConfiguration.TypeOfRecord) = 1 Then
+            If GetValueOfBits(oDataInfo, eBitsConfiguration.TypeOfRecord) = eTypeOfRecord.Snapshots Then
                 oDataInfo.iRecordSize = iMaxSizeSnapShot
                 If CheckSetSnapshotsConfig(oDataInfo, eSnapshotCalc.eSnapshotsSizeMinMax, False) = False Then
                     Return False

@@ -625,7 +625,7 @@ Partial Friend Class frmDataLogger
                 End If
 
                 If oDataLoggerInfo.iVersOfProtocol > 0 Then
-                    If GetValueOfBits(element, eBitsConfiguration.TypeOfRecord) = 1 Then 'Record type BG
+                    If GetValueOfBits(element, eBitsConfiguration.TypeOfRecord) = eTypeOfRecord.Snapshots Then 'Record type BG
                         If element.ConditionsCount = 0 Then
                             FlxRecordInfo.SetCellStyle(element.idRecord, RecPos.CondCount, FlxRecordInfo.Styles(System.Enum.GetName(GetType(UserStyles), UserStyles.ErrorValue)))
                             bRet = True

@@ -154,7 +154,7 @@ Partial Friend Class frmDataLogger
 
                         If GetValueOfBits(RecInfo.iBitsConf, eBitsConfiguration.TypeOfRecord) = eTypeOfRecord.Snapshots Then
                             If oDataLoggerInfo.iSizeOfFlash = 0 Then Throw New ArgumentException
-                            If GetValueOfBits(RecInfo.iBitsConf, eBitsConfiguration.TypeMemory) = 0 Then Throw New ArgumentException
+                            If GetValueOfBits(RecInfo.iBitsConf, eBitsConfiguration.TypeMemory) = eTypeMemory.RAM Then Throw New ArgumentException
                             If DatalogerSettings.isTimeSpanLess(RecInfo.iTimeSpan, RecInfo.iTimeUnit, oDataLoggerInfo.iAllowIndexOfTimespan) Then Throw New ArgumentException
                             ' A span above 60 seconds is reported as faulty data, while a span
                             ' below the device minimum is reported as a device mismatch.
