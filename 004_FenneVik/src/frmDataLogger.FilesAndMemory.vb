@@ -15,7 +15,7 @@ Partial Friend Class frmDataLogger
     Private Function GetExportFileName() As eExportFileFormat
 
         Dim eExportFile As eExportFileFormat
-        Dim t As New DummyForm
+        Dim dummy As New DummyForm
         Dim dlg As New SaveFileDialog
 
         Try
@@ -51,9 +51,9 @@ Partial Friend Class frmDataLogger
 
                 .Title = sLanguage(1683)
 
-                If .ShowDialog(CMDialog.LoadiniDialog(t, .Title)) = DialogResult.OK Then
+                If .ShowDialog(CMDialog.LoadiniDialog(dummy, .Title)) = DialogResult.OK Then
 
-                    CMDialog.SaveiniDialog(t)
+                    CMDialog.SaveiniDialog(dummy)
 
                     ' Each format keeps its own last-used file in sFileDlg: 24 for dcfg, 29 for
                     ' xml, 20 for cfgc. The dialog always opens from slot 20.
@@ -79,11 +79,11 @@ Partial Friend Class frmDataLogger
                         eExportFile = eExportFileFormat.cfgc
                     Else
                         ' Any other extension, a cancel or an exception returns unknown.
-                        CMDialog.SaveiniDialog(t)
+                        CMDialog.SaveiniDialog(dummy)
                         eExportFile = eExportFileFormat.unknown
                     End If
                 Else
-                    CMDialog.SaveiniDialog(t)
+                    CMDialog.SaveiniDialog(dummy)
                     eExportFile = eExportFileFormat.unknown
                 End If
 
@@ -101,7 +101,7 @@ Partial Friend Class frmDataLogger
 
 
         Dim eImportFile As eImportFileFormat
-        Dim t As New DummyForm
+        Dim dummy As New DummyForm
         Dim dlg As New OpenFileDialog
 
         Try
@@ -122,9 +122,9 @@ Partial Friend Class frmDataLogger
 
                 .Title = sLanguage(1683)
 
-                If .ShowDialog(CMDialog.LoadiniDialog(t, .Title)) = DialogResult.OK Then
+                If .ShowDialog(CMDialog.LoadiniDialog(dummy, .Title)) = DialogResult.OK Then
 
-                    CMDialog.SaveiniDialog(t)
+                    CMDialog.SaveiniDialog(dummy)
 
                     ' The extension must match the enum member name exactly, with a leading dot,
                     ' for example ".cfgc".
@@ -144,7 +144,7 @@ Partial Friend Class frmDataLogger
                     End If
                 Else
 
-                    CMDialog.SaveiniDialog(t)
+                    CMDialog.SaveiniDialog(dummy)
 
                     eImportFile = eImportFileFormat.unknown
                 End If
