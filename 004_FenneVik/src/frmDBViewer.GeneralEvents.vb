@@ -299,7 +299,7 @@ Partial Class frmDBViewer
 
 	Private Sub mnuSaveSection_Click(sender As Object, e As EventArgs) Handles mnuSaveSection.Click, mnuSaveSectionRange.Click
 
-		Dim sbutton As New DummyForm
+		Dim dummy As New DummyForm
 		Dim SaveFileDialog1 As New SaveFileDialog 'pbSaveToFile
 		With SaveFileDialog1
 
@@ -312,8 +312,8 @@ Partial Class frmDBViewer
 			.CheckPathExists = True
 			.CheckFileExists = False
 			.OverwritePrompt = False
-			Dim resultDlg As DialogResult = .ShowDialog(LoadiniDialog(sbutton, .Title))
-			SaveiniDialog(sbutton)
+			Dim resultDlg As DialogResult = .ShowDialog(LoadiniDialog(dummy, .Title))
+			SaveiniDialog(dummy)
 			If resultDlg = Windows.Forms.DialogResult.OK Then
 				Definitionen.sFileDlg(31).sPath = GetPath(.FileName)
 				Definitionen.sFileDlg(31).sFileName = GetFilename(.FileName)
