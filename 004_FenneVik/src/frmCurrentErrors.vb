@@ -254,16 +254,16 @@ Friend Class frmCurrentErrors
     End Sub
 
     Public Sub SetLanguageText()
-        Dim ttt As FontStyle
+        Dim eStyle As FontStyle
 
         ' Gemeinsame Schrift setzen.
         Call SetFormFont(Me, "")
 
-        ttt = GetFontStyle(sFont.bBold, sFont.bItalic, False, False)
-        Me.flxGrgCurrentErrors.Font = New Font(sFont.sName, sFont.wSize, ttt, GraphicsUnit.Point)
+        eStyle = GetFontStyle(sFont.bBold, sFont.bItalic, False, False)
+        Me.flxGrgCurrentErrors.Font = New Font(sFont.sName, sFont.wSize, eStyle, GraphicsUnit.Point)
 
-        ttt = GetFontStyle(sFont.bBold, sFont.bItalic, False, False)
-        Me.flxGrdCurrentErrorsTime.Font = New Font(sFont.sName, sFont.wSize, ttt, GraphicsUnit.Point)
+        eStyle = GetFontStyle(sFont.bBold, sFont.bItalic, False, False)
+        Me.flxGrdCurrentErrorsTime.Font = New Font(sFont.sName, sFont.wSize, eStyle, GraphicsUnit.Point)
 
 		Me.Text = sLanguage(298)
 		cmdClearErrors.Text = sLanguage(129)
