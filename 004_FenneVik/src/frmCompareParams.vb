@@ -44,16 +44,16 @@ Friend Class frmCompareParams
     Private Sub PrintParams()
         Dim rptDoc As New C1.C1Preview.C1PrintDocument
 
-        Dim d As Boolean
+        Dim bNormalTimeout As Boolean
         Dim objPrintPreview As frmPrint
-        ' d is False on the first call and True on the second, so the report is rendered between
-        ' the two calls.
-        Call CommChangeTimeOut(d)
+        ' bNormalTimeout is False on the first call and True on the second, so the report is
+        ' rendered between the two calls.
+        Call CommChangeTimeOut(bNormalTimeout)
 
         Call RenderReport(New System.Drawing.Printing.PrinterSettings, rptDoc)
 
-        d = True
-        Call CommChangeTimeOut(d)
+        bNormalTimeout = True
+        Call CommChangeTimeOut(bNormalTimeout)
         objPrintPreview = New frmPrint(rptDoc, 0, 3)
         Call ShowModalWindow(objPrintPreview)
 
