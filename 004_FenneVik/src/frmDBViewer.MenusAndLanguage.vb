@@ -708,9 +708,9 @@ Partial Friend Class frmDBViewer
 
                 Dim c As Integer
                 Dim i As Integer
-                Dim i2 As Integer
-                Dim i3 As Integer
-                Dim i4 As Integer
+                Dim lRecordTo As Integer
+                Dim lParamFrom As Integer
+                Dim lParamTo As Integer
                 Dim bGroupDBValues As Boolean         'to define id update for none group , one group or all groups
                 Dim dicData As Dictionary(Of String, Object)
 
@@ -797,16 +797,16 @@ Partial Friend Class frmDBViewer
                     ' Group mode walks every recording from 1 to lRecordCount, skipping those not
                     ' used for grouping. Single mode touches only lRecordIndex.
                     i = 1
-                    i2 = lRecordCount
+                    lRecordTo = lRecordCount
 
                 Else
 
                     i = lRecordIndex
-                    i2 = lRecordIndex
+                    lRecordTo = lRecordIndex
 
                 End If
 
-                For c = i To i2
+                For c = i To lRecordTo
 
                     If Not bGroupDBValues OrElse (sRecordInfo(c).bUseForGrouping) Then
 
@@ -817,19 +817,19 @@ Partial Friend Class frmDBViewer
                             ' lParamsStart 40 and lParamsCount 10 give entries 40 to 49. In single
                             ' mode the slice starts at 0. With lParamsCount 0 the inner loop does
                             ' not run.
-                            i3 = sRecordInfo(c).lParamsStart
-                            i4 = sRecordInfo(c).lParamsStart + sRecordInfo(c).lParamsCount - 1
+                            lParamFrom = sRecordInfo(c).lParamsStart
+                            lParamTo = sRecordInfo(c).lParamsStart + sRecordInfo(c).lParamsCount - 1
 
                         Else
 
-                            i3 = 0 'start
-                            i4 = sRecordInfo(c).lParamsCount - 1 'stop
+                            lParamFrom = 0 'start
+                            lParamTo = sRecordInfo(c).lParamsCount - 1 'stop
 
                         End If
 
                         ' i is reused as the inner counter. The outer For has already taken its
                         ' bounds, so this does not change the range of c.
-                        For i = i3 To i4
+                        For i = lParamFrom To lParamTo
 
                             dicData = New Dictionary(Of String, Object) From {{"@Visible", sGraph(i).bVisible},
                                                                               {"@Inverted", sGraph(i).bSeriesInverted},
