@@ -316,7 +316,7 @@ Partial Friend Class frmDBViewer
                                         Dim lSeriesIndex As Integer
                                         Dim lRow As Integer
                                         Dim bMouseOverSerie As Boolean
-                                        Dim r1 As LineSeriesValueSolveResult
+                                        Dim oSolveResult As LineSeriesValueSolveResult
 
 
                                         ' Rows above lRowOffset and rows without UserData are not
@@ -336,12 +336,12 @@ Partial Friend Class frmDBViewer
                                                         If .bVisible AndAlso (Me.Tag = 54S OrElse .lNumber > 0) Then
                                                             If Not bXYChartMode Then
                                                                 '1. Get and show the timeSeries value for each serie: Standard analogue CChart, repetitive series
-                                                                r1 = lnChartMain.ViewXY.PointLineSeries(lSeriesIndex).SolveYValueAtXValue(fNewValue)
+                                                                oSolveResult = lnChartMain.ViewXY.PointLineSeries(lSeriesIndex).SolveYValueAtXValue(fNewValue)
 
-                                                                If r1.SolveStatus = LineSeriesSolveStatus.OK Then
+                                                                If oSolveResult.SolveStatus = LineSeriesSolveStatus.OK Then
                                                                     ' The solver can return a Y span at one X value; the
                                                                     ' midpoint of that span is shown.
-                                                                    fNewYValue = (r1.YMax + r1.YMin) / 2 '=Y-Value
+                                                                    fNewYValue = (oSolveResult.YMax + oSolveResult.YMin) / 2 '=Y-Value
 
                                                                     'We found a valid chartValue, But if the curveViewmode offset is enabled, we have To subtract this value
                                                                     'originally added in the filling routine first Be carefull at the zooming routine -> handeled there
