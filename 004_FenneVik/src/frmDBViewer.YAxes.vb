@@ -199,9 +199,9 @@ Partial Friend Class frmDBViewer
                         ' Two hidden markers follow the cursor coordinates. SeriesEventMarkers(0)
                         ' is the small white arrow and SeriesEventMarkers(1) is the larger red
                         ' one. That order is fixed by the two Add calls.
-                        Dim ps1 As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(Series2)
+                        Dim oWhiteArrow As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(Series2)
 
-                        With ps1
+                        With oWhiteArrow
                             .Label.Visible = False
                             .HorizontalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerHorizontalPosition.CursorCoordinateY
                             .VerticalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerVerticalPosition.CursorCoordinateX
@@ -217,11 +217,11 @@ Partial Friend Class frmDBViewer
                             End With
                         End With
 
-                        Series2.SeriesEventMarkers.Add(ps1)
+                        Series2.SeriesEventMarkers.Add(oWhiteArrow)
 
-                        Dim ps2 As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(Series2)
+                        Dim oRedArrow As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(Series2)
 
-                        With ps2
+                        With oRedArrow
                             .Label.Visible = False
                             .HorizontalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerHorizontalPosition.CursorCoordinateY
                             .VerticalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerVerticalPosition.CursorCoordinateX
@@ -238,7 +238,7 @@ Partial Friend Class frmDBViewer
                             End With
                         End With
 
-                        Series2.SeriesEventMarkers.Add(ps2)
+                        Series2.SeriesEventMarkers.Add(oRedArrow)
 
                         ChartName.ViewXY.FreeformPointLineSeries.Add(Series2)
 
