@@ -73,23 +73,23 @@ Partial Friend Class frmDBViewer
             If I <= lParamsCount Then
                 If Not XYChartMode Then
 
-                    Dim Series2 As New LightningChartLib.WinForms.Charting.SeriesXY.PointLineSeries(ChartName.ViewXY, _
+                    Dim oSeries As New LightningChartLib.WinForms.Charting.SeriesXY.PointLineSeries(ChartName.ViewXY, _
                         ChartName.ViewXY.XAxes(0), ChartName.ViewXY.YAxes(I))
-                    Series2.Title.Visible = False
-                    Series2.ShowInLegendBox = False
-                    Series2.LineStyle.AntiAliasing = LightningChartLib.WinForms.Charting.LineAntialias.Normal
+                    oSeries.Title.Visible = False
+                    oSeries.ShowInLegendBox = False
+                    oSeries.LineStyle.AntiAliasing = LightningChartLib.WinForms.Charting.LineAntialias.Normal
 
                     ' The overview chart and the helper series on axis lParamsCount do not react
                     ' to the mouse.
                     If ChartName.Name = "lnChartRange" Or I = lParamsCount Then
-                        Series2.AllowUserInteraction = False
+                        oSeries.AllowUserInteraction = False
                     Else
-                        Series2.AllowUserInteraction = True
+                        oSeries.AllowUserInteraction = True
                     End If
 
-                    Series2.DataBreaking.Enabled = True
-                    Series2.LimitYToStackSegment = True
-                    Series2.ScrollingStabilizing = True
+                    oSeries.DataBreaking.Enabled = True
+                    oSeries.LimitYToStackSegment = True
+                    oSeries.ScrollingStabilizing = True
 
                     ' Here PointLineSeries(I) is parameter I. After the loop, positions
                     ' lParamsCount and lParamsCount + 1 hold the two helper series.
@@ -99,28 +99,28 @@ Partial Friend Class frmDBViewer
                         ' draws width 1.
                         If sGraph(I).bSeriesHighLight = True And ChartName.Name <> _
                             "lnChartRange" Then
-                            Series2.LineStyle.Width = 3
+                            oSeries.LineStyle.Width = 3
                         Else
-                            Series2.LineStyle.Width = 1
+                            oSeries.LineStyle.Width = 1
                         End If
 
                         If sGraph(I).bVisible Then
-                            Series2.Visible = True
+                            oSeries.Visible = True
                         Else
-                            Series2.Visible = False
+                            oSeries.Visible = False
                         End If
 
-                        ChartName.ViewXY.PointLineSeries.Add(Series2)
+                        ChartName.ViewXY.PointLineSeries.Add(oSeries)
 
                     Else
 
                         ' The helper series start hidden and dotted. They are not clipped to their
                         ' stack segment.
-                        Series2.LineStyle.Pattern = LightningChartLib.WinForms.Charting.LinePattern.Dot
-                        Series2.LineStyle.Width = 1
-                        Series2.Visible = False
-                        Series2.LimitYToStackSegment = False
-                        ChartName.ViewXY.PointLineSeries.Add(Series2)
+                        oSeries.LineStyle.Pattern = LightningChartLib.WinForms.Charting.LinePattern.Dot
+                        oSeries.LineStyle.Width = 1
+                        oSeries.Visible = False
+                        oSeries.LimitYToStackSegment = False
+                        ChartName.ViewXY.PointLineSeries.Add(oSeries)
 
                         Dim Series3 As New LightningChartLib.WinForms.Charting.SeriesXY.PointLineSeries(ChartName.ViewXY, _
                             ChartName.ViewXY.XAxes(0), ChartName.ViewXY.YAxes(I))
@@ -150,29 +150,29 @@ Partial Friend Class frmDBViewer
 
                     If I < lParamsCount Then
 
-                        Dim Series2 As New LightningChartLib.WinForms.Charting.SeriesXY.FreeformPointLineSeries(ChartName.ViewXY, _
+                        Dim oSeries As New LightningChartLib.WinForms.Charting.SeriesXY.FreeformPointLineSeries(ChartName.ViewXY, _
                             ChartName.ViewXY.XAxes(0), ChartName.ViewXY.YAxes(I))
-                        Series2.Title.Visible = False
-                        Series2.ShowInLegendBox = False
-                        Series2.LineStyle.AntiAliasing = LightningChartLib.WinForms.Charting.LineAntialias.Normal
+                        oSeries.Title.Visible = False
+                        oSeries.ShowInLegendBox = False
+                        oSeries.LineStyle.AntiAliasing = LightningChartLib.WinForms.Charting.LineAntialias.Normal
 
-                        Series2.AllowUserInteraction = True
+                        oSeries.AllowUserInteraction = True
 
-                        Series2.DataBreaking.Enabled = True
-                        Series2.LimitYToStackSegment = True
-                        Series2.LineStyle.Pattern = LightningChartLib.WinForms.Charting.LinePattern.Solid
-                        Series2.CursorTrackEnabled = False
+                        oSeries.DataBreaking.Enabled = True
+                        oSeries.LimitYToStackSegment = True
+                        oSeries.LineStyle.Pattern = LightningChartLib.WinForms.Charting.LinePattern.Solid
+                        oSeries.CursorTrackEnabled = False
 
                         ' True draws points only, False draws lines only.
                         If bPointsOrLines Then
-                            Series2.PointsVisible = True
-                            Series2.LineVisible = False
+                            oSeries.PointsVisible = True
+                            oSeries.LineVisible = False
                         Else
-                            Series2.PointsVisible = False
-                            Series2.LineVisible = True
+                            oSeries.PointsVisible = False
+                            oSeries.LineVisible = True
                         End If
 
-                        With Series2.PointStyle
+                        With oSeries.PointStyle
                             .Antialiasing = True
                             .Shape = LightningChartLib.WinForms.Charting.Shape.RoundRectangle
                             .BorderWidth = 0
@@ -181,25 +181,25 @@ Partial Friend Class frmDBViewer
                         End With
 
                         If sGraph(I).bSeriesHighLight = True Then
-                            Series2.LineStyle.Width = 3
-                            Series2.PointStyle.Width = 3
-                            Series2.PointStyle.Height = 3
+                            oSeries.LineStyle.Width = 3
+                            oSeries.PointStyle.Width = 3
+                            oSeries.PointStyle.Height = 3
                         Else
-                            Series2.LineStyle.Width = 1
-                            Series2.PointStyle.Width = 1
-                            Series2.PointStyle.Height = 1
+                            oSeries.LineStyle.Width = 1
+                            oSeries.PointStyle.Width = 1
+                            oSeries.PointStyle.Height = 1
                         End If
 
                         If sGraph(I).bVisible Then
-                            Series2.Visible = True
+                            oSeries.Visible = True
                         Else
-                            Series2.Visible = False
+                            oSeries.Visible = False
                         End If
 
                         ' Two hidden markers follow the cursor coordinates. SeriesEventMarkers(0)
                         ' is the small white arrow and SeriesEventMarkers(1) is the larger red
                         ' one. That order is fixed by the two Add calls.
-                        Dim oWhiteArrow As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(Series2)
+                        Dim oWhiteArrow As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(oSeries)
 
                         With oWhiteArrow
                             .Label.Visible = False
@@ -217,9 +217,9 @@ Partial Friend Class frmDBViewer
                             End With
                         End With
 
-                        Series2.SeriesEventMarkers.Add(oWhiteArrow)
+                        oSeries.SeriesEventMarkers.Add(oWhiteArrow)
 
-                        Dim oRedArrow As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(Series2)
+                        Dim oRedArrow As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(oSeries)
 
                         With oRedArrow
                             .Label.Visible = False
@@ -238,9 +238,9 @@ Partial Friend Class frmDBViewer
                             End With
                         End With
 
-                        Series2.SeriesEventMarkers.Add(oRedArrow)
+                        oSeries.SeriesEventMarkers.Add(oRedArrow)
 
-                        ChartName.ViewXY.FreeformPointLineSeries.Add(Series2)
+                        ChartName.ViewXY.FreeformPointLineSeries.Add(oSeries)
 
                     End If
 
