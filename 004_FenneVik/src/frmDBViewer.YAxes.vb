@@ -122,27 +122,27 @@ Partial Friend Class frmDBViewer
                         oSeries.LimitYToStackSegment = False
                         ChartName.ViewXY.PointLineSeries.Add(oSeries)
 
-                        Dim Series3 As New LightningChartLib.WinForms.Charting.SeriesXY.PointLineSeries(ChartName.ViewXY, _
+                        Dim oSecondHelperSeries As New LightningChartLib.WinForms.Charting.SeriesXY.PointLineSeries(ChartName.ViewXY, _
                             ChartName.ViewXY.XAxes(0), ChartName.ViewXY.YAxes(I))
-                        Series3.Title.Visible = False
-                        Series3.ShowInLegendBox = False
-                        Series3.LineStyle.AntiAliasing = LightningChartLib.WinForms.Charting.LineAntialias.Normal
+                        oSecondHelperSeries.Title.Visible = False
+                        oSecondHelperSeries.ShowInLegendBox = False
+                        oSecondHelperSeries.LineStyle.AntiAliasing = LightningChartLib.WinForms.Charting.LineAntialias.Normal
 
                         If ChartName.Name = "lnChartRange" Or I = lParamsCount Then
-                            Series3.AllowUserInteraction = False
+                            oSecondHelperSeries.AllowUserInteraction = False
                         Else
-                            Series3.AllowUserInteraction = True
+                            oSecondHelperSeries.AllowUserInteraction = True
                         End If
 
-                        Series3.DataBreaking.Enabled = True
-                        Series3.LimitYToStackSegment = True
-                        Series3.ScrollingStabilizing = True
+                        oSecondHelperSeries.DataBreaking.Enabled = True
+                        oSecondHelperSeries.LimitYToStackSegment = True
+                        oSecondHelperSeries.ScrollingStabilizing = True
 
-                        Series3.LineStyle.Pattern = LightningChartLib.WinForms.Charting.LinePattern.Dot
-                        Series3.LineStyle.Width = 1
-                        Series3.Visible = False
-                        Series3.LimitYToStackSegment = False
-                        ChartName.ViewXY.PointLineSeries.Add(Series3)
+                        oSecondHelperSeries.LineStyle.Pattern = LightningChartLib.WinForms.Charting.LinePattern.Dot
+                        oSecondHelperSeries.LineStyle.Width = 1
+                        oSecondHelperSeries.Visible = False
+                        oSecondHelperSeries.LimitYToStackSegment = False
+                        ChartName.ViewXY.PointLineSeries.Add(oSecondHelperSeries)
 
                     End If
 
