@@ -183,8 +183,8 @@ Partial Friend Class frmCrankSpeed
 		Try
 			
 			Dim frmDummy As New DummyForm
-			Dim OpenDialog1 As New System.Windows.Forms.SaveFileDialog
-			With OpenDialog1
+			Dim dlgSave As New System.Windows.Forms.SaveFileDialog
+			With dlgSave
 				.FileName = sFileDlg(8).sFileName
 				.InitialDirectory = sFileDlg(8).sPath
 				
