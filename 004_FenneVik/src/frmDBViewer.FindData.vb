@@ -14,8 +14,8 @@ Partial Friend Class frmDBViewer
     Private Sub mnuFindData_Click(sender As Object, e As EventArgs) Handles mnuFindDataMin.DropDownOpening, mnuFindDataMax.DropDownOpening
         Dim lSeriesNo As Integer = CInt(flxParams.Rows(flxParams.RowSel).UserData)
         Dim sDateTime As String
-        Dim sDateAndTimeStamp1 As Date
-        Dim sDateAndTimeStamp2 As Date
+        Dim sRangeStart As Date
+        Dim sRangeEnd As Date
         Dim sDateTimeFormat As String
 
         Dim lCount As Integer = 0
@@ -38,20 +38,20 @@ Partial Friend Class frmDBViewer
         For Each sIDRange As sIDRangeStruct In sIDRanges
 
             If bRealDateOrTimeBase Then
-                sDateAndTimeStamp1 = Date.FromOADate(sIDRange.fStartRealDate)
-                sDateAndTimeStamp2 = Date.FromOADate(sIDRange.fEndRealDate)
+                sRangeStart = Date.FromOADate(sIDRange.fStartRealDate)
+                sRangeEnd = Date.FromOADate(sIDRange.fEndRealDate)
                 ' When both ends fall on the same calendar day, only the time with milliseconds is
                 ' shown; otherwise the date is included too. With "HH:mm:ss" and "." this gives
                 ' 14:03:07.250.
-                If sDateAndTimeStamp1.Day = sDateAndTimeStamp2.Day AndAlso sDateAndTimeStamp1.Month = sDateAndTimeStamp2.Month AndAlso sDateAndTimeStamp1.Year = sDateAndTimeStamp2.Year Then
+                If sRangeStart.Day = sRangeEnd.Day AndAlso sRangeStart.Month = sRangeEnd.Month AndAlso sRangeStart.Year = sRangeEnd.Year Then
                     sDateTimeFormat = CultureInfo.CurrentCulture.DateTimeFormat.LongTimePattern & String.Format("{0}fff", NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                 Else
                     sDateTimeFormat = CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern & " " & CultureInfo.CurrentCulture.DateTimeFormat.LongTimePattern & String.Format("{0}fff", NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
                 End If
-                sDateTime = sDateAndTimeStamp1.ToString(sDateTimeFormat)
+                sDateTime = sRangeStart.ToString(sDateTimeFormat)
                 ' A single-point range shows one time instead of "x to x".
                 If sIDRange.lStartID <> sIDRange.lEndID Then
-                    sDateTime &= " to " & sDateAndTimeStamp2.ToString(sDateTimeFormat)
+                    sDateTime &= " to " & sRangeEnd.ToString(sDateTimeFormat)
                 End If
             Else
                 ' Relative stamps are divided by fTimeBaseFactor, the same factor used to place
@@ -129,7 +129,7 @@ Partial Friend Class frmDBViewer
     ''' </summary>
     Private Sub AddEventMarker(ByRef ChartName As LightningChart, ByVal lSeriesNo As Integer, ByVal sText As String, ByVal fXPos As Double, ByVal fYPos As Double)
         'event marker
-        Dim EventMarker1 As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)))
+        Dim oMarker As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)))
         Dim fPrintOutputScaleFactor As Double
 
         ' The print chart gets 2.5 times the screen size and the range chart half of it. The label
@@ -143,32 +143,32 @@ Partial Friend Class frmDBViewer
                 fPrintOutputScaleFactor = 1
         End Select
 
-        EventMarker1.Label.Font = New Font(sDesktopFont.sName, CSng(fPrintOutputScaleFactor * 8), FontStyle.Regular, GraphicsUnit.Point, sDesktopFont.cCharset, True)
+        oMarker.Label.Font = New Font(sDesktopFont.sName, CSng(fPrintOutputScaleFactor * 8), FontStyle.Regular, GraphicsUnit.Point, sDesktopFont.cCharset, True)
 
         'text color as graph color
-        EventMarker1.Label.Color = ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).LineStyle.Color
+        oMarker.Label.Color = ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).LineStyle.Color
 
-        EventMarker1.Label.Text = sText
-        EventMarker1.Label.HorizontalAlign = LightningChartLib.WinForms.Charting.AlignmentHorizontal.Right
-        EventMarker1.Label.VerticalAlign = LightningChartLib.WinForms.Charting.AlignmentVertical.Bottom
+        oMarker.Label.Text = sText
+        oMarker.Label.HorizontalAlign = LightningChartLib.WinForms.Charting.AlignmentHorizontal.Right
+        oMarker.Label.VerticalAlign = LightningChartLib.WinForms.Charting.AlignmentVertical.Bottom
 
-        EventMarker1.ClipInsideGraph = True
-        EventMarker1.XValue = fXPos
-        EventMarker1.YValue = fYPos
+        oMarker.ClipInsideGraph = True
+        oMarker.XValue = fXPos
+        oMarker.YValue = fYPos
 
         ' Define position of the event marker to be above the point data.
-        EventMarker1.HorizontalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerHorizontalPosition.LeftOfData
-        EventMarker1.VerticalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerVerticalPosition.AboveData
+        oMarker.HorizontalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerHorizontalPosition.LeftOfData
+        oMarker.VerticalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerVerticalPosition.AboveData
 
         ' Customize the marker symbol.
-        EventMarker1.Symbol.Color1 = ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).LineStyle.Color
-        EventMarker1.Symbol.Color2 = Color.Transparent
-        EventMarker1.Symbol.Width = 10 * fPrintOutputScaleFactor
+        oMarker.Symbol.Color1 = ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).LineStyle.Color
+        oMarker.Symbol.Color2 = Color.Transparent
+        oMarker.Symbol.Width = 10 * fPrintOutputScaleFactor
         'symbol height = width
-        EventMarker1.Symbol.Height = 10 * fPrintOutputScaleFactor
-        EventMarker1.Symbol.Shape = LightningChartLib.WinForms.Charting.SeriesMarkerPointShape.PointingRightDown
-        EventMarker1.Symbol.Angle = 45
-        ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).SeriesEventMarkers.Add(EventMarker1)
+        oMarker.Symbol.Height = 10 * fPrintOutputScaleFactor
+        oMarker.Symbol.Shape = LightningChartLib.WinForms.Charting.SeriesMarkerPointShape.PointingRightDown
+        oMarker.Symbol.Angle = 45
+        ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).SeriesEventMarkers.Add(oMarker)
 
     End Sub
 
