@@ -129,12 +129,12 @@ Partial Friend Class frmDBViewer
     ''' </summary>
     Private Sub AddEventMarker(ByRef ChartName As LightningChart, ByVal lSeriesNo As Integer, ByVal sText As String, ByVal fXPos As Double, ByVal fYPos As Double)
         'event marker
-        Dim oMarker As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)))
+        Dim oMarker As New LightningChartLib.WinForms.Charting.EventMarkers.SeriesEventMarker(ChartName.ViewXY.PointLineSeries(lSeriesNo))
         Dim fPrintOutputScaleFactor As Double
 
         ' The print chart gets 2.5 times the screen size and the range chart half of it. The label
         ' is then 20 pt or 4 pt instead of 8, and the symbol 25 or 5 wide instead of 10.
-        Select Case CType(ChartName, LightningChart).Name
+        Select Case ChartName.Name
             Case "lnChartPrint"
                 fPrintOutputScaleFactor = 2.5
             Case "lnChartRange"
@@ -146,7 +146,7 @@ Partial Friend Class frmDBViewer
         oMarker.Label.Font = New Font(sDesktopFont.sName, CSng(fPrintOutputScaleFactor * 8), FontStyle.Regular, GraphicsUnit.Point, sDesktopFont.cCharset, True)
 
         'text color as graph color
-        oMarker.Label.Color = ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).LineStyle.Color
+        oMarker.Label.Color = ChartName.ViewXY.PointLineSeries(lSeriesNo).LineStyle.Color
 
         oMarker.Label.Text = sText
         oMarker.Label.HorizontalAlign = LightningChartLib.WinForms.Charting.AlignmentHorizontal.Right
@@ -161,14 +161,14 @@ Partial Friend Class frmDBViewer
         oMarker.VerticalPosition = LightningChartLib.WinForms.Charting.SeriesEventMarkerVerticalPosition.AboveData
 
         ' Customize the marker symbol.
-        oMarker.Symbol.Color1 = ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).LineStyle.Color
+        oMarker.Symbol.Color1 = ChartName.ViewXY.PointLineSeries(lSeriesNo).LineStyle.Color
         oMarker.Symbol.Color2 = Color.Transparent
         oMarker.Symbol.Width = 10 * fPrintOutputScaleFactor
         'symbol height = width
         oMarker.Symbol.Height = 10 * fPrintOutputScaleFactor
         oMarker.Symbol.Shape = LightningChartLib.WinForms.Charting.SeriesMarkerPointShape.PointingRightDown
         oMarker.Symbol.Angle = 45
-        ChartName.ViewXY.PointLineSeries(CInt(lSeriesNo)).SeriesEventMarkers.Add(oMarker)
+        ChartName.ViewXY.PointLineSeries(lSeriesNo).SeriesEventMarkers.Add(oMarker)
 
     End Sub
 
@@ -299,15 +299,15 @@ Partial Friend Class frmDBViewer
 
                         If lSeriesNo < lnChart.ViewXY.PointLineSeries.Count Then
 
-                            If lPointIndex < lnChart.ViewXY.PointLineSeries(CInt(lSeriesNo)).PointCount Then
-                                fValue = lnChart.ViewXY.PointLineSeries(CInt(lSeriesNo)).Points(lPointIndex).Y
+                            If lPointIndex < lnChart.ViewXY.PointLineSeries(lSeriesNo).PointCount Then
+                                fValue = lnChart.ViewXY.PointLineSeries(lSeriesNo).Points(lPointIndex).Y
                             End If
                         End If
                     Else
                         If lSeriesNo < lnChart.ViewXY.FreeformPointLineSeries.Count Then
 
-                            If lPointIndex < lnChart.ViewXY.FreeformPointLineSeries(CInt(lSeriesNo)).PointCount Then
-                                fValue = lnChart.ViewXY.FreeformPointLineSeries(CInt(lSeriesNo)).Points(lPointIndex).Y
+                            If lPointIndex < lnChart.ViewXY.FreeformPointLineSeries(lSeriesNo).PointCount Then
+                                fValue = lnChart.ViewXY.FreeformPointLineSeries(lSeriesNo).Points(lPointIndex).Y
                             End If
                         End If
                     End If
@@ -364,10 +364,10 @@ Partial Friend Class frmDBViewer
 
                         If lSeriesNo < lnChart.ViewXY.PointLineSeries.Count Then
 
-                            If lVirtualSeriesPointIndex < lnChart.ViewXY.PointLineSeries(CInt(lSeriesNo)).PointCount Then
+                            If lVirtualSeriesPointIndex < lnChart.ViewXY.PointLineSeries(lSeriesNo).PointCount Then
                                 fValue = 0
                                 For fPointIndex = lVirtualSeriesPointIndex - lAveragePointNo + 1 To lVirtualSeriesPointIndex
-                                    fActualValue = lnChart.ViewXY.PointLineSeries(CInt(lSeriesNo)).Points(fPointIndex).Y
+                                    fActualValue = lnChart.ViewXY.PointLineSeries(lSeriesNo).Points(fPointIndex).Y
                                     If Not Double.IsNaN(fActualValue) Then
                                         fValue += fActualValue
                                         fCount += 1
@@ -382,10 +382,10 @@ Partial Friend Class frmDBViewer
                     Else
                         If lSeriesNo < lnChart.ViewXY.FreeformPointLineSeries.Count Then
 
-                            If lVirtualSeriesPointIndex < lnChart.ViewXY.FreeformPointLineSeries(CInt(lSeriesNo)).PointCount Then
+                            If lVirtualSeriesPointIndex < lnChart.ViewXY.FreeformPointLineSeries(lSeriesNo).PointCount Then
                                 fValue = 0
                                 For fPointIndex = lVirtualSeriesPointIndex - lAveragePointNo + 1 To lVirtualSeriesPointIndex
-                                    fActualValue = lnChart.ViewXY.FreeformPointLineSeries(CInt(lSeriesNo)).Points(fPointIndex).Y
+                                    fActualValue = lnChart.ViewXY.FreeformPointLineSeries(lSeriesNo).Points(fPointIndex).Y
                                     If Not Double.IsNaN(fActualValue) Then
                                         fValue += fActualValue
                                         fCount += 1
