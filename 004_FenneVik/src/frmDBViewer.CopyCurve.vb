@@ -44,8 +44,8 @@ Partial Friend Class frmDBViewer
         Dim fTempFirstRealDate As Double
         Dim fTempLastRealDate As Double
 
-        Dim lRecordID1 As Integer
-        Dim lRecordID2 As Integer
+        Dim lFirstID As Integer
+        Dim lLastID As Integer
 
         Dim bCurveVisible As Boolean
 
@@ -142,7 +142,7 @@ Partial Friend Class frmDBViewer
 
                         ' If no row reaches the value, ExecuteScalar gives Nothing and CInt turns
                         ' it into 0.
-                        lRecordID1 = CInt(sqSQLCmd.ExecuteScalar)
+                        lFirstID = CInt(sqSQLCmd.ExecuteScalar)
                         ''Find lLastID of Record Entries ''------------------------------------------------------
                         sqSQLCmd.CommandText = String.Format("select ID FROM {0}", DatabaseTable.RecordData & sRecordInfo(lRecordIndex).lID.ToString) & " WHERE " _
                             & sRealDateOrTimeStamp & " >= " & ((fDisplayStart + fTimeBase) / fTimeBaseFactor).ToString(CultureInfo.InvariantCulture) & " LIMIT 1"
@@ -152,15 +152,15 @@ Partial Friend Class frmDBViewer
                             sqSQLCmd.CommandText = String.Format("select MAX(ID) FROM {0}", DatabaseTable.RecordData & sRecordInfo(lRecordIndex).lID.ToString)
                             oLastID = sqSQLCmd.ExecuteScalar
                         End If
-                        lRecordID2 = CInt(oLastID)
+                        lLastID = CInt(oLastID)
                         ''-----------------------------------------------------------------------------------
 
                         sqSQLCmd.CommandText = "INSERT INTO " & sFromDB & DatabaseTable.RecordData & lCopiedRecord.ToString _
                             & String.Format(" Select * FROM {0}", DatabaseTable.RecordData & sRecordInfo(lRecordIndex).lID.ToString) & " WHERE ID BETWEEN " _
-                            & lRecordID1.ToString & " And " & lRecordID2.ToString
+                            & lFirstID.ToString & " And " & lLastID.ToString
 
                         ' BETWEEN includes both ends, so the row at or after the display end is
-                        ' copied too. The row count is lRecordID2 - lRecordID1 + 1, and the
+                        ' copied too. The row count is lLastID - lFirstID + 1, and the
                         ' counter reset and the TotalTime lookup rely on that count.
                         sqSQLCmd.ExecuteNonQuery()
 
@@ -175,7 +175,7 @@ Partial Friend Class frmDBViewer
                         sqSQLCmd.ExecuteNonQuery()
 
                         'Autoincrement Reset
-                        sqSQLCmd.CommandText = "UPDATE " & sFromDB & String.Format("sqlite_sequence Set seq=") & (CInt(lRecordID2) - CInt(lRecordID1) + 1).ToString _
+                        sqSQLCmd.CommandText = "UPDATE " & sFromDB & String.Format("sqlite_sequence Set seq=") & (CInt(lLastID) - CInt(lFirstID) + 1).ToString _
                             & String.Format(" WHERE name='{0}", DatabaseTable.RecordData) & lCopiedRecord.ToString & "'"
 
                         sqSQLCmd.ExecuteNonQuery()
@@ -187,7 +187,7 @@ Partial Friend Class frmDBViewer
                         ' After the rebase this TimeStamp is the time elapsed since the first
                         ' copied row, so it is what gets stored as TotalTime; fTempLastRealDate
                         ' holds no real date.
-                        sqSQLCmd.CommandText = String.Format("SELECT TimeStamp FROM {0}", sFromDB & DatabaseTable.RecordData) & lCopiedRecord.ToString & " WHERE ID=" & (CInt(lRecordID2) - CInt(lRecordID1) + 1).ToString
+                        sqSQLCmd.CommandText = String.Format("SELECT TimeStamp FROM {0}", sFromDB & DatabaseTable.RecordData) & lCopiedRecord.ToString & " WHERE ID=" & (CInt(lLastID) - CInt(lFirstID) + 1).ToString
                         fTempLastRealDate = CDbl(sqSQLCmd.ExecuteScalar)
                         'Zeitbereich für Record-Info ermitteln --------------------------------------------------
 
