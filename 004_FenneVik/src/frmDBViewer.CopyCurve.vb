@@ -175,7 +175,7 @@ Partial Friend Class frmDBViewer
                         sqSQLCmd.ExecuteNonQuery()
 
                         'Autoincrement Reset
-                        sqSQLCmd.CommandText = "UPDATE " & sFromDB & String.Format("sqlite_sequence Set seq=") & (CInt(lLastID) - CInt(lFirstID) + 1).ToString _
+                        sqSQLCmd.CommandText = "UPDATE " & sFromDB & String.Format("sqlite_sequence Set seq=") & (lLastID - lFirstID + 1).ToString _
                             & String.Format(" WHERE name='{0}", DatabaseTable.RecordData) & lCopiedRecord.ToString & "'"
 
                         sqSQLCmd.ExecuteNonQuery()
@@ -187,7 +187,7 @@ Partial Friend Class frmDBViewer
                         ' After the rebase this TimeStamp is the time elapsed since the first
                         ' copied row, so it is what gets stored as TotalTime; fTempLastRealDate
                         ' holds no real date.
-                        sqSQLCmd.CommandText = String.Format("SELECT TimeStamp FROM {0}", sFromDB & DatabaseTable.RecordData) & lCopiedRecord.ToString & " WHERE ID=" & (CInt(lLastID) - CInt(lFirstID) + 1).ToString
+                        sqSQLCmd.CommandText = String.Format("SELECT TimeStamp FROM {0}", sFromDB & DatabaseTable.RecordData) & lCopiedRecord.ToString & " WHERE ID=" & (lLastID - lFirstID + 1).ToString
                         fTempLastRealDate = CDbl(sqSQLCmd.ExecuteScalar)
                         'Zeitbereich für Record-Info ermitteln --------------------------------------------------
 

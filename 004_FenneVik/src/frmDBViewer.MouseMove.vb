@@ -296,7 +296,7 @@ Partial Friend Class frmDBViewer
 
                                                     Else
                                                         'Absolut
-                                                        .Text = String.Format("{0:0.000}", CType(fNewValue, Double))
+                                                        .Text = String.Format("{0:0.000}", fNewValue)
                                                     End If
                                                 End If
                                             End If
