@@ -291,7 +291,7 @@ Partial Friend Class frmDataLogger
                 Dim sEventkind As String = xmlNode.Attributes(sXmlEventFields(0)).Value
                 If [Enum].TryParse(Of EventsInRec)(sEventkind, intTemp) Then
                     If oDataLoggerInfo.oAllowedEventsInRec.Contains(intTemp) Then
-                        oEventInfo.id = CInt(intTemp)
+                        oEventInfo.id = intTemp
                         oEventInfo.ParamNumber = 0
                         oEventInfo.Mask = 0
                         oEventInfo.iActivationType = 1
