@@ -578,15 +578,15 @@ Partial Friend Class frmConfigSwitchFunctions
                     lSetParamStop(wNumberLoop) = sInOutChannel.sSwitchNumberRange(wNumberLoop).Y + 2000
                     ' Both ends are clamped to lAktMaxNumber. A range lying wholly above it
                     ' collapses to start = stop = lAktMaxNumber.
-                    If CInt(lSetParamStart(wNumberLoop)) > lAktMaxNumber Then lSetParamStart(wNumberLoop) = CInt(lAktMaxNumber)
-                    If CInt(lSetParamStop(wNumberLoop)) > lAktMaxNumber Then lSetParamStop(wNumberLoop) = CInt(lAktMaxNumber)
+                    If lSetParamStart(wNumberLoop) > lAktMaxNumber Then lSetParamStart(wNumberLoop) = lAktMaxNumber
+                    If lSetParamStop(wNumberLoop) > lAktMaxNumber Then lSetParamStop(wNumberLoop) = lAktMaxNumber
 
                 Next wNumberLoop
             Else
-                lSetParamStart(0) = CInt(2810) 'PE3 input 1..40
-                lSetParamStop(0) = CInt(2849)
-                If CInt(lSetParamStart(0)) > lAktMaxNumber Then lSetParamStart(0) = CInt(lAktMaxNumber)
-                If CInt(lSetParamStop(0)) > lAktMaxNumber Then lSetParamStop(0) = CInt(lAktMaxNumber)
+                lSetParamStart(0) = 2810 'PE3 input 1..40
+                lSetParamStop(0) = 2849
+                If lSetParamStart(0) > lAktMaxNumber Then lSetParamStart(0) = lAktMaxNumber
+                If lSetParamStop(0) > lAktMaxNumber Then lSetParamStop(0) = lAktMaxNumber
             End If
             bCommInvert = False
 
