@@ -513,7 +513,7 @@ Partial Friend Class frmConfigHZMCAN
 			
 			
 			' The export button is visible only in development mode.
-			cmdExport.Visible = CBool(bNORROLIXDevelopment)
+			cmdExport.Visible = bNORROLIXDevelopment
 			
 			' This is cleared again in FormClosed, so it is True only while this window is open
 			' after a successful load.
