@@ -25,7 +25,7 @@ Partial Friend Class frmDBViewer
         If Not bXYChartMode Then
 
             Dim solveResult As LineSeriesValueSolveResult = lnChartMain.ViewXY.PointLineSeries(lMouseOverSeriesNo).SolveYValueAtXValue(fXValue)
-            If solveResult.SolveStatus = LineSeriesSolveStatus.NoError Then
+            If solveResult.SolveStatus = LineSeriesSolveStatus.OK Then
 
                 Dim fX, fFrameWidth As Double
 

@@ -312,7 +312,7 @@ Partial Friend Class frmDBViewer
         ' The Y axis index is reused as the index into PointLineSeries, so series i must be bound
         ' to Y axis i.
         Dim result As LineSeriesValueSolveResult = lnChartMain.ViewXY.PointLineSeries(lSeriesIndex).SolveYValueAtXValue(fXValue)
-        If ((result.SolveStatus = CType(LineSeriesSolveStatus.Valid,
+        If ((result.SolveStatus = CType(LineSeriesSolveStatus.OK,
                             Integer))) Then
             ' When several points share this X, the solver returns a span; its midpoint is used,
             ' e.g. YMin 2 and YMax 4 give 3.
@@ -328,7 +328,7 @@ Partial Friend Class frmDBViewer
                 trackPoint.CoordTop = trackPoint.CoordBottom
                 trackPoint.MinIndex = 0
                 trackPoint.PointCount = 1
-                trackPoint.SolveStatus = LineSeriesSolveStatus.Valid
+                trackPoint.SolveStatus = LineSeriesSolveStatus.OK
             End If
         End If
         Return trackPoint

@@ -110,7 +110,7 @@ Partial Friend Class frmDBViewer
                                                         OrElse bCombineRecordings) Then
                 SampleResult = lnChartMain.ViewXY.PointLineSeries(lParam).SolveYValueAtXValue(fXValue)
                 'Solve Result values show start and end point after the cursor position. 
-                If SampleResult.SolveStatus = LineSeriesSolveStatus.Success Then
+                If SampleResult.SolveStatus = LineSeriesSolveStatus.OK Then
                     ' The cursor value is the midpoint of the solved Y range, for example YMin 2
                     ' and YMax 4 give 3. If the solve fails, NaN is passed to the formatter.
                     dTemp = (SampleResult.YMax + SampleResult.YMin) / 2

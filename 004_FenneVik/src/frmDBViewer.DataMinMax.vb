@@ -33,7 +33,7 @@ Partial Friend Class frmDBViewer
         If bXYChartMode = False Then
             'Zeitverlaufdiagramm für sichtbaren Bereich:
             lXValueSolveResult = lnChartMain.ViewXY.PointLineSeries.Item(lSeriesNo).SolveYValueAtXValue(fRelativeXOrigin)
-            If lXValueSolveResult.SolveStatus = LineSeriesSolveStatus.StatusOK Then
+            If lXValueSolveResult.SolveStatus = LineSeriesSolveStatus.OK Then
                 ' Several points can share the solved X, giving a Y span. The midpoint is stored,
                 ' e.g. YMin 10 and YMax 14 give 12. If solving fails, the previous fRelativeOrigin
                 ' is kept.
@@ -64,7 +64,7 @@ Partial Friend Class frmDBViewer
                     If lnChartMain.ViewXY.YAxes(lSeriesNo).CoordToValue(CSng(fRelativeYOriginMousePos), fYValue, True) Then
                         For Each point As LineSeriesValueSolveResult In m_SolveYValuesAtXValue
                             'Index für nächsten Punkt bestimmen:
-                            If point.SolveStatus = LineSeriesSolveStatus.StatusOK Then
+                            If point.SolveStatus = LineSeriesSolveStatus.OK Then
                                 lNearestDataIndex = point.NearestDataPointIndex
                                 fNearestXVal = lFreeFormSerie.Points(lNearestDataIndex).X
                                 fNearestYValue = lFreeFormSerie.Points(lNearestDataIndex).Y
