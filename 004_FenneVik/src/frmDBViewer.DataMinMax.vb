@@ -16,7 +16,7 @@ Partial Friend Class frmDBViewer
     ''' <param name="lSeriesNo">Index der Serie</param>
     ''' <remarks></remarks>
     Private Sub GetRelativeCursorValue(ByVal lSeriesNo As Integer)
-        Dim lXValueSolveResult As LineSeriesValueSolveResult
+        Dim oSolveResult As LineSeriesValueSolveResult
         Dim lFreeFormSerie As SeriesXY.FreeformPointLineSeries
         Dim bValueFound As Boolean
         Dim fDX As Double
@@ -32,12 +32,12 @@ Partial Friend Class frmDBViewer
 
         If bXYChartMode = False Then
             'Zeitverlaufdiagramm für sichtbaren Bereich:
-            lXValueSolveResult = lnChartMain.ViewXY.PointLineSeries.Item(lSeriesNo).SolveYValueAtXValue(fRelativeXOrigin)
-            If lXValueSolveResult.SolveStatus = LineSeriesSolveStatus.OK Then
+            oSolveResult = lnChartMain.ViewXY.PointLineSeries.Item(lSeriesNo).SolveYValueAtXValue(fRelativeXOrigin)
+            If oSolveResult.SolveStatus = LineSeriesSolveStatus.OK Then
                 ' Several points can share the solved X, giving a Y span. The midpoint is stored,
                 ' e.g. YMin 10 and YMax 14 give 12. If solving fails, the previous fRelativeOrigin
                 ' is kept.
-                sGraph(lSeriesNo).fRelativeOrigin = (lXValueSolveResult.YMax + lXValueSolveResult.YMin) / 2
+                sGraph(lSeriesNo).fRelativeOrigin = (oSolveResult.YMax + oSolveResult.YMin) / 2
             End If
         Else 'bXYChartMode = True
             'Bei XY-Chart den Datenpunkt suchen, der am nächsten bei der Mausposition liegt
@@ -55,14 +55,14 @@ Partial Friend Class frmDBViewer
                 '382499.77,2009.005
                 '382499.76,2009.826
                 'Die neue Funktion liefert mehrere Ergebnisse, von denen dann eines explizit auszuwählen ist.
-                Dim m_SolveYValuesAtXValue As IList(Of LineSeriesValueSolveResult) = lFreeFormSerie.SolveYValuesAtXValue(fRelativeXOrigin)
+                Dim oSolveResults As IList(Of LineSeriesValueSolveResult) = lFreeFormSerie.SolveYValuesAtXValue(fRelativeXOrigin)
                 ' Duplicate X values give several results. The one nearest in screen coordinates
                 ' to the mouse position is chosen below.
-                If m_SolveYValuesAtXValue.Count > 0 Then
+                If oSolveResults.Count > 0 Then
                     ' If the mouse Y coordinate cannot be converted for this axis, nothing is
                     ' updated and the marker keeps its state.
                     If lnChartMain.ViewXY.YAxes(lSeriesNo).CoordToValue(CSng(fRelativeYOriginMousePos), fYValue, True) Then
-                        For Each point As LineSeriesValueSolveResult In m_SolveYValuesAtXValue
+                        For Each point As LineSeriesValueSolveResult In oSolveResults
                             'Index für nächsten Punkt bestimmen:
                             If point.SolveStatus = LineSeriesSolveStatus.OK Then
                                 lNearestDataIndex = point.NearestDataPointIndex
