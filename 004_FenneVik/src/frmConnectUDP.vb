@@ -87,12 +87,12 @@ Friend Class frmConnectUDP
                 Dim Disabled As CellStyle = FlxGrd.Styles.Add("Disabled")
                 Disabled.ForeColor = System.Drawing.SystemColors.GrayText
 
-                Dim i As Integer    'UPGRADE_NOTE: wNodeNr wurde aktualisiert auf wNodeNr_Renamed.
-                Dim wNodeNr_Renamed As Integer
+                Dim i As Integer
+                Dim wNodeNr As Integer
                 For i = 1 To FlxGrd.Rows.Count - 1
                     If Not FlxGrd.Rows(i).UserData Is Nothing Then
-                        wNodeNr_Renamed = FlxGrd.Rows(i).UserData
-                        If sUDPNodes(wNodeNr_Renamed).bNodeAvailable = True Then
+                        wNodeNr = FlxGrd.Rows(i).UserData
+                        If sUDPNodes(wNodeNr).bNodeAvailable = True Then
                             CType(.Rows(i), RowCol).Style = Normal
                         Else
                             CType(.Rows(i), RowCol).Style = Disabled
@@ -100,7 +100,7 @@ Friend Class frmConnectUDP
 
                         ' Status texts are rebuilt from wUDPStatus, so a language change does not
                         ' need a rescan.
-                        Select Case wUDPStatus(wNodeNr_Renamed)
+                        Select Case wUDPStatus(wNodeNr)
                             Case eUDPStatus.SubnetMaskErr
                                 sStatus = sLanguage(1457)
                             Case eUDPStatus.Available
