@@ -18,7 +18,7 @@ Partial Friend Class frmDBViewer
     Private Sub RenderReport(wPrintType As RecorderPrintType)
 
         Dim c1pdReport As New C1.C1Preview.C1PrintDocument()
-        Dim lnChart0 As LightningChartLib.WinForms.Charting.LightningChart
+        Dim lnChartPrint As LightningChartLib.WinForms.Charting.LightningChart
         Dim ri As C1.C1Preview.RenderImage
         Dim chartStream As MemoryStream
         Dim c1ppInfo As C1.Win.C1Preview.C1PrintPreviewControl
@@ -27,11 +27,11 @@ Partial Friend Class frmDBViewer
 
         Dim titleArea As RenderText
         Dim timeBaseUnit As RenderText
-        Dim titleArea3 As RenderText
+        Dim titleSystem As RenderText
         Dim frameLine As C1.C1Preview.LineDef
 
         Dim lVisibleParamsCount As Integer
-        Dim lParamSide As String = Nothing
+        Dim sParamSide As String = Nothing
         Dim lParamRow As Integer
         Dim lParamRowIndex As Integer
         Dim sParamString As String
@@ -51,7 +51,7 @@ Partial Friend Class frmDBViewer
 
             Cursor.Current = Cursors.WaitCursor
 
-            lnChart0 = New LightningChartLib.WinForms.Charting.LightningChart
+            lnChartPrint = New LightningChartLib.WinForms.Charting.LightningChart
             ri = New RenderImage()
             chartStream = New MemoryStream()
             c1ppInfo = New C1.Win.C1Preview.C1PrintPreviewControl()
@@ -61,7 +61,7 @@ Partial Friend Class frmDBViewer
 
             titleArea = New RenderText()
             timeBaseUnit = New RenderText()
-            titleArea3 = New RenderText()
+            titleSystem = New RenderText()
 
             frameLine = New C1.C1Preview.LineDef("0.2mm", Color.Black)
 
@@ -87,123 +87,123 @@ Partial Friend Class frmDBViewer
             ' as page coordinates.
             g.PageUnit = GraphicsUnit.Millimeter
 
-            lnChart0.Name = "lnChartPrint"
+            lnChartPrint.Name = "lnChartPrint"
             ' These sizes stay exactly 15 times the 237 x 125 mm box used when the image is
             ' rendered, so the divisions by 15 below hold. Change both together.
-            lnChart0.Width = 3555
-            lnChart0.Height = 1875
+            lnChartPrint.Width = 3555
+            lnChartPrint.Height = 1875
 
-            lnChart0.ViewXY.LegendBoxes.Clear()
-            InitLnChart(lnChart0)
-            InitLnChartYAxes(lnChart0)
-            InitLnChartYRanges(lnChart0)
-            InitLnChartSegments(lnChart0)
-            SetChartSegmentation(lnChart0)
-            SetBinaryRanges(lnChart0)
+            lnChartPrint.ViewXY.LegendBoxes.Clear()
+            InitLnChart(lnChartPrint)
+            InitLnChartYAxes(lnChartPrint)
+            InitLnChartYRanges(lnChartPrint)
+            InitLnChartSegments(lnChartPrint)
+            SetChartSegmentation(lnChartPrint)
+            SetBinaryRanges(lnChartPrint)
 
             ' Segment heights are taken from the on-screen chart, so the printed analog/binary
             ' split matches the display.
-            lnChart0.ViewXY.AxisLayout.Segments(0).Height = lnChartMain.ViewXY.AxisLayout.Segments(0).Height
-            lnChart0.ViewXY.AxisLayout.Segments(1).Height = lnChartMain.ViewXY.AxisLayout.Segments(1).Height
+            lnChartPrint.ViewXY.AxisLayout.Segments(0).Height = lnChartMain.ViewXY.AxisLayout.Segments(0).Height
+            lnChartPrint.ViewXY.AxisLayout.Segments(1).Height = lnChartMain.ViewXY.AxisLayout.Segments(1).Height
 
-            lnChart0.ViewXY.ConstantLines(0).LineStyle.Color = Color.Black
-            lnChart0.ViewXY.ConstantLines(0).AssignYAxisIndex = lBinaryAxisIndex
+            lnChartPrint.ViewXY.ConstantLines(0).LineStyle.Color = Color.Black
+            lnChartPrint.ViewXY.ConstantLines(0).AssignYAxisIndex = lBinaryAxisIndex
             If lBinaryVisibleCurveCount > 0 Then
-                lnChart0.ViewXY.ConstantLines(0).Visible = True
+                lnChartPrint.ViewXY.ConstantLines(0).Visible = True
             Else
-                lnChart0.ViewXY.ConstantLines(0).Visible = False
+                lnChartPrint.ViewXY.ConstantLines(0).Visible = False
             End If
 
-            UpdateSplitterPosition(lnChart0)
+            UpdateSplitterPosition(lnChartPrint)
 
             For l = 0 To lParamsCount - 1
                 If sGraph(l).bVisible = True Then
                     If bXYChartMode Then
-                        lnChart0.ViewXY.FreeformPointLineSeries(l).LineStyle.Color = ColorFromOle(sGraph(l).lColorBright)
-                        lnChart0.ViewXY.FreeformPointLineSeries(l).LineStyle.Width = 3
+                        lnChartPrint.ViewXY.FreeformPointLineSeries(l).LineStyle.Color = ColorFromOle(sGraph(l).lColorBright)
+                        lnChartPrint.ViewXY.FreeformPointLineSeries(l).LineStyle.Width = 3
                     Else
-                        lnChart0.ViewXY.PointLineSeries(l).LineStyle.Color = ColorFromOle(sGraph(l).lColorBright)
-                        lnChart0.ViewXY.PointLineSeries(l).LineStyle.Width = 3
+                        lnChartPrint.ViewXY.PointLineSeries(l).LineStyle.Color = ColorFromOle(sGraph(l).lColorBright)
+                        lnChartPrint.ViewXY.PointLineSeries(l).LineStyle.Width = 3
                     End If
                     If sGraph(l).bSeriesInverted = True Then
-                        lnChart0.ViewXY.YAxes(l).Reversed = True
+                        lnChartPrint.ViewXY.YAxes(l).Reversed = True
                     End If
                 End If
             Next l
 
-            lnChart0.Background.Color = Color.White
-            lnChart0.Background.Style = RectFillStyle.None
-            lnChart0.ViewXY.GraphBackground.Style = RectFillStyle.None
-            lnChart0.ViewXY.GraphBackground.Color = Color.White
-            lnChart0.ViewXY.Border.Color = Color.Black
-            lnChart0.ViewXY.Border.Visible = True
+            lnChartPrint.Background.Color = Color.White
+            lnChartPrint.Background.Style = RectFillStyle.None
+            lnChartPrint.ViewXY.GraphBackground.Style = RectFillStyle.None
+            lnChartPrint.ViewXY.GraphBackground.Color = Color.White
+            lnChartPrint.ViewXY.Border.Color = Color.Black
+            lnChartPrint.ViewXY.Border.Visible = True
 
-            lnChart0.ViewXY.Border.RenderBehindSeries = False
+            lnChartPrint.ViewXY.Border.RenderBehindSeries = False
 
-            lnChart0.Title.Text = ""
+            lnChartPrint.Title.Text = ""
 
-            lnChart0.ViewXY.XAxes(0).Title.Text = ""
-            lnChart0.ViewXY.XAxes(0).AxisColor = Color.Black
+            lnChartPrint.ViewXY.XAxes(0).Title.Text = ""
+            lnChartPrint.ViewXY.XAxes(0).AxisColor = Color.Black
 
-            lnChart0.ViewXY.XAxes(0).LabelsFont = New Font(Me.Font.Name, 25, FontStyle.Regular)
-            lnChart0.ViewXY.XAxes(0).LabelsColor = Color.Black
-            lnChart0.ViewXY.XAxes(0).MajorDivTickStyle.Color = Color.Black
-            lnChart0.ViewXY.XAxes(0).MinorDivTickStyle.Color = Color.Black
-            lnChart0.ViewXY.XAxes(0).MajorGrid.Color = Color.Black
-            lnChart0.ViewXY.XAxes(0).MajorGrid.PatternScale = 5
-            lnChart0.ViewXY.XAxes(0).AxisThickness = 0
-            lnChart0.ViewXY.XAxes(0).LabelsVisible = True
+            lnChartPrint.ViewXY.XAxes(0).LabelsFont = New Font(Me.Font.Name, 25, FontStyle.Regular)
+            lnChartPrint.ViewXY.XAxes(0).LabelsColor = Color.Black
+            lnChartPrint.ViewXY.XAxes(0).MajorDivTickStyle.Color = Color.Black
+            lnChartPrint.ViewXY.XAxes(0).MinorDivTickStyle.Color = Color.Black
+            lnChartPrint.ViewXY.XAxes(0).MajorGrid.Color = Color.Black
+            lnChartPrint.ViewXY.XAxes(0).MajorGrid.PatternScale = 5
+            lnChartPrint.ViewXY.XAxes(0).AxisThickness = 0
+            lnChartPrint.ViewXY.XAxes(0).LabelsVisible = True
             If bXYChartMode = True Then
                 If sGraph(lXAxisIndex).bSeriesInverted = True Then
-                    lnChart0.ViewXY.XAxes(0).Reversed = True
+                    lnChartPrint.ViewXY.XAxes(0).Reversed = True
                 End If
             End If
 
-            lnChart0.ViewXY.YAxes(lGridAxisIndex).AxisColor = Color.Black
-            lnChart0.ViewXY.YAxes(lGridAxisIndex).MajorGrid.Color = Color.Black
-            lnChart0.ViewXY.YAxes(lGridAxisIndex).MajorGrid.PatternScale = 5
-            lnChart0.ViewXY.YAxes(lGridAxisIndex).LabelsColor = Color.Black
-            lnChart0.ViewXY.YAxes(lGridAxisIndex).MajorDivTickStyle.Color = Color.Black
-            lnChart0.ViewXY.YAxes(lGridAxisIndex).MinorDivTickStyle.Color = Color.Black
-            lnChart0.ViewXY.YAxes(lGridAxisIndex).MajorGrid.Color = Color.Black
-            lnChart0.ViewXY.YAxes(lGridAxisIndex).AxisThickness = 0
+            lnChartPrint.ViewXY.YAxes(lGridAxisIndex).AxisColor = Color.Black
+            lnChartPrint.ViewXY.YAxes(lGridAxisIndex).MajorGrid.Color = Color.Black
+            lnChartPrint.ViewXY.YAxes(lGridAxisIndex).MajorGrid.PatternScale = 5
+            lnChartPrint.ViewXY.YAxes(lGridAxisIndex).LabelsColor = Color.Black
+            lnChartPrint.ViewXY.YAxes(lGridAxisIndex).MajorDivTickStyle.Color = Color.Black
+            lnChartPrint.ViewXY.YAxes(lGridAxisIndex).MinorDivTickStyle.Color = Color.Black
+            lnChartPrint.ViewXY.YAxes(lGridAxisIndex).MajorGrid.Color = Color.Black
+            lnChartPrint.ViewXY.YAxes(lGridAxisIndex).AxisThickness = 0
 
-            lnChart0.ViewXY.YAxes(lBinaryAxisIndex).AxisColor = Color.Black
-            lnChart0.ViewXY.YAxes(lBinaryAxisIndex).MajorGrid.Color = Color.Black
-            lnChart0.ViewXY.YAxes(lBinaryAxisIndex).MajorGrid.PatternScale = 5
-            lnChart0.ViewXY.YAxes(lBinaryAxisIndex).LabelsColor = Color.Black
-            lnChart0.ViewXY.YAxes(lBinaryAxisIndex).MajorDivTickStyle.Color = Color.Black
-            lnChart0.ViewXY.YAxes(lBinaryAxisIndex).MinorDivTickStyle.Color = Color.Black
-            lnChart0.ViewXY.YAxes(lBinaryAxisIndex).MajorGrid.Color = Color.Black
-            lnChart0.ViewXY.YAxes(lBinaryAxisIndex).AxisThickness = 0
+            lnChartPrint.ViewXY.YAxes(lBinaryAxisIndex).AxisColor = Color.Black
+            lnChartPrint.ViewXY.YAxes(lBinaryAxisIndex).MajorGrid.Color = Color.Black
+            lnChartPrint.ViewXY.YAxes(lBinaryAxisIndex).MajorGrid.PatternScale = 5
+            lnChartPrint.ViewXY.YAxes(lBinaryAxisIndex).LabelsColor = Color.Black
+            lnChartPrint.ViewXY.YAxes(lBinaryAxisIndex).MajorDivTickStyle.Color = Color.Black
+            lnChartPrint.ViewXY.YAxes(lBinaryAxisIndex).MinorDivTickStyle.Color = Color.Black
+            lnChartPrint.ViewXY.YAxes(lBinaryAxisIndex).MajorGrid.Color = Color.Black
+            lnChartPrint.ViewXY.YAxes(lBinaryAxisIndex).AxisThickness = 0
 
             If bXYChartMode = False Then
-                lnChart0.ViewXY.PointLineSeries(lHoleSeriesIndex).LineStyle.Color = Color.Black
-                lnChart0.ViewXY.PointLineSeries(lHoleSeriesIndex).LineStyle.Width = 2
-                lnChart0.ViewXY.PointLineSeries(lStopLineSeriesIndex).LineStyle.Color = Color.Black
-                lnChart0.ViewXY.PointLineSeries(lStopLineSeriesIndex).LineStyle.Width = 2
+                lnChartPrint.ViewXY.PointLineSeries(lHoleSeriesIndex).LineStyle.Color = Color.Black
+                lnChartPrint.ViewXY.PointLineSeries(lHoleSeriesIndex).LineStyle.Width = 2
+                lnChartPrint.ViewXY.PointLineSeries(lStopLineSeriesIndex).LineStyle.Color = Color.Black
+                lnChartPrint.ViewXY.PointLineSeries(lStopLineSeriesIndex).LineStyle.Width = 2
             End If
 
-            Call BuildChart(fDisplayStart / fTimeBaseFactor, (fDisplayStart + fTimeBase) / fTimeBaseFactor, lnChart0)
+            Call BuildChart(fDisplayStart / fTimeBaseFactor, (fDisplayStart + fTimeBase) / fTimeBaseFactor, lnChartPrint)
 
             If bXYChartMode = False Then
                 Dim X As Integer
                 Dim anno As AnnotationXY
 
-                lnChart0.BeginUpdate()
+                lnChartPrint.BeginUpdate()
                 ' Starts at 1, so annotation 0 of the main chart is not copied.
                 For X = 1 To lnChartMain.ViewXY.Annotations.Count - 1
                     anno = lnChartMain.ViewXY.Annotations(X)
                     ' Annotation positions and sizes are copied unchanged from the on-screen
                     ' chart.
-                    AddAnnotation(lnChart0, anno.Tag.lReferenceSeriesNo, anno.TargetAxisValues.X, anno.TargetAxisValues.Y, _
+                    AddAnnotation(lnChartPrint, anno.Tag.lReferenceSeriesNo, anno.TargetAxisValues.X, anno.TargetAxisValues.Y, _
                                   anno.LocationRelativeOffset.X, anno.LocationRelativeOffset.Y, anno.SizeScreenCoords.Height, anno.SizeScreenCoords.Width, anno.Text)
                     anno = Nothing
                 Next X
-                lnChart0.EndUpdate()
+                lnChartPrint.EndUpdate()
             End If
 
-            lnChart0.SaveToStream(chartStream, TargetImageFormat.Metafile, lnChart0.Width, lnChart0.Height, True)
+            lnChartPrint.SaveToStream(chartStream, TargetImageFormat.Metafile, lnChartPrint.Width, lnChartPrint.Height, True)
 
             ri.Style.ImageAlign.BestFit = True
             ri.Image = Image.FromStream(chartStream)
@@ -212,20 +212,20 @@ Partial Friend Class frmDBViewer
             ' chart is drawn into a 237 x 125 mm box (3555 / 237 = 15, 1875 / 125 = 15). These
             ' values must be read before the chart is disposed, and all later lines add 20 for the
             ' image's top edge on the page.
-            dGraphMinValueH0 = lnChart0.ViewXY.Margins.Top / 15
-            dGraphMaxValueH0 = (lnChart0.Height - lnChart0.ViewXY.Margins.Bottom) / 15
+            dGraphMinValueH0 = lnChartPrint.ViewXY.Margins.Top / 15
+            dGraphMaxValueH0 = (lnChartPrint.Height - lnChartPrint.ViewXY.Margins.Bottom) / 15
             If bBinaryChartMode AndAlso lBinaryCurveCount > 0 AndAlso lBinaryVisibleCurveCount > 0 Then
                 ' With visible binary curves, the analog scale ends where segment 0 ends. For
                 ' example, segment heights 3 and 1 end it 3 / 4 of the way from dGraphMinValueH0
                 ' to dGraphMaxValueH0, and the binary segment fills the rest down to dGraphMaxValueH0.
-                dGraphMaxValue = dGraphMinValueH0 + (((dGraphMaxValueH0 - dGraphMinValueH0) * lnChart0.ViewXY.AxisLayout.Segments(0).Height) / (lnChart0.ViewXY.AxisLayout.Segments(0).Height + lnChart0.ViewXY.AxisLayout.Segments(1).Height))
+                dGraphMaxValue = dGraphMinValueH0 + (((dGraphMaxValueH0 - dGraphMinValueH0) * lnChartPrint.ViewXY.AxisLayout.Segments(0).Height) / (lnChartPrint.ViewXY.AxisLayout.Segments(0).Height + lnChartPrint.ViewXY.AxisLayout.Segments(1).Height))
             Else
                 dGraphMaxValue = dGraphMaxValueH0
             End If
-            dGraphMinValue1 = (lnChart0.Width - lnChart0.ViewXY.Margins.Right) / 15
+            dGraphMinValue1 = (lnChartPrint.Width - lnChartPrint.ViewXY.Margins.Right) / 15
 
-            lnChart0.Dispose()
-            lnChart0 = Nothing
+            lnChartPrint.Dispose()
+            lnChartPrint = Nothing
             chartStream = Nothing
 
             c1pdReport.Clear()
@@ -358,16 +358,16 @@ Partial Friend Class frmDBViewer
                     ' the first parameter lands in the outer left column.
                     If lVisibleParamsCount <= 28 Then
                         Select Case lParamRow Mod 2
-                            Case 0 : lParamSide = "Links"
-                            Case 1 : lParamSide = "Rechts"
+                            Case 0 : sParamSide = "Links"
+                            Case 1 : sParamSide = "Rechts"
                         End Select
                         lParamRowIndex = lParamRow \ 2
                     Else
                         Select Case lParamRow Mod 4
-                            Case 0 : lParamSide = "Links2"
-                            Case 1 : lParamSide = "Rechts2"
-                            Case 2 : lParamSide = "Links"
-                            Case 3 : lParamSide = "Rechts"
+                            Case 0 : sParamSide = "Links2"
+                            Case 1 : sParamSide = "Rechts2"
+                            Case 2 : sParamSide = "Links"
+                            Case 3 : sParamSide = "Rechts"
                         End Select
                         lParamRowIndex = lParamRow \ 4
                     End If
@@ -378,7 +378,7 @@ Partial Friend Class frmDBViewer
                         ' Binary series in binary chart mode get a name label but no min/max
                         ' values, so min/max rows do not line up with name rows.
                         If sGraph(l).bIsBinary = False OrElse bBinaryChartMode = False Then
-                            tableMinSide = tables("Min" & lParamSide)
+                            tableMinSide = tables("Min" & sParamSide)
                             Dim iLastRowIndex As Integer
                             ' Rows are appended at the current count. The Max table reuses this
                             ' index, which stays correct only because Min and Max rows are always
@@ -408,7 +408,7 @@ Partial Friend Class frmDBViewer
 
                             tableMinSide = Nothing
 
-                            tableMaxSide = tables("Max" & lParamSide)
+                            tableMaxSide = tables("Max" & sParamSide)
 
                             If sGraph(l).bSeriesInverted = True Then
                                 dLimitValue = sGraph(l).fGraphMin
@@ -428,7 +428,7 @@ Partial Friend Class frmDBViewer
                             tableMaxSide = Nothing
                         End If
 
-                        tableParamsSide = tables("Params" & lParamSide)
+                        tableParamsSide = tables("Params" & sParamSide)
 
                         sParamString = sGraph(l).lNumber.ToString() & " " & sGraph(l).sName
                         If sGraph(l).bIsVirtualSeries Then
@@ -556,12 +556,12 @@ Partial Friend Class frmDBViewer
 
             ' Both a system name and a version are needed for this header line.
             If sSystemName <> "" And sSoftwareVersionNmae <> "" Then
-                titleArea3.Style.Font = New Font(sDesktopFont.sName, 12, FontStyle.Regular, GraphicsUnit.Point, sDesktopFont.cCharset, True)
+                titleSystem.Style.Font = New Font(sDesktopFont.sName, 12, FontStyle.Regular, GraphicsUnit.Point, sDesktopFont.cCharset, True)
 
-                titleArea3.Text = sLanguage(266) & ": " & sSystemName & "  " & sLanguage(17) & ": " & sSoftwareVersionNmae
+                titleSystem.Text = sLanguage(266) & ": " & sSystemName & "  " & sLanguage(17) & ": " & sSoftwareVersionNmae
 
                 ' 148.5 mm is half of the 297 mm landscape A4 width, so the text is centred.
-                c1pdReport.RenderDirectText(148.5 - TextWidth(titleArea3.Text, g, titleArea3.Style.Font) / 2, 12, titleArea3.Text, Nothing, Nothing, titleArea3.Style)
+                c1pdReport.RenderDirectText(148.5 - TextWidth(titleSystem.Text, g, titleSystem.Style.Font) / 2, 12, titleSystem.Text, Nothing, Nothing, titleSystem.Style)
             End If
 
             If Not bXYChartMode Then
@@ -611,7 +611,7 @@ Skip:
             ' Runs after success, the 56 limit jump and errors alike.
             c1pdReport.Dispose()
             c1pdReport = Nothing
-            If lnChart0 IsNot Nothing Then lnChart0.Dispose()
+            If lnChartPrint IsNot Nothing Then lnChartPrint.Dispose()
             If g IsNot Nothing Then g.Dispose()
             If c1ppInfo IsNot Nothing Then c1ppInfo.Dispose()
 
