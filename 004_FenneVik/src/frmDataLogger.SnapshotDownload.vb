@@ -452,7 +452,7 @@ Partial Friend Class frmDataLogger
 
     Private Function ReadHeaderSavedFile(ByRef s As String) As Tuple(Of String, Integer())
         Dim rT As Tuple(Of String, Integer())
-        Dim bHeader2, bJunk As Integer
+        Dim iHeaderPos, bJunk As Integer
         Dim bCDL10IRQCycle As Boolean
         Dim iSaveDataCycle As Integer
         Dim iCountOfDevError As Integer = 0
@@ -465,30 +465,30 @@ Partial Friend Class frmDataLogger
             sInBuffer1.Clear()
             sInBuffer1.Append(s)
 
-            bHeader2 = 0
+            iHeaderPos = 0
             iSegPosInFile = 0
             bJunk = 0
 
             ' The widths passed to ReadBuffer are 1, 2, 2 and 1, then 2 for each segment. With 3
-            ' segments, for example, the header is 12 bytes. bHeader2 must end as the header
+            ' segments, for example, the header is 12 bytes. iHeaderPos must end as the header
             ' length, because that many characters are removed from s.
-            bCDL10IRQCycle = ReadBuffer(bHeader2, 1)
-            iSaveDataCycle = ReadBuffer(bHeader2, 2)
-            iCountOfDevError = ReadBuffer(bHeader2, 2)
-            icountSegments = ReadBuffer(bHeader2, 1)
+            bCDL10IRQCycle = ReadBuffer(iHeaderPos, 1)
+            iSaveDataCycle = ReadBuffer(iHeaderPos, 2)
+            iCountOfDevError = ReadBuffer(iHeaderPos, 2)
+            icountSegments = ReadBuffer(iHeaderPos, 1)
 
             ' With zero segments, iSegSizes stays a one-element array holding 0.
             If icountSegments > 0 Then
                 ReDim iSegSizes(icountSegments - 1)
 
                 For idx As Integer = 0 To icountSegments - 1
-                    iSegSizes(idx) = ReadBuffer(bHeader2, 2)
+                    iSegSizes(idx) = ReadBuffer(iHeaderPos, 2)
                 Next
             End If
 
             ' s is ByRef, so the caller gets the text with the header removed. If an exception
             ' occurs earlier, s is left unchanged and the returned text is empty.
-            s = s.Remove(0, bHeader2)
+            s = s.Remove(0, iHeaderPos)
 
             ' The cycle is shown as 4 hex digits, followed by the error count as 8 or 4 digits.
             ' Right pads and truncates, so a cycle of &H1A with 3 errors gives "001A0003" in the
