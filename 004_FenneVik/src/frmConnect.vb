@@ -65,10 +65,10 @@ Friend Class frmConnect
                 End If
 
                 'Color by drawing method
-                Dim Style As CellStyle = FlxGrd.Styles.Add("Normal")
-                Style.ForeColor = SystemColors.WindowText
-                Dim Style2 As CellStyle = FlxGrd.Styles.Add("Disabled")
-                Style2.ForeColor = SystemColors.GrayText
+                Dim oStyleNormal As CellStyle = FlxGrd.Styles.Add("Normal")
+                oStyleNormal.ForeColor = SystemColors.WindowText
+                Dim oStyleDisabled As CellStyle = FlxGrd.Styles.Add("Disabled")
+                oStyleDisabled.ForeColor = SystemColors.GrayText
 
                 Dim wIdx As Integer
                 ' wPcConnectNumber is 0 when free and -1 when not allowed. Any other value is the
@@ -79,17 +79,17 @@ Friend Class frmConnect
                         wIdx = CInt(FlxGrd.Rows(RowIdx).UserData)
                         If sCanNodes(wIdx).wPcConnectNumber = 0 Then
                             sMsg = sLanguage(734) 'not conncted
-                            .Rows(RowIdx).Style = Style
+                            .Rows(RowIdx).Style = oStyleNormal
                         ElseIf sCanNodes(wIdx).wPcConnectNumber = -1 Then
                             sMsg = sLanguage(1248) 'not allowed
-                            .Rows(RowIdx).Style = Style2
+                            .Rows(RowIdx).Style = oStyleDisabled
                         Else
                             sMsg = sLanguage(732) & " " & sCanNodes(wIdx).wPcConnectNumber
                             If sCanNodes(wIdx).wPcConnectNumber = wMyNodeNumber Then
                                 sMsg = sMsg & " " & sLanguage(733) 'me
-                                .Rows(RowIdx).Style = Style
+                                .Rows(RowIdx).Style = oStyleNormal
                             Else
-                                .Rows(RowIdx).Style = Style2
+                                .Rows(RowIdx).Style = oStyleDisabled
                             End If
                         End If
                         FlxGrd.item(RowIdx, "kStatus") = sMsg
