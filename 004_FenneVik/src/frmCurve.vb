@@ -39,7 +39,7 @@ Friend Class frmCurve
   Dim bMeasOrEditCurve As Boolean
   Dim fCurveValue() As CurveValueStruct
   Dim fClipCurveValue As CurveValueStruct
-  Dim bInitForm2 As Boolean
+  Dim bFirstResizeDone As Boolean
   Dim bCurveFormActualize As Boolean
   Dim wCurveIndex As Short
   Dim fGraphWindowSize As Point
@@ -318,7 +318,7 @@ Friend Class frmCurve
       bMouseOverChangeValue = False
       bMouseChange = False
       bGotFirstSample = False
-      bInitForm2 = False
+      bFirstResizeDone = False
       bEditValues = False
       bPointMove = False
       bStart = False
@@ -1115,13 +1115,13 @@ Friend Class frmCurve
     Try
       If bFormLoadOK = True Then
         If bInitForm = True And Me.WindowState <> FormWindowState.Minimized Then
-          ' The first non-maximised Resize after load only sets bInitForm2 and skips layout. Later
-          ' ones, and any maximised one, run ResizeForm.
-          If bInitForm2 = True Or Me.WindowState = FormWindowState.Maximized Then
+          ' The first non-maximised Resize after load only sets bFirstResizeDone and skips layout.
+          ' Later ones, and any maximised one, run ResizeForm.
+          If bFirstResizeDone = True Or Me.WindowState = FormWindowState.Maximized Then
             ResizeForm()
-            bInitForm2 = True
+            bFirstResizeDone = True
           Else
-            bInitForm2 = True
+            bFirstResizeDone = True
           End If
         End If
       End If
