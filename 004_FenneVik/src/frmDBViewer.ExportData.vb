@@ -306,22 +306,22 @@ Partial Friend Class frmDBViewer
                                                 End If
 
                                                 If bAddSeries Then
-                                                    Dim sValues1 As New Dictionary(Of String, Object)
-                                                    sValues1.Add("@ParNumber", .lNumber)
-                                                    sValues1.Add("@ParName", .sName)
-                                                    sValues1.Add("@Unit", .sUnit)
-                                                    sValues1.Add("@ParMin", .fParMin)
-                                                    sValues1.Add("@ParMax", .fParMax)
-                                                    sValues1.Add("@GraphMin", .fGraphMin)
-                                                    sValues1.Add("@GraphMax", .fGraphMax)
-                                                    sValues1.Add("@Format", .sFormat)
-                                                    sValues1.Add("@Visible", .bVisible)
+                                                    Dim dicParamValues As New Dictionary(Of String, Object)
+                                                    dicParamValues.Add("@ParNumber", .lNumber)
+                                                    dicParamValues.Add("@ParName", .sName)
+                                                    dicParamValues.Add("@Unit", .sUnit)
+                                                    dicParamValues.Add("@ParMin", .fParMin)
+                                                    dicParamValues.Add("@ParMax", .fParMax)
+                                                    dicParamValues.Add("@GraphMin", .fGraphMin)
+                                                    dicParamValues.Add("@GraphMax", .fGraphMax)
+                                                    dicParamValues.Add("@Format", .sFormat)
+                                                    dicParamValues.Add("@Visible", .bVisible)
                                                     ' Every exported parameter is marked as selected.
-                                                    sValues1.Add("@Selected", 1)
-                                                    sValues1.Add("@Inverted", .bSeriesInverted)
-                                                    sValues1.Add("@SeriesFormula", .sEvalFormula)
+                                                    dicParamValues.Add("@Selected", 1)
+                                                    dicParamValues.Add("@Inverted", .bSeriesInverted)
+                                                    dicParamValues.Add("@SeriesFormula", .sEvalFormula)
 
-                                                    InsertInTable(DatabaseTable.RecordParams & lNewRecordIndex.ToString, sValues1, sRecDB)
+                                                    InsertInTable(DatabaseTable.RecordParams & lNewRecordIndex.ToString, dicParamValues, sRecDB)
                                                 End If
                                             End With
                                         Next
