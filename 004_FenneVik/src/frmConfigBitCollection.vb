@@ -192,21 +192,21 @@ Friend Class frmConfigBitCollection
         wBitCollNum = Index
         With sBitCollection(Index)
             Dim n As Short
-            Dim c1, c2 As Short
-            c2 = 4
-            c1 = 1
+            Dim wRow, wCheckCol As Short
+            wCheckCol = 4
+            wRow = 1
             For n = 0 To 15
 
                 ' Skips the spacer row 5 in both halves.
                 If n = 4 Or n = 12 Then
-                    c1 += 1
+                    wRow += 1
                 End If
                 If n = 8 Then
-                    c2 = 9
-                    c1 = 1
+                    wCheckCol = 9
+                    wRow = 1
                 End If
-                FlxParameterToBits.Item(c1, c2 - 1) = .sParameter(n)
-                FlxParameterToBits.SetUserData(c1, c2 - 1, .sParameter(n))
+                FlxParameterToBits.Item(wRow, wCheckCol - 1) = .sParameter(n)
+                FlxParameterToBits.SetUserData(wRow, wCheckCol - 1, .sParameter(n))
                 ' Slot 16-n holds the combo for index n; see CreateCombo.
                 CmbBoxList(16 - n).Text = .sParameter(n)
                 If Not String.IsNullOrEmpty(CmbBoxList(16 - n).Text) Then CmbBoxList(16 - n).SelectedIndex = CmbBoxList(16 - n).FindString(.sParameter(n))
@@ -214,7 +214,7 @@ Friend Class frmConfigBitCollection
                 ' An unassigned bit cannot stay inverted: its flag is cleared, and a set mask bit
                 ' is cleared and written back at once.
                 If .lBitParamNumber(n) = 0 Then
-                    FlxParameterToBits.SetCellCheck(c1, c2, Global.C1.Win.C1FlexGrid.CheckEnum.Unchecked)
+                    FlxParameterToBits.SetCellCheck(wRow, wCheckCol, Global.C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                     .bInvers(n) = False
                     If sGovernor.bControlSupportsNumberExtension And (.lParamNumberSign > 0) Then
                         If (.fBitCollInverted And System.Math.Pow(2, 15 - n)) > 0 Then
@@ -227,15 +227,15 @@ Friend Class frmConfigBitCollection
                     ' extension but no sign parameter it is always unchecked.
                     If (Not sGovernor.bControlSupportsNumberExtension) Or (.lParamNumberSign > 0) Then
                         If .bInvers(n) Then
-                            FlxParameterToBits.SetCellCheck(c1, c2, Global.C1.Win.C1FlexGrid.CheckEnum.Checked)
+                            FlxParameterToBits.SetCellCheck(wRow, wCheckCol, Global.C1.Win.C1FlexGrid.CheckEnum.Checked)
                         Else
-                            FlxParameterToBits.SetCellCheck(c1, c2, Global.C1.Win.C1FlexGrid.CheckEnum.Unchecked)
+                            FlxParameterToBits.SetCellCheck(wRow, wCheckCol, Global.C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                         End If
                     Else
-                        FlxParameterToBits.SetCellCheck(c1, c2, Global.C1.Win.C1FlexGrid.CheckEnum.Unchecked)
+                        FlxParameterToBits.SetCellCheck(wRow, wCheckCol, Global.C1.Win.C1FlexGrid.CheckEnum.Unchecked)
                     End If
                 End If
-                c1 += 1
+                wRow += 1
             Next
             Refresh()
         End With
