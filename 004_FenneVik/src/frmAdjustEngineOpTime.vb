@@ -181,7 +181,7 @@ Friend Class frmAdjustEngineOpTime
 
     End Sub
 
-    Private Function SendNewMotorOpTime(iHour As Double, iSec As Double, bDFOperations As Boolean) As Boolean
+    Private Function SendNewMotorOpTime(fHour As Double, fSec As Double, bDFOperations As Boolean) As Boolean
         Dim sMsg As String
         Dim iLen As Integer
         Dim iChecksum As Integer
@@ -189,7 +189,7 @@ Friend Class frmAdjustEngineOpTime
         Dim wNr As Short = CShort(If(bDFOperations = True, eComm.ERMOTORSTUNDEN2RW, eComm.ERMOTORSTUNDENRW))
         sMsg = ChrW(GetLow(wNr)) & ChrW(GetHigh(wNr))
         ' Command word, then hours and seconds, each sent as a low and a high byte.
-        sMsg = sMsg & ChrW(GetLow(CInt(iHour))) & ChrW(GetHigh(CInt(iHour))) & ChrW(GetLow(CInt(iSec))) & ChrW(GetHigh(CInt(iSec)))
+        sMsg = sMsg & ChrW(GetLow(CInt(fHour))) & ChrW(GetHigh(CInt(fHour))) & ChrW(GetLow(CInt(fSec))) & ChrW(GetHigh(CInt(fSec)))
 
         ' The length counts its own two bytes: 6 message bytes + 2 = 8.
         iLen = sMsg.Length + 2
