@@ -210,8 +210,7 @@ Partial Class frmDataLogger
 
         Public Function ItemEvent(ByVal idRecord As Integer) As EventsRecord
 
-            Dim oEvent As EventsRecord = oEventsInRec.FirstOrDefault(Function(x) x.id = idRecord)
-            Return oEvent
+            Return oEventsInRec.FirstOrDefault(Function(x) x.id = idRecord)
         End Function
 
         Public Sub RestoreEvent(ByVal idRecord As Integer)
