@@ -105,7 +105,7 @@ Partial Friend Class frmDataLogger
                     End If
                 End If
 
-                ' the monitor (Timer1_Tick) sets isExistFalseData of these records
+                ' the monitor (tmrGetEntryCount_Tick) sets isExistFalseData of these records
                 AddHandler oRecord.FalseDataDetected, AddressOf Record_FalseDataDetected
                 oRecords.Add(oRecord)
             Next

@@ -376,7 +376,7 @@ Partial Friend Class frmDataLogger : Inherits HwParameters.BasicForm : Implement
     End Sub
 
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
+    Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
         ' The timer is stopped and disposed before closing so no entry-count tick runs against a
         ' closing form.
         tmrGetEntryCount.Stop()

@@ -16,7 +16,7 @@ Partial Friend Class frmDataLogger
 
 #Region "Download SnapShot Configuration"
 
-    Private Sub btnDownLoadAll_Click(sender As Object, e As EventArgs) Handles cmdDownLoadAll.Click
+    Private Sub cmdDownLoadAll_Click(sender As Object, e As EventArgs) Handles cmdDownLoadAll.Click
         Dim idx As Integer
         Dim bSuccessDownload As Boolean = False
 
@@ -153,7 +153,7 @@ Partial Friend Class frmDataLogger
         Return 0
     End Function
 
-    Private Sub btnDownloadLast_Click(sender As Object, e As EventArgs) Handles cmdDownloadLast.Click
+    Private Sub cmdDownloadLast_Click(sender As Object, e As EventArgs) Handles cmdDownloadLast.Click
         Dim idx As Integer
         Dim iRecord As Integer = FlxRecordInfo.Item(FlxRecordInfo.Row, RecPos.Record)
         If bFormInit Then

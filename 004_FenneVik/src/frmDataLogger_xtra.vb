@@ -230,7 +230,7 @@ Partial Class frmDataLogger
         tbNew.ContextMenu = New System.Windows.Forms.ContextMenu
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrGetEntryCount.Tick
+    Private Sub tmrGetEntryCount_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrGetEntryCount.Tick
         ' Polling is skipped while editing so device values never overwrite unsaved edits.
         If oDataRecords.Length > 0 And chkEdit.CheckState = CheckState.Unchecked And Kommunikation.bOnline Then
             Monitor()
