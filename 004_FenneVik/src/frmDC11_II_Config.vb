@@ -116,7 +116,7 @@ Partial Friend Class frmDC11_II_Config
 
     End Sub
 
-    Private Sub cmClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
+    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
 
         Call Me.Close()
 
