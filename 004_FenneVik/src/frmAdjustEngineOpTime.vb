@@ -15,7 +15,7 @@ Friend Class frmAdjustEngineOpTime
     Private iOperationsTimeSetNumber As Integer
     Private bIsErrorMemoryWithRTC As Boolean = False
 
-    Private Sub cmdCancel_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdClose.Click
+    Private Sub cmdClose_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles cmdClose.Click
         ' Cleared before closing so MainLoop stops polling.
         bAdjustEngineOpTimeActive = False
 
