@@ -60,7 +60,7 @@ Friend Class frmConfigBitCollection
     Private CollComboInList As New Dictionary(Of Integer, AS_module.HostedControl)
 
     ''' <summary>
-    ''' Records the Tab direction before the base moves focus, so SetFocus_FlxVeiwBits can pick the
+    ''' Records the Tab direction before the base moves focus, so SetFocus_FlxParameterToBits can pick the
     ''' first or last bit field.
     ''' </summary>
     Protected Overrides Function ProcessTabKey(ByVal forward As Boolean) As Boolean
@@ -91,7 +91,7 @@ Friend Class frmConfigBitCollection
         ' Keeps focus from moving into the grid while the form is still loading.
         If bFormIsLoaded Then
             ShowBitColl(cmbCollectionNum.SelectedIndex)
-            SetFocus_FlxVeiwBits()
+            SetFocus_FlxParameterToBits()
         End If
     End Sub
 
@@ -569,7 +569,7 @@ L0:
         End If
     End Function
 
-    Private Sub FlxVeiwBits_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxParameterToBits.AfterEdit
+    Private Sub FlxParameterToBits_AfterEdit(ByVal sender As System.Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxParameterToBits.AfterEdit
         Dim sParam As String = FlxParameterToBits.Item(e.Row, e.Col)
         Dim lPos As Integer = 0
         Dim wIndex As Short
@@ -607,7 +607,7 @@ L0:
     ''' Enters the grid at row 1 column 3 (bit 15) on forward Tab and at row 9 column 8 (bit 0) on
     ''' backward Tab; the direction is reset so only a Tab-driven entry is redirected.
     ''' </summary>
-    Private Sub SetFocus_FlxVeiwBits()
+    Private Sub SetFocus_FlxParameterToBits()
         If Not (FlxParameterToBits.Focused) Then
             If iTabOrder = 1 Then
                 FlxParameterToBits.Select(1, 3)
@@ -623,7 +623,7 @@ L0:
     ''' Checkbox edits are allowed only for an assigned bit whose inversion can be stored: without
     ''' number extension, or with a sign parameter.
     ''' </summary>
-    Private Sub FlxViewBits_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxParameterToBits.StartEdit
+    Private Sub FlxParameterToBits_StartEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxParameterToBits.StartEdit
 
         If e.Col = 3 Or e.Col = 8 Then
             FlxParameterToBits.ShowButtons = C1.Win.C1FlexGrid.ShowButtonsEnum.WithFocus
@@ -639,23 +639,23 @@ L0:
         End If
     End Sub
 
-    Private Sub FlxViewBits_CellChecked(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxParameterToBits.CellChecked
+    Private Sub FlxParameterToBits_CellChecked(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.RowColEventArgs) Handles FlxParameterToBits.CellChecked
         'convert to 0 or 1, save 0 or 1 to Structure for bInvers Variable
         sBitCollection(wBitCollNum).bInvers(GetIndex(e.Row, e.Col)) = CBool(IIf(FlxParameterToBits.GetCellCheck(e.Row, e.Col) = C1.Win.C1FlexGrid.CheckEnum.Unchecked, 0, 1))
         'write bInvers to paramcontrol
         SetParamInColl(wBitCollNum, GetIndex(e.Row, e.Col))
     End Sub
 
-    Private Sub FlxVeiwBits_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlxParameterToBits.GotFocus
+    Private Sub FlxParameterToBits_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlxParameterToBits.GotFocus
         FlxParameterToBits.ShowButtons = C1.Win.C1FlexGrid.ShowButtonsEnum.Always
-        If (FlxParameterToBits.RowSel = 0 Or FlxParameterToBits.RowSel = 9) Then SetFocus_FlxVeiwBits()
+        If (FlxParameterToBits.RowSel = 0 Or FlxParameterToBits.RowSel = 9) Then SetFocus_FlxParameterToBits()
     End Sub
 
     ''' <summary>
     ''' Tab walks the parameter fields down column 3 and on to column 8, skipping row 5; Shift+Tab
     ''' goes back. Past the first or last field Tab is left to the grid's default handling.
     ''' </summary>
-    Private Sub FlxVeiwBits_KeyDownEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles FlxParameterToBits.KeyDownEdit
+    Private Sub FlxParameterToBits_KeyDownEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles FlxParameterToBits.KeyDownEdit
         Dim lKeyVal As Short
         lKeyVal = e.KeyCode
         If lKeyVal = System.Windows.Forms.Keys.Tab Then
@@ -692,7 +692,7 @@ L0:
     ''' <summary>
     ''' Only digits, Backspace, the point, Ctrl+C and Ctrl+V reach the editor.
     ''' </summary>
-    Private Sub FlxViewBits_KeyPressEdit(sender As Object, e As C1.Win.C1FlexGrid.KeyPressEditEventArgs) Handles FlxParameterToBits.KeyPressEdit
+    Private Sub FlxParameterToBits_KeyPressEdit(sender As Object, e As C1.Win.C1FlexGrid.KeyPressEditEventArgs) Handles FlxParameterToBits.KeyPressEdit
         Select Case e.KeyChar
             Case "0"c To "9"c
             Case ControlChars.Back, "."c
@@ -702,7 +702,7 @@ L0:
                 e.Handled = True
         End Select
     End Sub
-    Private Sub FlxVeiwBits_KeyUpEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles FlxParameterToBits.KeyUpEdit
+    Private Sub FlxParameterToBits_KeyUpEdit(ByVal sender As Object, ByVal e As C1.Win.C1FlexGrid.KeyEditEventArgs) Handles FlxParameterToBits.KeyUpEdit
         Dim lKeyVal As Short = e.KeyCode
         Dim wIndex As Short = GetIndex(e.Row, e.Col)
 
@@ -727,11 +727,11 @@ L0:
         Close()
     End Sub
 
-    Private Sub FlxVeiwBits_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlxParameterToBits.Leave
+    Private Sub FlxParameterToBits_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlxParameterToBits.Leave
         FlxParameterToBits.ShowButtons = C1.Win.C1FlexGrid.ShowButtonsEnum.WithFocus
     End Sub
 
-    Private Sub FlxViewBits_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlxParameterToBits.LostFocus
+    Private Sub FlxParameterToBits_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FlxParameterToBits.LostFocus
         bFlxGrdOut = False
     End Sub
 
@@ -741,7 +741,7 @@ L0:
     End Sub
 
     Private Sub cmdPrint_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPrint.GotFocus
-        SetFocus_FlxVeiwBits()
+        SetFocus_FlxParameterToBits()
     End Sub
 
     Private Sub PrintParams()
@@ -856,7 +856,7 @@ L0:
     ''' Hosted combos are repositioned on every paint to the width of column 3 and the default row
     ''' height.
     ''' </summary>
-    Private Sub FlxViewBitsInfo_Paint(sender As Object, e As PaintEventArgs) Handles FlxParameterToBits.Paint
+    Private Sub FlxParameterToBits_Paint(sender As Object, e As PaintEventArgs) Handles FlxParameterToBits.Paint
         For Each val As AS_module.HostedControl In CollComboInList.Values
             val.UpdatePosition(AS_module.HostedControl.eAlign.Left, New Size(FlxParameterToBits.Cols(3).Width, FlxParameterToBits.Rows.DefaultSize))
         Next
