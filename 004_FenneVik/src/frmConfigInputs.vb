@@ -391,7 +391,7 @@ Friend Class frmConfigInputs
 	End Sub
 	
 	
-	Private Sub lvwSensors_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwInputs.MouseUp
+	Private Sub lvwInputs_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwInputs.MouseUp
 		Try
 			Dim item As ListViewItem
 			item = lvwInputs.GetItemAt(e.X, e.Y)
