@@ -29,7 +29,7 @@ Partial Friend Class frmConfigCANopen
             ' Each loop binds the controls named "_<array>_N" into a control array, counting N up
             ' from 0. It stops at the first missing number, so a gap in the numbering leaves all
             ' later controls unbound.
-            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName(CStr("_txtSensorMask_" & lIndex), Me)
+            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName("_txtSensorMask_" & lIndex, Me)
             If Not IsNothing(tBox) Then
                 txtSensorMask.SetIndex(tBox, lIndex)
                 lIndex += 1
@@ -40,7 +40,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName(CStr("_txtCanOpenConfig_" & lIndex), Me)
+            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName("_txtCanOpenConfig_" & lIndex, Me)
 
             If Not IsNothing(tBox) Then
                 txtCanOpenConfig.SetIndex(tBox, lIndex)
@@ -58,7 +58,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName(CStr("_txtTPDOHyst_" & lIndex), Me)
+            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName("_txtTPDOHyst_" & lIndex, Me)
             If Not IsNothing(tBox) Then
                 txtTPDOHyst.SetIndex(tBox, lIndex)
                 AddHandler tBox.Enter, AddressOf txtTPDOHyst_Enter
@@ -73,7 +73,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName(CStr("_txtTPDOAssign_" & lIndex), Me)
+            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName("_txtTPDOAssign_" & lIndex, Me)
             If Not IsNothing(tBox) Then
                 txtTPDOAssign.SetIndex(tBox, lIndex)
                 AddHandler tBox.Enter, AddressOf txtTPDOAssign_Enter
@@ -88,7 +88,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName(CStr("_txtSwitchMask_" & lIndex), Me)
+            Dim tBox As System.Windows.Forms.TextBox = ReflectionInfo.GetControlByName("_txtSwitchMask_" & lIndex, Me)
             If Not IsNothing(tBox) Then
                 txtSwitchMask.SetIndex(tBox, lIndex)
                 lIndex += 1
@@ -99,7 +99,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblID_EMCYProdUnit_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblID_EMCYProdUnit_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblID_EMCYProdUnit.SetIndex(lbl, lIndex)
@@ -111,7 +111,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblNodeID_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblNodeID_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblNodeID.SetIndex(lbl, lIndex)
@@ -123,7 +123,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblSensorMask_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblSensorMask_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblSensorMask.SetIndex(lbl, lIndex)
@@ -135,7 +135,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblSensorMaskUnit_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblSensorMaskUnit_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblSensorMaskUnit.SetIndex(lbl, lIndex)
@@ -147,7 +147,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblSwitchMask_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblSwitchMask_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblSwitchMask.SetIndex(lbl, lIndex)
@@ -159,7 +159,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblSwitchMaskUnit_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblSwitchMaskUnit_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblSwitchMaskUnit.SetIndex(lbl, lIndex)
@@ -171,7 +171,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblTPDOAssign_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblTPDOAssign_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblTPDOAssign.SetIndex(lbl, lIndex)
@@ -183,7 +183,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblTPDOHystUnit_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblTPDOHystUnit_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblTPDOHystUnit.SetIndex(lbl, lIndex)
@@ -195,7 +195,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblTPDOTxType_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblTPDOTxType_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblTPDOTxType.SetIndex(lbl, lIndex)
@@ -207,7 +207,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName(CStr("_lblChangeValues_" & lIndex), Me)
+            Dim lbl As System.Windows.Forms.Label = ReflectionInfo.GetControlByName("_lblChangeValues_" & lIndex, Me)
 
             If Not IsNothing(lbl) Then
                 lblChangeValues.SetIndex(lbl, lIndex)
@@ -221,7 +221,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim opt As System.Windows.Forms.RadioButton = ReflectionInfo.GetControlByName(CStr("_optSupervisionOpt_" & lIndex), Me)
+            Dim opt As System.Windows.Forms.RadioButton = ReflectionInfo.GetControlByName("_optSupervisionOpt_" & lIndex, Me)
 
             If Not IsNothing(opt) Then
                 optSupervisionOpt.SetIndex(opt, lIndex)
@@ -235,7 +235,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim fra As System.Windows.Forms.Panel = ReflectionInfo.GetControlByName(CStr("_fraTab_" & lIndex), Me)
+            Dim fra As System.Windows.Forms.Panel = ReflectionInfo.GetControlByName("_fraTab_" & lIndex, Me)
 
             If Not IsNothing(fra) Then
                 fraTab.SetIndex(fra, lIndex)
@@ -247,7 +247,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim grb As System.Windows.Forms.GroupBox = ReflectionInfo.GetControlByName(CStr("_fraConfigGeneral_" & lIndex), Me)
+            Dim grb As System.Windows.Forms.GroupBox = ReflectionInfo.GetControlByName("_fraConfigGeneral_" & lIndex, Me)
 
             If Not IsNothing(grb) Then
                 fraConfigGeneral.SetIndex(grb, lIndex)
@@ -259,7 +259,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim grb As System.Windows.Forms.GroupBox = ReflectionInfo.GetControlByName(CStr("_fraSupervisionOpt_" & lIndex), Me)
+            Dim grb As System.Windows.Forms.GroupBox = ReflectionInfo.GetControlByName("_fraSupervisionOpt_" & lIndex, Me)
 
             If Not IsNothing(grb) Then
                 fraSupervisionOpt.SetIndex(grb, lIndex)
@@ -271,7 +271,7 @@ Partial Friend Class frmConfigCANopen
 
         lIndex = 0
         Do
-            Dim cmd As System.Windows.Forms.Button = ReflectionInfo.GetControlByName(CStr("_cmdEDSFile_" & lIndex), Me)
+            Dim cmd As System.Windows.Forms.Button = ReflectionInfo.GetControlByName("_cmdEDSFile_" & lIndex, Me)
 
             If Not IsNothing(cmd) Then
                 cmdEDSFile.SetIndex(cmd, lIndex)
