@@ -666,19 +666,19 @@ Partial Friend Class frmCrankSpeed
 
         With lvwSpeedAnalysis
             .Items.Clear()
-            Dim iTmp As ListViewItem
+            Dim oItem As ListViewItem
             For i = 1 To CShort(sSpeed.wSampleSize)
                 ' Row keys are "p" plus the 1-based row number, for example "p3" for the third
                 ' row, and the row text is the bare number.
-                iTmp = .Items.Add("p" & CStr(i), CStr(i), "")
+                oItem = .Items.Add("p" & CStr(i), CStr(i), "")
                 ' Six sub-items are added per row so each row has a cell for every analysis
                 ' column. The strings are only placeholders.
-                iTmp.SubItems.Add("Speed")
-                iTmp.SubItems.Add("SpeedVar1")
-                iTmp.SubItems.Add("TicksVar1")
-                iTmp.SubItems.Add("SpeedVar2")
-                iTmp.SubItems.Add("TicksVar2")
-                iTmp.SubItems.Add("Dev")
+                oItem.SubItems.Add("Speed")
+                oItem.SubItems.Add("SpeedVar1")
+                oItem.SubItems.Add("TicksVar1")
+                oItem.SubItems.Add("SpeedVar2")
+                oItem.SubItems.Add("TicksVar2")
+                oItem.SubItems.Add("Dev")
             Next i
         End With
     End Sub
