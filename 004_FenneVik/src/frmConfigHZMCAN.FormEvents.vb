@@ -632,9 +632,9 @@ Partial Friend Class frmConfigHZMCAN
 			' If several buttons are checked, the last one wins. If none is checked, the name
 			' stays empty and can never equal a "PE" column name, so every click takes the
 			' SetPEType branch.
-			For Each obj As ToolStripButton In tsPEModule.Items
-				If obj.Checked = True Then
-					sNORROLIXCanModule = obj.Text.Replace(" ", "")
+			For Each tsb As ToolStripButton In tsPEModule.Items
+				If tsb.Checked = True Then
+					sNORROLIXCanModule = tsb.Text.Replace(" ", "")
 				End If
 			Next
 			' Row 0 is the header. HitTest returns -1 outside the cells, so both are excluded by
@@ -675,9 +675,9 @@ Partial Friend Class frmConfigHZMCAN
 			Dim row As Integer = .HitTest(e.X, e.Y).Row
 			' With no checked button, the name stays empty and every "AC" column click goes to
 			' SetACType.
-			For Each obj As ToolStripButton In tsACModule.Items
-				If obj.Checked = True Then
-					sNORROLIXCanModule = obj.Text.Replace(" ", "")
+			For Each tsb As ToolStripButton In tsACModule.Items
+				If tsb.Checked = True Then
+					sNORROLIXCanModule = tsb.Text.Replace(" ", "")
 				End If
 			Next
 			If e.Button = Windows.Forms.MouseButtons.Left And row > 0 Then
