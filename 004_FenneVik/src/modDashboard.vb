@@ -981,54 +981,54 @@ Partial Module modDashboard
 			itm = Dashboard.Global.AllMenu.Where(Function(x) x.Name = gfrmMain.MenuFile.Name).FirstOrDefault()
 			itm.Text = gfrmMain.MenuFile.Text.Replace("&", "")
 			For Each item In gfrmMain.MenuFile.DropDownItems
-				Dim item1 As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
-				If item1 IsNot Nothing Then
-					item1.Text = item.Text.Replace("&", "")
+				Dim oDBSubItem As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
+				If oDBSubItem IsNot Nothing Then
+					oDBSubItem.Text = item.Text.Replace("&", "")
 				End If
 			Next
 
 			itm = Dashboard.Global.AllMenu.Where(Function(x) x.Name = gfrmMain.MenuRegler.Name).FirstOrDefault()
 			itm.Text = gfrmMain.MenuRegler.Text.Replace("&", "")
 			For Each item In gfrmMain.MenuRegler.DropDownItems
-				Dim item1 As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
-				If item1 IsNot Nothing Then
-					item1.Text = item.Text.Replace("&", "")
+				Dim oDBSubItem As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
+				If oDBSubItem IsNot Nothing Then
+					oDBSubItem.Text = item.Text.Replace("&", "")
 				End If
 			Next
 
 			itm = Dashboard.Global.AllMenu.Where(Function(x) x.Name = gfrmMain.MenuGrafik.Name).FirstOrDefault()
 			itm.Text = gfrmMain.MenuGrafik.Text.Replace("&", "")
 			For Each item In gfrmMain.MenuGrafik.DropDownItems
-				Dim item1 As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
-				If item1 IsNot Nothing Then
-					item1.Text = item.Text.Replace("&", "")
+				Dim oDBSubItem As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
+				If oDBSubItem IsNot Nothing Then
+					oDBSubItem.Text = item.Text.Replace("&", "")
 				End If
 			Next
 
 			itm = Dashboard.Global.AllMenu.Where(Function(x) x.Name = gfrmMain.MenuError.Name).FirstOrDefault()
 			itm.Text = gfrmMain.MenuError.Text.Replace("&", "")
 			For Each item In gfrmMain.MenuError.DropDownItems
-				Dim item1 As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
-				If item1 IsNot Nothing Then
-					item1.Text = item.Text.Replace("&", "")
+				Dim oDBSubItem As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
+				If oDBSubItem IsNot Nothing Then
+					oDBSubItem.Text = item.Text.Replace("&", "")
 				End If
 			Next
 
 			itm = Dashboard.Global.AllMenu.Where(Function(x) x.Name = gfrmMain.MenuInfo.Name).FirstOrDefault()
 			itm.Text = gfrmMain.MenuInfo.Text.Replace("&", "")
 			For Each item In gfrmMain.MenuInfo.DropDownItems
-				Dim item1 As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
-				If item1 IsNot Nothing Then
-					item1.Text = item.Text.Replace("&", "")
+				Dim oDBSubItem As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
+				If oDBSubItem IsNot Nothing Then
+					oDBSubItem.Text = item.Text.Replace("&", "")
 				End If
 			Next
 
 			itm = Dashboard.Global.AllMenu.Where(Function(x) x.Name = gfrmMain.MenuOptions.Name).FirstOrDefault()
 			itm.Text = gfrmMain.MenuOptions.Text.Replace("&", "")
 			For Each item In gfrmMain.MenuOptions.DropDownItems
-				Dim item1 As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
-				If item1 IsNot Nothing Then
-					item1.Text = item.Text.Replace("&", "")
+				Dim oDBSubItem As DBMenuItemFull = Dashboard.Global.AllMenu.Where(Function(x) x.Name = item.Name).FirstOrDefault()
+				If oDBSubItem IsNot Nothing Then
+					oDBSubItem.Text = item.Text.Replace("&", "")
 				End If
 			Next
 
