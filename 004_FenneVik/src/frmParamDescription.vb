@@ -183,7 +183,7 @@ Friend Class frmParamDescription
         dtDescription.AcceptChanges()
         ' The builder attaches itself to the adapter and supplies the insert, update and delete
         ' commands that daDescription.Update uses.
-        Dim cmb As Object = New SQLiteCommandBuilder(daDescription)
+        Dim oDescriptionBuilder As Object = New SQLiteCommandBuilder(daDescription)
 
         'Params
         daParams = New SQLiteDataAdapter("Select * from Params", "Data Source='" & Replace("\\fileserver.example\share\FenneVik2000\Hilfe\Params.sqlite", "\", "/") & "'")
@@ -197,7 +197,7 @@ Friend Class frmParamDescription
         dtParams.Columns.Add("Description", GetType(String))
         dtParams.CaseSensitive = True
         dtParams.AcceptChanges()
-        Dim cmb2 As Object = New SQLiteCommandBuilder(daParams)
+        Dim oParamsBuilder As Object = New SQLiteCommandBuilder(daParams)
 
         ' The change handlers are attached before the cleanup loop, so they fire for corrected
         ' rows. LoadFlexGrid sets bTablesChanged again afterwards, based on bTablesCorrected.
