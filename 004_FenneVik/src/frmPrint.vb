@@ -453,9 +453,9 @@ Friend Class frmPrint
             End If
 
             If line IsNot Nothing Then
-                Dim line2 As RenderLine = New RenderLine()
+                Dim oVLine As RenderLine = New RenderLine()
                 ' As with the polygon, the line must be the first child of the overlay.
-                line2 = CType(oPrnDoc.PageLayout.Overlay.Children.Item(0), RenderLine)
+                oVLine = CType(oPrnDoc.PageLayout.Overlay.Children.Item(0), RenderLine)
                 Dim initialy As Short
                 Dim bottomy As Short
 
@@ -471,10 +471,10 @@ Friend Class frmPrint
                 bottomy = CShort(iHeight - 22)
                 ' The vertical line runs at mid-width, 105 in portrait, from 23 (with a
                 ' description) or 16 down to bottomy.
-                line2.Line.X1 = (iWidth / 2)
-                line2.Line.Y1 = initialy
-                line2.Line.X2 = (iWidth / 2)
-                line2.Line.Y2 = bottomy
+                oVLine.Line.X1 = (iWidth / 2)
+                oVLine.Line.Y1 = initialy
+                oVLine.Line.X2 = (iWidth / 2)
+                oVLine.Line.Y2 = bottomy
 
                 bAddRow = True
             End If
