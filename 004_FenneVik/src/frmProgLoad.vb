@@ -114,9 +114,9 @@ Friend Class frmProgLoad
     Private Sub cmdBrowse_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdBrowse.Click
         Try
 
-        Using frmDummy As New DummyForm, CMDialog1 As New System.Windows.Forms.OpenFileDialog
+        Using frmDummy As New DummyForm, dlgOpen As New System.Windows.Forms.OpenFileDialog
 
-        With CMDialog1
+        With dlgOpen
             If cmbProgFile.Text = "" Then
                 .FileName = sFileDlg(2 + wProgramLoadMode).sFileName
                 .InitialDirectory = sFileDlg(2 + wProgramLoadMode).sPath
