@@ -883,14 +883,14 @@ Partial Friend Class frmRecorder
         ' A drop on the right half goes to column 4, otherwise to column 2, before the row is
         ' turned into a curve index.
         Dim col As Integer = CInt(IIf(Flx.HitTest(Point.X, Point.Y).Column > 2, 4, 2))
-        Dim myString As String
+        Dim sDropText As String
         Dim i As Integer
         Dim nextrow As Integer
         If row <= 1 Then
             row = 1
         End If
-        myString = CStr(e.Data.GetData(DataFormats.Text, True))
-        Dim myArray() As String = Split(myString, vbCrLf)
+        sDropText = CStr(e.Data.GetData(DataFormats.Text, True))
+        Dim sLines() As String = Split(sDropText, vbCrLf)
 
         ' Curve index: rows 1 to 10 of the left column map to 0 to 9, and of the right column to
         ' 10 to 19. Example: a drop on row 3 of the right column starts at index 12.
@@ -903,9 +903,9 @@ Partial Friend Class frmRecorder
         i = 0
         ' Numbers fill consecutive slots until a non-numeric line appears or slot 19 is reached.
         For nextrow = row To 19
-            If i > myArray.GetUpperBound(0) Then Exit For
-            If IsNumeric(myArray(i)) Then
-                lNewNumber = CInt(myArray(i))
+            If i > sLines.GetUpperBound(0) Then Exit For
+            If IsNumeric(sLines(i)) Then
+                lNewNumber = CInt(sLines(i))
                 lNewIndex = nextrow
                 NewGraphNumber(False)
                 i += 1
@@ -1061,13 +1061,13 @@ Partial Friend Class frmRecorder
     End Sub
 
     Private Function GetRecorderFileName() As Boolean
-        Dim revvbs As Boolean
+        Dim bFileChosen As Boolean
         Dim sFile As String
         Dim Ret As Short
-        revvbs = False
-        Dim CMDialog1 As DummyForm = New DummyForm
-        Dim CMDialog1_OpenFileDialog As System.Windows.Forms.SaveFileDialog = New System.Windows.Forms.SaveFileDialog
-        With CMDialog1_OpenFileDialog
+        bFileChosen = False
+        Dim frmDummy As DummyForm = New DummyForm
+        Dim dlgSave As System.Windows.Forms.SaveFileDialog = New System.Windows.Forms.SaveFileDialog
+        With dlgSave
             .FileName = sRecFile(wRecTabIndex).sFileName
             .InitialDirectory = sRecFile(wRecTabIndex).sPath
             .Filter = sLanguage(40) & " (*.rec)|*.rec|" & sLanguage(2054) & " (*.recdb)|*.recdb"
@@ -1083,16 +1083,16 @@ Partial Friend Class frmRecorder
             .CheckFileExists = False
             .CheckPathExists = True
             .Title = sLanguage(41)
-            If .ShowDialog(CMDialog.LoadiniDialog(CMDialog1, .Title)) = System.Windows.Forms.DialogResult.OK Then
-                CMDialog.SaveiniDialog(CMDialog1)
+            If .ShowDialog(CMDialog.LoadiniDialog(frmDummy, .Title)) = System.Windows.Forms.DialogResult.OK Then
+                CMDialog.SaveiniDialog(frmDummy)
                 sRecFile(wRecTabIndex).sPath = GetPath(.FileName)
                 sRecFile(wRecTabIndex).sFileName = GetFilename(.FileName)
-                revvbs = True
+                bFileChosen = True
             Else
-                CMDialog.SaveiniDialog(CMDialog1)
+                CMDialog.SaveiniDialog(frmDummy)
             End If
         End With
-        Return revvbs
+        Return bFileChosen
     End Function
 
     Public Sub GetRecorderFileInfo()
@@ -1157,9 +1157,9 @@ Partial Friend Class frmRecorder
     End Sub
 
     Public Function ConvertOldRecFile() As Boolean
-        Dim wTemp As Short
-        Dim wTemp1 As Short
-        Dim wTemp2 As Short
+        Dim wOldRecFileNo As Short
+        Dim wNewRecFileNo As Short
+        Dim wCrvFileNo As Short
         Dim sTemp As String = ""
         Dim sKey As String = ""
         Dim vArray() As String
@@ -1188,86 +1188,86 @@ Partial Friend Class frmRecorder
         ' the new file.
         sRecFile(wRecTabIndex).sFileName = LeftString(sRecFile(wRecTabIndex).sFileName, InStr(1, sRecFile(wRecTabIndex).sFileName, ".") - 1) & "_new.rec"
         Try
-        wTemp = FreeFile()
-        FileOpen(wTemp, sOldRecFile, OpenMode.Input, OpenAccess.Read, OpenShare.Default, -1)
-        wTemp1 = FreeFile()
-        FileOpen(wTemp1, sRecFile(wRecTabIndex).sPath & sRecFile(wRecTabIndex).sFileName, OpenMode.Output, OpenAccess.Write, OpenShare.Default, -1)
-        wTemp2 = FreeFile()
-        FileOpen(wTemp2, sCrvFile, OpenMode.Input, OpenAccess.Read, OpenShare.Default, -1)
+        wOldRecFileNo = FreeFile()
+        FileOpen(wOldRecFileNo, sOldRecFile, OpenMode.Input, OpenAccess.Read, OpenShare.Default, -1)
+        wNewRecFileNo = FreeFile()
+        FileOpen(wNewRecFileNo, sRecFile(wRecTabIndex).sPath & sRecFile(wRecTabIndex).sFileName, OpenMode.Output, OpenAccess.Write, OpenShare.Default, -1)
+        wCrvFileNo = FreeFile()
+        FileOpen(wCrvFileNo, sCrvFile, OpenMode.Input, OpenAccess.Read, OpenShare.Default, -1)
         ' Erst mal die Reinfloge wie auseinandergeklamüsert im Initialize
-        PrintLine(wTemp1, "[RecordingTime]")
-        WriteLine(wTemp1, FileDateTime(sOldRecFile), FileDateTime(sOldRecFile))
+        PrintLine(wNewRecFileNo, "[RecordingTime]")
+        WriteLine(wNewRecFileNo, FileDateTime(sOldRecFile), FileDateTime(sOldRecFile))
         ' Parameter
-        PrintLine(wTemp1, "[Parameter]")
-        sTemp = LineInput(wTemp)
+        PrintLine(wNewRecFileNo, "[Parameter]")
+        sTemp = LineInput(wOldRecFileNo)
         vArray = Split(sTemp, vbTab)
         ' The first line holds tab-separated "Name [Unit]" fields. Its first and last elements are
         ' skipped.
         For index = 1 To UBound(vArray) - 1
             sKey = "Number" & Trim(index - 1)
-            If SearchAndGetString(wTemp2, sKey) Then
+            If SearchAndGetString(wCrvFileNo, sKey) Then
                 ' The value is taken after the "=" in sKey, so SearchAndGetString must return the
                 ' found line through sKey.
-                Write(wTemp1, CInt(RightString(sKey, Len(sKey) - InStr(1, sKey, "="))))
+                Write(wNewRecFileNo, CInt(RightString(sKey, Len(sKey) - InStr(1, sKey, "="))))
             Else
-                Write(wTemp1, 0)
+                Write(wNewRecFileNo, 0)
             End If
-            Write(wTemp1, Trim(LeftString(vArray(index), InStr(1, vArray(index), "[") - 2)))
-            Write(wTemp1, Trim(Mid(vArray(index), InStr(1, vArray(index), "[") + 1, InStr(1, vArray(index), "]") - InStr(1, vArray(index), "[") - 1)))
+            Write(wNewRecFileNo, Trim(LeftString(vArray(index), InStr(1, vArray(index), "[") - 2)))
+            Write(wNewRecFileNo, Trim(Mid(vArray(index), InStr(1, vArray(index), "[") + 1, InStr(1, vArray(index), "]") - InStr(1, vArray(index), "[") - 1)))
             sKey = "Min" & Trim(index - 1)
-            If SearchAndGetString(wTemp2, sKey) Then
+            If SearchAndGetString(wCrvFileNo, sKey) Then
                 sTemp = RightString(sKey, Len(sKey) - InStr(1, sKey, "="))
-                Write(wTemp1, TextToDouble(sTemp))
+                Write(wNewRecFileNo, TextToDouble(sTemp))
             Else
                 sTemp = "0"
-                Write(wTemp1, 0)
+                Write(wNewRecFileNo, 0)
             End If
             sKey = "Max" & Trim(index - 1)
-            If SearchAndGetString(wTemp2, sKey) Then
-                Write(wTemp1, TextToDouble(RightString(sKey, Len(sKey) - InStr(1, sKey, "="))))
+            If SearchAndGetString(wCrvFileNo, sKey) Then
+                Write(wNewRecFileNo, TextToDouble(RightString(sKey, Len(sKey) - InStr(1, sKey, "="))))
             Else
-                Write(wTemp1, 0)
+                Write(wNewRecFileNo, 0)
             End If
-            Write(wTemp1, -65535)
-            Write(wTemp1, 65535)
+            Write(wNewRecFileNo, -65535)
+            Write(wNewRecFileNo, 65535)
             ' The number of decimals in the Min value sets the display format, with either '.' or
             ' ',' as separator. Example: "1.25" gives "0.00". A value with more than 3 decimals
             ' writes no format.
             i = InStr(1, sTemp, ".")
             If i Then
                 Select Case Len(sTemp) - i
-                    Case 1 : WriteLine(wTemp1, "0.0")
-                    Case 2 : WriteLine(wTemp1, "0.00")
-                    Case 3 : WriteLine(wTemp1, "0.000")
-                    Case Else : WriteLine(wTemp1, "")
+                    Case 1 : WriteLine(wNewRecFileNo, "0.0")
+                    Case 2 : WriteLine(wNewRecFileNo, "0.00")
+                    Case 3 : WriteLine(wNewRecFileNo, "0.000")
+                    Case Else : WriteLine(wNewRecFileNo, "")
                 End Select
             Else
                 i = InStr(1, sTemp, ",")
                 If i Then
                     Select Case Len(sTemp) - i
-                        Case 1 : WriteLine(wTemp1, "0.0")
-                        Case 2 : WriteLine(wTemp1, "0.00")
-                        Case 3 : WriteLine(wTemp1, "0.000")
-                        Case Else : WriteLine(wTemp1, "")
+                        Case 1 : WriteLine(wNewRecFileNo, "0.0")
+                        Case 2 : WriteLine(wNewRecFileNo, "0.00")
+                        Case 3 : WriteLine(wNewRecFileNo, "0.000")
+                        Case Else : WriteLine(wNewRecFileNo, "")
                     End Select
                 Else
-                    WriteLine(wTemp1, "0")
+                    WriteLine(wNewRecFileNo, "0")
                 End If
             End If
 
         Next index
         ' Daten
-        PrintLine(wTemp1, "[Data]")
-        sTemp = LineInput(wTemp)
+        PrintLine(wNewRecFileNo, "[Data]")
+        sTemp = LineInput(wOldRecFileNo)
         vArray = Split(sTemp, vbTab)
         ' Startzeitpunkt abarbeiten
         dStartTime = TextToDouble(vArray(0))
         vArray(0) = "0.000"
         dPaket = dStartTime
-        PrintLine(wTemp1, Join(vArray, vbTab))
+        PrintLine(wNewRecFileNo, Join(vArray, vbTab))
         ' Dann das ganze File zeilenweise abarbeiten und neuschreiben
-        Do Until EOF(wTemp)
-            sTemp = LineInput(wTemp)
+        Do Until EOF(wOldRecFileNo)
+            sTemp = LineInput(wOldRecFileNo)
             If InStr(sTemp, vbTab) Then
                 vArray = Split(sTemp, vbTab)
                 dTime = TextToDouble(vArray(0))
@@ -1279,20 +1279,20 @@ Partial Friend Class frmRecorder
                 End If
                 vArray(0) = Format(dTime - dStartTime, "0.000")
                 dPaket = dTime
-                PrintLine(wTemp1, Join(vArray, vbTab))
+                PrintLine(wNewRecFileNo, Join(vArray, vbTab))
             End If
 
         Loop
-        PrintLine(wTemp1, "[TotalTime]")
+        PrintLine(wNewRecFileNo, "[TotalTime]")
         ' TotalTime is the relative time of the last tab-separated line written.
-        PrintLine(wTemp1, vArray(0))
-        FileClose(wTemp)
-        FileClose(wTemp1)
-        FileClose(wTemp2)
+        PrintLine(wNewRecFileNo, vArray(0))
+        FileClose(wOldRecFileNo)
+        FileClose(wNewRecFileNo)
+        FileClose(wCrvFileNo)
         Catch
-            If wTemp <> 0 Then FileClose(wTemp)
-            If wTemp1 <> 0 Then FileClose(wTemp1)
-            If wTemp2 <> 0 Then FileClose(wTemp2)
+            If wOldRecFileNo <> 0 Then FileClose(wOldRecFileNo)
+            If wNewRecFileNo <> 0 Then FileClose(wNewRecFileNo)
+            If wCrvFileNo <> 0 Then FileClose(wCrvFileNo)
             Throw
         End Try
         sTemp = sLanguage(540) & vbCrLf 'Alte Aufzeichnung ist konvertiert in
@@ -1303,11 +1303,11 @@ Partial Friend Class frmRecorder
 
     Private Function GetCrvFileName(ByRef sCrvFile As String) As Boolean
         Dim Ret As Short
-        Dim revvbs As Boolean
-        revvbs = False
-        Dim CMDialog1 As DummyForm = New DummyForm
-        Dim CMDialog1_OpenFileDialog As System.Windows.Forms.OpenFileDialog = New System.Windows.Forms.OpenFileDialog
-        With CMDialog1_OpenFileDialog
+        Dim bFileChosen As Boolean
+        bFileChosen = False
+        Dim frmDummy As DummyForm = New DummyForm
+        Dim dlgOpen As System.Windows.Forms.OpenFileDialog = New System.Windows.Forms.OpenFileDialog
+        With dlgOpen
             .FileName = ""
             .InitialDirectory = sRecFile(wRecTabIndex).sPath
             .Filter = sLanguage(40) & " (*.crv)|*.crv"
@@ -1315,15 +1315,15 @@ Partial Friend Class frmRecorder
             .ShowReadOnly = False
             .DefaultExt = "crv"
             .Title = sLanguage(41)
-            If .ShowDialog(CMDialog.LoadiniDialog(CMDialog1, .Title)) = System.Windows.Forms.DialogResult.OK Then
-                CMDialog.SaveiniDialog(CMDialog1)
+            If .ShowDialog(CMDialog.LoadiniDialog(frmDummy, .Title)) = System.Windows.Forms.DialogResult.OK Then
+                CMDialog.SaveiniDialog(frmDummy)
                 sCrvFile = .FileName
-                revvbs = True
+                bFileChosen = True
             Else
-                CMDialog.SaveiniDialog(CMDialog1)
+                CMDialog.SaveiniDialog(frmDummy)
             End If
         End With
-        Return revvbs
+        Return bFileChosen
     End Function
 
     Private Sub Flx_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles FlxGrd.DragEnter
@@ -1531,12 +1531,12 @@ CheckFileSizeError:
     End Function
 
     Private Function GetNewRecFileName(ByRef Index As Short) As Boolean
-        Dim revvbs As Boolean
+        Dim bFileChosen As Boolean
         Dim Ret As Short
-        revvbs = False
-        Dim CMDialog1 As DummyForm = New DummyForm
-        Dim CMDialog1_OpenFileDialog As System.Windows.Forms.OpenFileDialog = New System.Windows.Forms.OpenFileDialog
-        With CMDialog1_OpenFileDialog
+        bFileChosen = False
+        Dim frmDummy As DummyForm = New DummyForm
+        Dim dlgOpen As System.Windows.Forms.OpenFileDialog = New System.Windows.Forms.OpenFileDialog
+        With dlgOpen
             .FileName = sRecFile(Index).sFileName
             .InitialDirectory = sRecFile(Index).sPath
             .Filter = sLanguage(40) & " (*.rec)|*.rec"
@@ -1544,18 +1544,18 @@ CheckFileSizeError:
             .ShowReadOnly = False
             .DefaultExt = "rec"
             .Title = sLanguage(41)
-            If .ShowDialog(CMDialog.LoadiniDialog(CMDialog1, .Title)) = System.Windows.Forms.DialogResult.OK Then
-                CMDialog.SaveiniDialog(CMDialog1)
+            If .ShowDialog(CMDialog.LoadiniDialog(frmDummy, .Title)) = System.Windows.Forms.DialogResult.OK Then
+                CMDialog.SaveiniDialog(frmDummy)
                 If .FileName <> sRecFile(Index).sPath & sRecFile(Index).sFileName Then
-                    revvbs = True
+                    bFileChosen = True
                     sRecFile(Index).sPath = GetPath(.FileName)
                     sRecFile(Index).sFileName = GetFilename(.FileName)
                 End If
             Else
-                CMDialog.SaveiniDialog(CMDialog1)
+                CMDialog.SaveiniDialog(frmDummy)
             End If
         End With
-        Return revvbs
+        Return bFileChosen
     End Function
 
     Private Sub CheckMaxRecBuffer()
