@@ -587,7 +587,7 @@ Friend Class frmSevList
         End Try
     End Sub
     Private Sub sevList_AfterEdit(ByVal eventSender As System.Object, ByVal EventArgs As C1.Win.C1FlexGrid.RowColEventArgs) Handles _sevList_0.AfterEdit
-        Dim Text1 As String
+        Dim sCellText As String
         Dim s As String
         Dim flexGrid As C1FlexGrid = CType(eventSender, C1.Win.C1FlexGrid.C1FlexGrid)
         Try
@@ -596,23 +596,23 @@ Friend Class frmSevList
                     With sParams(.Rows(EventArgs.Row).UserData)
                         If (.lParValDescriptionIndex <> 0) And Not (flexGrid.GetCellStyle(EventArgs.Row, EventArgs.Col) Is Nothing) AndAlso
                          (flexGrid.GetCellStyle(EventArgs.Row, EventArgs.Col).Name = "csCombo") Then
-                            Text1 = flexGrid.GetData(EventArgs.Row, EventArgs.Col).ToString()
+                            sCellText = flexGrid.GetData(EventArgs.Row, EventArgs.Col).ToString()
                             If bBitParamsInClearText Then
                                 'wenn true -> mit wertebeschreibung
-                                If flexGrid.GetCellStyle(EventArgs.Row, EventArgs.Col).DataMap(Text1) Is Nothing Then
-                                    s = Trim(Text1)
+                                If flexGrid.GetCellStyle(EventArgs.Row, EventArgs.Col).DataMap(sCellText) Is Nothing Then
+                                    s = Trim(sCellText)
                                 Else
                                     ' With clear-text bit values, the DataMap entry is expected to
                                     ' begin with the key text, and only the remainder is used as
                                     ' the value. With key "1" and entry "1 12", s becomes "12". An
                                     ' entry shorter than the key makes Substring throw.
-                                    s = flexGrid.GetCellStyle(EventArgs.Row, EventArgs.Col).DataMap(Text1).ToString()
-                                    s = Trim(s.Substring(Text1.Length))
+                                    s = flexGrid.GetCellStyle(EventArgs.Row, EventArgs.Col).DataMap(sCellText).ToString()
+                                    s = Trim(s.Substring(sCellText.Length))
                                 End If
                             Else
-                                s = Trim(Text1)
+                                s = Trim(sCellText)
                             End If
-                            If Text1 <> "" Then
+                            If sCellText <> "" Then
                                 If .bHexValue Then
                                     ' The trailing "&" makes Val read the hex text as a Long.
                                     ' "FFFF" then gives 65535 instead of -1.
