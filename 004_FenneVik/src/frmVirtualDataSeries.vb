@@ -15,7 +15,7 @@ Friend Class frmVirtualDataSeries
     Private sFunctionList As String = "rnd,sin,cos,tan,asin,acos,atan,sinh,cosh,tanh,asinh,acosh,atanh,log2,log10,ln,exp,sqrt,sign,rint,abs,min,max,sum,avg"
 
     Private Sub frmVirtualDataSeries_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim lVirtualSeriesNo2 As Integer
+        Dim lSuffixNo As Integer
         Dim lParNumberBase As Integer
         Dim sKi As String
         Dim sFunktion() As String
@@ -39,7 +39,7 @@ Friend Class frmVirtualDataSeries
         txtFormula.ContextMenuStrip = MyContextMenu
 
         If (lVirtualSeriesNo < 0) Then
-            lVirtualSeriesNo2 = 0
+            lSuffixNo = 0
             If (lVirtualSeriesNo = -1) Then
                 lParNumberBase = 2222
                 sKi = "VirtualSeries"
@@ -63,13 +63,13 @@ Friend Class frmVirtualDataSeries
             ' name and record index exists. Example: if 2222 "VirtualSeries" is taken, the next
             ' try is 2223 "VirtualSeries1".
             Do
-                lParNumber = lParNumberBase + lVirtualSeriesNo2
-                If (lVirtualSeriesNo2 = 0) Then
+                lParNumber = lParNumberBase + lSuffixNo
+                If (lSuffixNo = 0) Then
                     sParName = sKi
                 Else
-                    sParName = sKi & CStr(lVirtualSeriesNo2)
+                    sParName = sKi & CStr(lSuffixNo)
                 End If
-                lVirtualSeriesNo2 = lVirtualSeriesNo2 + 1
+                lSuffixNo = lSuffixNo + 1
             Loop While (Array.FindIndex(gfrmDBViewer.sGraph, Function(x) x.lNumber = lParNumber AndAlso x.sName = sParName AndAlso x.lRecIndex = lRecIndex) >= 0)
 
         Else
@@ -132,22 +132,22 @@ Friend Class frmVirtualDataSeries
         For r As Integer = 0 To t_Table.Rows.Count - 1
             Dim t_NewItem As New ToolStripMenuItem
             t_NewItem.Text = t_Table.Rows(r)("No").ToString & " " & t_Table.Rows(r)("Name")
-            Dim t_NewItem2 As New ToolStripMenuItem
-            t_NewItem2.Text = t_NewItem.Text
-            Dim t_NewItem3 As New ToolStripMenuItem
-            t_NewItem3.Text = t_NewItem.Text
-            Dim t_NewItem4 As New ToolStripMenuItem
-            t_NewItem4.Text = t_NewItem.Text
+            Dim t_NewItemPrevValue As New ToolStripMenuItem
+            t_NewItemPrevValue.Text = t_NewItem.Text
+            Dim t_NewItemMovingAverage As New ToolStripMenuItem
+            t_NewItemMovingAverage.Text = t_NewItem.Text
+            Dim t_NewItemLowPass As New ToolStripMenuItem
+            t_NewItemLowPass.Text = t_NewItem.Text
 
             ' The series being edited is left out of plain insert and both filters, matched by
             ' name and number. It is still offered for Previous Value.
             If t_Table.Rows(r)("Name") <> sParName OrElse t_Table.Rows(r)("No") <> lParNumber Then
                 mnuInsertDataSeries.DropDownItems.Add(t_NewItem)
-                mnuInsertMovingAverageFilter.DropDownItems.Add(t_NewItem3)
-                mnuInsertLowPassFilter.DropDownItems.Add(t_NewItem4)
+                mnuInsertMovingAverageFilter.DropDownItems.Add(t_NewItemMovingAverage)
+                mnuInsertLowPassFilter.DropDownItems.Add(t_NewItemLowPass)
             End If
 
-            mnuInsertDataSeriesPreviousValue.DropDownItems.Add(t_NewItem2)
+            mnuInsertDataSeriesPreviousValue.DropDownItems.Add(t_NewItemPrevValue)
 
         Next
 
