@@ -64,29 +64,29 @@ Friend Class frmUserEngineConfiguration
 
         If TypeOf oDeviceMotorConfiguration Is oMVCConfiguration Then
 
-            Dim _oMVCConfii As oMVCConfiguration = oDeviceMotorConfiguration
+            Dim _oMVCConfig As oMVCConfiguration = oDeviceMotorConfiguration
 
             If iConfIndex = 1 Then
                 If IsSupportCoAmpMode() Then
                     ' Maximum must be set before Value, because NumericUpDown throws when Value
                     ' lies outside Minimum..Maximum. InitSevList also sizes the grid from this
                     ' Maximum.
-                    upDownCylsCount.Maximum = CDec(GetParamInfo(sParams, _oMVCConfii.iParCoAmpNumberOfCylinders).fParMax)
+                    upDownCylsCount.Maximum = CDec(GetParamInfo(sParams, _oMVCConfig.iParCoAmpNumberOfCylinders).fParMax)
                     InitSevList(oCurrView)
                     'ensure to set configuration for parameters existed only!
-                    upDownCylsCount.Value = CDec(CInt(GetParamInfo(sParams, _oMVCConfii.iParCoAmpNumberOfCylinders).fValue))
+                    upDownCylsCount.Value = CDec(CInt(GetParamInfo(sParams, _oMVCConfig.iParCoAmpNumberOfCylinders).fValue))
                 End If
 
             Else
                 ' Maximum is the lower of the parameter's own maximum and the old-software limit.
                 ' A stored count above it is cut down to Maximum and flagged as corrected.
-                upDownCylsCount.Maximum = CDec(Math.Min(GetParamInfo(sParams, _oMVCConfii.iParConfNumberOfCylinders).fParMax, GetMaxCylCountForOldSoftware(False)))
+                upDownCylsCount.Maximum = CDec(Math.Min(GetParamInfo(sParams, _oMVCConfig.iParConfNumberOfCylinders).fParMax, GetMaxCylCountForOldSoftware(False)))
                 InitSevList(oCurrView)
-                If (upDownCylsCount.Maximum < CDec(CInt(GetParamInfo(sParams, _oMVCConfii.iParConfNumberOfCylinders).fValue))) Then
+                If (upDownCylsCount.Maximum < CDec(CInt(GetParamInfo(sParams, _oMVCConfig.iParConfNumberOfCylinders).fValue))) Then
                     upDownCylsCount.Value = upDownCylsCount.Maximum
                     bOldSoftCorrection = True
                 Else
-                    upDownCylsCount.Value = CDec(CInt(GetParamInfo(sParams, _oMVCConfii.iParConfNumberOfCylinders).fValue))
+                    upDownCylsCount.Value = CDec(CInt(GetParamInfo(sParams, _oMVCConfig.iParConfNumberOfCylinders).fValue))
                 End If
             End If
 
