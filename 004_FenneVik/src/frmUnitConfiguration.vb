@@ -188,8 +188,8 @@ Friend Class frmUnitConfiguration
             ' The style is reused if it already exists, so a repeated call does not add a second
             ' one.
             If .Styles("new") Is Nothing Then .Styles.Add("new")
-            Dim cellStyle1 As C1.Win.C1FlexGrid.CellStyle = .Styles("new")
-            With cellStyle1
+            Dim csBorderVertical As C1.Win.C1FlexGrid.CellStyle = .Styles("new")
+            With csBorderVertical
                 .Border.Direction = C1.Win.C1FlexGrid.BorderDirEnum.Vertical
                 .Border.Color = Color.LightGray
                 .Border.Style = C1.Win.C1FlexGrid.BorderStyleEnum.Flat
@@ -198,8 +198,8 @@ Friend Class frmUnitConfiguration
             If .Styles("newR") Is Nothing Then .Styles.Add("newR")
             ' "newR" draws both borders and closes a group, while "new" draws vertical borders
             ' only.
-            Dim cellStyle2 As C1.Win.C1FlexGrid.CellStyle = .Styles("newR")
-            With cellStyle2
+            Dim csBorderBoth As C1.Win.C1FlexGrid.CellStyle = .Styles("newR")
+            With csBorderBoth
                 .Border.Direction = C1.Win.C1FlexGrid.BorderDirEnum.Both
                 .Border.Color = Color.LightGray
                 .Border.Style = C1.Win.C1FlexGrid.BorderStyleEnum.Flat
@@ -208,15 +208,15 @@ Friend Class frmUnitConfiguration
 
             DrawHorizontalBorder(0)
             .Item(1, 1) = sLanguage(596)
-            .SetCellStyle(1, 0, cellStyle1)
-            .SetCellStyle(1, 3, cellStyle2)
+            .SetCellStyle(1, 0, csBorderVertical)
+            .SetCellStyle(1, 3, csBorderBoth)
             DrawHorizontalBorder(1)
             DrawHorizontalBorder(2)
 
             Dim i As Short
             For i = 3 To 9
-                .SetCellStyle(i, 0, cellStyle1)
-                .SetCellStyle(i, 3, cellStyle1)
+                .SetCellStyle(i, 0, csBorderVertical)
+                .SetCellStyle(i, 3, csBorderVertical)
             Next
 
             .Item(3, 1) = sLanguage(600) & " 1"
@@ -227,49 +227,49 @@ Friend Class frmUnitConfiguration
             .Item(8, 1) = sLanguage(600) & " 6"
             .Item(9, 1) = sLanguage(600) & " 7"
             .Item(10, 1) = sLanguage(600) & " 8/9"
-            .SetCellStyle(10, 0, cellStyle1)
-            .SetCellStyle(10, 3, cellStyle2)
+            .SetCellStyle(10, 0, csBorderVertical)
+            .SetCellStyle(10, 3, csBorderBoth)
             DrawHorizontalBorder(10)
             DrawHorizontalBorder(11)
             .Item(12, 1) = sLanguage(598) & " 1"
             .Item(13, 1) = sLanguage(598) & " 2"
-            .SetCellStyle(12, 0, cellStyle1)
-            .SetCellStyle(12, 3, cellStyle1)
-            .SetCellStyle(13, 0, cellStyle1)
-            .SetCellStyle(13, 3, cellStyle2)
+            .SetCellStyle(12, 0, csBorderVertical)
+            .SetCellStyle(12, 3, csBorderVertical)
+            .SetCellStyle(13, 0, csBorderVertical)
+            .SetCellStyle(13, 3, csBorderBoth)
             DrawHorizontalBorder(13)
             DrawHorizontalBorder(14)
             .Item(15, 1) = sLanguage(597)
-            .SetCellStyle(15, 0, cellStyle1)
-            .SetCellStyle(15, 3, cellStyle2)
+            .SetCellStyle(15, 0, csBorderVertical)
+            .SetCellStyle(15, 3, csBorderBoth)
             DrawHorizontalBorder(15)
             DrawHorizontalBorder(16)
             .Item(17, 1) = sLanguage(329) & "-" & sLanguage(466) & " 1"
             .Item(18, 1) = sLanguage(329) & "-" & sLanguage(466) & " 2"
-            .SetCellStyle(17, 0, cellStyle1)
-            .SetCellStyle(17, 3, cellStyle1)
-            .SetCellStyle(18, 0, cellStyle1)
-            .SetCellStyle(18, 3, cellStyle2)
+            .SetCellStyle(17, 0, csBorderVertical)
+            .SetCellStyle(17, 3, csBorderVertical)
+            .SetCellStyle(18, 0, csBorderVertical)
+            .SetCellStyle(18, 3, csBorderBoth)
             DrawHorizontalBorder(18)
             DrawHorizontalBorder(19)
             .Item(20, 1) = sLanguage(604)
-            .SetCellStyle(20, 0, cellStyle1)
-            .SetCellStyle(20, 3, cellStyle2)
+            .SetCellStyle(20, 0, csBorderVertical)
+            .SetCellStyle(20, 3, csBorderBoth)
             DrawHorizontalBorder(20)
             DrawHorizontalBorder(21)
             .Item(22, 1) = sLanguage(1165)
-            .SetCellStyle(22, 0, cellStyle1)
-            .SetCellStyle(22, 3, cellStyle2)
+            .SetCellStyle(22, 0, csBorderVertical)
+            .SetCellStyle(22, 3, csBorderBoth)
             DrawHorizontalBorder(22)
             DrawHorizontalBorder(23)
             .Item(24, 1) = sLanguage(350)
-            .SetCellStyle(24, 0, cellStyle1)
-            .SetCellStyle(24, 3, cellStyle2)
+            .SetCellStyle(24, 0, csBorderVertical)
+            .SetCellStyle(24, 3, csBorderBoth)
             DrawHorizontalBorder(24)
             DrawHorizontalBorder(25)
             .Item(26, 1) = sLanguage(982) & " " & sLanguage(604)
-            .SetCellStyle(26, 0, cellStyle1)
-            .SetCellStyle(26, 3, cellStyle2)
+            .SetCellStyle(26, 0, csBorderVertical)
+            .SetCellStyle(26, 3, csBorderBoth)
             DrawHorizontalBorder(26)
 
             .Item(1, 2) = "14 MHz"
