@@ -125,8 +125,8 @@ End Function
 
 Public Function AscB(ByVal str As String) As Byte
 	' simulate vb6-function AscB
-	Dim Baa As New System.Text.ASCIIEncoding
-	Dim bytes As Byte() = Baa.GetBytes(str)
+	Dim oAscii As New System.Text.ASCIIEncoding
+	Dim bytes As Byte() = oAscii.GetBytes(str)
 	' Non-ASCII characters encode as "?" (63). An empty string has no first byte and throws.
 	Return bytes(0)
 End Function
