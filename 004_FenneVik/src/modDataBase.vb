@@ -724,7 +724,7 @@ Module modDataBase
                                 sSelectColumns = sColumns.Replace("Comment", "Comment||'" & sParamFields.Replace("'", "''") & "'")
 
                                 For i = 0 To dt.Rows.Count - 1
-                                    Dim dtCols As String = String.Empty
+                                    Dim sColDefs As String = String.Empty
                                     lRecID = CInt(dt.Rows(i).Item("ID"))
                                     ' The copied row must get ID lNewIndex, because its params,
                                     ' data and annotation tables are named with that number. This
@@ -742,24 +742,24 @@ Module modDataBase
                                     sDBCommDest.CommandText = String.Format("INSERT INTO {0} SELECT * FROM db_src.{1}", DatabaseTable.RecordParams & lNewIndex.ToString(), DatabaseTable.RecordParams & lRecID.ToString())
                                     sDBCommDest.ExecuteNonQuery()
 
-                                    Using sCommand2 As SQLiteCommand = sDBSrc.CreateCommand
-                                        Dim dt2 As New DataTable
-                                        sCommand2.CommandText = String.Format("SELECT name,type FROM pragma_table_info(""{0}"")", DatabaseTable.RecordData & lRecID.ToString)
+                                    Using sDBCommColInfo As SQLiteCommand = sDBSrc.CreateCommand
+                                        Dim dtColInfo As New DataTable
+                                        sDBCommColInfo.CommandText = String.Format("SELECT name,type FROM pragma_table_info(""{0}"")", DatabaseTable.RecordData & lRecID.ToString)
 
                                         Using sAdapter As New SQLiteDataAdapter
-                                            sAdapter.SelectCommand = sCommand2
-                                            sAdapter.Fill(dt2)
+                                            sAdapter.SelectCommand = sDBCommColInfo
+                                            sAdapter.Fill(dtColInfo)
                                         End Using
                                         ' Row 0 of the table info is the ID column. It is skipped
                                         ' and recreated as AUTOINCREMENT, while the other columns
                                         ' keep their source names and types so that SELECT * below
                                         ' lines up.
-                                        For j = 1 To dt2.Rows.Count - 1
-                                            If (dtCols <> String.Empty) Then dtCols &= ", "
-                                            dtCols &= String.Format("'{0}' {1}", dt2.Rows(j).Item(0), dt2.Rows(j).Item(1))
+                                        For j = 1 To dtColInfo.Rows.Count - 1
+                                            If (sColDefs <> String.Empty) Then sColDefs &= ", "
+                                            sColDefs &= String.Format("'{0}' {1}", dtColInfo.Rows(j).Item(0), dtColInfo.Rows(j).Item(1))
                                         Next
                                     End Using
-                                    sDBCommDest.CommandText = String.Format("CREATE TABLE '{0}'('ID' INTEGER PRIMARY KEY AUTOINCREMENT, {1})", DatabaseTable.RecordData & lNewIndex.ToString(), dtCols)
+                                    sDBCommDest.CommandText = String.Format("CREATE TABLE '{0}'('ID' INTEGER PRIMARY KEY AUTOINCREMENT, {1})", DatabaseTable.RecordData & lNewIndex.ToString(), sColDefs)
                                     sDBCommDest.ExecuteNonQuery()
                                     ' SELECT * includes the source ID, so data rows keep their IDs
                                     ' and their order.
