@@ -736,24 +736,24 @@ Module modEcuTest
     Public Sub InitKeywords()
 
         Dim wIndex As Integer
-        Dim barray, warray
+        Dim vEntries, vParts
 
         Dim sKeywordTemp As String = kKeywords1 & kKeywords2
 
         ' Drops the final "§§" so that Split yields no empty last entry.
         sKeywordTemp = Left(sKeywordTemp, Len(sKeywordTemp) - 2)
-        barray = Split(sKeywordTemp, "§§")
+        vEntries = Split(sKeywordTemp, "§§")
 
-        ReDim sKeywords(UBound(barray))
-        ReDim sKeywordDescription(UBound(barray))
+        ReDim sKeywords(UBound(vEntries))
+        ReDim sKeywordDescription(UBound(vEntries))
 
-        For wIndex = 0 To UBound(barray)
+        For wIndex = 0 To UBound(vEntries)
             ' Each entry is "name§description". An entry without "§" leaves both slots empty.
-            warray = Split(barray(wIndex), "§")
-            If UBound(warray) > 0 Then
+            vParts = Split(vEntries(wIndex), "§")
+            If UBound(vParts) > 0 Then
 
-                sKeywords(wIndex) = warray(0)
-                sKeywordDescription(wIndex) = warray(0) & warray(1)
+                sKeywords(wIndex) = vParts(0)
+                sKeywordDescription(wIndex) = vParts(0) & vParts(1)
                 ' "\m" is the line-break marker in the keyword texts.
                 sKeywordDescription(wIndex) = Replace(sKeywordDescription(wIndex), "\m", vbLf)
                 sKeywordDescription(wIndex) = Replace(sKeywordDescription(wIndex), "\tb", vbTab)
