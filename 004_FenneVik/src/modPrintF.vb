@@ -54,14 +54,14 @@ Partial Module modPrintF
     End Function
 
     Private Function Oct2Dec(ByVal Octal As String) As Long
-        Dim Decimal_Renamed As Integer
+        Dim lDecimal As Integer
 
-        Decimal_Renamed = 0
+        lDecimal = 0
         Do While Octal <> ""
             ' "17" gives 1*8 + 7 = 15. Val turns a non-digit into 0.
-            Decimal_Renamed = (Decimal_Renamed * 8) + Val(NextChar(Octal))
+            lDecimal = (lDecimal * 8) + Val(NextChar(Octal))
         Loop
-        Oct2Dec = Decimal_Renamed
+        Oct2Dec = lDecimal
     End Function
 
     Private Function Hex2Dec(ByVal Hexadecimal As String) As Long
