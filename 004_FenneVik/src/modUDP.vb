@@ -341,18 +341,18 @@ Module modUDP
 
   Public Function CheckIPAccess(ByVal sMyIPAddress As String, ByVal sDeviceIPAddress As String, ByVal sMask As String) As Boolean
 
-    Dim ar1, ar2, ar3
+    Dim vMyIP, vDeviceIP, vMask
 
-    ar1 = Split(sMyIPAddress, ".")
-    ar2 = Split(sDeviceIPAddress, ".")
-    ar3 = Split(sMask, ".")
+    vMyIP = Split(sMyIPAddress, ".")
+    vDeviceIP = Split(sDeviceIPAddress, ".")
+    vMask = Split(sMask, ".")
 
     ' All three strings must split into exactly four octets, otherwise access is refused.
-    If UBound(ar1) = 3 And UBound(ar2) = 3 And UBound(ar3) = 3 Then
+    If UBound(vMyIP) = 3 And UBound(vDeviceIP) = 3 And UBound(vMask) = 3 Then
       CheckIPAccess = True
       For nr As Short = 0 To 3
 
-        If ((CByte(ar1(nr)) And CByte(ar3(nr))) <> (CByte(ar2(nr)) And CByte(ar3(nr)))) Then
+        If ((CByte(vMyIP(nr)) And CByte(vMask(nr))) <> (CByte(vDeviceIP(nr)) And CByte(vMask(nr)))) Then
           CheckIPAccess = False
         End If
       Next
