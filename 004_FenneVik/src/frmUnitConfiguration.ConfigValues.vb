@@ -22,7 +22,7 @@ Partial Friend Class frmUnitConfiguration
     ''' SetUnitConfigValue walks them); serial date (YYMM, 1844) and number (1845) in the boxes.
     ''' </summary>
     Private Sub GetUnitConfigValue()
-        Dim bBitVr As Short
+        Dim wBit As Short
         Dim wFramePos As Short
         Dim bSet As Boolean
         Dim lIndex As Integer
@@ -31,19 +31,19 @@ Partial Friend Class frmUnitConfiguration
             lUnitConfigHighValue = CInt(GetParamInfo(sParams, 1847).fValue)
             lUnitConfigLowValue = CInt(GetParamInfo(sParams, 1848).fValue)
             wFramePos = 0
-            For bBitVr = 0 To wNoOfBits - 1
+            For wBit = 0 To wNoOfBits - 1
                 If fgUnitConfig.GetCellCheck(wFramePos, 3) = CheckEnum.None Then
                     wFramePos = wFramePos + 1
                 End If
-                If bBitVr < 16 Then
-                    bSet = (lUnitConfigLowValue And (1 << bBitVr)) <> 0
+                If wBit < 16 Then
+                    bSet = (lUnitConfigLowValue And (1 << wBit)) <> 0
                 Else
-                    bSet = (lUnitConfigHighValue And (1 << (bBitVr - 16))) <> 0
+                    bSet = (lUnitConfigHighValue And (1 << (wBit - 16))) <> 0
                 End If
                 fgUnitConfig.SetCellCheck(wFramePos, 3, If(bSet, CheckEnum.Checked, CheckEnum.Unchecked))
                 fgUnitConfig.SetCellCheck(wFramePos, 2, If(bSet, CheckEnum.Unchecked, CheckEnum.Checked))
                 wFramePos = wFramePos + 1
-            Next bBitVr
+            Next wBit
         End If
 
         lIndex = GetParamIndexOfNumber(1844)

@@ -356,7 +356,7 @@ Friend Class frmUnitConfiguration
         ' Date:             30.04.2004
         ' Original release: 3.9
         ' ------------------------------------------------------------------------------------------------------------------
-        Dim bBitVr As Short
+        Dim wBit As Short
         Dim wFramePos As Short
 
         lUnitConfigHighValue = 0
@@ -365,39 +365,39 @@ Friend Class frmUnitConfiguration
         If wNoOfBits <> 0 Then
             ' Only bits 0 to 30 are walked, so bit 31 is never set. Bits 0-15 go to the low word,
             ' and bits 16-30 go to bits 0-14 of the high word.
-            For bBitVr = 0 To 30
+            For wBit = 0 To 30
                 ' Bits below wNoOfBits come from the grid, and every bit at or above it is written
                 ' as 1. For example, with wNoOfBits = 18 and no box checked, the low word is 0 and
                 ' the high word is 32764, with bits 2 to 14 set.
-                If bBitVr < wNoOfBits Then
+                If wBit < wNoOfBits Then
                     ' max. nur anzahl Bits aus wNoOfBits schreiben
                     If fgUnitConfig.GetCellCheck(wFramePos, 3) = CheckEnum.None Then
                         wFramePos = wFramePos + 1
                     End If
-                    If bBitVr < 16 Then
+                    If wBit < 16 Then
                         ' Only the third-column box decides the bit. The second column is its
                         ' paired opposite and is not read here.
                         If fgUnitConfig.GetCellCheck(wFramePos, 3) = CheckEnum.Checked Then
-                            lUnitConfigLowValue = lUnitConfigLowValue + 2 ^ bBitVr
+                            lUnitConfigLowValue = lUnitConfigLowValue + 2 ^ wBit
                         End If
                     Else
                         If fgUnitConfig.GetCellCheck(wFramePos, 3) = CheckEnum.Checked Then
-                            lUnitConfigHighValue = lUnitConfigHighValue + 2 ^ (bBitVr - 16)
+                            lUnitConfigHighValue = lUnitConfigHighValue + 2 ^ (wBit - 16)
                         End If
                     End If
                 Else
                     ' Wert der nicht angezeigt wird, trotzdem der Indexpos 
                     ' entsprechend schreiben
-                    If bBitVr < 16 Then
-                        lUnitConfigLowValue = lUnitConfigLowValue + 2 ^ bBitVr
+                    If wBit < 16 Then
+                        lUnitConfigLowValue = lUnitConfigLowValue + 2 ^ wBit
                     Else
-                        lUnitConfigHighValue = lUnitConfigHighValue + 2 ^ (bBitVr - 16)
+                        lUnitConfigHighValue = lUnitConfigHighValue + 2 ^ (wBit - 16)
                     End If
                 End If
                 ' Moves past the row just used, whether or not it held a checkbox.
                 wFramePos = wFramePos + 1
 
-            Next bBitVr
+            Next wBit
 
             ' The high word is written before the low word, and both are written only when there
             ' are unit-config bits. The serial values below are written in every case.
@@ -586,29 +586,29 @@ Friend Class frmUnitConfiguration
         ' Original release: 3.9
         ' ------------------------------------------------------------------------------------------------------------------
 
-        Dim lVr As Integer
+        Dim lValue As Integer
 
         Application.DoEvents()
         With oTextBox
             Select Case e.KeyCode
                 Case System.Windows.Forms.Keys.Down
                     If IsNumeric(.Text) Then
-                        lVr = .Text
+                        lValue = .Text
                         If e.Control Then
-                            If (lVr + 100) < lMax Then
-                                .Text = StringFillUp(lVr + 100, "0", wLen)
+                            If (lValue + 100) < lMax Then
+                                .Text = StringFillUp(lValue + 100, "0", wLen)
                             Else
                                 .Text = StringFillUp(lMax, "0", wLen)
                             End If
                         ElseIf e.Shift Then
-                            If (lVr + 10) < lMax Then
-                                .Text = StringFillUp(lVr + 10, "0", wLen)
+                            If (lValue + 10) < lMax Then
+                                .Text = StringFillUp(lValue + 10, "0", wLen)
                             Else
                                 .Text = StringFillUp(lMax, "0", wLen)
                             End If
                         Else
-                            If lVr < lMax Then
-                                .Text = StringFillUp(lVr + 1, "0", wLen)
+                            If lValue < lMax Then
+                                .Text = StringFillUp(lValue + 1, "0", wLen)
                             Else
                                 .Text = StringFillUp(lMin, "0", wLen)
                             End If
@@ -620,21 +620,21 @@ Friend Class frmUnitConfiguration
                     .SelectionLength = wLen
                 Case System.Windows.Forms.Keys.Up
                     If IsNumeric(.Text) Then
-                        lVr = .Text
+                        lValue = .Text
                         If e.Control Then
-                            If (lVr - 100) > lMin Then
-                                .Text = StringFillUp(lVr - 100, "0", wLen)
+                            If (lValue - 100) > lMin Then
+                                .Text = StringFillUp(lValue - 100, "0", wLen)
                             Else
                                 .Text = StringFillUp(lMin, "0", wLen)
                             End If
                         ElseIf e.Shift Then
-                            If (lVr - 10) > lMin Then
-                                .Text = StringFillUp(lVr - 10, "0", wLen)
+                            If (lValue - 10) > lMin Then
+                                .Text = StringFillUp(lValue - 10, "0", wLen)
                             Else
                                 .Text = StringFillUp(lMin, "0", wLen)
                             End If
                         Else
-                            If lVr > lMin Then
+                            If lValue > lMin Then
                                 .Text = StringFillUp(CInt(.Text) - 1, "0", wLen)
                             Else
                                 .Text = StringFillUp(lMax, "0", wLen)
@@ -678,7 +678,7 @@ Friend Class frmUnitConfiguration
         ' Date:             29.12.2003
         ' Original release: 3.9
         ' ------------------------------------------------------------------------------------------------------------------
-        Dim lVr As Integer
+        Dim lValue As Integer
         On Error Resume Next
         CheckValue = False
 
@@ -689,8 +689,8 @@ Friend Class frmUnitConfiguration
                 .Focus()
                 Exit Function
             End If
-            lVr = CInt(.Text)
-            If Err.Number <> 0 Or lVr < lMin Or lVr > lMax Then
+            lValue = CInt(.Text)
+            If Err.Number <> 0 Or lValue < lMin Or lValue > lMax Then
                 .SelectionStart = 0
                 .SelectionLength = Len(.Text)
                 .Focus()
