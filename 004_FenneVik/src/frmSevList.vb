@@ -1067,7 +1067,7 @@ Friend Class frmSevList
     End Sub
     Private Sub sevList_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles _sevList_0.MouseUp
         Dim iRow, iCol, iGridsCount As Integer
-        Dim RR As Row
+        Dim oRow As Row
 
         With CType(sender, C1.Win.C1FlexGrid.C1FlexGrid)
             iRow = .HitTest(e.X, e.Y).Row
@@ -1076,10 +1076,10 @@ Friend Class frmSevList
             cmGrid.Visible = False
             Call Params.RowsCountNotEmpty(sender, False)
             If e.Button = Windows.Forms.MouseButtons.Right And .HitTest(e.X, e.Y).Type = HitTestTypeEnum.Cell Then
-                RR = .Rows.Item(iRow)
+                oRow = .Rows.Item(iRow)
                 ' A right click on an unselected, non-empty row moves to it before the menu is
                 ' built.
-                If Not RR.Selected And Not .Item(iRow, iCol) Is Nothing Then
+                If Not oRow.Selected And Not .Item(iRow, iCol) Is Nothing Then
                     .Row = iRow
                 End If
                 iGridsCount = Params.NumberOfVisibleRows(sender)
