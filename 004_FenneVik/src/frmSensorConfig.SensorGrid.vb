@@ -284,13 +284,13 @@ Partial Friend Class frmSensorConfig
         End If
     End Sub
 
-    Private le As Integer
+    Private lLastSortCol As Integer
     Private Sub flxSensors_BeforeSort(ByVal sender As System.Object, ByVal e As SortColEventArgs) Handles flxSensors.BeforeSort
         ' The default order is set only when the sort column changes. Repeated sorts on the same
         ' column keep the grid's own order. Boolean columns start descending, so True rows come
         ' first.
-        If le <> e.Col Then
-            le = e.Col
+        If lLastSortCol <> e.Col Then
+            lLastSortCol = e.Col
             If flxSensors.Cols(e.Col).DataType Is GetType(Boolean) Then
                 e.Order = SortFlags.Descending
             Else
