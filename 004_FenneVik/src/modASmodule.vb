@@ -286,25 +286,25 @@ Public Function GetFontStyle(ByVal bBold As Boolean,
 ByVal bItalic As Boolean, Optional ByVal bUnderline As Boolean = False,
 Optional ByVal bStrikeout As Boolean = False) As FontStyle
 
-	Dim oS As FontStyle
+	Dim eFontStyle As FontStyle
 
 
-	oS = FontStyle.Regular
+	eFontStyle = FontStyle.Regular
 
 	If bBold = True Then
-		oS = oS Or FontStyle.Bold
+		eFontStyle = eFontStyle Or FontStyle.Bold
 	End If
 	If bItalic = True Then
-		oS = oS Or FontStyle.Italic
+		eFontStyle = eFontStyle Or FontStyle.Italic
 	End If
 	If bUnderline = True Then
-		oS = oS Or FontStyle.Underline
+		eFontStyle = eFontStyle Or FontStyle.Underline
 	End If
 	If bStrikeout = True Then
-		oS = oS Or FontStyle.Strikeout
+		eFontStyle = eFontStyle Or FontStyle.Strikeout
 	End If
 
-	Return oS
+	Return eFontStyle
 End Function
 
 ''' <summary>
