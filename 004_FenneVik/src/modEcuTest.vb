@@ -238,7 +238,7 @@ Module modEcuTest
         Dim sParsedLine As String
         Dim sLineOrig As String
 
-        Dim h As Object
+        Dim vArgs As Object
         Dim uVar As Object
         Dim lCounter As Integer
         Dim lFailsAtEntry As Integer
@@ -307,11 +307,11 @@ Module modEcuTest
                 End If
 
             Case "for"
-                h = Split(sBracketText, SEMICOLON)
+                vArgs = Split(sBracketText, SEMICOLON)
                 ' A for header needs exactly three parts separated by SEMICOLON. Otherwise the
                 ' line reports a syntax error and nothing is pushed.
-                If UBound(h) = 2 Then
-                    sVarName = SetVariable(h(0))
+                If UBound(vArgs) = 2 Then
+                    sVarName = SetVariable(vArgs(0))
                     ' SetVariable returns "Set ..." on success, an error text, or "" when the init
                     ' part does not start with a declared variable. An error text is shown as the
                     ' result and forces uVar = 0, so the body is skipped. An empty return only
@@ -323,7 +323,7 @@ Module modEcuTest
                     End If
 
                     If sParsedLine = "" Then
-                        uVar = h(1)
+                        uVar = vArgs(1)
                         sParsedLine = EvaluateExpression(uVar)
                     Else
                         uVar = 0
@@ -341,8 +341,8 @@ Module modEcuTest
                         sBlockStack(lBlockDepth).eBlockType = eBlockTypeEnum.eForBlock
                         sBlockStack(lBlockDepth).lLine = lTemp
                         sBlockStack(lBlockDepth).lDepth = lBlockDepth
-                        sBlockStack(lBlockDepth).sCondition = h(1)
-                        sBlockStack(lBlockDepth).sIncrement = h(2)
+                        sBlockStack(lBlockDepth).sCondition = vArgs(1)
+                        sBlockStack(lBlockDepth).sIncrement = vArgs(2)
 
                         If sParsedLine = "" Then sParsedLine = sVarName & " Result: True"
                     Else
@@ -485,13 +485,13 @@ Module modEcuTest
                     ' Only one picture at a time: the call is refused while a recording or its
                     ' saving is still in progress.
                     If Not bEcuTestRecordGraphT And Not bEcuTestSaveRecordGraphT Then
-                        h = Split(sBracketText, KOMMA)
-                        If UBound(h) = 3 Then
-                            sEcuTestGraph.sPicFile = EvaluateFilename(h(0))
-                            sEcuTestGraph.sCurveFile = EvaluateFilename(h(1))
-                            sEcuTestGraph.sInfo = EvaluateString(h(2))
-                            EvaluateExpression(h(3))
-                            sEcuTestGraph.wTimeBase = h(3)
+                        vArgs = Split(sBracketText, KOMMA)
+                        If UBound(vArgs) = 3 Then
+                            sEcuTestGraph.sPicFile = EvaluateFilename(vArgs(0))
+                            sEcuTestGraph.sCurveFile = EvaluateFilename(vArgs(1))
+                            sEcuTestGraph.sInfo = EvaluateString(vArgs(2))
+                            EvaluateExpression(vArgs(3))
+                            sEcuTestGraph.wTimeBase = vArgs(3)
                             If Not bGrafikTActive Then
                                 If bInCommandMode Then
                                     gfrmMain.MenuItemClickGraph("MenuItemGrafikT")
