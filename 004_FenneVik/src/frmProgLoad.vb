@@ -397,7 +397,7 @@ Friend Class frmProgLoad
         If wGlobalReturnValue = -1 Then
 
             Dim lReturnCode As Integer
-            Dim lShowDownloadMessage As Boolean
+            Dim bShowDownloadMessage As Boolean
             Dim SW_Version As New SW_VersionStruct
 
             Dim sDownFileVersion As New VersionStruct
@@ -412,9 +412,9 @@ Friend Class frmProgLoad
                 lReturnCode = VerifyDownloadAcceptance(SW_Version, sDownFileVersion, sDownFileHwVersion, wProgramLoadMode, bBootBoot)
             End If
             'Zeige Fragenbox
-            lShowDownloadMessage = ShowDownloadMessage(lReturnCode, sDownFileHwVersion, True)
+            bShowDownloadMessage = ShowDownloadMessage(lReturnCode, sDownFileHwVersion, True)
 
-            If lShowDownloadMessage = True Then
+            If bShowDownloadMessage = True Then
                 'Add File in NORROLIX_Customer SQL DB
                 AddDwnToDB(sProgFileBackUp, wLoadModeTag, SW_Version, sDownFileVersion)
 
