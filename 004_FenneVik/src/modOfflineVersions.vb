@@ -277,10 +277,10 @@ Module modOfflineVersions
                     Dim sNewVersion As New clsSwInfo
                     Dim bValidVersion As Boolean = False
                     If foundFile.Extension = "._u2" Then
-                        Dim sPar_U2_File As Integer = FreeFile()
-                        FileOpen(sPar_U2_File, sApplicationDataPath & "\" & foundFile.Name, OpenMode.Binary, OpenAccess.Read)
-                        FileGet(sPar_U2_File, sUserVersion, 1)
-                        FileClose(sPar_U2_File)
+                        Dim lPar_U2_FileNo As Integer = FreeFile()
+                        FileOpen(lPar_U2_FileNo, sApplicationDataPath & "\" & foundFile.Name, OpenMode.Binary, OpenAccess.Read)
+                        FileGet(lPar_U2_FileNo, sUserVersion, 1)
+                        FileClose(lPar_U2_FileNo)
                         If sUserVersion.sParDefString IsNot Nothing Then
                             bValidVersion = True
                             With sFileVersion
