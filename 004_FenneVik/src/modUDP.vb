@@ -60,7 +60,7 @@ Module modUDP
 
   Public sIP_Info As IP_InfoStruct()                                ' Infos aller Netzwerkeinstellungen 
   Public sRemoteIp_Start As String
-  Public sRemoteIp_Count As Short
+  Public wRemoteIp_Count As Short
 
   Public lUDPLocalPort As Integer
   Public bUseRemoteIp As Boolean = False
