@@ -127,19 +127,19 @@ Friend Class frmPrint
 
     Private Sub Print()
         Dim oGraph As System.Drawing.Graphics
-        Dim b, nr As Integer
+        Dim i, nr As Integer
 
         oGraph = Me.oPrnPrevCntl.CreateGraphics()
 
-        For b = 0 To oPrnPrevCntl.ExportOptions.Count - 1
+        For i = 0 To oPrnPrevCntl.ExportOptions.Count - 1
             'IF dateprovider causes no error during program start up
-            If (TypeOf oPrnPrevCntl.ExportOptions(b).ExportProvider Is C1dExportProvider) _
-                Or (TypeOf oPrnPrevCntl.ExportOptions(b).ExportProvider Is C1dbExportProvider) _
-                Or (TypeOf oPrnPrevCntl.ExportOptions(b).ExportProvider Is C1dxExportProvider) _
-                Or (TypeOf oPrnPrevCntl.ExportOptions(b).ExportProvider Is C1mdxExportProvider) _
-                Or (TypeOf oPrnPrevCntl.ExportOptions(b).ExportProvider Is XpsExportProvider) Then
+            If (TypeOf oPrnPrevCntl.ExportOptions(i).ExportProvider Is C1dExportProvider) _
+                Or (TypeOf oPrnPrevCntl.ExportOptions(i).ExportProvider Is C1dbExportProvider) _
+                Or (TypeOf oPrnPrevCntl.ExportOptions(i).ExportProvider Is C1dxExportProvider) _
+                Or (TypeOf oPrnPrevCntl.ExportOptions(i).ExportProvider Is C1mdxExportProvider) _
+                Or (TypeOf oPrnPrevCntl.ExportOptions(i).ExportProvider Is XpsExportProvider) Then
 
-                oPrnPrevCntl.ExportOptions(b).Enabled = False
+                oPrnPrevCntl.ExportOptions(i).Enabled = False
             End If
         Next
 
