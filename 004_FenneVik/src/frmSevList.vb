@@ -388,7 +388,7 @@ Friend Class frmSevList
     End Sub
     Private Sub LoadIniList()
         Dim sINISection As String = ""
-        Dim sNumber, sName, sValue, sUnit, sRange, sLevel As Short
+        Dim wNumberWidth, wNameWidth, wValueWidth, wUnitWidth, wRangeWidth, wLevelWidth As Short
         Dim objFormControl As C1FlexGrid = Nothing
         Try
 
@@ -399,20 +399,20 @@ Friend Class frmSevList
             ' widths are shared under "ListNet".
             IniLoadPos(Me, sINISection & Trim(Tag))
 
-            sNumber = GetRegistry(sINISection, "NumberColSizeNet", 54)
-            sName = GetRegistry(sINISection, "NameColSizeNet", 155)
-            sValue = GetRegistry(sINISection, "ValueColSizeNet", 60)
-            sUnit = GetRegistry(sINISection, "UnitColSizeNet", 66)
-            sRange = GetRegistry(sINISection, "RangeColSizeNet", 135)
-            sLevel = GetRegistry(sINISection, "LevelColSizeNet", 54)
+            wNumberWidth = GetRegistry(sINISection, "NumberColSizeNet", 54)
+            wNameWidth = GetRegistry(sINISection, "NameColSizeNet", 155)
+            wValueWidth = GetRegistry(sINISection, "ValueColSizeNet", 60)
+            wUnitWidth = GetRegistry(sINISection, "UnitColSizeNet", 66)
+            wRangeWidth = GetRegistry(sINISection, "RangeColSizeNet", 135)
+            wLevelWidth = GetRegistry(sINISection, "LevelColSizeNet", 54)
 
             objFormControl = Me.Controls.Item("_sevlist_" & CStr(0))
-            objFormControl.Cols("Number").Width = sNumber
-            objFormControl.Cols("Name").Width = sName
-            objFormControl.Cols("Value").Width = sValue
-            objFormControl.Cols("Unit").Width = sUnit
-            objFormControl.Cols("Range").Width = sRange
-            objFormControl.Cols("Level").Width = sLevel
+            objFormControl.Cols("Number").Width = wNumberWidth
+            objFormControl.Cols("Name").Width = wNameWidth
+            objFormControl.Cols("Value").Width = wValueWidth
+            objFormControl.Cols("Unit").Width = wUnitWidth
+            objFormControl.Cols("Range").Width = wRangeWidth
+            objFormControl.Cols("Level").Width = wLevelWidth
 
             bFormInit = False
         Catch Ex As Exception
