@@ -21,7 +21,7 @@ Friend Class frmUserEngineConfiguration
     ''' <summary>
     ''' A snapshot built by GetState at the end of Load. It stays empty until then.
     ''' </summary>
-    Private oStartState As String
+    Private sStartState As String
     Private iConfIndex As Integer = 0
     Private bIsFormLoaded As Boolean
 
@@ -116,7 +116,7 @@ Friend Class frmUserEngineConfiguration
         ' A clamped count is recorded as one higher, so the start state can never equal the
         ' current state. SetButtonsState below then enables Send and Back at once, so the reduced
         ' count can be written back.
-        oStartState = GetState(bOldSoftCorrection)
+        sStartState = GetState(bOldSoftCorrection)
 
         If (bOldSoftCorrection) Then
             SetButtonsState()
@@ -214,7 +214,7 @@ Friend Class frmUserEngineConfiguration
     Private Sub SetButtonsState()
         ' An empty start state means Load has not finished. Option CheckedChanged events raised
         ' while SetMappingType runs therefore leave both buttons disabled.
-        If (Not String.IsNullOrEmpty(oStartState) AndAlso Not oStartState.Equals(GetState(False))) Then
+        If (Not String.IsNullOrEmpty(sStartState) AndAlso Not sStartState.Equals(GetState(False))) Then
             cmdBack.Enabled = True
             cmdSendConf.Enabled = True
         Else
