@@ -56,7 +56,7 @@ Friend Class frmVersions
 
     End Sub
 
-    Private Function AddTreeViewNode(nParentNodes As C1TreeNodeCollection, nNodeString As String) As C1TreeNode
+    Private Function AddTreeViewNode(nParentNodes As C1TreeNodeCollection, sNodeString As String) As C1TreeNode
         Dim nNextNode As C1TreeNode = Nothing
         Dim nStartNode As C1TreeNode = Nothing
         Dim sNodeStringSplit() As String
@@ -64,7 +64,7 @@ Friend Class frmVersions
         ' Splits only at the first backslash: the head is this level's folder and the rest
         ' recurses. The last folder segment becomes a leaf node whose Tag holds the file name. A
         ' path without any backslash still adds a node but returns Nothing.
-        sNodeStringSplit = Split(nNodeString, "\", 2)
+        sNodeStringSplit = Split(sNodeString, "\", 2)
 
         If nParentNodes.Count > 0 Then
             ' Reuses a sibling with the same text, so paths sharing a prefix share folder nodes.
