@@ -312,14 +312,14 @@ End Function
 ''' PropertyInfo. Without a list, only value-type properties of identical type are copied;
 ''' reference-typed properties never are.
 ''' </summary>
-Public Sub CopyProperties(ByVal oSource As Object, ByRef oTarget As Object, Optional ByVal oProperties As String() = Nothing)
+Public Sub CopyProperties(ByVal oSource As Object, ByRef oTarget As Object, Optional ByVal sPropertyNames As String() = Nothing)
 	' --- Beide Objekte müssen die gleichen Property-Namen und den gleichen Typ aufweisen ---
 	' --- DieProperty-Werte werden kopiert und die Form in sich angepasst ---
-	If oProperties IsNot Nothing Then
+	If sPropertyNames IsNot Nothing Then
 		Dim i As Short
-		For i = 0 To CShort(oProperties.GetUpperBound(0))
-			Dim oSourcePI As PropertyInfo = oSource.GetType.GetProperty(oProperties(i))
-			Dim oTargetPI As PropertyInfo = oTarget.GetType.GetProperty(oProperties(i))
+		For i = 0 To CShort(sPropertyNames.GetUpperBound(0))
+			Dim oSourcePI As PropertyInfo = oSource.GetType.GetProperty(sPropertyNames(i))
+			Dim oTargetPI As PropertyInfo = oTarget.GetType.GetProperty(sPropertyNames(i))
 			oTargetPI.SetValue(oTarget, oSourcePI.GetValue(oSource, Nothing), Nothing)
 		Next i
 	Else
