@@ -1411,7 +1411,7 @@ Partial Friend Class frmRecorder
         Dim wTemp As Short
         Dim lTemp As Integer
         Dim dTimeFactor As Double
-        Dim Msg As Boolean
+        Dim bNewFile As Boolean
         Dim sTemp As String = ""
 
         On Error GoTo CheckFileSizeError
@@ -1462,7 +1462,7 @@ Partial Friend Class frmRecorder
             Else
                 ' A file that does not exist yet is assumed to take 25565200 samples.
                 lTemp = 25565200 'nur als Vorsichtsmaßnahme für 20000000 ms
-                Msg = True
+                bNewFile = True
             End If
         End If
         dTimeFactor = lRecScanRate(Index) / 1000 'millisecunden umrechnen
@@ -1481,7 +1481,7 @@ Partial Friend Class frmRecorder
         End If
         ' For a new file this is only information. Otherwise the user may pick another file. The
         ' start goes ahead in both cases.
-        If CBool(Msg) Then
+        If CBool(bNewFile) Then
             NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sTemp), vbInformation, sLanguage(40), -1)
         ElseIf NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sTemp) & vbCrLf _
                             & sLanguage(1146), vbQuestion + vbYesNo, sLanguage(40), -1) = vbYes Then
