@@ -1481,7 +1481,7 @@ Partial Friend Class frmRecorder
         End If
         ' For a new file this is only information. Otherwise the user may pick another file. The
         ' start goes ahead in both cases.
-        If CBool(bNewFile) Then
+        If bNewFile Then
             NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sTemp), vbInformation, sLanguage(40), -1)
         ElseIf NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sTemp) & vbCrLf _
                             & sLanguage(1146), vbQuestion + vbYesNo, sLanguage(40), -1) = vbYes Then
