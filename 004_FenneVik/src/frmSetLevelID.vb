@@ -240,7 +240,7 @@ Partial Friend Class frmSetLevelID
         i = 0
         optRef = CType(GetControlByName("_optStart_" & CStr(i), Me), System.Windows.Forms.RadioButton)
         Do Until IsNothing(optRef)
-            optStart.SetIndex(optRef, CType(i, Short))
+            optStart.SetIndex(optRef, i)
             i = i + 1
             optRef = CType(GetControlByName("_optStart_" & CStr(i), Me), System.Windows.Forms.RadioButton)
         Loop
@@ -249,7 +249,7 @@ Partial Friend Class frmSetLevelID
         i = 0
         chkRef = CType(GetControlByName("_chkCustomer_" & CStr(i), Me), System.Windows.Forms.CheckBox)
         Do Until IsNothing(chkRef)
-            chkCustomer.SetIndex(chkRef, CType(i, Short))
+            chkCustomer.SetIndex(chkRef, i)
             AddHandler chkRef.CheckStateChanged, AddressOf chkCustomer_CheckStateChanged
             i = i + 1
             chkRef = CType(GetControlByName("_chkCustomer_" & CStr(i), Me), System.Windows.Forms.CheckBox)
@@ -257,7 +257,7 @@ Partial Friend Class frmSetLevelID
         i = 0
         chkRef = CType(GetControlByName("_chkFunction_" & CStr(i), Me), System.Windows.Forms.CheckBox)
         Do Until IsNothing(chkRef)
-            chkFunction.SetIndex(chkRef, CType(i, Short))
+            chkFunction.SetIndex(chkRef, i)
             AddHandler chkRef.CheckStateChanged, AddressOf chkFunction_CheckStateChanged
             i = i + 1
             chkRef = CType(GetControlByName("_chkFunction_" & CStr(i), Me), System.Windows.Forms.CheckBox)
@@ -265,7 +265,7 @@ Partial Friend Class frmSetLevelID
         i = 0
         chkRef = CType(GetControlByName("_chkIndex_" & CStr(i), Me), System.Windows.Forms.CheckBox)
         Do Until IsNothing(chkRef)
-            chkIndex.SetIndex(chkRef, CType(i, Short))
+            chkIndex.SetIndex(chkRef, i)
             AddHandler chkRef.CheckStateChanged, AddressOf chkIndex_CheckStateChanged
             i = i + 1
             chkRef = CType(GetControlByName("_chkIndex_" & CStr(i), Me), System.Windows.Forms.CheckBox)
@@ -273,7 +273,7 @@ Partial Friend Class frmSetLevelID
         i = 0
         chkRef = CType(GetControlByName("_chkVariante_" & CStr(i), Me), System.Windows.Forms.CheckBox)
         Do Until IsNothing(chkRef)
-            chkVariante.SetIndex(chkRef, CType(i, Short))
+            chkVariante.SetIndex(chkRef, i)
             AddHandler chkRef.CheckStateChanged, AddressOf chkVariante_CheckStateChanged
             i = i + 1
             chkRef = CType(GetControlByName("_chkVariante_" & CStr(i), Me), System.Windows.Forms.CheckBox)
@@ -283,7 +283,7 @@ Partial Friend Class frmSetLevelID
         i = 0
         txtRef = CType(GetControlByName("_txtCust301_" & CStr(i), Me), System.Windows.Forms.TextBox)
         Do Until IsNothing(txtRef)
-            txtCust301.SetIndex(txtRef, CType(i, Short))
+            txtCust301.SetIndex(txtRef, i)
             AddHandler txtRef.Enter, AddressOf Me.txtCust301_Enter
             AddHandler txtRef.KeyPress, AddressOf Me.txtCust301_KeyPress
             AddHandler txtRef.Leave, AddressOf Me.txtCust301_Leave
@@ -293,7 +293,7 @@ Partial Friend Class frmSetLevelID
         i = 0
         txtRef = CType(GetControlByName("_txtIndex301_" & CStr(i), Me), System.Windows.Forms.TextBox)
         Do Until IsNothing(txtRef)
-            txtIndex301.SetIndex(txtRef, CType(i, Short))
+            txtIndex301.SetIndex(txtRef, i)
             AddHandler txtRef.Enter, AddressOf Me.txtIndex301_Enter
             AddHandler txtRef.KeyPress, AddressOf Me.txtIndex301_KeyPress
             AddHandler txtRef.Leave, AddressOf Me.txtIndex301_Leave
@@ -303,7 +303,7 @@ Partial Friend Class frmSetLevelID
         i = 0
         txtRef = CType(GetControlByName("_txtVariant301_" & CStr(i), Me), System.Windows.Forms.TextBox)
         Do Until IsNothing(txtRef)
-            txtVariant301.SetIndex(txtRef, CType(i, Short))
+            txtVariant301.SetIndex(txtRef, i)
             AddHandler txtRef.Enter, AddressOf Me.txtVariant301_Enter
             AddHandler txtRef.KeyPress, AddressOf Me.txtVariant301_KeyPress
             AddHandler txtRef.Leave, AddressOf Me.txtVariant301_Leave
