@@ -154,11 +154,11 @@ Partial Friend Class frmTheseus
                     ' The phase gauge uses a fixed 30° grid with short marks every 6°, independent
                     ' of its range.
                     fDelta = 30
-                    gaugeMarks.Interval = CType(fDelta, Double)
+                    gaugeMarks.Interval = fDelta
                     gaugeMarks = CType(.Gauges(0).Decorators("ShortMarks"), C1.Win.C1Gauge.C1GaugeMarks)
                     gaugeMarks.Interval = CType(fDelta / 5, Double)
                     gaugeLabels = CType(.Gauges(0).Decorators("TextMarks"), C1.Win.C1Gauge.C1GaugeLabels)
-                    gaugeLabels.Interval = CType(fDelta, Double)
+                    gaugeLabels.Interval = fDelta
 
                 ElseIf wIndex = 7 Then '------ Drehzahl Instrumente skalieren
                     'Nicht skalieren
@@ -173,7 +173,7 @@ Partial Friend Class frmTheseus
                     ' of 50 gives 12.
                     numberOfGridintervals = Math.Abs(sInstrument(wIndex).fValueMax - sInstrument(wIndex).fValueMin) / fDelta
                     numberOfGridintervals = Int(numberOfGridintervals)
-                    gaugeMarks.Interval = CType(fDelta, Double)
+                    gaugeMarks.Interval = fDelta
 
                     gaugeMarks = CType(.Gauges(0).Decorators("ShortMarks"), C1.Win.C1Gauge.C1GaugeMarks)
                     gaugeMarks.Interval = CType(fDelta / 5, Double)
@@ -191,7 +191,7 @@ Partial Friend Class frmTheseus
                         End If
                     Else
                         ' With 5 steps or fewer, every long mark gets a label.
-                        gaugeLabels.Interval = CType(fDelta, Double)
+                        gaugeLabels.Interval = fDelta
                     End If
 
                 End If
