@@ -111,7 +111,7 @@ Friend Class frmStoredErrors
 				AckSelect = DirectCast(GetControlByName("_optAckSelect_" & wLoop, Me), System.Windows.Forms.RadioButton)
 				'Check index is given
 				If Not IsNothing(AckSelect) Then
-					optAckSelect.SetIndex(AckSelect, CShort(wLoop))
+					optAckSelect.SetIndex(AckSelect, wLoop)
 					AddHandler AckSelect.CheckedChanged, AddressOf optAckSelect_CheckedChanged
 				Else
 					Exit Do
@@ -260,7 +260,7 @@ Friend Class frmStoredErrors
 					'Writing Zero (0) here is not ok, but shall be no problem
 					'Otherwise Zero could be replaced by lRatingParNo(i) but
 					'this is not so save
-					sCommand = sCommand & WriteWord(CInt(0))
+					sCommand = sCommand & WriteWord(0)
 				Next i
 			End If
 
