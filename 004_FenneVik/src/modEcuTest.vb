@@ -776,10 +776,10 @@ Module modEcuTest
             ReDim sDefines(0)
             ReDim sBlockStack(0)
             ' Both spellings are predefined as 1 and 0 after every reset.
-            AddDefine(CStr("TRUE"), 1)
-            AddDefine(CStr("True"), 1)
-            AddDefine(CStr("FALSE"), 0)
-            AddDefine(CStr("False"), 0)
+            AddDefine("TRUE", 1)
+            AddDefine("True", 1)
+            AddDefine("FALSE", 0)
+            AddDefine("False", 0)
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
@@ -2379,7 +2379,7 @@ Module modEcuTest
                         muProgramToGovernor = sWaiting.wReturnValue
                     End If
                 Else
-                    muResultText = "Error: File """ & CStr(sFunctionText) & """does not exist."
+                    muResultText = "Error: File """ & sFunctionText & """does not exist."
                     muProgramToGovernor = -1
                 End If
             Else
