@@ -211,7 +211,7 @@ lab_fraInfo:
             InitSevList(_lstShowHW_1)
             InitSevListView(lvwShowCanDevices)
 
-            Me.Tag = CShort(29)
+            Me.Tag = CShort(ChildForms.frmSessionInfo)
             lvwShowCanDevices.Items.Clear()
 
             ' Five blank rows exist in the list before ShowSessionInfo and ResizeForm run.
