@@ -40,7 +40,7 @@ Partial Friend Class frmTheseus
             ' Each open form uses its own communication set, which FormClosed releases.
             wTheseusSetNumber = Kommunikation.GetNewSetNumber()
 
-            Me.Tag = 12S
+            Me.Tag = CShort(ChildForms.TheseusForm)
 
             wCount = 0
             Do
