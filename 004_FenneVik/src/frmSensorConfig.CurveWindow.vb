@@ -30,7 +30,7 @@ Partial Friend Class frmSensorConfig
             If bEditCurveActive Then
                 ' curve window already active -> send curve number to window
                 ' check if window isnt minimized and not active
-                If GetActivChildForm() <> 7 Then
+                If GetActivChildForm() <> ChildForms.CurveForm Then
                     ' A minimized window is only restored here; Focus is called only on the other
                     ' branch.
                     If frm2DCurve(0).WindowState = FormWindowState.Minimized Then
