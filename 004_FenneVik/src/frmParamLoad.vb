@@ -431,10 +431,10 @@ Partial Friend Class frmParamLoad
 			SetFormFont(Me, "")
 			Me.Text = sLanguage(30)
             lblDatei.Text = sLanguage(153) & " "
-            ToolTip1.SetToolTip(lblFileName, sFileDlg(0).sPath & sFileDlg(0).sFileName)
+            ToolTip1.SetToolTip(lblFileName, sFileDlg(eFileDlg.eLoadParam).sPath & sFileDlg(eFileDlg.eLoadParam).sFileName)
             lblFileName.Left = lblDatei.Left + lblDatei.Width + 5
 			lblFileName.Width = tabParamLoad.Width - lblDatei.Width - 5
-			lblFileName.Text = sFileDlg(0).sPath & sFileDlg(0).sFileName
+			lblFileName.Text = sFileDlg(eFileDlg.eLoadParam).sPath & sFileDlg(eFileDlg.eLoadParam).sFileName
 			lblFile.Text = sLanguage(153)
 			lblRegler.Text = sLanguage(154)
             lblHardware(2).Text = sLanguage(1188)
@@ -504,7 +504,7 @@ Partial Friend Class frmParamLoad
                 fraFile.Width = FlxGrid_0.Width
                 lblFileName.Left = lblDatei.Left + lblDatei.Width + 5
                 lblFileName.Width = tabParamLoad.Width - lblDatei.Width - 5
-                lblFileName.Text = sFileDlg(0).sPath & sFileDlg(0).sFileName
+                lblFileName.Text = sFileDlg(eFileDlg.eLoadParam).sPath & sFileDlg(eFileDlg.eLoadParam).sFileName
                 For iCnt = 0 To 4
                     oGrid = Me.Controls("FlxGrid_" & iCnt.ToString)
                     RowsCountChange(oGrid, True, False, False)
