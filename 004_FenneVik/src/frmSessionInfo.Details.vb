@@ -225,7 +225,7 @@ Partial Friend Class frmSessionInfo
 		End With
 
 		If bDataSetFileOpen Then
-			sTmpText = sFileDlg(0).sPath & sFileDlg(0).sFileName
+			sTmpText = sFileDlg(eFileDlg.eLoadParam).sPath & sFileDlg(eFileDlg.eLoadParam).sFileName
 			' The width is measured with " *" added, so this path is shortened slightly earlier
 			' than the other two.
 			If TextWidth(sTmpText & " *", Me) > lblShowDateSet.Width Then
