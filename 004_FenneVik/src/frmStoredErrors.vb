@@ -558,8 +558,7 @@ Friend Class frmStoredErrors
 		' Both date columns use DateTimeRowsComparer. Setting e.Handled stops the grid from
 		' sorting the rows a second time.
 		If flxStoreErrors.Cols(e.Col).Name = "FirstOccurence" Or flxStoreErrors.Cols(e.Col).Name = "LastOccurence" Then
-			Dim cmp As DateTimeRowsComparer = New DateTimeRowsComparer(flxStoreErrors, e.Order, e.Col)
-			flxStoreErrors.Sort(cmp)
+			flxStoreErrors.Sort(New DateTimeRowsComparer(flxStoreErrors, e.Order, e.Col))
 			e.Handled = True
 		End If
 	End Sub
