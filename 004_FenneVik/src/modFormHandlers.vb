@@ -11,8 +11,7 @@ Module modFormHandlers
   ''' text, so the caller then applies the value.
   ''' </summary>
   Public Function NumericKeyPress(ByVal oBox As TextBox, ByVal e As KeyPressEventArgs, Optional ByVal bNegative As Boolean = True, Optional ByVal bDecimal As Boolean = True) As Boolean
-    Dim cKey As Char = e.KeyChar
-    Select Case cKey
+    Select Case e.KeyChar
       Case Chr(13)
         e.Handled = True
         If oBox IsNot Nothing Then oBox.SelectAll()
