@@ -155,8 +155,7 @@ Module modWait
                     sWaiting.bReceiveProgressBar = True
                     ' ShowWaitingWindow rejects eAnyCustomMethod without a delegate, so
                     ' executedMethode is set whenever this case is reached through that path.
-                    Dim returnValue As Short = sWaiting.executedMethode()
-                    sWaiting.wReturnValue = returnValue
+                    sWaiting.wReturnValue = sWaiting.executedMethode()
                     sWaiting.bReceiveProgressBar = False
             End Select
             bFormWaitingActive = False
