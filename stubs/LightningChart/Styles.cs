@@ -38,7 +38,7 @@ namespace LightningChartLib.WinForms.Charting
     public enum SeriesEventMarkerIndex { CursorCross }
     public enum TargetImageFormat { Bmp, Png, Jpeg, Metafile }
     /// <summary>Results of solving a series at an X value; several names mean "solved".</summary>
-    public enum LineSeriesSolveStatus { OK = 0, StatusOK = 0, Valid = 0, Success = 0, NoError = 0, SourceSeriesNotSet = 1, NoPointsFound = 2 }
+    public enum LineSeriesSolveStatus { OK = 0, SourceSeriesNotSet = 1, NoPointsFound = 2 }
 
     /// <summary>The mouse cursors the chart shows, as WinForms cursors.</summary>
     public static class MouseCursors
