@@ -1432,75 +1432,75 @@ namespace WinDashboard.Dashboard
                     {
                         if (!string.IsNullOrEmpty(id))
                         {
-                            var p = pg.Bulbs.Where(x => x.Id == id).FirstOrDefault();
-                            if (p != null)
+                            var bulb = pg.Bulbs.Where(x => x.Id == id).FirstOrDefault();
+                            if (bulb != null)
                             {
-                                renderControl(p, pl, o, pg.Id);
-                                fillParams(pg, p, fillParam);
-                                pg.ControlNames.Add(p.ControlName);
+                                renderControl(bulb, pl, o, pg.Id);
+                                fillParams(pg, bulb, fillParam);
+                                pg.ControlNames.Add(bulb.ControlName);
                             }
 
-                            var p2 = pg.Checkboxes.Where(x => x.Id == id).FirstOrDefault();
-                            if (p2 != null)
+                            var checkbox = pg.Checkboxes.Where(x => x.Id == id).FirstOrDefault();
+                            if (checkbox != null)
                             {
-                                renderControl(p2, pl, o, pg.Id);
-                                fillParams(pg, p2, fillParam);
-                                pg.ControlNames.Add(p2.ControlName);
+                                renderControl(checkbox, pl, o, pg.Id);
+                                fillParams(pg, checkbox, fillParam);
+                                pg.ControlNames.Add(checkbox.ControlName);
                             }
 
-                            var p3 = pg.Circles.Where(x => x.Id == id).FirstOrDefault();
-                            if (p3 != null)
+                            var circle = pg.Circles.Where(x => x.Id == id).FirstOrDefault();
+                            if (circle != null)
                             {
-                                renderControl(p3, pl, o);
-                                pg.ControlNames.Add(p3.ControlName);
+                                renderControl(circle, pl, o);
+                                pg.ControlNames.Add(circle.ControlName);
                             }
 
-                            var p4 = pg.Gauge1s.Where(x => x.Id == id).FirstOrDefault();
-                            if (p4 != null)
+                            var gauge1 = pg.Gauge1s.Where(x => x.Id == id).FirstOrDefault();
+                            if (gauge1 != null)
                             {
-                                renderControl(p4, pl, o, pg.Id);
-                                fillParams(pg, p4, fillParam);
-                                pg.ControlNames.Add(p4.ControlName);
+                                renderControl(gauge1, pl, o, pg.Id);
+                                fillParams(pg, gauge1, fillParam);
+                                pg.ControlNames.Add(gauge1.ControlName);
                             }
 
-                            var p5 = pg.Gauge2s.Where(x => x.Id == id).FirstOrDefault();
-                            if (p5 != null)
+                            var gauge2 = pg.Gauge2s.Where(x => x.Id == id).FirstOrDefault();
+                            if (gauge2 != null)
                             {
-                                renderControl(p5, pl, o, pg.Id);
-                                fillParams(pg, p5, fillParam);
-                                pg.ControlNames.Add(p5.ControlName);
+                                renderControl(gauge2, pl, o, pg.Id);
+                                fillParams(pg, gauge2, fillParam);
+                                pg.ControlNames.Add(gauge2.ControlName);
                             }
 
-                            var p6 = pg.Gauge3s.Where(x => x.Id == id).FirstOrDefault();
-                            if (p6 != null)
+                            var gauge3 = pg.Gauge3s.Where(x => x.Id == id).FirstOrDefault();
+                            if (gauge3 != null)
                             {
-                                renderControl(p6, pl, o, pg.Id);
-                                fillParams(pg, p6, fillParam);
-                                pg.ControlNames.Add(p6.ControlName);
+                                renderControl(gauge3, pl, o, pg.Id);
+                                fillParams(pg, gauge3, fillParam);
+                                pg.ControlNames.Add(gauge3.ControlName);
                             }
 
-                            var p7 = pg.Gauge4s.Where(x => x.Id == id).FirstOrDefault();
-                            if (p7 != null)
+                            var gauge4 = pg.Gauge4s.Where(x => x.Id == id).FirstOrDefault();
+                            if (gauge4 != null)
                             {
-                                renderControl(p7, pl, o, pg.Id);
-                                fillParams(pg, p7, fillParam);
-                                pg.ControlNames.Add(p7.ControlName);
+                                renderControl(gauge4, pl, o, pg.Id);
+                                fillParams(pg, gauge4, fillParam);
+                                pg.ControlNames.Add(gauge4.ControlName);
                             }
 
-                            var p8 = pg.Gauge5s.Where(x => x.Id == id).FirstOrDefault();
-                            if (p8 != null)
+                            var gauge5 = pg.Gauge5s.Where(x => x.Id == id).FirstOrDefault();
+                            if (gauge5 != null)
                             {
-                                renderControl(p8, pl, o, pg.Id);
-                                fillParams(pg, p8, fillParam);
-                                pg.ControlNames.Add(p8.ControlName);
+                                renderControl(gauge5, pl, o, pg.Id);
+                                fillParams(pg, gauge5, fillParam);
+                                pg.ControlNames.Add(gauge5.ControlName);
                             }
 
-                            var p9 = pg.Gauge6s.Where(x => x.Id == id).FirstOrDefault();
-                            if (p9 != null)
+                            var gauge6 = pg.Gauge6s.Where(x => x.Id == id).FirstOrDefault();
+                            if (gauge6 != null)
                             {
-                                renderControl(p9, pl, o, pg.Id);
-                                fillParams(pg, p9, fillParam);
-                                pg.ControlNames.Add(p9.ControlName);
+                                renderControl(gauge6, pl, o, pg.Id);
+                                fillParams(pg, gauge6, fillParam);
+                                pg.ControlNames.Add(gauge6.ControlName);
                             }
 
                             if (pg.Gauge7s == null)
@@ -1509,12 +1509,12 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p10 = pg.Gauge7s.Where(x => x.Id == id).FirstOrDefault();
-                                if (p10 != null)
+                                var gauge7 = pg.Gauge7s.Where(x => x.Id == id).FirstOrDefault();
+                                if (gauge7 != null)
                                 {
-                                    renderControl(p10, pl, o, pg.Id);
-                                    fillParams(pg, p10, fillParam);
-                                    pg.ControlNames.Add(p10.ControlName);
+                                    renderControl(gauge7, pl, o, pg.Id);
+                                    fillParams(pg, gauge7, fillParam);
+                                    pg.ControlNames.Add(gauge7.ControlName);
                                 }
                             }
 
@@ -1524,12 +1524,12 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p11 = pg.Gauge9s.Where(x => x.Id == id).FirstOrDefault();
-                                if (p11 != null)
+                                var gauge9 = pg.Gauge9s.Where(x => x.Id == id).FirstOrDefault();
+                                if (gauge9 != null)
                                 {
-                                    renderControl(p11, pl, o, pg.Id);
-                                    fillParams(pg, p11, fillParam);
-                                    pg.ControlNames.Add(p11.ControlName);
+                                    renderControl(gauge9, pl, o, pg.Id);
+                                    fillParams(pg, gauge9, fillParam);
+                                    pg.ControlNames.Add(gauge9.ControlName);
                                 }
                             }
 
@@ -1539,74 +1539,74 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p12 = pg.Gauge10s.Where(x => x.Id == id).FirstOrDefault();
-                                if (p12 != null)
+                                var gauge10 = pg.Gauge10s.Where(x => x.Id == id).FirstOrDefault();
+                                if (gauge10 != null)
                                 {
-                                    renderControl(p12, pl, o, pg.Id);
-                                    fillParams(pg, p12, fillParam);
-                                    pg.ControlNames.Add(p12.ControlName);
+                                    renderControl(gauge10, pl, o, pg.Id);
+                                    fillParams(pg, gauge10, fillParam);
+                                    pg.ControlNames.Add(gauge10.ControlName);
                                 }
                             }
 
-                            var p13 = pg.Images.Where(x => x.Id == id).FirstOrDefault();
-                            if (p13 != null)
+                            var image = pg.Images.Where(x => x.Id == id).FirstOrDefault();
+                            if (image != null)
                             {
-                                renderControl(p13, pl, o);
-                                pg.ControlNames.Add(p13.ControlName);
+                                renderControl(image, pl, o);
+                                pg.ControlNames.Add(image.ControlName);
                             }
 
-                            var p14 = pg.Lines.Where(x => x.Id == id).FirstOrDefault();
-                            if (p14 != null)
+                            var line = pg.Lines.Where(x => x.Id == id).FirstOrDefault();
+                            if (line != null)
                             {
-                                renderControl(p14, pl, o);
-                                pg.ControlNames.Add(p14.ControlName);
+                                renderControl(line, pl, o);
+                                pg.ControlNames.Add(line.ControlName);
                             }
 
-                            var p15 = pg.Rectangles.Where(x => x.Id == id).FirstOrDefault();
-                            if (p15 != null)
+                            var rectangle = pg.Rectangles.Where(x => x.Id == id).FirstOrDefault();
+                            if (rectangle != null)
                             {
-                                renderControl(p15, pl, o);
-                                pg.ControlNames.Add(p15.ControlName);
+                                renderControl(rectangle, pl, o);
+                                pg.ControlNames.Add(rectangle.ControlName);
                             }
 
-                            var p16 = pg.OnOffs.Where(x => x.Id == id).FirstOrDefault();
-                            if (p16 != null)
+                            var onOff = pg.OnOffs.Where(x => x.Id == id).FirstOrDefault();
+                            if (onOff != null)
                             {
-                                renderControl(p16, pl, o, pg.Id);
-                                fillParams(pg, p16, fillParam);
-                                pg.ControlNames.Add(p16.ControlName);
+                                renderControl(onOff, pl, o, pg.Id);
+                                fillParams(pg, onOff, fillParam);
+                                pg.ControlNames.Add(onOff.ControlName);
                             }
 
-                            var p17 = pg.Textboxes.Where(x => x.Id == id).FirstOrDefault();
-                            if (p17 != null)
+                            var textbox = pg.Textboxes.Where(x => x.Id == id).FirstOrDefault();
+                            if (textbox != null)
                             {
-                                renderControl(p17, pl, o, pg.Id);
-                                fillParams(pg, p17, fillParam);
-                                pg.ControlNames.Add(p17.ControlName);
+                                renderControl(textbox, pl, o, pg.Id);
+                                fillParams(pg, textbox, fillParam);
+                                pg.ControlNames.Add(textbox.ControlName);
                             }
 
-                            var p18 = pg.Listboxes.Where(x => x.Id == id).FirstOrDefault();
-                            if (p18 != null)
+                            var listbox = pg.Listboxes.Where(x => x.Id == id).FirstOrDefault();
+                            if (listbox != null)
                             {
-                                renderControl(p18, pl, o, pg.Id);
-                                fillParams(pg, p18, fillParam);
-                                pg.ControlNames.Add(p18.ControlName);
+                                renderControl(listbox, pl, o, pg.Id);
+                                fillParams(pg, listbox, fillParam);
+                                pg.ControlNames.Add(listbox.ControlName);
                             }
 
-                            var p19 = pg.Comboboxes.Where(x => x.Id == id).FirstOrDefault();
-                            if (p19 != null)
+                            var combobox = pg.Comboboxes.Where(x => x.Id == id).FirstOrDefault();
+                            if (combobox != null)
                             {
-                                renderControl(p19, pl, o, pg.Id);
-                                fillParams(pg, p19, fillParam);
-                                pg.ControlNames.Add(p19.ControlName);
+                                renderControl(combobox, pl, o, pg.Id);
+                                fillParams(pg, combobox, fillParam);
+                                pg.ControlNames.Add(combobox.ControlName);
                             }
 
-                            var p20 = pg.Labels.Where(x => x.Id == id).FirstOrDefault();
-                            if (p20 != null)
+                            var label = pg.Labels.Where(x => x.Id == id).FirstOrDefault();
+                            if (label != null)
                             {
-                                renderControl(p20, pl, o, pg.Id);
-                                fillParams(pg, p20, fillParam);
-                                pg.ControlNames.Add(p20.ControlName);
+                                renderControl(label, pl, o, pg.Id);
+                                fillParams(pg, label, fillParam);
+                                pg.ControlNames.Add(label.ControlName);
                             }
 
                             if (pg.NumericUpDowns == null)
@@ -1615,12 +1615,12 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p21 = pg.NumericUpDowns.Where(x => x.Id == id).FirstOrDefault();
-                                if (p21 != null)
+                                var numericUpDown = pg.NumericUpDowns.Where(x => x.Id == id).FirstOrDefault();
+                                if (numericUpDown != null)
                                 {
-                                    renderControl(p21, pl, o, pg.Id);
-                                    fillParams(pg, p21, fillParam);
-                                    pg.ControlNames.Add(p21.ControlName);
+                                    renderControl(numericUpDown, pl, o, pg.Id);
+                                    fillParams(pg, numericUpDown, fillParam);
+                                    pg.ControlNames.Add(numericUpDown.ControlName);
                                 }
                             }
 
@@ -1630,12 +1630,12 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p22 = pg.FlowLayoutPanels.Where(x => x.Id == id).FirstOrDefault();
-                                if (p22 != null)
+                                var flowLayoutPanel = pg.FlowLayoutPanels.Where(x => x.Id == id).FirstOrDefault();
+                                if (flowLayoutPanel != null)
                                 {
-                                    renderControl(p22, pl, o, pg.Id);
-                                    fillParams(pg, p22, fillParam);
-                                    pg.ControlNames.Add(p22.ControlName);
+                                    renderControl(flowLayoutPanel, pl, o, pg.Id);
+                                    fillParams(pg, flowLayoutPanel, fillParam);
+                                    pg.ControlNames.Add(flowLayoutPanel.ControlName);
                                 }
                             }
 
@@ -1645,11 +1645,11 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p23 = pg.Buttons.Where(x => x.Id == id).FirstOrDefault();
-                                if (p23 != null)
+                                var button = pg.Buttons.Where(x => x.Id == id).FirstOrDefault();
+                                if (button != null)
                                 {
-                                    renderControl(p23, pl, o, pg.Id);
-                                    pg.ControlNames.Add(p23.ControlName);
+                                    renderControl(button, pl, o, pg.Id);
+                                    pg.ControlNames.Add(button.ControlName);
                                 }
                             }
 
@@ -1659,12 +1659,12 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p24 = pg.BulbImages.Where(x => x.Id == id).FirstOrDefault();
-                                if (p24 != null)
+                                var bulbImage = pg.BulbImages.Where(x => x.Id == id).FirstOrDefault();
+                                if (bulbImage != null)
                                 {
-                                    renderControl(p24, pl, o, pg.Id);
-                                    fillParams(pg, p24, fillParam);
-                                    pg.ControlNames.Add(p24.ControlName);
+                                    renderControl(bulbImage, pl, o, pg.Id);
+                                    fillParams(pg, bulbImage, fillParam);
+                                    pg.ControlNames.Add(bulbImage.ControlName);
                                 }
                             }
 
@@ -1674,12 +1674,12 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p26 = pg.LTLcontainers.Where(x => x.Id == id).FirstOrDefault();
-                                if (p26 != null)
+                                var ltlContainer = pg.LTLcontainers.Where(x => x.Id == id).FirstOrDefault();
+                                if (ltlContainer != null)
                                 {
-                                    renderControl(p26, pl, o, pg.Id);
-                                    fillParams(pg, p26, fillParam);
-                                    pg.ControlNames.Add(p26.ControlName);
+                                    renderControl(ltlContainer, pl, o, pg.Id);
+                                    fillParams(pg, ltlContainer, fillParam);
+                                    pg.ControlNames.Add(ltlContainer.ControlName);
                                 }
                             }
 
@@ -1689,12 +1689,12 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p27 = pg.LNLcontainers.Where(x => x.Id == id).FirstOrDefault();
-                                if (p27 != null)
+                                var lnlContainer = pg.LNLcontainers.Where(x => x.Id == id).FirstOrDefault();
+                                if (lnlContainer != null)
                                 {
-                                    renderControl(p27, pl, o, pg.Id);
-                                    fillParams(pg, p27, fillParam);
-                                    pg.ControlNames.Add(p27.ControlName);
+                                    renderControl(lnlContainer, pl, o, pg.Id);
+                                    fillParams(pg, lnlContainer, fillParam);
+                                    pg.ControlNames.Add(lnlContainer.ControlName);
                                 }
                             }
 
@@ -1704,11 +1704,11 @@ namespace WinDashboard.Dashboard
                             }
                             else
                             {
-                                var p28 = pg.Rhombuses.Where(x => x.Id == id).FirstOrDefault();
-                                if (p28 != null)
+                                var rhombus = pg.Rhombuses.Where(x => x.Id == id).FirstOrDefault();
+                                if (rhombus != null)
                                 {
-                                    renderControl(p28, pl, o);
-                                    pg.ControlNames.Add(p28.ControlName);
+                                    renderControl(rhombus, pl, o);
+                                    pg.ControlNames.Add(rhombus.ControlName);
                                 }
                             }
                         }
