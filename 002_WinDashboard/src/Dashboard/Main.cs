@@ -1173,7 +1173,7 @@ namespace WinDashboard.Dashboard
 
                 if (b.Parameter != null)
                 {
-                    if ((int)b.ParameterDisplay == 0)
+                    if (b.ParameterDisplay == ParameterDisplay.Freetext)
                     {
                         b.Caption = Translation.GetCaption(b, 0);
                     }
@@ -1207,7 +1207,7 @@ namespace WinDashboard.Dashboard
                 var d = c.GetLabel(b, o);
                 pl.Controls.Add(d);
                 d.BringToFront();
-                if (b.Parameter != null && (int)b.ParameterDisplay != 0)
+                if (b.Parameter != null && b.ParameterDisplay != ParameterDisplay.Freetext)
                 {
                     Global.MainParameters.ActivePageParametersAdd(pageId, b.Parameter.CopyLight(priorityType.Medium));
                 }
