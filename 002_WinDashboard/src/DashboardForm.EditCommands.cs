@@ -486,10 +486,10 @@ namespace WinDashboard
                     if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1];
                 }
                 // Labels
-                foreach (var node in (from k in pg.Labels where oj(k.Parameter) && k.ParameterDisplay != 0 select k).ToList())
+                foreach (var node in (from k in pg.Labels where oj(k.Parameter) && k.ParameterDisplay != Dashboard.Enums.ParameterDisplay.Freetext select k).ToList())
                 {
                     // Labels are listed only when both conditions hold, so a label with
-                    // ParameterDisplay 0 never appears.
+                    // ParameterDisplay Freetext never appears.
                     AddNewNode(node.Id, node.Name, node.Type.ToString(), bSelected, SetItemStatus(node.Parameter,false), ref nodelist);
                     if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1];
                 }
