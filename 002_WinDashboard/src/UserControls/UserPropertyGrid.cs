@@ -729,9 +729,9 @@ namespace WinDashboard.UserControls
 					}
 					else if (propertyGrid1.SelectedGridItem.Label == "ParameterDisplay")
 					{
-						// ParameterDisplay 0 removes the object's tree node; any other value
+						// ParameterDisplay Freetext removes the object's tree node; any other value
 						// creates it.
-						if ((int)(Enums.ParameterDisplay)propertyGrid1.SelectedGridItem.Value == 0)
+						if ((Enums.ParameterDisplay)propertyGrid1.SelectedGridItem.Value == Enums.ParameterDisplay.Freetext)
 						{
 							o.CurrentForm.DeleteNode(((DashObject)propertyGrid1.SelectedObject).Name);
 						}
