@@ -2183,8 +2183,8 @@ namespace WinDashboard.Dashboard
 
         internal bool CompareFiles(string oldFile, string newFile)
         {
-            var hashnew = ComputeFileHash(oldFile);
-            var hashold = ComputeFileHash(newFile);
+            var hashold = ComputeFileHash(oldFile);
+            var hashnew = ComputeFileHash(newFile);
             if (CompareByteHashes(hashnew, hashold))
             {
                 return true;
