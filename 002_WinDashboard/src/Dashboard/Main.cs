@@ -1799,31 +1799,31 @@ namespace WinDashboard.Dashboard
                     {
                         var coll = new Collection<string>();
                         var isFirst = true;
-                        foreach (var nn in PageList.Where(x => x.PageType == PageType.Standard && (x.GroupName == groupName || x.GroupName == null)))
+                        foreach (var pg in PageList.Where(x => x.PageType == PageType.Standard && (x.GroupName == groupName || x.GroupName == null)))
                         {
-                            if (!string.IsNullOrEmpty(coll.Where(a => a == nn.Id).FirstOrDefault()))
+                            if (!string.IsNullOrEmpty(coll.Where(a => a == pg.Id).FirstOrDefault()))
                             {
                                 continue;
                             }
 
                             var page = new C1DockingTabPage();
-                            if ((nn.English == null) || (nn.ControlName == null))
+                            if ((pg.English == null) || (pg.ControlName == null))
                             {
-                                nn.Name = Properties.Resources.Page + " " + i;
-                                nn.ControlName = Properties.Resources.Page + i;
-                                nn.English = nn.Name;
+                                pg.Name = Properties.Resources.Page + " " + i;
+                                pg.ControlName = Properties.Resources.Page + i;
+                                pg.English = pg.Name;
                                 i++;
                             }
 
-                            page.Text = nn.English;
-                            if (nn.GroupName == null)
+                            page.Text = pg.English;
+                            if (pg.GroupName == null)
                             {
-                                nn.GroupName = "Default";
+                                pg.GroupName = "Default";
                             }
 
                             if (newpage != null && newpage.PageType == PageType.Standard)
                             {
-                                if (newpage.Id == nn.Id)
+                                if (newpage.Id == pg.Id)
                                 {
                                     form.c1DockingTab1.SelectedTab = page;
                                     page.Select();
@@ -1832,24 +1832,24 @@ namespace WinDashboard.Dashboard
                             }
                             else if (isFirst)
                             {
-                                nn.Selected = true;
-                                Global.ActivePage = nn;
-                                o.CurrentForm.s.CurPage = nn;
-                                o.CurrentForm.userPropertyGrid.SetObject(nn);
+                                pg.Selected = true;
+                                Global.ActivePage = pg;
+                                o.CurrentForm.s.CurPage = pg;
+                                o.CurrentForm.userPropertyGrid.SetObject(pg);
                                 Global.StandardPanelListIndex = 0;
                                 form.c1DockingTab1.SelectedTab = page;
                                 form.c1DockingTab1.Focus();
                             }
                             else
                             {
-                                nn.Selected = false;
+                                pg.Selected = false;
                             }
 
-                            Functions.CreatePanel(o, nn, page, true);
+                            Functions.CreatePanel(o, pg, page, true);
 
                             if (newpage != null)
                             {
-                                o.CurrentForm.userPropertyGrid.SetObject(nn);
+                                o.CurrentForm.userPropertyGrid.SetObject(pg);
                             }
 
                             isFirst = false;
@@ -1883,33 +1883,33 @@ namespace WinDashboard.Dashboard
                         p.PanelColor = Color.White;
                         PageList.Add(p);
                     }
-                    foreach (var nn in PageList.Where(x => x.PageType == PageType.Overview))
+                    foreach (var pg in PageList.Where(x => x.PageType == PageType.Overview))
                     {
                         var page = new C1DockingTabPage();
-                        if ((nn.English == null) || (nn.ControlName == null))
+                        if ((pg.English == null) || (pg.ControlName == null))
                         {
                             page.Text = Properties.Resources.Overview;
-                            nn.English = Properties.Resources.Overview;
-                            nn.ControlName = Properties.Resources.Overview;
+                            pg.English = Properties.Resources.Overview;
+                            pg.ControlName = Properties.Resources.Overview;
                         }
                         else
                         {
                             if (newpage != null && newpage.PageType == PageType.Overview)
                             {
-                                if (newpage.Id == nn.Id)
+                                if (newpage.Id == pg.Id)
                                 {
                                     form.c1DockingTab2.SelectedTab = page;
                                     form.userPropertyGrid.AddItem(new ComboxItem() { Text = newpage.ControlName + " " + Properties.Resources.Page, Name = newpage.Name, Id = newpage.Id });
                                 }
                             }
 
-                            page.Text = nn.English;
+                            page.Text = pg.English;
                         }
 
-                        Functions.CreatePanel(o, nn, page, true);
+                        Functions.CreatePanel(o, pg, page, true);
                         if (newpage != null)
                         {
-                            o.CurrentForm.userPropertyGrid.SetObject(nn);
+                            o.CurrentForm.userPropertyGrid.SetObject(pg);
                         }
                     }
                 }
