@@ -61,16 +61,16 @@ namespace WinDashboard.Dashboard
                 parRefreshed = Global.MainParameters.ParameterCollection.Where(x => (par != null) && x.lNumber == par.lNumber && x.sName == par.sName).FirstOrDefault();
             }
 
-            Parameter par1 = par;
+            Parameter parResult = par;
             if (parRefreshed != null)
             {
-                par1.fValue = parRefreshed.fValue;
-                par1 = parRefreshed;
-                par1.ParPossibleValues = parRefreshed.ParPossibleValues;
-                par1.ClearTextValues = parRefreshed.ClearTextValues;
+                parResult.fValue = parRefreshed.fValue;
+                parResult = parRefreshed;
+                parResult.ParPossibleValues = parRefreshed.ParPossibleValues;
+                parResult.ClearTextValues = parRefreshed.ClearTextValues;
             }
 
-            return par1;
+            return parResult;
         }
 
         private delegate void OnrenderControlCh(Checkbox b, UserControls.DBPanel pl, Helper o, string pageId);
@@ -2298,13 +2298,13 @@ namespace WinDashboard.Dashboard
 
         public delegate void PanelRefreshDelegate(UserControls.DBPanel panel);
 
-        internal void LoadGroupControls(Helper o, bool fl = true, List<Pages> pageList = null)
+        internal void LoadGroupControls(Helper o, bool firstPage = true, List<Pages> pageList = null)
         {
             try
             {
                 UserControls.DBPanel p;
                 var form = o.CurrentForm;
-                if (fl)
+                if (firstPage)
                 {
                     Global.SelectedControls.Clear();
                     Global.selectionType = SelectionType.None;
@@ -2321,7 +2321,7 @@ namespace WinDashboard.Dashboard
                     }
                 }
 
-                if (pageList.Count > 1 && !fl)
+                if (pageList.Count > 1 && !firstPage)
                 {
                     foreach (var pg in pageList)
                     {
@@ -2434,9 +2434,9 @@ namespace WinDashboard.Dashboard
 
         internal void RenderPageControls(Helper o, Pages pg, UserControls.DBPanel pl)
         {
-            var w1 = new Stopwatch();
-            w1.Reset();
-            w1.Start();
+            var stopwatch = new Stopwatch();
+            stopwatch.Reset();
+            stopwatch.Start();
             var cond = new Conditions();
             if (!Global.MainParameters.ActivePageParameters.ContainsKey(pg.Id))
             {
@@ -2456,7 +2456,7 @@ namespace WinDashboard.Dashboard
                 SetParentForBulbImage(pg, pl, o);
             }
 
-            w1.Stop();
+            stopwatch.Stop();
             if (!Global.IsEditMode && pl.Visible && pg.Conditions.Count != 0 && pg.IsLoaded)
             {
                 cond.SetConditions(pl, pg, 0);
