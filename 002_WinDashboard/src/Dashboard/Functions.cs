@@ -800,7 +800,7 @@ namespace WinDashboard.Dashboard
                 bool bSearchback;
                 // The search starts at newvalue-1 and runs forward, so newvalue itself is returned
                 // when it exists under the search mask.
-                iParameterNumber = Global.MainParameters.SearchNextNumber((int)iNewValue - 1, true, out bSearchback, Global.wSearchMask);
+                iParameterNumber = Global.MainParameters.SearchNextNumber(iNewValue - 1, true, out bSearchback, Global.wSearchMask);
                 return iParameterNumber.ToString();
             }
 
