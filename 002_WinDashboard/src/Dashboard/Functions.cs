@@ -732,8 +732,7 @@ namespace WinDashboard.Dashboard
                 {
                     if (sFormat.Contains("."))
                     {
-                        string s = "0." + sFormat.Substring(sFormat.IndexOf(".") + 1, (sFormat.Length) - 2).Replace("0", "#");
-                        return s;
+                        return "0." + sFormat.Substring(sFormat.IndexOf(".") + 1, (sFormat.Length) - 2).Replace("0", "#");
                     }
                     else return "0";
                 }
