@@ -702,9 +702,9 @@ namespace WinDashboard.Dashboard
                     if (parent.Tag != null)
                     {
                         id = parent.Tag.ToString();
-                        object obj = Global.MainDashboard.PageList.Where(x => x.Id == id).FirstOrDefault();
-                        if (obj != null)
-                            return (Pages)(obj);
+                        object page = Global.MainDashboard.PageList.Where(x => x.Id == id).FirstOrDefault();
+                        if (page != null)
+                            return (Pages)(page);
                         else
                             return FindPageOfControl(parent);
                     }
@@ -813,7 +813,7 @@ namespace WinDashboard.Dashboard
         /// </summary>
         internal static object DeepClone(object obj)
         {
-            object list = null;
+            object clone = null;
             if (obj != null)
             {
                 using (MemoryStream ms = new MemoryStream())
@@ -822,10 +822,10 @@ namespace WinDashboard.Dashboard
                     bf.Binder = new MyBinder();
                     bf.Serialize(ms, obj);
                     ms.Position = 0;
-                    list = bf.Deserialize(ms);
+                    clone = bf.Deserialize(ms);
                 }
             }
-            return list;
+            return clone;
         }
         /// <summary>
         /// A TransparentHost reports its logical parent and location through HostParent and
@@ -1430,18 +1430,18 @@ namespace WinDashboard.Dashboard
             try
             {
                 bool bMapOrCurve = false;
-                int fIndex = 0;
+                int lIndex = 0;
                 // The number is the text after the first space, parsed as Int16. Example: "Curve
                 // 12" gives index 12. If the name contains both words, Map wins because it is
                 // checked last.
-                fIndex = Convert.ToInt16(funcName.Substring(funcName.IndexOf(" ") + 1, funcName.Length - funcName.IndexOf(" ") - 1));
+                lIndex = Convert.ToInt16(funcName.Substring(funcName.IndexOf(" ") + 1, funcName.Length - funcName.IndexOf(" ") - 1));
 
                 if (funcName.ToLower().Contains(FunctionType.Curve.ToString().ToLower()))
                     bMapOrCurve = false;
                 if (funcName.ToLower().Contains(FunctionType.Map.ToString().ToLower()))
                     bMapOrCurve = true;
 
-                return GetStringFromParFile(sPathToParFile, bMapOrCurve, fIndex);
+                return GetStringFromParFile(sPathToParFile, bMapOrCurve, lIndex);
             }
             catch (Exception e)
             {
@@ -1476,15 +1476,15 @@ namespace WinDashboard.Dashboard
                         // This skips the rest of the header line. The next line must start with
                         // the section index.
                         sr.ReadLine();
-                        string st = sr.ReadLine();
-                        int Findex = 0;
-                        string Fi1 = Regex.Match(st, @"^\d+").Value;
-                        if (!string.IsNullOrEmpty(Fi1))
+                        string sLine = sr.ReadLine();
+                        int lSectionIndex = 0;
+                        string sSectionIndex = Regex.Match(sLine, @"^\d+").Value;
+                        if (!string.IsNullOrEmpty(sSectionIndex))
                         {
-                            Findex = Convert.ToInt32(Fi1);
+                            lSectionIndex = Convert.ToInt32(sSectionIndex);
                         }
 
-                        if (Findex == lIndex)
+                        if (lSectionIndex == lIndex)
                         {
                             if (bMapOrCurve)
                                 return sr.ReadLine();
