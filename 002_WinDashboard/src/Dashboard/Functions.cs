@@ -1116,9 +1116,9 @@ namespace WinDashboard.Dashboard
 
                 Control parent = GetParent(dashControl);
                 DashObject p = new DashObject();
-                DashObject par = new DashObject();
+                DashObject parentObject = new DashObject();
                 p = GetDashObjectbyId(id, pg);
-                par = GetDashObjectbyId(parent.Tag.ToString(), pg);
+                parentObject = GetDashObjectbyId(parent.Tag.ToString(), pg);
 
 
 
@@ -1167,7 +1167,7 @@ namespace WinDashboard.Dashboard
                 p.HasCopy = false;
                 if (p != null)
                 {
-                    p.Parent = par;
+                    p.Parent = parentObject;
                     p.Size = size;
                     // If the location is unchanged, false is returned after parent and size have
                     // already been updated.
