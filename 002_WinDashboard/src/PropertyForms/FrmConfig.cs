@@ -413,11 +413,11 @@ namespace WinDashboard.PropertyForms
 				// Grid rows 1 to 5 hold the tooltip languages in the order InitVersion reads them
 				// through E_Title_ID_Tooltip. Reordering rows here but not there mixes up
 				// languages.
-				Global.VersionDB.ToolTips[0] = c1FlexGrid1[1, 1].ToString();
-				Global.VersionDB.ToolTips[1] = c1FlexGrid1[2, 1].ToString();
-				Global.VersionDB.ToolTips[2] = c1FlexGrid1[3, 1].ToString();
-				Global.VersionDB.ToolTips[3] = c1FlexGrid1[4, 1].ToString();
-				Global.VersionDB.ToolTips[4] = c1FlexGrid1[5, 1].ToString();
+				Global.VersionDB.ToolTips[(int)E_Title_ID_Tooltip.E_German] = c1FlexGrid1[1, 1].ToString();
+				Global.VersionDB.ToolTips[(int)E_Title_ID_Tooltip.E_English] = c1FlexGrid1[2, 1].ToString();
+				Global.VersionDB.ToolTips[(int)E_Title_ID_Tooltip.E_Russian] = c1FlexGrid1[3, 1].ToString();
+				Global.VersionDB.ToolTips[(int)E_Title_ID_Tooltip.E_French] = c1FlexGrid1[4, 1].ToString();
+				Global.VersionDB.ToolTips[(int)E_Title_ID_Tooltip.E_Chinese] = c1FlexGrid1[5, 1].ToString();
 
 				// Example: "01.2.05" gives customer 1, variant 2, change index 5.
 				string[] sVersionSW = c1TextBox3.Text.Split('.');
