@@ -59,23 +59,23 @@ namespace WinDashboard
                 return DashboardEnums.ItemStatus.ParameterNotExist;
             }
 
-            if (Global.MainParameters.Get(Convert.ToInt32(parameter.lNumber)).sOriginalUnit != parameter.sOriginalUnit)
+            if (Global.MainParameters.Get(parameter.lNumber).sOriginalUnit != parameter.sOriginalUnit)
             {
                 return DashboardEnums.ItemStatus.UnitNotMatch;
             }
 
-            if (Global.MainParameters.Get(Convert.ToInt32(parameter.lNumber)).fOriginalParMin != parameter.fOriginalParMin)
+            if (Global.MainParameters.Get(parameter.lNumber).fOriginalParMin != parameter.fOriginalParMin)
             {
                 return DashboardEnums.ItemStatus.ParameterMinValueNotMatch;
             }
 
-            if (Global.MainParameters.Get(Convert.ToInt32(parameter.lNumber)).fOriginalParMax != parameter.fOriginalParMax)
+            if (Global.MainParameters.Get(parameter.lNumber).fOriginalParMax != parameter.fOriginalParMax)
             {
                 return DashboardEnums.ItemStatus.ParameterMaxValueNotMatch;
             }
 
             // Reached only when the number, unit, min and max all match.
-            if (isBitType && !Global.MainParameters.Get(Convert.ToInt32(parameter.lNumber)).bBit)
+            if (isBitType && !Global.MainParameters.Get(parameter.lNumber).bBit)
             {
                 return DashboardEnums.ItemStatus.ParamterNotBit;
             }
