@@ -24,7 +24,7 @@ namespace WinDashboard
         {
             try
             {
-                var node = new TreeNode { Tag = id, Name = name, ImageIndex = 1, SelectedImageIndex = 1, Checked = false };
+                var node = new TreeNode { Tag = id, Name = name, ImageIndex = (int)DashboardEnums.ItemStatus.WithoutParameter, SelectedImageIndex = (int)DashboardEnums.ItemStatus.WithoutParameter, Checked = false };
                 node.Text = name + " " + type;
                 // The node is added only under an existing node for the active page. A name
                 // already present under that page is skipped without a message.
