@@ -213,9 +213,9 @@ namespace WinDashboard
                 {
                     foreach (Control c in tp.Controls[0].Controls)
                     {
-                        var page2 = Global.MainDashboard.PageList.Where(m => m.Id == tp.Tag.ToString()).FirstOrDefault();
+                        var page = Global.MainDashboard.PageList.Where(m => m.Id == tp.Tag.ToString()).FirstOrDefault();
 
-                        var dashObject = Functions.GetDashObjectbyId(c.Tag.ToString(), page2);
+                        var dashObject = Functions.GetDashObjectbyId(c.Tag.ToString(), page);
                         if (dashObject != null)
                         {
                             UpdateProperies(c, dashObject);
