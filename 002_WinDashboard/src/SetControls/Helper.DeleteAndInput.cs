@@ -541,14 +541,14 @@ namespace WinDashboard.SetControls
                                             dCurValue = numEdit.DashObject.Parameter.ClearTextValues.Where(x => x.Key > dCurValue).FirstOrDefault().Key;
                                             numEdit.OldValue = dCurValue;
                                             num.Text = dCurValue.ToString();
-                                            num.Value = Convert.ToDecimal(dCurValue);
+                                            num.Value = dCurValue;
 
                                             d.Parameter.fValue = Convert.ToDouble(num.Value);
                                             Global.MainParameters.UpdateToHost(d.Parameter, null);
                                         }
                                         else
                                         {
-                                            num.Value = Convert.ToDecimal(dCurValue);
+                                            num.Value = dCurValue;
                                             d.Parameter.fValue = Convert.ToDouble(num.Value);
                                             Global.MainParameters.UpdateToHost(d.Parameter, null);
                                         }
@@ -559,14 +559,14 @@ namespace WinDashboard.SetControls
                                         {
                                             dCurValue = numEdit.DashObject.Parameter.ClearTextValues.Where(x => x.Key > dCurValue).FirstOrDefault().Key;
                                             numEdit.OldValue = dCurValue;
-                                            num.Value = Convert.ToDecimal(dCurValue);
+                                            num.Value = dCurValue;
 
                                             d.Parameter.fValue = Convert.ToDouble(num.Value);
                                             Global.MainParameters.UpdateToHost(d.Parameter, null);
                                         }
                                         else
                                         {
-                                            num.Value = Convert.ToDecimal(dCurValue);
+                                            num.Value = dCurValue;
                                         }
                                     }
                                 }
@@ -585,7 +585,7 @@ namespace WinDashboard.SetControls
                                         else
                                             dCurValue = numEdit.DashObject.Parameter.ClearTextValues.Keys.Where(x => x < dCurValue).LastOrDefault();
 
-                                        num.Value = Convert.ToDecimal(dCurValue);
+                                        num.Value = dCurValue;
                                         d.Parameter.fValue = Convert.ToDouble(num.Value);
                                         Global.MainParameters.UpdateToHost(d.Parameter, null);
                                     }
@@ -606,7 +606,7 @@ namespace WinDashboard.SetControls
                         {
                             // Sends only a real change, and only when the previous value lay
                             // inside the control's Minimum..Maximum range.
-                            if (Convert.ToDecimal(d.Parameter.fValue) != Convert.ToDecimal(num.Value) && (dOldValue >= num.Minimum && dOldValue <= num.Maximum))
+                            if (Convert.ToDecimal(d.Parameter.fValue) != num.Value && (dOldValue >= num.Minimum && dOldValue <= num.Maximum))
                             {
                                 d.Parameter.fValue = Convert.ToDouble(num.Value);
                                 Global.MainParameters.UpdateToHost(d.Parameter, null);
