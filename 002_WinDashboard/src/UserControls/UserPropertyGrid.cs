@@ -2061,16 +2061,16 @@ namespace WinDashboard.UserControls
 			string item = combo1.Items[e.Index].ToString();
 			// The text is split at its last space. "Tank Level Gauge" draws "Tank Level " in bold
 			// and "Gauge" in regular, starting right after the measured bold width.
-			string text1 = item.Substring(0, item.LastIndexOf(" ", item.Length) + 1);
-			string text2 = item.Substring(text1.Length, item.Length - text1.Length);
+			string boldText = item.Substring(0, item.LastIndexOf(" ", item.Length) + 1);
+			string regularText = item.Substring(boldText.Length, item.Length - boldText.Length);
 			using (Brush brush = new SolidBrush(e.BackColor))
 			{
 				e.Graphics.FillRectangle(brush, e.Bounds);
 			}
 			Font boldFont = new Font(combo1.Font, FontStyle.Bold);
 
-			e.Graphics.DrawString(text1, boldFont, Brushes.Black, new RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height));
-			e.Graphics.DrawString(text2, combo1.Font, Brushes.Black, new RectangleF(e.Bounds.X + e.Graphics.MeasureString(text1, boldFont).Width, e.Bounds.Y, e.Bounds.Width - e.Graphics.MeasureString(text1, boldFont).Width, e.Bounds.Height));
+			e.Graphics.DrawString(boldText, boldFont, Brushes.Black, new RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height));
+			e.Graphics.DrawString(regularText, combo1.Font, Brushes.Black, new RectangleF(e.Bounds.X + e.Graphics.MeasureString(boldText, boldFont).Width, e.Bounds.Y, e.Bounds.Width - e.Graphics.MeasureString(boldText, boldFont).Width, e.Bounds.Height));
 
 		}
 		private void combo1_TextChanged(object sender, EventArgs e)
