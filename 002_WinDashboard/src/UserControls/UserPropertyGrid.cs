@@ -225,7 +225,7 @@ namespace WinDashboard.UserControls
 					}
 					// An empty or missing cell value counts as 0, so stepping an unassigned number
 					// starts from 0.
-					double iCurrentValue = propertyGrid1.SelectedGridItem.Value == null || propertyGrid1.SelectedGridItem.Value.ToString() == string.Empty ? 0 : Convert.ToDouble(propertyGrid1.SelectedGridItem.Value);
+					double dCurrentValue = propertyGrid1.SelectedGridItem.Value == null || propertyGrid1.SelectedGridItem.Value.ToString() == string.Empty ? 0 : Convert.ToDouble(propertyGrid1.SelectedGridItem.Value);
 					prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == Convert.ToInt32(((DashObject)propertyGrid1.SelectedObject).ParameterNumber)).FirstOrDefault();
 					// The decimal places used for rounding come from the parameter's scale factor.
 					// fNk 100 gives log10 = 2 places and fNk 1 gives 0. With no parameter found,
@@ -244,11 +244,11 @@ namespace WinDashboard.UserControls
 									// and 10. The forward search below then starts from the
 									// shifted value, in the same way getNextParameterNumber passes
 									// iNewValue - 1 to the forward search to reach iNewValue.
-									iCurrentValue = iCurrentValue + 99;
+									dCurrentValue = dCurrentValue + 99;
 								}
 								if (e.Shift)
 								{
-									iCurrentValue = iCurrentValue + 9;
+									dCurrentValue = dCurrentValue + 9;
 								}
 
 
@@ -256,7 +256,7 @@ namespace WinDashboard.UserControls
 								{
 									if (propertyGrid1.SelectedGridItem.Parent.Value.GetType() == typeof(ParameterCollection))
 									{
-										iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, true, out bSearchBack);
+										dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, true, out bSearchBack);
 										// The slot index is the descriptor name without its first
 										// character, so slot names are one leading character
 										// followed by the index digits. The undo entry stores the
@@ -269,11 +269,11 @@ namespace WinDashboard.UserControls
 									}
 									else if (propertyGrid1.SelectedGridItem.Parent.Value.GetType() == typeof(GaugeObject.ParameterGO))
 									{
-										iCurrentValue = Functions.SearchNextNumberPointer(prm, (int)iCurrentValue, true, out bSearchBack);
+										dCurrentValue = Functions.SearchNextNumberPointer(prm, (int)dCurrentValue, true, out bSearchBack);
 									}
 									else
 									{
-										iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, true, out bSearchBack);
+										dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, true, out bSearchBack);
 										Global.ActivePage.UnDoObject.ChangePropertyUndoRedo((DashObject)propertyGrid1.SelectedObject, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name, selectedControl.Parameter == null ? "0" : selectedControl.Parameter.lNumber.ToString(), ((Control)propertyGrid1.Tag).Tag.ToString());
 									}
 								}
@@ -291,7 +291,7 @@ namespace WinDashboard.UserControls
 												((GaugeObject)selectedControl).Pointer.pointer1.ParameterPointer.Clear();
 												((GaugeObject)selectedControl).Pointer.pointer2.ParameterPointer.Clear();
 												o.CurrentForm.DeleteNode(selectedControl.Name);
-												iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, true, out bSearchBack);
+												dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, true, out bSearchBack);
 												if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 												{
 													o.CurrentForm.DeleteNode(selectedControl.Name);
@@ -300,7 +300,7 @@ namespace WinDashboard.UserControls
 										}
 										else
 										{
-											iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, true, out bSearchBack);
+											dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, true, out bSearchBack);
 
 											Global.ActivePage.UnDoObject.ChangePropertyUndoRedo((DashObject)propertyGrid1.SelectedObject, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name, selectedControl.Parameter == null ? "0" : selectedControl.Parameter.lNumber.ToString(), ((Control)propertyGrid1.Tag).Tag.ToString());
 										}
@@ -308,7 +308,7 @@ namespace WinDashboard.UserControls
 								}
 									else
 									{
-										iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, true, out bSearchBack);
+										dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, true, out bSearchBack);
 										if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 										{
 											o.CurrentForm.DeleteNode(selectedControl.Name);
@@ -326,14 +326,14 @@ namespace WinDashboard.UserControls
 								// with no parameter. Ctrl and Shift add 100 or 10 steps on top of
 								// that single step. With fNk 10, the value 5.0 becomes 5.1 plain,
 								// 15.1 with Ctrl and 6.1 with Shift.
-								iCurrentValue = iCurrentValue + (prm == null ? 1 : 1 / prm.fNk);
+								dCurrentValue = dCurrentValue + (prm == null ? 1 : 1 / prm.fNk);
 								if (e.Control)
 								{
-									iCurrentValue = iCurrentValue + (prm == null ? 1 : 1 / prm.fNk) * 100;
+									dCurrentValue = dCurrentValue + (prm == null ? 1 : 1 / prm.fNk) * 100;
 								}
 								if (e.Shift)
 								{
-									iCurrentValue = iCurrentValue + (prm == null ? 1 : 1 / prm.fNk) * 10;
+									dCurrentValue = dCurrentValue + (prm == null ? 1 : 1 / prm.fNk) * 10;
 								}
 							}
 
@@ -346,11 +346,11 @@ namespace WinDashboard.UserControls
 							{
 								if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 								{
-									UpdateSpecialProperties(propertyGrid1.SelectedGridItem.Label, selectedControl, Math.Round(iCurrentValue, iCurentParameter), selectedControl.Parameter == null ? 0 : selectedControl.Parameter.lNumber);
+									UpdateSpecialProperties(propertyGrid1.SelectedGridItem.Label, selectedControl, Math.Round(dCurrentValue, iCurentParameter), selectedControl.Parameter == null ? 0 : selectedControl.Parameter.lNumber);
 								}
 								else if (propertyGrid1.SelectedGridItem.Label == "Parameter2Number")
 								{
-									updateGaugeParameter2((GaugeObject)selectedControl, Convert.ToInt32(iCurrentValue), propertyGrid1.SelectedGridItem.Value == null ? "0" : propertyGrid1.SelectedGridItem.Value.ToString());
+									updateGaugeParameter2((GaugeObject)selectedControl, Convert.ToInt32(dCurrentValue), propertyGrid1.SelectedGridItem.Value == null ? "0" : propertyGrid1.SelectedGridItem.Value.ToString());
 								}
 								
 
@@ -371,10 +371,10 @@ namespace WinDashboard.UserControls
 								// A slot keeps the stepped number only when a parameter with
 								// exactly that lNumber exists. Otherwise it is set to an empty
 								// string rather than to a number with no parameter behind it.
-								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == iCurrentValue).FirstOrDefault();
+								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == dCurrentValue).FirstOrDefault();
 								if (prm != null)
 								{
-									((Dashboard.Button)selectedControl).TraceParams[i] = iCurrentValue.ToString();
+									((Dashboard.Button)selectedControl).TraceParams[i] = dCurrentValue.ToString();
 								}
 								else
 								{
@@ -386,10 +386,10 @@ namespace WinDashboard.UserControls
 							else if (propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name == "MonitoringParameters")
 							{
 								int i = Convert.ToInt16(propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Substring(1, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Length - 1));
-								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == iCurrentValue).FirstOrDefault();
+								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == dCurrentValue).FirstOrDefault();
 								if (prm != null)
 								{
-									((Dashboard.Button)selectedControl).MonitorParams[i] = iCurrentValue.ToString();
+									((Dashboard.Button)selectedControl).MonitorParams[i] = dCurrentValue.ToString();
 								}
 								else
 								{
@@ -399,7 +399,7 @@ namespace WinDashboard.UserControls
 							else if (propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name == "ParameterPointer")
 							{
 
-								updateGaugePointersParameter((GaugeObject)selectedControl, Convert.ToInt32(iCurrentValue), propertyGrid1.SelectedGridItem.Value == null ? "0" : propertyGrid1.SelectedGridItem.Value.ToString());
+								updateGaugePointersParameter((GaugeObject)selectedControl, Convert.ToInt32(dCurrentValue), propertyGrid1.SelectedGridItem.Value == null ? "0" : propertyGrid1.SelectedGridItem.Value.ToString());
 							}
 							RefreshPG();
 							propertyGrid1.Focus();
@@ -426,18 +426,18 @@ namespace WinDashboard.UserControls
 							{
 								if (e.Control)
 								{
-									iCurrentValue = iCurrentValue - 99;
+									dCurrentValue = dCurrentValue - 99;
 								}
 								if (e.Shift)
 								{
-									iCurrentValue = iCurrentValue - 9;
+									dCurrentValue = dCurrentValue - 9;
 								}
 
 								if (propertyGrid1.SelectedGridItem.Parent.Value != null)
 								{
 									if (propertyGrid1.SelectedGridItem.Parent.Value.GetType() == typeof(ParameterCollection))
 									{
-										iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, false, out bSearchBack);
+										dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, false, out bSearchBack);
 										int i = Convert.ToInt16(propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Substring(1, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Length - 1));
 										object ob = ((ParameterCollection)propertyGrid1.SelectedGridItem.Parent.Value)[i];
 										Global.ActivePage.UnDoObject.ChangePropertyUndoRedo((DashObject)propertyGrid1.SelectedObject, propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name + " " + propertyGrid1.SelectedGridItem.PropertyDescriptor.Name, ob == null ? "0" : ob.ToString(), ((Control)propertyGrid1.Tag).Tag.ToString());
@@ -445,11 +445,11 @@ namespace WinDashboard.UserControls
 									}
 									else if (propertyGrid1.SelectedGridItem.Parent.Value.GetType() == typeof(GaugeObject.ParameterGO))
 									{
-										iCurrentValue = Functions.SearchNextNumberPointer(prm, (int)iCurrentValue, false, out bSearchBack);
+										dCurrentValue = Functions.SearchNextNumberPointer(prm, (int)dCurrentValue, false, out bSearchBack);
 									}
 									else
 									{
-										iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, false, out bSearchBack);
+										dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, false, out bSearchBack);
 										Global.ActivePage.UnDoObject.ChangePropertyUndoRedo((DashObject)propertyGrid1.SelectedObject, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name, selectedControl.Parameter == null ? "0" : selectedControl.Parameter.lNumber.ToString(), ((Control)propertyGrid1.Tag).Tag.ToString());
 									}
 								}
@@ -467,7 +467,7 @@ namespace WinDashboard.UserControls
 												((GaugeObject)selectedControl).Pointer.pointer2.ParameterPointer.Clear();
 												o.CurrentForm.DeleteNode(selectedControl.Name);
 
-												iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, false, out bSearchBack);
+												dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, false, out bSearchBack);
 												if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 												{
 													if (((GaugeObject)selectedControl).AddScale && ((GaugeObject)selectedControl).IsAddScaleHasParameters() || !((GaugeObject)selectedControl).AddScale)
@@ -481,11 +481,11 @@ namespace WinDashboard.UserControls
 										}
 										else
 										{
-											iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, false, out bSearchBack);
+											dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, false, out bSearchBack);
 											// A negative result is taken as "no lower number". The
 											// key press then returns before the parameter or the
 											// undo list is touched.
-											if (iCurrentValue < 0)
+											if (dCurrentValue < 0)
 											{
 												return;
 											}
@@ -497,10 +497,10 @@ namespace WinDashboard.UserControls
 									}
 									else
 									{
-										iCurrentValue = Functions.SearchNextNumber((int)iCurrentValue, false, out bSearchBack);
+										dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, false, out bSearchBack);
 										if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 										{
-											if ((int)iCurrentValue == 0)
+											if ((int)dCurrentValue == 0)
 											{
 												o.CurrentForm.CreateNode(selectedControl.Id, selectedControl.Name, selectedControl.Type.ToString());
 											}
@@ -523,14 +523,14 @@ namespace WinDashboard.UserControls
 
 								// Mirror of the Up case. With fNk 10, the value 5.0 becomes 4.9
 								// plain, -5.1 with Ctrl and 3.9 with Shift.
-								iCurrentValue = iCurrentValue - (prm == null ? 1 : 1 / prm.fNk);
+								dCurrentValue = dCurrentValue - (prm == null ? 1 : 1 / prm.fNk);
 								if (e.Control)
 								{
-									iCurrentValue = iCurrentValue - (prm == null ? 1 : 1 / prm.fNk) * 100;
+									dCurrentValue = dCurrentValue - (prm == null ? 1 : 1 / prm.fNk) * 100;
 								}
 								if (e.Shift)
 								{
-									iCurrentValue = iCurrentValue - (prm == null ? 1 : 1 / prm.fNk) * 10;
+									dCurrentValue = dCurrentValue - (prm == null ? 1 : 1 / prm.fNk) * 10;
 								}
 							}
 
@@ -540,16 +540,16 @@ namespace WinDashboard.UserControls
 								if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 								{
 
-									UpdateSpecialProperties(propertyGrid1.SelectedGridItem.Label, selectedControl, Math.Round(iCurrentValue, iCurentParameter), selectedControl.Parameter == null ? 0 : selectedControl.Parameter.lNumber);
+									UpdateSpecialProperties(propertyGrid1.SelectedGridItem.Label, selectedControl, Math.Round(dCurrentValue, iCurentParameter), selectedControl.Parameter == null ? 0 : selectedControl.Parameter.lNumber);
 								}
 								else if (propertyGrid1.SelectedGridItem.Label == "Parameter2Number")
 								{
 
-									updateGaugeParameter2((GaugeObject)selectedControl, Convert.ToInt32(iCurrentValue), propertyGrid1.SelectedGridItem.Value == null ? "0" : propertyGrid1.SelectedGridItem.Value.ToString());
+									updateGaugeParameter2((GaugeObject)selectedControl, Convert.ToInt32(dCurrentValue), propertyGrid1.SelectedGridItem.Value == null ? "0" : propertyGrid1.SelectedGridItem.Value.ToString());
 								}
 
 								if ((propertyGrid1.SelectedGridItem.Label == "ParameterNumber" || propertyGrid1.SelectedGridItem.Label == "Parameter2Number")
-										&& (iCurrentValue == 0 && selectedControl is GaugeObject && (((GaugeObject)selectedControl).AddScale 
+										&& (dCurrentValue == 0 && selectedControl is GaugeObject && (((GaugeObject)selectedControl).AddScale 
 										&& !((GaugeObject)selectedControl).IsAddScaleHasParameters() || !((GaugeObject)selectedControl).AddScale)))
 								{
 									o.CurrentForm.CreateNode(selectedControl.Id, selectedControl.Name, selectedControl.Type.ToString());
@@ -558,10 +558,10 @@ namespace WinDashboard.UserControls
 							else if (propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name == "TraceParameters")
 							{
 								int i = Convert.ToInt16(propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Substring(1, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Length - 1));
-								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == iCurrentValue).FirstOrDefault();
+								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == dCurrentValue).FirstOrDefault();
 								if (prm != null)
 								{
-									((Dashboard.Button)selectedControl).TraceParams[i] = iCurrentValue.ToString();
+									((Dashboard.Button)selectedControl).TraceParams[i] = dCurrentValue.ToString();
 								}
 								else
 								{
@@ -571,10 +571,10 @@ namespace WinDashboard.UserControls
 							else if (propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name == "MonitoringParameters")
 							{
 								int i = Convert.ToInt16(propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Substring(1, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Length - 1));
-								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == iCurrentValue).FirstOrDefault();
+								prm = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == dCurrentValue).FirstOrDefault();
 								if (prm != null)
 								{
-									((Dashboard.Button)selectedControl).MonitorParams[i] = iCurrentValue.ToString();
+									((Dashboard.Button)selectedControl).MonitorParams[i] = dCurrentValue.ToString();
 								}
 								else
 								{
@@ -585,7 +585,7 @@ namespace WinDashboard.UserControls
 							else if (propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name == "ParameterPointer")
 							{
 
-								updateGaugePointersParameter((GaugeObject)selectedControl, Convert.ToInt32(iCurrentValue), propertyGrid1.SelectedGridItem.Value == null ? "0" : propertyGrid1.SelectedGridItem.Value.ToString());
+								updateGaugePointersParameter((GaugeObject)selectedControl, Convert.ToInt32(dCurrentValue), propertyGrid1.SelectedGridItem.Value == null ? "0" : propertyGrid1.SelectedGridItem.Value.ToString());
 							}
 
 
