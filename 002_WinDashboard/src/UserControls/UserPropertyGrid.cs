@@ -207,7 +207,7 @@ namespace WinDashboard.UserControls
 					List<DashObjectChange> lstChange = new List<DashObjectChange>();
 					DashObject selectedControl = null;
 					Parameter prm;
-					int iCurentParameter;
+					int iDecimals;
 					if (Global.SelectedControls.Count <= 1)
 					{
 						selectedControl = (DashObject)propertyGrid1.SelectedObject;
@@ -230,7 +230,7 @@ namespace WinDashboard.UserControls
 					// The decimal places used for rounding come from the parameter's scale factor.
 					// fNk 100 gives log10 = 2 places and fNk 1 gives 0. With no parameter found,
 					// values round to whole numbers.
-					iCurentParameter = prm != null ? ((int)(Math.Log10(prm.fNk))) : 0;
+					iDecimals = prm != null ? ((int)(Math.Log10(prm.fNk))) : 0;
 					switch (e.KeyCode)
 					{
 						case Keys.Up:
@@ -346,7 +346,7 @@ namespace WinDashboard.UserControls
 							{
 								if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 								{
-									UpdateSpecialProperties(propertyGrid1.SelectedGridItem.Label, selectedControl, Math.Round(dCurrentValue, iCurentParameter), selectedControl.Parameter == null ? 0 : selectedControl.Parameter.lNumber);
+									UpdateSpecialProperties(propertyGrid1.SelectedGridItem.Label, selectedControl, Math.Round(dCurrentValue, iDecimals), selectedControl.Parameter == null ? 0 : selectedControl.Parameter.lNumber);
 								}
 								else if (propertyGrid1.SelectedGridItem.Label == "Parameter2Number")
 								{
@@ -540,7 +540,7 @@ namespace WinDashboard.UserControls
 								if (propertyGrid1.SelectedGridItem.Label == "ParameterNumber")
 								{
 
-									UpdateSpecialProperties(propertyGrid1.SelectedGridItem.Label, selectedControl, Math.Round(dCurrentValue, iCurentParameter), selectedControl.Parameter == null ? 0 : selectedControl.Parameter.lNumber);
+									UpdateSpecialProperties(propertyGrid1.SelectedGridItem.Label, selectedControl, Math.Round(dCurrentValue, iDecimals), selectedControl.Parameter == null ? 0 : selectedControl.Parameter.lNumber);
 								}
 								else if (propertyGrid1.SelectedGridItem.Label == "Parameter2Number")
 								{
@@ -1403,7 +1403,7 @@ namespace WinDashboard.UserControls
 			{
 				Global.MainParameters.ActivePageParametersAdd(Global.ActivePage.Id, prm.CopyLight(HwParameters.priorityType.GaugeControl));
 				// fNk 100 gives two decimal places for the rounded spacings (log10 100 = 2).
-				int iCurentParameter = ((int)(Math.Log10(prm.fNk)));
+				int iDecimals = ((int)(Math.Log10(prm.fNk)));
 				double cv, px, i1, m2, r2, r3;
 				double min = prm.fParMin;
 				double max = prm.fParMax;
@@ -1414,9 +1414,9 @@ namespace WinDashboard.UserControls
 
 				selectedControl.CalcMinValue2 = cv;
 				selectedControl.CalcMaxValue2 = px;
-				selectedControl.IntervalMarks1_2 = Math.Round(i1, iCurentParameter);
+				selectedControl.IntervalMarks1_2 = Math.Round(i1, iDecimals);
 				selectedControl.IntervalMarks2_2 = m2;
-				selectedControl.IntervalLabel2 = Math.Round(i1, iCurentParameter);
+				selectedControl.IntervalLabel2 = Math.Round(i1, iDecimals);
 				selectedControl.MinValue2 = prm.fParMin;
 				selectedControl.MaxValue2 = prm.fParMax;
 				selectedControl.LabelFormat2 = Functions.LabelFormat(prm.sFormat);
@@ -1627,7 +1627,7 @@ namespace WinDashboard.UserControls
 									// other controls use Normal priority below.
 									selectedControl.AddParametersToPage(Global.ActivePage.Id, HwParameters.priorityType.GaugeControl);
 
-									int iCurentParameter = ((int)(Math.Log10(prm.fNk)));
+									int iDecimals = ((int)(Math.Log10(prm.fNk)));
 									double cv, px, i1, m2, r2, r3;
 									double min = prm.fParMin;
 									double max = prm.fParMax;
@@ -1638,9 +1638,9 @@ namespace WinDashboard.UserControls
 
 									((GaugeObject)selectedControl).CalcMaxValue0 = px;
 
-									((GaugeObject)selectedControl).IntervalMarks1 = Math.Round(i1, iCurentParameter);
+									((GaugeObject)selectedControl).IntervalMarks1 = Math.Round(i1, iDecimals);
 									((GaugeObject)selectedControl).IntervalMarks2 = m2;
-									((GaugeObject)selectedControl).IntervalLabel = Math.Round(i1, iCurentParameter);
+									((GaugeObject)selectedControl).IntervalLabel = Math.Round(i1, iDecimals);
 									((GaugeObject)selectedControl).MinValue = prm.fParMin;
 									((GaugeObject)selectedControl).MaxValue = prm.fParMax;
 									((GaugeObject)selectedControl).LabelFormat = Functions.LabelFormat(prm.sFormat);
@@ -1669,13 +1669,13 @@ namespace WinDashboard.UserControls
 									// to 200 gives 160 and 180.
 									if (selectedControl.GetType() == typeof(Gauge4))
 									{
-										((Dashboard.Gauge4)selectedControl).Mark1Value = Math.Round((px - cv) * 0.8, iCurentParameter);
-										((Dashboard.Gauge4)selectedControl).Mark2Value = Math.Round((px - cv) * 0.9, iCurentParameter);
+										((Dashboard.Gauge4)selectedControl).Mark1Value = Math.Round((px - cv) * 0.8, iDecimals);
+										((Dashboard.Gauge4)selectedControl).Mark2Value = Math.Round((px - cv) * 0.9, iDecimals);
 
 									}
 									if (selectedControl is GaugeObject)
 									{
-										((GaugeObject)selectedControl).UpdateScala(cv, px, prm.fParMin, prm.fParMax, Math.Round(i1, iCurentParameter), m2, Math.Round(i1, iCurentParameter));
+										((GaugeObject)selectedControl).UpdateScala(cv, px, prm.fParMin, prm.fParMax, Math.Round(i1, iDecimals), m2, Math.Round(i1, iDecimals));
 
 									}
 								}
