@@ -80,20 +80,20 @@ namespace WinDashboard.UserControls
 				// Selects ParameterNumber in the Parameter category, or else ToolTip, so the row
 				// the arrow keys act on is current. Climbing one more level from the category
 				// reaches the root whose children are the categories.
-				GridItem X = propertyGrid1.SelectedGridItem.Parent;
-				if (X.Parent != null)
+				GridItem rootItem = propertyGrid1.SelectedGridItem.Parent;
+				if (rootItem.Parent != null)
 				{
-					X = X.Parent;
+					rootItem = rootItem.Parent;
 				}
-				foreach (GridItem gridItem in X.GridItems)
+				foreach (GridItem gridItem in rootItem.GridItems)
 				{
 					if (gridItem.Label == "Parameter")
 					{
-						foreach (GridItem gridItem1 in gridItem.GridItems)
+						foreach (GridItem parameterItem in gridItem.GridItems)
 						{
-							if (gridItem1.Label == "ParameterNumber" )
+							if (parameterItem.Label == "ParameterNumber" )
 							{
-								gridItem1.Select();
+								parameterItem.Select();
 								break;
 							}
 						}
@@ -263,9 +263,9 @@ namespace WinDashboard.UserControls
 										// slot's value before the step, or "0" for an empty slot,
 										// under the key "collection slot".
 										int i = Convert.ToInt16(propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Substring(1, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Length - 1));
-										object ob = ((ParameterCollection)propertyGrid1.SelectedGridItem.Parent.Value)[i];
+										object slotValue = ((ParameterCollection)propertyGrid1.SelectedGridItem.Parent.Value)[i];
 
-										Global.ActivePage.UnDoObject.ChangePropertyUndoRedo((DashObject)propertyGrid1.SelectedObject, propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name + " " + propertyGrid1.SelectedGridItem.PropertyDescriptor.Name, ob == null ? "0" : ob.ToString(), ((Control)propertyGrid1.Tag).Tag.ToString());
+										Global.ActivePage.UnDoObject.ChangePropertyUndoRedo((DashObject)propertyGrid1.SelectedObject, propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name + " " + propertyGrid1.SelectedGridItem.PropertyDescriptor.Name, slotValue == null ? "0" : slotValue.ToString(), ((Control)propertyGrid1.Tag).Tag.ToString());
 									}
 									else if (propertyGrid1.SelectedGridItem.Parent.Value.GetType() == typeof(GaugeObject.ParameterGO))
 									{
@@ -439,8 +439,8 @@ namespace WinDashboard.UserControls
 									{
 										dCurrentValue = Functions.SearchNextNumber((int)dCurrentValue, false, out bSearchBack);
 										int i = Convert.ToInt16(propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Substring(1, propertyGrid1.SelectedGridItem.PropertyDescriptor.Name.Length - 1));
-										object ob = ((ParameterCollection)propertyGrid1.SelectedGridItem.Parent.Value)[i];
-										Global.ActivePage.UnDoObject.ChangePropertyUndoRedo((DashObject)propertyGrid1.SelectedObject, propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name + " " + propertyGrid1.SelectedGridItem.PropertyDescriptor.Name, ob == null ? "0" : ob.ToString(), ((Control)propertyGrid1.Tag).Tag.ToString());
+										object slotValue = ((ParameterCollection)propertyGrid1.SelectedGridItem.Parent.Value)[i];
+										Global.ActivePage.UnDoObject.ChangePropertyUndoRedo((DashObject)propertyGrid1.SelectedObject, propertyGrid1.SelectedGridItem.Parent.PropertyDescriptor.Name + " " + propertyGrid1.SelectedGridItem.PropertyDescriptor.Name, slotValue == null ? "0" : slotValue.ToString(), ((Control)propertyGrid1.Tag).Tag.ToString());
 
 									}
 									else if (propertyGrid1.SelectedGridItem.Parent.Value.GetType() == typeof(GaugeObject.ParameterGO))
