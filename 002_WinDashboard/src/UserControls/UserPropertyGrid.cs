@@ -642,17 +642,17 @@ namespace WinDashboard.UserControls
 							// X 50 with AutoScrollPosition.X -100 is stored as 150.
 							Point oldLocation = new Point(Functions.GetLocation(ctrl).X - AutoScrollPosition.X, Functions.GetLocation(ctrl).Y - AutoScrollPosition.Y);
 							Size oldSize = ctrl.Size;
-							DashObjectChange c1 = Global.ActivePage.UnDoObject.Move(oldLocation, ctrl.Tag.ToString(), ctrl.Parent == null ? null : ctrl.Parent.Tag.ToString());
+							DashObjectChange change = Global.ActivePage.UnDoObject.Move(oldLocation, ctrl.Tag.ToString(), ctrl.Parent == null ? null : ctrl.Parent.Tag.ToString());
 
-							lstChange.Add(c1);
+							lstChange.Add(change);
 						}
 						else if (propertyGrid1.SelectedGridItem.Label == "Size" || propertyGrid1.SelectedGridItem.Label == "Width" || propertyGrid1.SelectedGridItem.Label == "Height")
 						{
 
 							Point oldLocation = new Point(Functions.GetLocation(ctrl).X - AutoScrollPosition.X, Functions.GetLocation(ctrl).Y - AutoScrollPosition.Y);
 							Size oldSize = ctrl.Size;
-							DashObjectChange c1 = Global.ActivePage.UnDoObject.Resize(oldLocation, oldSize, ctrl.Tag.ToString());
-							lstChange.Add(c1);
+							DashObjectChange change = Global.ActivePage.UnDoObject.Resize(oldLocation, oldSize, ctrl.Tag.ToString());
+							lstChange.Add(change);
 						}		
 						else
 						{
@@ -678,8 +678,8 @@ namespace WinDashboard.UserControls
 							}
 							// The undo change holds the value from before the edit. It is taken
 							// before UpdateProperies below is called for the control.
-							DashObjectChange c1 = Global.ActivePage.UnDoObject.ChangeProperty(propertyGrid1.SelectedGridItem.PropertyDescriptor.Description, e.OldValue, ctrl.Tag.ToString());
-							lstChange.Add(c1);
+							DashObjectChange change = Global.ActivePage.UnDoObject.ChangeProperty(propertyGrid1.SelectedGridItem.PropertyDescriptor.Description, e.OldValue, ctrl.Tag.ToString());
+							lstChange.Add(change);
 							if (bAction)
 							{
 								o.CurrentForm.UpdateProperies(ctrl, selectedControl, AutoScrollPosition);
@@ -1285,8 +1285,8 @@ namespace WinDashboard.UserControls
 			Point oldLocation = new Point(Functions.GetLocation((Control)propertyGrid1.Tag).X - AutoScrollPosition.X, Functions.GetLocation((Control)propertyGrid1.Tag).Y - AutoScrollPosition.Y);
 			Size oldSize = ((Control)propertyGrid1.Tag).Size;
 			List<DashObjectChange> lstChange = new List<DashObjectChange>();
-			DashObjectChange c1 = Global.ActivePage.UnDoObject.Resize(oldLocation, oldSize, Global.SelectedControls[0].Tag.ToString());
-			lstChange.Add(c1);
+			DashObjectChange change = Global.ActivePage.UnDoObject.Resize(oldLocation, oldSize, Global.SelectedControls[0].Tag.ToString());
+			lstChange.Add(change);
 			if (lstChange.Count != 0)
 			{
 				Global.ActivePage.UnDoObject.InsertObjectforUndoRedo(lstChange);
@@ -1305,8 +1305,8 @@ namespace WinDashboard.UserControls
 			Point oldLocation = new Point(Functions.GetLocation((Control)propertyGrid1.Tag).X - AutoScrollPosition.X, Functions.GetLocation((Control)propertyGrid1.Tag).Y - AutoScrollPosition.Y);
 			List<DashObjectChange> lstChange = new List<DashObjectChange>();
 			// A parent without a Tag gives a null parent id.
-			DashObjectChange c1 = Global.ActivePage.UnDoObject.Move(oldLocation, Global.SelectedControls[0].Tag.ToString(), Global.SelectedControls[0].Parent.Tag == null ? null : Global.SelectedControls[0].Parent.Tag.ToString());
-			lstChange.Add(c1);
+			DashObjectChange change = Global.ActivePage.UnDoObject.Move(oldLocation, Global.SelectedControls[0].Tag.ToString(), Global.SelectedControls[0].Parent.Tag == null ? null : Global.SelectedControls[0].Parent.Tag.ToString());
+			lstChange.Add(change);
 			if (lstChange.Count != 0)
 			{
 				Global.ActivePage.UnDoObject.InsertObjectforUndoRedo(lstChange);
@@ -1350,24 +1350,24 @@ namespace WinDashboard.UserControls
 
 					// C1DockingTabPage.Tag holds the page Id; that is how tabs are matched to
 					// pages here.
-					C1DockingTabPage c1d = o.CurrentForm.c1DockingTab1.Controls.OfType<C1DockingTabPage>().Where(x => x.Tag.ToString() == firstPage.Id).FirstOrDefault();
+					C1DockingTabPage firstPageTab = o.CurrentForm.c1DockingTab1.Controls.OfType<C1DockingTabPage>().Where(x => x.Tag.ToString() == firstPage.Id).FirstOrDefault();
 
-					if (c1d != null)
+					if (firstPageTab != null)
 					{
-						C1DockingTabPage c1dp = o.CurrentForm.c1DockingTab1.Controls.OfType<C1DockingTabPage>().Where(x => x.Tag.ToString() == pg.Id).FirstOrDefault();
-						o.CurrentForm.c1DockingTab1.TabPages.Remove(c1dp);
+						C1DockingTabPage pageTab = o.CurrentForm.c1DockingTab1.Controls.OfType<C1DockingTabPage>().Where(x => x.Tag.ToString() == pg.Id).FirstOrDefault();
+						o.CurrentForm.c1DockingTab1.TabPages.Remove(pageTab);
 
 
-						int c1tIndex = o.CurrentForm.c1DockingTab1.TabPages.IndexOf(c1d);
+						int firstPageTabIndex = o.CurrentForm.c1DockingTab1.TabPages.IndexOf(firstPageTab);
 
 						// If the first page's tab is not among TabPages, the moved tab goes last.
-						if (c1tIndex == -1)
+						if (firstPageTabIndex == -1)
 						{
-							o.CurrentForm.c1DockingTab1.TabPages.Add(c1dp);
+							o.CurrentForm.c1DockingTab1.TabPages.Add(pageTab);
 						}
 						else
 						{
-							o.CurrentForm.c1DockingTab1.TabPages.Insert(c1tIndex, c1dp);
+							o.CurrentForm.c1DockingTab1.TabPages.Insert(firstPageTabIndex, pageTab);
 						}
 					}
 				}
