@@ -1914,125 +1914,125 @@ namespace WinDashboard.UserControls
 						// order follows the text, not the order of adding.
 						foreach (string id in page.ZOrderDisplay.AsEnumerable().Reverse())
 						{
-							DashObject cb = page.Bulbs.Where(x => x.Id == id).FirstOrDefault();
-							if (cb == null && page.Bulbs != null)
+							DashObject dashObject = page.Bulbs.Where(x => x.Id == id).FirstOrDefault();
+							if (dashObject == null && page.Bulbs != null)
 							{
-								cb = page.Bulbs.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Bulbs.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.BulbImages != null)
+							if (dashObject == null && page.BulbImages != null)
 							{
-								cb = page.BulbImages.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.BulbImages.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Buttons != null)
+							if (dashObject == null && page.Buttons != null)
 							{
-								cb = page.Buttons.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Buttons.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Checkboxes != null)
+							if (dashObject == null && page.Checkboxes != null)
 							{
-								cb = page.Checkboxes.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Checkboxes.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Circles != null)
+							if (dashObject == null && page.Circles != null)
 							{
-								cb = page.Circles.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Circles.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Comboboxes != null)
+							if (dashObject == null && page.Comboboxes != null)
 							{
-								cb = page.Comboboxes.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Comboboxes.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.FlowLayoutPanels != null)
+							if (dashObject == null && page.FlowLayoutPanels != null)
 							{
-								cb = page.FlowLayoutPanels.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.FlowLayoutPanels.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Gauge1s != null)
+							if (dashObject == null && page.Gauge1s != null)
 							{
-								cb = page.Gauge1s.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Gauge1s.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Gauge2s != null)
+							if (dashObject == null && page.Gauge2s != null)
 							{
-								cb = page.Gauge2s.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Gauge2s.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Gauge3s != null)
+							if (dashObject == null && page.Gauge3s != null)
 							{
-								cb = page.Gauge3s.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Gauge3s.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Gauge4s != null)
+							if (dashObject == null && page.Gauge4s != null)
 							{
-								cb = page.Gauge4s.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Gauge4s.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Gauge5s != null)
+							if (dashObject == null && page.Gauge5s != null)
 							{
-								cb = page.Gauge5s.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Gauge5s.Where(x => x.Id == id).FirstOrDefault();
 							}
-                            if (cb == null && page.Gauge6s != null)
+                            if (dashObject == null && page.Gauge6s != null)
 							{
-								cb = page.Gauge6s.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Gauge6s.Where(x => x.Id == id).FirstOrDefault();
 							}
-                            if (cb == null && page.Gauge7s != null)
+                            if (dashObject == null && page.Gauge7s != null)
 							{
-								cb = page.Gauge7s.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Gauge7s.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Gauge9s != null)
+							if (dashObject == null && page.Gauge9s != null)
 							{
-								cb = page.Gauge9s.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Gauge9s.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Images != null)
+							if (dashObject == null && page.Images != null)
 							{
-								cb = page.Images.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Images.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Labels != null)
+							if (dashObject == null && page.Labels != null)
 							{
-								cb = page.Labels.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Labels.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Lines != null)
+							if (dashObject == null && page.Lines != null)
 							{
-								cb = page.Lines.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Lines.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Listboxes != null)
+							if (dashObject == null && page.Listboxes != null)
 							{
-								cb = page.Listboxes.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Listboxes.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.NumericUpDowns != null)
+							if (dashObject == null && page.NumericUpDowns != null)
 							{
-								cb = page.NumericUpDowns.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.NumericUpDowns.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.OnOffs != null)
+							if (dashObject == null && page.OnOffs != null)
 							{
-								cb = page.OnOffs.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.OnOffs.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Rectangles != null)
+							if (dashObject == null && page.Rectangles != null)
 							{
-								cb = page.Rectangles.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Rectangles.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Textboxes != null)
+							if (dashObject == null && page.Textboxes != null)
 							{
-								cb = page.Textboxes.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Textboxes.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Charts != null)
+							if (dashObject == null && page.Charts != null)
 							{
-								cb = page.Charts.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Charts.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.LTLcontainers != null)
+							if (dashObject == null && page.LTLcontainers != null)
 							{
-								cb = page.LTLcontainers.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.LTLcontainers.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.LNLcontainers != null)
+							if (dashObject == null && page.LNLcontainers != null)
 							{
-								cb = page.LNLcontainers.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.LNLcontainers.Where(x => x.Id == id).FirstOrDefault();
 							}
-							if (cb == null && page.Rhombuses != null)
+							if (dashObject == null && page.Rhombuses != null)
 							{
-								cb = page.Rhombuses.Where(x => x.Id == id).FirstOrDefault();
+								dashObject = page.Rhombuses.Where(x => x.Id == id).FirstOrDefault();
 							}
 
-							if (cb != null)
+							if (dashObject != null)
 							{
-								ci = new ComboxItem { Text = cb.ControlName + " "+ Functions.GetTypeName(cb.Type), Name = cb.Name, Id = cb.Id };
+								ci = new ComboxItem { Text = dashObject.ControlName + " "+ Functions.GetTypeName(dashObject.Type), Name = dashObject.Name, Id = dashObject.Id };
 								combo1.Items.Add(ci);
 								// A control becomes the combo selection only when it is the single
 								// selected control; otherwise the page stays selected.
-								if (cb.Selected && Global.SelectedControls.Count == 1)
+								if (dashObject.Selected && Global.SelectedControls.Count == 1)
 								{
-									combo = cb.ControlName + " " + Functions.GetTypeName(cb.Type);
+									combo = dashObject.ControlName + " " + Functions.GetTypeName(dashObject.Type);
 								}
 							}
 						}
