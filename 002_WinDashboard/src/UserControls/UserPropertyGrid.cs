@@ -2202,9 +2202,8 @@ namespace WinDashboard.UserControls
 							// The id is matched against control tags. When no control has it, the
 							// id may be the page's own, and the page is selected instead.
 							Control ctrl = Functions.GetControlbyTag(ci.Id, dBPanel);
-							Pages prevpg = pg;
 							o.CurrentForm.s.CurPage = pg;
-							o.CurrentForm.s.PrevPage = prevpg;
+							o.CurrentForm.s.PrevPage = pg;
 
 							if (ctrl != null)
 							{
