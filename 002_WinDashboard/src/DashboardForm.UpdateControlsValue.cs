@@ -486,16 +486,16 @@ namespace WinDashboard
                     h.Text = txt.TextUC;
                 }
 			}
-            foreach (WinDashboard.Dashboard.Label l1 in lab)
+            foreach (WinDashboard.Dashboard.Label label in lab)
 			{
-                l1.Parameter.fValue = par.fValue;
-                l1.Parameter.lNumber = par.lNumber;
-                l1.Parameter.sUnit = par.sUnit;
-                l1.ParameterMax = par.fParMax.ToString(par.sFormat);
-                l1.ParameterMin = par.fParMin.ToString(par.sFormat);
-                UserControls.Label txt = t.Controls.OfType<UserControls.Label>().Where(u => u.Tag.ToString() == l1.Id).FirstOrDefault();
+                label.Parameter.fValue = par.fValue;
+                label.Parameter.lNumber = par.lNumber;
+                label.Parameter.sUnit = par.sUnit;
+                label.ParameterMax = par.fParMax.ToString(par.sFormat);
+                label.ParameterMin = par.fParMin.ToString(par.sFormat);
+                UserControls.Label txt = t.Controls.OfType<UserControls.Label>().Where(u => u.Tag.ToString() == label.Id).FirstOrDefault();
                 // The label model writes its text into the matching control.
-                l1.SetText(txt);
+                label.SetText(txt);
 			}
             
             //gestione parametri booleani
@@ -505,12 +505,12 @@ namespace WinDashboard
 				// parameter the model is set off, but the control is left as it is.
 				if (par.bBit)
 				{
-					bool i = Convert.ToBoolean(par.fValue);
+					bool isOn = Convert.ToBoolean(par.fValue);
 					// The control is touched only when the state changes. If it is not a direct
 					// child of the panel, it is searched for inside each ImageBox on the panel.
-					if (i != bm.On)
+					if (isOn != bm.On)
 					{
-						bm.On = i;
+						bm.On = isOn;
 						UserControls.BulbImage bmp = t.Controls.OfType<UserControls.BulbImage>().Where(u => u.Tag.ToString() == bm.Id).FirstOrDefault() as UserControls.BulbImage;
 						if (bmp != null)
 							bmp.On = bm.On;
@@ -518,9 +518,9 @@ namespace WinDashboard
 						{
 							foreach (UserControls.ImageBox ibx in (t.Controls.OfType<UserControls.ImageBox>().ToList()))
 							{
-								UserControls.BulbImage bmp2 = ibx.Controls.OfType<UserControls.BulbImage>().Where(u => u.Tag.ToString() == bm.Id).FirstOrDefault() as UserControls.BulbImage;
-								if (bmp2 != null)
-									bmp2.On = bm.On;
+								UserControls.BulbImage boxedBmp = ibx.Controls.OfType<UserControls.BulbImage>().Where(u => u.Tag.ToString() == bm.Id).FirstOrDefault() as UserControls.BulbImage;
+								if (boxedBmp != null)
+									boxedBmp.On = bm.On;
 							}
 						}
 					}
@@ -528,34 +528,34 @@ namespace WinDashboard
 				else
 					bm.On = false;
 			}
-			foreach (OnOff oo1 in oo)
+			foreach (OnOff onOff in oo)
 			{
 				if (par.bBit)
-					oo1.On = Convert.ToBoolean(par.fValue);
+					onOff.On = Convert.ToBoolean(par.fValue);
 				else 
-					oo1.On = false;
+					onOff.On = false;
 				// The OnOff control follows the model on every update, including the forced off
 				// state for non-bit parameters.
-				UserControls.OnOff oo2 = t.Controls.OfType<UserControls.OnOff>().Where(u => u.Tag.ToString() == oo1.Id).FirstOrDefault() as UserControls.OnOff;
-				if (oo2 != null) 
-					oo2.Value = oo1.On;
+				UserControls.OnOff onOffControl = t.Controls.OfType<UserControls.OnOff>().Where(u => u.Tag.ToString() == onOff.Id).FirstOrDefault() as UserControls.OnOff;
+				if (onOffControl != null) 
+					onOffControl.Value = onOff.On;
             }
-			foreach (Checkbox ch1 in chb)
+			foreach (Checkbox checkbox in chb)
 			{
-				C1.Win.C1Input.C1CheckBox ch2 = t.Controls.OfType<C1.Win.C1Input.C1CheckBox>().Where(u => u.Tag.ToString() == ch1.Id).FirstOrDefault() as C1.Win.C1Input.C1CheckBox;
+				C1.Win.C1Input.C1CheckBox checkBoxControl = t.Controls.OfType<C1.Win.C1Input.C1CheckBox>().Where(u => u.Tag.ToString() == checkbox.Id).FirstOrDefault() as C1.Win.C1Input.C1CheckBox;
 				// Only bit and hex parameters change a check box. For any other parameter, both
 				// the model and the control keep their current state.
 				if (par.bBit)
 				{
-					bool i = ch1.bIsInvert ? !Convert.ToBoolean(par.fValue) : Convert.ToBoolean(par.fValue);
-					ch1.On = i;
-					if (ch2 != null)
-						ch2.Checked = ch1.On;
+					bool isOn = checkbox.bIsInvert ? !Convert.ToBoolean(par.fValue) : Convert.ToBoolean(par.fValue);
+					checkbox.On = isOn;
+					if (checkBoxControl != null)
+						checkBoxControl.Checked = checkbox.On;
                 }
                 else if (par.bHexValue)
                 {
-                    ch1.Parameter.fValue = par.fValue;
-                    ch1.Parameter.lNumber = par.lNumber;
+                    checkbox.Parameter.fValue = par.fValue;
+                    checkbox.Parameter.lNumber = par.lNumber;
                     // Convert.ToInt32 rounds to the nearest whole number, with halves going to
                     // even, so 2.5 gives 2. A negative value gives its 32-digit two's-complement
                     // form. The string has no leading zeros, so its length is the position of the
@@ -566,9 +566,9 @@ namespace WinDashboard
                     // Above 255 the bit position comes from ControlBit32, otherwise from
                     // ControlBit16. Either way it counts from 1 at the least significant end.
                     if (par.fIntMax > 255)
-                        partBit = Convert.ToInt16(ch1.ControlBit32);
+                        partBit = Convert.ToInt16(checkbox.ControlBit32);
                     else
-                        partBit = Convert.ToInt16(ch1.ControlBit16);
+                        partBit = Convert.ToInt16(checkbox.ControlBit16);
                     // The test Length > partBit - 1 means the string reaches that bit. For
                     // example, fValue 10 gives "1010". With partBit 2 the code reads index 4 - 2 =
                     // 2, which is "1", so the bit is set. With partBit 5 the position lies past
@@ -577,28 +577,28 @@ namespace WinDashboard
                     if (binaryString.Length > partBit - 1)    
                     {
                         bitValue = binaryString.Substring(binaryString.Length - partBit, 1).Equals("1") ? true : false;
-                        ch1.On = ch1.bIsInvert ? !bitValue : bitValue;
+                        checkbox.On = checkbox.bIsInvert ? !bitValue : bitValue;
                     }
                     else
                     {
                         // Positions above the highest set bit are not in the string, so they read
                         // as 0, and inversion still applies to them.
                         bitValue = false;
-                        ch1.On = ch1.bIsInvert ? !bitValue : bitValue;
+                        checkbox.On = checkbox.bIsInvert ? !bitValue : bitValue;
                     }
 
-                    if (ch2 != null)
-                        ch2.Checked = ch1.On;
+                    if (checkBoxControl != null)
+                        checkBoxControl.Checked = checkbox.On;
                 }
             }
 			
 			//Controls List
-			foreach (Listbox lb1 in lb)
+			foreach (Listbox listbox in lb)
 			{
 				// The cast truncates toward zero, so 2.9 gives key 2.
-				lb1.Key = (int)par.fValue;
-				ListBox lb2 = t.Controls.OfType<ListBox>().Where(u => u.Tag.ToString() == lb1.Id).FirstOrDefault() as ListBox;
-				if (lb2 != null && lb2.Items != null)
+				listbox.Key = (int)par.fValue;
+				ListBox listBoxControl = t.Controls.OfType<ListBox>().Where(u => u.Tag.ToString() == listbox.Id).FirstOrDefault() as ListBox;
+				if (listBoxControl != null && listBoxControl.Items != null)
 				{
 					int j= 0;
 					if (par.ParPossibleValues.Count > 0)
@@ -606,16 +606,16 @@ namespace WinDashboard
                         // Every item must be an ItemToopTip, or the cast in foreach throws outside
                         // the try. Items built from possible values start with the key in
                         // brackets, so key 3 matches "[3] ..." but not "[30] ...".
-                        foreach(ItemToopTip ss in lb2.Items)
+                        foreach(ItemToopTip ss in listBoxControl.Items)
 						{
-                            if (ss.value.StartsWith("[" + lb1.Key + "]"))
+                            if (ss.value.StartsWith("[" + listbox.Key + "]"))
 								break;
 							j++;
 						}
 					}
 					else
 					{
-                        foreach (ItemToopTip ss in lb2.Items)
+                        foreach (ItemToopTip ss in listBoxControl.Items)
                         {
                             // Without possible values, the item text must equal the value
                             // formatted with sFormat, character for character.
@@ -627,35 +627,35 @@ namespace WinDashboard
 					// If nothing matched, j equals the item count. That index is out of range, the
 					// exception is swallowed, and the previous selection stays.
 					try 
-					{lb2.SelectedIndex  = j;}
+					{listBoxControl.SelectedIndex  = j;}
 					catch{}
 				}
 			}
             //Controls Combo
-            foreach (Combobox cb1 in cb)
+            foreach (Combobox combobox in cb)
             {
-                cb1.Key = (int)par.fValue;
-                UserControls.Combobox cb2 = t.Controls.OfType<UserControls.Combobox>().Where(u => u.Tag.ToString() == cb1.Id).FirstOrDefault() as UserControls.Combobox;
-                if (cb2 != null)
+                combobox.Key = (int)par.fValue;
+                UserControls.Combobox comboboxControl = t.Controls.OfType<UserControls.Combobox>().Where(u => u.Tag.ToString() == combobox.Id).FirstOrDefault() as UserControls.Combobox;
+                if (comboboxControl != null)
                 {
                     // The C1ComboBox must be the first child of the wrapper control, or this cast
                     // throws.
-                    C1.Win.C1Input.C1ComboBox cb3 = (C1.Win.C1Input.C1ComboBox)cb2.Controls[0];
-                    if (cb2 != null && cb3.Items != null)
+                    C1.Win.C1Input.C1ComboBox c1Combo = (C1.Win.C1Input.C1ComboBox)comboboxControl.Controls[0];
+                    if (comboboxControl != null && c1Combo.Items != null)
                     {
                         int j = 0;
                         if (par.ParPossibleValues.Count > 0)
                         {
-                            foreach (ItemToopTip ss in cb3.Items)
+                            foreach (ItemToopTip ss in c1Combo.Items)
                             {
-                                if (ss.value.StartsWith("[" + cb1.Key + "]"))
+                                if (ss.value.StartsWith("[" + combobox.Key + "]"))
                                     break;
                                 j++;
                             }
                         }
                         else
                         {
-                            foreach (ItemToopTip ss in cb3.Items)
+                            foreach (ItemToopTip ss in c1Combo.Items)
                             {
                                 if (ss.value == par.fValue.ToString(par.sFormat))
                                     break;
@@ -665,7 +665,7 @@ namespace WinDashboard
                         // This works as for the list box: an unmatched j is one past the last
                         // item, and any exception from the assignment is ignored.
                         try
-                        { cb3.SelectedIndex = j; }
+                        { c1Combo.SelectedIndex = j; }
                         catch { }
                     }
                 }
@@ -719,11 +719,11 @@ namespace WinDashboard
             //Grafici
             foreach (WinDashboard.Dashboard.Chart c in tc)
 			{
-				UserControls.Chart c2 = t.Controls.OfType<UserControls.Chart>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault() as UserControls.Chart;
-				if (c2 != null)
+				UserControls.Chart chartControl = t.Controls.OfType<UserControls.Chart>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault() as UserControls.Chart;
+				if (chartControl != null)
 				{
 					// The chart takes a float, so the double value may lose precision.
-					c2.Value = (float)par.fValue;
+					chartControl.Value = (float)par.fValue;
 				}
 			}
             //Containers
