@@ -39,12 +39,12 @@ namespace WinDashboard
                     {
                         if (Global.MainParameters.ActivePageParameters.ContainsKey(page.Id))
                         {
-                            // A null par matches nothing here, so pp stays null and par is never
+                            // A null par matches nothing here, so pageParameter stays null and par is never
                             // dereferenced below.
-                            ParameterLight pp = Global.MainParameters.ActivePageParameters[page.Id].Where(x => (par != null) && x.lNumber == par.lNumber).FirstOrDefault();
-                            if (pp != null)
+                            ParameterLight pageParameter = Global.MainParameters.ActivePageParameters[page.Id].Where(x => (par != null) && x.lNumber == par.lNumber).FirstOrDefault();
+                            if (pageParameter != null)
                             {
-                                pp.fValue = par.fValue;
+                                pageParameter.fValue = par.fValue;
                                 // The first child of every tab page is assumed to be a DBPanel;
                                 // any other control makes the cast throw.
                                 DBPanel pl = (DBPanel)tp.Controls[0];
@@ -72,10 +72,10 @@ namespace WinDashboard
                 {
                     if (Global.MainParameters.ActivePageParameters.ContainsKey(page.Id))
                     {
-                        ParameterLight pp = Global.MainParameters.ActivePageParameters[page.Id].Where(x => (par != null) && x.lNumber == par.lNumber).FirstOrDefault();
-                        if (pp != null)
+                        ParameterLight pageParameter = Global.MainParameters.ActivePageParameters[page.Id].Where(x => (par != null) && x.lNumber == par.lNumber).FirstOrDefault();
+                        if (pageParameter != null)
                         {
-                            pp.fValue = par.fValue;
+                            pageParameter.fValue = par.fValue;
                             DBPanel pl = (DBPanel)tp.Controls[0];
                             if (page.IsLoaded)
                             {
@@ -260,38 +260,38 @@ namespace WinDashboard
                 {
                     if (c1DockingTab2.TabPages.Count > 0)
                     {
-                        List<DBPanel> l = o.FindActivePanel();
+                        List<DBPanel> panels = o.FindActivePanel();
                         o.FillCurrentPagesId();
 
                         for (int i = 0; i < Global.CurrentPagesId.Count; i++)
                         {
-                            string strpg = Global.CurrentPagesId[i];
-                            if (string.IsNullOrWhiteSpace(strpg) == false)
+                            string pageId = Global.CurrentPagesId[i];
+                            if (string.IsNullOrWhiteSpace(pageId) == false)
                             {
-                                Pages page = Global.MainDashboard.PageList.Where(x => x.Id == strpg).FirstOrDefault();
-                                DBPanel pl = l.Where(x => x.Tag != null && (x.Tag.ToString() == strpg)).FirstOrDefault();
+                                Pages page = Global.MainDashboard.PageList.Where(x => x.Id == pageId).FirstOrDefault();
+                                DBPanel pl = panels.Where(x => x.Tag != null && (x.Tag.ToString() == pageId)).FirstOrDefault();
                                 // A current page id with no entry here is skipped; later pages and
                                 // the ActiveParametersToHost callback below still run.
-                                if (!Global.MainParameters.ActivePageParameters.ContainsKey(strpg))
+                                if (!Global.MainParameters.ActivePageParameters.ContainsKey(pageId))
                                 {
                                     continue;
                                 }
 
-                                if (Global.MainParameters.ActivePageParameters[strpg].Count != 0)
+                                if (Global.MainParameters.ActivePageParameters[pageId].Count != 0)
                                 {
-                                    foreach (ParameterLight p in Global.MainParameters.ActivePageParameters[strpg])
+                                    foreach (ParameterLight p in Global.MainParameters.ActivePageParameters[pageId])
                                     {
                                         if (p != null)
                                         {
                                             // The live value comes from ParameterCollection by
                                             // lNumber; entries with no matching parameter are left
                                             // unchanged.
-                                            var par1 = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == p.lNumber).FirstOrDefault();
-                                            if (par1 != null && page.IsLoaded)
+                                            var liveParameter = Global.MainParameters.ParameterCollection.Where(x => x.lNumber == p.lNumber).FirstOrDefault();
+                                            if (liveParameter != null && page.IsLoaded)
                                             {
-                                                p.fValue = par1.fValue;
-                                                UpdateControlsValue(par1, pl, page, o);
-                                                c.SetConditions(pl, page, par1.lNumber);
+                                                p.fValue = liveParameter.fValue;
+                                                UpdateControlsValue(liveParameter, pl, page, o);
+                                                c.SetConditions(pl, page, liveParameter.lNumber);
                                             }
                                         }
                                     }
@@ -329,9 +329,9 @@ namespace WinDashboard
                         if (page.GroupName == Global.MainDashboard.TabGroups[group].ControlName)
                         {
                             // Child controls are redrawn before their tab is shown.
-                            foreach (Control ctrl1 in tp.Controls[0].Controls)
+                            foreach (Control ctrl in tp.Controls[0].Controls)
                             {
-                                ctrl1.Refresh();
+                                ctrl.Refresh();
                             }
                             tp.TabVisible = true;
                         }
@@ -342,9 +342,9 @@ namespace WinDashboard
                     if (tp.Tag != null)
                     {
                         Pages page = Global.MainDashboard.PageList.Where(x => x.Id == tp.Tag.ToString()).FirstOrDefault();
-                        foreach (Control ctrl1 in tp.Controls[0].Controls)
+                        foreach (Control ctrl in tp.Controls[0].Controls)
                         {
-                            ctrl1.Refresh();
+                            ctrl.Refresh();
                         }
                         tp.TabVisible = true;
                     }
