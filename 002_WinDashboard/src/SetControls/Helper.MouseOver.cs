@@ -697,14 +697,14 @@ namespace WinDashboard.SetControls
 
                 else if (Undostruct.dashObject.GetType() == typeof(WinDashboard.Dashboard.OnOff))
                 {
-                    var dashBulbImage = new OnOff();
-                    return dashBulbImage.Recreate(this, Undostruct);
+                    var dashOnOff = new OnOff();
+                    return dashOnOff.Recreate(this, Undostruct);
                 }
 
                 else if (Undostruct.dashObject.GetType() == typeof(WinDashboard.Dashboard.Checkbox))
                 {
-                    var dashBulbImage = new Checkbox();
-                    return dashBulbImage.Recreate(this, Undostruct);
+                    var dashCheckbox = new Checkbox();
+                    return dashCheckbox.Recreate(this, Undostruct);
                 }
 
                 else if (Undostruct.dashObject.GetType() == typeof(WinDashboard.Dashboard.Circle))
