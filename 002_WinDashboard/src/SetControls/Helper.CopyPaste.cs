@@ -468,8 +468,8 @@ namespace WinDashboard.SetControls
 
                             // Each insert is recorded for undo, then all of them are registered
                             // together below, so one undo removes the whole pasted group.
-                            DashObjectChange doCh = tpage.UnDoObject.Insert(dashObjectTo, tpage.Id, figure.Tag.ToString(), figure.Parent.Tag?.ToString());
-                            doChangeForUndo.Add(doCh);
+                            DashObjectChange insertChange = tpage.UnDoObject.Insert(dashObjectTo, tpage.Id, figure.Tag.ToString(), figure.Parent.Tag?.ToString());
+                            doChangeForUndo.Add(insertChange);
 
                             // Gauges register their parameters with Dashboard priority. Other
                             // objects use the default overload.

@@ -272,8 +272,8 @@ namespace WinDashboard.SetControls
                                         // control's tag and, if present, its parent's tag, so undo
                                         // can put the control back in its previous container and
                                         // position.
-                                        DashObjectChange ta = Global.ActivePage.UnDoObject.Move(tag, Global.SelectedControls[0].Tag.ToString(), Global.SelectedControls[0].Parent == null ? null : Global.SelectedControls[0].Parent.Tag.ToString());
-                                        List<DashObjectChange> newList = new List<DashObjectChange>() { ta };
+                                        DashObjectChange moveChange = Global.ActivePage.UnDoObject.Move(tag, Global.SelectedControls[0].Tag.ToString(), Global.SelectedControls[0].Parent == null ? null : Global.SelectedControls[0].Parent.Tag.ToString());
+                                        List<DashObjectChange> newList = new List<DashObjectChange>() { moveChange };
                                         Global.ActivePage.UnDoObject.InsertObjectforUndoRedo(newList);
 
                                         // A BulbImage is placed on the panel again at its new
@@ -304,16 +304,16 @@ namespace WinDashboard.SetControls
                                             // insert. Global.isMoveCopy is then set, and the move
                                             // branch above skips the cursor and threshold step
                                             // while it stays set.
-                                            DashObjectChange isClone = CloneCreate(Global.SelectedControls[0]);
+                                            DashObjectChange cloneChange = CloneCreate(Global.SelectedControls[0]);
                                             ((Control)CurrentForm).Cursor = new Cursor(new System.IO.MemoryStream(Properties.Resources.move_m));
                                             Global.isMoveCopy = true;
                                             _isRemoveSelection = false;
                                             // CloneCreate returns null if the object has already
                                             // been copied in this drag or if cloning failed, and
                                             // no undo entry is added then.
-                                            if (isClone != null)
+                                            if (cloneChange != null)
                                             {
-                                                List<DashObjectChange> newListCopy = new List<DashObjectChange>() { isClone };
+                                                List<DashObjectChange> newListCopy = new List<DashObjectChange>() { cloneChange };
                                                 Global.ActivePage.UnDoObject.InsertObjectforUndoRedo(newListCopy);
                                             }
                                             _isFirstMove = false;

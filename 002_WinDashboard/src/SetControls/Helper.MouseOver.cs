@@ -413,10 +413,10 @@ namespace WinDashboard.SetControls
 
                            CurrentForm.Cursor = new Cursor(new MemoryStream(Properties.Resources.move_m));
                             Global.isMoveCopy = true;
-                            DashObjectChange func=  CloneCreate(target);
-                            if (func != null)
+                            DashObjectChange cloneChange=  CloneCreate(target);
+                            if (cloneChange != null)
                             {
-                                LDashObjectChanges.Add(func);
+                                LDashObjectChanges.Add(cloneChange);
                             }
                         }
 
@@ -848,8 +848,8 @@ namespace WinDashboard.SetControls
                 {
                     DashObject objRun = Functions.GetDashObjectbyId(target.Tag.ToString(), CurrentPage);
 
-                    DashObjectChange func = Global.ActivePage.UnDoObject.Delete(objRun, CurrentPage.Id, target.Tag.ToString());
-                    LDashObjectChanges.Add(func);
+                    DashObjectChange deleteChange = Global.ActivePage.UnDoObject.Delete(objRun, CurrentPage.Id, target.Tag.ToString());
+                    LDashObjectChanges.Add(deleteChange);
                     DeleteControl(target, false);
                 }
 

@@ -269,8 +269,8 @@ namespace WinDashboard.SetControls
                                     // overwrites it.
                                     if (Functions.GetLocation(item) != dbo.Location)
                                     {
-                                        DashObjectChange dC = c.UnDoObject.Move(dbo.Location, item.Tag.ToString(), item.Parent == null ? null : item.Parent.Tag.ToString());
-                                        lstChanges.Add(dC);
+                                        DashObjectChange moveChange = c.UnDoObject.Move(dbo.Location, item.Tag.ToString(), item.Parent == null ? null : item.Parent.Tag.ToString());
+                                        lstChanges.Add(moveChange);
                                     }
                                     if (item.GetType() == typeof(UserControls.BulbImage))
                                     {
