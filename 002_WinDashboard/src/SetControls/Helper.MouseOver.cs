@@ -492,7 +492,7 @@ namespace WinDashboard.SetControls
             float Gchange = (float)(255 - inColor.G) * change + (float)inColor.G;
             float Bchange = (float)(255 - inColor.B) * change + (float)inColor.B;
 
-            Color inColor1 = Color.FromArgb((int)inColor.A,
+            Color lightColor = Color.FromArgb((int)inColor.A,
                                            (int)Rchange,
                                            (int)Gchange,
                                            (int)Bchange);
@@ -501,10 +501,10 @@ namespace WinDashboard.SetControls
             // they are replaced with WhiteSmoke to leave a visible shade.
             if (inColor == Color.White || inColor == SystemColors.Window || inColor == Color.Transparent)
             {
-                inColor1 = Color.WhiteSmoke;
+                lightColor = Color.WhiteSmoke;
             }
 
-            return inColor1;
+            return lightColor;
         }
 
         /// <summary>
