@@ -118,22 +118,22 @@ namespace WinDashboard.SetControls
                                 }
                                 else
                                 {
-                                    // tag holds the selected control's location before this move,
+                                    // oldLocation holds the selected control's location before this move,
                                     // in the same scroll-adjusted coordinates. It is compared
                                     // afterwards to decide whether an undo step is needed. With no
                                     // selection or several selected, it stays at (0,0).
-                                    Point tag = new Point(0, 0);
+                                    Point oldLocation = new Point(0, 0);
                                     ((Control)sender).PointToScreen(e.Location);
                                     if (Global.SelectedControls.Count == 1)
                                     {
                                         if (movableControl.GetType() == typeof(UserControls.DBPanel))
                                         {
-                                            tag = new Point(Functions.GetLocation(Global.SelectedControls[0]).X - ((UserControls.DBPanel)movableControl).AutoScrollPosition.X,
+                                            oldLocation = new Point(Functions.GetLocation(Global.SelectedControls[0]).X - ((UserControls.DBPanel)movableControl).AutoScrollPosition.X,
                                           Functions.GetLocation(Global.SelectedControls[0]).Y - ((UserControls.DBPanel)movableControl).AutoScrollPosition.Y);
                                         }
                                         else
                                         {
-                                            tag = new Point(Functions.GetLocation(Global.SelectedControls[0]).X - ((UserControls.DBPanel)movableControl.Parent).AutoScrollPosition.X,
+                                            oldLocation = new Point(Functions.GetLocation(Global.SelectedControls[0]).X - ((UserControls.DBPanel)movableControl.Parent).AutoScrollPosition.X,
                                           Functions.GetLocation(Global.SelectedControls[0]).Y - ((UserControls.DBPanel)movableControl.Parent).AutoScrollPosition.Y);
                                         }
                                     }
@@ -265,14 +265,14 @@ namespace WinDashboard.SetControls
                                     // visible and the control really changed position. A mouse
                                     // move that leaves the control in place adds nothing to the
                                     // undo history.
-                                    if (panel.isVisibleSelection && tag != Functions.GetLocation(mouseOverControl))
+                                    if (panel.isVisibleSelection && oldLocation != Functions.GetLocation(mouseOverControl))
                                     {
                                         ((Control)sender).Refresh();
                                         // The Move entry stores the old location with the
                                         // control's tag and, if present, its parent's tag, so undo
                                         // can put the control back in its previous container and
                                         // position.
-                                        DashObjectChange moveChange = Global.ActivePage.UnDoObject.Move(tag, Global.SelectedControls[0].Tag.ToString(), Global.SelectedControls[0].Parent == null ? null : Global.SelectedControls[0].Parent.Tag.ToString());
+                                        DashObjectChange moveChange = Global.ActivePage.UnDoObject.Move(oldLocation, Global.SelectedControls[0].Tag.ToString(), Global.SelectedControls[0].Parent == null ? null : Global.SelectedControls[0].Parent.Tag.ToString());
                                         List<DashObjectChange> newList = new List<DashObjectChange>() { moveChange };
                                         Global.ActivePage.UnDoObject.InsertObjectforUndoRedo(newList);
 
