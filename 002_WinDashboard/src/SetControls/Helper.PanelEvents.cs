@@ -65,7 +65,7 @@ namespace WinDashboard.SetControls
                         // so an ImageBox with content is treated as a group.
                         if (SelectedObject.GetType() == typeof(UserControls.ImageBox))
                         {
-                            foreach (object c1 in SelectedObject.Controls)
+                            foreach (object child in SelectedObject.Controls)
                             {
                                 grCont = grCont + 1;
                                 if (grCont > 1)
@@ -125,11 +125,11 @@ namespace WinDashboard.SetControls
                         // move together with the box.
                         if (c.GetType() == typeof(ImageBox))
                         {
-                            foreach (Control c2 in c.Controls)
+                            foreach (Control child in c.Controls)
                             {
-                                if (c2.GetType() == typeof(UserControls.BulbImage))
+                                if (child.GetType() == typeof(UserControls.BulbImage))
                                 {
-                                    this.SetSelection(c2);
+                                    this.SetSelection(child);
                                 }
                             }
                         }
