@@ -17,151 +17,151 @@ namespace WinDashboard.SetControls
         #region Methods
         internal void DeleteControl(object sender, bool isUndo = false)
         {
-            object ct = null;
+            object target = null;
             try
             {
                 // A context-menu click delivers the MenuItem, so the control to delete is the
                 // menu's SourceControl. Any other sender is taken as the control itself.
                 if (sender.GetType() == typeof(MenuItem))
                 {
-                    ct = ((MenuItem)sender).GetContextMenu().SourceControl;
+                    target = ((MenuItem)sender).GetContextMenu().SourceControl;
                 }
                 else
                 {
-                    ct = sender;
+                    target = sender;
                 }
 
                 // Types are compared exactly, so a subclass of a listed control matches no branch
                 // and nothing is deleted. An unlisted type is ignored.
-                if (ct.GetType() == typeof(ParameterTextBox))
+                if (target.GetType() == typeof(ParameterTextBox))
                 {
-                    Textbox.Delete((ParameterTextBox)ct, this);
+                    Textbox.Delete((ParameterTextBox)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Label))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Label))
                 {
-                    SetControls.Label.Delete((WinDashboard.UserControls.Label)ct, this);
+                    SetControls.Label.Delete((WinDashboard.UserControls.Label)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Line))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Line))
                 {
-                    SetControls.Line.Delete((WinDashboard.UserControls.Line)ct, this);
+                    SetControls.Line.Delete((WinDashboard.UserControls.Line)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Rectangle))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Rectangle))
                 {
-                    SetControls.Rectangle.Delete((WinDashboard.UserControls.Rectangle)ct, this);
+                    SetControls.Rectangle.Delete((WinDashboard.UserControls.Rectangle)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.BulbImage))
+                if (target.GetType() == typeof(WinDashboard.UserControls.BulbImage))
                 {
-                    SetControls.BulbImage.Delete((WinDashboard.UserControls.BulbImage)ct, this);
+                    SetControls.BulbImage.Delete((WinDashboard.UserControls.BulbImage)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.OnOff))
+                if (target.GetType() == typeof(WinDashboard.UserControls.OnOff))
                 {
-                    SetControls.OnOff.Delete((WinDashboard.UserControls.OnOff)ct, this);
+                    SetControls.OnOff.Delete((WinDashboard.UserControls.OnOff)target, this);
                 }
 
-                if (ct.GetType() == typeof(C1.Win.C1Input.C1CheckBox))
+                if (target.GetType() == typeof(C1.Win.C1Input.C1CheckBox))
                 {
-                    SetControls.Checkbox.Delete((C1.Win.C1Input.C1CheckBox)ct, this);
+                    SetControls.Checkbox.Delete((C1.Win.C1Input.C1CheckBox)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Circle))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Circle))
                 {
-                    SetControls.Circle.Delete((WinDashboard.UserControls.Circle)ct, this);
+                    SetControls.Circle.Delete((WinDashboard.UserControls.Circle)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Combobox))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Combobox))
                 {
-                    SetControls.Combobox.Delete((WinDashboard.UserControls.Combobox)ct, this);
+                    SetControls.Combobox.Delete((WinDashboard.UserControls.Combobox)target, this);
                 }
 
-                if (ct.GetType() == typeof(ListBox))
+                if (target.GetType() == typeof(ListBox))
                 {
-                    SetControls.Listbox.Delete((ListBox)ct, this);
+                    SetControls.Listbox.Delete((ListBox)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge1))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge1))
                 {
-                    SetControls.Gauge1.Delete((WinDashboard.UserControls.Gauge1)ct, this);
+                    SetControls.Gauge1.Delete((WinDashboard.UserControls.Gauge1)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge2))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge2))
                 {
-                    SetControls.Gauge2.Delete((WinDashboard.UserControls.Gauge2)ct, this);
+                    SetControls.Gauge2.Delete((WinDashboard.UserControls.Gauge2)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge3))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge3))
                 {
-                    SetControls.Gauge3.Delete((WinDashboard.UserControls.Gauge3)ct, this);
+                    SetControls.Gauge3.Delete((WinDashboard.UserControls.Gauge3)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge4))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge4))
                 {
-                    SetControls.Gauge4.Delete((WinDashboard.UserControls.Gauge4)ct, this);
+                    SetControls.Gauge4.Delete((WinDashboard.UserControls.Gauge4)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge5))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge5))
                 {
-                    SetControls.Gauge5.Delete((WinDashboard.UserControls.Gauge5)ct, this);
+                    SetControls.Gauge5.Delete((WinDashboard.UserControls.Gauge5)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge6))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge6))
                 {
-                    SetControls.Gauge6.Delete((WinDashboard.UserControls.Gauge6)ct, this);
+                    SetControls.Gauge6.Delete((WinDashboard.UserControls.Gauge6)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge7))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge7))
                 {
-                    SetControls.Gauge7.Delete((WinDashboard.UserControls.Gauge7)ct, this);
+                    SetControls.Gauge7.Delete((WinDashboard.UserControls.Gauge7)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge9))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge9))
                 {
-                    SetControls.Gauge9.Delete((WinDashboard.UserControls.Gauge9)ct, this);
+                    SetControls.Gauge9.Delete((WinDashboard.UserControls.Gauge9)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Gauge10))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Gauge10))
                 {
-                    SetControls.Gauge10.Delete((WinDashboard.UserControls.Gauge10)ct, this);
+                    SetControls.Gauge10.Delete((WinDashboard.UserControls.Gauge10)target, this);
                 }
 
-                if (ct.GetType() == typeof(ImageBox))
+                if (target.GetType() == typeof(ImageBox))
                 {
                     // Only the image deletion receives the undo flag.
-                    Image.Delete((ImageBox)ct, this, isUndo);
+                    Image.Delete((ImageBox)target, this, isUndo);
                 }
 
-                if (ct.GetType() == typeof(NumericEdit))
+                if (target.GetType() == typeof(NumericEdit))
                 {
-                    NumericUpDown.Delete((NumericEdit)ct, this);
+                    NumericUpDown.Delete((NumericEdit)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.FlowLayoutPanel))
+                if (target.GetType() == typeof(WinDashboard.UserControls.FlowLayoutPanel))
                 {
-                    FlowLayoutPanel.Delete((WinDashboard.UserControls.FlowLayoutPanel)ct, this);
+                    FlowLayoutPanel.Delete((WinDashboard.UserControls.FlowLayoutPanel)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Button))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Button))
                 {
-                    SetControls.Button.Delete((WinDashboard.UserControls.Button)ct, this);
+                    SetControls.Button.Delete((WinDashboard.UserControls.Button)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.LTLcontainer))
+                if (target.GetType() == typeof(WinDashboard.UserControls.LTLcontainer))
                 {
-                    LTLcontainer.Delete((WinDashboard.UserControls.LTLcontainer)ct, this);
+                    LTLcontainer.Delete((WinDashboard.UserControls.LTLcontainer)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.LNLcontainer))
+                if (target.GetType() == typeof(WinDashboard.UserControls.LNLcontainer))
                 {
-                    LNLcontainer.Delete((WinDashboard.UserControls.LNLcontainer)ct, this);
+                    LNLcontainer.Delete((WinDashboard.UserControls.LNLcontainer)target, this);
                 }
 
-                if (ct.GetType() == typeof(WinDashboard.UserControls.Rhombus))
+                if (target.GetType() == typeof(WinDashboard.UserControls.Rhombus))
                 {
-                    WinDashboard.SetControls.Rhombus.Delete((WinDashboard.UserControls.Rhombus)ct, this);
+                    WinDashboard.SetControls.Rhombus.Delete((WinDashboard.UserControls.Rhombus)target, this);
                 }
             }
             catch (Exception ex)
@@ -914,17 +914,17 @@ namespace WinDashboard.SetControls
                 {
                     DashObject d = null;
                     Control sctl = WinDashboard.Dashboard.Functions.GetParentTextBox((Control)sender);
-                    string tx = string.Empty;
+                    string currentText = string.Empty;
 
                     if (sctl is WinDashboard.UserControls.ParameterTextBox)
                     {
                         d = ((ParameterTextBox)sctl).DashObject;
-                        tx = ((ParameterTextBox)sctl).TextUC;
+                        currentText = ((ParameterTextBox)sctl).TextUC;
                     }
                     else
                     {
                         d = ((WinDashboard.UserControls.LTLcontainer)sctl).DashObject;
-                        tx = ((WinDashboard.UserControls.LTLcontainer)sctl).TextUC;
+                        currentText = ((WinDashboard.UserControls.LTLcontainer)sctl).TextUC;
                     }
 
                     if (d == null)
@@ -975,7 +975,7 @@ namespace WinDashboard.SetControls
                                     // text. Because of the replacement above, the separator check
                                     // runs on the culture's separator and not on the key typed.
                                     // '-' is refused once present, wherever it stands.
-                                    if (tx.Contains(e.KeyChar))
+                                    if (currentText.Contains(e.KeyChar))
                                         e.Handled = true;
                                     else
                                         e.Handled = false;
