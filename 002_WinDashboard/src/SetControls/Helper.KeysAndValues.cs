@@ -239,8 +239,8 @@ namespace WinDashboard.SetControls
                         // in its DashObject, which undoes the drag on screen.
                         foreach (var item in Global.SelectedControls)
                         {
-                            DashObject oPaste = Functions.GetDashObjectbyId(item.Tag.ToString(), CurrentForm.s.CurPage);
-                            item.Location = oPaste.Location;
+                            DashObject dashObject = Functions.GetDashObjectbyId(item.Tag.ToString(), CurrentForm.s.CurPage);
+                            item.Location = dashObject.Location;
                         }
                         // With a single selection, the resize rectangle is brought back in the
                         // form it had before the move started, recorded in prevState.
