@@ -710,8 +710,7 @@ namespace WinDashboard.SetControls
         {
             // Reads the page stored by CopyPage. PastePage ignores a null result, so clicking with
             // nothing copied does nothing.
-            object o = Clipboard.GetData("Dashboard.Page");
-            PastePage(Dashboard.Enums.PageType.Standard, o);
+            PastePage(Dashboard.Enums.PageType.Standard, Clipboard.GetData("Dashboard.Page"));
         }
 
         internal void importLabel_LinkClicked(object sender, LinkLabelLinkClickedEventArgs e)
