@@ -94,7 +94,7 @@ namespace WinDashboard.SetControls
 
         internal List<Dashboard.Pages> FindActivePage()
         {
-            Dashboard.Pages pages;
+            Dashboard.Pages page;
             List<Dashboard.Pages> lstPage = new List<Dashboard.Pages>();
             // Each panel maps to its Pages entry by Tag. A panel with no Tag gives an empty Pages.
             // A Tag with no matching page adds null, keeping the two positions aligned.
@@ -106,8 +106,8 @@ namespace WinDashboard.SetControls
                 }
                 else
                 {
-                    pages = Global.MainDashboard.PageList.Where(x => x.Id == item.Tag.ToString()).FirstOrDefault();
-                    lstPage.Add(pages);
+                    page = Global.MainDashboard.PageList.Where(x => x.Id == item.Tag.ToString()).FirstOrDefault();
+                    lstPage.Add(page);
                 }
             }
             return lstPage;
@@ -198,12 +198,12 @@ namespace WinDashboard.SetControls
                 if (Global.IsEditMode)
                 {
                     DBPanel pnl = WinDashboard.Dashboard.Functions.FindPanelOfControl(sender);
-                    Dashboard.Pages c = WinDashboard.Dashboard.Functions.FindPageOfControl(sender);
+                    Dashboard.Pages page = WinDashboard.Dashboard.Functions.FindPageOfControl(sender);
                     List<DashObjectChange> lstChanges = new List<DashObjectChange>();
 
                     // Senders outside any known page are ignored. This also skips the BringToFront
                     // below.
-                    if (c == null)
+                    if (page == null)
                     {
                         return;
                     }
@@ -235,7 +235,7 @@ namespace WinDashboard.SetControls
                                 iYa = 5 - iY;
                                 foreach (Control item in Global.SelectedControls)
                                 {
-                                    DashObject dbo = WinDashboard.Dashboard.Functions.GetDashObjectbyId(item.Tag.ToString(), c);
+                                    DashObject dbo = WinDashboard.Dashboard.Functions.GetDashObjectbyId(item.Tag.ToString(), page);
                                     // The shift is applied only on an axis whose minimum is under
                                     // 5. A group whose minimum is at 5 or more keeps its dropped
                                     // position on that axis.
@@ -269,7 +269,7 @@ namespace WinDashboard.SetControls
                                     // overwrites it.
                                     if (Functions.GetLocation(item) != dbo.Location)
                                     {
-                                        DashObjectChange moveChange = c.UnDoObject.Move(dbo.Location, item.Tag.ToString(), item.Parent == null ? null : item.Parent.Tag.ToString());
+                                        DashObjectChange moveChange = page.UnDoObject.Move(dbo.Location, item.Tag.ToString(), item.Parent == null ? null : item.Parent.Tag.ToString());
                                         lstChanges.Add(moveChange);
                                     }
                                     if (item.GetType() == typeof(UserControls.BulbImage))
