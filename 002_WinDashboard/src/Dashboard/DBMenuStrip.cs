@@ -47,40 +47,40 @@ namespace WinDashboard.Dashboard
                 ToolStripMenuItem tm = (ToolStripMenuItem)sender;
                 if (tm.Tag != null)
                 {
-                    ContextMenuStrip result = (ContextMenuStrip)tm.Owner;
+                    ContextMenuStrip contextMenu = (ContextMenuStrip)tm.Owner;
                     if ((SidebarType)tm.Tag == SidebarType.BringToFront)
                     {
-                        BringToFront(result);
+                        BringToFront(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.SendToBack)
                     {
-                        SendToBack(result);
+                        SendToBack(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.DeleteControl)
                     {
-                        DeleteControl(result);
+                        DeleteControl(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.CopyControl)
                     {
-                        CopyControl(result);
+                        CopyControl(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.PasteControl)
                     {
-                        PasteControl(result);
+                        PasteControl(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.PasteControlWithConditions)
                     {
-                        PasteControl(result, true);
+                        PasteControl(contextMenu, true);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.CutControl)
                     {
-                        CutControl(result);
+                        CutControl(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.Properties)
@@ -94,27 +94,27 @@ namespace WinDashboard.Dashboard
                     // is set through the sub-menu handler.
                     if ((SidebarType)tm.Tag == SidebarType.AssignFunction && !tm.Checked)
                     {
-                        unCheckAllItems(result);
+                        unCheckAllItems(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.AssignCondition)
                     {
-                        AssignCondition(result);
+                        AssignCondition(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.ConfigScala)
                     {
-                        ConfigScala(result.SourceControl);
+                        ConfigScala(contextMenu.SourceControl);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.SelectAll)
                     {
-                        SelectAll(result);
+                        SelectAll(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.Duplicate)
                     {
-                        DublicatePage(result);
+                        DublicatePage(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.CurveTime)
@@ -123,50 +123,50 @@ namespace WinDashboard.Dashboard
                         // the assigned function again leaves them as they are.
                         if (!tm.Checked)
                         {
-                            unCheckAllItems(result);
+                            unCheckAllItems(contextMenu);
                         }
 
                         // CurveTime uses the same name for the function and for its display; it is
                         // not a DB function.
-                        AssignFuncToButton((UserControls.Button)result.SourceControl, FunctionName.CurveTime.ToString(), FunctionName.CurveTime.ToString(), false);
+                        AssignFuncToButton((UserControls.Button)contextMenu.SourceControl, FunctionName.CurveTime.ToString(), FunctionName.CurveTime.ToString(), false);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.Reset)
                     {
                         if (!tm.Checked)
                         {
-                            unCheckAllItems(result);
+                            unCheckAllItems(contextMenu);
                         }
 
                         // Reset stores ResetControlUnit as the function but Reset as the display
                         // name, which is the key used to find and check the item when the menu
                         // opens.
-                        AssignFuncToButton((UserControls.Button)result.SourceControl, FunctionName.ResetControlUnit.ToString(), FunctionName.Reset.ToString(), false);
+                        AssignFuncToButton((UserControls.Button)contextMenu.SourceControl, FunctionName.ResetControlUnit.ToString(), FunctionName.Reset.ToString(), false);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.CopyPage)
                     {
-                        CopyPage(result);
+                        CopyPage(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.PastePage)
                     {
-                        PastePage(result);
+                        PastePage(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.DeletePage)
                     {
-                        DeletePage(result);
+                        DeletePage(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.ExportPage)
                     {
-                        ExportPage(result);
+                        ExportPage(contextMenu);
                     }
 
                     if ((SidebarType)tm.Tag == SidebarType.ImportPage)
                     {
-                        ImportPage(result);
+                        ImportPage(contextMenu);
                     }
                 }
             }
@@ -222,7 +222,7 @@ namespace WinDashboard.Dashboard
                 bool blPaste = true;
 
                 // When edit mode is off only few options for Adding / Editing values are shown
-                ContextMenuStrip result = (ContextMenuStrip)sender;
+                ContextMenuStrip contextMenu = (ContextMenuStrip)sender;
                 // Outside edit mode every editing item is hidden; paste stays hidden as well.
                 if (!Global.IsEditMode)
                 {
@@ -269,7 +269,7 @@ namespace WinDashboard.Dashboard
                 }
 
                 // Update visibility of controls according to various conditions
-                foreach (ToolStripItem c in result.Items)
+                foreach (ToolStripItem c in contextMenu.Items)
                 {
                     if (c.Tag != null)
                     {
@@ -449,7 +449,7 @@ namespace WinDashboard.Dashboard
                 {
                     if (Global.IsEditMode)
                     {
-                        result.Enabled = true;
+                        contextMenu.Enabled = true;
                     }
                     else
                     {
@@ -457,11 +457,11 @@ namespace WinDashboard.Dashboard
                         // has a parameter bound.
                         if (Functions.GetDashObjectbyId(menuSource.Tag.ToString(), Functions.FindPageOfControl(menuSource)).Parameter == null)
                         {
-                            result.Enabled = false;
+                            contextMenu.Enabled = false;
                         }
                         else
                         {
-                            result.Enabled = true;
+                            contextMenu.Enabled = true;
                         }
                     }
                 }
@@ -476,7 +476,7 @@ namespace WinDashboard.Dashboard
                         if (btn.FuncNameDisplay != null)
                         {
                             // Used find to get the submenu from ContextMenuStrip recursively
-                            var btm = (ToolStripMenuItem)result.Items.Find(btn.FuncNameDisplay, true).FirstOrDefault();
+                            var btm = (ToolStripMenuItem)contextMenu.Items.Find(btn.FuncNameDisplay, true).FirstOrDefault();
 
                             if (btm != null)
                             {
@@ -485,7 +485,7 @@ namespace WinDashboard.Dashboard
                                 // sees which sub-menu holds the assigned function.
                                 if (btm.OwnerItem != null)
                                 {
-                                    ((ToolStripMenuItem)result.Items.Find(btm.OwnerItem.Name, true).FirstOrDefault()).Checked = true;
+                                    ((ToolStripMenuItem)contextMenu.Items.Find(btm.OwnerItem.Name, true).FirstOrDefault()).Checked = true;
                                 }
                             }
                         }
@@ -579,7 +579,7 @@ namespace WinDashboard.Dashboard
             ToolStripMenuItem tm = (ToolStripMenuItem)sender;
             // A sub-item's Owner is its drop-down, so the context menu is reached through the
             // parent item's owner; this throws for an item that has no OwnerItem.
-            ContextMenuStrip result = (ContextMenuStrip)tm.OwnerItem.Owner;
+            ContextMenuStrip contextMenu = (ContextMenuStrip)tm.OwnerItem.Owner;
 
             if (tm.Tag is SidebarType) //Align
             {
@@ -607,7 +607,7 @@ namespace WinDashboard.Dashboard
             {
                 // For function items the menu Tag holds the button, which OnSubMenuOpening stores
                 // there before the menu opens.
-                UserControls.Button c = (UserControls.Button)result.Tag;
+                UserControls.Button c = (UserControls.Button)contextMenu.Tag;
 
                 // The text "SetParameterValue" is never copied onto the button caption, so the
                 // button keeps its current text while that function is assigned.
@@ -618,7 +618,7 @@ namespace WinDashboard.Dashboard
 
                 // Clears every check mark first so that only the newly assigned function and its
                 // parent item show as checked when the menu opens next.
-                unCheckAllItems(result);
+                unCheckAllItems(contextMenu);
 
                 // A non-empty tag carries the function name, and the item name is stored for
                 // display; an empty tag makes the item text the function name and marks it as a DB
@@ -1275,8 +1275,8 @@ namespace WinDashboard.Dashboard
         /// This function  used for Show Front Back Menu in DBMenu.
         /// </summary>
         /// <param name="tm">Source tool strip menu item</param>
-        /// <param name="result">Ref Destination context menu</param>
-        internal void MenuFrontBack(ToolStripMenuItem tm, ref ContextMenuStrip result)
+        /// <param name="contextMenu">Ref Destination context menu</param>
+        internal void MenuFrontBack(ToolStripMenuItem tm, ref ContextMenuStrip contextMenu)
         {
             // Add front back menu
             tm = new ToolStripMenuItem();
@@ -1286,22 +1286,22 @@ namespace WinDashboard.Dashboard
             // Both items go through OnMenuClick, which acts on the tag, so the tag must stay a
             // SidebarType value.
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
 
             tm = new ToolStripMenuItem();
             tm.Text = Global.sLanguage[1624];
             tm.Tag = SidebarType.SendToBack;
             tm.Image = Resources.BringForwardHS;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
         }
 
         /// <summary>
         /// This function  used for Show Delete Cut Copy Paste Menu in DBMenu.
         /// </summary>
         /// <param name="tm">Source tool strip menu item</param>
-        /// <param name="result">Ref Destination context menu</param>
-        internal void MenuDeleteCutCopyPaste(ToolStripMenuItem tm, ref ContextMenuStrip result)
+        /// <param name="contextMenu">Ref Destination context menu</param>
+        internal void MenuDeleteCutCopyPaste(ToolStripMenuItem tm, ref ContextMenuStrip contextMenu)
         {
             //// Add delete cut copy paste menu
             tm = new ToolStripMenuItem();
@@ -1309,21 +1309,21 @@ namespace WinDashboard.Dashboard
             tm.Tag = SidebarType.DeleteControl;
             tm.Image = Resources.DeleteHS;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
 
             tm = new ToolStripMenuItem();
             tm.Text = Global.sLanguage[859];
             tm.Tag = SidebarType.CutControl;
             tm.Image = Resources.CutHS;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
 
             tm = new ToolStripMenuItem();
             tm.Text = Global.sLanguage[860];
             tm.Tag = SidebarType.CopyControl;
             tm.Image = Resources.CopyHS;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
 
             tm = new ToolStripMenuItem();
             tm.Text = Global.sLanguage[858];
@@ -1331,7 +1331,7 @@ namespace WinDashboard.Dashboard
             tm.Name = "pasteControl";
             tm.Image = Resources.PasteHS;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
 
 
             tm = new ToolStripMenuItem();
@@ -1343,15 +1343,15 @@ namespace WinDashboard.Dashboard
             tm.Name = "pasteControl";
             tm.Image = Resources.PasteHSCond;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
         }
 
         /// <summary>
         /// This function  used for Show Align Menu in DBMenu.
         /// </summary>
         /// <param name="tm">Source tool strip menu item</param>
-        /// <param name="result">Ref Destination context menu</param>
-        internal void MenuAlign(ToolStripMenuItem tm, ref ContextMenuStrip result)
+        /// <param name="contextMenu">Ref Destination context menu</param>
+        internal void MenuAlign(ToolStripMenuItem tm, ref ContextMenuStrip contextMenu)
         {
             // Add Align menu
             tm = new ToolStripMenuItem();
@@ -1360,7 +1360,7 @@ namespace WinDashboard.Dashboard
             tm.Image = Resources.AlignObjectsLeftHS;
             // The parent item has no click handler; its sub-items use OnSubMenuClick, which needs
             // them to be SidebarType tags.
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
 
             ToolStripMenuItem tsm = new ToolStripMenuItem();
             tsm.Text = Global.sLanguage[1884];
@@ -1398,8 +1398,8 @@ namespace WinDashboard.Dashboard
         /// This function  used for Show Assign Conditions Menu in DBMenu.
         /// </summary>
         /// <param name="tm">Source tool strip menu item</param>
-        /// <param name="result">Ref Destination context menu</param>
-        internal void MenuConditions(ToolStripMenuItem tm, ref ContextMenuStrip result)
+        /// <param name="contextMenu">Ref Destination context menu</param>
+        internal void MenuConditions(ToolStripMenuItem tm, ref ContextMenuStrip contextMenu)
         {
             // Add assign menu
             tm = new ToolStripMenuItem();
@@ -1407,7 +1407,7 @@ namespace WinDashboard.Dashboard
             tm.Tag = SidebarType.AssignCondition;
             tm.Image = Resources.ConditionsHS;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
         }
 
 
@@ -1415,8 +1415,8 @@ namespace WinDashboard.Dashboard
         /// This function  used for Show Properties Menu in DBMenu.
         /// </summary>
         /// <param name="tm">Source tool strip menu item</param>
-        /// <param name="result">Ref Destination context menu</param>
-        internal void MenuProperties(ToolStripMenuItem tm, ref ContextMenuStrip result)
+        /// <param name="contextMenu">Ref Destination context menu</param>
+        internal void MenuProperties(ToolStripMenuItem tm, ref ContextMenuStrip contextMenu)
         {
             // Add properties menu
             tm = new ToolStripMenuItem();
@@ -1424,15 +1424,15 @@ namespace WinDashboard.Dashboard
             tm.Tag = SidebarType.Properties;
             tm.Image = Resources.PropertiesHS;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
         }
 
         /// <summary>
         /// This function  used for Show ConfigScala  Menu in DBMenu.
         /// </summary>
         /// <param name="tm">Source tool strip menu item</param>
-        /// <param name="result">Ref Destination context menu</param>
-        internal void MenuConfigScala(ToolStripMenuItem tm, ref ContextMenuStrip result)
+        /// <param name="contextMenu">Ref Destination context menu</param>
+        internal void MenuConfigScala(ToolStripMenuItem tm, ref ContextMenuStrip contextMenu)
         {
             // Add configScale menu
             tm = new ToolStripMenuItem();
@@ -1440,15 +1440,15 @@ namespace WinDashboard.Dashboard
             tm.Tag = SidebarType.ConfigScala;
             tm.Image = Resources.ConfigParameterHS;
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
         }
 
         /// <summary>
         /// This function  used for Show SelectAll Menu in DBMenu.
         /// </summary>
         /// <param name="tm">Source tool strip menu item</param>
-        /// <param name="result">Ref Destination context menu</param>
-        internal void MenuSelectAll(ToolStripMenuItem tm, ref ContextMenuStrip result)
+        /// <param name="contextMenu">Ref Destination context menu</param>
+        internal void MenuSelectAll(ToolStripMenuItem tm, ref ContextMenuStrip contextMenu)
         {
             // Add select all menu
             tm = new ToolStripMenuItem();
@@ -1456,7 +1456,7 @@ namespace WinDashboard.Dashboard
             tm.Tag = SidebarType.SelectAll;
             // No image is set for this item.
             tm.Click += OnMenuClick;
-            result.Items.Add(tm);
+            contextMenu.Items.Add(tm);
         }
     }
 }
