@@ -396,8 +396,8 @@ namespace WinDashboard.Dashboard
                             // keeps its last value.
                             if (menuSource.GetType() == typeof(DBPanel))
                             {
-                                var ao = (DBPanel)menuSource;
-                                if (ao.Controls.Count == 0)
+                                var panel = (DBPanel)menuSource;
+                                if (panel.Controls.Count == 0)
                                 {
                                     c.Enabled = false;
                                 }
@@ -640,13 +640,13 @@ namespace WinDashboard.Dashboard
         /// <param name="m">context menu</param>
         private void DublicatePage(ContextMenuStrip m)
         {
-            Pages pp = new Pages();
+            Pages duplicate = new Pages();
             // For page menus the Tag holds a PageLight describing the page, not a control.
             PageLight p = (PageLight)m.Tag;
             Pages source = Global.MainDashboard.PageList.Where(x => x.Id == p.id).FirstOrDefault();
             // The duplicate takes the page type of the source before it is created.
-            pp.PageType = p.pageType;
-            pp.CreateDuplicate(o, source);
+            duplicate.PageType = p.pageType;
+            duplicate.CreateDuplicate(o, source);
         }
 
         /// <summary>
@@ -771,68 +771,68 @@ namespace WinDashboard.Dashboard
             // hierarchy matches none of these branches and keeps its position.
             if (m.SourceControl.GetType().BaseType == typeof(UserControl))
             {
-                UserControl ob = (UserControl)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.SendToBack();
+                UserControl control = (UserControl)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.SendToBack();
             }
 
             if (m.SourceControl.GetType().BaseType == typeof(Transparent))
             {
-                var ob = (Transparent)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.SendToBack();
+                var control = (Transparent)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.SendToBack();
             }
 
             if (m.SourceControl.GetType().BaseType == typeof(TransparentHost))
             {
-                var ob = (TransparentHost)m.SourceControl;
-                currId = ob.Tag.ToString();
+                var control = (TransparentHost)m.SourceControl;
+                currId = control.Tag.ToString();
                 // Hosted controls are moved through their host, and the host parent is activated
                 // first.
-                ob.ActivateHostParent();
-                ob.SendHostToBack();
+                control.ActivateHostParent();
+                control.SendHostToBack();
             }
 
             if (m.SourceControl.GetType() == typeof(ParameterTextBox))
             {
-                var ob = (ParameterTextBox)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.SendToBack();
+                var control = (ParameterTextBox)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.SendToBack();
             }
 
             if (m.SourceControl.GetType() == typeof(UserControls.Label))
             {
-                var ob = (UserControls.Label)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.SendToBack();
+                var control = (UserControls.Label)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.SendToBack();
             }
 
             if (m.SourceControl.GetType() == typeof(C1CheckBox))
             {
-                var ob = (C1CheckBox)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.SendToBack();
+                var control = (C1CheckBox)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.SendToBack();
             }
 
             if (m.SourceControl.GetType() == typeof(ListBox))
             {
-                var ob = (ListBox)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.SendToBack();
+                var control = (ListBox)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.SendToBack();
             }
 
             if (m.SourceControl.GetType() == typeof(UserControls.Combobox))
             {
-                var ob = (UserControls.Combobox)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.SendToBack();
+                var control = (UserControls.Combobox)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.SendToBack();
             }
 
             if (m.SourceControl.GetType() == typeof(NumericEdit))
             {
-                var ob = (NumericEdit)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.SendToBack();
+                var control = (NumericEdit)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.SendToBack();
             }
 
             Pages p = Functions.FindPageOfControl(m.SourceControl);
@@ -883,65 +883,65 @@ namespace WinDashboard.Dashboard
             string currId = string.Empty;
             if (m.SourceControl.GetType().BaseType == typeof(UserControl))
             {
-                UserControl ob = (UserControl)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringToFront();
+                UserControl control = (UserControl)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringToFront();
             }
 
             if (m.SourceControl.GetType().BaseType == typeof(Transparent))
             {
-                var ob = (Transparent)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringToFront();
+                var control = (Transparent)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringToFront();
             }
 
             if (m.SourceControl.GetType().BaseType == typeof(TransparentHost))
             {
-                var ob = (TransparentHost)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringHostToFront();
+                var control = (TransparentHost)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringHostToFront();
             }
 
             if (m.SourceControl.GetType() == typeof(ParameterTextBox))
             {
-                var ob = (ParameterTextBox)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringToFront();
+                var control = (ParameterTextBox)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringToFront();
             }
 
             if (m.SourceControl.GetType() == typeof(UserControls.Label))
             {
-                var ob = (UserControls.Label)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringToFront();
+                var control = (UserControls.Label)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringToFront();
             }
 
             if (m.SourceControl.GetType() == typeof(C1CheckBox))
             {
-                var ob = (C1CheckBox)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringToFront();
+                var control = (C1CheckBox)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringToFront();
             }
 
             if (m.SourceControl.GetType() == typeof(ListBox))
             {
-                var ob = (ListBox)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringToFront();
+                var control = (ListBox)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringToFront();
             }
 
             if (m.SourceControl.GetType() == typeof(UserControls.Combobox))
             {
-                var ob = (UserControls.Combobox)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringToFront();
+                var control = (UserControls.Combobox)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringToFront();
             }
 
             if (m.SourceControl.GetType() == typeof(NumericEdit))
             {
-                var ob = (NumericEdit)m.SourceControl;
-                currId = ob.Tag.ToString();
-                ob.BringToFront();
+                var control = (NumericEdit)m.SourceControl;
+                currId = control.Tag.ToString();
+                control.BringToFront();
             }
 
             DBPanel panel = Functions.FindPanelOfControl(m.SourceControl);
@@ -1138,20 +1138,20 @@ namespace WinDashboard.Dashboard
 
                 SelectedControlList.Clear();
 
-                foreach (Control ao in dbPanel.Controls)
+                foreach (Control control in dbPanel.Controls)
                 {
                     // The panel's Bounds are in its parent's coordinates while the children's
                     // Bounds are in panel coordinates, so this test compares two coordinate
                     // spaces.
                     System.Drawing.Rectangle dr = dbPanel.Bounds;
 
-                    if (dr.IntersectsWith(ao.Bounds))
+                    if (dr.IntersectsWith(control.Bounds))
                     {
                         // Controls inside an ImageBox count as selectable objects too, so one
                         // ImageBox holding a bulb already makes more than one object.
-                        if (ao.GetType() == typeof(ImageBox))
+                        if (control.GetType() == typeof(ImageBox))
                         {
-                            foreach (object child in ao.Controls)
+                            foreach (object child in control.Controls)
                             {
                                 Control chCtrl = (Control)child;
                                 iFocusedObjects++;
@@ -1174,7 +1174,7 @@ namespace WinDashboard.Dashboard
                 }
 
                 // Applying redraw to all controls as to show the resize rectangles
-                foreach (Control ao in dbPanel.Controls)
+                foreach (Control control in dbPanel.Controls)
                 {
                     // With one object, it is selected as a single control and the method returns
                     // at once, leaving the group states unset.
@@ -1183,9 +1183,9 @@ namespace WinDashboard.Dashboard
                         Global.selectionType = SelectionType.Group;
 
                         // the current control would be ImageBox containing a bulb (BulbImage)
-                        if (ao.GetType() == typeof(ImageBox))
+                        if (control.GetType() == typeof(ImageBox))
                         {
-                            foreach (Control subItem in ao.Controls)
+                            foreach (Control subItem in control.Controls)
                             {
                                 if (subItem.GetType() == typeof(BulbImage))
                                 {
@@ -1194,12 +1194,12 @@ namespace WinDashboard.Dashboard
                             }
                         }
 
-                        o.SetSelection(ao);
+                        o.SetSelection(control);
                     }
                     else
                     {
                         Global.selectionType = SelectionType.None;
-                        o.SetSelection(ao);
+                        o.SetSelection(control);
                         return;
                     }
                 }
@@ -1231,7 +1231,7 @@ namespace WinDashboard.Dashboard
                 for (int intI = 0; intI < Global.SelectedControls.Count; intI++)
                 {
                     // This local o hides the Helper field for the rest of the loop.
-                    DashObject o = Functions.GetDashObjectbyId(Global.SelectedControls[intI].Tag.ToString(), Global.ActivePage);
+                    DashObject dashObject = Functions.GetDashObjectbyId(Global.SelectedControls[intI].Tag.ToString(), Global.ActivePage);
                     switch (alignType)
                     {
                         case AlignType.Left:
@@ -1252,9 +1252,9 @@ namespace WinDashboard.Dashboard
 
                     // Only controls that actually moved get an undo entry, with their old
                     // location; an unmoved control adds nothing.
-                    if (Functions.GetLocation(Global.SelectedControls[intI]) != o.Location)
+                    if (Functions.GetLocation(Global.SelectedControls[intI]) != dashObject.Location)
                     {
-                        DashObjectChange dashObjectChange = Global.ActivePage.UnDoObject.Move(o.Location, Global.SelectedControls[intI].Tag.ToString(), Global.SelectedControls[intI].Parent == null ? null : Global.SelectedControls[intI].Parent.Tag.ToString());
+                        DashObjectChange dashObjectChange = Global.ActivePage.UnDoObject.Move(dashObject.Location, Global.SelectedControls[intI].Tag.ToString(), Global.SelectedControls[intI].Parent == null ? null : Global.SelectedControls[intI].Parent.Tag.ToString());
                         changes.Add(dashObjectChange);
                     }
                 }
