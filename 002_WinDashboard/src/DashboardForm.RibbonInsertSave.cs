@@ -179,37 +179,37 @@ namespace WinDashboard
             switch ((GaugeTypes)this.ribbonSplitButton2.Tag)
             {
                 case GaugeTypes.ScalaHoriz:
-                    Gauge5 g1 = new Gauge5();
-                    g1.Create(o, GaugeTypes.ScalaHoriz, null, false);
+                    Gauge5 gaugeScalaHoriz = new Gauge5();
+                    gaugeScalaHoriz.Create(o, GaugeTypes.ScalaHoriz, null, false);
                     break;
                 case GaugeTypes.ScalaVert:
-                    Gauge4 g2 = new Gauge4();
-                    g2.Create(o, GaugeTypes.ScalaVert, null, false);
+                    Gauge4 gaugeScalaVert = new Gauge4();
+                    gaugeScalaVert.Create(o, GaugeTypes.ScalaVert, null, false);
                     break;
 
                 case GaugeTypes.ScalaVertSmall:
-                    Gauge4 g3 = new Gauge4();
-                    g3.Create(o, GaugeTypes.ScalaVertSmall, null, false);
+                    Gauge4 gaugeScalaVertSmall = new Gauge4();
+                    gaugeScalaVertSmall.Create(o, GaugeTypes.ScalaVertSmall, null, false);
                     break;
 
                 case GaugeTypes.ScalaVertMarks:
-                    Gauge4 g4 = new Gauge4();
-                    g4.Create(o, GaugeTypes.ScalaVertMarks, null, false);
+                    Gauge4 gaugeScalaVertMarks = new Gauge4();
+                    gaugeScalaVertMarks.Create(o, GaugeTypes.ScalaVertMarks, null, false);
                     break;
 
                 case GaugeTypes.ScalaVertMarksMedium:
-                    Gauge4 g5 = new Gauge4();
-                    g5.Create(o, GaugeTypes.ScalaVertMarksMedium, null, false);
+                    Gauge4 gaugeScalaVertMarksMedium = new Gauge4();
+                    gaugeScalaVertMarksMedium.Create(o, GaugeTypes.ScalaVertMarksMedium, null, false);
                     break;
 
                 case GaugeTypes.ScalaVertAS:
-                    Gauge4 g6 = new Gauge4();
-                    g6.Create(o, GaugeTypes.ScalaVertAS, null, false);
+                    Gauge4 gaugeScalaVertAS = new Gauge4();
+                    gaugeScalaVertAS.Create(o, GaugeTypes.ScalaVertAS, null, false);
                     break;
 
                 case GaugeTypes.ScalaHorizAS:
-                    Gauge5 g7 = new Gauge5();
-                    g7.Create(o, GaugeTypes.ScalaHorizAS, null, false);
+                    Gauge5 gaugeScalaHorizAS = new Gauge5();
+                    gaugeScalaHorizAS.Create(o, GaugeTypes.ScalaHorizAS, null, false);
                     break;
 
                 case GaugeTypes.Thermometer:
