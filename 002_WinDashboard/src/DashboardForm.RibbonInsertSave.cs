@@ -416,30 +416,30 @@ namespace WinDashboard
 
         private void SavePageListOrder()
         {
-            var tmpDsh = new Collection<Pages>();
+            var pageCopies = new Collection<Pages>();
             // The snapshot is taken before any removals, so the parameters of removed pages can be
             // put back after the list is rebuilt. Its values are the same collections the live
             // dictionary holds.
             var controlList = new Dictionary<string, Collection<ParameterLight>>(Global.MainParameters.ActivePageParameters);
             var selectedRow = this.c1FlexGrid1.RowSel;
 
-            foreach (var dshToDshObjectList in Global.MainDashboard.PageList)
+            foreach (var original in Global.MainDashboard.PageList)
             {
-                var n = (Pages)Functions.DeepClone(dshToDshObjectList);
-                n.ControlNames = new Collection<string>();
+                var copy = (Pages)Functions.DeepClone(original);
+                copy.ControlNames = new Collection<string>();
                 // The clone takes over the original's ControlNames and UnDoObject instances, so
                 // original and clone share them.
-                n.ControlNames = dshToDshObjectList.ControlNames;
-                n.IsLoaded = dshToDshObjectList.IsLoaded;
-                n.UnDoObject = new UndoRedo(this.o);
-                n.UnDoObject = dshToDshObjectList.UnDoObject;
+                copy.ControlNames = original.ControlNames;
+                copy.IsLoaded = original.IsLoaded;
+                copy.UnDoObject = new UndoRedo(this.o);
+                copy.UnDoObject = original.UnDoObject;
 
-                if (dshToDshObjectList.Selected)
+                if (original.Selected)
                 {
-                    n.Selected = true;
+                    copy.Selected = true;
                 }
 
-                tmpDsh.Add(n);
+                pageCopies.Add(copy);
             }
 
             // Only pages of the group at the grid's selected row are taken out here and then
@@ -462,12 +462,12 @@ namespace WinDashboard
             {
                 if (tp.Tag != null && tp.TabVisible)
                 {
-                    // Every visible tab with a Tag must match a page Id in tmpDsh. A tab with no
+                    // Every visible tab with a Tag must match a page Id in pageCopies. A tab with no
                     // matching page leaves page null, and the next line then throws.
-                    var page = tmpDsh.Where(n => n.Id == tp.Tag.ToString()).FirstOrDefault();
+                    var page = pageCopies.Where(n => n.Id == tp.Tag.ToString()).FirstOrDefault();
                     if (page.Selected)
                     {
-                        // PageList now holds the clones from tmpDsh, so CurPage is pointed at the
+                        // PageList now holds the clones from pageCopies, so CurPage is pointed at the
                         // clone. The object set in SaveFile before this call is no longer in the
                         // list.
                         s.CurPage = page;
@@ -500,9 +500,9 @@ namespace WinDashboard
 
             foreach (var lstPg in overview)
             {
-                // Each overview Id is found in tmpDsh, because tmpDsh was cloned from the full
+                // Each overview Id is found in pageCopies, because pageCopies was cloned from the full
                 // list before anything was removed.
-                var pg = tmpDsh.Where(n => n.Id == lstPg.Id).FirstOrDefault();
+                var pg = pageCopies.Where(n => n.Id == lstPg.Id).FirstOrDefault();
                 if (pg.Selected)
                 {
                     s.CurPage = pg;
