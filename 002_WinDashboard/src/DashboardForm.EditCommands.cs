@@ -367,7 +367,7 @@ namespace WinDashboard
 
 
                 foreach (var node in (from k in pg.Checkboxes
-                         where oj(k.Parameter) || (!k.Parameter.bBit && !k.Parameter.bHexValue)
+                         where IsParameterMissing(k.Parameter) || (!k.Parameter.bBit && !k.Parameter.bHexValue)
                          select k).ToList())
                 {
                     // A node in a checkbox is visible if it has a parameter, which is not a bit-value (That will be in a FlowpanelTextBox)
@@ -380,7 +380,7 @@ namespace WinDashboard
 
                 //Gauge 1
                 foreach (var item in (from k in pg.Gauge1s
-                                      where oj(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
+                                      where IsParameterMissing(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
                                       select k).ToList())
                 {
                     // A gauge with AddScale is also listed when Parameter2Number is null or not a
@@ -393,7 +393,7 @@ namespace WinDashboard
 
                 //Gauge 2
                 foreach (var item in (from k in pg.Gauge2s
-                                      where oj(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
+                                      where IsParameterMissing(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
                                       select k).ToList())
                 {
                     AddNewNode(item.Id, item.Name, item.Type.ToString(),bSelected, item.AddScale ? item.SetItemStatusAddScale() : SetItemStatus(item.Parameter, false), ref nodelist);
@@ -401,7 +401,7 @@ namespace WinDashboard
                 }
                 //Gauge 3
                 foreach (var item in (from k in pg.Gauge3s
-                                      where oj(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
+                                      where IsParameterMissing(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
                                       select k).ToList())
                 {
                     AddNewNode(item.Id, item.Name, item.Type.ToString(),bSelected, item.AddScale ? item.SetItemStatusAddScale() : SetItemStatus(item.Parameter, false), ref nodelist);
@@ -409,7 +409,7 @@ namespace WinDashboard
                 }
                 //Gauge 4
                 foreach (var item in (from k in pg.Gauge4s
-                                      where oj(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
+                                      where IsParameterMissing(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
                                       select k).ToList())
                 {
                     AddNewNode(item.Id, item.Name, item.Type.ToString(),bSelected, item.AddScale ? item.SetItemStatusAddScale() : SetItemStatus(item.Parameter, false), ref nodelist);
@@ -417,14 +417,14 @@ namespace WinDashboard
                 }
                 //Gauge 5
                 foreach (var item in (from k in pg.Gauge5s
-                                      where oj(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
+                                      where IsParameterMissing(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
                                       select k).ToList())
                 {
                     AddNewNode(item.Id, item.Name, item.Type.ToString(),bSelected, item.AddScale ? item.SetItemStatusAddScale() : SetItemStatus(item.Parameter, false), ref nodelist);
                     if (item.Selected) SelectedNode = nodelist[nodelist.Count - 1];
                 }
                 //Gauge 6
-                foreach (var item in (from k in pg.Gauge6s where oj(k.Parameter) select k).ToList())
+                foreach (var item in (from k in pg.Gauge6s where IsParameterMissing(k.Parameter) select k).ToList())
                 {
                     AddNewNode(item.Id, item.Name, item.Type.ToString(), bSelected, SetItemStatus(item.Parameter,false), ref nodelist);
                     if (item.Selected) SelectedNode = nodelist[nodelist.Count - 1];
@@ -433,7 +433,7 @@ namespace WinDashboard
                 if (pg.Gauge7s != null)
                 {
                     foreach (var item in (from k in pg.Gauge7s
-                                          where oj(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
+                                          where IsParameterMissing(k.Parameter) || (k.AddScale && (k.Parameter2Number == null || !Global.MainParameters.NumberExist(Convert.ToInt32(k.Parameter2Number))))
                                           select k).ToList())
                     {
                         AddNewNode(item.Id, item.Name, item.Type.ToString(), bSelected, item.AddScale ? item.SetItemStatusAddScale() : SetItemStatus(item.Parameter, false), ref nodelist); ;
@@ -443,7 +443,7 @@ namespace WinDashboard
                 // Gauge 9
                 if (pg.Gauge9s != null)
                 {
-                    foreach (var item in (from k in pg.Gauge9s where oj(k.Parameter) select k).ToList())
+                    foreach (var item in (from k in pg.Gauge9s where IsParameterMissing(k.Parameter) select k).ToList())
                     {
                         AddNewNode(item.Id, item.Name, item.Type.ToString(), bSelected, SetItemStatus(item.Parameter, false), ref nodelist);
                         if (item.Selected) SelectedNode = nodelist[nodelist.Count - 1];
@@ -452,7 +452,7 @@ namespace WinDashboard
                 // Gauge 10
                 if (pg.Gauge10s != null)
                 {
-                    foreach (var item in (from k in pg.Gauge10s where oj(k.Parameter) select k).ToList())
+                    foreach (var item in (from k in pg.Gauge10s where IsParameterMissing(k.Parameter) select k).ToList())
                     {
                         AddNewNode(item.Id, item.Name, item.Type.ToString(), bSelected, SetItemStatus(item.Parameter,false), ref nodelist);
                         if (item.Selected) SelectedNode = nodelist[nodelist.Count - 1];
@@ -461,32 +461,32 @@ namespace WinDashboard
                 
                 // OnOffs
                 foreach (var node in (from k in pg.OnOffs
-                                      where oj(k.Parameter) || !k.Parameter.bBit
+                                      where IsParameterMissing(k.Parameter) || !k.Parameter.bBit
                                       select k).ToList())
                 {
                     AddNewNode(node.Id, node.Name, node.Type.ToString(), bSelected, SetItemStatus(node.Parameter,true), ref nodelist);
                     if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1];
                 }
                 // Text boxes
-                foreach (var node in (from k in pg.Textboxes where oj(k.Parameter) select k).ToList())
+                foreach (var node in (from k in pg.Textboxes where IsParameterMissing(k.Parameter) select k).ToList())
                 {
                     AddNewNode(node.Id, node.Name, node.Type.ToString(),bSelected, SetItemStatus(node.Parameter,false), ref nodelist);
                     if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1];
                 }
                 // ListBoxes
-                foreach (var node in (from k in pg.Listboxes where oj(k.Parameter) select k).ToList())
+                foreach (var node in (from k in pg.Listboxes where IsParameterMissing(k.Parameter) select k).ToList())
                 {
                     AddNewNode(node.Id, node.Name, node.Type.ToString(), bSelected, SetItemStatus(node.Parameter,false), ref nodelist);
                     if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1];
                 }
                 // ComboBoxes
-                foreach (var node in (from k in pg.Comboboxes where oj(k.Parameter) select k).ToList())
+                foreach (var node in (from k in pg.Comboboxes where IsParameterMissing(k.Parameter) select k).ToList())
                 {
                     AddNewNode(node.Id, node.Name, node.Type.ToString(), bSelected, SetItemStatus(node.Parameter,false), ref nodelist);
                     if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1];
                 }
                 // Labels
-                foreach (var node in (from k in pg.Labels where oj(k.Parameter) && k.ParameterDisplay != Dashboard.Enums.ParameterDisplay.Freetext select k).ToList())
+                foreach (var node in (from k in pg.Labels where IsParameterMissing(k.Parameter) && k.ParameterDisplay != Dashboard.Enums.ParameterDisplay.Freetext select k).ToList())
                 {
                     // Labels are listed only when both conditions hold, so a label with
                     // ParameterDisplay Freetext never appears.
@@ -496,7 +496,7 @@ namespace WinDashboard
                 // NumericUpDown
                 if (pg.NumericUpDowns != null)
                 {
-                    foreach (var node in (from k in pg.NumericUpDowns where oj(k.Parameter) select k).ToList())
+                    foreach (var node in (from k in pg.NumericUpDowns where IsParameterMissing(k.Parameter) select k).ToList())
                     {
                         AddNewNode(node.Id, node.Name, node.Type.ToString(), bSelected, SetItemStatus(node.Parameter,false), ref nodelist);
                         if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1];
@@ -505,7 +505,7 @@ namespace WinDashboard
                 // FlowpanelTextBoxes
                 if (pg.FlowLayoutPanels != null)
                 {
-                    foreach (var node in (from k in pg.FlowLayoutPanels where oj(k.Parameter) || !k.Parameter.bBit select k).ToList())
+                    foreach (var node in (from k in pg.FlowLayoutPanels where IsParameterMissing(k.Parameter) || !k.Parameter.bBit select k).ToList())
                     {
                         AddNewNode(node.Id, node.Name, node.Type.ToString(), bSelected, SetItemStatus(node.Parameter,true), ref nodelist);
                         if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1]; 
@@ -557,7 +557,7 @@ namespace WinDashboard
                 // LTLcontainers
                 if (pg.LTLcontainers != null)
                 {
-                    foreach (var node in (from k in pg.LTLcontainers where oj(k.Parameter) select k).ToList())
+                    foreach (var node in (from k in pg.LTLcontainers where IsParameterMissing(k.Parameter) select k).ToList())
                     {
                         AddNewNode(node.Id, node.Name, node.Type.ToString(), bSelected, SetItemStatus(node.Parameter,false), ref nodelist);
                         if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1];
@@ -566,7 +566,7 @@ namespace WinDashboard
                 // LNLcontainers
                 if (pg.LNLcontainers != null)
                 {
-                    foreach (var node in (from k in pg.LNLcontainers where oj(k.Parameter) select k).ToList())
+                    foreach (var node in (from k in pg.LNLcontainers where IsParameterMissing(k.Parameter) select k).ToList())
                     {
                         AddNewNode(node.Id, node.Name, node.Type.ToString(),bSelected,SetItemStatus(node.Parameter,false), ref nodelist);
                         if (node.Selected) SelectedNode = nodelist[nodelist.Count - 1]; 

@@ -740,7 +740,7 @@ namespace WinDashboard
         #endregion
 
         /// <summary>True when the element's parameter is missing on the control unit (listed in the check tree).</summary>
-        private bool oj(Parameter p)
+        private bool IsParameterMissing(Parameter p)
         {
             return p == null || !Global.MainParameters.NumberExist(p.lNumber);
         }
