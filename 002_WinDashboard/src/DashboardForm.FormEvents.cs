@@ -190,14 +190,14 @@ namespace WinDashboard
                     {
                         var page = Global.MainDashboard.PageList.Where(m => m.Id == tp.Tag.ToString()).FirstOrDefault();
 
-                        foreach (Control c in tp.Controls[0].Controls)
+                        foreach (Control ctrl in tp.Controls[0].Controls)
                         {
                             // Every child control needs a non-null Tag holding its object id.
                             // Otherwise the whole refresh stops at the error box.
-                            var dashObject = Functions.GetDashObjectbyId(c.Tag.ToString(), page);
+                            var dashObject = Functions.GetDashObjectbyId(ctrl.Tag.ToString(), page);
                             if (dashObject != null)
                             {
-                                UpdateProperies(c, dashObject);
+                                UpdateProperies(ctrl, dashObject);
                                 if (Global.SelectedControls.Count == 1)
                                 {
                                     if (Global.SelectedControls[0].Tag.ToString() == dashObject.Id)
@@ -211,14 +211,14 @@ namespace WinDashboard
 
                 foreach (C1DockingTabPage tp in this.c1DockingTab2.TabPages)
                 {
-                    foreach (Control c in tp.Controls[0].Controls)
+                    foreach (Control ctrl in tp.Controls[0].Controls)
                     {
                         var page = Global.MainDashboard.PageList.Where(m => m.Id == tp.Tag.ToString()).FirstOrDefault();
 
-                        var dashObject = Functions.GetDashObjectbyId(c.Tag.ToString(), page);
+                        var dashObject = Functions.GetDashObjectbyId(ctrl.Tag.ToString(), page);
                         if (dashObject != null)
                         {
-                            UpdateProperies(c, dashObject);
+                            UpdateProperies(ctrl, dashObject);
                             if (Global.SelectedControls.Count == 1)
                             {
                                 if (Global.SelectedControls[0].Tag.ToString() == dashObject.Id)
