@@ -28,22 +28,22 @@ namespace WinDashboard
         /// </summary>
         public void ClearText()
         {
-            UserControls.DBPanel G = null;
+            UserControls.DBPanel panel = null;
 
             foreach (Dashboard.Pages page in Global.MainDashboard.PageList)
             {
-                string fileName = page.Id;
-                G = o.FindPanelofPage(fileName);
+                string pageId = page.Id;
+                panel = o.FindPanelofPage(pageId);
 
                 // A page with no panel, or with no entry in ActivePageParameters, is skipped and
                 // the loop goes on with the next page in PageList.
-                if (G == null) continue;
-                if (!Global.MainParameters.ActivePageParameters.ContainsKey(fileName)) continue;
+                if (panel == null) continue;
+                if (!Global.MainParameters.ActivePageParameters.ContainsKey(pageId)) continue;
 
                 // An empty parameter list skips only this page and the loop goes on.
-                if (Global.MainParameters.ActivePageParameters[fileName].Count != 0)
+                if (Global.MainParameters.ActivePageParameters[pageId].Count != 0)
                 {
-                    foreach (ParameterLight item in Global.MainParameters.ActivePageParameters[fileName])
+                    foreach (ParameterLight item in Global.MainParameters.ActivePageParameters[pageId])
                     {
                         // Used only to drop parameter numbers that Get does not resolve; the
                         // values shown come from each element's own Parameter.
@@ -81,7 +81,7 @@ namespace WinDashboard
                                     // Controls holds only the panel's direct children, so a
                                     // control nested in another container is not found and its
                                     // element is skipped.
-                                    var usercontrol = G.Controls.OfType<ParameterTextBox>().Where(u => u.Tag.ToString() == t.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<ParameterTextBox>().Where(u => u.Tag.ToString() == t.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
@@ -109,7 +109,7 @@ namespace WinDashboard
 
 
 
-                                    var usercontrol = G.Controls.OfType<UserControls.Gauge10>().Where(u => u.Tag.ToString() == g.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.Gauge10>().Where(u => u.Tag.ToString() == g.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
@@ -126,7 +126,7 @@ namespace WinDashboard
                                     if (l.ParameterDisplay == ParameterDisplay.Value)
                                     {
 
-                                        var usercontrol = G.Controls.OfType<Label>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
+                                        var usercontrol = panel.Controls.OfType<Label>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
 
                                         if (usercontrol != null)
                                         {
@@ -148,7 +148,7 @@ namespace WinDashboard
 
 
 
-                                    var usercontrol = G.Controls.OfType<NumericEdit>().Where(u => u.Tag.ToString() == n.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<NumericEdit>().Where(u => u.Tag.ToString() == n.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
@@ -169,7 +169,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.LTLcontainer l in ltlcontainer)
                                 {
-                                    var usercontrol = G.Controls.OfType<UserControls.LTLcontainer>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.LTLcontainer>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
 
 
                                     if (usercontrol != null)
@@ -188,7 +188,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.LNLcontainer lnl in lnlcontainer)
                                 {
-                                    var usercontrol = G.Controls.OfType<UserControls.LNLcontainer>().Where(u => u.Tag.ToString() == lnl.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.LNLcontainer>().Where(u => u.Tag.ToString() == lnl.Id).FirstOrDefault();
 
 
                                     if (usercontrol != null)
