@@ -66,9 +66,9 @@ namespace WinDashboard
 
         private void ribbonButton16_Click(object sender, EventArgs e)
         {
-            var gg = new SetControls.Gauge10();
+            var g = new SetControls.Gauge10();
 
-            gg.Create(o, null, false);
+            g.Create(o, null, false);
             RefreshPanel(true);
         }
 
