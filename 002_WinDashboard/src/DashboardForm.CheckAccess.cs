@@ -26,29 +26,29 @@ namespace WinDashboard
         /// </summary>
         public void CheckAccess()
         {
-            DBPanel G = null;
+            DBPanel panel = null;
 
             foreach (Dashboard.Pages page in Global.MainDashboard.PageList)
             {
-                string fileName = page.Id;
+                string pageId = page.Id;
                 // The panel is looked up by the page Id, the same key used for
                 // ActivePageParameters.
-                G = o.FindPanelofPage(fileName);
+                panel = o.FindPanelofPage(pageId);
                 // Runs once per page before any check, so focus moves to the docking tab even for
                 // pages without a panel.
                 c1DockingTab1.Focus();
                 // A page without a panel is skipped and the loop goes on. A missing
                 // ActivePageParameters entry skips only that page.
-                if (G != null)
+                if (panel != null)
                 {
 
 
-                    if (!Global.MainParameters.ActivePageParameters.ContainsKey(fileName)) continue;
+                    if (!Global.MainParameters.ActivePageParameters.ContainsKey(pageId)) continue;
 
                     // An empty parameter list skips only this page.
-                    if (Global.MainParameters.ActivePageParameters[fileName].Count != 0)
+                    if (Global.MainParameters.ActivePageParameters[pageId].Count != 0)
                     {
-                        foreach (ParameterLight item in Global.MainParameters.ActivePageParameters[fileName])
+                        foreach (ParameterLight item in Global.MainParameters.ActivePageParameters[pageId])
                         {
                             Parameter paramTemp = Global.MainParameters.Get(item.lNumber);
                             // Unlike ClearText, every active parameter is handled here, with no
@@ -80,7 +80,7 @@ namespace WinDashboard
                                 {
                                     // Controls holds only the panel's direct children, so a nested
                                     // control is not found and keeps its state.
-                                    var usercontrol = G.Controls.OfType<ParameterTextBox>().Where(u => u.Tag.ToString() == t.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<ParameterTextBox>().Where(u => u.Tag.ToString() == t.Id).FirstOrDefault();
 
 
                                     if (usercontrol != null)
@@ -95,7 +95,7 @@ namespace WinDashboard
                                     // here.
                                     if (l.ParameterDisplay == ParameterDisplay.Value)
                                     {
-                                        var usercontrol = G.Controls.OfType<Label>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
+                                        var usercontrol = panel.Controls.OfType<Label>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
 
 
                                         if (usercontrol != null)
@@ -107,7 +107,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.NumericUpDown n in numericupdown)
                                 {
-                                    var usercontrol = G.Controls.OfType<NumericEdit>().Where(u => u.Tag.ToString() == n.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<NumericEdit>().Where(u => u.Tag.ToString() == n.Id).FirstOrDefault();
 
 
                                     if (usercontrol != null)
@@ -119,7 +119,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.LTLcontainer l in ltlcontainer)
                                 {
-                                    var usercontrol = G.Controls.OfType<UserControls.LTLcontainer>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.LTLcontainer>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
 
 
                                     if (usercontrol != null)
@@ -130,7 +130,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.LNLcontainer l in lnlcontainer)
                                 {
-                                    var usercontrol = G.Controls.OfType<UserControls.LNLcontainer>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.LNLcontainer>().Where(u => u.Tag.ToString() == l.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
@@ -140,7 +140,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.Button b in btn)
                                 {
-                                    var usercontrol = G.Controls.OfType<Button>().Where(u => u.Tag.ToString() == b.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<Button>().Where(u => u.Tag.ToString() == b.Id).FirstOrDefault();
 
 
                                     if (usercontrol != null)
@@ -153,7 +153,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.Checkbox c in chk)
                                 {
-                                    var usercontrol = G.Controls.OfType<C1CheckBox>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<C1CheckBox>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
@@ -167,7 +167,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.OnOff c in onoff)
                                 {
-                                    var usercontrol = G.Controls.OfType<UserControls.OnOff>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.OnOff>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
@@ -177,7 +177,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.FlowLayoutPanel c in flpanel)
                                 {
-                                    var usercontrol = G.Controls.OfType<UserControls.FlowLayoutPanel>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.FlowLayoutPanel>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
@@ -187,7 +187,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.Combobox c in cbx)
                                 {
-                                    var usercontrol = G.Controls.OfType<UserControls.Combobox>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.Combobox>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
@@ -197,7 +197,7 @@ namespace WinDashboard
 
                                 foreach (Dashboard.Listbox lbx1 in lbx)
                                 {
-                                    var usercontrol = G.Controls.OfType<System.Windows.Forms.ListBox>().Where(u => u.Tag.ToString() == lbx1.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<System.Windows.Forms.ListBox>().Where(u => u.Tag.ToString() == lbx1.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
