@@ -151,57 +151,57 @@ namespace WinDashboard
                                     }
                                 }
 
-                                foreach (Dashboard.Checkbox c in chk)
+                                foreach (Dashboard.Checkbox checkbox in chk)
                                 {
-                                    var usercontrol = panel.Controls.OfType<C1CheckBox>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<C1CheckBox>().Where(u => u.Tag.ToString() == checkbox.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
                                         // C1CheckBox and the WinForms ListBox are library
                                         // controls, so they are set through Enabled instead of
                                         // IsEnabled.
-                                        usercontrol.Enabled = c.Enabled();
+                                        usercontrol.Enabled = checkbox.Enabled();
                                     }
                                   
                                 }
 
-                                foreach (Dashboard.OnOff c in onoff)
+                                foreach (Dashboard.OnOff onOffSwitch in onoff)
                                 {
-                                    var usercontrol = panel.Controls.OfType<UserControls.OnOff>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.OnOff>().Where(u => u.Tag.ToString() == onOffSwitch.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
-                                        usercontrol.IsEnabled = c.Enabled();
+                                        usercontrol.IsEnabled = onOffSwitch.Enabled();
                                     }
                                 }
 
-                                foreach (Dashboard.FlowLayoutPanel c in flpanel)
+                                foreach (Dashboard.FlowLayoutPanel flowPanel in flpanel)
                                 {
-                                    var usercontrol = panel.Controls.OfType<UserControls.FlowLayoutPanel>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.FlowLayoutPanel>().Where(u => u.Tag.ToString() == flowPanel.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
-                                        usercontrol.IsEnabled = c.Enabled();
+                                        usercontrol.IsEnabled = flowPanel.Enabled();
                                     }
                                 }
 
-                                foreach (Dashboard.Combobox c in cbx)
+                                foreach (Dashboard.Combobox combobox in cbx)
                                 {
-                                    var usercontrol = panel.Controls.OfType<UserControls.Combobox>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<UserControls.Combobox>().Where(u => u.Tag.ToString() == combobox.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
-                                        usercontrol.IsEnabled = c.Enabled();
+                                        usercontrol.IsEnabled = combobox.Enabled();
                                     }
                                 }
 
-                                foreach (Dashboard.Listbox lbx1 in lbx)
+                                foreach (Dashboard.Listbox listbox in lbx)
                                 {
-                                    var usercontrol = panel.Controls.OfType<System.Windows.Forms.ListBox>().Where(u => u.Tag.ToString() == lbx1.Id).FirstOrDefault();
+                                    var usercontrol = panel.Controls.OfType<System.Windows.Forms.ListBox>().Where(u => u.Tag.ToString() == listbox.Id).FirstOrDefault();
 
                                     if (usercontrol != null)
                                     {
-                                        usercontrol.Enabled = lbx1.Enabled();
+                                        usercontrol.Enabled = listbox.Enabled();
                                     }
                                 }
 
