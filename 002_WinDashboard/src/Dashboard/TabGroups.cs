@@ -20,13 +20,13 @@ namespace WinDashboard.Dashboard
          try
          {
             // IEnumerableで削除したいグループのページをリストに格納
-            List<Pages> appsInGroup = Global.MainDashboard.PageList.Where(x => x.GroupName == groupName).ToList();
+            List<Pages> pagesInGroup = Global.MainDashboard.PageList.Where(x => x.GroupName == groupName).ToList();
 
             // Groups are matched by ControlName, the same key pages carry as GroupName.
             Group groupToDel = Global.MainDashboard.TabGroups.Where(x => x.ControlName == groupName).FirstOrDefault();
 
             // グループにページが何もない場合
-            if (appsInGroup.Count == 0)
+            if (pagesInGroup.Count == 0)
             {
                // グループが何らかある場合
                if (groupToDel != null)
@@ -46,7 +46,7 @@ namespace WinDashboard.Dashboard
                // earlier.
                int index = 0;
 
-               foreach (Pages pg in appsInGroup)
+               foreach (Pages pg in pagesInGroup)
                {
                   // いったんページを削除
                   Global.MainDashboard.PageList.Remove(pg);
@@ -93,16 +93,16 @@ namespace WinDashboard.Dashboard
       internal static bool EditGroup(string groupName, int groupInd)
       {
          // IEnumerableで"groupName"と同様なものを検索
-         Group newGr = Global.MainDashboard.TabGroups.Where(x => x.ControlName == groupName).FirstOrDefault();
+         Group existingGroup = Global.MainDashboard.TabGroups.Where(x => x.ControlName == groupName).FirstOrDefault();
 
          // 指定位置同じなら終了
-         if (Global.MainDashboard.TabGroups.IndexOf(newGr) == groupInd)
+         if (Global.MainDashboard.TabGroups.IndexOf(existingGroup) == groupInd)
          {
             return true;
          }
 
          // 指定位置、格納変数が空の場合
-         if (newGr == null)
+         if (existingGroup == null)
          {
             // IEnumerableで検索
             foreach (Pages pg in Global.MainDashboard.PageList.Where(x => x.GroupName == Global.MainDashboard.TabGroups[groupInd].ControlName))
@@ -160,9 +160,9 @@ namespace WinDashboard.Dashboard
       internal static void UpdateGroup(string groupName)
       {
          // IEnumerableで検索
-         foreach (Group tmpGr in Global.MainDashboard.TabGroups.Where(x => x.ControlName == groupName))
+         foreach (Group group in Global.MainDashboard.TabGroups.Where(x => x.ControlName == groupName))
          {
-            tmpGr.ControlName = groupName;
+            group.ControlName = groupName;
          }
       }
    }
