@@ -276,7 +276,7 @@ namespace WinDashboard
         /// </summary>
         private void SaveGroups()
         {
-            Collection<Group> gr = new Collection<Group>();
+            Collection<Group> groupCopies = new Collection<Group>();
             foreach (var item in Global.MainDashboard.TabGroups)
             {
                 var group = (Group)Functions.DeepClone(item);
@@ -286,19 +286,19 @@ namespace WinDashboard
                 {
                     group.Selected = true;
                 }
-                gr.Add(group);
+                groupCopies.Add(group);
             }
             Global.MainDashboard.TabGroups.Clear();
             Group defaultGroup = null;
             for (int i = 0; i < c1FlexGrid1.Rows.Count; i++)
             {
                 Group group = new Group();
-                group = gr.Where(x => x.Id == c1FlexGrid1[i, 2].ToString()).FirstOrDefault();
+                group = groupCopies.Where(x => x.Id == c1FlexGrid1[i, 2].ToString()).FirstOrDefault();
                 // The default group is looked up only inside the loop, so with zero grid rows it
                 // stays null and TabGroups ends up empty.
                 if (defaultGroup == null)
                 {
-                    defaultGroup = gr.Where(x => x.IsDefault).FirstOrDefault();
+                    defaultGroup = groupCopies.Where(x => x.IsDefault).FirstOrDefault();
                 }
                 if (group != null)
                 {
