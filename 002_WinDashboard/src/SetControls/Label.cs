@@ -27,10 +27,10 @@ namespace WinDashboard.SetControls
             {
                 var activePage = o.FindActivePage()[Global.StandardPanelListIndex];
                 var bPaste = dashObjCopy != null;
-                var matchLcoation = activePage.SetMatchedLocation(ObjectType.Label);
+                var matchLocation = activePage.SetMatchedLocation(ObjectType.Label);
                 // A paste lands at the source location plus Global.pastePoint, e.g. (40,60) plus
                 // an offset of (10,10) gives (50,70).
-                var pasteLocation = bPaste ? Point.Add(dashObjCopy.Location, (Size)Global.pastePoint) : matchLcoation;
+                var pasteLocation = bPaste ? Point.Add(dashObjCopy.Location, (Size)Global.pastePoint) : matchLocation;
                 // bPaste is passed as true on both paths, so the computed location is always used
                 // and the 50,50 default in setupLabel never applies here.
                 var newLabel = setupLabel(o, pasteLocation, true);
@@ -97,32 +97,32 @@ namespace WinDashboard.SetControls
             try
             {
                 var activePanel = o.FindActivePanel()[Global.StandardPanelListIndex];
-                var newLabel = (Dashboard.Label) dashObjChange.dashObject;
-                var activeLabel = GetLabel(newLabel, o);
+                var dbLabel = (Dashboard.Label) dashObjChange.dashObject;
+                var activeLabel = GetLabel(dbLabel, o);
                 // The stored location is unscrolled, so the current scroll offset is added back to
                 // place the control on screen.
-                activeLabel.Location = Point.Add(newLabel.Location, (Size)activePanel.AutoScrollPosition);
-                newLabel.Selected = false;
+                activeLabel.Location = Point.Add(dbLabel.Location, (Size)activePanel.AutoScrollPosition);
+                dbLabel.Selected = false;
 
                 // activePage is null when no page has the record's Id; it is only used inside the
                 // matching-page branch.
                 var activePage = Global.MainDashboard.PageList.Where(x => x.Id == dashObjChange.pageId)?.FirstOrDefault();
                 if (activePanel.Tag.ToString() == dashObjChange.pageId)
                 {
-                    activePage.Labels.Add(newLabel);
-                    activePage.ZOrderDisplay.Add(newLabel.Id);
-                    activePage.ControlNames.Add(newLabel.ControlName);
-                    if (newLabel.Parameter != null)
+                    activePage.Labels.Add(dbLabel);
+                    activePage.ZOrderDisplay.Add(dbLabel.Id);
+                    activePage.ControlNames.Add(dbLabel.ControlName);
+                    if (dbLabel.Parameter != null)
                     {
-                        activePage.AddParams(newLabel.Parameter.lNumber);
+                        activePage.AddParams(dbLabel.Parameter.lNumber);
                         Global.MainParameters.ActivePageParametersAdd(activePage.Id,
-                            newLabel.Parameter.CopyLight(HwParameters.priorityType.Undefined));
+                            dbLabel.Parameter.CopyLight(HwParameters.priorityType.Undefined));
                     }
 
                     // A tree node is added only when the bound view is visible, the label has no
                     // parameter number, and it does not show free text.
-                    if (Global.bBoundVisible && newLabel.ParameterNumber == null && newLabel.ParameterDisplay != ParameterDisplay.Freetext)
-                        o.CurrentForm.CreateNode(newLabel.Id, newLabel.Name, newLabel.Type.ToString());
+                    if (Global.bBoundVisible && dbLabel.ParameterNumber == null && dbLabel.ParameterDisplay != ParameterDisplay.Freetext)
+                        o.CurrentForm.CreateNode(dbLabel.Id, dbLabel.Name, dbLabel.Type.ToString());
 
                     activePanel.Controls.Add(activeLabel);
                     activeLabel.BringToFront();
