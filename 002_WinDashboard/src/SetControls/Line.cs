@@ -26,10 +26,10 @@ namespace WinDashboard.SetControls
             {
                 var activePage = o.FindActivePage()[Global.StandardPanelListIndex];
                 var bPaste = dashObjCopy != null;
-                var matchLcoation = activePage.SetMatchedLocation(ObjectType.Line);
+                var matchLocation = activePage.SetMatchedLocation(ObjectType.Line);
                 // A paste is offset from the source by Global.pastePoint, the same rule used for
                 // labels.
-                var pasteLocation = bPaste ? Point.Add(dashObjCopy.Location, (Size)Global.pastePoint) : matchLcoation;
+                var pasteLocation = bPaste ? Point.Add(dashObjCopy.Location, (Size)Global.pastePoint) : matchLocation;
                 var newLine = setupLine(o, lineType, pasteLocation, true);
                 var newDbLine = setupObject(newLine);
                 newDbLine.LineType = lineType;
@@ -83,25 +83,25 @@ namespace WinDashboard.SetControls
             try
             {
                 var activePanel = o.FindActivePanel()[Global.StandardPanelListIndex];
-                var objLine = (Dashboard.Line) dashObjChange.dashObject;
-                var obj = GetLine(objLine, o);
+                var dbLine = (Dashboard.Line) dashObjChange.dashObject;
+                var newLine = GetLine(dbLine, o);
                 // Adds the current scroll offset to the stored unscrolled location.
-                obj.Location = Point.Add(objLine.Location, (Size)activePanel.AutoScrollPosition);
+                newLine.Location = Point.Add(dbLine.Location, (Size)activePanel.AutoScrollPosition);
 
                 var activePage = Global.MainDashboard.PageList.Where(x => x.Id == dashObjChange.pageId)?.FirstOrDefault();
                 if (activePanel.Tag.ToString() == dashObjChange.pageId)
                 {
-                    activePage.Lines.Add(objLine);
-                    activePage.ZOrderDisplay.Add(objLine.Id);
-                    activePage.ControlNames.Add(objLine.ControlName);
+                    activePage.Lines.Add(dbLine);
+                    activePage.ZOrderDisplay.Add(dbLine.Id);
+                    activePage.ControlNames.Add(dbLine.ControlName);
 
-                    activePanel.Controls.Add(obj);
-                    obj.BringToFront();
+                    activePanel.Controls.Add(newLine);
+                    newLine.BringToFront();
                     activePanel.Update();
-                    activePanel.ScrollControlIntoView(obj);
+                    activePanel.ScrollControlIntoView(newLine);
                 }
 
-                return obj;
+                return newLine;
             }
             catch (Exception ex)
             {
@@ -192,20 +192,20 @@ namespace WinDashboard.SetControls
             {
                 // The LineType given here only sets the default size, which is replaced with
                 // ln.Size below.
-                var obj = setupLine(o, ln.LineType);
-                obj.Tag = ln.Id;
-                obj.Location = ln.Location;
+                var newLine = setupLine(o, ln.LineType);
+                newLine.Tag = ln.Id;
+                newLine.Location = ln.Location;
                 // The non-short-circuit & evaluates both sides, which makes no difference here
                 // because neither side has effects.
                 if (ln.LineType == LineTypes.Horiz & ln.Size.Width < ln.Size.Height)
                     ln.LineType = LineTypes.Vert;
-                obj.Size = ln.Size;
+                newLine.Size = ln.Size;
 
-                obj.LineWidth = ln.LineWidth;
-                obj.LineColor = ln.LineColor;
-                obj.LineType = ln.LineType;
-                ln.SetTooltip(obj, o.CurrentForm);
-                return obj;
+                newLine.LineWidth = ln.LineWidth;
+                newLine.LineColor = ln.LineColor;
+                newLine.LineType = ln.LineType;
+                ln.SetTooltip(newLine, o.CurrentForm);
+                return newLine;
             }
             catch (Exception ex)
             {
