@@ -412,11 +412,11 @@ internal partial class ParameterTextBox : UserControl, IEnabled
 		}
 	}
 
-	private void setFormat(object sValue)
+	private void setFormat(object oValue)
 	{
 		if (_dashObject.Parameter.bHexValue)
 		{
-			int i = Convert.ToInt32(sValue);
+			int i = Convert.ToInt32(oValue);
 
 			if (Global.MainParameters.IsErrorNumber.Invoke(_dashObject.Parameter.lNumber))
 			{
@@ -476,13 +476,13 @@ internal partial class ParameterTextBox : UserControl, IEnabled
 				}
 				else
 				{
-					TextUC = sValue.ToString();
+					TextUC = oValue.ToString();
 				}
 			}
 			else
 			{
 				TextUC = Global.MainParameters.GetParamFormat.Invoke(_dashObject.Parameter.lNumber, _dashObject.Parameter.fValue, true);
-				Value = sValue;
+				Value = oValue;
 			}
 		}
 	}
