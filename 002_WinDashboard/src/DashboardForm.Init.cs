@@ -24,8 +24,8 @@ namespace WinDashboard
                 r = new Dashboard.RecentDocuments(o);
                 UnDoObject = new Dashboard.UndoRedo(o);
 
-                // Without a current file, tmpPath keeps its previous value.
-                if (Global.CurrentFile.Length > 0) tmpPath = Path.GetDirectoryName(Global.CurrentFile);
+                // Without a current file, dshDirectory keeps its previous value.
+                if (Global.CurrentFile.Length > 0) dshDirectory = Path.GetDirectoryName(Global.CurrentFile);
                 var theme = C1.Win.C1Themes.C1ThemeController.GetThemeByName("Office2010Silver", false);
                 // SetFont fetches the theme by name itself and applies it to the ribbon before the
                 // colour edits below. Line 53 applies the theme once more with the colours.

@@ -76,7 +76,7 @@ namespace WinDashboard
             ShowMain(main);
             Global.CurrentFile = fileName;
             dshFile = Path.GetFileName(fileName);
-            tmpPath = Path.GetDirectoryName(fileName);
+            dshDirectory = Path.GetDirectoryName(fileName);
             r?.recentDocumentslist?.Update(fileName);
         }
 
@@ -219,7 +219,7 @@ namespace WinDashboard
             if (!string.IsNullOrEmpty(dshFile) && dshFile != Path.GetFileName(fileName) && File.Exists(sOldLayout))
                 File.Delete(sOldLayout);
             dshFile = Path.GetFileName(fileName);
-            tmpPath = Path.GetDirectoryName(fileName);
+            dshDirectory = Path.GetDirectoryName(fileName);
             r?.recentDocumentslist?.Update(fileName);
         }
 

@@ -362,7 +362,7 @@ namespace WinDashboard
                     Global.MainDashboard.VerificationParametersFromFile();
 
                     this.dshFile = Path.GetFileName(this.saveFileDialog1.FileName);
-                    this.tmpPath = Path.GetDirectoryName(this.saveFileDialog1.FileName);
+                    this.dshDirectory = Path.GetDirectoryName(this.saveFileDialog1.FileName);
 
                     s.SetVisualSelection(true);
 

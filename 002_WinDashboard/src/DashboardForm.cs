@@ -68,7 +68,7 @@ namespace WinDashboard
         internal int oldIndex = 0;
         private int rowIndex = 0;
         public string currentSW;
-        private string tmpPath = "";
+        private string dshDirectory = "";
         public string sOpenConfigFile, sApplicationDataPath;
         public bool isPanelButtonsMinimazed = false;
         internal bool bIsAllLoaded = false;
