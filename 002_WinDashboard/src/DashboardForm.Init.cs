@@ -276,11 +276,11 @@ namespace WinDashboard
             }
         }
 
-        private void CreateInitialPage(Dashboard.Enums.PageType pagetype, Dashboard.Main tmpMain, bool isSetVisible = true) {
+        private void CreateInitialPage(Dashboard.Enums.PageType pagetype, Dashboard.Main main, bool isSetVisible = true) {
             Pages p = new Pages {PageType = pagetype};
-            // Ownership passes to tmpMain, which gets the page in its PageList below. Only a
+            // Ownership passes to main, which gets the page in its PageList below. Only a
             // Dashboard page also becomes the global active page.
-            p.CreateNew(tmpMain, 1);
+            p.CreateNew(main, 1);
 
             if(pagetype == Enums.PageType.Standard) {
                 Global.ActivePage = p;
@@ -294,14 +294,14 @@ namespace WinDashboard
             // bIsAllLoaded is true only while the page is added to the list and drawn, and it is
             // cleared again at the end of this method.
             bIsAllLoaded = true;
-            tmpMain.PageList.Add(p);
+            main.PageList.Add(p);
 
             if(isSetVisible == true) {
-                tmpMain.DrawPages(o, false, p);
+                main.DrawPages(o, false, p);
 
                 // A new document with no file name yet is marked as translated.
                 if(Global.CurrentFile.Length == 0) {
-                    tmpMain.IsTranslated = true;
+                    main.IsTranslated = true;
                 }
 
                 // The light version hides single tabs and captions on the docking panels. The full
