@@ -438,25 +438,25 @@ namespace WinDashboard.PropertyForms
 				// Only second-level nodes whose item is not a base item are written. Base items
 				// are rebuilt by loadBaseMenu when the dialog opens, and loadPackagerMenu
 				// recreates a missing parent from ParentName.
-				foreach (TreeNode wrn in treeView2.Nodes)
+				foreach (TreeNode rootNode in treeView2.Nodes)
 				{
 
-					DBMenuItem wmen = new DBMenuItem
+					DBMenuItem rootItem = new DBMenuItem
 					{
-						Name = ((DBMenuItem)wrn.Tag).Name,
-						ParentName = ((DBMenuItem)wrn.Tag).ParentName,
-						IsBase = ((DBMenuItem)wrn.Tag).IsBase
+						Name = ((DBMenuItem)rootNode.Tag).Name,
+						ParentName = ((DBMenuItem)rootNode.Tag).ParentName,
+						IsBase = ((DBMenuItem)rootNode.Tag).IsBase
 					};
 
-					foreach (TreeNode wcl in wrn.Nodes)
+					foreach (TreeNode childNode in rootNode.Nodes)
 					{
-						if (!((DBMenuItem)wcl.Tag).IsBase)
+						if (!((DBMenuItem)childNode.Tag).IsBase)
 						{
 							dbMenuItem = new DBMenuItem
 							{
-								Name = ((DBMenuItem)wcl.Tag).Name,
-								ParentName = ((DBMenuItem)wcl.Tag).ParentName,
-								IsBase = ((DBMenuItem)wcl.Tag).IsBase
+								Name = ((DBMenuItem)childNode.Tag).Name,
+								ParentName = ((DBMenuItem)childNode.Tag).ParentName,
+								IsBase = ((DBMenuItem)childNode.Tag).IsBase
 							};
 							Global.VersionDB.MenuItems.Add(dbMenuItem);
 						}
@@ -567,14 +567,14 @@ namespace WinDashboard.PropertyForms
 				List<DBMenuItemFull> topLevels = Global.AllMenu.Where(x => x.ParentName == "").ToList();
 				List<DBMenuItemFull> libElements = new List<DBMenuItemFull>();
 				List<DBMenuItemFull> libElements2 = new List<DBMenuItemFull>();
-				foreach (var pl in topLevels)
+				foreach (var topItem in topLevels)
 				{
-					parents.Add(pl);
-					TreeNode topNode = new TreeNode { Text = pl.Text, Name = pl.Name, Tag = pl };
-					if ((imageList1.Images.ContainsKey(pl.Name)))
+					parents.Add(topItem);
+					TreeNode topNode = new TreeNode { Text = topItem.Text, Name = topItem.Name, Tag = topItem };
+					if ((imageList1.Images.ContainsKey(topItem.Name)))
 					{
-						topNode.ImageKey = pl.Name;
-						topNode.SelectedImageKey = pl.Name;
+						topNode.ImageKey = topItem.Name;
+						topNode.SelectedImageKey = topItem.Name;
 					}
 					else
 					{
@@ -600,21 +600,21 @@ namespace WinDashboard.PropertyForms
 
 						treeView1.Nodes[topNode.Name].Nodes.Add(childNode);
 
-						foreach (DBMenuItemFull itemDB1 in Global.AllMenu.Where(x => x.ParentName == ((DBMenuItem)itemDB).Name))
+						foreach (DBMenuItemFull subItem in Global.AllMenu.Where(x => x.ParentName == ((DBMenuItem)itemDB).Name))
 						{
-							TreeNode childNode1 = new TreeNode { Text = itemDB1.Text, Name = itemDB1.Name, Tag = itemDB1 };
-							if ((imageList1.Images.ContainsKey(itemDB1.Name)))
+							TreeNode subNode = new TreeNode { Text = subItem.Text, Name = subItem.Name, Tag = subItem };
+							if ((imageList1.Images.ContainsKey(subItem.Name)))
 							{
-								childNode1.ImageKey = itemDB1.Name;
-								childNode1.SelectedImageKey = itemDB1.Name;
+								subNode.ImageKey = subItem.Name;
+								subNode.SelectedImageKey = subItem.Name;
 							}
 							else
 							{
-								childNode1.ImageKey = "Empty";
-								childNode1.SelectedImageKey = "Empty";
+								subNode.ImageKey = "Empty";
+								subNode.SelectedImageKey = "Empty";
 							}
 
-							treeView1.Nodes[topNode.Name].Nodes[childNode.Name].Nodes.Add(childNode1);
+							treeView1.Nodes[topNode.Name].Nodes[childNode.Name].Nodes.Add(subNode);
 						}
 					}
 				}
@@ -635,42 +635,42 @@ namespace WinDashboard.PropertyForms
 		/// </summary>
 		private void loadBaseMenu()
 		{
-			TreeNode nodeMenu1;
-			TreeNode nodeMenu2;
+			TreeNode topNode;
+			TreeNode childNode;
 			treeView2.Nodes.Clear();
 			Global.MainParameters.FillMenuForDB.Invoke();
 			List<DBMenuItemFull> topLevels = Global.AllMenu.Where(x => x.ParentName == "" && x.IsBase).ToList();
 			List<DBMenuItemFull> libElements;
-			foreach (DBMenuItemFull pl in topLevels)
+			foreach (DBMenuItemFull topItem in topLevels)
 			{
-				nodeMenu1 = new TreeNode { Text = pl.Text, Name = pl.Name, Tag = pl };
+				topNode = new TreeNode { Text = topItem.Text, Name = topItem.Name, Tag = topItem };
 
-				if ((imageList1.Images.ContainsKey(pl.Name)))
+				if ((imageList1.Images.ContainsKey(topItem.Name)))
 				{
-					nodeMenu1.ImageKey = pl.Name;
-					nodeMenu1.SelectedImageKey = pl.Name;
+					topNode.ImageKey = topItem.Name;
+					topNode.SelectedImageKey = topItem.Name;
 				}
 				else
 				{
-					nodeMenu1.ImageKey = "Empty";
-					nodeMenu1.SelectedImageKey = "Empty";
+					topNode.ImageKey = "Empty";
+					topNode.SelectedImageKey = "Empty";
 				}
-				treeView2.Nodes.Add(nodeMenu1);
+				treeView2.Nodes.Add(topNode);
 
-				foreach (DBMenuItemFull itemDB in Global.AllMenu.Where(x => x.ParentName == nodeMenu1.Name && x.IsBase))
+				foreach (DBMenuItemFull itemDB in Global.AllMenu.Where(x => x.ParentName == topNode.Name && x.IsBase))
 				{
-					nodeMenu2 = new TreeNode { Text = itemDB.Text, Name = itemDB.Name, Tag = itemDB };
+					childNode = new TreeNode { Text = itemDB.Text, Name = itemDB.Name, Tag = itemDB };
 					if ((imageList1.Images.ContainsKey(itemDB.Name)))
 					{
-						nodeMenu2.ImageKey = itemDB.Name;
-						nodeMenu2.SelectedImageKey = itemDB.Name;
+						childNode.ImageKey = itemDB.Name;
+						childNode.SelectedImageKey = itemDB.Name;
 					}
 					else
 					{
-						nodeMenu2.ImageKey = "Empty";
-						nodeMenu2.SelectedImageKey = "Empty";
+						childNode.ImageKey = "Empty";
+						childNode.SelectedImageKey = "Empty";
 					}
-					treeView2.Nodes[nodeMenu1.Name].Nodes.Add(nodeMenu2);
+					treeView2.Nodes[topNode.Name].Nodes.Add(childNode);
 				}
 			}
 		}
@@ -681,55 +681,55 @@ namespace WinDashboard.PropertyForms
 		/// </summary>
 		private void loadPackagerMenu()
 		{
-			TreeNode nodeMenu1;
-			TreeNode nodeMenu2;
+			TreeNode topNode;
+			TreeNode childNode;
 			try
 			{
-				List<DBMenuItem> libElements = Global.VersionDB.MenuItems.Where(x => x.ParentName == "").ToList();
-				List<DBMenuItem> libElements2;
+				List<DBMenuItem> topItems = Global.VersionDB.MenuItems.Where(x => x.ParentName == "").ToList();
+				List<DBMenuItem> childItems;
 				DBMenuItemFull mnuitm;
-				foreach (DBMenuItem mpr in libElements)
+				foreach (DBMenuItem mpr in topItems)
 				{
-					nodeMenu1 = new TreeNode();
+					topNode = new TreeNode();
 					mnuitm = Global.AllMenu.Where(x => x.Name == mpr.Name).FirstOrDefault();
-					nodeMenu1.Text = mnuitm.Text;
-					nodeMenu1.Name = mnuitm.Name;
-					nodeMenu1.Tag = mnuitm;
+					topNode.Text = mnuitm.Text;
+					topNode.Name = mnuitm.Name;
+					topNode.Tag = mnuitm;
 
 					if ((imageList1.Images.ContainsKey(mpr.Name)))
 					{
-						nodeMenu1.ImageKey = mpr.Name;
-						nodeMenu1.SelectedImageKey = mpr.Name;
+						topNode.ImageKey = mpr.Name;
+						topNode.SelectedImageKey = mpr.Name;
 					}
 					else
 					{
-						nodeMenu1.ImageKey = "Empty";
-						nodeMenu1.SelectedImageKey = "Empty";
+						topNode.ImageKey = "Empty";
+						topNode.SelectedImageKey = "Empty";
 					}
 
-					treeView2.Nodes.Add(nodeMenu1);
+					treeView2.Nodes.Add(topNode);
 
 				}
 
-				libElements2 = Global.VersionDB.MenuItems.Where(x => x.ParentName != "").ToList();
+				childItems = Global.VersionDB.MenuItems.Where(x => x.ParentName != "").ToList();
 
-				foreach (DBMenuItem mch in libElements2)
+				foreach (DBMenuItem mch in childItems)
 				{
-					nodeMenu2 = new TreeNode();
+					childNode = new TreeNode();
 					mnuitm = Global.AllMenu.Where(x => x.Name == mch.Name).FirstOrDefault();
-					nodeMenu2.Text = mnuitm.Text;
-					nodeMenu2.Name = mch.Name;
-					nodeMenu2.Tag = mch;
+					childNode.Text = mnuitm.Text;
+					childNode.Name = mch.Name;
+					childNode.Tag = mch;
 
 					if ((imageList1.Images.ContainsKey(mch.Name)))
 					{
-						nodeMenu2.ImageKey = mch.Name;
-						nodeMenu2.SelectedImageKey = mch.Name;
+						childNode.ImageKey = mch.Name;
+						childNode.SelectedImageKey = mch.Name;
 					}
 					else
 					{
-						nodeMenu2.ImageKey = "Empty";
-						nodeMenu2.SelectedImageKey = "Empty";
+						childNode.ImageKey = "Empty";
+						childNode.SelectedImageKey = "Empty";
 					}
 
 
@@ -746,7 +746,7 @@ namespace WinDashboard.PropertyForms
 						treeView2.Nodes.Insert(treeView1.Nodes.Find(mch.ParentName, false).FirstOrDefault().Index, nodeMenu);
 
 					}
-					treeView2.Nodes[mch.ParentName].Nodes.Add(nodeMenu2);
+					treeView2.Nodes[mch.ParentName].Nodes.Add(childNode);
 
 
 				}
@@ -770,13 +770,13 @@ namespace WinDashboard.PropertyForms
 		{
 			Global.MainParameters.RenameMenu.Invoke();
 
-			List<TreeNode> ds;
+			List<TreeNode> foundNodes;
 			foreach (DBMenuItemFull itemDB in Global.AllMenu)
 			{
-				ds = treeView1.Nodes.Find(itemDB.Name, false).ToList();
-				foreach (TreeNode nd in ds)
+				foundNodes = treeView1.Nodes.Find(itemDB.Name, false).ToList();
+				foreach (TreeNode node in foundNodes)
 				{
-					nd.Text = itemDB.Text;
+					node.Text = itemDB.Text;
 				}
 
 			}
