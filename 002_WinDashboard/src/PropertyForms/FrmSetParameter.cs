@@ -417,7 +417,7 @@ namespace WinDashboard.PropertyForms
                             }
                             // Only a value that differs from the previous one is rewritten and
                             // marks the form as changed. An unchanged value clears isChanged.
-                            if (fValue != Convert.ToDouble(oldValue))
+                            if (fValue != oldValue)
                             {
                                 c1FlexGrid1[c1FlexGrid1.Row, "Value"] = Conditions.setHexValue(param.lNumber, fValue, false, false);
                                 c1FlexGrid1.SetCellStyle(c1FlexGrid1.Row, "Value", this.DefaultStyle);
