@@ -65,12 +65,12 @@ namespace WinDashboard.PropertyForms
 
                 SetLanguageText();
                 // Tag holds the Id of the dashboard button. With no match, the grid opens empty.
-                WinDashboard.Dashboard.Button param = CurrentPage.Buttons.Where(n => n.Id == this.CurrentObject.Tag.ToString()).FirstOrDefault();
-                if (param != null)
+                WinDashboard.Dashboard.Button button = CurrentPage.Buttons.Where(n => n.Id == this.CurrentObject.Tag.ToString()).FirstOrDefault();
+                if (button != null)
                 {
-                    if (param.parametersValues != null)
+                    if (button.parametersValues != null)
                     {
-                        paraValuelist = param.parametersValues;
+                        paraValuelist = button.parametersValues;
                     }
                 }
                 InitFlexGrid(paraValuelist);
@@ -156,10 +156,10 @@ namespace WinDashboard.PropertyForms
                 Boolean isValuleValid = true;
                 int hexValue = 0;
                 Pages CurrentPage = Functions.FindPageOfControl(CurrentObject);
-                WinDashboard.Dashboard.Button param = CurrentPage.Buttons.Where(n => n.Id == this.CurrentObject.Tag.ToString()).FirstOrDefault();
-                if (param != null)
+                WinDashboard.Dashboard.Button button = CurrentPage.Buttons.Where(n => n.Id == this.CurrentObject.Tag.ToString()).FirstOrDefault();
+                if (button != null)
                 {
-                    param.parametersValues.Clear();
+                    button.parametersValues.Clear();
                     // Row 0 is the header. The trailing empty row is skipped because its number
                     // cell is empty.
                     for (int rowindex = 1; rowindex < c1FlexGrid1.Rows.Count; rowindex++) //first row =header
@@ -173,11 +173,11 @@ namespace WinDashboard.PropertyForms
                                     // Hex parameters are stored as the parsed integer. For
                                     // example, "FF" is stored as 255.
                                     hexValue = Int32.Parse(c1FlexGrid1[rowindex, 5].ToString(), System.Globalization.NumberStyles.HexNumber);
-                                    param.parametersValues.Add((Convert.ToInt32(c1FlexGrid1[rowindex, 1]), hexValue));
+                                    button.parametersValues.Add((Convert.ToInt32(c1FlexGrid1[rowindex, 1]), hexValue));
                                 }
                                 else
                                 {
-                                    param.parametersValues.Add((Convert.ToInt32(c1FlexGrid1[rowindex, 1]), Convert.ToDouble(c1FlexGrid1[rowindex, 5])));
+                                    button.parametersValues.Add((Convert.ToInt32(c1FlexGrid1[rowindex, 1]), Convert.ToDouble(c1FlexGrid1[rowindex, 5])));
                                 }
 
                             }
@@ -197,16 +197,16 @@ namespace WinDashboard.PropertyForms
                     }
                     // An empty list resets the button to its plain caption and clears its function
                     // and language labels.
-                    if (param.parametersValues.Count == 0)
+                    if (button.parametersValues.Count == 0)
                     {
-                        param.FuncName = "";
-                        param.FuncNameDisplay = null;
+                        button.FuncName = "";
+                        button.FuncNameDisplay = null;
                         this.CurrentObject.Text = "Button";
-                        param.English = "Button";
-                        param.Chinese = "";
-                        param.French = "";
-                        param.German = "";
-                        param.Russian = "";
+                        button.English = "Button";
+                        button.Chinese = "";
+                        button.French = "";
+                        button.German = "";
+                        button.Russian = "";
                     }
 
                     // Cleared before Close so that FormClosing does not prompt again and call save
