@@ -36,12 +36,12 @@ namespace WinDashboard
                     // sender, the scroll offset from the selected control's panel.
                     if (Global.SelectedControls.Count <= 1)
                     {
-                        Control P = Global.SelectedControls[0].Parent;
+                        Control parent = Global.SelectedControls[0].Parent;
                         UserControls.DBPanel panel =
                             Functions.FindPanelOfControl(Global.SelectedControls[0]);
 
 
-                        if (P.GetType() == typeof(UserControls.DBPanel))
+                        if (parent.GetType() == typeof(UserControls.DBPanel))
                         {
                             // AutoScrollPosition is negative once scrolled, so subtracting it adds
                             // the offset: Y 40 in a panel scrolled down 100 (-100) shows 140.
