@@ -279,13 +279,13 @@ namespace WinDashboard
                         if (treeView1.Nodes.ContainsKey(pageLayout.Name))
                             treeView1.Nodes[pageLayout.Name].Text = Translation.GetCaption(pageLayout, 0);
 
-                        foreach (Control c in panel.Controls)
+                        foreach (Control ctrl in panel.Controls)
                         {
                             // Label here is the Windows Forms Label through the alias, and the
                             // comparison is on the exact type. Every other control must have a Tag
                             // that GetDashObjectbyId resolves, or SetTooltip is called on nothing.
-                            if (c.GetType() != typeof(Label))
-                                Functions.GetDashObjectbyId(c.Tag.ToString(), pageLayout).SetTooltip(c, this);
+                            if (ctrl.GetType() != typeof(Label))
+                                Functions.GetDashObjectbyId(ctrl.Tag.ToString(), pageLayout).SetTooltip(ctrl, this);
                         }
                         // Labels and Checkboxes are iterated without a null check, unlike Buttons
                         // and the containers, so those lists must never be null.
@@ -404,10 +404,10 @@ namespace WinDashboard
                         tp.Text = Translation.GetCaption(pageLayout, 0);
                         if (treeView1.Nodes.ContainsKey(pageLayout.Name))
                             treeView1.Nodes[pageLayout.Name].Text = Translation.GetCaption(pageLayout, 0);
-                        foreach (Control c in panel.Controls)
+                        foreach (Control ctrl in panel.Controls)
                         {
-                            if (c.GetType() != typeof(Label))
-                                Functions.GetDashObjectbyId(c.Tag.ToString(), pageLayout).SetTooltip(c, this);
+                            if (ctrl.GetType() != typeof(Label))
+                                Functions.GetDashObjectbyId(ctrl.Tag.ToString(), pageLayout).SetTooltip(ctrl, this);
                         }
                         foreach (Dashboard.Label l in pageLayout.Labels)
                         {
