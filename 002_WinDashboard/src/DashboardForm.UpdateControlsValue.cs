@@ -717,9 +717,9 @@ namespace WinDashboard
             }
 
             //Grafici
-            foreach (WinDashboard.Dashboard.Chart c in tc)
+            foreach (WinDashboard.Dashboard.Chart chart in tc)
 			{
-				UserControls.Chart chartControl = t.Controls.OfType<UserControls.Chart>().Where(u => u.Tag.ToString() == c.Id).FirstOrDefault() as UserControls.Chart;
+				UserControls.Chart chartControl = t.Controls.OfType<UserControls.Chart>().Where(u => u.Tag.ToString() == chart.Id).FirstOrDefault() as UserControls.Chart;
 				if (chartControl != null)
 				{
 					// The chart takes a float, so the double value may lose precision.
