@@ -106,7 +106,7 @@ namespace WinDashboard
                     if (tp.Tag != null && tp.TabVisible)
                     {
                         var pg = Global.MainDashboard.PageList.Where(m => m.Id == tp.Tag.ToString()).FirstOrDefault();
-                        c.SetConditionPage(panel, pg);
+                        conditions.SetConditionPage(panel, pg);
                     }
                 }
 
@@ -116,7 +116,7 @@ namespace WinDashboard
                     if (tp.Tag != null && tp.TabVisible)
                     {
                         var pg = Global.MainDashboard.PageList.Where(m => m.Id == tp.Tag.ToString()).FirstOrDefault();
-                        c.SetConditionPage(panel, pg);
+                        conditions.SetConditionPage(panel, pg);
                     }
                 }
 
@@ -515,7 +515,7 @@ namespace WinDashboard
                         if (pg.IsLoaded)
                         {
                             UpdateControlsValue(par, panel, pg, o);
-                            c.SetConditions(panel, pg, par.lNumber);
+                            conditions.SetConditions(panel, pg, par.lNumber);
                         }
                     }
                 }
@@ -545,7 +545,7 @@ namespace WinDashboard
                         // In adaptive mode, a variable parameter listed in the file keeps its
                         // value but does not re-run the page conditions.
                         if (!Global.isAdaptiveWorkMode || !Global.MainDashboard.IsListFromFileContainVariableParameter(par.lNumber, out variableParameter))
-                            c.SetConditionPage(o.FindPanelofPage(page.Id), page, par.lNumber);
+                            conditions.SetConditionPage(o.FindPanelofPage(page.Id), page, par.lNumber);
                     }
                 }
             }

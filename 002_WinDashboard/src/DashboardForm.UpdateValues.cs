@@ -100,7 +100,7 @@ namespace WinDashboard
                 DBPanel pl = (DBPanel)c1DockingTab1.SelectedTab.Controls[0];
                 if (page.IsLoaded)
                 {
-                    c.SetConditions(pl, page, 0);
+                    conditions.SetConditions(pl, page, 0);
                 }
             }
             if (c1DockingTab2.TabPages.Count > 0)
@@ -109,7 +109,7 @@ namespace WinDashboard
                 DBPanel pl = (DBPanel)c1DockingTab2.SelectedTab.Controls[0];
                 if (page.IsLoaded)
                 {
-                    c.SetConditions(pl, page, 0);
+                    conditions.SetConditions(pl, page, 0);
                 }
             }
         }
@@ -291,7 +291,7 @@ namespace WinDashboard
                                             {
                                                 p.fValue = liveParameter.fValue;
                                                 UpdateControlsValue(liveParameter, pl, page, o);
-                                                c.SetConditions(pl, page, liveParameter.lNumber);
+                                                conditions.SetConditions(pl, page, liveParameter.lNumber);
                                             }
                                         }
                                     }

@@ -27,7 +27,7 @@ namespace WinDashboard
         public int LeftPanelWidth { get; set; }
 
         WinDashboard.SetControls.Helper o = new WinDashboard.SetControls.Helper();
-        WinDashboard.Dashboard.Conditions c = new WinDashboard.Dashboard.Conditions();
+        WinDashboard.Dashboard.Conditions conditions = new WinDashboard.Dashboard.Conditions();
         internal WinDashboard.Dashboard.Selection s;
 
         private CellStyle CustomStyle;
