@@ -249,26 +249,26 @@ namespace WinDashboard
                 // Both panels below are indexed directly, so FindActivePanel must return at least
                 // two entries. With fewer, the index throws, and the exception ends in the message
                 // box with nothing refreshed or reassigned.
-                List<UserControls.DBPanel> p = o.FindActivePanel();
+                List<UserControls.DBPanel> panels = o.FindActivePanel();
 
                 // With updateOnly, Update repaints only regions already invalidated. Refresh
                 // invalidates the whole panel, including children, and repaints it at once.
                 if (updateOnly) {
-                    p[0].Update();
-                    p[1].Update();
+                    panels[0].Update();
+                    panels[1].Update();
                 } else {
-                    p[0].Refresh();
-                    p[1].Refresh();
+                    panels[0].Refresh();
+                    panels[1].Refresh();
                 }
 
                 // Panels get a context menu only in edit mode. Setting it to null in view mode
                 // removes any menu left from editing.
                 if (Global.IsEditMode) {
-                    p[0].ContextMenuStrip = o.PanelContextMenuStrip();
-                    p[1].ContextMenuStrip = o.PanelContextMenuStrip();
+                    panels[0].ContextMenuStrip = o.PanelContextMenuStrip();
+                    panels[1].ContextMenuStrip = o.PanelContextMenuStrip();
                 } else {
-                    p[0].ContextMenuStrip = null;
-                    p[1].ContextMenuStrip = null;
+                    panels[0].ContextMenuStrip = null;
+                    panels[1].ContextMenuStrip = null;
                 }
             }
             catch (Exception err) {
