@@ -360,7 +360,7 @@ namespace WinDashboard
         /// </summary>
         private void ShowBeforeOpenFile(bool bIsOldFile, string fileName)
         {
-            FrmBeforeOpenFile dlg = new FrmBeforeOpenFile { isOldFile = bIsOldFile, filName = fileName };
+            FrmBeforeOpenFile dlg = new FrmBeforeOpenFile { isOldFile = bIsOldFile, fileName = fileName };
             dlg.ShowDialog(this);
 
             if (dlg.DialogResult == System.Windows.Forms.DialogResult.OK)

@@ -336,7 +336,7 @@ Partial Module modDashboard
 	Private Sub showBeforeOpenFile(bIsOldFile As Boolean)
 		Dim frmBeforeOpen As New WinDashboard.PropertyForms.FrmBeforeOpenFile
 		frmBeforeOpen.isOldFile = bIsOldFile
-        frmBeforeOpen.filName = Dashboard.Global.CurrentFile
+        frmBeforeOpen.fileName = Dashboard.Global.CurrentFile
         frmBeforeOpen.ShowDialog(gfrmMain)
 		If frmBeforeOpen.DialogResult = DialogResult.OK Then
 			frmDash.OpenActions = frmBeforeOpen.ChooseAction

@@ -13,7 +13,7 @@ namespace WinDashboard.PropertyForms
     public partial class FrmBeforeOpenFile : Form
     {
         public bool isOldFile;
-        public string filName;
+        public string fileName;
         public OpenAction ChooseAction = OpenAction.Cancel;
 
         public FrmBeforeOpenFile()
@@ -23,7 +23,7 @@ namespace WinDashboard.PropertyForms
 
         private void FrmBeforeOpenFile_Load(object sender, EventArgs e)
         {
-            labelFile.Text = Path.GetFileName(filName ?? "");
+            labelFile.Text = Path.GetFileName(fileName ?? "");
             labelReason.Text = isOldFile ? "The file has no version record." : "The file was made for another software version.";
             radioOpen.Checked = true;
         }
