@@ -16,11 +16,11 @@ Partial Friend Class frmGraphOptions
         Dim sLeftString As String = ""
         Dim wIndex As Short
         Dim wPosition As Short
-        Dim sFilePath As String = "" 'FENNEVIK-381
+        Dim sFilePath As String = ""
         Dim wTimeSumFromOldFile As Double
         Dim sFileName As Object
         Dim dFirstTime, dTime As Double
-        Dim sOldFile As String = "" 'FENNEVIK-381
+        Dim sOldFile As String = ""
         Try
             ConvertOldRecFile = False
             sLine = sLanguage(537) & vbCrLf
@@ -33,8 +33,8 @@ Partial Friend Class frmGraphOptions
             sFilePath = sRecFile.sPath & sRecFile.sFileName
             ' The output name is the input name up to its first "." plus "_new.rec", e.g.
             ' "trace.crv" gives "trace_new.rec".
-            sRecFile.sFileName = LeftString(sRecFile.sFileName, InStr(1, sRecFile.sFileName, ".") - 1) & "_new.rec" 'FENNEVIK-300
-            'FENNEVIK-380 generate new file
+            sRecFile.sFileName = LeftString(sRecFile.sFileName, InStr(1, sRecFile.sFileName, ".") - 1) & "_new.rec"
+            'generate new file
             wFileHandle1 = FreeFile()
             FileOpen(wFileHandle1, sFilePath, OpenMode.Input, OpenAccess.Read)
             wFileHandle2 = FreeFile()
@@ -191,7 +191,7 @@ Partial Friend Class frmGraphOptions
 
                 ' The Finally block does not simply clear the flag, because other modal forms may
                 ' still be open.
-                bModalWindowActive = True 'FENNEVIK-330
+                bModalWindowActive = True
                 If .ShowDialog(gfrmMain) = DialogResult.OK Then
                     ' Colours are compared as OLE values, so picking the same colour again does
                     ' not count as a change.
@@ -205,7 +205,7 @@ Partial Friend Class frmGraphOptions
         Catch ex As System.Exception
             MessageBox.Show(ex.ToString)
         Finally
-            bModalWindowActive = isModalFormsOpened() 'FENNEVIK-330
+            bModalWindowActive = isModalFormsOpened()
         End Try
 
     End Sub
@@ -219,7 +219,7 @@ Partial Friend Class frmGraphOptions
             With Dialog
                 .Color = ColorFromOle(lCurvePrintColor(wIndex))
 
-                bModalWindowActive = True 'FENNEVIK-330
+                bModalWindowActive = True
                 If .ShowDialog(gfrmMain) = DialogResult.OK Then
                     ' Print colours never set bColorChanged, so changing only print colours is
                     ' reported as no change on close.
@@ -232,11 +232,10 @@ Partial Friend Class frmGraphOptions
         Catch ex As System.Exception
             MessageBox.Show(ex.ToString)
         Finally
-            bModalWindowActive = isModalFormsOpened() 'FENNEVIK-330
+            bModalWindowActive = isModalFormsOpened()
         End Try
     End Sub
 
-    'FENNEVIK-337
     Private Sub lvwRecords_ItemCheck(sender As Object, e As System.Windows.Forms.ItemCheckEventArgs) Handles lvwRecords.ItemCheck
         Dim wIndex As Short, counter As Short
         Dim tmpListViewItem As ListViewItem = lvwRecords.Items(e.Index)
@@ -296,7 +295,7 @@ Partial Friend Class frmGraphOptions
         End Try
     End Sub
 
-    'FENNEVIK-337 OnColumnClickHandler()
+    'OnColumnClickHandler()
     Private Sub lvwRecords_MouseDown(eventSender As Object, eventArgs As MouseEventArgs) Handles lvwRecords.MouseDown
         Try
             Dim lvstyle As FontStyle = FontStyle.Regular
@@ -362,7 +361,7 @@ Partial Friend Class frmGraphOptions
                 If eventSender.Checked Then
                     wIndex = optCrosshair.GetIndex(eventSender)
                     ' Option 1 selects the current-value crosshair.
-                    bGraphCrosshairCurrentValue = optCrosshair(1).Checked 'FENNEVIK-393
+                    bGraphCrosshairCurrentValue = optCrosshair(1).Checked
 
                 End If
             End If
@@ -373,7 +372,6 @@ Partial Friend Class frmGraphOptions
 
     Private Sub optCurvePaint_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
         Dim wIndex As Short
-        'ICO-287
 
         Try
             If eventSender.Checked Then
@@ -396,7 +394,6 @@ Partial Friend Class frmGraphOptions
 
     Private Sub optHintergrund_CheckedChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs)
         Dim wIndex As Short
-        'ICO-287
         Try
 
             If bFormIsLoaded Then
@@ -408,11 +405,11 @@ Partial Friend Class frmGraphOptions
                             ' colours to the defaults for the new background and marks the colours
                             ' as changed.
                             vHandOver(1) = False
-                            'FENNEVIK-401 Set fore and background colors
+                            'Set fore and background colors
                             cmdDefaultColor_Click(cmdDefaultColor, New EventArgs)
                         Else
                             vHandOver(1) = True
-                            'FENNEVIK-401 Set fore and background colors
+                            'Set fore and background colors
                             cmdDefaultColor_Click(cmdDefaultColor, New EventArgs)
                         End If
                         bColorChanged = True
@@ -449,7 +446,7 @@ Partial Friend Class frmGraphOptions
         Try
             ' The handler reacts only to a real tab change. This keeps repeated clicks from
             ' redoing the work below.
-            If tabGraphOptions.SelectedIndex <> wOldTabIndex Then 'FENNEVIK-406 seems graphic double paint workaround
+            If tabGraphOptions.SelectedIndex <> wOldTabIndex Then 'seems graphic double paint workaround
                 wOldTabIndex = tabGraphOptions.SelectedIndex
                 ' F1 help follows the keyword and navigator of the selected tab.
                 HelpProvider1.SetHelpKeyword(Me, HelpProvider1.GetHelpKeyword(tabGraphOptions.SelectedTab))
