@@ -29,7 +29,7 @@ Friend Class frmFindReplace
         Dim sBaseSection As String
         Dim bReplace As Boolean
         Dim i As Short
-        Dim tempText As String
+        Dim sSearchText As String
 
         sBaseSection = sSection
 
@@ -92,16 +92,16 @@ Friend Class frmFindReplace
         Next
 
         ' A selection in the editor takes priority over the last search text and also replaces it.
-        tempText = gfrmEcuTest.GetSelText()
+        sSearchText = gfrmEcuTest.GetSelText()
 
 
-        If tempText = "" Then
-            tempText = gfrmEcuTest.btnSearchText.Text
+        If sSearchText = "" Then
+            sSearchText = gfrmEcuTest.btnSearchText.Text
         Else
-            gfrmEcuTest.btnSearchText.Text = tempText
+            gfrmEcuTest.btnSearchText.Text = sSearchText
         End If
 
-        ComboAdd(cmbSearch, tempText)
+        ComboAdd(cmbSearch, sSearchText)
 
 
     End Sub
@@ -109,7 +109,7 @@ Friend Class frmFindReplace
 
     Private Sub ComboAdd(ByRef cmb As System.Windows.Forms.ComboBox, ByVal sEntry As String)
         Dim i As Short
-        Dim bFlag As Boolean
+        Dim bFound As Boolean
 
         ' Null characters are stripped before comparing, so an entry that differs only by them is
         ' not added twice.
@@ -117,16 +117,16 @@ Friend Class frmFindReplace
         ' An empty entry changes neither the list nor the Text.
         If sEntry <> "" Then
             With cmb
-                bFlag = False
+                bFound = False
                 For i = 0 To .Items.Count - 1
                     If cmb.Items.Item(i).ToString = sEntry Then
-                        bFlag = True
+                        bFound = True
                         Exit For
                     End If
                 Next
                 ' An existing entry keeps its position and is only selected. A new one becomes the
                 ' most recent.
-                If Not bFlag Then
+                If Not bFound Then
                     .Items.Insert(0, sEntry)
                 End If
                 .Text = sEntry
