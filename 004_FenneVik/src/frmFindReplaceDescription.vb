@@ -621,10 +621,10 @@ Friend Class frmFindReplaceDescription
     End Sub
 
     Private Sub frmFindReplaceDescription_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-		Dim bTmp As Boolean
+		Dim bSearchDown As Boolean
 		Dim i As Short
-        Dim pos As Integer
-		Dim obj As RadioButton
+        Dim lColChoice As Integer
+		Dim oOptDir As RadioButton
 
         ' The saved position is applied first, and FormInMonitor then moves the form back onto a
         ' monitor if needed.
@@ -634,13 +634,13 @@ Friend Class frmFindReplaceDescription
         Call FormInMonitor(Me)
 
 		i = 0
-		obj = Nothing
+		oOptDir = Nothing
 		' Binds _optDir_0, _optDir_1 and so on into optDir by name until one is missing, so
 		' optDir(0) is Up and optDir(1) is Down. optDir(1) is used below, so this must run first.
 		Do
-            obj = ReflectionInfo.GetControlByName("_optdir_" & CStr(i), Me)
-			If Not IsNothing(obj) Then
-				optDir.SetIndex(obj, i)
+            oOptDir = ReflectionInfo.GetControlByName("_optdir_" & CStr(i), Me)
+			If Not IsNothing(oOptDir) Then
+				optDir.SetIndex(oOptDir, i)
 				i = i + 1
 			Else
 				Exit Do
@@ -668,8 +668,8 @@ Friend Class frmFindReplaceDescription
             lCaseStr = StringComparison.OrdinalIgnoreCase
 		End If
         ' True is stored for Down. Searching Up restarts from row 0.
-        bTmp = GetRegistry(sSection, "SearchDir", True)
-        If bTmp Then
+        bSearchDown = GetRegistry(sSection, "SearchDir", True)
+        If bSearchDown Then
 			optDir(1).Checked = True
 		Else
 			optDir(0).Checked = True
@@ -677,10 +677,10 @@ Friend Class frmFindReplaceDescription
 		End If
         ' Stored column choice: 0 = English, 1 = German, anything else = Both. It must match the
         ' values written in FormClosed.
-        pos = GetRegistry(sSection, "ColName", 0)
-        If pos = 0 Then
+        lColChoice = GetRegistry(sSection, "ColName", 0)
+        If lColChoice = 0 Then
             _optCol_0.Checked = True
-        ElseIf pos = 1 Then
+        ElseIf lColChoice = 1 Then
             _optCol_1.Checked = True
         Else
             _optCol_2.Checked = True
