@@ -179,93 +179,93 @@ Friend Class frmGetDestSoftwareVersion
 
     Private Sub frmGetDestSoftwareVersion_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        Dim wCount1 As Short
-        Dim O_H As System.Windows.Forms.GroupBox
+        Dim wIndex As Short
+        Dim oFrame As System.Windows.Forms.GroupBox
 
-        Dim H_G As RadioButton
-        Dim G_R As RadioButton
+        Dim oOptHardType As RadioButton
+        Dim oOptHelenos As RadioButton
 
-        Dim G_S As RadioButton
-        Dim G_T As RadioButton
+        Dim oOptPriamos As RadioButton
+        Dim oOptPriamosBB As RadioButton
 
 
-        wCount1 = 0
+        wIndex = 0
 
         Do
 
             ' Each array is filled by scanning "_name_0", "_name_1", and so on, and the scan stops
             ' at the first missing number. A gap in the designer names cuts the array short.
-            O_H = ReflectionInfo.GetControlByName("_fraTarget_" & wCount1, Me)
+            oFrame = ReflectionInfo.GetControlByName("_fraTarget_" & wIndex, Me)
 
-            If Not IsNothing(O_H) Then
+            If Not IsNothing(oFrame) Then
 
-                Me.fraTarget.SetIndex(O_H, CType(wCount1, Short))
-                wCount1 = CType(wCount1 + 1, Short)
+                Me.fraTarget.SetIndex(oFrame, CType(wIndex, Short))
+                wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
             End If
 
         Loop
 
-        wCount1 = 0
+        wIndex = 0
 
         Do
 
-            H_G = ReflectionInfo.GetControlByName("_optHardType_" & wCount1, Me)
+            oOptHardType = ReflectionInfo.GetControlByName("_optHardType_" & wIndex, Me)
 
-            If Not IsNothing(H_G) Then
+            If Not IsNothing(oOptHardType) Then
 
-                Me.optHardType.SetIndex(H_G, CType(wCount1, Short))
+                Me.optHardType.SetIndex(oOptHardType, CType(wIndex, Short))
                 ' Only the hardware buttons get a handler. It is attached here, after indexing,
                 ' because the handler looks up its index in optHardType.
-                AddHandler H_G.CheckedChanged, AddressOf optHardType_CheckedChanged
-                wCount1 = CType(wCount1 + 1, Short)
+                AddHandler oOptHardType.CheckedChanged, AddressOf optHardType_CheckedChanged
+                wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
             End If
 
         Loop
 
-        wCount1 = 0
+        wIndex = 0
 
         Do
 
-            G_R = ReflectionInfo.GetControlByName("_optHelenos_" & wCount1, Me)
+            oOptHelenos = ReflectionInfo.GetControlByName("_optHelenos_" & wIndex, Me)
 
-            If Not IsNothing(G_R) Then
+            If Not IsNothing(oOptHelenos) Then
 
-                Me.optHelenos.SetIndex(G_R, CType(wCount1, Short))
-                wCount1 = CType(wCount1 + 1, Short)
+                Me.optHelenos.SetIndex(oOptHelenos, CType(wIndex, Short))
+                wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
             End If
 
         Loop
 
-        wCount1 = 0
+        wIndex = 0
         Do
 
-            G_S = ReflectionInfo.GetControlByName("_optPriamos_" & wCount1, Me)
+            oOptPriamos = ReflectionInfo.GetControlByName("_optPriamos_" & wIndex, Me)
 
-            If Not IsNothing(G_S) Then
+            If Not IsNothing(oOptPriamos) Then
 
-                Me.optPriamos.SetIndex(G_S, CType(wCount1, Short))
-                wCount1 = CType(wCount1 + 1, Short)
+                Me.optPriamos.SetIndex(oOptPriamos, CType(wIndex, Short))
+                wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
             End If
 
         Loop
 
-        wCount1 = 0
+        wIndex = 0
         Do
 
-            G_T = ReflectionInfo.GetControlByName("_optPriamosBB_" & wCount1, Me)
+            oOptPriamosBB = ReflectionInfo.GetControlByName("_optPriamosBB_" & wIndex, Me)
 
-            If Not IsNothing(G_T) Then
+            If Not IsNothing(oOptPriamosBB) Then
 
-                Me.optPriamosBB.SetIndex(G_T, CType(wCount1, Short))
-                wCount1 = CType(wCount1 + 1, Short)
+                Me.optPriamosBB.SetIndex(oOptPriamosBB, CType(wIndex, Short))
+                wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
             End If
