@@ -60,7 +60,7 @@ Partial Friend Class frmGraphOptions
 	End Sub
 	Private Sub cmdCurveParamLoad_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCurveParamLoad.Click
 		Dim sCrvFile As String = ""
-		Dim Dummy2 As New DummyForm
+		Dim oDummyForm As New DummyForm
 		Dim OpenDialog As New OpenFileDialog
 		With OpenDialog
 			.FileName = sFileDlg(5).sFileName
@@ -74,8 +74,8 @@ Partial Friend Class frmGraphOptions
 			.Title = sLanguage(9)
 			' SaveiniDialog runs on both the OK and cancel paths, paired with LoadiniDialog on the
 			' same DummyForm.
-			If .ShowDialog(LoadiniDialog(Dummy2, .Title)) = DialogResult.OK Then
-				SaveiniDialog(Dummy2)
+			If .ShowDialog(LoadiniDialog(oDummyForm, .Title)) = DialogResult.OK Then
+				SaveiniDialog(oDummyForm)
 				' The chosen file is stored in sFileDlg(5) before the graph form's LoadCurveParams
 				' is called.
 				sFileDlg(5).sPath = GetPath(.FileName)
@@ -90,14 +90,14 @@ Partial Friend Class frmGraphOptions
 				End Select
 				Me.Close()
 			Else
-				SaveiniDialog(Dummy2)
+				SaveiniDialog(oDummyForm)
 			End If
 		End With
 	End Sub
 	Private Sub cmdCurveParamSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdCurveParamSave.Click
 		Dim sCrvFile As String = ""
 		Dim SaveDialog As New SaveFileDialog
-		Dim Dummy3 As New DummyForm
+		Dim oDummyForm As New DummyForm
 		With SaveDialog
 			.FileName = sFileDlg(5).sFileName
 			.InitialDirectory = sFileDlg(5).sPath
@@ -107,10 +107,10 @@ Partial Friend Class frmGraphOptions
 			.CheckPathExists = True
 			.DefaultExt = "crv"
 			.Title = sLanguage(12)
-			If .ShowDialog(LoadiniDialog(Dummy3, .Title)) = DialogResult.OK Then
+			If .ShowDialog(LoadiniDialog(oDummyForm, .Title)) = DialogResult.OK Then
 				sFileDlg(5).sPath = GetPath(.FileName)
 				sFileDlg(5).sFileName = GetFilename(.FileName)
-				SaveiniDialog(Dummy3)
+				SaveiniDialog(oDummyForm)
 				Select Case wGlobalHandOver
 					Case 4
 						gfrmGraphT.SaveCurveParams()
@@ -119,7 +119,7 @@ Partial Friend Class frmGraphOptions
 				End Select
 				Me.Close()
 			Else
-				SaveiniDialog(Dummy3)
+				SaveiniDialog(oDummyForm)
 			End If
 		End With
 	End Sub
@@ -354,7 +354,7 @@ Partial Friend Class frmGraphOptions
 	End Sub
 	'Falls bSaveCurrentData: Beendet AutoSpeicherung des Kurvenbildes.
 	Private Function GetRecorderFileName() As Boolean
-		Dim Dummy1 As New DummyForm
+		Dim oDummyForm As New DummyForm
 		Dim SaveDialog As New SaveFileDialog
 		Try
 			' The result is False on cancel or on an exception. sRecFile changes only on OK.
@@ -379,15 +379,15 @@ Partial Friend Class frmGraphOptions
 				.CheckPathExists = True
 				.OverwritePrompt = False
 				.Title = sLanguage(41)
-				If .ShowDialog(LoadiniDialog(Dummy1, .Title)) = DialogResult.OK Then
-					SaveiniDialog(Dummy1)
+				If .ShowDialog(LoadiniDialog(oDummyForm, .Title)) = DialogResult.OK Then
+					SaveiniDialog(oDummyForm)
 					' The save button is enabled only while a save of current data is pending.
 					If bSaveCurrentData Then cmdSaveCurrentData.Enabled = True '15.04.03
 					sRecFile.sPath = GetPath(.FileName)
 					sRecFile.sFileName = GetFilename(.FileName)
 					GetRecorderFileName = True
 				Else
-					SaveiniDialog(Dummy1)
+					SaveiniDialog(oDummyForm)
 				End If
 			End With
 		Catch ex As Exception
@@ -399,7 +399,7 @@ Partial Friend Class frmGraphOptions
 	''' stays unchanged.
 	''' </summary>
 	Private Function GetCrvFileName(ByRef sCrvFile As String) As Boolean
-		Dim Dummy2 As New DummyForm
+		Dim oDummyForm As New DummyForm
 		Dim OpenDialog As New OpenFileDialog
 		Try
 			GetCrvFileName = False
@@ -413,12 +413,12 @@ Partial Friend Class frmGraphOptions
 				.ShowReadOnly = False
 				.DefaultExt = "crv"
 				.Title = sLanguage(41)
-				If .ShowDialog(LoadiniDialog(Dummy2, .Title)) = DialogResult.OK Then
-					SaveiniDialog(Dummy2)
+				If .ShowDialog(LoadiniDialog(oDummyForm, .Title)) = DialogResult.OK Then
+					SaveiniDialog(oDummyForm)
 					sCrvFile = .FileName
 					GetCrvFileName = True
 				Else
-					SaveiniDialog(Dummy2)
+					SaveiniDialog(oDummyForm)
 				End If
 			End With
 		Catch ex As Exception
