@@ -238,27 +238,27 @@ Partial Friend Class frmGraphOptions
 
     Private Sub lvwRecords_ItemCheck(sender As Object, e As System.Windows.Forms.ItemCheckEventArgs) Handles lvwRecords.ItemCheck
         Dim wIndex As Short, counter As Short
-        Dim tmpListViewItem As ListViewItem = lvwRecords.Items(e.Index)
+        Dim oItem As ListViewItem = lvwRecords.Items(e.Index)
         Try
             ' Checks made while the list is being filled are not validated.
             If bFormIsLoaded = True Then
                 If sRecorder.wRecSelect > 0 Then ' recorder filename is selected
                     ' Tag is a 1-based index into lRecNumber and bCurveSelect. Items without a
                     ' recorded parameter (value 0 or less) can never be checked.
-                    If sRecorder.sInfo(sRecorder.wRecSelect).lRecNumber(tmpListViewItem.Tag - 1) > 0 Then
+                    If sRecorder.sInfo(sRecorder.wRecSelect).lRecNumber(oItem.Tag - 1) > 0 Then
                         If bLoadFromDB Then
                             ' When loading from the database, only parameters listed in
                             ' Traceparams can be checked.
-                            If Traceparams.Contains(sRecorder.sInfo(sRecorder.wRecSelect).lRecNumber(tmpListViewItem.Tag - 1)) = False Then
+                            If Traceparams.Contains(sRecorder.sInfo(sRecorder.wRecSelect).lRecNumber(oItem.Tag - 1)) = False Then
                                 e.NewValue = CheckState.Unchecked
                                 Exit Sub
                             End If
                         End If
                         If wGlobalHandOver = 5 Then
                             ' In x-axis mode the curve chosen as x-axis cannot be unchecked.
-                            If lRecParamForCurveX = tmpListViewItem.Tag - 1 Then
+                            If lRecParamForCurveX = oItem.Tag - 1 Then
                                 e.NewValue = CheckState.Checked
-                                sRecorder.sInfo(sRecorder.wRecSelect).bCurveSelect(tmpListViewItem.Tag - 1) = True
+                                sRecorder.sInfo(sRecorder.wRecSelect).bCurveSelect(oItem.Tag - 1) = True
                                 Exit Sub
                             End If
                         End If
@@ -279,9 +279,9 @@ Partial Friend Class frmGraphOptions
                             MsgBox(Replace(sLanguage(1157), "xxx", 20), MsgBoxStyle.Exclamation, sLanguage(176))
                         Else
                             If e.NewValue = CheckState.Checked Then
-                                sRecorder.sInfo(sRecorder.wRecSelect).bCurveSelect(tmpListViewItem.Tag - 1) = True
+                                sRecorder.sInfo(sRecorder.wRecSelect).bCurveSelect(oItem.Tag - 1) = True
                             Else
-                                sRecorder.sInfo(sRecorder.wRecSelect).bCurveSelect(tmpListViewItem.Tag - 1) = False
+                                sRecorder.sInfo(sRecorder.wRecSelect).bCurveSelect(oItem.Tag - 1) = False
                             End If
                         End If
                     Else
@@ -304,7 +304,7 @@ Partial Friend Class frmGraphOptions
                 Dim info As ListViewHitTestInfo = lvwRecords.HitTest(eventArgs.Location)
                 If Not info Is Nothing AndAlso Not info.Item Is Nothing Then
                     Dim columnIndex As Integer = info.Item.SubItems.IndexOf(info.SubItem)
-                    Dim listitenindex As Integer = info.Item.Index
+                    Dim wItemIndex As Integer = info.Item.Index
                     If sRecorder.sInfo(sRecorder.wRecSelect).lRecNumber(info.Item.Tag - 1) > 0 Then
                         If bLoadFromDB Then
                             If Traceparams.Contains(sRecorder.sInfo(sRecorder.wRecSelect).lRecNumber(info.Item.Tag - 1)) = False Then
@@ -315,7 +315,7 @@ Partial Friend Class frmGraphOptions
                         ' mark is cleared from every item first, and subitems are added where they
                         ' are missing, so only one item carries it.
                         If columnIndex = 3 Then 'enable x-axis parameter: change checkmark, update column
-                            If lvwRecords.Items(listitenindex).Checked = True Then
+                            If lvwRecords.Items(wItemIndex).Checked = True Then
                                 For wIndex = 0 To (lvwRecords.Items.Count - 1)
                                     If lvwRecords.Items(wIndex).SubItems.Count > columnIndex Then
                                         lvwRecords.Items(wIndex).SubItems(columnIndex).Text = ""
@@ -323,26 +323,26 @@ Partial Friend Class frmGraphOptions
                                         lvwRecords.Items(wIndex).SubItems.Insert(columnIndex, New ListViewItem.ListViewSubItem(Nothing, ""))
                                     End If
                                 Next wIndex
-                                If lvwRecords.Items(listitenindex).SubItems.Count > columnIndex Then
+                                If lvwRecords.Items(wItemIndex).SubItems.Count > columnIndex Then
                                     ' Any mark other than "X" is a symbol drawn in Wingdings 2 at
                                     ' the desktop font size plus 6. Per-subitem styling must be
                                     ' enabled for that font to show.
                                     If sCheckMarkActiv <> "X" Then
-                                        lvwRecords.Items(listitenindex).UseItemStyleForSubItems = False
+                                        lvwRecords.Items(wItemIndex).UseItemStyleForSubItems = False
                                         lvstyle = GetFontStyle(sDesktopFont.bBold, sDesktopFont.bItalic, False, False)
-                                        lvwRecords.Items(listitenindex).SubItems(columnIndex).Font = New Font("Wingdings 2", sFont.wSize + 6, lvstyle, GraphicsUnit.Point, sFont.cCharset)
+                                        lvwRecords.Items(wItemIndex).SubItems(columnIndex).Font = New Font("Wingdings 2", sFont.wSize + 6, lvstyle, GraphicsUnit.Point, sFont.cCharset)
                                     End If
-                                    lvwRecords.Items(listitenindex).SubItems(3).Text = sCheckMarkActiv
+                                    lvwRecords.Items(wItemIndex).SubItems(3).Text = sCheckMarkActiv
                                 Else
                                     If sCheckMarkActiv <> "X" Then
-                                        lvwRecords.Items(listitenindex).UseItemStyleForSubItems = False
+                                        lvwRecords.Items(wItemIndex).UseItemStyleForSubItems = False
                                         lvstyle = GetFontStyle(sDesktopFont.bBold, sDesktopFont.bItalic, False, False)
-                                        lvwRecords.Items(listitenindex).SubItems.Insert(columnIndex, New ListViewItem.ListViewSubItem(Nothing, sCheckMarkActiv, lvwRecords.Items(listitenindex).ForeColor, lvwRecords.Items(listitenindex).BackColor, New Font("Wingdings 2", sFont.wSize + 6, lvstyle, GraphicsUnit.Point, sFont.cCharset)))
+                                        lvwRecords.Items(wItemIndex).SubItems.Insert(columnIndex, New ListViewItem.ListViewSubItem(Nothing, sCheckMarkActiv, lvwRecords.Items(wItemIndex).ForeColor, lvwRecords.Items(wItemIndex).BackColor, New Font("Wingdings 2", sFont.wSize + 6, lvstyle, GraphicsUnit.Point, sFont.cCharset)))
                                     Else
-                                        lvwRecords.Items(listitenindex).SubItems.Insert(columnIndex, New ListViewItem.ListViewSubItem(Nothing, sCheckMarkActiv))
+                                        lvwRecords.Items(wItemIndex).SubItems.Insert(columnIndex, New ListViewItem.ListViewSubItem(Nothing, sCheckMarkActiv))
                                     End If
                                 End If
-                                lRecParamForCurveX = lvwRecords.Items(listitenindex).Tag - 1
+                                lRecParamForCurveX = lvwRecords.Items(wItemIndex).Tag - 1
                             End If
                         End If
                     End If
