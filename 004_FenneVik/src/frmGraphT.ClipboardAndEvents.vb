@@ -398,18 +398,18 @@ Partial Friend Class frmGraphT
           ' One event entry can hold several names joined by sSeparator. Each name becomes its own
           ' check item, and duplicates are skipped below.
           wordList = Split(item, sSeparator, -1, CompareMethod.Binary)
-          For Intex As Integer = 0 To wordList.Count - 1
-            Dim TempEvent As String
-            Dim wItem As New C1.Win.TreeView.C1CheckListItem
-            TempEvent = wordList(Intex)
-            Dim res As Integer = TextWidth(TempEvent, DropDown.CreateGraphics, New Font(sDesktopFont.sName, sDesktopFont.wSize, GetFontStyle(sDesktopFont.bBold, sDesktopFont.bItalic, False, False),
+          For wEventIndex As Integer = 0 To wordList.Count - 1
+            Dim sEventName As String
+            Dim oCheckItem As New C1.Win.TreeView.C1CheckListItem
+            sEventName = wordList(wEventIndex)
+            Dim wTextWidth As Integer = TextWidth(sEventName, DropDown.CreateGraphics, New Font(sDesktopFont.sName, sDesktopFont.wSize, GetFontStyle(sDesktopFont.bBold, sDesktopFont.bItalic, False, False),
                                                                       GraphicsUnit.Point, sDesktopFont.cCharset))
 
-            If Max < res Then Max = res
-            wItem.Value = TempEvent
+            If Max < wTextWidth Then Max = wTextWidth
+            oCheckItem.Value = sEventName
             'Add only distinct List Items in lstCheckBox  
-            If chkList.Items.FirstOrDefault(Function(x) x.Value = TempEvent) Is Nothing Then
-              chkList.Items.Add(wItem)
+            If chkList.Items.FirstOrDefault(Function(x) x.Value = sEventName) Is Nothing Then
+              chkList.Items.Add(oCheckItem)
             End If
 
           Next
@@ -467,24 +467,24 @@ Partial Friend Class frmGraphT
       'uncheck/selected checkbox item is not matching with event text
       If item.Selected = False Then
 
-        For Intex As Integer = sTempEvent.Count - 1 To 0 Step -1
+        For wEventIndex As Integer = sTempEvent.Count - 1 To 0 Step -1
           'check events list contains seperator value or not
-          Dim Temp() As String = Split(sTempEvent(Intex).sEventParam, sSeparator, -1, CompareMethod.Binary)
+          Dim sNames() As String = Split(sTempEvent(wEventIndex).sEventParam, sSeparator, -1, CompareMethod.Binary)
           Dim Trigger As String = ""
 
           Dim MatchEvent As New EventInfo
           ' Now here check all events and match them with unchecked events from checkbox in my array
-          For Each strItem As String In Temp
-            If strItem = item.Value Then
+          For Each sName As String In sNames
+            If sName = item.Value Then
               'First check array contains single item and if array contains single item then remove array from list
-              If Temp.Count = 1 Then
+              If sNames.Count = 1 Then
                 ' The entry is blanked rather than removed, so sEventTime keeps its length and
                 ' order; picEvents_MouseMove skips entries whose text is empty.
-                sTempEvent(Intex) = New EventInfo
+                sTempEvent(wEventIndex) = New EventInfo
               Else
                 'if array contains more than 1 item and then find the current item in generated Eventstime list and with help of replace function it removes text from array and rest of the things are same in sEventTime
-                MatchEvent.fEventTime = sTempEvent(Intex).fEventTime
-                MatchEvent.sEventParam = sTempEvent(Intex).sEventParam.Replace(item.Value, "")
+                MatchEvent.fEventTime = sTempEvent(wEventIndex).fEventTime
+                MatchEvent.sEventParam = sTempEvent(wEventIndex).sEventParam.Replace(item.Value, "")
               End If
             End If
           Next
@@ -496,7 +496,7 @@ Partial Friend Class frmGraphT
             ' leaves "A;;C".
             MatchEvent.sEventParam = Regex.Replace(MatchEvent.sEventParam, "(" & sSeparator & ")+$", "")
             MatchEvent.sEventParam = Regex.Replace(MatchEvent.sEventParam, "^(" & sSeparator & ")+", "")
-            sTempEvent(Intex) = MatchEvent
+            sTempEvent(wEventIndex) = MatchEvent
           End If
 
         Next
