@@ -305,7 +305,7 @@ Partial Friend Class frmGraphT
 	Private Sub FlxParams_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles FlxParams.MouseDown
 
 		Dim flx As C1FlexGrid = DirectCast(sender, C1FlexGrid)
-		Dim ctSelectedRow As Integer = flx.HitTest(e.X, e.Y).Column
+		Dim nSelectedCol As Integer = flx.HitTest(e.X, e.Y).Column
 		Dim nSelectedRow As Integer = CInt(flx.HitTest(e.X, e.Y).Row)
 		Dim bSelectionCheck As Boolean
 
@@ -315,14 +315,14 @@ Partial Friend Class frmGraphT
 			Next
 		End If
 
-		If ctSelectedRow = 0 And (nSelectedRow > 0) Then
+		If nSelectedCol = 0 And (nSelectedRow > 0) Then
 			'Curvestifte anzeigen
 
 			'call Fälle
 			' 1. sichtbar + rechte Maustaste
 			' 2. unsichtbar + rechte Maustaste
 
-			If (e.Button = Windows.Forms.MouseButtons.Left) And (flx.GetCellImage(nSelectedRow, ctSelectedRow) IsNot Nothing) Then
+			If (e.Button = Windows.Forms.MouseButtons.Left) And (flx.GetCellImage(nSelectedRow, nSelectedCol) IsNot Nothing) Then
 				' The hover style is removed first so the dark cell background does not stay while
 				' the curve menu is open.
 				If FlxParams.Styles.Item("New") IsNot Nothing Then
@@ -332,24 +332,24 @@ Partial Friend Class frmGraphT
 				ContextMenuCurve.Show(FlxParams, CInt(flx.Cols.Item(1).Left), CInt(e.Y))
 			End If
 
-		ElseIf (ctSelectedRow > 0) And (nSelectedRow > 0) Then
+		ElseIf (nSelectedCol > 0) And (nSelectedRow > 0) Then
 			If e.Button = Windows.Forms.MouseButtons.Right Then
 				' Focus must come first, because the menu opens only while HighLight is Always,
 				' which GotFocus sets.
 				If Not flx.Focused Then flx.Focus()
 				SelectRows(flx, True)
-				For Each r1 As Row In flx.Rows.Selected
+				For Each r As Row In flx.Rows.Selected
 					' A right click inside the current selection keeps it. A click outside clears
 					' the selection and moves to the clicked row.
-					If r1.Index = flx.HitTest(e.X, e.Y).Row Then
+					If r.Index = flx.HitTest(e.X, e.Y).Row Then
 						flx.Row = flx.HitTest(e.X, e.Y).Row
 						bSelectionCheck = True
 					End If
 				Next
 
 				If bSelectionCheck = False Then
-					For Each r2 As Row In flx.Rows.Selected
-						r2.Selected = False
+					For Each r As Row In flx.Rows.Selected
+						r.Selected = False
 					Next
 					flx.Row = flx.HitTest(e.X, e.Y).Row
 				End If
@@ -366,8 +366,8 @@ Partial Friend Class frmGraphT
 
 			' Editing starts only where the cell's user data flags it or the whole column is
 			' editable.
-			If flx.GetUserData(nSelectedRow, ctSelectedRow) Or flx.Cols(ctSelectedRow).AllowEditing Then
-				flx.StartEditing(nSelectedRow, ctSelectedRow)
+			If flx.GetUserData(nSelectedRow, nSelectedCol) Or flx.Cols(nSelectedCol).AllowEditing Then
+				flx.StartEditing(nSelectedRow, nSelectedCol)
 			End If
 
 			' An empty ContextMenu replaces the editor's built-in text box menu.
@@ -436,8 +436,8 @@ Partial Friend Class frmGraphT
 				End If
 
 			Case Keys.Enter 'Enter
-				For Each r2 As Row In flx.Rows.Selected
-					r2.Selected = False
+				For Each r As Row In flx.Rows.Selected
+					r.Selected = False
 				Next
 				If Not bLoadFromDB Then
 					' Enter edits the cell when its user data marks it editable, and otherwise
@@ -511,7 +511,7 @@ Partial Friend Class frmGraphT
 	Private Sub FlxParams2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FlxParams2.MouseDown
 
 		Dim flx As C1FlexGrid = DirectCast(sender, C1FlexGrid)
-		Dim ctSelectedRow As Integer = flx.HitTest(e.X, e.Y).Column
+		Dim nSelectedCol As Integer = flx.HitTest(e.X, e.Y).Column
 		Dim nSelectedRow As Integer = CInt(flx.HitTest(e.X, e.Y).Row)
 		Dim bSelectionCheck As Boolean
 
@@ -524,16 +524,16 @@ Partial Friend Class frmGraphT
 		If e.Button = Windows.Forms.MouseButtons.Right Then
 			If Not flx.Focused Then flx.Focus()
 			SelectRows(flx, True)
-			For Each r1 As Row In flx.Rows.Selected
-				If r1.Index = flx.HitTest(e.X, e.Y).Row Then
+			For Each r As Row In flx.Rows.Selected
+				If r.Index = flx.HitTest(e.X, e.Y).Row Then
 					flx.Row = flx.HitTest(e.X, e.Y).Row
 					bSelectionCheck = True
 				End If
 			Next
 
 			If bSelectionCheck = False Then
-				For Each r2 As Row In flx.Rows.Selected
-					r2.Selected = False
+				For Each r As Row In flx.Rows.Selected
+					r.Selected = False
 				Next
 				flx.Row = flx.HitTest(e.X, e.Y).Row
 			End If
@@ -546,9 +546,9 @@ Partial Friend Class frmGraphT
 		End If
 
 		If (nSelectedRow > 0) And (e.Button = Windows.Forms.MouseButtons.Left) Then
-			If ctSelectedRow = 0 Then 'Curveindex
-				If flx.GetUserData(nSelectedRow, ctSelectedRow) Or flx.Cols(ctSelectedRow).AllowEditing Then
-					flx.StartEditing(nSelectedRow, ctSelectedRow)
+			If nSelectedCol = 0 Then 'Curveindex
+				If flx.GetUserData(nSelectedRow, nSelectedCol) Or flx.Cols(nSelectedCol).AllowEditing Then
+					flx.StartEditing(nSelectedRow, nSelectedCol)
 				End If
 				If flx.Editor IsNot Nothing Then flx.Editor.ContextMenu = New ContextMenu
 			Else
