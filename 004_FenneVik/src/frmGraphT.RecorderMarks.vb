@@ -24,7 +24,7 @@ Partial Friend Class frmGraphT
             If sGraphOptionsT.bDataBaseOrRec Then
                 Dim wNumOfGraphs As Integer
 
-                Dim dic As New Dictionary(Of String, Object)
+                Dim dicRecordInfo As New Dictionary(Of String, Object)
                 Dim dic2 As New Dictionary(Of String, Object)
                 CreateRecDBTableRecordParams(sFileDlg(3).sPath & sFileDlg(3).sFileName, sGraphOptionsT.wRecordIndex, sGraphOptionsT.sDB, True)
                 Using cmd As SQLiteCommand = sGraphOptionsT.sDB.CreateCommand()
@@ -35,15 +35,15 @@ Partial Friend Class frmGraphT
                     cmd.CommandText = "PRAGMA cache_size = -128000;"
                     cmd.ExecuteNonQuery()
                 End Using
-                dic.Add("@RecordingTime", GetInvariantTimeString(sGraphOptionsT.sRealDate))
-                dic.Add("@XAxis", 1)
-                dic.Add("@DisplayStart", 0)
-                dic.Add("@SoftwareVersion", sProperties.sSoftwareVersionName)
-                dic.Add("@System", sProperties.sSystemName)
-                dic.Add("@Comment", "")
-                dic.Add("@TotalTime", 0)
-                dic.Add("@ParFile", IO.Path.GetFileNameWithoutExtension(sOpenConfigFile))
-                InsertInTable(DatabaseTable.RecordInfo, dic, sGraphOptionsT.sDB)
+                dicRecordInfo.Add("@RecordingTime", GetInvariantTimeString(sGraphOptionsT.sRealDate))
+                dicRecordInfo.Add("@XAxis", 1)
+                dicRecordInfo.Add("@DisplayStart", 0)
+                dicRecordInfo.Add("@SoftwareVersion", sProperties.sSoftwareVersionName)
+                dicRecordInfo.Add("@System", sProperties.sSystemName)
+                dicRecordInfo.Add("@Comment", "")
+                dicRecordInfo.Add("@TotalTime", 0)
+                dicRecordInfo.Add("@ParFile", IO.Path.GetFileNameWithoutExtension(sOpenConfigFile))
+                InsertInTable(DatabaseTable.RecordInfo, dicRecordInfo, sGraphOptionsT.sDB)
                 wNumOfGraphs = 0
                 ' Curves with lNumber 0 are skipped here, in RecorderSaveData and in the file
                 ' header alike, so the parameter rows, the data columns and the stored values stay
@@ -52,8 +52,8 @@ Partial Friend Class frmGraphT
                     If sGraph(i).lNumber = 0 Then Continue For
                     With sParams(sGraph(i).lParIndex)
                         wNumOfGraphs += 1
-                        Dim sCommandString As New Dictionary(Of String, Object)
-                        With sCommandString
+                        Dim dicParam As New Dictionary(Of String, Object)
+                        With dicParam
                             .Add("@ParNumber", sParams(sGraph(i).lParIndex).lNumber)
                             .Add("@ParName", sParams(sGraph(i).lParIndex).sOriginalName)
                             .Add("@Unit", sParams(sGraph(i).lParIndex).sUnit)
@@ -65,7 +65,7 @@ Partial Friend Class frmGraphT
                             .Add("@Selected", 1)
                             .Add("@Visible", 1)
                         End With
-                        dic2 = sCommandString
+                        dic2 = dicParam
                         InsertInTable(DatabaseTable.RecordParams & sGraphOptionsT.wRecordIndex.ToString, dic2, sGraphOptionsT.sDB)
                     End With
                 Next
