@@ -96,10 +96,10 @@ Partial Friend Class frmGraphT
             oTableGraphic.RowSizingMode = TableSizingModeEnum.Auto
             wColWidth = 0
             oTableGraphic.Rows.Count = wRowHeight
-            Dim i2 As Integer
-            For i2 = 0 To oTableGraphic.Rows.Count - 1
-                oTableGraphic.Rows(i2).Style.WordWrap = False
-            Next i2
+            Dim wRow As Integer
+            For wRow = 0 To oTableGraphic.Rows.Count - 1
+                oTableGraphic.Rows(wRow).Style.WordWrap = False
+            Next wRow
             oTableGraphic.Style.TextAlignVert = AlignVertEnum.Bottom
             Dim wWertInteger As Integer = 0
             Dim wWertSingle As Double = 0
