@@ -274,14 +274,14 @@ Partial Friend Class frmGraphT
             Else
                 Dim g As Graphics
                 g = Me.CreateGraphics
-                Dim s1 As String
-                Dim s2 As String
-                s1 = sLanguage(166) + ": "
-                s2 = sFileDlg(3).sPath + sFileDlg(3).sFileName
+                Dim sLabel As String
+                Dim sPath As String
+                sLabel = sLanguage(166) + ": "
+                sPath = sFileDlg(3).sPath + sFileDlg(3).sFileName
                 ' The caption must fit in the form width minus 175 pixels. Only the path part is
                 ' shortened, to the space left after the label.
-                If Me.TextWidth(s1 + s2, g, Me.Font) > Me.Width - 175 Then s2 = Files.PathShorten(s2, Me.Width - 175 - Me.TextWidth(s1, g, Me.Font))
-                sCaption = s1 + s2
+                If Me.TextWidth(sLabel + sPath, g, Me.Font) > Me.Width - 175 Then sPath = Files.PathShorten(sPath, Me.Width - 175 - Me.TextWidth(sLabel, g, Me.Font))
+                sCaption = sLabel + sPath
                 g.Dispose()
             End If
         Else
