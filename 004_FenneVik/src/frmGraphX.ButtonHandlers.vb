@@ -196,7 +196,7 @@ Partial Friend Class frmGraphX
         Dim bGridX As Boolean = False
         Dim wDec As Short = 0
         Dim lDatamin As Double = 1
-        Dim i1 As Integer = 0
+        Dim lPos As Integer = 0
         Dim dMin As Double = 0
         Dim dMax As Double = 0
         Dim axisX As Axis = chCurveX.ChartArea.AxisX
@@ -248,28 +248,28 @@ Partial Friend Class frmGraphX
                 End With
 
                 shift = 0
-                For i1 = 0 To lAktSavePos - 1
+                For lPos = 0 To lAktSavePos - 1
                     ' X is scaled onto 250..2250 only to measure its change. For a range of
                     ' 0..100, an X of 50 gives 1250, so one unit is 1/2000 of the range.
-                    lY1 = (sSavePos(i1).Y(0) - sGraph(0).fGraphMin) / (sGraph(0).fGraphMax - sGraph(0).fGraphMin) * 2000 + 250
-                    lX1 = sSavePos(i1).Y(i)
-                    If sSavePos(i1).X = 0 Then value = sSavePos(i1).Y(0)
+                    lY1 = (sSavePos(lPos).Y(0) - sGraph(0).fGraphMin) / (sGraph(0).fGraphMax - sGraph(0).fGraphMin) * 2000 + 250
+                    lX1 = sSavePos(lPos).Y(i)
+                    If sSavePos(lPos).X = 0 Then value = sSavePos(lPos).Y(0)
                     ' And binds tighter than Or. A sample is drawn when the curve has started and
                     ' one of three things holds: X moved at least 1 scaled unit, Y moved at least
                     ' 1 raw unit, or X is 0. When lAktSavePos lies before lSavePosStart(i), every
                     ' sample up to it is taken without this thinning.
-                    If ((Math.Abs(lY(i) - lY1) >= 1) Or (Math.Abs(sGraph(i).fYOldPosPaint - lX1) >= 1) Or sSavePos(i1).X = 0) _
-                        And (lAktSavePos >= lSavePosStart(i) And i1 >= lSavePosStart(i)) _
-                        Or lAktSavePos < lSavePosStart(i) And (i1 >= lSavePosStart(i) Or i1 <= lAktSavePos) Then
+                    If ((Math.Abs(lY(i) - lY1) >= 1) Or (Math.Abs(sGraph(i).fYOldPosPaint - lX1) >= 1) Or sSavePos(lPos).X = 0) _
+                        And (lAktSavePos >= lSavePosStart(i) And lPos >= lSavePosStart(i)) _
+                        Or lAktSavePos < lSavePosStart(i) And (lPos >= lSavePosStart(i) Or lPos <= lAktSavePos) Then
                         If bPicZoomActive Then
                             ' While zoomed, only samples inside both the X and the Y zoom window
                             ' are kept.
-                            If sSavePos(i1).Y(i) >= sGraph(i).fZoomMin And sSavePos(i1).Y(i) <= sGraph(i).fZoomMax _
-                                And sSavePos(i1).Y(0) >= fZoomXStart And sSavePos(i1).Y(0) <= fZoomXEnd Then
-                                If sSavePos(i1).X = 0 Then
+                            If sSavePos(lPos).Y(i) >= sGraph(i).fZoomMin And sSavePos(lPos).Y(i) <= sGraph(i).fZoomMax _
+                                And sSavePos(lPos).Y(0) >= fZoomXStart And sSavePos(lPos).Y(0) <= fZoomXEnd Then
+                                If sSavePos(lPos).X = 0 Then
                                     curve.X(shift) = chCurveX.ChartGroups(0).ChartData.Hole
                                 Else
-                                    curve.X(shift) = sSavePos(i1).Y(0)
+                                    curve.X(shift) = sSavePos(lPos).Y(0)
                                 End If
                                 ' zoomGrafN is still empty while the first curve is filled, so
                                 ' that curve keeps raw values and sets the scale for the later
@@ -278,22 +278,22 @@ Partial Friend Class frmGraphX
                                     ' Maps this curve's range onto the first plotted curve's
                                     ' range, so all curves share its Y axis. A range of 0..10
                                     ' mapped onto 0..100 turns 5 into 50.
-                                    curve.Y(shift) = (sSavePos(i1).Y(i) - sGraph(i).fGraphMin) * (sGraph(zoomGrafN(0)).fGraphMax - sGraph(zoomGrafN(0)).fGraphMin) / (sGraph(i).fGraphMax - sGraph(i).fGraphMin) + sGraph(zoomGrafN(0)).fGraphMin
+                                    curve.Y(shift) = (sSavePos(lPos).Y(i) - sGraph(i).fGraphMin) * (sGraph(zoomGrafN(0)).fGraphMax - sGraph(zoomGrafN(0)).fGraphMin) / (sGraph(i).fGraphMax - sGraph(i).fGraphMin) + sGraph(zoomGrafN(0)).fGraphMin
                                 Else
-                                    curve.Y(shift) = sSavePos(i1).Y(i)
+                                    curve.Y(shift) = sSavePos(lPos).Y(i)
                                 End If
                                 shift += 1
                             End If
                         Else
-                            If sSavePos(i1).X = 0 Then
+                            If sSavePos(lPos).X = 0 Then
                                 curve.X(shift) = chCurveX.ChartGroups(0).ChartData.Hole
                             Else
-                                curve.X(shift) = sSavePos(i1).Y(0)
+                                curve.X(shift) = sSavePos(lPos).Y(0)
                             End If
                             If zoomGrafN.Count <> 0 Then
-                                curve.Y(shift) = (sSavePos(i1).Y(i) - sGraph(i).fGraphMin) * (sGraph(zoomGrafN(0)).fGraphMax - sGraph(zoomGrafN(0)).fGraphMin) / (sGraph(i).fGraphMax - sGraph(i).fGraphMin) + sGraph(zoomGrafN(0)).fGraphMin
+                                curve.Y(shift) = (sSavePos(lPos).Y(i) - sGraph(i).fGraphMin) * (sGraph(zoomGrafN(0)).fGraphMax - sGraph(zoomGrafN(0)).fGraphMin) / (sGraph(i).fGraphMax - sGraph(i).fGraphMin) + sGraph(zoomGrafN(0)).fGraphMin
                             Else
-                                curve.Y(shift) = sSavePos(i1).Y(i)
+                                curve.Y(shift) = sSavePos(lPos).Y(i)
                             End If
                             shift += 1
                         End If
