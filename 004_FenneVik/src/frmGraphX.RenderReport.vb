@@ -422,7 +422,7 @@ Partial Friend Class frmGraphX
         oPrnDoc.Generate()
         If bCopyToClipboard Then
             Dim aImage As Image
-            Dim iss As MemoryStream
+            Dim oStream As MemoryStream
             My.Computer.Clipboard.Clear()
             Dim oExporter As New C1.C1Preview.Export.ImageExporter
             oExporter.ShowOptions = False
@@ -430,10 +430,10 @@ Partial Friend Class frmGraphX
             oExporter.ImageFormat = Imaging.ImageFormat.Jpeg
             oExporter.Document = oPrnDoc
             oExporter.Resolution = 500
-            iss = New MemoryStream()
-            oExporter.Export(iss)
-            iss.Seek(0, SeekOrigin.Begin)
-            aImage = Image.FromStream(iss)
+            oStream = New MemoryStream()
+            oExporter.Export(oStream)
+            oStream.Seek(0, SeekOrigin.Begin)
+            aImage = Image.FromStream(oStream)
             My.Computer.Clipboard.SetImage(aImage)
         End If
 
