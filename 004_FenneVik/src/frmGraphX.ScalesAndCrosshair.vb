@@ -8,7 +8,7 @@ Partial Friend Class frmGraphX
 
     Public Sub PaintYScala(ByVal gpicScalaY As Graphics)
 
-        Dim str As String = ""
+        Dim sText As String = ""
         Dim index As Short
         If bFormIsLoaded Then
             If Not bRecorderDataShow And Kommunikation.bOnline Then
@@ -20,29 +20,29 @@ Partial Friend Class frmGraphX
                         ' evaluated.
                         If .lNumber <> Nothing And (Not .bCurveBlank) Then
                             If Definitionen.bRecorderAnimation Then
-                                str = GetRecorderParamFormat(index, .fMaxValue)
+                                sText = GetRecorderParamFormat(index, .fMaxValue)
                             Else
-                                str = Params.GetParamFormat(sGraph(index).lParIndex, sGraph(index).fMaxValue, False)
+                                sText = Params.GetParamFormat(sGraph(index).lParIndex, sGraph(index).fMaxValue, False)
                             End If
                             Dim FontStart As Double = .wScalaMaxPos
                             ' Right-aligns the label: the text's left edge sits 2 pixels plus its
                             ' own width in from the right side of the scale box.
-                            Dim FontWidth As Double = picScalaY.ClientRectangle.Width - 2 - TextWidth(str, gpicScalaY)
+                            Dim FontWidth As Double = picScalaY.ClientRectangle.Width - 2 - TextWidth(sText, gpicScalaY)
                             Using br As New SolidBrush(ColorFromOle(sGraph(index).lColor))
-                            gpicScalaY.DrawString(str, Font, br, CSng(FontWidth), CSng(FontStart))
+                            gpicScalaY.DrawString(sText, Font, br, CSng(FontWidth), CSng(FontStart))
                             FontStart = .wScalaMinPos
                             If Definitionen.bRecorderAnimation Then
-                                str = GetRecorderParamFormat(index, .fMinValue)
+                                sText = GetRecorderParamFormat(index, .fMinValue)
                             Else
-                                str = Params.GetParamFormat(sGraph(index).lParIndex, sGraph(index).fMinValue, False)
+                                sText = Params.GetParamFormat(sGraph(index).lParIndex, sGraph(index).fMinValue, False)
                             End If
-                            gpicScalaY.DrawString(str, Font, br, CSng(FontWidth), CSng(FontStart))
+                            gpicScalaY.DrawString(sText, Font, br, CSng(FontWidth), CSng(FontStart))
                             End Using
 
                             If Definitionen.bRecorderAnimation Then
-                                str = GetRecorderParamFormat(index, .fMinValue)
+                                sText = GetRecorderParamFormat(index, .fMinValue)
                             Else
-                                str = Params.GetParamFormat(sGraph(index).lParIndex, sGraph(index).fMinValue, False)
+                                sText = Params.GetParamFormat(sGraph(index).lParIndex, sGraph(index).fMinValue, False)
                             End If
                             ' Clears the cursor reading for each drawn curve. It is refilled below
                             ' only while the cursor section runs for the active view.
@@ -73,13 +73,13 @@ Partial Friend Class frmGraphX
                                 .fMessValue = Value
                             End If
                             If Not bRecorderDataShow Then
-                                str = Params.GetParamFormat(.lParIndex, Value, False)
+                                sText = Params.GetParamFormat(.lParIndex, Value, False)
                             Else
-                                str = GetRecorderParamFormat(index, Value)
+                                sText = GetRecorderParamFormat(index, Value)
                             End If
                             ' Row 0 is the fixed header, so curve n is shown in row n + 1. Column
                             ' 7 is "Value_Y", the cursor reading.
-                            FlxParams(index + 1, 7) = str
+                            FlxParams(index + 1, 7) = sText
                         End If
                     End With
                     Dim wMaxGraph_1 As Short = wMaxGraph - 1
@@ -97,11 +97,11 @@ Partial Friend Class frmGraphX
                                     .fMessValue = Value
                                 End If
                                 If Not bRecorderDataShow Then
-                                    str = Params.GetParamFormat(.lParIndex, Value, False)
+                                    sText = Params.GetParamFormat(.lParIndex, Value, False)
                                 Else
-                                    str = GetRecorderParamFormat(index, Value)
+                                    sText = GetRecorderParamFormat(index, Value)
                                 End If
-                                FlxParams(index + 1, 7) = str
+                                FlxParams(index + 1, 7) = sText
                             Else
                                 ' Blanked or unused curves get an empty reading so that no stale
                                 ' value from an earlier mouse position remains.
@@ -124,11 +124,11 @@ Partial Friend Class frmGraphX
                                 .fMessValue = Value
                             End If
                             If Not bRecorderDataShow Then
-                                str = Params.GetParamFormat(.lParIndex, Value, False)
+                                sText = Params.GetParamFormat(.lParIndex, Value, False)
                             Else
-                                str = GetRecorderParamFormat(index, Value)
+                                sText = GetRecorderParamFormat(index, Value)
                             End If
-                            FlxParams(index + 1, 7) = str
+                            FlxParams(index + 1, 7) = sText
                         End If
                     End With
 
@@ -145,11 +145,11 @@ Partial Friend Class frmGraphX
                                     .fMessValue = Value
                                 End If
                                 If Not bRecorderDataShow Then
-                                    str = Params.GetParamFormat(.lParIndex, Value, False)
+                                    sText = Params.GetParamFormat(.lParIndex, Value, False)
                                 Else
-                                    str = GetRecorderParamFormat(index, Value)
+                                    sText = GetRecorderParamFormat(index, Value)
                                 End If
-                                FlxParams(index + 1, 7) = str
+                                FlxParams(index + 1, 7) = sText
                             Else
                                 FlxParams(index + 1, 7) = ""
                             End If
