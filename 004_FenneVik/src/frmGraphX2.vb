@@ -270,7 +270,7 @@ Partial Friend Class frmGraphX
 		Dim dropPoint As Point
 		Dim index As Integer
 		Dim id As Integer
-		Dim temp As String
+		Dim sText As String
 		Dim LineBuf() As String
 		Dim iLast As Integer
 
@@ -285,12 +285,12 @@ Partial Friend Class frmGraphX
 			index = 1
 		End If
 
-		temp = e.Data.GetData(DataFormats.Text, True)
+		sText = e.Data.GetData(DataFormats.Text, True)
 		If bRecorderDataShow And flx.Name = "FlxParams" Then
 			Exit Sub
 		End If
 
-		LineBuf = Split(temp, vbCrLf)
+		LineBuf = Split(sText, vbCrLf)
 		iLast = 0
 		For id = index To wMaxGraph
 			If iLast > LineBuf.GetUpperBound(0) Then
@@ -341,17 +341,17 @@ Partial Friend Class frmGraphX
 
 	Private Sub FlxParams_SetupEditor(ByVal sender As System.Object, ByVal e As RowColEventArgs) Handles FlxParams.SetupEditor, FlxParams2.SetupEditor
 		Dim flx As C1FlexGrid
-		Dim textbox1 As TextBox
+		Dim oTextBox As TextBox
 		Dim myControl As Control
 
 		flx = CType(sender, C1FlexGrid)
 		myControl = flx.Editor
 
-		textbox1 = CType(myControl, TextBox)
+		oTextBox = CType(myControl, TextBox)
 
 		' An empty menu replaces the text box's default edit menu.
-		textbox1.ContextMenu = New System.Windows.Forms.ContextMenu
-		textbox1.ForeColor = Color.Black
+		oTextBox.ContextMenu = New System.Windows.Forms.ContextMenu
+		oTextBox.ForeColor = Color.Black
 	End Sub
 
 #End Region
