@@ -191,14 +191,14 @@ Friend Class frmHPCV_Config
   Private Sub UpdateValues()
     ' Static keeps the position between ticks, so each tick refreshes one row in turn: with
     ' lUsedRows = 3 the rows go 1, 2, 3, 1, ...
-    Static jk As Integer
+    Static iRow As Integer
     With flxGrd
-      If jk >= lUsedRows Then
-        jk = 1
+      If iRow >= lUsedRows Then
+        iRow = 1
       Else
-        jk = jk + 1
+        iRow = iRow + 1
       End If
-      ShowMeasurmentValue(jk)
+      ShowMeasurmentValue(iRow)
     End With
   End Sub
 
