@@ -134,8 +134,8 @@ Friend Class frmHandProg
 		fGlobalHandOver1 = 0
 		Call ShowModalWindow(My.Forms.frmSetLevelID)
 		
-		' tmp starts as failure; only 0 counts as success.
-		Dim tmp As Short = 1
+		' wResult starts as failure; only 0 counts as success.
+		Dim wResult As Short = 1
 		If wGlobalReturnValue = 1 Then
 			Cursor.Current = Cursors.WaitCursor
 			
@@ -145,14 +145,14 @@ Friend Class frmHandProg
 				If CommInitializeEEPROM() = 0 Then
 					If CommSendNORROLIXSerialNoDate(sHPVersion.lSerialNumber, sHPVersion.lSerialDateYearMonth) = 0 Then
 						If CommSendHandprogrammerConfig() = 0 Then
-							tmp = CommSaveECUPage()
+							wResult = CommSaveECUPage()
 						End If
 					End If
 				End If
 			Else
-				If HP_SendLevelID() Then tmp = 0
+				If HP_SendLevelID() Then wResult = 0
 			End If
-			If tmp = 0 Then
+			If wResult = 0 Then
 				NORROLIXMsgBox(sLanguage(495), 48, sLanguage(22), -1)
 			Else
 				NORROLIXMsgBox(sLanguage(496), 48, sLanguage(22), -1)
