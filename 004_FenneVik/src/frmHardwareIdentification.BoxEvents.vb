@@ -9,9 +9,9 @@ Partial Friend Class frmHardwareIdentification
 	Inherits System.Windows.Forms.Form
 	
 	Private Sub txtSerialNumber_Leave(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles txtSerialNumber.Leave
-		Dim EventSender_Renamed As TextBox = txtSerialNumber
+		Dim oTxtSerial As TextBox = txtSerialNumber
 		' The serial must lie in 0 to 65535. Otherwise strLastValue is restored.
-		If Not CheckValue(EventSender_Renamed, 0, 65535) Then
+		If Not CheckValue(oTxtSerial, 0, 65535) Then
 			txtSerialNumber.Text = strLastValue
 		End If
 	End Sub
@@ -36,37 +36,37 @@ Partial Friend Class frmHardwareIdentification
 				
 				KeyCode = 0
 				
-				Dim tmpStrArray As Object
-				tmpStrArray = Split(txtMacAddress(Index).Text, "-")
+				Dim vGroups As Object
+				vGroups = Split(txtMacAddress(Index).Text, "-")
 				
-				Dim tmpStr(5) As String
+				Dim sHexGroups(5) As String
 				
 				' Only exactly six dash-separated groups are normalized. Anything else leaves
 				' sMacAddress(Index) as it was, and the text is reset to it below.
-				If UBound(tmpStrArray) = 5 Then
+				If UBound(vGroups) = 5 Then
 					
 					' Wenn PROFIMA Adresse eingeben wurde
-					If Not ((tmpStrArray(0) = eNorrolixMacAdress1) And (tmpStrArray(1) = eNorrolixMacAdress2) And (tmpStrArray(2) = eNorrolixMacAdress3)) Then
+					If Not ((vGroups(0) = eNorrolixMacAdress1) And (vGroups(1) = eNorrolixMacAdress2) And (vGroups(2) = eNorrolixMacAdress3)) Then
 						' If the first three groups differ from the fixed prefix constants, they
 						' are replaced and the status label reports it, so only the last three
 						' groups come from the input.
-						tmpStrArray(0) = eNorrolixMacAdress1
-						tmpStrArray(1) = eNorrolixMacAdress2
-						tmpStrArray(2) = eNorrolixMacAdress3
+						vGroups(0) = eNorrolixMacAdress1
+						vGroups(1) = eNorrolixMacAdress2
+						vGroups(2) = eNorrolixMacAdress3
 						lblStatus.Text = Replace(sLanguage(1249), "xxx", "34-9D-90")
 					End If
 					
 					' Val("&H" & group) reads each group as hex. "00" pads it, and only the last
 					' two digits are kept: "a" gives "00A" then "0A", "1FF" gives "001FF" then
 					' "FF", and non-hex text gives "00".
-					tmpStr(0) = "00" & Hex(Val("&H" & tmpStrArray(0)))
-					tmpStr(1) = "00" & Hex(Val("&H" & tmpStrArray(1)))
-					tmpStr(2) = "00" & Hex(Val("&H" & tmpStrArray(2)))
-					tmpStr(3) = "00" & Hex(Val("&H" & tmpStrArray(3)))
-					tmpStr(4) = "00" & Hex(Val("&H" & tmpStrArray(4)))
-					tmpStr(5) = "00" & Hex(Val("&H" & tmpStrArray(5)))
+					sHexGroups(0) = "00" & Hex(Val("&H" & vGroups(0)))
+					sHexGroups(1) = "00" & Hex(Val("&H" & vGroups(1)))
+					sHexGroups(2) = "00" & Hex(Val("&H" & vGroups(2)))
+					sHexGroups(3) = "00" & Hex(Val("&H" & vGroups(3)))
+					sHexGroups(4) = "00" & Hex(Val("&H" & vGroups(4)))
+					sHexGroups(5) = "00" & Hex(Val("&H" & vGroups(5)))
 					
-					sMacAddress(Index) = UCase(tmpStr(0).Substring(tmpStr(0).Length - 2, 2) & "-" & tmpStr(1).Substring(tmpStr(1).Length - 2, 2) & "-" & tmpStr(2).Substring(tmpStr(2).Length - 2, 2) & "-" & tmpStr(3).Substring(tmpStr(3).Length - 2, 2) & "-" & tmpStr(4).Substring(tmpStr(4).Length - 2, 2) & "-" & tmpStr(5).Substring(tmpStr(5).Length - 2, 2))
+					sMacAddress(Index) = UCase(sHexGroups(0).Substring(sHexGroups(0).Length - 2, 2) & "-" & sHexGroups(1).Substring(sHexGroups(1).Length - 2, 2) & "-" & sHexGroups(2).Substring(sHexGroups(2).Length - 2, 2) & "-" & sHexGroups(3).Substring(sHexGroups(3).Length - 2, 2) & "-" & sHexGroups(4).Substring(sHexGroups(4).Length - 2, 2) & "-" & sHexGroups(5).Substring(sHexGroups(5).Length - 2, 2))
 					
 				End If
 				
@@ -290,49 +290,49 @@ Partial Friend Class frmHardwareIdentification
 	Private Sub txtBarcode_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtBarcode.KeyPress
 		
 		Dim KeyCode As Short = Asc(eventArgs.KeyChar)
-		Dim strtemp As String
-		Dim strtemp2 As String
+		Dim sPPSPart As String
+		Dim sBoardPart As String
 		
 		If KeyCode = System.Windows.Forms.Keys.Return Then ' Return wurde gedrückt
 			
 			KeyCode = 0
 			
-			strtemp = ""
-			strtemp2 = ""
+			sPPSPart = ""
+			sBoardPart = ""
 			
 			Select Case txtBarcode.Text.Length
 				
 				Case 21 ' Typ 3 des Barcode
 					
 					' Extrahierung der Produktabfolgenummer
-					strtemp = LeftString(txtBarcode.Text, 10) ' ganz links
+					sPPSPart = LeftString(txtBarcode.Text, 10) ' ganz links
 					' Extrahierung der Leiterkarteninformationen
-					strtemp2 = RightString(txtBarcode.Text, 10) ' ganz rechts
+					sBoardPart = RightString(txtBarcode.Text, 10) ' ganz rechts
 					
 					Dim tempDouble As Double
 					
 					' Both the first ten and the last ten characters must parse as numbers,
 					' otherwise the field is cleared. Offsets count from 0, so offset 10 is the
 					' version character between them.
-					If Double.TryParse(strtemp, tempDouble) And Double.TryParse(strtemp2, tempDouble) Then
+					If Double.TryParse(sPPSPart, tempDouble) And Double.TryParse(sBoardPart, tempDouble) Then
 						
 						' Die Extrahierung ist korrekt, falls nur Zahlen
 						
 						If Not txtLMBIdentNumber.Visible Then
 							' This only runs with the LMB field hidden. The first ten digits split
 							' 3/2/3/2, e.g. 3200012009 gives 320, 00, 120, 09.
-							txtPPS(0).Text = MidString(strtemp, 0, 3)
-							txtPPS(1).Text = MidString(strtemp, 3, 2)
-							txtPPS(2).Text = MidString(strtemp, 5, 3)
-							txtPPS(3).Text = MidString(strtemp, 8, 2)
+							txtPPS(0).Text = MidString(sPPSPart, 0, 3)
+							txtPPS(1).Text = MidString(sPPSPart, 3, 2)
+							txtPPS(2).Text = MidString(sPPSPart, 5, 3)
+							txtPPS(3).Text = MidString(sPPSPart, 8, 2)
 							txtPPS(4).Text = MidString(txtBarcode.Text, 10, 1)
 						End If
 						
-						txtBoard(0).Text = MidString(strtemp2, 0, 2)
-						txtBoard(1).Text = MidString(strtemp2, 2, 2)
+						txtBoard(0).Text = MidString(sBoardPart, 0, 2)
+						txtBoard(1).Text = MidString(sBoardPart, 2, 2)
 						' Offset 4 of the last ten is skipped, and offsets 5 to 9 get a leading
 						' "0" to make six digits.
-						txtBoard(2).Text = "0" & MidString(strtemp2, 5, 5)
+						txtBoard(2).Text = "0" & MidString(sBoardPart, 5, 5)
 						
 						PPSToLMBIdentNumber()
 						
@@ -345,29 +345,29 @@ Partial Friend Class frmHardwareIdentification
 				Case 14 ' Typ 1 des Barcode
 					
 					' Extrahierung der Produktabfolgenummer
-					strtemp = LeftString(txtBarcode.Text, 5) ' ganz links
+					sPPSPart = LeftString(txtBarcode.Text, 5) ' ganz links
 					' Extrahierung der Leiterkarteninformationen
-					strtemp2 = RightString(txtBarcode.Text, 8) ' ganz rechts
+					sBoardPart = RightString(txtBarcode.Text, 8) ' ganz rechts
 					
 					Dim tempDouble As Double
 					
 					' The first five and last eight characters must parse. Manufacturer and
 					' designation are fixed to 320 and 00.
-					If Double.TryParse(strtemp, tempDouble) And Double.TryParse(strtemp2, tempDouble) Then
+					If Double.TryParse(sPPSPart, tempDouble) And Double.TryParse(sBoardPart, tempDouble) Then
 						
 						' Die Extrahierung ist korrekt, falls nur Zahlen
 						
 						txtPPS(0).Text = "320"
 						txtPPS(1).Text = "00"
-						txtPPS(2).Text = MidString(strtemp, 0, 3)
-						txtPPS(3).Text = MidString(strtemp, 3, 2)
+						txtPPS(2).Text = MidString(sPPSPart, 0, 3)
+						txtPPS(3).Text = MidString(sPPSPart, 3, 2)
 						txtPPS(4).Text = MidString(txtBarcode.Text, 5, 1)
 						
-						txtBoard(0).Text = MidString(strtemp2, 0, 2)
-						txtBoard(1).Text = MidString(strtemp2, 2, 2)
+						txtBoard(0).Text = MidString(sBoardPart, 0, 2)
+						txtBoard(1).Text = MidString(sBoardPart, 2, 2)
 						' Offset 4 of the last eight is skipped, and three digits from offset 5
 						' are padded with "000" to six.
-						txtBoard(2).Text = "000" & MidString(strtemp2, 5, 3)
+						txtBoard(2).Text = "000" & MidString(sBoardPart, 5, 3)
 						
 					Else
 						
