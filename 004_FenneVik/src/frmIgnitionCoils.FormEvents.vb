@@ -31,16 +31,16 @@ Partial Friend Class frmIgnitionCoils
         Loop
 
         RangeIndex = 0
-        Dim textBox_1 As System.Windows.Forms.TextBox = Nothing
+        Dim oTxtRangeAngle As System.Windows.Forms.TextBox = Nothing
         Do
-            textBox_1 = ReflectionInfo.GetControlByName("_txtRangeAngleCorrY_" & RangeIndex, Me)
-            If Not IsNothing(textBox_1) Then
-                txtAngleCorrection.Add(textBox_1)
-                textBox_1.ContextMenu = New ContextMenu() 'блокируем стандартное меню
-                AddHandler textBox_1.Enter, AddressOf txt_Enter
-                AddHandler textBox_1.KeyPress, AddressOf txtCorr_KeyPress
-                AddHandler textBox_1.KeyDown, AddressOf txtCorr_KeyDown
-                AddHandler textBox_1.Leave, AddressOf txtCorr_Leave
+            oTxtRangeAngle = ReflectionInfo.GetControlByName("_txtRangeAngleCorrY_" & RangeIndex, Me)
+            If Not IsNothing(oTxtRangeAngle) Then
+                txtAngleCorrection.Add(oTxtRangeAngle)
+                oTxtRangeAngle.ContextMenu = New ContextMenu() 'блокируем стандартное меню
+                AddHandler oTxtRangeAngle.Enter, AddressOf txt_Enter
+                AddHandler oTxtRangeAngle.KeyPress, AddressOf txtCorr_KeyPress
+                AddHandler oTxtRangeAngle.KeyDown, AddressOf txtCorr_KeyDown
+                AddHandler oTxtRangeAngle.Leave, AddressOf txtCorr_Leave
                 RangeIndex += 1
             Else
                 Exit Do
@@ -48,16 +48,16 @@ Partial Friend Class frmIgnitionCoils
         Loop
 
         RangeIndex = 0
-        Dim textBox_2 As System.Windows.Forms.TextBox = Nothing
+        Dim oTxtCorrValue As System.Windows.Forms.TextBox = Nothing
         Do
-            textBox_2 = ReflectionInfo.GetControlByName("_txtCorrValue_" & RangeIndex, Me)
-            If Not IsNothing(textBox_2) Then
-                txtAngleCorrection.Add(textBox_2)
-                textBox_2.ContextMenu = New ContextMenu() 'блокируем стандартное меню
-                AddHandler textBox_2.Enter, AddressOf txt_Enter
-                AddHandler textBox_2.KeyPress, AddressOf txtCorr_KeyPress
-                AddHandler textBox_2.KeyDown, AddressOf txtCorr_KeyDown
-                AddHandler textBox_2.Leave, AddressOf txtCorr_Leave
+            oTxtCorrValue = ReflectionInfo.GetControlByName("_txtCorrValue_" & RangeIndex, Me)
+            If Not IsNothing(oTxtCorrValue) Then
+                txtAngleCorrection.Add(oTxtCorrValue)
+                oTxtCorrValue.ContextMenu = New ContextMenu() 'блокируем стандартное меню
+                AddHandler oTxtCorrValue.Enter, AddressOf txt_Enter
+                AddHandler oTxtCorrValue.KeyPress, AddressOf txtCorr_KeyPress
+                AddHandler oTxtCorrValue.KeyDown, AddressOf txtCorr_KeyDown
+                AddHandler oTxtCorrValue.Leave, AddressOf txtCorr_Leave
                 RangeIndex += 1
             Else
                 Exit Do
