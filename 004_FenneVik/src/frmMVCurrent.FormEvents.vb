@@ -414,7 +414,7 @@ Partial Friend Class frmMVCurrent
     Private Sub txtMin_KeyDown(ByVal eventSender As Object, ByVal eventArgs As KeyEventArgs)
         Dim KeyCode As System.Windows.Forms.Keys = eventArgs.KeyCode
         Dim Index As Short = txtMin.GetIndex(eventSender)
-        Dim dTemp As Double
+        Dim dMin As Double
 
         Select Case KeyCode
 
@@ -439,24 +439,24 @@ Partial Friend Class frmMVCurrent
                 Exit Sub
 
             Case System.Windows.Forms.Keys.Enter
-                dTemp = TextToDouble(txtMin(Index).Text)
+                dMin = TextToDouble(txtMin(Index).Text)
 
                 ' A new minimum is accepted only if it is strictly below the current maximum. It
                 ' is then raised to the parameter's lower limit if needed. Index 0 drives the X
                 ' axis, 1 the Y axis and 2 the second Y axis, matching the order in SaveIni.
-                If dTemp < sGraphOut.fGraphMax(Index) Then
-                    If dTemp < sGraph(Index).fParMin Then dTemp = sGraph(Index).fParMin
+                If dMin < sGraphOut.fGraphMax(Index) Then
+                    If dMin < sGraph(Index).fParMin Then dMin = sGraph(Index).fParMin
 
-                    If Not dTemp = sGraphOut.fGraphMin(Index) Then
-                        sGraphOut.fGraphMin(Index) = dTemp
+                    If Not dMin = sGraphOut.fGraphMin(Index) Then
+                        sGraphOut.fGraphMin(Index) = dMin
 
                         Select Case Index
                             Case 0
-                                chaGraph.ChartArea.AxisX.Min = dTemp
+                                chaGraph.ChartArea.AxisX.Min = dMin
                             Case 1
-                                chaGraph.ChartArea.AxisY.Min = dTemp
+                                chaGraph.ChartArea.AxisY.Min = dMin
                             Case 2
-                                chaGraph.ChartArea.AxisY2.Min = dTemp
+                                chaGraph.ChartArea.AxisY2.Min = dMin
                         End Select
 
 
@@ -610,7 +610,7 @@ Partial Friend Class frmMVCurrent
     ''' </summary>
     Private Sub txtMax_KeyDown(ByVal eventSender As Object, ByVal eventArgs As KeyEventArgs)
         Dim Index As Short = txtMax.GetIndex(eventSender)
-        Dim dTemp As Double
+        Dim dMax As Double
 
         Select Case eventArgs.KeyCode
             Case System.Windows.Forms.Keys.Up
@@ -620,18 +620,18 @@ Partial Friend Class frmMVCurrent
                 Index = If(Index = txtMax.Count - 1, CShort(0), CShort(Index + 1))
                 txtMax(Index).Focus()
             Case System.Windows.Forms.Keys.Enter
-                dTemp = TextToDouble(txtMax(Index).Text)
-                If dTemp > sGraphOut.fGraphMin(Index) Then
-                    If dTemp > sGraph(Index).fParMax Then dTemp = sGraph(Index).fParMax
-                    If Not dTemp = sGraphOut.fGraphMax(Index) Then
-                        sGraphOut.fGraphMax(Index) = dTemp
+                dMax = TextToDouble(txtMax(Index).Text)
+                If dMax > sGraphOut.fGraphMin(Index) Then
+                    If dMax > sGraph(Index).fParMax Then dMax = sGraph(Index).fParMax
+                    If Not dMax = sGraphOut.fGraphMax(Index) Then
+                        sGraphOut.fGraphMax(Index) = dMax
                         Select Case Index
                             Case 0
-                                chaGraph.ChartArea.AxisX.Max = dTemp
+                                chaGraph.ChartArea.AxisX.Max = dMax
                             Case 1
-                                chaGraph.ChartArea.AxisY.Max = dTemp
+                                chaGraph.ChartArea.AxisY.Max = dMax
                             Case 2
-                                chaGraph.ChartArea.AxisY2.Max = dTemp
+                                chaGraph.ChartArea.AxisY2.Max = dMax
                         End Select
                     End If
                 End If
