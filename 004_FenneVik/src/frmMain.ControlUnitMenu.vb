@@ -70,16 +70,16 @@ Partial Public Class frmMain
     Private Sub txtParaNummer_Enter(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles txtParaValue.Enter, txtParaName.Enter, txtParaNummer.Enter
         'Select all Text on enter
-        Dim sragument As New Func()
-        sragument.txt = CType(sender, TextBox)
+        Dim oSelectTarget As New Func()
+        oSelectTarget.txt = CType(sender, TextBox)
 
-        If sragument.txt.Equals(txtParaNummer) Then
+        If oSelectTarget.txt.Equals(txtParaNummer) Then
             ' MaxLength is the number of digits of the highest number. For example, a maximum of
             ' 3999 allows 4 characters, which also keeps CInt within range.
             txtParaNummer.MaxLength = lAktMaxNumber.ToString.Length
         End If
 
-        If sragument.txt.Equals(txtParaValue) Then
+        If oSelectTarget.txt.Equals(txtParaValue) Then
             If lSelectedNumber > 0 Then 'if lselectedNumber >0 the number is correct otherwise the MaxLength is breaking
                 txtParaValue.MaxLength = GetMaxLengthParameterValue(lSelectedNumber)
             End If
@@ -87,7 +87,7 @@ Partial Public Class frmMain
 
         ' SelectAll is posted with BeginInvoke so it runs only after the current focus change has
         ' finished, and is not undone by the click that gave the box focus.
-        Dim d = New System.Action(AddressOf sragument.SItem)
+        Dim d = New System.Action(AddressOf oSelectTarget.SItem)
         BeginInvoke(d)
     End Sub
 
