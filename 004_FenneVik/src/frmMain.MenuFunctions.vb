@@ -309,20 +309,20 @@ Partial Public Class frmMain
 
     ' Workaround which uses a neg. logic, since I want to see enabled stuff (not available)
     Private Sub ToolStripMenuItem_AvailableChanged(ByVal sender As Object, ByVal e As EventArgs)
-        Dim obj As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        Dim oMenuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
         ' Enabled mirrors Available, so an item that is made unavailable is also shown disabled.
-        obj.Enabled = IIf(obj.Available, True, False)
+        oMenuItem.Enabled = IIf(oMenuItem.Available, True, False)
     End Sub
 
     ' Workaround which uses a neg. logic, since I want to see enabled stuff (not available)
     Private Sub ToolStripMenuItem_EnabledChanged(ByVal sender As Object, ByVal e As EventArgs)
 
-        Dim obj As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
-        For Each _mnu As ToolStripItem In obj.DropDownItems
+        Dim oMenuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+        For Each _mnu As ToolStripItem In oMenuItem.DropDownItems
             If TypeOf (_mnu) Is ToolStripMenuItem Then
                 Dim mnu As ToolStripMenuItem = CType(_mnu, ToolStripMenuItem)
                 ' Passes the parent's Enabled state down to every nested item.
-                mnu.Enabled = obj.Enabled
+                mnu.Enabled = oMenuItem.Enabled
                 If mnu.HasDropDownItems Then
                     ToolStripMenuItem_EnabledChanged(_mnu, Nothing)
                 End If
