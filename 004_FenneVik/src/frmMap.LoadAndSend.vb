@@ -68,17 +68,17 @@ Partial Friend Class frmMap
     Loop
     ' -- Array laden
     i = 0
-    Dim txtbox1 As TextBox
+    Dim oTxtMax As TextBox
     Do
-      txtbox1 = CType(GetControlByName("_txtMax_" & i, Me), TextBox)
-      If IsNothing(txtbox1) Then Exit Do
-      txtMax.SetIndex(txtbox1, i)
+      oTxtMax = CType(GetControlByName("_txtMax_" & i, Me), TextBox)
+      If IsNothing(oTxtMax) Then Exit Do
+      txtMax.SetIndex(oTxtMax, i)
       ' -- Code repariert >> kein Abturz mehr
-      txtbox1.ContextMenu = New ContextMenu
-      AddHandler txtbox1.Enter, AddressOf txtMax_Enter
-      AddHandler txtbox1.KeyPress, AddressOf txtMax_KeyPress
-      AddHandler txtbox1.KeyDown, AddressOf txtMax_KeyDown
-      AddHandler txtbox1.Leave, AddressOf txtMax_Leave
+      oTxtMax.ContextMenu = New ContextMenu
+      AddHandler oTxtMax.Enter, AddressOf txtMax_Enter
+      AddHandler oTxtMax.KeyPress, AddressOf txtMax_KeyPress
+      AddHandler oTxtMax.KeyDown, AddressOf txtMax_KeyDown
+      AddHandler oTxtMax.Leave, AddressOf txtMax_Leave
       ' °Change ENDE
 
       i = i + 1
