@@ -59,13 +59,13 @@ Partial Friend Class frmMap
     ''' screen X axis. X and Y are ByVal, so overwriting them does not affect the caller.
     ''' </summary>
     Function XConvert3D(ByVal X As Single, ByVal Y As Single, ByVal z As Single) As Double
-        Dim XTemp As Double
-        ' XTemp keeps the original offset because X is overwritten before Y is computed from it.
+        Dim fXOffset As Double
+        ' fXOffset keeps the original offset because X is overwritten before Y is computed from it.
         ' Do not reorder these lines.
-        XTemp = X - Graph(0).g_min
+        fXOffset = X - Graph(0).g_min
         ' Example: at 90 degrees, cos is 0 and sin is 1. An offset (5, 3) becomes (-3, 5).
-        X = XTemp * System.Math.Cos(fRotateAngle * System.Math.PI / 180) - (Y - Graph(1).g_min) * System.Math.Sin(fRotateAngle * System.Math.PI / 180)
-        Y = XTemp * System.Math.Sin(fRotateAngle * System.Math.PI / 180) + (Y - Graph(1).g_min) * System.Math.Cos(fRotateAngle * System.Math.PI / 180)
+        X = fXOffset * System.Math.Cos(fRotateAngle * System.Math.PI / 180) - (Y - Graph(1).g_min) * System.Math.Sin(fRotateAngle * System.Math.PI / 180)
+        Y = fXOffset * System.Math.Sin(fRotateAngle * System.Math.PI / 180) + (Y - Graph(1).g_min) * System.Math.Cos(fRotateAngle * System.Math.PI / 180)
         z = z - Graph(2).g_min
         XConvert3D = fZeroX + fMapFactXX * X + fMapFactXY * Y + fMapFactXZ * z
     End Function
@@ -459,7 +459,7 @@ Partial Friend Class frmMap
     Private Sub frmMap_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim wTest As Short
         Dim wMap As Short
-        Dim iAskMyTemp As Integer
+        Dim iAnswer As Integer
 
         Try
             eventArgs.Cancel = False
@@ -482,10 +482,10 @@ Partial Friend Class frmMap
             ' if hidden.
             For wMap = 1 To wMaxMapCount
                 If fMapValue(wMap).bValuesChanged Then
-                    iAskMyTemp = NORROLIXMsgBox(sLanguage(wTest), MsgBoxStyle.YesNoCancel + MsgBoxStyle.Exclamation, sMsgBoxTitle, -1)
-                    If iAskMyTemp = MsgBoxResult.Yes Then
+                    iAnswer = NORROLIXMsgBox(sLanguage(wTest), MsgBoxStyle.YesNoCancel + MsgBoxStyle.Exclamation, sMsgBoxTitle, -1)
+                    If iAnswer = MsgBoxResult.Yes Then
                         SendAllData()
-                    ElseIf iAskMyTemp = MsgBoxResult.Cancel Then
+                    ElseIf iAnswer = MsgBoxResult.Cancel Then
                         If Not Me.Visible Then Me.Show()
                         eventArgs.Cancel = True
                         Exit Sub
