@@ -147,13 +147,13 @@ Friend Class frmMemory
 	End Sub
 	
 	Private Sub ResizeForm()
-		Dim wTemp As Short
+		Dim wListHeight As Short
 		
 		' With the designer sizes: 280 - 82 - 2*3 = 192, which is above the minimum of 2*82 = 164,
 		' so the panel goes to 198.
-		wTemp = CShort(Me.ClientSize.Height - Me.picMemory.Height - (2 * Me.lstMemory.Top))
+		wListHeight = CShort(Me.ClientSize.Height - Me.picMemory.Height - (2 * Me.lstMemory.Top))
 		
-		Me.lstMemory.Height = CInt(System.Math.Max(Me.picMemory.Height * 2, wTemp))
+		Me.lstMemory.Height = CInt(System.Math.Max(Me.picMemory.Height * 2, wListHeight))
 		Me.lstMemory.Width = Me.ClientSize.Width - (2 * Me.lstMemory.Left)
 		
 		Me.picMemory.Top = Me.lstMemory.Height + (2 * Me.lstMemory.Top)
