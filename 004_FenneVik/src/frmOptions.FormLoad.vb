@@ -708,7 +708,7 @@ Partial Friend Class frmOptions
         ' Convert.ToByte throws for a character above 255. The Catch then shows the exception and
         ' the key goes through unchanged.
         Dim KeyAscii As Short
-        Dim wTemp As Integer
+        Dim wLevel As Integer
 
         Try
             KeyAscii = Convert.ToByte(eventArgs.KeyChar)
@@ -716,15 +716,15 @@ Partial Friend Class frmOptions
             ' "7" give index 2; "0" gives index 0.
             If KeyAscii = System.Windows.Forms.Keys.Return Then
                 KeyAscii = 0
-                wTemp = CInt(TextToDouble((cmbLevel.Text)))
+                wLevel = CInt(TextToDouble((cmbLevel.Text)))
 
-                If (wTemp > GetMaxLevel(wDongleAccessMode)) Then
-                    wTemp = GetMaxLevel(wDongleAccessMode)
+                If (wLevel > GetMaxLevel(wDongleAccessMode)) Then
+                    wLevel = GetMaxLevel(wDongleAccessMode)
                 End If
 
-                If (wTemp < 1) Then wTemp = 1
+                If (wLevel < 1) Then wLevel = 1
 
-                cmbLevel.SelectedIndex = wTemp - 1
+                cmbLevel.SelectedIndex = wLevel - 1
             End If
 
             eventArgs.KeyChar = Convert.ToChar(KeyAscii)
