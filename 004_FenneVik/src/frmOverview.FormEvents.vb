@@ -585,7 +585,7 @@ Partial Friend Class frmOverview
     End Sub
 
     Private Sub InitOverviewWinPos()
-        Dim ret As Boolean
+        Dim bLoaded As Boolean
 
         ' With a config file open, the sensor, switch and setpoint frames are shown. Width may
         ' range from instrument 2 to instrument 4, that is three to five instruments. Height may
@@ -610,9 +610,9 @@ Partial Friend Class frmOverview
         ' the main window's width and placed one third of the way down its height. Example: main
         ' 1200x900 and form 600x300 give Left 300 and Top 200. Only the main window's size is
         ' used, not its Left and Top.
-        ret = IniLoadPos(Me, "Overview")
+        bLoaded = IniLoadPos(Me, "Overview")
 
-        If ret = False Then
+        If bLoaded = False Then
             Size = MinimumSize
             ' CInt rounds halves to even, so an odd difference such as 601 - 600 = 1 gives 0.5,
             ' which becomes 0.
