@@ -22,12 +22,12 @@ Friend Class frmFindReplaceDescription
 	''' </summary>
 	Private Const kComboMax As Short = 20
     Public lStartRow As Integer = 0
-	Dim lCaseStr As Integer
+	Dim lComparison As Integer
 	''' <summary>
 	''' Result code set by FindNextInColumns: 1 = no match in the cell, 2 = match in column index 5,
 	''' 3 = match in any other column. An empty cell or a hidden row leaves it unchanged.
 	''' </summary>
-	Dim finded As Integer = 1
+	Dim lFound As Integer = 1
     ''' <summary>
     ''' True until the first search in "Both" mode has run. That first search always starts in the
     ''' German column.
@@ -203,9 +203,9 @@ Friend Class frmFindReplaceDescription
 
     ''' <summary>
     ''' Tests one cell against the current options. On a visible match it finds or replaces
-    ''' (FindOrReplace 0 or 1) and reports the column through finded.
+    ''' (FindOrReplace 0 or 1) and reports the column through lFound.
     ''' </summary>
-    Private Sub FindNextInColumns(content As String, row As Integer, colName As Integer, ByRef finded As Integer,
+    Private Sub FindNextInColumns(content As String, row As Integer, colName As Integer, ByRef lFound As Integer,
                                   FindOrReplace As Integer)
         If content <> "" Then
             If chkFindWhole.Checked = False Then
@@ -224,16 +224,16 @@ Friend Class frmFindReplaceDescription
                             ' FindNext reads 2 as a German hit and 3 as an English hit. This
                             ' relies on the German column being at index 5.
                             If colName = 5 Then
-                                finded = 2
+                                lFound = 2
                             Else
-                                finded = 3
+                                lFound = 3
                             End If
 
                         Else
                             ' Row is not visible
                         End If
                     Else
-                        finded = 1
+                        lFound = 1
                     End If
                 Else
                     If content.ToString.IndexOf(cmbSearch.Text.TrimEnd, StringComparison.Ordinal) > -1 Then
@@ -248,16 +248,16 @@ Friend Class frmFindReplaceDescription
                             End If
 
                             If colName = 5 Then
-                                finded = 2
+                                lFound = 2
                             Else
-                                finded = 3
+                                lFound = 3
                             End If
 
                         Else
                             ' Row is not visible
                         End If
                     Else
-                        finded = 1
+                        lFound = 1
                     End If
                 End If
             Else
@@ -272,16 +272,16 @@ Friend Class frmFindReplaceDescription
                         End If
 
                         If colName = 5 Then
-                            finded = 2
+                            lFound = 2
                         Else
-                            finded = 3
+                            lFound = 3
                         End If
 
                     Else
                         ' Row is not visible
                     End If
                 Else
-                    finded = 1
+                    lFound = 1
                 End If
             End If
         End If
@@ -303,7 +303,7 @@ Friend Class frmFindReplaceDescription
         ' then 0.
         For row = 2 To c
             Dim content As Object = Nothing
-            finded = 1
+            lFound = 1
             If lStartRow >= 2 Then
                 NextIndex = ((lStartRow) + row - 2) Mod gfrmParamDescription.flxDescription.Rows.Count
             Else
@@ -313,9 +313,9 @@ Friend Class frmFindReplaceDescription
 
             If _optCol_1.Checked = True Then
                 content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index)
-                FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, finded,
+                FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, lFound,
                                   0)
-                If finded = 2 Then
+                If lFound = 2 Then
                     If lFindOrReplace = 0 Then
                         ' The scan starts at lStartRow itself. Stepping one past the hit keeps the
                         ' next Find from landing on the same row again.
@@ -327,9 +327,9 @@ Friend Class frmFindReplaceDescription
 
             If _optCol_0.Checked = True Then
                 content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index)
-                FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index, finded,
+                FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index, lFound,
                                   0)
-                If finded = 3 Then
+                If lFound = 3 Then
                     If lFindOrReplace = 0 Then
                         lStartRow = lStartRow + 1
                     End If
@@ -340,7 +340,7 @@ Friend Class frmFindReplaceDescription
             If _optCol_2.Checked = True Then
                 If bErstmal = True Then
                     content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index)
-                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, finded,
+                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, lFound,
                                       0)
                     bErstmal = False
                     lSearchcol = 5
@@ -350,27 +350,27 @@ Friend Class frmFindReplaceDescription
                 ' English on the same row, and only the English step moves on.
                 If lSearchcol = 5 Then
                     content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index)
-                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, finded,
+                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, lFound,
                                       0)
-                    If finded = 2 Then
+                    If lFound = 2 Then
                         lSearchcol = 6
                         Exit For
-                    ElseIf finded = 1 Then
+                    ElseIf lFound = 1 Then
                         lSearchcol = 6
                     End If
                 End If
 
                 If lSearchcol = 6 Then
                     content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index)
-                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index, finded,
+                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index, lFound,
                                       0)
-                    If finded = 3 Then
+                    If lFound = 3 Then
                         If lFindOrReplace = 0 Then
                             lStartRow = lStartRow + 1
                         End If
                         lSearchcol = 5
                         Exit For
-                    ElseIf finded = 1 Then
+                    ElseIf lFound = 1 Then
                         lSearchcol = 5
                     End If
                 End If
@@ -390,7 +390,7 @@ Friend Class frmFindReplaceDescription
 
         ' A find left lStartRow one past the hit, so it is stepped back to replace that row. The
         ' exception is a German hit in "Both" mode, which never advanced lStartRow.
-        If (lSearchcol = 6) And (finded = 2) And (_optCol_2.Checked = True) Then
+        If (lSearchcol = 6) And (lFound = 2) And (_optCol_2.Checked = True) Then
             lStartRow = lStartRow
         Else
             lStartRow = lStartRow - 1
@@ -408,9 +408,9 @@ Friend Class frmFindReplaceDescription
             If NextIndex > 1 Then
                 If _optCol_1.Checked = True Then
                     content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index)
-                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, finded,
+                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, lFound,
                                       1)
-                    If finded = 2 Then
+                    If lFound = 2 Then
                         lStartRow = lStartRow + 1
                         Exit For
                     End If
@@ -418,9 +418,9 @@ Friend Class frmFindReplaceDescription
 
                 If _optCol_0.Checked = True Then
                     content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index)
-                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index, finded,
+                    FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index, lFound,
                                       1)
-                    If finded = 3 Then
+                    If lFound = 3 Then
                         lStartRow = lStartRow + 1
                         Exit For
                     End If
@@ -430,7 +430,7 @@ Friend Class frmFindReplaceDescription
                     If bErstmal = True Then
                         content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index)
                         FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index,
-                                          finded,
+                                          lFound,
                                           1)
                         bErstmal = False
                         lSearchcol = 5
@@ -439,12 +439,12 @@ Friend Class frmFindReplaceDescription
                     If lSearchcol = 5 Then
                         content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index)
                         FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index,
-                                          finded,
+                                          lFound,
                                           1)
-                        If finded = 2 Then
+                        If lFound = 2 Then
                             lSearchcol = 6
                             Exit For
-                        ElseIf finded = 1 Then
+                        ElseIf lFound = 1 Then
                             lSearchcol = 6
                         End If
                     End If
@@ -452,15 +452,15 @@ Friend Class frmFindReplaceDescription
                     If lSearchcol = 6 Then
                         content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index)
                         FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index,
-                                          finded,
+                                          lFound,
                                           1)
-                        If finded = 3 Then
+                        If lFound = 3 Then
                             If lFindOrReplace = 0 Then
                                 lStartRow = lStartRow + 1
                             End If
                             lSearchcol = 5
                             Exit For
-                        ElseIf finded = 1 Then
+                        ElseIf lFound = 1 Then
                             lSearchcol = 5
                         End If
                     End If
@@ -513,7 +513,7 @@ Friend Class frmFindReplaceDescription
                 If Not content = "" Then
                     If chkFindWhole.Checked = False Then
                         If (lStartRow - row) Mod gfrmParamDescription.flxDescription.Rows.Count > 1 Then
-                            If content.ToString.IndexOf(cmbSearch.Text.TrimEnd, lCaseStr) > -1 Then
+                            If content.ToString.IndexOf(cmbSearch.Text.TrimEnd, lComparison) > -1 Then
                                 If gfrmParamDescription.flxDescription.Rows(NextIndex).IsVisible Then
                                     SelectReplaceText(CStr(content), NextIndex, colName)
                                     Exit For
@@ -607,11 +607,11 @@ Friend Class frmFindReplaceDescription
                 NextIndex = row Mod gfrmParamDescription.flxDescription.Rows.Count
 
                 content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index)
-                FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, finded,
+                FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("German").Index, lFound,
                                   1)
 
                 content = gfrmParamDescription.flxDescription.Item(NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index)
-                FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index, finded,
+                FindNextInColumns(content, NextIndex, gfrmParamDescription.flxDescription.Cols("English").Index, lFound,
                                   1)
             Next
         End If
@@ -663,9 +663,9 @@ Friend Class frmFindReplaceDescription
 		chkWrap.CheckState = GetRegistry(sSection, "Wrap", CheckState.Checked)
 		' Used only by the upward search in ReplaceNext.
 		If chkMatchCase.Checked Then
-			lCaseStr = StringComparison.InvariantCulture
+			lComparison = StringComparison.InvariantCulture
 		Else
-            lCaseStr = StringComparison.OrdinalIgnoreCase
+            lComparison = StringComparison.OrdinalIgnoreCase
 		End If
         ' True is stored for Down. Searching Up restarts from row 0.
         bSearchDown = GetRegistry(sSection, "SearchDir", True)
