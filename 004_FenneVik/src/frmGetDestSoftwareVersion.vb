@@ -199,7 +199,7 @@ Friend Class frmGetDestSoftwareVersion
 
             If Not IsNothing(oFrame) Then
 
-                Me.fraTarget.SetIndex(oFrame, CType(wIndex, Short))
+                Me.fraTarget.SetIndex(oFrame, wIndex)
                 wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
@@ -215,7 +215,7 @@ Friend Class frmGetDestSoftwareVersion
 
             If Not IsNothing(oOptHardType) Then
 
-                Me.optHardType.SetIndex(oOptHardType, CType(wIndex, Short))
+                Me.optHardType.SetIndex(oOptHardType, wIndex)
                 ' Only the hardware buttons get a handler. It is attached here, after indexing,
                 ' because the handler looks up its index in optHardType.
                 AddHandler oOptHardType.CheckedChanged, AddressOf optHardType_CheckedChanged
@@ -234,7 +234,7 @@ Friend Class frmGetDestSoftwareVersion
 
             If Not IsNothing(oOptHelenos) Then
 
-                Me.optHelenos.SetIndex(oOptHelenos, CType(wIndex, Short))
+                Me.optHelenos.SetIndex(oOptHelenos, wIndex)
                 wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
@@ -249,7 +249,7 @@ Friend Class frmGetDestSoftwareVersion
 
             If Not IsNothing(oOptPriamos) Then
 
-                Me.optPriamos.SetIndex(oOptPriamos, CType(wIndex, Short))
+                Me.optPriamos.SetIndex(oOptPriamos, wIndex)
                 wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
@@ -264,7 +264,7 @@ Friend Class frmGetDestSoftwareVersion
 
             If Not IsNothing(oOptPriamosBB) Then
 
-                Me.optPriamosBB.SetIndex(oOptPriamosBB, CType(wIndex, Short))
+                Me.optPriamosBB.SetIndex(oOptPriamosBB, wIndex)
                 wIndex = CType(wIndex + 1, Short)
             Else
                 Exit Do
