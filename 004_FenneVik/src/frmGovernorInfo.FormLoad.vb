@@ -80,14 +80,14 @@ Partial Friend Class frmGovernorInfo
                     ' Channels are numbered from 1. A maximum of 0 skips the loop and leaves the
                     ' count at 0.
                     For I = 1 To .wMaxAnalogIn
-                        If IsChannelType(CShort(I), eIoType.Analog_Fixed_Input, -1) Then wMaxAnalogInCount = wMaxAnalogInCount + 1
+                        If IsChannelType(I, eIoType.Analog_Fixed_Input, -1) Then wMaxAnalogInCount = wMaxAnalogInCount + 1
                     Next I
 
                     'temperatur inputs
                     wMaxTempInCount = 0
                     For I = 1 To .wMaxTempIn
                         If sProperties.bPortConfigurationVariable = True Then
-                            If IsChannelType(CShort(I), eIoType.Temperatur_Input, -1) Then wMaxTempInCount = wMaxTempInCount + 1
+                            If IsChannelType(I, eIoType.Temperatur_Input, -1) Then wMaxTempInCount = wMaxTempInCount + 1
                         Else 'Fix
                             ' In fixed port configuration the temperature inputs are numbered
                             ' after the analogue inputs, so the channel is offset by wMaxAnalogIn.
@@ -99,37 +99,37 @@ Partial Friend Class frmGovernorInfo
                     'PWM inputs
                     wMaxPWMInCount = 0
                     For I = 1 To .wMaxPWMIn
-                        If IsChannelType(CShort(I), eIoType.PWM_Input, -1) Then wMaxPWMInCount = wMaxPWMInCount + 1
+                        If IsChannelType(I, eIoType.PWM_Input, -1) Then wMaxPWMInCount = wMaxPWMInCount + 1
                     Next I
 
                     'Frequence inputs
                     wMaxFreqInCount = 0
                     For I = 1 To .wMaxFreqIn
-                        If IsChannelType(CShort(I), eIoType.Frequence_Input, -1) Then wMaxFreqInCount = wMaxFreqInCount + 1
+                        If IsChannelType(I, eIoType.Frequence_Input, -1) Then wMaxFreqInCount = wMaxFreqInCount + 1
                     Next I
 
                     'digital inputs
                     wMaxDigitalInCount = 0
                     For I = 1 To .wMaxDigitalIn
-                        If IsChannelType(CShort(I), eIoType.Digital_Input, -1) Then wMaxDigitalInCount = wMaxDigitalInCount + 1
+                        If IsChannelType(I, eIoType.Digital_Input, -1) Then wMaxDigitalInCount = wMaxDigitalInCount + 1
                     Next I
 
                     'analogue outputs
                     wMaxAnalogOutCount = 0
                     For I = 1 To .wMaxAnalogOut
-                        If IsChannelType(CShort(I), eIoType.Analog_Output, -1) Then wMaxAnalogOutCount = wMaxAnalogOutCount + 1
+                        If IsChannelType(I, eIoType.Analog_Output, -1) Then wMaxAnalogOutCount = wMaxAnalogOutCount + 1
                     Next I
 
                     'PMW outputs
                     wMaxPWMOutCount = 0
                     For I = 1 To .wMaxPWMOut
-                        If IsChannelType(CShort(I), eIoType.PWM_Output, -1) Then wMaxPWMOutCount = wMaxPWMOutCount + 1
+                        If IsChannelType(I, eIoType.PWM_Output, -1) Then wMaxPWMOutCount = wMaxPWMOutCount + 1
                     Next I
 
                     'digital outputs
                     wMaxDigitalOutCount = 0
                     For I = 1 To .wMaxDigitalOut
-                        If IsChannelType(CShort(I), eIoType.Digital_Output, -1) Then wMaxDigitalOutCount = wMaxDigitalOutCount + 1
+                        If IsChannelType(I, eIoType.Digital_Output, -1) Then wMaxDigitalOutCount = wMaxDigitalOutCount + 1
                     Next I
 
                     InitSevList()
