@@ -239,12 +239,12 @@ Partial Friend Class frmGraphX
             If Not picGraph.Focused Then
                 picGraph.Focus()
             End If
-            picGraph_MouseDown(picGraph, New System.Windows.Forms.MouseEventArgs(CType(e.Button, System.Windows.Forms.MouseButtons), CInt(e.Clicks), CInt(X), CInt(Y), e.Delta))
+            picGraph_MouseDown(picGraph, New System.Windows.Forms.MouseEventArgs(e.Button, e.Clicks, X, Y, e.Delta))
         Else
             If Not picZoom.Focused Then
                 picZoom.Focus()
             End If
-            picZoom_MouseDown(picZoom, New System.Windows.Forms.MouseEventArgs(CType(e.Button, System.Windows.Forms.MouseButtons), CInt(e.Clicks), CInt(X), CInt(Y), e.Delta))
+            picZoom_MouseDown(picZoom, New System.Windows.Forms.MouseEventArgs(e.Button, e.Clicks, X, Y, e.Delta))
         End If
     End Sub
     ''' <summary>
@@ -264,9 +264,9 @@ Partial Friend Class frmGraphX
             Y = e.Y - CInt(IIf((Not bPicZoomActive), 0, -5))
         End If
         If (Not bPicZoomActive) Then
-            picGraph_MouseMove(picGraph, New System.Windows.Forms.MouseEventArgs(CType(e.Button, System.Windows.Forms.MouseButtons), CInt(e.Clicks), CInt(X), CInt(Y), e.Delta))
+            picGraph_MouseMove(picGraph, New System.Windows.Forms.MouseEventArgs(e.Button, e.Clicks, X, Y, e.Delta))
         Else
-            picZoom_MouseMove(picZoom, New System.Windows.Forms.MouseEventArgs(CType(e.Button, System.Windows.Forms.MouseButtons), CInt(e.Clicks), CInt(X), CInt(Y), e.Delta))
+            picZoom_MouseMove(picZoom, New System.Windows.Forms.MouseEventArgs(e.Button, e.Clicks, X, Y, e.Delta))
         End If
     End Sub
 
@@ -287,9 +287,9 @@ Partial Friend Class frmGraphX
             Y = e.Y - CInt(IIf((Not bPicZoomActive), 0, -5))
         End If
         If (Not bPicZoomActive) Then
-            picGraph_MouseUp(picGraph, New System.Windows.Forms.MouseEventArgs(CType(e.Button, System.Windows.Forms.MouseButtons), CInt(e.Clicks), CInt(X), CInt(Y), e.Delta))
+            picGraph_MouseUp(picGraph, New System.Windows.Forms.MouseEventArgs(e.Button, e.Clicks, X, Y, e.Delta))
         Else
-            picZoom_MouseUp(picZoom, New System.Windows.Forms.MouseEventArgs(CType(e.Button, System.Windows.Forms.MouseButtons), CInt(e.Clicks), CInt(X), CInt(Y), e.Delta))
+            picZoom_MouseUp(picZoom, New System.Windows.Forms.MouseEventArgs(e.Button, e.Clicks, X, Y, e.Delta))
         End If
     End Sub
 
