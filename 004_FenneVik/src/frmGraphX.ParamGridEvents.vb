@@ -327,7 +327,7 @@ Partial Friend Class frmGraphX
         If sListBuffer <> "" Then
             ' And binds tighter than Or here. Paste is offered on FlxParams only outside recorder
             ' view, and on FlxParams2 whenever the paste buffer holds text.
-            If CType(sObj, C1FlexGrid).Name = "FlxParams" And bRecorderDataShow = False Or CType(sObj, C1FlexGrid).Name = "FlxParams2" Then
+            If sObj.Name = "FlxParams" And bRecorderDataShow = False Or sObj.Name = "FlxParams2" Then
                 Me.MenuItemPaste.Visible = True
                 Me.MenuItemPaste.Enabled = True
             End If
