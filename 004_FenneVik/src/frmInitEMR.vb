@@ -225,11 +225,11 @@ Partial Friend Class frmInitEMR
         ' Without full access nothing is written. With it, the held correction values go back to
         ' parameters 1950/1955 on hardware type 400 and to 1961/1962 on all other types.
         If sVersion.lHardwareTyp = 400 Then
-            Call SetValue(1950, CDbl(fMessValue), Me.Handle.ToInt32)
-            Call SetValue(1955, CDbl(fRefValue), Me.Handle.ToInt32)
+            Call SetValue(1950, fMessValue, Me.Handle.ToInt32)
+            Call SetValue(1955, fRefValue, Me.Handle.ToInt32)
         Else
-            Call SetValue(1961, CDbl(fMessValue), Me.Handle.ToInt32)
-            Call SetValue(1962, CDbl(fRefValue), Me.Handle.ToInt32)
+            Call SetValue(1961, fMessValue, Me.Handle.ToInt32)
+            Call SetValue(1962, fRefValue, Me.Handle.ToInt32)
         End If
         Me.Close()
     End Sub
