@@ -523,16 +523,16 @@ Partial Friend Class frmMVC
 		Const iTopPos As Integer = 5
 		
 		If bBankAorB Then
-			sText = Format(sValvesBankA(CShort(wCylinderIndex)).fDeliveryPeriod(0), sDegreeFormat) & "°"
+			sText = Format(sValvesBankA(wCylinderIndex).fDeliveryPeriod(0), sDegreeFormat) & "°"
 			' The period label sits iTopPos px below the top of the chart area and the begin label
 			' 20 px above its bottom, both centred on X.
 			ChrtGraph.DrawString(sText, Me.Font, Brushes.Black, X - TextWidth(sText, Me) / 2, ChrtBankA.ChartArea.Location.Y + iTopPos)
-			sText = Format(sValvesBankA(CShort(wCylinderIndex)).fDeliveryBegin(0), sDegreeFormat) & "°"
+			sText = Format(sValvesBankA(wCylinderIndex).fDeliveryBegin(0), sDegreeFormat) & "°"
 			ChrtGraph.DrawString(sText, Me.Font, Brushes.Black, X - TextWidth(sText, Me) / 2, ChrtBankA.ChartArea.Location.Y + ChrtBankA.ChartArea.Size.Height - 20)
 		Else
-			sText = Format(sValvesBankB(CShort(wCylinderIndex)).fDeliveryPeriod(0), sDegreeFormat) & "°"
+			sText = Format(sValvesBankB(wCylinderIndex).fDeliveryPeriod(0), sDegreeFormat) & "°"
 			ChrtGraph.DrawString(sText, Me.Font, Brushes.Black, X - TextWidth(sText, Me) / 2, ChrtBankB.ChartArea.Location.Y + iTopPos)
-			sText = Format(sValvesBankB(CShort(wCylinderIndex)).fDeliveryBegin(0), sDegreeFormat) & "°"
+			sText = Format(sValvesBankB(wCylinderIndex).fDeliveryBegin(0), sDegreeFormat) & "°"
 			ChrtGraph.DrawString(sText, Me.Font, Brushes.Black, X - TextWidth(sText, Me) / 2, ChrtBankB.ChartArea.Location.Y + ChrtBankB.ChartArea.Size.Height - 20)
 		End If
 		
