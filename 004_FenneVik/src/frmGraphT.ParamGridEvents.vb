@@ -541,7 +541,7 @@ Partial Friend Class frmGraphT
 			If flx.HighLight = HighLightEnum.Always Then
 				SelectRows(flx, True)
 				MakeContextMenuList(flx)
-				cmGrid.Show(flx, New System.Drawing.Point(CInt(e.X), CInt(e.Y)))
+				cmGrid.Show(flx, New System.Drawing.Point(e.X, e.Y))
 			End If
 		End If
 
