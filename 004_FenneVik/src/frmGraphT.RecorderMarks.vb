@@ -25,7 +25,6 @@ Partial Friend Class frmGraphT
                 Dim wNumOfGraphs As Integer
 
                 Dim dicRecordInfo As New Dictionary(Of String, Object)
-                Dim dic2 As New Dictionary(Of String, Object)
                 CreateRecDBTableRecordParams(sFileDlg(3).sPath & sFileDlg(3).sFileName, sGraphOptionsT.wRecordIndex, sGraphOptionsT.sDB, True)
                 Using cmd As SQLiteCommand = sGraphOptionsT.sDB.CreateCommand()
                     cmd.CommandText = "PRAGMA synchronous = OFF;"
@@ -65,8 +64,7 @@ Partial Friend Class frmGraphT
                             .Add("@Selected", 1)
                             .Add("@Visible", 1)
                         End With
-                        dic2 = dicParam
-                        InsertInTable(DatabaseTable.RecordParams & sGraphOptionsT.wRecordIndex.ToString, dic2, sGraphOptionsT.sDB)
+                        InsertInTable(DatabaseTable.RecordParams & sGraphOptionsT.wRecordIndex.ToString, dicParam, sGraphOptionsT.sDB)
                     End With
                 Next
                 CreateRecDBTableRecordData(sGraphOptionsT.wRecordIndex, wNumOfGraphs, sGraphOptionsT.sDB, 0)
