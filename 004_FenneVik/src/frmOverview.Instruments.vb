@@ -680,20 +680,20 @@ Partial Friend Class frmOverview
     End Sub
 
     Private Sub PaintZeiger(ByRef i As Short)
-        Dim iRes As Double
+        Dim fPercent As Double
         If sInstrument(i).lNumber > 0 Then
             ' Maps the value to a percentage of the range. For example, min 0, max 200 and value
             ' 50 give 25. Values outside the range give results below 0 or above 100. Equal min
             ' and max make the divisor zero, and Double division then yields infinity or NaN
             ' rather than throwing.
-            iRes = 100 * (sInstrument(i).fValue - sInstrument(i).fGraphMin) / (sInstrument(i).fGraphMax - sInstrument(i).fGraphMin)
-            gaugeOverview(i).C1RadialGauge1.Value = iRes
+            fPercent = 100 * (sInstrument(i).fValue - sInstrument(i).fGraphMin) / (sInstrument(i).fGraphMax - sInstrument(i).fGraphMin)
+            gaugeOverview(i).C1RadialGauge1.Value = fPercent
         End If
 
         ' Slot i+5 is drawn as the second pointer, "Pointer_2", on the same gauge i.
         If sInstrument(i + 5).lNumber > 0 Then
-            iRes = 100 * (sInstrument(i + 5).fValue - sInstrument(i + 5).fGraphMin) / (sInstrument(i + 5).fGraphMax - sInstrument(i + 5).fGraphMin)
-            gaugeOverview(i).C1RadialGauge1.MorePointers("Pointer_2").Value = iRes
+            fPercent = 100 * (sInstrument(i + 5).fValue - sInstrument(i + 5).fGraphMin) / (sInstrument(i + 5).fGraphMax - sInstrument(i + 5).fGraphMin)
+            gaugeOverview(i).C1RadialGauge1.MorePointers("Pointer_2").Value = fPercent
 
         End If
 
