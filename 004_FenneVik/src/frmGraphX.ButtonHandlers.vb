@@ -170,9 +170,9 @@ Partial Friend Class frmGraphX
         ' the print window opens.
         Kommunikation.CommChangeTimeOut(False)
 
-        Dim Ret As New System.Drawing.Printing.PrinterSettings()
+        Dim oPrinterSettings As New System.Drawing.Printing.PrinterSettings()
 
-        RenderReport(Ret, C1PrintDoc, False)
+        RenderReport(oPrinterSettings, C1PrintDoc, False)
 
         Kommunikation.CommChangeTimeOut(True)
 
