@@ -498,22 +498,22 @@ Partial Class frmGraphT
             'Zeitbasis
             fGridDelta = GetGridDelta(0, wTimeBase, 15)
             wGridXAnz = -1
-            Dim bd As Double
+            Dim fGridLine As Double
             ' wGridXAnz starts at -1, so the first line lands in fGridX(0). The line at wTimeBase
             ' itself is skipped because it is the right edge. Example: fGridDelta 2 and wTimeBase
-            ' 10 give bd 2, 4, 6, 8, so wGridXAnz ends at 3 and fGridX(0) = 2 * fGraphXmax / 10.
-            For bd = fGridDelta To wTimeBase Step fGridDelta
-                If bd <> wTimeBase Then
+            ' 10 give fGridLine 2, 4, 6, 8, so wGridXAnz ends at 3 and fGridX(0) = 2 * fGraphXmax / 10.
+            For fGridLine = fGridDelta To wTimeBase Step fGridDelta
+                If fGridLine <> wTimeBase Then
                     wGridXAnz = wGridXAnz + 1
-                    fGridX(wGridXAnz) = (bd * fGraphXmax) / wTimeBase
+                    fGridX(wGridXAnz) = (fGridLine * fGraphXmax) / wTimeBase
                 End If
-            Next bd
+            Next fGridLine
             ' Nine evenly spaced Y lines at 10 % to 90 % of fGraphYmax. For fGraphYmax 500 they
             ' are 50, 100, ... 450.
-            For bd = 0 To 8
+            For fGridLine = 0 To 8
                 'Gleiche Gitterabstände
-                fGridY(bd) = ((bd + 1) * fGraphYmax) / 10
-            Next bd
+                fGridY(fGridLine) = ((fGridLine + 1) * fGraphYmax) / 10
+            Next fGridLine
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
