@@ -3,10 +3,10 @@ Partial Class frmMap
 #Region "Windows Form Designer generated code "
     Public Sub ResizeForm()
 
-        Dim TempHeight As Integer
-        Dim TempHigh As Short
+        Dim lNeededHeight As Integer
+        Dim wMdiHeight As Short
 
-        TempHigh = gfrmMain.ClientRectangle.Bottom - (SystemInformation.CaptionHeight + SystemInformation.FrameBorderSize.Width) - gfrmMain.Panel1.Height - IIf(bInitmenuBar, gfrmMain.mbrMain.Height, 0)
+        wMdiHeight = gfrmMain.ClientRectangle.Bottom - (SystemInformation.CaptionHeight + SystemInformation.FrameBorderSize.Width) - gfrmMain.Panel1.Height - IIf(bInitmenuBar, gfrmMain.mbrMain.Height, 0)
 
 
         'Kleinste Größe der Tabelle
@@ -127,7 +127,7 @@ Partial Class frmMap
                 Else
                     ' This is the space left for the frame below the main window's panel, after
                     ' the form's Top and its height without the edit strip, minus 5.
-                    fraEditMap.Height = TempHigh - Top - (Height - IIf(picMapEdit.Visible = True, picMapEdit.Height, 0)) - 5
+                    fraEditMap.Height = wMdiHeight - Top - (Height - IIf(picMapEdit.Visible = True, picMapEdit.Height, 0)) - 5
                     ' The grid shrinks to a scrolling height only when no instrument panel is
                     ' shown.
                     If wInstrumentActiv = -1 And fraEditMap.Height < FlxGrd.Rows(0).HeightDisplay * FlxGrd.Rows.Count + FlxGrd.Location.Y + 5 Then
@@ -198,21 +198,21 @@ Partial Class frmMap
                         picMapEdit.Visible = True
                         bChangeEditValues = False
                         If wInstrumentActiv > -1 Then
-                            ' TempHeight is the height the edit area needs, including the title
+                            ' lNeededHeight is the height the edit area needs, including the title
                             ' bar and both frame borders. It is the instrument frame height, or 3
                             ' rows plus margins and a horizontal scrollbar when there are more
                             ' than 3 rows.
-                            TempHeight = fraInstrument.Height + SystemInformation.CaptionHeight + 2 * SystemInformation.FrameBorderSize.Width
+                            lNeededHeight = fraInstrument.Height + SystemInformation.CaptionHeight + 2 * SystemInformation.FrameBorderSize.Width
 
                         Else
-                            TempHeight = FlxGrd.Location.Y + FlxGrd.Rows(0).HeightDisplay * 3 + 2 + 15 + 3 + IIf(FlxGrd.Rows.Count > 3, SystemInformation.HorizontalScrollBarHeight, 0) + SystemInformation.CaptionHeight + 2 * SystemInformation.FrameBorderSize.Width
+                            lNeededHeight = FlxGrd.Location.Y + FlxGrd.Rows(0).HeightDisplay * 3 + 2 + 15 + 3 + IIf(FlxGrd.Rows.Count > 3, SystemInformation.HorizontalScrollBarHeight, 0) + SystemInformation.CaptionHeight + 2 * SystemInformation.FrameBorderSize.Width
 
                         End If
 
                         ' Setting MinimumSize and Height can raise resize events. Code that tests
                         ' bFormIsLoaded sees the form as not loaded during these assignments.
                         bFormIsLoaded = False
-                        Me.MinimumSize = New System.Drawing.Size(picOptions.Width + 2 * SystemInformation.FrameBorderSize.Width, TempHeight + Chrt3D.Top + 3 * picOptions.Height)
+                        Me.MinimumSize = New System.Drawing.Size(picOptions.Width + 2 * SystemInformation.FrameBorderSize.Width, lNeededHeight + Chrt3D.Top + 3 * picOptions.Height)
                         Me.Height = (picMapEdit.Top + picMapEdit.Height + 5) + (SystemInformation.CaptionHeight + 2 * SystemInformation.FrameBorderSize.Width)
                         bFormIsLoaded = True
 
@@ -221,14 +221,14 @@ Partial Class frmMap
 
                         End If
                         ' If the needed height does not fit below the current Top, the window
-                        ' moves up. The first time it goes to 0, later to TempHigh-TempHeight, but
+                        ' moves up. The first time it goes to 0, later to wMdiHeight-lNeededHeight, but
                         ' never above 0.
-                        If TempHeight > TempHigh - Top Then
+                        If lNeededHeight > wMdiHeight - Top Then
                             If bIniLoadPos = False Then
                                 Top = 0
                                 bIniLoadPos = True
                             Else
-                                Top = System.Math.Max(TempHigh - TempHeight, 0)
+                                Top = System.Math.Max(wMdiHeight - lNeededHeight, 0)
                             End If
 
                         End If
@@ -276,20 +276,20 @@ Partial Class frmMap
                         btHeight = -1
                     End If
 
-                    Dim bs As Integer
+                    Dim lAvailHeight As Integer
                     If WindowState = FormWindowState.Maximized Then
-                        ' When maximized, bs is the full table height. In the normal state it is
+                        ' When maximized, lAvailHeight is the full table height. In the normal state it is
                         ' the space left below the options strip.
-                        bs = FlxGrd.Rows(0).HeightDisplay * FlxGrd.Rows.Count + FlxGrd.Location.Y + 2
+                        lAvailHeight = FlxGrd.Rows(0).HeightDisplay * FlxGrd.Rows.Count + FlxGrd.Location.Y + 2
                     Else
-                        bs = ClientSize.Height - picOptions.Top - picOptions.Height - 5
+                        lAvailHeight = ClientSize.Height - picOptions.Top - picOptions.Height - 5
                     End If
 
 
-                    ' If there is no room (bs ≤ 0), the grid and frame heights are left as they
+                    ' If there is no room (lAvailHeight ≤ 0), the grid and frame heights are left as they
                     ' are.
-                    If bs > 0 Then
-                        FlxGrd.Height = Math.Round((bs - FlxGrd.Location.Y - 2) / FlxGrd.Rows(0).HeightDisplay) * FlxGrd.Rows(0).HeightDisplay
+                    If lAvailHeight > 0 Then
+                        FlxGrd.Height = Math.Round((lAvailHeight - FlxGrd.Location.Y - 2) / FlxGrd.Rows(0).HeightDisplay) * FlxGrd.Rows(0).HeightDisplay
                         If FlxGrd.Height < FlxGrd.Rows(0).HeightDisplay * FlxGrd.Rows.Count Then
 
                             If Not (FlxGrd.ScrollBars = ScrollBars.Vertical Or FlxGrd.ScrollBars = ScrollBars.Both) Then
@@ -347,7 +347,7 @@ Partial Class frmMap
                     ' grid is at its minimum, the grid shows all rows while the form grows, the
                     ' instrument panel overflows, there is no room, or the form is maximized.
                     ' Otherwise they keep their positions.
-                    If FlxGrd.Height <= FlxGrd.MinimumSize.Height + IIf(FlxGrd.ScrollBars = ScrollBars.Horizontal Or FlxGrd.ScrollBars = ScrollBars.Both, SystemInformation.HorizontalScrollBarHeight, 0) Or (FlxGrd.Height >= FlxGrd.Rows.Count * FlxGrd.Rows(0).HeightDisplay And btHeight = 1) Or (picMapEdit.Top + picMapEdit.Height > ClientSize.Height And wInstrumentActiv > -1) Or (bs < 0 Or WindowState = FormWindowState.Maximized) Then
+                    If FlxGrd.Height <= FlxGrd.MinimumSize.Height + IIf(FlxGrd.ScrollBars = ScrollBars.Horizontal Or FlxGrd.ScrollBars = ScrollBars.Both, SystemInformation.HorizontalScrollBarHeight, 0) Or (FlxGrd.Height >= FlxGrd.Rows.Count * FlxGrd.Rows(0).HeightDisplay And btHeight = 1) Or (picMapEdit.Top + picMapEdit.Height > ClientSize.Height And wInstrumentActiv > -1) Or (lAvailHeight < 0 Or WindowState = FormWindowState.Maximized) Then
                         picMapEdit.Top = ClientSize.Height - picMapEdit.Height
                         picOptions.Top = picMapEdit.Top - picOptions.Height
                         Chrt3D.Height = picOptions.Top - tlbChart.Height
