@@ -11,7 +11,7 @@ Partial Friend Class frmGraphOptions
             gfrmGraphOptions = Me
 			
 			Dim i As Short
-			Dim F As String = ""
+			Dim sRecFilePath As String = ""
 			
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 			bFormInit = True
@@ -193,9 +193,9 @@ Partial Friend Class frmGraphOptions
 			
 			vHandOver = vGlobalHandOver
 			
-			F = sRecFile.sPath & sRecFile.sFileName
+			sRecFilePath = sRecFile.sPath & sRecFile.sFileName
 			
-			txtRecFileName.Text = LCase(F)
+			txtRecFileName.Text = LCase(sRecFilePath)
 			
 			udNoOfCurves.Minimum = 2
 			udNoOfCurves.Maximum = 20
@@ -245,7 +245,7 @@ Partial Friend Class frmGraphOptions
 			
 			' For a .recdb file the info panel is always shown, the list view stays hidden (see
 			' ShowRecInfo) and the load, auto file name and binary options are locked.
-			If IO.File.Exists((F)) Then
+			If IO.File.Exists((sRecFilePath)) Then
 				If GetFileExtension(sRecFile.sFileName) = ".recdb" Then
 					sGraphOptions.bShowInfo = True
 					GetRecorderFileInfo()
