@@ -468,7 +468,7 @@ Partial Friend Class frmMVC
 		Dim bIsBankA As Boolean
 		Dim rFlyTimeSecond As Double
 		
-		Dim T As String = ""
+		Dim sTipText As String = ""
 		
 		If GetActivChildForm = 11 Then
 			If oBank.Name = "ChrtBankA" Then bIsBankA = True Else bIsBankA = False
@@ -501,15 +501,15 @@ Partial Friend Class frmMVC
 				If bIsBankA = True Then
 					' iPointIndex is used directly as the index into sValveBankAPaint, so a chart
 					' point index must equal the cylinder's position in that array.
-					T = "<table>" & "<tr>" & "<td>" & "<b>" & sInjectDescription(iPointIndex_CylIndex) & "</b>" & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(647) & " " & Format(sValveBankAPaint(iPointIndex).fDeliveryBegin(iPointIndex_CylIndex), sDegreeFormat) & " " & sDeliveryBeginUnit & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(638) & " " & Format(sValveBankAPaint(iPointIndex).fDeliveryPeriod(iPointIndex_CylIndex), sDegreeFormat) & " " & sDeliveryPeriodUnit & " / " & Format(sValveBankAPaint(iPointIndex).fDeliveryPeriod(iPointIndex_CylIndex) / rFlyTimeSecond, "0.000") & " " & sFlyTimeUnit & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(639) & " " & Format(sValveBankAPaint(iPointIndex).fFlyTime, "0.000") & " " & sFlyTimeUnit & "</td>" & "</tr>" & "</table>"
+					sTipText = "<table>" & "<tr>" & "<td>" & "<b>" & sInjectDescription(iPointIndex_CylIndex) & "</b>" & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(647) & " " & Format(sValveBankAPaint(iPointIndex).fDeliveryBegin(iPointIndex_CylIndex), sDegreeFormat) & " " & sDeliveryBeginUnit & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(638) & " " & Format(sValveBankAPaint(iPointIndex).fDeliveryPeriod(iPointIndex_CylIndex), sDegreeFormat) & " " & sDeliveryPeriodUnit & " / " & Format(sValveBankAPaint(iPointIndex).fDeliveryPeriod(iPointIndex_CylIndex) / rFlyTimeSecond, "0.000") & " " & sFlyTimeUnit & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(639) & " " & Format(sValveBankAPaint(iPointIndex).fFlyTime, "0.000") & " " & sFlyTimeUnit & "</td>" & "</tr>" & "</table>"
 					
 				Else
-					T = "<table>" & "<tr>" & "<td>" & "<b>" & sInjectDescription(iPointIndex_CylIndex) & "</b>" & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(647) & " " & Format(sValveBankBPaint(iPointIndex).fDeliveryBegin(iPointIndex_CylIndex), sDegreeFormat) & " " & sDeliveryBeginUnit & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(638) & " " & Format(sValveBankBPaint(iPointIndex).fDeliveryPeriod(iPointIndex_CylIndex), sDegreeFormat) & " " & sDeliveryPeriodUnit & " / " & Format(sValveBankBPaint(iPointIndex).fDeliveryPeriod(iPointIndex_CylIndex) / rFlyTimeSecond, "0.000") & " " & sFlyTimeUnit & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(639) & " " & Format(sValveBankBPaint(iPointIndex).fFlyTime, "0.000") & " " & sFlyTimeUnit & "</td>" & "</tr>" & "</table>"
+					sTipText = "<table>" & "<tr>" & "<td>" & "<b>" & sInjectDescription(iPointIndex_CylIndex) & "</b>" & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(647) & " " & Format(sValveBankBPaint(iPointIndex).fDeliveryBegin(iPointIndex_CylIndex), sDegreeFormat) & " " & sDeliveryBeginUnit & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(638) & " " & Format(sValveBankBPaint(iPointIndex).fDeliveryPeriod(iPointIndex_CylIndex), sDegreeFormat) & " " & sDeliveryPeriodUnit & " / " & Format(sValveBankBPaint(iPointIndex).fDeliveryPeriod(iPointIndex_CylIndex) / rFlyTimeSecond, "0.000") & " " & sFlyTimeUnit & "</td>" & "</tr>" & "<tr>" & "<td>" & sLanguage(639) & " " & Format(sValveBankBPaint(iPointIndex).fFlyTime, "0.000") & " " & sFlyTimeUnit & "</td>" & "</tr>" & "</table>"
 					
 				End If
 			End If
-			' When nothing is hit, T stays empty and the tooltip is cleared.
-			STooltip.SetToolTip(oBank, T)
+			' When nothing is hit, sTipText stays empty and the tooltip is cleared.
+			STooltip.SetToolTip(oBank, sTipText)
 		End If
 	End Sub
 	
