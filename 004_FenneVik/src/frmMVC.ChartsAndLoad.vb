@@ -470,7 +470,7 @@ Partial Friend Class frmMVC
 		
 		Dim sTipText As String = ""
 		
-		If GetActivChildForm = 11 Then
+		If GetActivChildForm = ChildForms.MvcForm Then
 			If oBank.Name = "ChrtBankA" Then bIsBankA = True Else bIsBankA = False
 			
 			mp = oBank.PointToClient(mp) 'unbedingt notwendig, wenn die Position der Form verändert wird

@@ -125,10 +125,10 @@ Partial Friend Class frmMVC
                     If wCylinderIndex >= iCount Then wCylinderIndex = 0
                 End If
             End If
-            ' While GetActivChildForm returns 11, the poll runs every 50 ms with the inject timing
+            ' While GetActivChildForm returns ChildForms.MvcForm, the poll runs every 50 ms with the inject timing
             ' command and every 200 ms without it. Otherwise it runs every 500 ms. The interval is
             ' only adjusted while online.
-            If GetActivChildForm() = 11 Then
+            If GetActivChildForm() = ChildForms.MvcForm Then
                 If sGovernor.bInjectTimingCommand Then
                     tmrMVC.Interval = 50
                 Else
