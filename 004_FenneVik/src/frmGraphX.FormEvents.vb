@@ -23,7 +23,7 @@ Partial Friend Class frmGraphX
 			bFormInit = True
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 			bGrafikXActive = True
-			Me.Tag = CShort(5)
+			Me.Tag = CShort(eForms.frmGraphX)
 			bPicZoom = False
 			wGraphXSetNumber = CShort(GetNewSetNumber())
 			wParamXSetNumber = CShort(GetNewSetNumber())
