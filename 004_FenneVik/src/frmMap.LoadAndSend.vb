@@ -26,14 +26,14 @@ Partial Friend Class frmMap
       HelpProvider1.SetHelpKeyword(Me, "24000")
       HelpProvider1.SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TopicId)
       '------------------------------------------------------------------------------------------------
-      Me.Tag = CShort(15)
+      Me.Tag = CShort(ChildForms.MeasMapForm)
     Else
       bMeasOrEditMap = False ' False = Editieren-Kennlinie
       '------------------------------------------ F1-Help setzen --------------------------------------
       HelpProvider1.SetHelpKeyword(Me, "22000")
       HelpProvider1.SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TopicId)
       '------------------------------------------------------------------------------------------------
-      Me.Tag = CShort(6)
+      Me.Tag = CShort(ChildForms.MapForm)
     End If
     ' Controls dynamisch einbinden
     ' -- Array laden
@@ -390,9 +390,9 @@ Partial Friend Class frmMap
       Else
         sMsgBoxText = Replace(sMsgBoxText, "zzz", sLanguage(954), , -1)
       End If
-      ' A return value of 7 leaves the map untouched. Any other answer goes on to delete in the
+      ' A return value of IDNO leaves the map untouched. Any other answer goes on to delete in the
       ' current map and all linked maps.
-      If (NORROLIXMsgBox((sMsgBoxText & sErrorMsg & vbNewLine & vbNewLine & sLanguage(957)), 52, sMsgBoxTitle, -1) = 7) Then
+      If (NORROLIXMsgBox((sMsgBoxText & sErrorMsg & vbNewLine & vbNewLine & sLanguage(957)), 52, sMsgBoxTitle, -1) = IDNO) Then
         Exit Sub
       End If
     End If
