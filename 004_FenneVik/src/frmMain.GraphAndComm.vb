@@ -435,7 +435,7 @@ Partial Public Class frmMain
 
                     ' After a manual baud rate choice, a clean start confirms the rate. Any
                     ' failure starts a rescan instead.
-                    If (wDefComm = 1 Or wDefComm = 5) And eCanBaudScanStatus = eCanBaudScanStatusEnum.eBaudrateManual Then
+                    If (wDefComm = eCommunicationType.cCAN Or wDefComm = eCommunicationType.cWrap) And eCanBaudScanStatus = eCanBaudScanStatusEnum.eBaudrateManual Then
                         'after manual selection of baudrate check correct baudrate
                         If bOnline And Not bTimeOut Then
                             eCanBaudScanStatus = eCanBaudScanStatusEnum.eBaudrateFound
@@ -454,15 +454,15 @@ Partial Public Class frmMain
                             If bCommStartSuccess Then
                                 NORROLIXMsgBox(sLanguage(2), 48, sLanguage(1), -1)
                             Else
-                                If wDefComm = 1 Then
+                                If wDefComm = eCommunicationType.cCAN Then
                                     rc = NORROLIXMsgBox(sLanguage(2) & vbNewLine & sLanguage(388), 52, sLanguage(1), -1)
                                     If rc = vbYes Then
                                         Cursor.Current = Cursors.Default
                                         MenuItemCanComm_Click(Nothing, Nothing)
                                     End If
-                                ElseIf wDefComm = 5 Then
+                                ElseIf wDefComm = eCommunicationType.cWrap Then
                                     NORROLIXMsgBox(sLanguage(2), 48, sLanguage(1), -1)
-                                ElseIf wDefComm = 6 Then
+                                ElseIf wDefComm = eCommunicationType.cUDP Then
                                     rc = NORROLIXMsgBox(sLanguage(2) & vbNewLine & sLanguage(388), 52, sLanguage(1), -1)
                                     If rc = vbYes Then
                                         Cursor.Current = Cursors.Default
@@ -518,7 +518,7 @@ Partial Public Class frmMain
     Public Overridable Sub MenuItemUDPComm_Click(sender As System.Object, e As System.EventArgs) Handles MenuItemUDPComm.Click
         ' This is only active for network mode 6. It uses the same remote-warning gate as
         ' StartStopComm.
-        If wDefComm <> 6 Then Return
+        If wDefComm <> eCommunicationType.cUDP Then Return
 
         If bUDPComm_Remote Then
             If Not bRemoteComm_WarningAccept Then
@@ -547,7 +547,7 @@ Partial Public Class frmMain
 
     Public Overridable Sub MenuItemCanComm_Click(eventSender As System.Object, eventArgs As System.EventArgs) Handles MenuItemCanComm.Click
         ' This is only active for CAN mode 1. Mode 5 never reaches the network scan.
-        If wDefComm <> 1 Then Return
+        If wDefComm <> eCommunicationType.cCAN Then Return
         If Not bCannInit Then Call InitCAN(False, 0, 255, True)
         If Not bCannInit Then Return
 
@@ -558,7 +558,7 @@ Partial Public Class frmMain
         OpenFormsStatusChange(eCommStatus.ecsInitComm, 0, 0)
         InitCommunication()
 
-        If wDefComm = 1 And eCanBaudScanStatus = eCanBaudScanStatusEnum.eBaudrateManual Then
+        If wDefComm = eCommunicationType.cCAN And eCanBaudScanStatus = eCanBaudScanStatusEnum.eBaudrateManual Then
             'after manual selection of baudrate check correct baudrate
             If bOnline And Not bTimeOut Then
                 eCanBaudScanStatus = eCanBaudScanStatusEnum.eBaudrateFound
