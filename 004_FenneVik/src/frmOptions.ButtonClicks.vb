@@ -142,7 +142,7 @@ Partial Friend Class frmOptions
 
         Try
 
-            If wDefComm = 6 Then
+            If wDefComm = eCommunicationType.cUDP Then
                 ' Val does not throw on bad text. "abc" gives 0 and "12ab" gives 12, so the ports
                 ' always get a number.
                 lUDPBroadcastPort = Val(_txtUDPRemotePort_0.Text)
@@ -185,7 +185,7 @@ Partial Friend Class frmOptions
             End If
 
             'CAN-Schnittstelle
-            If wDefComm = 5 Then
+            If wDefComm = eCommunicationType.cWrap Then
                 If chkExtendedID.CheckState <> System.Windows.Forms.CheckState.Checked Then
                     cWrapMsgType = 0
                 Else
