@@ -730,14 +730,14 @@ Partial Friend Class frmIgnitionCoils
             oChart.ChartGroups(0).ChartData.PointStylesList.Add(oNewPointStyle)
         Next
     End Sub
-    Private Sub SetColorBar(ByVal chrt As C1.Win.C1Chart.C1Chart, ByVal iPointIndex As Integer, ByVal oColor As Color, ByVal fValue As Boolean?)
+    Private Sub SetColorBar(ByVal chrt As C1.Win.C1Chart.C1Chart, ByVal iPointIndex As Integer, ByVal oColor As Color, ByVal bBlackOutline As Boolean?)
         With chrt.ChartGroups(0).ChartData.PointStylesList(iPointIndex)
             .FillStyle.Color1 = oColor
             .FillStyle.Color2 = oColor
             ' Nothing leaves the outline unchanged; True draws it black, and False blends it into
             ' the fill.
-            If fValue.HasValue Then
-                If fValue.Value Then
+            If bBlackOutline.HasValue Then
+                If bBlackOutline.Value Then
                     .FillStyle.OutlineColor = Color.Black
                 Else
                     .FillStyle.OutlineColor = oColor
