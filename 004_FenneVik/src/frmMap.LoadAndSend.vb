@@ -171,8 +171,8 @@ Partial Friend Class frmMap
 
     ' The array is indexed from 0 to wMaxMapCount, the same range the map loops use.
     ReDim fMapValue(wMaxMapCount)
-    Dim sRead As Boolean = False
-    If InitAllMaps(sRead) Then
+    Dim bRead As Boolean = False
+    If InitAllMaps(bRead) Then
       NewMap()
       If bFullAccess = False Then
         Call CheckAccess()
