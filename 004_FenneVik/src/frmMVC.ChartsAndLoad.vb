@@ -207,13 +207,13 @@ Partial Friend Class frmMVC
 	
 	Private Sub chkMask_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkMask.CheckStateChanged
 		
-		Dim sValue As Short = chkMask.GetIndex(CType(eventSender, CheckBox)).Value
+		Dim wMaskIndex As Short = chkMask.GetIndex(CType(eventSender, CheckBox)).Value
 		' This returns while the form is initialising, so check states set during setup are not
 		' written to the controller. The index is read before the guard, so the sender must belong
 		' to chkMask even then.
 		If bMVCFormInit Then Exit Sub
 		CylMaskShow()
-		Kommunikation.SetValue(CInt(Definitionen.sMVCNumber.lMaskOn(sValue)), chkMask(sValue).CheckState, Me.Handle.ToInt32)
+		Kommunikation.SetValue(CInt(Definitionen.sMVCNumber.lMaskOn(wMaskIndex)), chkMask(wMaskIndex).CheckState, Me.Handle.ToInt32)
 		
 	End Sub
 	
