@@ -193,7 +193,7 @@ Partial Friend Class frmGraphT
             'zweite Tabelle mt Einheit LeftNach optimieren
             Dim wMaxLeftTextLength As Double = 0
             Dim wMaxYStart As Double
-            Dim wLeftText As String = ""
+            Dim sLeftText As String = ""
             oTableGraphicDescription.ColumnSizingMode = TableSizingModeEnum.Auto
             oTableGraphicDescription.RowSizingMode = TableSizingModeEnum.Auto
             oTableGraphicDescription.Cols.Count = wCols
@@ -207,20 +207,20 @@ Partial Friend Class frmGraphT
                     ' Grid rows are offset by one from the channel index. Column 6 holds the unit
                     ' and column 2 the name.
                     If Trim(FlxParams(zoomGrafN(iZoom) + 1, 6).ToString).Length > 0 Then
-                        wLeftText = "[ " & Trim(FlxParams(zoomGrafN(iZoom) + 1, 6).ToString) & " ]"
+                        sLeftText = "[ " & Trim(FlxParams(zoomGrafN(iZoom) + 1, 6).ToString) & " ]"
                     Else
-                        wLeftText = ""
+                        sLeftText = ""
                     End If
                 Else
                     If Trim(sParams(sGraph(zoomGrafN(iZoom)).lParIndex).sUnit).Length > 0 Then
-                        wLeftText = "[ " & Trim(sParams(sGraph(zoomGrafN(iZoom)).lParIndex).sUnit) & " ]"
+                        sLeftText = "[ " & Trim(sParams(sGraph(zoomGrafN(iZoom)).lParIndex).sUnit) & " ]"
                     Else
-                        wLeftText = ""
+                        sLeftText = ""
                     End If
                 End If
-                oTableGraphicDescription.Cells(wYStart, wXStart).Text = wLeftText
+                oTableGraphicDescription.Cells(wYStart, wXStart).Text = sLeftText
                 oTableGraphicDescription.Cells(wYStart, wXStart).Style.TextAngle = 90
-                wColTextLength = TextWidth(wLeftText, DrawGr, oTableGraphicDescription.Style.Font)
+                wColTextLength = TextWidth(sLeftText, DrawGr, oTableGraphicDescription.Style.Font)
                 oTableGraphicDescription.Cols(wXStart).Width = Convert.ToDouble(wGrafCol(wXStart))
                 If wColTextLength > wMaxLeftTextLength Then wMaxLeftTextLength = wColTextLength
                 wXStart = wXStart + 1
@@ -249,17 +249,17 @@ Partial Friend Class frmGraphT
             wXStart = 0
             wColTextLength = 0
             Dim wMaxDateTextHeight As Integer = 0
-            Dim wDateText As String = ""
+            Dim sNumberAndName As String = ""
             For iZoom = zoomGrafN.Count - 1 To 0 Step -1
                 If bRecorderDataShow Then
-                    wDateText = CStr(sGraph(zoomGrafN(iZoom)).lNumber) & " " & Trim(FlxParams(zoomGrafN(iZoom) + 1, 2).ToString)
+                    sNumberAndName = CStr(sGraph(zoomGrafN(iZoom)).lNumber) & " " & Trim(FlxParams(zoomGrafN(iZoom) + 1, 2).ToString)
                 Else
-                    wDateText = CStr(sGraph(zoomGrafN(iZoom)).lNumber) & " " & Trim(sParams(sGraph(zoomGrafN(iZoom)).lParIndex).sName)
+                    sNumberAndName = CStr(sGraph(zoomGrafN(iZoom)).lNumber) & " " & Trim(sParams(sGraph(zoomGrafN(iZoom)).lParIndex).sName)
                 End If
-                oTableDate.Cells(wYStart, wXStart).Text = wDateText
+                oTableDate.Cells(wYStart, wXStart).Text = sNumberAndName
                 oTableDate.Cells(wYStart, wXStart).Style.TextAngle = 90
                 oTableDate.Cols(wXStart).Width = Convert.ToDouble(wGrafCol(wXStart))
-                wColTextLength = TextWidth(wDateText, DrawGr, oTableDate.Style.Font)
+                wColTextLength = TextWidth(sNumberAndName, DrawGr, oTableDate.Style.Font)
                 If wColTextLength > wMaxDateTextHeight Then wMaxDateTextHeight = wColTextLength
                 wXStart = wXStart + 1
             Next
