@@ -18,7 +18,7 @@ Partial Friend Class frmGraphOptions
         Dim wPosition As Short
         Dim sFilePath As String = ""
         Dim wTimeSumFromOldFile As Double
-        Dim sFileName As Object
+        Dim vFields As Object
         Dim dFirstTime, dTime As Double
         Dim sOldFile As String = ""
         Try
@@ -50,10 +50,10 @@ Partial Friend Class frmGraphOptions
             WriteLine(wFileHandle2, FileDateTime(sFilePath), FileDateTime(sFilePath))
             PrintLine(wFileHandle2, "[Parameter]")
             sLine = LineInput(wFileHandle1)
-            sFileName = Split(sLine, vbTab)
+            vFields = Split(sLine, vbTab)
             ' The header's first field is the time column and its last field is skipped. With
             ' fields "t", "A [V]", "B [bar]", "" the count is 2.
-            wRecParameterCount = UBound(sFileName) - 1
+            wRecParameterCount = UBound(vFields) - 1
             For wIndex = 1 To wRecParameterCount
                 ' Keys in the second file are 0-based while wIndex starts at 1.
                 sLeftString = "Number" & Trim(wIndex - 1)
@@ -66,8 +66,8 @@ Partial Friend Class frmGraphOptions
                 End If
                 ' The name is the text before "[" without the one character in front of it.
                 ' "Pressure [bar]" gives name "Pressure" and unit "bar".
-                Write(wFileHandle2, Trim(LeftString(sFileName(wIndex), InStr(1, sFileName(wIndex), "[") - 2)))
-                Write(wFileHandle2, Trim(Mid(sFileName(wIndex), InStr(1, sFileName(wIndex), "[") + 1, InStr(1, sFileName(wIndex), "]") - InStr(1, sFileName(wIndex), "[") - 1)))
+                Write(wFileHandle2, Trim(LeftString(vFields(wIndex), InStr(1, vFields(wIndex), "[") - 2)))
+                Write(wFileHandle2, Trim(Mid(vFields(wIndex), InStr(1, vFields(wIndex), "[") + 1, InStr(1, vFields(wIndex), "]") - InStr(1, vFields(wIndex), "[") - 1)))
 
                 sLeftString = "Min" & Trim(wIndex - 1)
                 If SearchAndGetString(wFileHandle3, sLeftString) = True Then
@@ -113,19 +113,19 @@ Partial Friend Class frmGraphOptions
             Next
             PrintLine(wFileHandle2, "[Data]")
             sLine = LineInput(wFileHandle1)
-            sFileName = Split(sLine, vbTab)
+            vFields = Split(sLine, vbTab)
             ' The first data line becomes time 0.000. All later times are made relative to this
             ' first raw time.
-            dFirstTime = TextToDouble(sFileName(0))
-            sFileName(0) = "0.000"
+            dFirstTime = TextToDouble(vFields(0))
+            vFields(0) = "0.000"
             wTimeSumFromOldFile = 0
-            PrintLine(wFileHandle2, Join(sFileName, vbTab))
+            PrintLine(wFileHandle2, Join(vFields, vbTab))
             Do While Not EOF(wFileHandle1)
                 sLine = LineInput(wFileHandle1)
                 ' Only lines that contain a tab are copied. Other lines are dropped.
                 If InStr(sLine, vbTab) Then
-                    sFileName = Split(sLine, vbTab)
-                    dTime = TextToDouble(sFileName(0))
+                    vFields = Split(sLine, vbTab)
+                    dTime = TextToDouble(vFields(0))
                     ' A raw time smaller than the one before it means the old time counter
                     ' wrapped. Moving dFirstTime back by 65.535 adds that span to every later
                     ' time. Example: first 10.000, then raw 65.530 and 0.010 give 55.530 and
@@ -133,15 +133,15 @@ Partial Friend Class frmGraphOptions
                     If dTime < wTimeSumFromOldFile Then
                         dFirstTime -= 65.535
                     End If
-                    sFileName(0) = Format(dTime - dFirstTime, "0.000")
+                    vFields(0) = Format(dTime - dFirstTime, "0.000")
                     wTimeSumFromOldFile = dTime
-                    PrintLine(wFileHandle2, Join(sFileName, vbTab))
+                    PrintLine(wFileHandle2, Join(vFields, vbTab))
                 End If
             Loop
             PrintLine(wFileHandle2, "[TotalTime]")
             ' The last written time is the total time. If there is no data line after the first,
             ' this is "0.000".
-            PrintLine(wFileHandle2, sFileName(0))
+            PrintLine(wFileHandle2, vFields(0))
             FileClose(wFileHandle1)
             FileClose(wFileHandle2)
             FileClose(wFileHandle3)
