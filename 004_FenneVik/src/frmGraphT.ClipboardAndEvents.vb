@@ -19,25 +19,25 @@ Partial Friend Class frmGraphT
 
   Private Sub CopyToClipboard(ByVal oGrid As C1FlexGrid)
     Dim oClipboardText As New StringBuilder
-    Dim sTmp As String = ""
+    Dim sLine As String = ""
 
 
     For Each zeile As C1.Win.C1FlexGrid.Row In oGrid.Rows.Selected
       With zeile
         If oGrid(.Index, "Number") Is Nothing Then Continue For
 
-        sTmp = oGrid(.Index, "Number") & vbTab
+        sLine = oGrid(.Index, "Number") & vbTab
         ' Pads Name to 20 characters so the pasted columns line up; longer names are not cut.
-        sTmp &= oGrid(.Index, "Name") & Space(Math.Max(0, 20 - oGrid(.Index, "Name").ToString.Length)) & vbTab
+        sLine &= oGrid(.Index, "Name") & Space(Math.Max(0, 20 - oGrid(.Index, "Name").ToString.Length)) & vbTab
         ' Only FlxParams has Min and Max columns.
         If oGrid.Name = "FlxParams" Then
-          sTmp &= oGrid(.Index, "Min") & vbTab
-          sTmp &= oGrid(.Index, "Max") & vbTab
+          sLine &= oGrid(.Index, "Min") & vbTab
+          sLine &= oGrid(.Index, "Max") & vbTab
         End If
-        sTmp &= oGrid(.Index, "Value") & vbTab
-        sTmp &= oGrid(.Index, "Unit") & vbTab
+        sLine &= oGrid(.Index, "Value") & vbTab
+        sLine &= oGrid(.Index, "Unit") & vbTab
 
-        oClipboardText.AppendLine(sTmp)
+        oClipboardText.AppendLine(sLine)
       End With
     Next
 
@@ -185,13 +185,13 @@ Partial Friend Class frmGraphT
 
     ' Example: a buffer of "101", "102" and "103" with the cursor on row 4 puts 102 in row 5, 103
     ' in row 6, and then 101 in row 4. Rows past wMaxGraph are not filled.
-    Dim sTmp() As String = sListBuffer.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
-    If UBound(sTmp) < 0 Then Exit Sub
+    Dim sLines() As String = sListBuffer.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+    If UBound(sLines) < 0 Then Exit Sub
     wCount = 1
 
     For wZeile = wRow + 1 To wMaxGraph
-      If wCount > UBound(sTmp) Then Exit For
-      lNewNumber = CInt(sTmp(wCount))
+      If wCount > UBound(sLines) Then Exit For
+      lNewNumber = CInt(sLines(wCount))
       wNewIndex = wZeile
       If oFlxGrid.Name = "FlxParams" Then
         NewGraphNumber(False)
@@ -203,7 +203,7 @@ Partial Friend Class frmGraphT
     Next
     ' The first buffer line goes to the current row and is applied last, after the following rows
     ' have been filled; it is the only call that passes True.
-    lNewNumber = CInt(sTmp(0))
+    lNewNumber = CInt(sLines(0))
     wNewIndex = wRow
     If oFlxGrid.Name = "FlxParams" Then
       NewGraphNumber(True)
@@ -263,12 +263,12 @@ Partial Friend Class frmGraphT
 
     ' Lines fill consecutive rows from the drop row and stop at the first non-numeric line or at
     ' wMaxGraph, so a trailing empty line ends the loop.
-    Dim sTmp() As String = Split(sText, vbCrLf)
+    Dim sLines() As String = Split(sText, vbCrLf)
     wCount = 0
     For wZeile = Row To wMaxGraph
-      If wCount > sTmp.GetUpperBound(0) Then Exit For
-      If IsNumeric(sTmp(wCount)) Then
-        lNewNumber = CInt(sTmp(wCount))
+      If wCount > sLines.GetUpperBound(0) Then Exit For
+      If IsNumeric(sLines(wCount)) Then
+        lNewNumber = CInt(sLines(wCount))
         wNewIndex = wZeile
         If sGrid.Name = "FlxParams" Then
           NewGraphNumber(False)
@@ -456,14 +456,14 @@ Partial Friend Class frmGraphT
   End Sub
 
   Private Sub chkList_SelectionChanged(sender As Object, e As EventArgs)
-    Dim wTreeCombo As C1.Win.TreeView.C1CheckList = CType(sender, C1.Win.TreeView.C1CheckList)
+    Dim oCheckList As C1.Win.TreeView.C1CheckList = CType(sender, C1.Win.TreeView.C1CheckList)
     Dim sTempEvent As New List(Of EventInfo)
     cmbSelectEvents.Value = ""
     ' Every change starts again from the full reserve list, so checking an event again brings it
     ' back. Unchecked names are removed cumulatively, because each pass works on the list the
     ' previous pass already reduced.
     sTempEvent = sEventTimeReserve.ToList
-    For Each item As C1.Win.TreeView.C1CheckListItem In wTreeCombo.Items
+    For Each item As C1.Win.TreeView.C1CheckListItem In oCheckList.Items
       'uncheck/selected checkbox item is not matching with event text
       If item.Selected = False Then
 
