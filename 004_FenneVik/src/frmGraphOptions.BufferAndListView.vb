@@ -156,7 +156,7 @@ Partial Friend Class frmGraphOptions
     ''' </summary>
     Private Function CheckFileSize() As Boolean
         'Größe der Datei abprüfen
-        Dim sTmp As String = ""
+        Dim sDuration As String = ""
         Dim wFile As Short, bFileCreate As Boolean
         On Error GoTo CheckFileSize_Error
 
@@ -194,24 +194,24 @@ Partial Friend Class frmGraphOptions
 
         If lMaxRecBuffer <= 5 * 60 Then
             'Werte in [sec] anzeigen
-            sTmp = CStr(lMaxRecBuffer) & " " & sLanguage(1151) 'Sekunden
+            sDuration = CStr(lMaxRecBuffer) & " " & sLanguage(1151) 'Sekunden
         ElseIf lMaxRecBuffer <= 5 * 60 * 60 Then
             'Werte in [min] anzeigen
-            sTmp = CStr(Int(lMaxRecBuffer / 60)) & " " & sLanguage(1152) 'Minuten
+            sDuration = CStr(Int(lMaxRecBuffer / 60)) & " " & sLanguage(1152) 'Minuten
         ElseIf lMaxRecBuffer <= 48 * 60 * 60 Then
             'Werte in [hours] anzeigen
-            sTmp = CStr(Int(lMaxRecBuffer / 3600)) & " " & sLanguage(1153) 'Stunden
+            sDuration = CStr(Int(lMaxRecBuffer / 3600)) & " " & sLanguage(1153) 'Stunden
         Else
             'Werte in [days] anzeigen
-            sTmp = CStr(Int(lMaxRecBuffer / 86400)) & " " & sLanguage(1154) 'Tage
+            sDuration = CStr(Int(lMaxRecBuffer / 86400)) & " " & sLanguage(1154) 'Tage
         End If
 
         If bFileCreate Then
-            NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sTmp), 48, sLanguage(40), -1)
+            NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sDuration), 48, sLanguage(40), -1)
         Else
             ' On result 6 the browse dialog opens so another file can be picked. On any other
             ' answer the existing file is kept, and True is still returned.
-            If NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sTmp) & Chr(13) & Chr(10) & sLanguage(1146), 52, sLanguage(40), -1) = 6 Then cmdRecBrowse_Click(New Object, New System.EventArgs())
+            If NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sDuration) & Chr(13) & Chr(10) & sLanguage(1146), 52, sLanguage(40), -1) = 6 Then cmdRecBrowse_Click(New Object, New System.EventArgs())
             'Program continues
         End If
 
