@@ -209,9 +209,9 @@ Partial Friend Class frmGraphOptions
         If bFileCreate Then
             NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sDuration), 48, sLanguage(40), -1)
         Else
-            ' On result 6 the browse dialog opens so another file can be picked. On any other
+            ' On IDYES the browse dialog opens so another file can be picked. On any other
             ' answer the existing file is kept, and True is still returned.
-            If NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sDuration) & Chr(13) & Chr(10) & sLanguage(1146), 52, sLanguage(40), -1) = 6 Then cmdRecBrowse_Click(New Object, New System.EventArgs())
+            If NORROLIXMsgBox(Replace(sLanguage(1150), "xx", sDuration) & Chr(13) & Chr(10) & sLanguage(1146), 52, sLanguage(40), -1) = IDYES Then cmdRecBrowse_Click(New Object, New System.EventArgs())
             'Program continues
         End If
 
