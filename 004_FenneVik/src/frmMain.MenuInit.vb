@@ -25,9 +25,9 @@ Partial Public Class frmMain
             If PLC.Global.NormValue Is Nothing Then PLC.Global.NormValue = New Func(Of Integer, Integer, Double)(AddressOf Params.onNormValue)
             If PLC.Global.UnnormValue Is Nothing Then PLC.Global.UnnormValue = New Func(Of Integer, Double, Integer)(AddressOf Params.onUnnormValue)
             If PLC.Global.VersionsFromSystem Is Nothing Then PLC.Global.VersionsFromSystem = Function() New String() {CType(sVersion.lHardwareTyp, String), CType(sVersion.lSoftware, String)}
-            If PLC.Global.IsbExtendedSoftwareVersion Is Nothing Then PLC.Global.IsbExtendedSoftwareVersion = Function() CType(sGovernor.bExtendedSoftwareVersion, Boolean)
-            If PLC.Global.IsOnlineMode Is Nothing Then PLC.Global.IsOnlineMode = Function() CType(bOnline, Boolean)
-            If PLC.Global.IsPlcParserSupported Is Nothing Then PLC.Global.IsPlcParserSupported = Function() CType(sGovernor.bPLCParser, Boolean)
+            If PLC.Global.IsbExtendedSoftwareVersion Is Nothing Then PLC.Global.IsbExtendedSoftwareVersion = Function() sGovernor.bExtendedSoftwareVersion
+            If PLC.Global.IsOnlineMode Is Nothing Then PLC.Global.IsOnlineMode = Function() bOnline
+            If PLC.Global.IsPlcParserSupported Is Nothing Then PLC.Global.IsPlcParserSupported = Function() sGovernor.bPLCParser
             ' Unlike the callbacks above, ValueInParamFormat is reassigned on every opening.
             PLC.Global.ValueInParamFormat = New PLC.Global.callGetParamFormat(AddressOf Params.GetParamFormatByNumber)
 
