@@ -130,7 +130,7 @@ Partial Friend Class frmMVC
 			' error word, the main begin and period, then a begin/period pair for each set mask
 			' bit.
 			lMVAExists = Kommunikation.ReadWord 'mva1-6 = bit 0-5; one injection only = 0; prepost exists = 1-6
-			sValvesBankA(wIndex).fFlyTime = GetValveValue(CInt(Definitionen.sMVCNumber.lFlyTime(0)))
+			sValvesBankA(wIndex).fFlyTime = GetValveValue(Definitionen.sMVCNumber.lFlyTime(0))
 			wCylError = Kommunikation.ReadWord
 			lErrorIndex = Kommunikation.ParamNumberToErrorIndex(CInt(sCylParamsBankA(wIndex).lError))
 			' When the error index lies beyond sErrorList, the cylinder is shown without an error
@@ -146,8 +146,8 @@ Partial Friend Class frmMVC
 				sValvesBankA(wIndex).bCylinderError = False
 			End If
 			
-			sValvesBankA(wIndex).fDeliveryBegin(0) = GetValveValue(CInt(Definitionen.sMVCNumber.lDeliveryBegin(0)))
-			sValvesBankA(wIndex).fDeliveryPeriod(0) = GetValveValue(CInt(Definitionen.sMVCNumber.lDeliveryPeriod(0)))
+			sValvesBankA(wIndex).fDeliveryBegin(0) = GetValveValue(Definitionen.sMVCNumber.lDeliveryBegin(0))
+			sValvesBankA(wIndex).fDeliveryPeriod(0) = GetValveValue(Definitionen.sMVCNumber.lDeliveryPeriod(0))
 			
 			For wDigital = 1 To 6 'Pre/Postinject
 				' Injection n (1 to 6) is present when bit n-1 is set. For example, lMVAExists = 5
@@ -155,8 +155,8 @@ Partial Friend Class frmMVC
 				' False.
 				If lMVAExists And 2 ^ (wDigital - 1) Then
 					sValvesBankA(wIndex).bPreAndPostInject(wDigital) = True 'fully controlled
-					sValvesBankA(wIndex).fDeliveryBegin(wDigital) = GetValveValue(CInt(Definitionen.sMVCNumber.lDeliveryBegin(0)))
-					sValvesBankA(wIndex).fDeliveryPeriod(wDigital) = GetValveValue(CInt(Definitionen.sMVCNumber.lDeliveryPeriod(0)))
+					sValvesBankA(wIndex).fDeliveryBegin(wDigital) = GetValveValue(Definitionen.sMVCNumber.lDeliveryBegin(0))
+					sValvesBankA(wIndex).fDeliveryPeriod(wDigital) = GetValveValue(Definitionen.sMVCNumber.lDeliveryPeriod(0))
 				Else
 					' Only the flag is cleared here, so this slot's begin and period keep whatever
 					' values they held before.
@@ -168,7 +168,7 @@ Partial Friend Class frmMVC
 			
 			lMVAExists = Kommunikation.ReadWord 'mva1-6 = bit 0-5; one injection only = 0; prepost exists = 1-6
 			
-			sValvesBankB(CShort(wIndex - wCylinderBankA)).fFlyTime = GetValveValue(CInt(Definitionen.sMVCNumber.lFlyTime(0)))
+			sValvesBankB(CShort(wIndex - wCylinderBankA)).fFlyTime = GetValveValue(Definitionen.sMVCNumber.lFlyTime(0))
 			
 			wCylError = Kommunikation.ReadWord
 			lErrorIndex = Kommunikation.ParamNumberToErrorIndex(CInt(sCylParamsBankA(CShort(wIndex - wCylinderBankA)).lError))
@@ -183,15 +183,15 @@ Partial Friend Class frmMVC
 				sValvesBankB(CShort(wIndex - wCylinderBankA)).bCylinderError = False
 			End If
 			
-			sValvesBankB(CShort(wIndex - wCylinderBankA)).fDeliveryBegin(0) = GetValveValue(CInt(Definitionen.sMVCNumber.lDeliveryBegin(1)))
-			sValvesBankB(CShort(wIndex - wCylinderBankA)).fDeliveryPeriod(0) = GetValveValue(CInt(Definitionen.sMVCNumber.lDeliveryPeriod(1)))
+			sValvesBankB(CShort(wIndex - wCylinderBankA)).fDeliveryBegin(0) = GetValveValue(Definitionen.sMVCNumber.lDeliveryBegin(1))
+			sValvesBankB(CShort(wIndex - wCylinderBankA)).fDeliveryPeriod(0) = GetValveValue(Definitionen.sMVCNumber.lDeliveryPeriod(1))
 			
 			
 			For wDigital = 1 To 6 'Pre/Postinject
 				If lMVAExists And 2 ^ (wDigital - 1) Then
 					sValvesBankB(CShort(wIndex - wCylinderBankA)).bPreAndPostInject(wDigital) = True 'fully controlled
-					sValvesBankB(CShort(wIndex - wCylinderBankA)).fDeliveryBegin(wDigital) = GetValveValue(CInt(Definitionen.sMVCNumber.lDeliveryBegin(1)))
-					sValvesBankB(CShort(wIndex - wCylinderBankA)).fDeliveryPeriod(wDigital) = GetValveValue(CInt(Definitionen.sMVCNumber.lDeliveryPeriod(1)))
+					sValvesBankB(CShort(wIndex - wCylinderBankA)).fDeliveryBegin(wDigital) = GetValveValue(Definitionen.sMVCNumber.lDeliveryBegin(1))
+					sValvesBankB(CShort(wIndex - wCylinderBankA)).fDeliveryPeriod(wDigital) = GetValveValue(Definitionen.sMVCNumber.lDeliveryPeriod(1))
 				Else
 					sValvesBankB(CShort(wIndex - wCylinderBankA)).bPreAndPostInject(wDigital) = False 'partial controlled
 				End If
@@ -213,7 +213,7 @@ Partial Friend Class frmMVC
 		' to chkMask even then.
 		If bMVCFormInit Then Exit Sub
 		CylMaskShow()
-		Kommunikation.SetValue(CInt(Definitionen.sMVCNumber.lMaskOn(wMaskIndex)), chkMask(wMaskIndex).CheckState, Me.Handle.ToInt32)
+		Kommunikation.SetValue(Definitionen.sMVCNumber.lMaskOn(wMaskIndex), chkMask(wMaskIndex).CheckState, Me.Handle.ToInt32)
 		
 	End Sub
 	
