@@ -234,12 +234,12 @@ Friend Class frmFindReplace
         Dim lFind As Integer
 
         Try
-            lFind = gfrmEcuTest.FindAndReplace(CStr(cmbSearch.Text), GetSearchFlags(), CBool(optDir.Item(1).Checked), "", False, False)
+            lFind = gfrmEcuTest.FindAndReplace(cmbSearch.Text, GetSearchFlags(), optDir.Item(1).Checked, "", False, False)
 
             ' -1 means no match. When wrap is on, the search is retried once with the last
             ' argument True.
             If lFind = -1 And chkWrap.CheckState = System.Windows.Forms.CheckState.Checked Then
-                lFind = gfrmEcuTest.FindAndReplace(cmbSearch.Text, GetSearchFlags(), CBool(optDir.Item(1).Checked), "", False, True)
+                lFind = gfrmEcuTest.FindAndReplace(cmbSearch.Text, GetSearchFlags(), optDir.Item(1).Checked, "", False, True)
             End If
 
             If lFind = -1 Then
@@ -258,10 +258,10 @@ Friend Class frmFindReplace
     Private Sub cmdReplace_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdReplace.Click
         Dim lFind As Integer
 
-        lFind = gfrmEcuTest.FindAndReplace(cmbSearch.Text, GetSearchFlags(), CBool(optDir.Item(1).Checked), cmbReplace.Text, True, False)
+        lFind = gfrmEcuTest.FindAndReplace(cmbSearch.Text, GetSearchFlags(), optDir.Item(1).Checked, cmbReplace.Text, True, False)
 
         If lFind = -1 And chkWrap.CheckState = System.Windows.Forms.CheckState.Checked Then
-            lFind = gfrmEcuTest.FindAndReplace(cmbSearch.Text, GetSearchFlags(), CBool(optDir.Item(1).Checked), cmbReplace.Text, True, True)
+            lFind = gfrmEcuTest.FindAndReplace(cmbSearch.Text, GetSearchFlags(), optDir.Item(1).Checked, cmbReplace.Text, True, True)
         End If
 
         If lFind = -1 Then
