@@ -25,8 +25,8 @@ Partial Friend Class frmGraphX
 			bGrafikXActive = True
 			Me.Tag = CShort(eForms.frmGraphX)
 			bPicZoom = False
-			wGraphXSetNumber = CShort(GetNewSetNumber())
-			wParamXSetNumber = CShort(GetNewSetNumber())
+			wGraphXSetNumber = GetNewSetNumber()
+			wParamXSetNumber = GetNewSetNumber()
 			
 			GraphInit()
 			InitFlexGrid()

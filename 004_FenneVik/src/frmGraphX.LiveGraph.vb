@@ -28,8 +28,8 @@ Partial Friend Class frmGraphX
                 fXScaleMax = sGraph(0).fGraphMax
             End If
             If bOnline And Not bRecorderDataShow Then
-                If wGraphXSetNumber = 0 Then wGraphXSetNumber = CShort(GetNewSetNumber())
-                If wParamXSetNumber = 0 Then wParamXSetNumber = CShort(GetNewSetNumber())
+                If wGraphXSetNumber = 0 Then wGraphXSetNumber = GetNewSetNumber()
+                If wParamXSetNumber = 0 Then wParamXSetNumber = GetNewSetNumber()
                 bSetInit = MakeGraphSet()
                 MakeParamSet()
             End If
