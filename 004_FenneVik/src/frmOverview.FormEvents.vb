@@ -111,8 +111,6 @@ Partial Friend Class frmOverview
 
     Public Function MakeOverviewSet() As Boolean
 
-        Dim Erfolg As Boolean
-
         ' The set is cleared before it is refilled, so numbers left over from an earlier
         ' configuration do not remain in it.
         Call ClearSet(wOverviewSetNumber, False)
@@ -124,8 +122,7 @@ Partial Friend Class frmOverview
             End If
         Next
 
-        Erfolg = MakeSet(wOverviewSetNumber)
-        MakeOverviewSet = Erfolg
+        MakeOverviewSet = MakeSet(wOverviewSetNumber)
 
     End Function
 
