@@ -40,7 +40,7 @@ Partial Friend Class frmClickTest
     Private Sub frmClickTest_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim i As Short
         Dim optElement As System.Windows.Forms.RadioButton
-        Me.Tag = CShort(32)
+        Me.Tag = kClickTest
 
 
         'Für Optionsfelder

@@ -154,7 +154,7 @@ Friend Class frmCommDebug
 
             lstCommDebug.Font = New Font(sFont.sName, CSng(sFont.wSize), style, GraphicsUnit.Point, sFont.cCharset)
 
-            Me.Tag = 16S
+            Me.Tag = kCommDebugNumber
 
             ' Resize events raised while the saved position is applied must not lay out yet. One
             ' ResizeForm call follows once it is restored.

@@ -117,7 +117,7 @@ Friend Class frmConfigBitCollection
     Private Sub frmConfigBitCollection_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         Cursor.Current = Cursors.WaitCursor
-        Tag = CShort(23) 'BitColl darf nicht geöffnet sein solange die ControlSoftwareVersion eingelesen wird.
+        Tag = kBitCollConfigNumber 'BitColl darf nicht geöffnet sein solange die ControlSoftwareVersion eingelesen wird.
         bInit = False
         bInitForm = False
 

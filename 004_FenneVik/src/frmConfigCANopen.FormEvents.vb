@@ -283,7 +283,7 @@ Partial Friend Class frmConfigCANopen
         Loop
 
         ' Fenstertag mit Wert für Systeminfo versehen
-        Me.Tag = CShort(36)
+        Me.Tag = kCanOpenConfig
 
         ' Init flags
         bStartCanOpenSet = False

@@ -430,7 +430,7 @@ Partial Friend Class frmConfigDigOutputs
 
         If sInOutChannel.bDigitalOutInit Then
 
-            Tag = CShort(26) 'ID for HELP
+            Tag = kDigOutputsConfig 'ID for HELP
             LoadItemMask()
             LoadItem()
             ' Must run before LoadIniConfigDigOutputs, which reads nothing unless bTestAvailable

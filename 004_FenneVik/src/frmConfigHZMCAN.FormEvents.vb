@@ -448,7 +448,7 @@ Partial Friend Class frmConfigHZMCAN
 				End If
 			Loop
 			
-			Me.Tag = CShort(37)
+			Me.Tag = kNORROLIXCanConfig
 			
 			' bInit stays True for the rest of loading and is reset only at the end of this Try.
 			' An exception jumps to the Catch, which leaves bInit, the wait cursor and

@@ -158,7 +158,7 @@ Partial Friend Class frmConfigSwitchFunctions
         wSwitchInSetNumber = GetNewSetNumber()
 
         'Setzt die Hilfekontextnummer
-        Tag = CShort(25)
+        Tag = kSwitchConfig
         'Alle Controls indizieren
 
         Dim oChkSwitchInvert As CheckBox = Nothing

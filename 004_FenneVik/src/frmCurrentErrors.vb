@@ -128,7 +128,7 @@ Friend Class frmCurrentErrors
     Private Sub frmCurrentErrors_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Try
             bCurrentErrorsActive = True 'Feststellen, ob Fenster geöffnet ist
-            Me.Tag = CShort(8)
+            Me.Tag = kCurrentErrorsNumber
             sMySystemName = sProperties.sSystemName & "_" & sVersion.lHardwareTyp & "_" & sProperties.sSoftwareVersionName
 
             Call InitSevList(flxGrgCurrentErrors)

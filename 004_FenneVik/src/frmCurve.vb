@@ -377,14 +377,14 @@ Friend Class frmCurve
         bMeasOrEditCurve = True
         HelpProvider1.SetHelpKeyword(Me, "23000")
         HelpProvider1.SetHelpNavigator(Me, HelpNavigator.TopicId)
-        Me.Tag = CShort(20)
+        Me.Tag = kMeasCurveNumber
         GetMeasurements()
       Else
         'Editkurve
         bMeasOrEditCurve = False
         HelpProvider1.SetHelpKeyword(Me, "21000")
         HelpProvider1.SetHelpNavigator(Me, HelpNavigator.TopicId)
-        Me.Tag = CShort(7)
+        Me.Tag = kCurveNumber
       End If
 
 
@@ -428,10 +428,10 @@ Friend Class frmCurve
         If bFullAccess = False Then CheckAccess()
         If bMeasOrEditCurve = True Then
           bMeasCurveActive = True
-          Me.Tag = CShort(20)
+          Me.Tag = kMeasCurveNumber
         Else
           bEditCurveActive = True
-          Me.Tag = CShort(7)
+          Me.Tag = kCurveNumber
         End If
 
         bFormIsLoaded = True

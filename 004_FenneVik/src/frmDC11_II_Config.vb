@@ -90,7 +90,7 @@ Partial Friend Class frmDC11_II_Config
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        Me.Tag = CShort(56)
+        Me.Tag = kDC11_II_Config
         Me.MinimumSize = New Size(250, 270)
         bChannelChanged = False
 

@@ -207,7 +207,7 @@ Partial Friend Class frmGMCU_II_Config
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        Tag = 53
+        Tag = kGMCU_II_Config
         MinimumSize = New Size(250, 270)
 
         bChannelChanged = False

@@ -23,7 +23,7 @@ Partial Friend Class frmGraphX
 			bFormInit = True
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 			bGrafikXActive = True
-			Me.Tag = CShort(eForms.frmGraphX)
+			Me.Tag = kGraphXNumber
 			bPicZoom = False
 			wGraphXSetNumber = GetNewSetNumber()
 			wParamXSetNumber = GetNewSetNumber()

@@ -56,7 +56,7 @@ Friend Class frmHPCV_Config
 
   Private Sub frmHPCV_Config_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
     Cursor.Current = Cursors.WaitCursor
-    Me.Tag = CShort(55)
+    Me.Tag = kHPCV_Config
     Me.MinimumSize = New System.Drawing.Size(250, 270)
     bChannelChanged = False
 

@@ -129,7 +129,7 @@ Partial Friend Class frmMVCurrent
             chaGraph.ChartGroups(0).ChartData(1).Display = SeriesDisplayEnum.Hide
             chaGraph.ChartGroups(0).ChartData(2).Display = SeriesDisplayEnum.Hide
 
-            Me.Tag = CShort(19)
+            Me.Tag = kMVCurrentNumber
             ' This must run before ConnectionStatusChange, which indexes txtAdjustValue(0) to
             ' (11). That requires _txtAdjustValue_0 through _txtAdjustValue_11 to exist.
             MakeControlArrays()

@@ -249,7 +249,7 @@ Partial Public Class frmMain
             gfrmXIOSConfig.MdiParent = Me
             ShowForm(gfrmXIOSConfig)
         Else
-            If GetActivChildForm() <> 38 Then
+            If GetActivChildForm() <> kXIOSConfig Then
                 If gfrmXIOSConfig.WindowState = FormWindowState.Minimized Then
                     gfrmXIOSConfig.WindowState = FormWindowState.Normal
                 Else
@@ -265,7 +265,7 @@ Partial Public Class frmMain
             gfrmConfigCommonOutputs.MdiParent = Me
             ShowForm(gfrmConfigCommonOutputs)
         Else
-            If GetActivChildForm() <> 39 Then
+            If GetActivChildForm() <> kCommonOutputConfig Then
                 If gfrmConfigCommonOutputs.WindowState = FormWindowState.Minimized Then
                     gfrmConfigCommonOutputs.WindowState = FormWindowState.Normal
                 Else
@@ -281,7 +281,7 @@ Partial Public Class frmMain
             gfrmMVC01_3G_Config.MdiParent = Me
             ShowForm(gfrmMVC01_3G_Config)
         Else
-            If GetActivChildForm() <> 41 Then
+            If GetActivChildForm() <> kMVC01_3G_Config Then
                 If gfrmMVC01_3G_Config.WindowState = FormWindowState.Minimized Then
                     gfrmMVC01_3G_Config.WindowState = FormWindowState.Normal
                 Else
@@ -471,7 +471,7 @@ Partial Public Class frmMain
             gfrmDC10_4Q_Config.MdiParent = Me
             ShowForm(gfrmDC10_4Q_Config)
         Else
-            If GetActivChildForm() <> 45 Then
+            If GetActivChildForm() <> kDC10_4Q_Config Then
                 If gfrmDC10_4Q_Config.WindowState = FormWindowState.Minimized Then
                     gfrmDC10_4Q_Config.WindowState = FormWindowState.Normal
                 Else
@@ -487,7 +487,7 @@ Partial Public Class frmMain
             gfrmStG_EC_Config.MdiParent = Me
             ShowForm(gfrmStG_EC_Config)
         Else
-            If GetActivChildForm() <> 49 Then
+            If GetActivChildForm() <> kStG_EC_Config Then
                 If gfrmStG_EC_Config.WindowState = FormWindowState.Minimized Then
                     gfrmStG_EC_Config.WindowState = FormWindowState.Normal
                 Else
@@ -503,7 +503,7 @@ Partial Public Class frmMain
             gfrmHPCV_Config.MdiParent = Me
             ShowForm(gfrmHPCV_Config)
         Else
-            If GetActivChildForm() <> 55 Then
+            If GetActivChildForm() <> kHPCV_Config Then
                 If gfrmHPCV_Config.WindowState = FormWindowState.Minimized Then
                     gfrmHPCV_Config.WindowState = FormWindowState.Normal
                 Else
@@ -519,7 +519,7 @@ Partial Public Class frmMain
             gfrmGMCU_II_Config.MdiParent = Me
             ShowForm(gfrmGMCU_II_Config)
         Else
-            If GetActivChildForm() <> 53 Then
+            If GetActivChildForm() <> kGMCU_II_Config Then
                 If gfrmGMCU_II_Config.WindowState = FormWindowState.Minimized Then
                     gfrmGMCU_II_Config.WindowState = FormWindowState.Normal
                 Else
@@ -535,7 +535,7 @@ Partial Public Class frmMain
             gfrmDC11_II_Config.MdiParent = Me
             ShowForm(gfrmDC11_II_Config)
         Else
-            If GetActivChildForm() <> 56 Then
+            If GetActivChildForm() <> kDC11_II_Config Then
                 If gfrmDC11_II_Config.WindowState = FormWindowState.Minimized Then
                     gfrmDC11_II_Config.WindowState = FormWindowState.Normal
                 Else

@@ -26,14 +26,14 @@ Partial Friend Class frmMap
       HelpProvider1.SetHelpKeyword(Me, "24000")
       HelpProvider1.SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TopicId)
       '------------------------------------------------------------------------------------------------
-      Me.Tag = CShort(ChildForms.MeasMapForm)
+      Me.Tag = k3DMeasMapNumber
     Else
       bMeasOrEditMap = False ' False = Editieren-Kennlinie
       '------------------------------------------ F1-Help setzen --------------------------------------
       HelpProvider1.SetHelpKeyword(Me, "22000")
       HelpProvider1.SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TopicId)
       '------------------------------------------------------------------------------------------------
-      Me.Tag = CShort(ChildForms.MapForm)
+      Me.Tag = k3DMapNumber
     End If
     ' Controls dynamisch einbinden
     ' -- Array laden

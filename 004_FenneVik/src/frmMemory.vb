@@ -117,7 +117,7 @@ Friend Class frmMemory
 				Exit Do
 			End If
 		Loop 
-		Me.Tag = CShort(18)
+		Me.Tag = kShowMemoryNumber
 		
 		If Kommunikation.bOnline Then
 			' A 2-byte probe in mode 1; an empty reply hides both memory choices.

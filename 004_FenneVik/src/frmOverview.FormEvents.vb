@@ -246,7 +246,7 @@ Partial Friend Class frmOverview
         Try
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-            Me.Tag = CShort(10) 'MaxIniFunctions
+            Me.Tag = kOverviewNumber 'MaxIniFunctions
 
             'new boxes can be added
             Dim pnlFirstSetParamElem As Panel = Nothing

@@ -65,7 +65,7 @@ Friend Class frmPLC_Editor
 #Region "MainPlCEditor Implementation"
 
   Private Sub frmPLC_Editor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-    Me.Tag = CShort(PanelIndex.PLC_EDITOR_FORM)
+    Me.Tag = kPlcEditor
     ' This set number is reserved for this editor; PrepareSetForMeasurements and MainLoop rebuild
     ' and read this set.
     wPlcSetNumber = Kommunikation.GetNewSetNumber

@@ -244,7 +244,7 @@ Partial Friend Class frmParametrizing
 			AddHandler FlSysWatchMainSubFolder.Deleted, AddressOf SubFolderOrFile_Changed
 			AddHandler FlSysWatchMainSubFolder.Created, AddressOf SubFolderOrFile_Changed
 
-			Tag = CShort(eForms.frmParametrizing)
+			Tag = kParametrizingNumber
 
 			InitSevList(_sevList_0)
 			bParamList = False

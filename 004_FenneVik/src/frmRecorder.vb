@@ -661,7 +661,7 @@ Partial Friend Class frmRecorder
 
         Try
             Windows.Forms.Cursor.Current = Windows.Forms.Cursors.WaitCursor
-            Me.Tag = CShort(ChildForms.frmRecorder)
+            Me.Tag = kRecorder
             ' One parameter set is allocated per recorder.
             For i = 0 To kMaxRecorders
                 wRecorderSet(i) = GetNewSetNumber()

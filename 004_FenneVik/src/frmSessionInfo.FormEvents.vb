@@ -211,7 +211,7 @@ lab_fraInfo:
             InitSevList(_lstShowHW_1)
             InitSevListView(lvwShowCanDevices)
 
-            Me.Tag = CShort(ChildForms.frmSessionInfo)
+            Me.Tag = kSessionInfo
             lvwShowCanDevices.Items.Clear()
 
             ' Five blank rows exist in the list before ShowSessionInfo and ResizeForm run.

@@ -40,7 +40,7 @@ Partial Friend Class frmTheseus
             ' Each open form uses its own communication set, which FormClosed releases.
             wTheseusSetNumber = Kommunikation.GetNewSetNumber()
 
-            Me.Tag = CShort(ChildForms.TheseusForm)
+            Me.Tag = kTheseusNumber
 
             wCount = 0
             Do

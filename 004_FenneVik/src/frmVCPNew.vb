@@ -185,7 +185,7 @@ Friend Class frmVCPNew
         Dim ctl As Control
 
         bLastPictureUpdate = False
-        Tag = CShort(ChildForms.ValueControlParamForm)
+        Tag = kVCPNumber
 
         Index = 0
         ' Controls are found by name from index 0 upward, and the loop stops at the first missing

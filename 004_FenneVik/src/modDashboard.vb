@@ -36,7 +36,7 @@ Partial Module modDashboard
 			frmDash = New WinDashboard.DashboardForm
 			frmDash.MdiParent = gfrmMain
 			' The tag 44 is what GetActivChildForm returns for this window, as checked below.
-			frmDash.Tag = 44S
+			frmDash.Tag = kDashBoard
 			frmDash.Icon = My.ResourcesIcons16.MainMenuIcons16.dashboard
 
 			AddHandler frmDash.FormClosed, AddressOf frmDash_FormClosed
@@ -104,7 +104,7 @@ Partial Module modDashboard
 			Else
 				' Focusing the main window first and then the dashboard brings it in front of the
 				' other child windows.
-				If GetActivChildForm() <> 44 Then
+				If GetActivChildForm() <> kDashBoard Then
 					gfrmMain.Focus()
 					frmDash.Focus()
 				End If
