@@ -425,9 +425,9 @@ Module Definitionen
         If oForm Is Nothing Then Return 0
         Dim rBounds As Rectangle = If(oForm.WindowState = System.Windows.Forms.FormWindowState.Normal, oForm.Bounds, oForm.RestoreBounds)
         lpwndpl.showCmd = If(oForm.WindowState = System.Windows.Forms.FormWindowState.Minimized, 2, If(oForm.WindowState = System.Windows.Forms.FormWindowState.Maximized, 3, 1))
-        lpwndpl.rcNormalPosition.Left_Renamed = rBounds.Left
+        lpwndpl.rcNormalPosition.Left = rBounds.Left
         lpwndpl.rcNormalPosition.Top = rBounds.Top
-        lpwndpl.rcNormalPosition.Right_Renamed = rBounds.Right
+        lpwndpl.rcNormalPosition.Right = rBounds.Right
         lpwndpl.rcNormalPosition.Bottom = rBounds.Bottom
         Return 1
     End Function
@@ -478,18 +478,18 @@ Module Definitionen
         Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
         If oControl Is Nothing Then Return 0
         Dim rBounds As Rectangle = If(oControl.Parent Is Nothing, oControl.Bounds, oControl.Parent.RectangleToScreen(oControl.Bounds))
-        lpRect.Left_Renamed = rBounds.Left
+        lpRect.Left = rBounds.Left
         lpRect.Top = rBounds.Top
-        lpRect.Right_Renamed = rBounds.Right
+        lpRect.Right = rBounds.Right
         lpRect.Bottom = rBounds.Bottom
         Return 1
     End Function
     Public Function GetClientRect(ByVal hwnd As Integer, ByRef lpRect As RECT) As Integer
         Dim oControl As System.Windows.Forms.Control = WindowFromHandle(hwnd)
         If oControl Is Nothing Then Return 0
-        lpRect.Left_Renamed = 0
+        lpRect.Left = 0
         lpRect.Top = 0
-        lpRect.Right_Renamed = oControl.ClientSize.Width
+        lpRect.Right = oControl.ClientSize.Width
         lpRect.Bottom = oControl.ClientSize.Height
         Return 1
     End Function
@@ -2478,9 +2478,9 @@ Module Definitionen
     End Structure
 
     Public Structure RECT
-        Dim Left_Renamed As Integer
+        Dim Left As Integer
         Dim Top As Integer
-        Dim Right_Renamed As Integer
+        Dim Right As Integer
         Dim Bottom As Integer
     End Structure
 

@@ -692,9 +692,9 @@ Module Files
                 GetWindowRect(CInt(sForm.Handle), aRectNET)
 
                 ' A normal-state MDI container stores its outer rectangle in screen coordinates.
-                posX = aRectNET.Left_Renamed
+                posX = aRectNET.Left
                 posY = aRectNET.Top
-                lWidth = aRectNET.Right_Renamed - aRectNET.Left_Renamed
+                lWidth = aRectNET.Right - aRectNET.Left
                 lHeight = aRectNET.Bottom - aRectNET.Top
 
             Else
@@ -704,9 +704,9 @@ Module Files
                 ' saves those together with its state.
                 GetWindowPlacement(sForm.Handle.ToInt32, wp)
 
-                posX = wp.rcNormalPosition.Left_Renamed
+                posX = wp.rcNormalPosition.Left
                 posY = wp.rcNormalPosition.Top
-                lWidth = wp.rcNormalPosition.Right_Renamed - wp.rcNormalPosition.Left_Renamed
+                lWidth = wp.rcNormalPosition.Right - wp.rcNormalPosition.Left
                 lHeight = wp.rcNormalPosition.Bottom - wp.rcNormalPosition.Top
 
             End If

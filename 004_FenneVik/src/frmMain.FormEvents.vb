@@ -261,7 +261,7 @@ Partial Public Class frmMain
             ' The frame size is the window size minus the client rectangle. For example, Height
             ' 600 with a client bottom of 561 gives 39.
             Definitionen.wWndHeadingHeight = CShort(Me.Height - rcClient.Bottom)
-            Definitionen.wWndHeadingWidth = CShort(Me.Width - rcClient.Right_Renamed)
+            Definitionen.wWndHeadingWidth = CShort(Me.Width - rcClient.Right)
             If bDemoMessage Then
                 If Hardlock.bUnknownDongleType Then
                     sText = Replace(Definitionen.sLanguage(844), "xxx", "FenneVik")

@@ -74,7 +74,7 @@ Partial Module modParametrizing
         CheckCursorPos = True
         lRet = GetWindowRect(hwnd, rectForm)
         ' Edges count as inside, so a cursor exactly on the window border still returns True.
-        If typMousePoint.X < rectForm.Left_Renamed Or typMousePoint.X > rectForm.Right_Renamed Or typMousePoint.Y < rectForm.Top Or typMousePoint.Y > rectForm.Bottom Then CheckCursorPos = False
+        If typMousePoint.X < rectForm.Left Or typMousePoint.X > rectForm.Right Or typMousePoint.Y < rectForm.Top Or typMousePoint.Y > rectForm.Bottom Then CheckCursorPos = False
     End Function
 
     ''' <summary>
