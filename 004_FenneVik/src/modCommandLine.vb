@@ -46,7 +46,7 @@ Module modCommandLine
         End Get
     End Property
 
-    Public ReadOnly Property CommandSwitch(ByVal Switch_Renamed As String, Optional ByVal ReducedQuotes As Boolean = False) As Object
+    Public ReadOnly Property CommandSwitch(ByVal sSwitch As String, Optional ByVal ReducedQuotes As Boolean = False) As Object
         Get
             Dim I As Short
             Dim strSwitch As String
@@ -63,11 +63,11 @@ Module modCommandLine
                     Case "-", "/"
                         ' The match is a case-insensitive prefix, so "v" also matches /verbose,
                         ' and the first match wins.
-                        If Mid(UCase(strSwitch), 2, Len(Switch_Renamed)) = UCase(Switch_Renamed) Then
+                        If Mid(UCase(strSwitch), 2, Len(sSwitch)) = UCase(sSwitch) Then
                             If ReducedQuotes Then
-                                strTmp = ReduceQuotes((Mid(strSwitch, Len(Switch_Renamed) + 2)))
+                                strTmp = ReduceQuotes((Mid(strSwitch, Len(sSwitch) + 2)))
                             Else
-                                strTmp = Mid(strSwitch, Len(Switch_Renamed) + 2)
+                                strTmp = Mid(strSwitch, Len(sSwitch) + 2)
                             End If
                             ' Both /out=x and /outx yield "x"; a switch with no value yields True.
                             If LeftString(strTmp, 1) = "=" Then

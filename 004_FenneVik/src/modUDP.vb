@@ -147,16 +147,16 @@ Module modUDP
   ''' "." returns "a" and leaves "b". With no separator the whole text is returned and Text becomes
   ''' "".
   ''' </summary>
-  Private Function NextChar(ByRef Text As String, ByRef Char_Renamed As String) As String
+  Private Function NextChar(ByRef Text As String, ByRef sSeparator As String) As String
     Dim i As Short
 
-    i = InStr(1, Text, Char_Renamed)
+    i = InStr(1, Text, sSeparator)
     If i = 0 Then
       NextChar = Text
       Text = ""
     Else
       NextChar = LeftString(Text, i - 1)
-      Text = Mid(Text, i + Len(Char_Renamed))
+      Text = Mid(Text, i + Len(sSeparator))
     End If
   End Function
 
