@@ -311,15 +311,23 @@ Partial Module MainModule
         ' would leave the centre of the X hollow.
         pth.FillMode() = FillMode.Winding
 
+        AddColourBitmaps(pth, myCrosses)
+
+    End Sub
+
+    ''' <summary>
+    ''' Adds to oBitmaps, for each eColors member, a 100 x 100 bitmap with pth filled and outlined
+    ''' in that colour; InitCrosses and InitCheckmarks fill myCrosses and myCheckMarks with it.
+    ''' </summary>
+    Private Sub AddColourBitmaps(pth As System.Drawing.Drawing2D.GraphicsPath, oBitmaps As Dictionary(Of Definitionen.eColors, Bitmap))
         For Each eEnum As Definitionen.eColors In [Enum].GetValues(GetType(Definitionen.eColors))
-            'Creating a new bitmap to draw the cross
             Dim bmp As New Bitmap(100, 100)
             ' The colour is the eColors member name, so each member must be a known colour name;
             ' an unknown name gives a transparent colour.
             Dim brush As New SolidBrush(system.drawing.Color.FromName([Enum].GetName(GetType(Definitionen.eColors), eEnum)))
             Dim outlinePen As New Pen(brush, 2)
 
-            myCrosses.Add(eEnum, bmp)
+            oBitmaps.Add(eEnum, bmp)
             Using gr As Graphics = System.drawing.Graphics.FromImage(bmp)
                 gr.FillPath(brush, pth)
                 gr.DrawPath(outlinePen, pth)
@@ -327,7 +335,6 @@ Partial Module MainModule
             outlinePen.Dispose()
             brush.Dispose()
         Next
-
     End Sub
 
     Public Sub InitCheckmarks()
@@ -362,20 +369,7 @@ Partial Module MainModule
         pth.AddLines(New PointF() {New System.Drawing.PointF(iLeft, iTop), New System.Drawing.PointF(iLeft + lStroke, iTop), New System.Drawing.PointF(45, iBottom - lStroke), New System.Drawing.PointF(iRight, 20), New System.Drawing.PointF(iRight + lStroke, 20), New System.Drawing.PointF(45, iBottom), New System.Drawing.PointF(iLeft, iTop)})
         pth.CloseFigure()
 
-        For Each eEnum As Definitionen.eColors In [Enum].GetValues(GetType(Definitionen.eColors))
-            'Creating a new bitmap to draw the checkmark
-            Dim bmp As New Bitmap(100, 100)
-            Dim brush As New SolidBrush(system.drawing.Color.FromName([Enum].GetName(GetType(Definitionen.eColors), eEnum)))
-            Dim outlinePen As New Pen(brush, 2)
-
-            myCheckMarks.Add(eEnum, bmp)
-            Using gr As Graphics = System.drawing.Graphics.FromImage(bmp)
-                gr.FillPath(brush, pth)
-                gr.DrawPath(outlinePen, pth)
-            End Using
-            outlinePen.Dispose()
-            brush.Dispose()
-        Next
+        AddColourBitmaps(pth, myCheckMarks)
 
     End Sub
 
