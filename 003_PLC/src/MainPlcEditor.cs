@@ -285,12 +285,13 @@ namespace PLC
             // slot. They must line up with the ids the recent-file commands are created with.
             for (int rFile = 0; rFile < colRecentFiles.MaxIndex; rFile++)
             {
+                int commandId = PlcDiagramCommand.SubmenuRecentFile1.ConvertToDiagramCommand() + rFile;
                 if (string.IsNullOrEmpty(colRecentFiles[rFile]) == false)
                 {
-                    NCommandContext context = dgmCommBarsManager.Contexts.ContextFromID(PlcDiagramCommand.SubmenuRecentFile1.ConvertToDiagramCommand() + rFile);
+                    NCommandContext context = dgmCommBarsManager.Contexts.ContextFromID(commandId);
                     var subMenu = ((NCommandParent)dgmCommBarsManager.Toolbars["Main Menu"]).Commands[(int)MainMenuItems.File].Commands.GetCommandById(context.ParentContext.Properties.ID);
                     // If the submenu or command is not found, the slot is silently skipped.
-                    var fileRecentCommand = subMenu?.Commands.GetCommandById(PlcDiagramCommand.SubmenuRecentFile1.ConvertToDiagramCommand() + rFile);
+                    var fileRecentCommand = subMenu?.Commands.GetCommandById(commandId);
 
                     if (fileRecentCommand != null)
                     {
@@ -300,7 +301,7 @@ namespace PLC
                 }
                 else
                 {
-                    CommandBar.HideMenuItemById(dgmCommBarsManager, PlcDiagramCommand.SubmenuRecentFile1.ConvertToDiagramCommand() + rFile);
+                    CommandBar.HideMenuItemById(dgmCommBarsManager, commandId);
                 }
             }
         }
