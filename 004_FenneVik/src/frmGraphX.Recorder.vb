@@ -60,9 +60,7 @@ Partial Friend Class frmGraphX
                     End If
                 End If
             ElseIf sGraphOptionsX.bDataBaseOrRec AndAlso sGraphOptionsX.sDB IsNot Nothing Then
-                sGraphOptionsX.sDB.Close()
-                sGraphOptionsX.sDB.Dispose()
-                sGraphOptionsX.sDB = Nothing
+                CloseRecorderDB()
             End If
 
             bRecorderOn = False
@@ -232,9 +230,7 @@ Partial Friend Class frmGraphX
                 FileClose(wRecFileNumber)
                 wRecFileNumber = 0
             ElseIf sGraphOptionsX.sDB IsNot Nothing Then
-                sGraphOptionsX.sDB.Close()
-                sGraphOptionsX.sDB.Dispose()
-                sGraphOptionsX.sDB = Nothing
+                CloseRecorderDB()
             End If
             bRecorderToggle = False
             bRecorderOn = False
@@ -278,9 +274,7 @@ Partial Friend Class frmGraphX
                 CreateRecDBIndex(sGraphOptionsX.wRecordIndex, sGraphOptionsX.sDB)
                 ' The connection is closed and cleared here, so nothing may use sDB after the end
                 ' mark.
-                sGraphOptionsX.sDB.Close()
-                sGraphOptionsX.sDB.Dispose()
-                sGraphOptionsX.sDB = Nothing
+                CloseRecorderDB()
             Else
                 If bRingRecStart Then
                     ' After a wrap, the oldest surviving record sits at the current write
@@ -564,6 +558,15 @@ Partial Friend Class frmGraphX
             Call StartStop()
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Closes the recording database of the X-Y recorder and clears sGraphOptionsX.sDB.
+    ''' </summary>
+    Private Sub CloseRecorderDB()
+        sGraphOptionsX.sDB.Close()
+        sGraphOptionsX.sDB.Dispose()
+        sGraphOptionsX.sDB = Nothing
     End Sub
 
 End Class
