@@ -183,5 +183,26 @@ namespace WinDashboard.Tests
 				Assert.Equal(100, gauge.MaxValue2);
 			}
 		}
+
+		[Fact]
+		public void SetParameterOkWithARowWithoutValue_KeepsTheStoredValues()
+		{
+			using (var host = new DashboardHost())
+			{
+				var ctrl = new SetControls.Button().Create(host.Form.Helper);
+				var button = Global.ActivePage.Buttons.Single();
+				button.FuncName = Dashboard.Enums.FunctionName.SetParameterValue.ToString();
+				button.parametersValues = new List<(int lNumber, double fValue)> { (10, 1500) };
+				var frm = new FrmSetParameter { CurrentObject = ctrl, ShowInTaskbar = false };
+				AsUser(() => { frm.Show(host.Form); Application.DoEvents(); });
+				Field<C1.Win.C1FlexGrid.C1FlexGrid>(frm, "c1FlexGrid1")[1, "Value"] = "";
+
+				var sBoxes = AsUser(() => Field<System.Windows.Forms.Button>(frm, "c1Button2").PerformClick());
+				frm.Close();
+
+				Assert.Equal(new[] { "T697" }, sBoxes);
+				Assert.Equal(new List<(int, double)> { (10, 1500) }, button.parametersValues);
+			}
+		}
 	}
 }

@@ -159,7 +159,8 @@ namespace WinDashboard.PropertyForms
                 WinDashboard.Dashboard.Button button = CurrentPage.Buttons.Where(n => n.Id == this.CurrentObject.Tag.ToString()).FirstOrDefault();
                 if (button != null)
                 {
-                    button.parametersValues.Clear();
+                    // Gathered apart and stored only when every row is valid.
+                    List<(int lNumber, double fValue)> parametersValues = new List<(int lNumber, double fValue)>();
                     // Row 0 is the header. The trailing empty row is skipped because its number
                     // cell is empty.
                     for (int rowindex = 1; rowindex < c1FlexGrid1.Rows.Count; rowindex++) //first row =header
@@ -173,11 +174,11 @@ namespace WinDashboard.PropertyForms
                                     // Hex parameters are stored as the parsed integer. For
                                     // example, "FF" is stored as 255.
                                     hexValue = Int32.Parse(c1FlexGrid1[rowindex, 5].ToString(), System.Globalization.NumberStyles.HexNumber);
-                                    button.parametersValues.Add((Convert.ToInt32(c1FlexGrid1[rowindex, 1]), hexValue));
+                                    parametersValues.Add((Convert.ToInt32(c1FlexGrid1[rowindex, 1]), hexValue));
                                 }
                                 else
                                 {
-                                    button.parametersValues.Add((Convert.ToInt32(c1FlexGrid1[rowindex, 1]), Convert.ToDouble(c1FlexGrid1[rowindex, 5])));
+                                    parametersValues.Add((Convert.ToInt32(c1FlexGrid1[rowindex, 1]), Convert.ToDouble(c1FlexGrid1[rowindex, 5])));
                                 }
 
                             }
@@ -195,6 +196,7 @@ namespace WinDashboard.PropertyForms
                         MessageBox.Show(Global.sLanguage[1822], Global.sLanguage[697], MessageBoxButtons.OK, MessageBoxIcon.Warning);
                         return false;
                     }
+                    button.parametersValues = parametersValues;
                     // An empty list resets the button to its plain caption and clears its function
                     // and language labels.
                     if (button.parametersValues.Count == 0)
