@@ -293,5 +293,33 @@ namespace PLC.Tests
                 Assert.False(editor.InDisplayMode);
             }
         }
+
+        [Fact]
+        public void Connect_DelayOutOfRangeRewiredAndConfirmedWithOk_IsConverted()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var input = Host.Place(editor, OperatorType.GetParameter, 20, 20);
+                // An unset parameter block wired to the delay input becomes the delay constant.
+                var delay = Host.Place(editor, OperatorType.GetParameter, 20, 120);
+                var timer = Host.Place(editor, OperatorType.TimerOnDelay, 150, 20);
+                Assert.True(Host.Connect(editor, Host.Port(input, "Output"), Host.Port(timer, "Input0")));
+                Assert.True(Host.Connect(editor, Host.Port(delay, "Output"), Host.Port(timer, "Input1")));
+                FunctionsScheme.GetOperatorByGuid(delay.UniqueId).ConstValue = 200;
+                editor.View.Document.ActiveLayer.RemoveChild(((NPlug)Host.Port(delay, "Output").Plugs[0]).Shape);
+                Host.Messages.Clear();
+                Host.MessageAnswer = (int)DialogResult.OK;
+                try
+                {
+                    Assert.True(Host.Connect(editor, Host.Port(delay, "Output"), Host.Port(timer, "Input1")));
+                }
+                finally
+                {
+                    Host.MessageAnswer = (int)DialogResult.No;
+                }
+                Assert.Equal(new[] { "T2304" }, Host.Messages);
+                Assert.Equal(0, FunctionsScheme.GetOperatorByGuid(delay.UniqueId).ConstValue);
+            }
+        }
     }
 }

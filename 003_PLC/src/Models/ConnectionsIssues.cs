@@ -125,8 +125,8 @@ namespace PLC.Models
         }
     }
     /// <summary>
-    /// Timer input check; its own ShowWarning always returns false, so the offer to convert never
-    /// blocks the connection.
+    /// Timer input check; its own ShowWarning returns true when the user takes the offer to
+    /// convert with OK, and the offer never blocks the connection.
     /// </summary>
     class CheckInputShapesForTimer : Rule
     {
@@ -135,11 +135,10 @@ namespace PLC.Models
         {
             if (txt != string.Empty)
             {
-                MessageService.NORROLIXMsgBox(txt,
+                // OK runs the conversion branch below; Cancel leaves the source as it is.
+                return MessageService.NORROLIXMsgBox(txt,
                                         MessageService.MsgBoxStyle.Exclamation | MessageService.MsgBoxStyle.OkCancel,
-                                        Global.sLanguage(1924).Replace("zzz", Global.sLanguage(2330)));
-                // The dialog result is ignored, so the conversion branch below never runs.
-                return false;
+                                        Global.sLanguage(1924).Replace("zzz", Global.sLanguage(2330))) == (int)MessageService.MsgBoxResult.Ok;
             }
             return false;
         }
