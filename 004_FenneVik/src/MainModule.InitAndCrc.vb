@@ -553,7 +553,7 @@ NextPos:
                 If bNORROLIXProduction Then
                     sUpdateURL = "file:////itshare.example/software/production/FenneVik/dcdeskversion.txt"
                 Else
-                    sUpdateURL = "http://downloads.example/software/FenneVik_6/dcdeskversion.txt"
+                    sUpdateURL = "https://downloads.example/software/FenneVik_6/dcdeskversion.txt"
                 End If
             End If
         End If

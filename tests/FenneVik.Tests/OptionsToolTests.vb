@@ -460,4 +460,19 @@ Public Class OptionsToolTests
                      End Sub)
     End Sub
 
+    ''' <summary>The update check of a user's start (no staff or development share) asks the public address over https.</summary>
+    <Fact>
+    Public Sub UpdateCheckOfTheUsersStartAsksOverHttps()
+        RunInProgram(Sub()
+                         Dim sOldURL As String = sUpdateURL
+                         Try
+                             LookForUpdate(gfrmMain, True)
+                             Assert.StartsWith("https://", sUpdateURL)
+                         Finally
+                             MyUpdater.ParentForm = Nothing
+                             sUpdateURL = sOldURL
+                         End Try
+                     End Sub)
+    End Sub
+
 End Class
