@@ -167,7 +167,7 @@ Partial Module Params
     ''' </remarks>
     Public Function CreateFilter(ByVal sTextForSearch As String) As ConditionFilter
         Dim oFilter As ConditionFilter
-        If sTextForSearch IsNot Nothing Or String.IsNullOrEmpty(sTextForSearch.Trim("*")) Then
+        If sTextForSearch IsNot Nothing AndAlso Not String.IsNullOrEmpty(sTextForSearch.Trim("*")) Then
             oFilter = New ConditionFilter
             ' A star left after trimming the outer stars, as in "*abc*def*", can't be expressed
             ' with two conditions, so a CustomFilter is built from the untrimmed text.

@@ -377,4 +377,10 @@ Public Class GovernorMenuTests
                                      End Sub)
     End Sub
 
+    ''' <summary>The lists' filter of no search text (the common filter's Nothing) is no filter, as CreateFilter's Else gives.</summary>
+    <Fact>
+    Public Sub FilterOfNoSearchTextIsNoFilter()
+        Assert.Null(Params.CreateFilter(Nothing))
+    End Sub
+
 End Class
