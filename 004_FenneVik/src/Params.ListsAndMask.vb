@@ -19,7 +19,12 @@ Partial Module Params
                     .BeginUpdate()
                     RowsCountNotEmpty(sevList, True)
                     For i = .Rows.Fixed To .Rows.Count - 1
-                        sValue = GetParamFormat(sevList.Rows(i).UserData, sParams(sevList.Rows(i).UserData).fValue, True)
+                        ' The reference entry of a text field shows its text, as SetParamInList shows it.
+                        If sParams(sevList.Rows(i).UserData).lNumber = sParams(sevList.Rows(i).UserData).lFieldRefNumber And sParams(sevList.Rows(i).UserData).bText Then
+                            sValue = GetParamTextFormat(sevList.Rows(i).UserData, Nothing)
+                        Else
+                            sValue = GetParamFormat(sevList.Rows(i).UserData, sParams(sevList.Rows(i).UserData).fValue, True)
+                        End If
                         ' A cell is written only when its text differs.
                         If sevList(i, "Value") <> sValue Then sevList(i, "Value") = sValue
                         If sevList(i, "Range") <> sParams(sevList.Rows(i).UserData).sParNameRange Then sevList(i, "Range") = sParams(sevList.Rows(i).UserData).sParNameRange
@@ -48,7 +53,11 @@ Partial Module Params
                         .BeginUpdate()
                         RowsCountNotEmpty(sevList, True)
                         For i = .Rows.Fixed To .Rows.Count - 1
-                            sValue = GetParamFormat(sevList.Rows(i).UserData, sParams(sevList.Rows(i).UserData).fValue, True)
+                            If sParams(sevList.Rows(i).UserData).lNumber = sParams(sevList.Rows(i).UserData).lFieldRefNumber And sParams(sevList.Rows(i).UserData).bText Then
+                                sValue = GetParamTextFormat(sevList.Rows(i).UserData, Nothing)
+                            Else
+                                sValue = GetParamFormat(sevList.Rows(i).UserData, sParams(sevList.Rows(i).UserData).fValue, True)
+                            End If
                             If sevList(i, "Value") <> sValue Then sevList(i, "Value") = sValue
                             If sevList(i, "Range") <> sParams(sevList.Rows(i).UserData).sParNameRange Then sevList(i, "Range") = sParams(sevList.Rows(i).UserData).sParNameRange
                             If (bNORROLIXDevelopment Or bWelvaliaDevelopment) And sParams(sevList.Rows(i).UserData).bParamValueExceed Then
