@@ -407,6 +407,7 @@ Partial Module Params
                         Call GetClickTestExtDefinition(vParFile, lCount)
                 End Select
             End While
+            ReadParFile = True
 
         Catch sExc As Exception
             MessageBox.Show(sExc.ToString)

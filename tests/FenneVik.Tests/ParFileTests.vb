@@ -37,4 +37,10 @@ Public Class ParFileTests
         Assert.Equal(2, Params.ParamExist(2100))
     End Sub
 
+    ''' <summary>ReadParFile, which reads the unit file's sections after its parameter list, reports a file it read as read.</summary>
+    <Fact>
+    Public Sub SectionsOfAParFileReadReportTrue()
+        Assert.True(Params.ReadParFile({"[Unit]", "Hardware=2", "", "[ParameterList]", "1;Engine speed;rpm;1;1;0;65535;0;6553.5;1;15000", ""}))
+    End Sub
+
 End Class
