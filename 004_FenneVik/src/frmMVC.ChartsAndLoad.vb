@@ -686,9 +686,8 @@ Partial Friend Class frmMVC
 			End If
 			Return If(bPeriod, sCylParamsBankB(wSelectedCylNo - wCylinderBankA).lPeriodCorrPar, sCylParamsBankB(wSelectedCylNo - wCylinderBankA).lBeginCorrPar) + Index
 		End If
-		' As the KeyDown handlers do: with a bank selected the begin cell reads bank B, the period
-		' cell bank A.
-		Return If(bPeriod, sCylParamsBankA(wSelectedCylNo).lPeriodCorrPar, sCylParamsBankB(wSelectedCylNo).lBeginCorrPar) + Index
+		' With a bank selected, wSelectedCylNo counts within bank B (SetCorrection).
+		Return If(bPeriod, sCylParamsBankB(wSelectedCylNo).lPeriodCorrPar, sCylParamsBankB(wSelectedCylNo).lBeginCorrPar) + Index
 	End Function
 
 	''' <summary>

@@ -541,7 +541,7 @@ Partial Friend Class frmMVC
                 lParNum = sCylParamsBankB(wSelectedCylNo - wCylinderBankA).lPeriodCorrPar + Index
             End If
         Else
-            lParNum = sCylParamsBankA(wSelectedCylNo).lPeriodCorrPar + Index
+            lParNum = sCylParamsBankB(wSelectedCylNo).lPeriodCorrPar + Index
         End If
 
         If txtPeriodCorrZ(Index).SelectionLength <> Len(txtPeriodCorrZ(Index).Text) Then

@@ -132,4 +132,27 @@ Public Class EcuLogMvcTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Grafik > Magnetventile online with two cylinders in bank A: in the period correction cell of
+    ''' bank B cylinder 3, Up and Enter take that cylinder from bank B, as the begin cell does, and
+    ''' change neither bank's cylinder 3 correction (5532, 5536).
+    ''' </summary>
+    <Fact>
+    Public Sub MvcPeriodCellOfABankBCylinderBeyondBankATakesBankB()
+        GraphTests.RunMenu(oOnline, Function() gfrmMain.MenuItemMVC,
+                           Sub()
+                               ' the window reopened reads bank A's two cylinders
+                               sParams(GetParamIndexByNumber(5540)).fValue = 2
+                               gfrmMVC.Close()
+                               gfrmMain.MenuItemMVC.PerformClick()
+                               Application.DoEvents()
+                               gfrmMVC.cmdBankB(2).PerformClick()
+                               Dim txtCell As TextBox = gfrmMVC.txtPeriodCorrZ(0)
+                               txtCell.Select(0, 0)
+                               GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtCell, {New KeyEventArgs(Keys.Up)})
+                               GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(txtCell, {New KeyPressEventArgs(ChrW(13))})
+                               Assert.Equal({-2.0, -1.0}, {OnlineToolTests.UnitValue(5532), OnlineToolTests.UnitValue(5536)})
+                           End Sub)
+    End Sub
+
 End Class
