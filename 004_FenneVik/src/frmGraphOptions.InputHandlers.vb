@@ -325,15 +325,15 @@ FormatData:
         Try
 
             If sGraphOptions.bShowInfo Then
-                ' List item X+1 stands for curve X. The first pass keeps the first vHandOver(2)
+                ' List item X stands for curve X. The first pass keeps the first vHandOver(2)
                 ' checked curves and unchecks the rest.
                 For X = 0 To sRecorder.sInfo(sRecorder.wRecSelect).wRecNumberCount - 1
-                    If lvwRecords.Items(X + 1).Checked = True Then
+                    If lvwRecords.Items(X).Checked = True Then
                         wSelCurveCount = wSelCurveCount + 1
                         wLastSelectCurve = X
                         If wSelCurveCount > vHandOver(2) Then
                             sRecorder.sInfo(sRecorder.wRecSelect).bCurveSelect(X) = False
-                            lvwRecords.Items(X + 1).Checked = False
+                            lvwRecords.Items(X).Checked = False
                         End If
                     End If
                 Next X
@@ -344,8 +344,8 @@ FormatData:
                 ' Curves before the start point are never added.
                 For X = wLastSelectCurve To sRecorder.sInfo(sRecorder.wRecSelect).wRecNumberCount - 1
                     If wSelCurveCount < vHandOver(2) Then
-                        If lvwRecords.Items(X + 1).Checked = False Then
-                            lvwRecords.Items(X + 1).Checked = True
+                        If lvwRecords.Items(X).Checked = False Then
+                            lvwRecords.Items(X).Checked = True
                             sRecorder.sInfo(sRecorder.wRecSelect).bCurveSelect(X) = True
                             wSelCurveCount = wSelCurveCount + 1
                         End If
