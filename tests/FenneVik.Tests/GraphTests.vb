@@ -969,4 +969,32 @@ Public Class GraphTests
                 End Sub)
     End Sub
 
+    ''' <summary>
+    ''' X-Y-Grafik > Options, a recording loaded, every curve hidden (list menu "hide all"): Drucken
+    ''' opens the print window, the X axis titled with the recording's X parameter.
+    ''' </summary>
+    <Fact>
+    Public Sub XYGraphPrintsALoadedRecordingWithItsCurvesHidden()
+        Dim sRec As String = RecFile()
+        Try
+            RunMenu(oOnline, Function() gfrmMain.MenuItemGrafikX,
+                    Sub()
+                        Tick(gfrmMain.MainTimer)
+                        InDialog(Of frmGraphOptions)(gfrmGraphX.cmdOptions, Sub(frm)
+                                                                              frm.cmdRecBrowse.PerformClick()
+                                                                              frm.cmdRecLoadData.PerformClick()
+                                                                          End Sub, Sub(frm) FileMenuTests.EnterFileName(frm, sRec))
+                        gfrmGraphX.mnuHideAll.PerformClick()
+                        Dim bShown As Boolean
+                        Assert.Empty(FileMenuTests.AsUser(Sub(frm)
+                                                              If TypeOf frm Is frmPrint Then bShown = True : frm.Close()
+                                                          End Sub, AddressOf gfrmGraphX.cmdPrint.PerformClick))
+                        Assert.True(bShown)
+                        Assert.Equal("1 Engine speed, [ rpm ]", gfrmGraphX.chCurveX.ChartArea.AxisX.Text)
+                    End Sub)
+        Finally
+            File.Delete(sRec)
+        End Try
+    End Sub
+
 End Class
