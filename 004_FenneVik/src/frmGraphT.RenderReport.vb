@@ -206,8 +206,8 @@ Partial Friend Class frmGraphT
                 If bRecorderDataShow Then
                     ' Grid rows are offset by one from the channel index. Column 6 holds the unit
                     ' and column 2 the name.
-                    If Trim(FlxParams(zoomGrafN(iZoom) + 1, 6).ToString).Length > 0 Then
-                        sLeftText = "[ " & Trim(FlxParams(zoomGrafN(iZoom) + 1, 6).ToString) & " ]"
+                    If Trim(CStr(FlxParams(zoomGrafN(iZoom) + 1, 6))).Length > 0 Then
+                        sLeftText = "[ " & Trim(CStr(FlxParams(zoomGrafN(iZoom) + 1, 6))) & " ]"
                     Else
                         sLeftText = ""
                     End If

@@ -324,9 +324,9 @@ Partial Friend Class frmGraphX
 
         If sGraph(0).lNumber Then
             If bRecorderDataShow Then
-                ' In recorder mode the name comes from the grid row of the X curve (row 1), so it
-                ' does not depend on which curves have points here.
-                axisX.Text = sGraph(0).lNumber & " " & Trim(FlxParams(1, "Name").ToString()) & ", [ " & Trim(FlxParams(1, "Unit").ToString()) & " ]"
+                ' In recorder mode the name comes from the grid row of the X curve (row 1); its
+                ' unit cell stays empty when the unit has no such parameter.
+                axisX.Text = sGraph(0).lNumber & " " & Trim(CStr(FlxParams(1, "Name"))) & ", [ " & Trim(CStr(FlxParams(1, "Unit"))) & " ]"
             Else
                 axisX.Text = sGraph(0).lNumber & " " & Trim(sParams(sGraph(0).lParIndex).sName) & ", [ " & Trim(sParams(sGraph(0).lParIndex).sUnit) & " ]"
             End If

@@ -216,8 +216,8 @@ Partial Friend Class frmGraphX
         wParamIndex = 0
         For wNew = zoomGrafN.Count - 1 To 0 Step -1
             If bRecorderDataShow Then
-                If Trim(FlxParams.Item(zoomGrafN(wNew) + 1, "Unit").ToString).Length > 0 Then
-                    sUnit = "[ " & Trim(FlxParams.Item(zoomGrafN(wNew) + 1, "Unit").ToString()) & " ]"
+                If Trim(CStr(FlxParams.Item(zoomGrafN(wNew) + 1, "Unit"))).Length > 0 Then
+                    sUnit = "[ " & Trim(CStr(FlxParams.Item(zoomGrafN(wNew) + 1, "Unit"))) & " ]"
                 Else
                     sUnit = ""
                 End If

@@ -997,4 +997,34 @@ Public Class GraphTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Zeitgrafik and X-Y-Grafik > Options: a recording of parameters that the unit does not have
+    ''' (the list shows no unit for them) loaded, Drucken opens the print window without an error.
+    ''' </summary>
+    <Theory>
+    <InlineData(True)>
+    <InlineData(False)>
+    Public Sub GraphPrintsALoadedRecordingOfParametersTheUnitLacks(ByVal bTimeGraph As Boolean)
+        Dim sData = Enumerable.Range(0, 21).Select(Function(i) (i / 2).ToString("0.000", Globalization.CultureInfo.InvariantCulture) & vbTab & CStr(100 + i) & vbTab & "20")
+        Dim sRec As String = FileMenuTests.TempFile(".rec", {"[RecordingTime]", "#2024-01-02#, #10:00:00#", "[Comment]", "replay", "[RecordingStart]", Space(12), "[Parameter]",
+                                                             "60000,""Fuel rate"",""l/h"",0,200,0,200,""0.0""", "60001,""Fuel temperature"",""C"",0,100,0,100,""0.0""", "[Data]"}.Concat(sData).Concat({"[TotalTime]", "10.000"}).ToArray())
+        Try
+            RunMenu(oOnline, Function() If(bTimeGraph, gfrmMain.MenuItemGrafikT, gfrmMain.MenuItemGrafikX),
+                    Sub()
+                        Tick(gfrmMain.MainTimer)
+                        InDialog(Of frmGraphOptions)(If(bTimeGraph, gfrmGraphT.cmdOptions, gfrmGraphX.cmdOptions), Sub(frm)
+                                                                                                                      frm.cmdRecBrowse.PerformClick()
+                                                                                                                      frm.cmdRecLoadData.PerformClick()
+                                                                                                                  End Sub, Sub(frm) FileMenuTests.EnterFileName(frm, sRec))
+                        Dim bShown As Boolean
+                        Assert.Empty(FileMenuTests.AsUser(Sub(frm)
+                                                              If TypeOf frm Is frmPrint Then bShown = True : frm.Close()
+                                                          End Sub, AddressOf If(bTimeGraph, gfrmGraphT.cmdPrint, gfrmGraphX.cmdPrint).PerformClick))
+                        Assert.True(bShown)
+                    End Sub)
+        Finally
+            File.Delete(sRec)
+        End Try
+    End Sub
+
 End Class
