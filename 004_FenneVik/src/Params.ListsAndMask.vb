@@ -20,11 +20,7 @@ Partial Module Params
                     RowsCountNotEmpty(sevList, True)
                     For i = .Rows.Fixed To .Rows.Count - 1
                         ' The reference entry of a text field shows its text, as SetParamInList shows it.
-                        If sParams(sevList.Rows(i).UserData).lNumber = sParams(sevList.Rows(i).UserData).lFieldRefNumber And sParams(sevList.Rows(i).UserData).bText Then
-                            sValue = GetParamTextFormat(sevList.Rows(i).UserData, Nothing)
-                        Else
-                            sValue = GetParamFormat(sevList.Rows(i).UserData, sParams(sevList.Rows(i).UserData).fValue, True)
-                        End If
+                        sValue = GetConfigGridValueText(sevList.Rows(i).UserData)
                         ' A cell is written only when its text differs.
                         If sevList(i, "Value") <> sValue Then sevList(i, "Value") = sValue
                         If sevList(i, "Range") <> sParams(sevList.Rows(i).UserData).sParNameRange Then sevList(i, "Range") = sParams(sevList.Rows(i).UserData).sParNameRange
@@ -53,11 +49,7 @@ Partial Module Params
                         .BeginUpdate()
                         RowsCountNotEmpty(sevList, True)
                         For i = .Rows.Fixed To .Rows.Count - 1
-                            If sParams(sevList.Rows(i).UserData).lNumber = sParams(sevList.Rows(i).UserData).lFieldRefNumber And sParams(sevList.Rows(i).UserData).bText Then
-                                sValue = GetParamTextFormat(sevList.Rows(i).UserData, Nothing)
-                            Else
-                                sValue = GetParamFormat(sevList.Rows(i).UserData, sParams(sevList.Rows(i).UserData).fValue, True)
-                            End If
+                            sValue = GetConfigGridValueText(sevList.Rows(i).UserData)
                             If sevList(i, "Value") <> sValue Then sevList(i, "Value") = sValue
                             If sevList(i, "Range") <> sParams(sevList.Rows(i).UserData).sParNameRange Then sevList(i, "Range") = sParams(sevList.Rows(i).UserData).sParNameRange
                             If (bNORROLIXDevelopment Or bWelvaliaDevelopment) And sParams(sevList.Rows(i).UserData).bParamValueExceed Then
