@@ -24,7 +24,7 @@ Friend Class frmCommDebug
 		wHeight = Me.ClientSize.Height - picCommDebug.Height
 		lstCommDebug.Height = wHeight
 
-		Me.MinimumSize = New System.Drawing.Size(picCommDebug.Width, wHeight + picCommDebug.Height)
+		Me.MinimumSize = New System.Drawing.Size(picCommDebug.Width, picCommDebug.Height + SystemInformation.CaptionHeight + 2 * SystemInformation.FrameBorderSize.Height)
 
 		picCommDebug.Top = Me.ClientSize.Height - picCommDebug.Height
 

@@ -475,4 +475,15 @@ Public Class OptionsToolTests
                      End Sub)
     End Sub
 
+    ''' <summary>Options > Comm Data Logger: made taller, the window can still be made as small as it opened.</summary>
+    <Fact>
+    Public Sub CommDataLoggerShrinksAgainAfterEnlarging()
+        CheckChild(Of frmCommDebug)(Function() gfrmMain.MenuItemCommDebug,
+                                    Sub(frm)
+                                        Dim lHeight As Integer = frm.Height
+                                        frm.Height = lHeight + 200
+                                        Assert.InRange(frm.MinimumSize.Height, 1, lHeight)
+                                    End Sub)
+    End Sub
+
 End Class
