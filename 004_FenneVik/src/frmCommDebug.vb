@@ -45,7 +45,7 @@ Friend Class frmCommDebug
 	Private Sub cmdSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdSave.Click
 		Dim hFile As Short
 		Dim sFile As String = ""
-		Dim i As Short
+		Dim i As Integer
 		
 		Dim DialogForm As New DummyForm
 		Dim dlgSave As System.Windows.Forms.SaveFileDialog = New System.Windows.Forms.SaveFileDialog

@@ -486,4 +486,25 @@ Public Class OptionsToolTests
                                     End Sub)
     End Sub
 
+    ''' <summary>Options > Comm Data Logger: Save to File writes a log of more than 32767 lines whole.</summary>
+    <Fact>
+    Public Sub CommDataLoggerSavesALongLogWhole()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "comm_" & Guid.NewGuid().ToString("N") & ".txt")
+        Dim lLines As Integer = 0
+        Try
+            CheckChild(Of frmCommDebug)(Function() gfrmMain.MenuItemCommDebug,
+                                        Sub(frm)
+                                            frm.lstCommDebug.Items.AddRange(Enumerable.Range(1, 33000).Select(Function(n) CObj("line " & n)).ToArray())
+                                            Assert.Empty(OnlineToolTests.AnswerBoxes(Sub()
+                                                                                         Dim frmDialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
+                                                                                         If frmDialog IsNot Nothing Then FileMenuTests.EnterFileName(frmDialog, sFile)
+                                                                                     End Sub, AddressOf frm.cmdSave.PerformClick, "OK"))
+                                            lLines = frm.lstCommDebug.Items.Count
+                                        End Sub)
+            Assert.Equal(lLines, File.ReadAllLines(sFile).Length)
+        Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
 End Class
