@@ -611,6 +611,8 @@ Partial Friend Class frmRecorder
             Else
                 ' The time is rounded to 3 decimals before it is written. Binary files get an
                 ' 8-byte Double, text files the string in the current culture's number format.
+                ' A ring recording pads each text line to 20 characters a field, as the time graph
+                ' writes it, so all lines have one length and a wrap overwrites whole lines.
                 ' With False, FilePut writes no length prefix.
                 sTemp = Format(fRecorderTimer(Index), "0.000")
                 dTemp = CDbl(sTemp)
@@ -618,7 +620,9 @@ Partial Friend Class frmRecorder
                     FilePut(wRecFileNumber(Index), dTemp)
                     RecorderPutValues(Index)
                 Else
-                    FilePut(wRecFileNumber(Index), sTemp & RecorderValuesText(Index) & vbNewLine, -1, False)
+                    sTemp = sTemp & RecorderValuesText(Index)
+                    If bRingRec(Index) Then sTemp = sTemp.PadRight(20 * Split(sTemp, vbTab).Length)
+                    FilePut(wRecFileNumber(Index), sTemp & vbNewLine, -1, False)
                 End If
                 lRecActPos(Index) = Seek(wRecFileNumber(Index))
                 ' lRecStopPos tracks the furthest byte ever written. Before the first wrap it

@@ -240,19 +240,7 @@ Public Class OptionsToolTests
         Try
             CheckChild(Of frmRecorder)(Function() gfrmMain.MenuItemRecorder,
                                        Sub(frm)
-                                           Assert.True(frm.FlxGrd.StartEditing(1, 1))
-                                           frm.FlxGrd.Editor.Text = "1"
-                                           frm.FlxGrd.FinishEditing()
-                                           oUser.Start()
-                                           frm.cmdRecBrowse.PerformClick()
-                                           oUser.Stop()
-                                           frm.cmdRecorder.PerformClick()
-                                           For i As Integer = 1 To 5
-                                               Threading.Thread.Sleep(20)
-                                               frm.MainLoop()
-                                           Next
-                                           frm.cmdRecorder.PerformClick()
-                                           frm.MainLoop()
+                                           RecordEngineSpeed(frm, oUser, 5, 20)
                                            Dim sLines() As String = File.ReadAllLines(sFile)
                                            Assert.True(sLines.Count(Function(s) s.EndsWith(vbTab & "1500")) >= 5, String.Join(vbLf, sLines))
                                        End Sub, 1)
@@ -503,6 +491,53 @@ Public Class OptionsToolTests
                                         End Sub)
             Assert.Equal(lLines, File.ReadAllLines(sFile).Length)
         Finally
+            File.Delete(sFile)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' In the recorder window: engine speed (1) typed in as curve 1, the file oUser enters chosen with
+    ''' Durchsuchen, Start, wPasses passes of the window's main loop wMs apart, Stop.
+    ''' </summary>
+    Private Shared Sub RecordEngineSpeed(ByVal frm As frmRecorder, ByVal oUser As Timer, ByVal wPasses As Integer, ByVal wMs As Integer)
+        Assert.True(frm.FlxGrd.StartEditing(1, 1))
+        frm.FlxGrd.Editor.Text = "1"
+        frm.FlxGrd.FinishEditing()
+        oUser.Start()
+        frm.cmdRecBrowse.PerformClick()
+        oUser.Stop()
+        frm.cmdRecorder.PerformClick()
+        For i As Integer = 1 To wPasses
+            Threading.Thread.Sleep(wMs)
+            frm.MainLoop()
+        Next
+        frm.cmdRecorder.PerformClick()
+        frm.MainLoop()
+    End Sub
+
+    ''' <summary>
+    ''' Options > Kurve-Aufzeichnung as a ring of 5 s in text: a recording of about 7 s wraps once; the
+    ''' program's recorder file reader then gives its samples oldest first.
+    ''' </summary>
+    <Fact>
+    Public Sub RingRecordingReadsBackOldestFirst()
+        Dim sFile As String = Path.Combine(Path.GetTempPath(), "rec_" & Guid.NewGuid().ToString("N") & ".rec")
+        Dim oUser As Timer = ErrorWindowTests.SaveAsTimer(sFile)
+        Dim oRec As New RecorderStruct
+        Dim fTimes As List(Of Double) = Nothing
+        Dim fValues As List(Of Double()) = Nothing
+        Try
+            CheckChild(Of frmRecorder)(Function() gfrmMain.MenuItemRecorder,
+                                       Sub(frm)
+                                           GraphTests.Raise(frm.chkRingRec, "OnClick")
+                                           RecordEngineSpeed(frm, oUser, 4, 1800)
+                                       End Sub, 1)
+            Assert.True(ReadRecorderFileInfo(sFile, oRec))
+            ReadRecorderData(sFile, oRec.sInfo(1), fTimes, fValues)
+            Assert.True(fTimes.Max() > 5, String.Join(" ", fTimes))
+            Assert.Equal(fTimes.OrderBy(Function(f) f), fTimes)
+        Finally
+            oUser.Dispose()
             File.Delete(sFile)
         End Try
     End Sub
