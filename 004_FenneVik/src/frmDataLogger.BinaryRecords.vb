@@ -21,7 +21,7 @@ Partial Friend Class frmDataLogger
             If iCount > Me.Length Then
                 Dim iStart As Integer = 0
                 If oDataRecords IsNot Nothing Then iStart = oDataRecords.Length
-                ReDim Preserve oDataRecords(iCount)
+                ReDim Preserve oDataRecords(iCount - 1)
 
                 ' Only the newly added slots get fresh records. The existing ones keep their data.
                 ' New records have no dataRecords link, so their bit-field properties read 0 until
@@ -30,7 +30,7 @@ Partial Friend Class frmDataLogger
                     oDataRecords(i) = New RecordInfo
                 Next
             ElseIf iCount < Me.Length Then
-                ReDim Preserve oDataRecords(iCount)
+                ReDim Preserve oDataRecords(iCount - 1)
             End If
         End Sub
         Public Sub Add(oNewElement As RecordInfo)

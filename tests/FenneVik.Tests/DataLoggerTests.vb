@@ -258,4 +258,14 @@ Public Class DataLoggerTests
                           End Sub)
         Directory.Delete(sDir, True)
     End Sub
+
+    ''' <summary>The records resized to a count, grown from none to 3 and cut back to 1, hold that many records.</summary>
+    <Fact>
+    Public Sub RecordsResizedHoldTheCountAsked()
+        Dim oRecords As New frmDataLogger.RecordsInfo
+        oRecords.Resize(3)
+        Assert.Equal(3, oRecords.Length)
+        oRecords.Resize(1)
+        Assert.Equal(1, oRecords.Length)
+    End Sub
 End Class
