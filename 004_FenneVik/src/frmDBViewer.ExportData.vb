@@ -365,7 +365,7 @@ Partial Friend Class frmDBViewer
                                             ' TimeStamp, rounded to 3 decimals and written with an
                                             ' invariant "." decimal point.
                                             sCommand.Parameters.AddWithValue("@ts", Math.Round(CDbl(sExportDataSource.Rows(lCounter)("TimeStamp")), 3).ToString(CultureInfo.InvariantCulture))
-                                            sCommand.Parameters.AddWithValue("@rd", DateTime.FromOADate(CType(sExportDataSource.Rows(lCounter)("RealDate"), Double)))
+                                            sCommand.Parameters.AddWithValue("@rd", CType(sExportDataSource.Rows(lCounter)("RealDate"), Double))
 
                                             For i = 0 To lParamsCount - 1
                                                 With sGraph(i)

@@ -873,4 +873,17 @@ Public Class DBViewerTests
         Assert.Equal({0.0, 0.5}, {CDbl(Scalar("SELECT MIN(TimeStamp) FROM RecordData1", sTarget)), CDbl(Scalar("SELECT MAX(TimeStamp) FROM RecordData1", sTarget))})
     End Sub
 
+    ''' <summary>A recording exported as .recdb opens in the viewer again with its curves at their real date.</summary>
+    <Fact>
+    Public Sub ExportedRecdbOpensAtItsRealDate()
+        Dim sExport As String = Path.ChangeExtension(sFile, ".export.recdb")
+        RunViewer(Sub(frm)
+                      ChartMenu(frm)
+                      Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sExport), Sub() Choose(frm.mnuExportFullResolution)))
+                      frm.dtDockingTab.SelectedTab = frm.dtabRecording
+                      Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sExport), AddressOf frm.cmdBrowse.PerformClick))
+                      Assert.Equal(New Date(2024, 1, 2, 10, 0, 0).ToOADate() * 86400.0, MainChart(frm).ViewXY.PointLineSeries(0).Points(0).X, 3)
+                  End Sub)
+    End Sub
+
 End Class
