@@ -152,6 +152,9 @@ Partial Friend Class frmGraphOptions
 
             ConvertOldRecFile = True
         Catch ex As System.Exception
+            If wFileHandle1 <> 0 Then FileClose(wFileHandle1)
+            If wFileHandle2 <> 0 Then FileClose(wFileHandle2)
+            If wFileHandle3 <> 0 Then FileClose(wFileHandle3)
             MessageBox.Show(ex.ToString)
         End Try
     End Function
