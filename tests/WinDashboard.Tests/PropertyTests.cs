@@ -184,17 +184,24 @@ namespace WinDashboard.Tests
 			}
 		}
 
+		/// <summary>A button on the page that sets parameter 10 to fValue, and its Set Parameter dialog opened on it.</summary>
+		private static FrmSetParameter OpenSetParameter(DashboardHost host, double fValue, out Dashboard.Button button)
+		{
+			var ctrl = new SetControls.Button().Create(host.Form.Helper);
+			button = Global.ActivePage.Buttons.Single();
+			button.FuncName = Dashboard.Enums.FunctionName.SetParameterValue.ToString();
+			button.parametersValues = new List<(int lNumber, double fValue)> { (10, fValue) };
+			var frm = new FrmSetParameter { CurrentObject = ctrl, ShowInTaskbar = false };
+			AsUser(() => { frm.Show(host.Form); Application.DoEvents(); });
+			return frm;
+		}
+
 		[Fact]
 		public void SetParameterOkWithARowWithoutValue_KeepsTheStoredValues()
 		{
 			using (var host = new DashboardHost())
 			{
-				var ctrl = new SetControls.Button().Create(host.Form.Helper);
-				var button = Global.ActivePage.Buttons.Single();
-				button.FuncName = Dashboard.Enums.FunctionName.SetParameterValue.ToString();
-				button.parametersValues = new List<(int lNumber, double fValue)> { (10, 1500) };
-				var frm = new FrmSetParameter { CurrentObject = ctrl, ShowInTaskbar = false };
-				AsUser(() => { frm.Show(host.Form); Application.DoEvents(); });
+				var frm = OpenSetParameter(host, 1500, out var button);
 				Field<C1.Win.C1FlexGrid.C1FlexGrid>(frm, "c1FlexGrid1")[1, "Value"] = "";
 
 				var sBoxes = AsUser(() => Field<System.Windows.Forms.Button>(frm, "c1Button2").PerformClick());
@@ -202,6 +209,23 @@ namespace WinDashboard.Tests
 
 				Assert.Equal(new[] { "T697" }, sBoxes);
 				Assert.Equal(new List<(int, double)> { (10, 1500) }, button.parametersValues);
+			}
+		}
+
+		[Fact]
+		public void SetParameterValueAboveMaxWithTheMaxLoaded_IsSavedAtTheMax()
+		{
+			using (var host = new DashboardHost())
+			{
+				var frm = OpenSetParameter(host, 3000, out var button);
+				var grid = Field<C1.Win.C1FlexGrid.C1FlexGrid>(frm, "c1FlexGrid1");
+				Assert.True(grid.StartEditing(1, grid.Cols["Value"].Index));
+				grid.Editor.Text = "4000";
+				grid.FinishEditing();
+
+				AsUser(() => Field<System.Windows.Forms.Button>(frm, "c1Button2").PerformClick());
+
+				Assert.Equal(new List<(int, double)> { (10, 3000) }, button.parametersValues);
 			}
 		}
 	}

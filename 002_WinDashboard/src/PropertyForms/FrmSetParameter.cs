@@ -417,12 +417,13 @@ namespace WinDashboard.PropertyForms
                             {
                                 fValue = param.fParMax;
                             }
-                            // Only a value that differs from the previous one is rewritten and
-                            // marks the form as changed. An unchanged value clears isChanged.
+                            // The clamped value is always written back. Only a value that differs
+                            // from the previous one marks the form as changed. An unchanged value
+                            // clears isChanged.
+                            c1FlexGrid1[c1FlexGrid1.Row, "Value"] = Conditions.setHexValue(param.lNumber, fValue, false, false);
+                            c1FlexGrid1.SetCellStyle(c1FlexGrid1.Row, "Value", this.DefaultStyle);
                             if (fValue != oldValue)
                             {
-                                c1FlexGrid1[c1FlexGrid1.Row, "Value"] = Conditions.setHexValue(param.lNumber, fValue, false, false);
-                                c1FlexGrid1.SetCellStyle(c1FlexGrid1.Row, "Value", this.DefaultStyle);
                                 isChanged = true;
                             }
                             else
