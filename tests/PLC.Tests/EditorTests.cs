@@ -321,5 +321,23 @@ namespace PLC.Tests
                 Assert.Equal(0, FunctionsScheme.GetOperatorByGuid(delay.UniqueId).ConstValue);
             }
         }
+
+        [Fact]
+        public void Properties_BlockWhoseWireLostItsOtherBlock_OpensTheDialog()
+        {
+            using (var editor = Host.Open(Global.LoadingMode.NewDiagram))
+            {
+                var input = Host.Place(editor, OperatorType.GetParameter, 20, 20);
+                var not = Host.Place(editor, OperatorType.Not, 150, 20);
+                // Drawn from the NOT's input to the parameter block's output; deleting the NOT leaves the wire's start free.
+                Assert.True(Host.Connect(editor, Host.Port(not, "Input0"), Host.Port(input, "Output")));
+                editor.View.Selection.SingleSelect(not);
+                editor.Run(21);
+                editor.View.Selection.SingleSelect(input);
+                Host.AnswerProperties("cboParameter", i => i.StartsWith("101 "));
+                editor.Run(172);
+                Assert.Equal(101, editor.EditorPLCInfo.ParameterNumbers[FunctionsScheme.GetOperatorByGuid(input.UniqueId).ParamIndex]);
+            }
+        }
     }
 }

@@ -104,10 +104,10 @@ namespace PLC.Controls.Command
                         // example, "Input3" gives 3, so only inputs 0 to 9 can be read this way.
                         HWinputOfDestinationNode = int.Parse(shape.EndPlug.InwardPort.Name.ToCharArray().Last().ToString());
                     }
-                    else if (shape.StartPlug.InwardPort.Name.Contains("Input"))
+                    else if (shape.StartPlug.InwardPort != null && shape.StartPlug.InwardPort.Name.Contains("Input"))
                     {
-                        // This branch assumes the start plug is attached to a port; a null
-                        // InwardPort here throws.
+                        // Reached only when the start plug is attached to a port; a loose start
+                        // plug leaves the input number at 0.
                         HWinputOfDestinationNode = int.Parse(shape.StartPlug.InwardPort.Name.ToCharArray().Last().ToString());
                     }
 
