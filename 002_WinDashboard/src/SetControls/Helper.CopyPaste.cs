@@ -343,10 +343,10 @@ namespace WinDashboard.SetControls
                         else
                         {
                             if (WinDashboard.Dashboard.Functions.GetLocation(c).X - autoscrollPosition.X < minPoint.X)
-                                minPoint.X = c.Location.X;
+                                minPoint.X = WinDashboard.Dashboard.Functions.GetLocation(c).X - autoscrollPosition.X;
 
                             if (WinDashboard.Dashboard.Functions.GetLocation(c).Y - autoscrollPosition.Y < minPoint.Y)
-                                minPoint.Y = c.Location.Y;
+                                minPoint.Y = WinDashboard.Dashboard.Functions.GetLocation(c).Y - autoscrollPosition.Y;
                         }
 
                         // Each control is matched to its DashObject by the id in its Tag. The
