@@ -483,10 +483,7 @@ Public Class OptionsToolTests
             CheckChild(Of frmCommDebug)(Function() gfrmMain.MenuItemCommDebug,
                                         Sub(frm)
                                             frm.lstCommDebug.Items.AddRange(Enumerable.Range(1, 33000).Select(Function(n) CObj("line " & n)).ToArray())
-                                            Assert.Empty(OnlineToolTests.AnswerBoxes(Sub()
-                                                                                         Dim frmDialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "DialogForm" AndAlso f.Visible)
-                                                                                         If frmDialog IsNot Nothing Then FileMenuTests.EnterFileName(frmDialog, sFile)
-                                                                                     End Sub, AddressOf frm.cmdSave.PerformClick, "OK"))
+                                            Assert.Empty(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sFile), AddressOf frm.cmdSave.PerformClick))
                                             lLines = frm.lstCommDebug.Items.Count
                                         End Sub)
             Assert.Equal(lLines, File.ReadAllLines(sFile).Length)
