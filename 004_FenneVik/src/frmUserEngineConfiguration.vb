@@ -380,9 +380,12 @@ Friend Class frmUserEngineConfiguration
     End Sub
 
     Private Sub cmdBack_Click(eventSender As Object, eventArgs As EventArgs) Handles cmdBack.Click
-        ' The count is reset from iParConfNumberOfCylinders for every view and configuration
-        ' index.
-        upDownCylsCount.Value = CInt(GetParamInfo(sParams, oDeviceMotorConfiguration.iParConfNumberOfCylinders).fValue)
+        ' The count is reset as Load sets it: from iParCoAmpNumberOfCylinders in the second
+        ' configuration with CoAmp mode, else from iParConfNumberOfCylinders, kept within
+        ' Minimum..Maximum.
+        Dim lNumber As Integer = oDeviceMotorConfiguration.iParConfNumberOfCylinders
+        If TypeOf oDeviceMotorConfiguration Is oMVCConfiguration AndAlso iConfIndex = 1 AndAlso IsSupportCoAmpMode() Then lNumber = DirectCast(oDeviceMotorConfiguration, oMVCConfiguration).iParCoAmpNumberOfCylinders
+        upDownCylsCount.Value = Math.Max(upDownCylsCount.Minimum, Math.Min(upDownCylsCount.Maximum, CInt(GetParamInfo(sParams, lNumber).fValue)))
         SetMappingType()
         FillList()
     End Sub

@@ -214,4 +214,53 @@ Public Class EngineConfigTests
                  End Sub)
     End Sub
 
+    ''' <summary>
+    ''' User configuration, Bearbeiten, on the 3G unit offline with its CoAmp count (11952) in the
+    ''' definition: a stored count of 6 shows cut to the 4 cylinders the unit's angles allow, and a
+    ''' count changed to 3 comes back as 4 with Back; on the CoAmp tab Back brings back the CoAmp
+    ''' count (5), not the first configuration's.
+    ''' </summary>
+    <Fact>
+    Public Sub UserConfigurationBackShowsTheCountAsOpened()
+        Dim sFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "0A8C0065.par")
+        OnlineToolTests.RunInProgram(AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c),
+                                     Sub()
+                                         ModuleConfigTests.LoadDefinition(File.ReadAllLines(sFile).SelectMany(Function(l) If(l.StartsWith("11951;"), {l, "11952;CoAmp configured number of cylinders;;2;2;0;12;0;12;0;4"}, {l})).ToArray())
+                                         For Each oValue In {(4009, 1), (11950, 6), (11952, 5)}
+                                             sParams(Params.ParamExist(oValue.Item1)).fValue = oValue.Item2
+                                         Next
+                                         sOpenConfigFile = sFile
+                                         sFont.sName = sFontCourier
+                                         sFont.wSize = 9
+                                         sProperties.eHwPlatform = ePlatformTypes.eMVC01_3G
+                                         sGovernor.bEngineConfigCommand = True
+                                         Dim frm As New frmEngineConfig()
+                                         Dim sSeen As New List(Of String)
+                                         Try
+                                             frm.Show()
+                                             For Each iTab In {0, 1}
+                                                 frm.tabTwoConf.SelectedIndex = iTab
+                                                 sSeen.AddRange(OptionsToolTests.ClickAndAnswer(Of frmUserEngineConfiguration)(AddressOf frm.cmdEditConf.PerformClick,
+                                                                                                     Sub(dlg)
+                                                                                                         Try
+                                                                                                             dlg.upDownCylsCount.Value = 3
+                                                                                                             dlg.cmdBack.PerformClick()
+                                                                                                             sSeen.Add(CStr(dlg.upDownCylsCount.Value))
+                                                                                                         Finally
+                                                                                                             dlg.Close()
+                                                                                                         End Try
+                                                                                                     End Sub))
+                                             Next
+                                             Assert.Equal({"4", "5"}, sSeen)
+                                         Finally
+                                             frm.Close()
+                                             frm.Dispose()
+                                             sProperties = Nothing
+                                             sGovernor.bEngineConfigCommand = False
+                                             sOpenConfigFile = ""
+                                             sFont = Nothing
+                                         End Try
+                                     End Sub)
+    End Sub
+
 End Class
