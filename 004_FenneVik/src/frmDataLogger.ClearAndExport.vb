@@ -295,7 +295,7 @@ Partial Friend Class frmDataLogger
                 Case eExportFileFormat.dcfg
                     Dim listSql As New List(Of String)
                     If SendConfiguration(False, listSql) = eResultProcess.Correct Then
-                        WriteToConfFile(listSql)
+                        If Not WriteToConfFile(listSql) Then Return eResultProcess.WithError
                     Else
                         Return eResultProcess.WithError
                     End If

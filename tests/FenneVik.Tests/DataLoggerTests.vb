@@ -268,4 +268,21 @@ Public Class DataLoggerTests
         oRecords.Resize(1)
         Assert.Equal(1, oRecords.Length)
     End Sub
+
+    ''' <summary>The record configuration exported as *.dcfg into a folder that is not there: no file, so the export reports an error, not success.</summary>
+    <Fact>
+    Public Sub DcfgExportIntoAMissingFolderFails()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "dlog_nodir_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Dim oOldDlg As Definitionen.FileDlgStruct = sFileDlg(eFileDlg.DcfgDatei)
+        Dim frm As New frmDataLogger()
+        Try
+            Dim oRecords As frmDataLogger.RecordsInfo = OneRecord(1, 1000).dataRecords
+            GetType(frmDataLogger).GetField("oDataRecords", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, oRecords)
+            sFileDlg(eFileDlg.DcfgDatei).sPath = sDir : sFileDlg(eFileDlg.DcfgDatei).sFileName = "Datalogger.dcfg"
+            Assert.Equal(frmDataLogger.eResultProcess.WithError, CallPrivate(frm, "ExportConfigurationToFile", oRecords, sDir & "Datalogger.dcfg", frmDataLogger.eExportFileFormat.dcfg))
+        Finally
+            frm.Dispose()
+            sFileDlg(eFileDlg.DcfgDatei) = oOldDlg
+        End Try
+    End Sub
 End Class
