@@ -474,14 +474,13 @@ Partial Friend Class frmDataLogger
             If bError Then MainModule.NORROLIXMsgBox(sLanguage(484), vbOKOnly & vbExclamation, sMessageTitle, -1)
         End Try
 
+EndProc:
         If bSaveInDBFile = False Then
             DataLoggerWriter.Close()
 
         Else
             sDB.Close()
         End If
-
-EndProc:
 
         Return bReturnValue
 
