@@ -294,7 +294,7 @@ Partial Friend Class frmDataLogger
                     Params.ConvertTextAndSaveToFile(PathToExport, oStrWriter.ToString, True, False)
                 Case eExportFileFormat.dcfg
                     Dim listSql As New List(Of String)
-                    If SendConfiguration(False, listSql) = eResultProcess.Correct Then
+                    If SendConfiguration(False, listSql, odata) = eResultProcess.Correct Then
                         If Not WriteToConfFile(listSql) Then Return eResultProcess.WithError
                     Else
                         Return eResultProcess.WithError

@@ -121,13 +121,14 @@ Partial Friend Class frmDataLogger
     ''' <summary>
     ''' Writes the configuration as the blocks of subcommands 10 (clear, then each record), 12, 14
     ''' and 16. bSendToDevice sends every block; otherwise the blocks are returned in listBlocks
-    ''' (the *.dcfg file, see WriteToConfFile and LoadToConfFromFile).
+    ''' (the *.dcfg file, see WriteToConfFile and LoadToConfFromFile). oRecords are the records
+    ''' written, the stored ones (oDataRecords) when none are given.
     ''' </summary>
-    Private Function SendConfiguration(ByVal bSendToDevice As Boolean, ByRef listBlocks As List(Of String)) As eResultProcess
+    Private Function SendConfiguration(ByVal bSendToDevice As Boolean, ByRef listBlocks As List(Of String), Optional ByVal oRecords As RecordsInfo = Nothing) As eResultProcess
         Dim oBlocks As New List(Of String)
         Try
             oBlocks.Add(ChrW(eTypeCommand.eSetRecordInfo) & ChrW(0))
-            For Each oRecord As RecordInfo In oDataRecords
+            For Each oRecord As RecordInfo In If(oRecords, oDataRecords)
                 Dim sBlock As New StringBuilder
                 sBlock.Append(ChrW(eTypeCommand.eSetRecordInfo) & ChrW(oRecord.idRecord))
                 sBlock.Append(WordToBytes(oRecord.iTimeSpan) & WordToBytes(oRecord.iBitsConf) & WordToBytes(oRecord.iDurationRecByCondition))

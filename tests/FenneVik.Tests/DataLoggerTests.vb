@@ -285,4 +285,25 @@ Public Class DataLoggerTests
             sFileDlg(eFileDlg.DcfgDatei) = oOldDlg
         End Try
     End Sub
+
+    ''' <summary>Edited records exported as *.dcfg when leaving edit mode without saving to the unit, which stores none: the file holds the edited record's blocks.</summary>
+    <Fact>
+    Public Sub DcfgExportOfEditedRecordsHoldsThem()
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), "dlog_edit_" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Dim oOldDlg As Definitionen.FileDlgStruct = sFileDlg(eFileDlg.DcfgDatei)
+        Dim frm As New frmDataLogger()
+        Directory.CreateDirectory(sDir)
+        Try
+            Dim oEdited As frmDataLogger.RecordsInfo = OneRecord(1, 1000).dataRecords
+            GetType(frmDataLogger).GetField("oDataRecords", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(frm, New frmDataLogger.RecordsInfo With {.oDataInfo = oEdited.oDataInfo})
+            sFileDlg(eFileDlg.DcfgDatei).sPath = sDir : sFileDlg(eFileDlg.DcfgDatei).sFileName = "Datalogger.dcfg"
+            Assert.Equal(frmDataLogger.eResultProcess.Correct, CallPrivate(frm, "ExportConfigurationToFile", oEdited, sDir & "Datalogger.dcfg", frmDataLogger.eExportFileFormat.dcfg))
+            ' one length a block: the clear block, then the record's info, parameter, condition and event blocks
+            Assert.Equal(5, File.ReadAllLines(sDir & "Datalogger.dcfg")(0).Length)
+        Finally
+            frm.Dispose()
+            sFileDlg(eFileDlg.DcfgDatei) = oOldDlg
+            Directory.Delete(sDir, True)
+        End Try
+    End Sub
 End Class
