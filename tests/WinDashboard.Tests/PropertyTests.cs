@@ -228,5 +228,31 @@ namespace WinDashboard.Tests
 				Assert.Equal(new List<(int, double)> { (10, 3000) }, button.parametersValues);
 			}
 		}
+
+		/// <summary>A press on the grid's cell in column sCol of row iRow, which opens its editor, then sText typed and confirmed.</summary>
+		private static void EnterCell(C1.Win.C1FlexGrid.C1FlexGrid grid, int iRow, string sCol, string sText)
+		{
+			var rc = grid.GetCellRect(iRow, grid.Cols[sCol].Index);
+			typeof(Control).GetMethod("OnMouseDown", BindingFlags.Instance | BindingFlags.NonPublic).Invoke(grid, new object[] { new MouseEventArgs(MouseButtons.Left, 1, rc.X + rc.Width / 2, rc.Y + rc.Height / 2, 0) });
+			grid.Editor.Text = sText;
+			grid.FinishEditing();
+		}
+
+		[Fact]
+		public void SetParameterValueEnteredTwice_StillAsksToSaveOnClose()
+		{
+			using (var host = new DashboardHost())
+			{
+				var frm = OpenSetParameter(host, 1500, out var button);
+				var grid = Field<C1.Win.C1FlexGrid.C1FlexGrid>(frm, "c1FlexGrid1");
+				EnterCell(grid, 1, "Value", "2000");
+				EnterCell(grid, 1, "Value", "2000");
+
+				var sBoxes = AsUser(() => Field<System.Windows.Forms.Button>(frm, "c1Button1").PerformClick());
+
+				Assert.Equal(new[] { "T1648" }, sBoxes);
+				Assert.Equal(new List<(int, double)> { (10, 2000) }, button.parametersValues);
+			}
+		}
 	}
 }

@@ -419,16 +419,12 @@ namespace WinDashboard.PropertyForms
                             }
                             // The clamped value is always written back. Only a value that differs
                             // from the previous one marks the form as changed. An unchanged value
-                            // clears isChanged.
+                            // leaves isChanged as an earlier edit set it.
                             c1FlexGrid1[c1FlexGrid1.Row, "Value"] = Conditions.setHexValue(param.lNumber, fValue, false, false);
                             c1FlexGrid1.SetCellStyle(c1FlexGrid1.Row, "Value", this.DefaultStyle);
                             if (fValue != oldValue)
                             {
                                 isChanged = true;
-                            }
-                            else
-                            {
-                                isChanged = false;
                             }
                             // Remembered so that a later change of parameter number in
                             // setParamNumber can carry this value over, clamped to the new range.
