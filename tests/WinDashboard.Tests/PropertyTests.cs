@@ -254,5 +254,27 @@ namespace WinDashboard.Tests
 				Assert.Equal(new List<(int, double)> { (10, 2000) }, button.parametersValues);
 			}
 		}
+
+		[Fact]
+		public void SetParameterNumberEnteredAgainAfterAValue_StillAsksToSaveOnClose()
+		{
+			using (var host = new DashboardHost())
+			{
+				var frm = OpenSetParameter(host, 1500, out var button);
+				Global.MainParameters.SearchNextNumber = (int lNumber, bool bForward, out bool bSearchBack, short wSearchMask) =>
+				{
+					bSearchBack = false;
+					return Global.MainParameters.ParameterCollection.Select(p => p.lNumber).Where(x => x > lNumber).DefaultIfEmpty(lNumber).Min();
+				};
+				var grid = Field<C1.Win.C1FlexGrid.C1FlexGrid>(frm, "c1FlexGrid1");
+				EnterCell(grid, 1, "Value", "2000");
+				EnterCell(grid, 1, "ParamNumber", "10");
+
+				var sBoxes = AsUser(() => Field<System.Windows.Forms.Button>(frm, "c1Button1").PerformClick());
+
+				Assert.Equal(new[] { "T1648" }, sBoxes);
+				Assert.Equal(new List<(int, double)> { (10, 2000) }, button.parametersValues);
+			}
+		}
 	}
 }

@@ -336,7 +336,7 @@ namespace WinDashboard.PropertyForms
 
                 // This is false only when the search returns exactly the entered number and that
                 // number was already in the row before editing. Re-entering the same number
-                // therefore leaves name, limits and value alone and clears isChanged.
+                // therefore leaves name, limits, value and isChanged alone.
                 if (foundParameter != oldParamNumber || foundParameter != UserInputParameterId)
                 {
                     c1FlexGrid1[c1FlexGrid1.Row, "ParamNumber"] = foundParameter;
@@ -344,7 +344,7 @@ namespace WinDashboard.PropertyForms
                 }
                 else
                 {
-                    isChanged = false;
+                    return;
                 }
 
                 if (!FGFunctions.isEmptyCell(c1FlexGrid1[c1FlexGrid1.Row, "ParamNumber"]) && isChanged == true)
