@@ -94,7 +94,7 @@ namespace WinDashboard
             if (Global.MainParameters.Get(parameterNumber).fOriginalParMin > parameterValue ||
                 Global.MainParameters.Get(parameterNumber).fOriginalParMax < parameterValue)
             {
-                return DashboardEnums.ItemStatus.ParameterMaxValueNotMatch;
+                return DashboardEnums.ItemStatus.OutOfRange;
             }
 
             return DashboardEnums.ItemStatus.Ok;
