@@ -249,7 +249,7 @@ Partial Friend Class frmDBViewer
 
                                 UpdateDBValues(True, False)
                                 ' sDB is closed here and opened again from sRecorderFileName at
-                                ' the end of this branch.
+                                ' the end of this branch, or in the Catch when the export fails.
                                 sDB.Close()
                                 sDB = Nothing
 
@@ -424,6 +424,11 @@ Partial Friend Class frmDBViewer
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Catch ex As Exception
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            ' A failed .recdb export has closed the original DB; it is opened again as on success.
+            If sDB Is Nothing Then
+                sDB = New SQLiteConnection(String.Format("Data Source = {0}", Replace(sRecorderFileName, "\", "/")))
+                sDB.Open()
+            End If
             ' A read-only .recdb target gets a dedicated message. Every other error shows the full
             ' exception text.
             If Files.GetFileExtension(sFileDlg(eFileType.Export).sFileName) = ".recdb" AndAlso TypeOf ex Is SQLiteException AndAlso CType(ex, SQLiteException).ResultCode = SQLiteErrorCode.ReadOnly Then

@@ -886,4 +886,29 @@ Public Class DBViewerTests
                   End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A .recdb export that fails (only a virtual data series shown, so no data column) leaves the
+    ''' recording open: a view is then added to it.
+    ''' </summary>
+    <Fact>
+    Public Sub FailedRecdbExportKeepsTheRecordingOpen()
+        Dim sExport As String = Path.ChangeExtension(sFile, ".export.recdb")
+        RunViewer(Sub(frm)
+                      InSeriesWindow(Sub()
+                                         OptionMenu(frm, Params(frm), 0)
+                                         Choose(frm.mnuAddVirtualDataSeries)
+                                     End Sub,
+                                     Sub(f) FormulaMenu(f, f.mnuInsertDataSeries.DropDownItems.Cast(Of ToolStripItem)().First(Function(i) i.Text = "1 Engine speed")))
+                      OptionMenu(frm, Params(frm), 0)
+                      Choose(frm.mnuHideAllCurves)
+                      Dim rc As Rectangle = Params(frm).GetCellRect(5, Params(frm).Cols("Visible").Index)
+                      Mouse(Params(frm), "OnMouseDown", MouseButtons.Left, New Point(rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2))
+                      ChartMenu(frm)
+                      Assert.Single(FileMenuTests.AsUser(Sub(f) FileMenuTests.EnterFileName(f, sExport), Sub() Choose(frm.mnuExportFullResolution)))
+                      ChartMenu(frm)
+                      Choose(frm.mnuAddView)
+                  End Sub)
+        Assert.Equal(1L, Scalar("SELECT COUNT(*) FROM ViewInfo"))
+    End Sub
+
 End Class
