@@ -103,7 +103,7 @@ Module CAN
     Public cCanHw_Old As Byte
     Public sCanDevice_Old As String
     Public Sub EnableCanConnection()
-        Dim wReturnValue As Short
+        Dim wReturnValue As Integer
         Dim sRegRequestMessage As CanApi2.TCANMsg
         Dim sRegResponseMessage As CanApi2.TCANMsg
         sRegRequestMessage = New CanApi2.TCANMsg
@@ -216,7 +216,7 @@ Module CAN
     End Sub
 
     Public Sub EnableBaudrateScan()
-        Dim wReturnValue As Short
+        Dim wReturnValue As Integer
         Dim sRegRequestMessage As CanApi2.TCANMsg
         Dim sRegResponseMessage As CanApi2.TCANMsg
         sRegRequestMessage = New CanApi2.TCANMsg
@@ -912,7 +912,7 @@ Module CAN
         End With
     End Sub
 
-    Public Sub CanError(ByVal ErrMsg As String, ByVal ErrCode As Short)
+    Public Sub CanError(ByVal ErrMsg As String, ByVal ErrCode As Integer)
         Dim ErrCodeText As String
 
         ' 5120 is the invalid hardware handle code. The adapter is treated as gone, and a message
