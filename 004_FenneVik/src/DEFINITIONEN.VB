@@ -238,7 +238,7 @@ Module Definitionen
     Public Const STANDARD_RIGHTS_READ As Integer = READ_CONTROL
     Public Const STANDARD_RIGHTS_REQUIRED As Integer = &HF0000
     Public Const STANDARD_RIGHTS_WRITE As Integer = READ_CONTROL
-    Public Const KEY_READ As Boolean = True
+    Public Const KEY_READ As Integer = STANDARD_RIGHTS_READ Or KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY
     '---------------------------------------
     ' SetWindowPos
     '---------------------------------------

@@ -782,8 +782,8 @@ Partial Module MainModule
     Function SubKeyExists(ByRef Root As Integer, ByRef Path As String) As Boolean
         Dim hKey As Integer     ' The key for Path.
 
-        ' Try to open the key for reading only (KEY_READ, &H20019), which a standard user is granted.
-        If RegOpenKeyEx(Root, Path, 0, STANDARD_RIGHTS_READ Or KEY_QUERY_VALUE Or KEY_ENUMERATE_SUB_KEYS Or KEY_NOTIFY, hKey) = 0 Then
+        ' Try to open the key for reading only, which a standard user is granted.
+        If RegOpenKeyEx(Root, Path, 0, KEY_READ, hKey) = 0 Then
             ' A zero handle counts as not found; an opened key is closed again.
             If hKey Then
                 SubKeyExists = True
